@@ -1,0 +1,5 @@
+Public Class Cls_CalculateWelfare
+    Public Function CalculateWelfare() As Double
+
+    End Function
+End Class

@@ -1,0 +1,156 @@
+Option Compare Text
+
+Partial Public Class FrmReportPayrollDiff
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
+
+    Dim dtPayment As DataTable
+
+
+    Public Sub InsertPayrollReport1()
+
+        Dim daPerson As New Mydata(adoConn)
+        Dim drPerson As DataRow
+
+        Dim dsPerson As New DataSet
+
+        dsConfigReportPR.Clear()
+        sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & MccConfigReport.Value & "  "
+        daConfigReportPR.GetDataset(dsConfigReportPR, sqlStr, "ConfigReportPR")
+        If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
+            MsgBox("ตั้งค่ารายงานก่อน")
+            Exit Sub
+        End If
+        drConfigReportPR = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
+        Call GetConfigReport()
+
+        Try
+            CreateDataTable()
+        Catch ex As Exception
+
+        End Try
+
+        sqlStr = "SELECT DISTINCT PRT_Payment.PersonID  " & _
+"FROM         PRT_DataPay INNER JOIN " & _
+"     PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN " & _
+"  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
+"  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID INNER JOIN " & _
+"  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID INNER JOIN " & _
+"  PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID INNER JOIN " & _
+"  PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID INNER JOIN " & _
+"  PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID INNER JOIN " & _
+"  PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID INNER JOIN " & _
+"  PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID INNER JOIN " & _
+"  PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID INNER JOIN " & _
+"  PRM_BankName ON PRT_DataPay.BankNameID = PRM_BankName.BankNameID INNER JOIN " & _
+"  PRM_BranchBank ON PRT_DataPay.BranchBankID = PRM_BranchBank.BranchBankID INNER JOIN " & _
+"  PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID " & _
+                    " where  " & WhereUser & WhereCompany & WhYMPPayment & Wh & " Order By PRT_Payment.PersonID "
+        daPerson.GetDataset(dsPerson, sqlStr, "PersonID")
+
+        Dim xRow(2) As Long
+        xRow(0) = 0
+        xRow(1) = 0
+        xRow(2) = 0
+
+        xRow(0) = dsPerson.Tables("PersonID").Rows.Count
+        XtraProgressBar1.Visible = True
+        XtraProgressBar1.BarValue = 0
+
+        For Each drPerson In dsPerson.Tables("PersonID").Rows
+            System.Windows.Forms.Application.DoEvents()
+
+            xRow(1) = xRow(1) + 1
+            If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
+                XtraProgressBar1.BarValue = Int((xRow(1) / xRow(0)) * 100)
+                XtraProgressBar1.BarPerformStep(False)
+            End If
+
+            dr = dtPayment.NewRow
+            dr("PersonID") = drPerson("PersonID")
+            dr("PRYear") = TYY
+            dr("PRMonth") = TMM
+            dr("PRPeriod") = TPP
+            'col101
+
+            dr("Col101") = GetAmount(drConfigReportPR("Column11field") & "", drConfigReportPR("Column11fieldE") & "", drPerson("PersonID"))
+            dr("Col102") = GetAmount(drConfigReportPR("Column12field") & "", drConfigReportPR("Column12fieldE") & "", drPerson("PersonID"))
+            dr("Col103") = GetAmount(drConfigReportPR("Column13field") & "", drConfigReportPR("Column13fieldE") & "", drPerson("PersonID"))
+            dr("Col104") = GetAmount(drConfigReportPR("Column14field") & "", drConfigReportPR("Column14fieldE") & "", drPerson("PersonID"))
+            dr("Col105") = GetAmount(drConfigReportPR("Column15field") & "", drConfigReportPR("Column15fieldE") & "", drPerson("PersonID"))
+            dr("Col106") = GetAmount(drConfigReportPR("Column16field") & "", drConfigReportPR("Column16fieldE") & "", drPerson("PersonID"))
+            dr("Col107") = GetAmount(drConfigReportPR("Column17field") & "", drConfigReportPR("Column17fieldE") & "", drPerson("PersonID"))
+            dr("Col108") = GetAmount(drConfigReportPR("Column18field") & "", drConfigReportPR("Column18fieldE") & "", drPerson("PersonID"))
+            dr("Col109") = GetAmount(drConfigReportPR("Column19field") & "", drConfigReportPR("Column19fieldE") & "", drPerson("PersonID"))
+            dr("Col110") = GetAmount(drConfigReportPR("Column110field") & "", drConfigReportPR("Column110fieldE") & "", drPerson("PersonID"))
+            dr("Col111") = GetAmount(drConfigReportPR("Column111field") & "", drConfigReportPR("Column111fieldE") & "", drPerson("PersonID"))
+            dr("Col112") = GetAmount(drConfigReportPR("Column112field") & "", drConfigReportPR("Column112fieldE") & "", drPerson("PersonID"))
+            dr("Col113") = GetAmount(drConfigReportPR("Column113field") & "", drConfigReportPR("Column113fieldE") & "", drPerson("PersonID"))
+            dr("Col114") = GetAmount(drConfigReportPR("Column114field") & "", drConfigReportPR("Column114fieldE") & "", drPerson("PersonID"))
+            dr("Col115") = GetAmount(drConfigReportPR("Column115field") & "", drConfigReportPR("Column115fieldE") & "", drPerson("PersonID"))
+            dr("Col116") = GetAmount(drConfigReportPR("Column116field") & "", drConfigReportPR("Column116fieldE") & "", drPerson("PersonID"))
+            dr("Col117") = GetAmount(drConfigReportPR("Column117field") & "", drConfigReportPR("Column117fieldE") & "", drPerson("PersonID"))
+            dr("Col118") = GetAmount(drConfigReportPR("Column118field") & "", drConfigReportPR("Column118fieldE") & "", drPerson("PersonID"))
+            dr("Col119") = GetAmount(drConfigReportPR("Column119field") & "", drConfigReportPR("Column119fieldE") & "", drPerson("PersonID"))
+            dr("Col120") = GetAmount(drConfigReportPR("Column120field") & "", drConfigReportPR("Column120fieldE") & "", drPerson("PersonID"))
+            dr("Col201") = GetAmount(drConfigReportPR("Column21field") & "", drConfigReportPR("Column21fieldE") & "", drPerson("PersonID"))
+            dr("Col202") = GetAmount(drConfigReportPR("Column22field") & "", drConfigReportPR("Column22fieldE") & "", drPerson("PersonID"))
+            dr("Col203") = GetAmount(drConfigReportPR("Column23field") & "", drConfigReportPR("Column23fieldE") & "", drPerson("PersonID"))
+            dr("Col204") = GetAmount(drConfigReportPR("Column24field") & "", drConfigReportPR("Column24fieldE") & "", drPerson("PersonID"))
+            dr("Col205") = GetAmount(drConfigReportPR("Column25field") & "", drConfigReportPR("Column25fieldE") & "", drPerson("PersonID"))
+            dr("Col206") = GetAmount(drConfigReportPR("Column26field") & "", drConfigReportPR("Column26fieldE") & "", drPerson("PersonID"))
+            dr("Col207") = GetAmount(drConfigReportPR("Column27field") & "", drConfigReportPR("Column27fieldE") & "", drPerson("PersonID"))
+            dr("Col208") = GetAmount(drConfigReportPR("Column28field") & "", drConfigReportPR("Column28fieldE") & "", drPerson("PersonID"))
+            dr("Col209") = GetAmount(drConfigReportPR("Column29field") & "", drConfigReportPR("Column29fieldE") & "", drPerson("PersonID"))
+            dr("Col210") = GetAmount(drConfigReportPR("Column210field") & "", drConfigReportPR("Column210fieldE") & "", drPerson("PersonID"))
+            dr("Col211") = GetAmount(drConfigReportPR("Column211field") & "", drConfigReportPR("Column211fieldE") & "", drPerson("PersonID"))
+            dr("Col212") = GetAmount(drConfigReportPR("Column212field") & "", drConfigReportPR("Column212fieldE") & "", drPerson("PersonID"))
+            dr("Col213") = GetAmount(drConfigReportPR("Column213field") & "", drConfigReportPR("Column213fieldE") & "", drPerson("PersonID"))
+            dr("Col214") = GetAmount(drConfigReportPR("Column214field") & "", drConfigReportPR("Column214fieldE") & "", drPerson("PersonID"))
+            dr("Col215") = GetAmount(drConfigReportPR("Column215field") & "", drConfigReportPR("Column215fieldE") & "", drPerson("PersonID"))
+            dr("Col216") = GetAmount(drConfigReportPR("Column216field") & "", drConfigReportPR("Column216fieldE") & "", drPerson("PersonID"))
+            dr("Col217") = GetAmount(drConfigReportPR("Column217field") & "", drConfigReportPR("Column217fieldE") & "", drPerson("PersonID"))
+            dr("Col218") = GetAmount(drConfigReportPR("Column218field") & "", drConfigReportPR("Column218fieldE") & "", drPerson("PersonID"))
+            dr("Col219") = GetAmount(drConfigReportPR("Column219field") & "", drConfigReportPR("Column219fieldE") & "", drPerson("PersonID"))
+            dr("Col220") = GetAmount(drConfigReportPR("Column220field") & "", drConfigReportPR("Column220fieldE") & "", drPerson("PersonID"))
+
+            dr("YTDTax") = GetAmount2("E5", "E5", drPerson("PersonID"))
+            dr("YTDSSF") = GetAmount2("E7", "E7", drPerson("PersonID"))
+            dr("YTDPF") = GetAmount2("E8", "E8", drPerson("PersonID"))
+            dr("YTDPFC") = GetAmount2("A22", "A22", drPerson("PersonID"))
+            dr("YTDIncTax") = GetAmount3("", "", drPerson("PersonID"))
+            dr("WorkD") = GetTimeSheet("", "", drPerson("PersonID"), "WorkD")
+            dr("WorkD") = dr("WorkD") + GetTimeSheet("", "", drPerson("PersonID"), "HolidayPay")
+            dr("WorkH") = GetTimeSheet("", "", drPerson("PersonID"), "WorkH")
+            dr("WorkM") = GetTimeSheet("", "", drPerson("PersonID"), "WorkM")
+            dr("OT1H") = GetTimeSheet("", "", drPerson("PersonID"), "OT1H")
+            dr("OT1M") = GetTimeSheet("", "", drPerson("PersonID"), "OT1M")
+            dr("OT2H") = GetTimeSheet("", "", drPerson("PersonID"), "OT2H")
+            dr("OT2M") = GetTimeSheet("", "", drPerson("PersonID"), "OT2M")
+            dr("OT3H") = GetTimeSheet("", "", drPerson("PersonID"), "OT3H")
+            dr("OT3M") = GetTimeSheet("", "", drPerson("PersonID"), "OT3M")
+            dr("OT4H") = GetTimeSheet("", "", drPerson("PersonID"), "OT4H")
+            dr("OT4M") = GetTimeSheet("", "", drPerson("PersonID"), "OT4M")
+            dr("OT5H") = GetTimeSheet("", "", drPerson("PersonID"), "OT5H")
+            dr("OT5M") = GetTimeSheet("", "", drPerson("PersonID"), "OT5M")
+            dr("OT6H") = GetTimeSheet("", "", drPerson("PersonID"), "OT6H")
+            dr("OT6M") = GetTimeSheet("", "", drPerson("PersonID"), "OT6M")
+
+            dr("ABD") = GetTimeSheet("", "", drPerson("PersonID"), "AbsentD")
+            dr("ABH") = GetTimeSheet("", "", drPerson("PersonID"), "AbsentH")
+            dr("ABM") = GetTimeSheet("", "", drPerson("PersonID"), "AbsentM")
+            dr("LED") = GetTimeSheet("", "", drPerson("PersonID"), "LeaveDD")
+            dr("LEH") = GetTimeSheet("", "", drPerson("PersonID"), "LeaveDH")
+            dr("LEM") = GetTimeSheet("", "", drPerson("PersonID"), "LeaveDM")
+            dr("LAH") = GetTimeSheet("", "", drPerson("PersonID"), "LateH")
+            dr("LAM") = GetTimeSheet("", "", drPerson("PersonID"), "LateM")
+            dr("ERH") = GetTimeSheet("", "", drPerson("PersonID"), "EarlyH")
+            dr("ERM") = GetTimeSheet("", "", drPerson("PersonID"), "EarlyM")
+
+            dtPayment.Rows.Add(dr)
+        Next
+        XtraProgressBar1.Visible = False
+    End Sub
+
+End Class

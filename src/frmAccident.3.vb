@@ -1,0 +1,284 @@
+Option Compare Text
+
+Imports System.Data.SqlClient
+Imports System.Math
+Imports Janus.Windows.GridEX
+Imports Janus.Windows.GridEX.EditControls
+Imports Tiger.MyData
+Partial Public Class frmaccident
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblPersonData As System.Windows.Forms.Label
+    Friend WithEvents txtPersonCode As System.Windows.Forms.TextBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents XpGradientPanel2 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents lblRemark As System.Windows.Forms.TextBox
+    Friend WithEvents E As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtCarcode As System.Windows.Forms.TextBox
+    Friend WithEvents ccbSavedate As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents ccbAccident As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents txtOrbor As System.Windows.Forms.TextBox
+    Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents txtPersonID As TextBox
+
+    Dim ds As DataSet
+    Private Structure TableEnumeration
+        Public ID As String
+        ''' <summary>
+        ''' Names of the DataSet tables and key columns used by this form.
+        ''' </summary>
+        Public Const NA = "navigation_person" ' Navigation table Person
+        Public Const NA_L = "navigation_Accident"
+        Public Const DA = "PersonAccident" ' Data table Person
+        Public Const DA_LD = "Accidentdetail" 'Data table Detail Person
+        Public Const DA_GTSAVE = "DA_GTShow"
+        Public Const PN_DT = "PersonDetail" ' Data table Person Detail
+        Public Const PK = "AccidentID" ' primary key Person Detail
+        Public Const PK_Person = "PersonID"
+    End Structure
+    Dim AccidentID As Integer
+    Dim numPeriod As Double
+    Private GG, H, J, K, LL, M, N As Double
+
+
+    Private dr As DataRow
+    ''' <summary>
+    ''' This is shared across all form instances, so one pending payment is seen by every open
+    ''' accident form.
+    ''' </summary>
+    Public Shared Property tmpPayDate_obj As Date
+    Private maxno As Integer
+#Region "Public Events"
+#End Region
+#Region "Private Functions"
+    ''' <summary>
+    ''' Appends one schedule row to AccidentDetail, falling due on the next monthly pay date after
+    ''' StartDate.
+    ''' </summary>
+    Private Sub CalDate(ByVal StartDate As Date, ByVal DebtNet As Double, ByVal ckFirstRow As Boolean)
+        Dim EndDate As Date
+        Dim tmpMod As String
+        Dim tmpday As Integer = 1
+        Dim GOTO_Row As Integer
+        Dim PTotal = numPeriod  'Нийт үлдэгдэл авах
+        Dim vvv As Integer = 0
+        Dim i As Integer
+        Dim dd As Integer
+        dd = 0
+        i = 0
+        dd = 1
+
+        ' Stops once the grid already holds numPeriod rows, so the schedule never grows past the
+        ' number of periods.
+        If GridEX1.RowCount = Val(numPeriod) Then
+            Exit Sub
+        End If
+
+        ' dd is always 1 here, so EndDate is the 1st of the month after StartDate, and December
+        ' rolls into January of the next year. For example, a start on day 15 of a 31-day month
+        ' gives the 1st of the next month, 17 days later.
+        dr = ds.Tables("AccidentDetail").NewRow  'Дата
+        If ckFirstRow Then
+
+
+            If dd > StartDate.Day Then
+                Try
+                    EndDate = New Date(StartDate.Year, StartDate.Month, dd)
+                Catch ex As Exception
+                    tmpday = DateTime.DaysInMonth(StartDate.Year, StartDate.Month)
+                    EndDate = New Date(StartDate.Year, StartDate.Month, tmpday)
+                End Try
+            Else
+                Try
+                    If StartDate.Month = 12 Then
+                        EndDate = New Date(StartDate.Year + 1, 1, dd)
+                    ElseIf dd > StartDate.Day Then
+                        Try
+                            EndDate = New Date(StartDate.Year, StartDate.Month, dd)
+                        Catch ex As Exception
+                            tmpday = DateTime.DaysInMonth(StartDate.Year, StartDate.Month)
+                            EndDate = New Date(StartDate.Year, StartDate.Month, tmpday)
+                        End Try
+                    Else
+                        EndDate = New Date(StartDate.Year, StartDate.Month + 1, dd)
+                    End If
+                Catch exx As Exception
+                    tmpday = DateTime.DaysInMonth(StartDate.Year, StartDate.Month + 1)
+                    EndDate = New Date(StartDate.Year, StartDate.Month + 1, tmpday)
+                End Try
+            End If
+        Else
+            Try
+                If StartDate.Month = 12 Then
+                    EndDate = New Date(StartDate.Year + 1, 1, dd)
+                ElseIf dd > StartDate.Day Then
+                    Try
+                        EndDate = New Date(StartDate.Year, StartDate.Month, dd)
+                    Catch ex As Exception
+                        tmpday = DateTime.DaysInMonth(StartDate.Year, StartDate.Month)
+                        EndDate = New Date(StartDate.Year, StartDate.Month, tmpday)
+                    End Try
+                Else
+                    EndDate = New Date(StartDate.Year, StartDate.Month + 1, dd)
+                End If
+            Catch exx As Exception
+                tmpday = DateTime.DaysInMonth(StartDate.Year, StartDate.Month + 1)
+                EndDate = New Date(StartDate.Year, StartDate.Month + 1, tmpday)
+            End Try
+        End If
+        GOTO_Row = 0
+        ' An unset shared date equals Nothing. If there is no pending payment, or it falls after
+        ' the due date, the row keeps the scheduled date. Otherwise the pending payment's date and
+        ' amount take its place.
+        If tmpPayDate_obj = Nothing OrElse tmpPayDate_obj.Date > EndDate.Date Then
+            GOTO_Row = DateDiff(DateInterval.Day, StartDate.Date, EndDate.Date)
+            dr.Item("Datepayment") = EndDate
+
+            dr.Item("StatusPay") = False
+            ' tmpPayType_obj is an Object, so any value other than False marks the row as paid.
+            If tmpPayType_obj = False Then
+                dr.Item("StatusPay") = False
+            Else
+                dr.Item("StatusPay") = True
+            End If
+        Else
+            GOTO_Row = DateDiff(DateInterval.Day, StartDate.Date, tmpPayDate_obj.Date)
+            PTotal = tmpPayValue_obj
+            dr.Item("Datepayment") = tmpPayDate_obj.Date.ToString("s")
+            dr.Item("StatusPay") = tmpPayType_obj
+            If tmpPayType_obj = False Then
+                dr.Item("StatusPay") = False
+            Else
+                dr.Item("StatusPay") = True
+            End If
+
+            ' Clears the shared pending payment so that it is applied to only one schedule row.
+            tmpPayDate_obj = Nothing
+            tmpPayType_obj = False
+            tmpPayValue_obj = 0
+            tmpRemark_obj = ""
+        End If
+        dr.Item("AccidentDate") = ccbAccident.Value
+        dr.Item("SaveDate") = ccbSavedate.Value
+        dr.Item("OrborCode") = txtOrbor.Text
+        dr.Item("CarCode") = txtCarcode.Text
+        dr.Item("NO") = maxno
+        dr.Item("Personid") = txtPersonID.Text
+        dr.Item("Remark") = lblRemark.Text
+        If ckFirstRow Then
+            ' The first row uses CalChkChange and later rows use CalChkChangeALL. Either way, GG
+            ' through N are then copied into the row.
+            CalChkChange(DebtNet, GG, H, GOTO_Row, J, K, LL, M, N)
+        Else
+            CalChkChangeALL(DebtNet, GG, H, GOTO_Row, J, K, LL, M, N)
+        End If
+        dr.Item("Debtemployee") = GG
+        dr.Item("DebtRemain") = H
+        dr.Item("TotalDebt") = GOTO_Row
+        dr.Item("Debtbalances") = J
+        dr.Item("debtpayment") = K
+        dr.Item("debtpaycash") = LL
+        dr.Item("DebtOverdue") = M
+        dr.Item("DebtNet") = N
+        ' Every detail row takes the AccidentID of the first PersonAccident row, so that table
+        ' must hold a row or this throws.
+        Dim tmp As String = ds.Tables("PersonAccident").Rows(0)("AccidentID")
+        dr.Item("AccidentID") = tmp
+        ds.Tables("AccidentDetail").Rows.Add(dr)
+
+    End Sub
+#End Region
+#Region "Data Session & State"
+    Friend Shared tmpPayType_obj As Object
+    Friend Shared tmpRemark_obj As Object
+    Friend Shared tmpPayValue_obj As Object
+
+
+#End Region
+#Region "Control Events"
+    Private Sub da_DataLoad_m_OnRowUpdated(ByVal sender As Object, ByVal args As Tiger.Mydata.OrmEventArgs)
+        ' sender carries the table name. After an insert, the database-assigned ID replaces the
+        ' temporary key held in the local row.
+        If sender = "PersonAccident" AndAlso args.m_StatementType = StatementType.Insert Then
+            Dim dr() As DataRow
+            dr = ds.Tables("PersonAccident").Select("AccidentID = " & args.m_Row("AccidentID"))
+            If dr.Length > 0 Then
+                dr(0)("AccidentID") = args.m_NewID
+            End If
+        End If
+    End Sub
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyEventArgs)
+        If args.KeyCode = System.Windows.Forms.Keys.Enter Then
+            If txtPersonCode.Text = "" Then
+            Else
+                FindPersonCode(txtPersonCode.Text)
+                CmbDetail(txtPersonCode.Text)
+                If ModulClass.Lang = "E" Then
+                    lblPersonData.Text = CmbE
+                Else
+                    lblPersonData.Text = CmbT
+                End If
+            End If
+        End If
+        ' The entry panel opens for any non-empty code on any key, not only after Enter.
+        If Not txtPersonCode.Text = "" Then
+            XpGradientPanel2.Enabled = True
+        End If
+        ' The next entry number is the highest stored NO plus 1, or 1 when none exists. Any error
+        ' is swallowed and leaves maxno unchanged.
+        Try
+            getmaxno()
+            If ds.Tables("maxno").Rows.Count <> 0 Then
+                maxno = ds.Tables("maxno").Rows(0)("NO") + 1
+            Else
+                maxno = 1
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Returns to the first tab and rebinds the controls to the selected record.
+    ''' </summary>
+    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal args As System.EventArgs)
+        TabControl1.SelectedIndex = 0
+        SetDataBindings()
+    End Sub
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+        ModulClass.ChkForm = "Find"
+        ModulClass.SearchForm = "Person"
+        Dim itemdia As New frmSearchPerson2()
+        itemdia.ShowDialog()
+        ' The search dialog returns the chosen code through ModulClass.PersonCode, and an empty
+        ' value means nothing was picked.
+        If ModulClass.PersonCode <> "" Then
+            txtPersonCode.Text = ModulClass.PersonCode
+            FindPersonCode(txtPersonCode.Text)
+            CmbDetail(txtPersonCode.Text)
+            If ModulClass.Lang = "E" Then
+                lblPersonData.Text = CmbE
+            Else
+                lblPersonData.Text = CmbT
+            End If
+            XpGradientPanel2.Enabled = True
+            Try
+                getmaxno()
+                If ds.Tables("maxno").Rows.Count <> 0 Then
+                    maxno = ds.Tables("maxno").Rows(0)("NO") + 1
+                Else
+                    maxno = 1
+                End If
+            Catch ex As Exception
+            End Try
+        End If
+    End Sub
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+        Dim itemdia As New frmSettingMoney
+        ' Opened modeless, so it runs alongside this form.
+        itemdia.Show()
+    End Sub
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+        Dim itemdia As New frmImportAcc
+        itemdia.Show()
+    End Sub
+#End Region
+End Class

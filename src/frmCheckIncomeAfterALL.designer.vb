@@ -1,0 +1,846 @@
+Partial Class frmCheckIncomeAfterALL
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmCheckIncomeAfterALL))
+        Dim GridEX1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbGroup_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbLimit21_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbGroup2_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbLimit22_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbLimit1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbDetail_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbLimit2_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Me.StatusBarPanel3 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel5 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel4 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel2 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel1 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBar1 = New System.Windows.Forms.StatusBar
+        Me.XpGradientPanel1 = New mdobler.XPCommonControls.XPGradientPanel
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.cry1 = New AxCrystal.AxCrystalReport
+        Me.TabControl1 = New System.Windows.Forms.TabControl
+        Me.TabPage1 = New System.Windows.Forms.TabPage
+        Me.txtSum = New System.Windows.Forms.TextBox
+        Me.txtInDeName = New System.Windows.Forms.TextBox
+        Me.GridEX1 = New Janus.Windows.GridEX.GridEX
+        Me.XpGradientPanel2 = New mdobler.XPCommonControls.XPGradientPanel
+        Me.Button1 = New System.Windows.Forms.Button
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.cmbPeriod_To = New System.Windows.Forms.ComboBox
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.cmbMonth_TO = New System.Windows.Forms.ComboBox
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.cmbYear_TO = New System.Windows.Forms.ComboBox
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.cmbPeriod = New System.Windows.Forms.ComboBox
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.cmbMonth = New System.Windows.Forms.ComboBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.cmbYear = New System.Windows.Forms.ComboBox
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.ChkBring = New System.Windows.Forms.CheckBox
+        Me.cmbGroup = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.cmbLimit21 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.cmbGroup2 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.CheckBox2 = New System.Windows.Forms.CheckBox
+        Me.cmbLimit22 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.Label15 = New System.Windows.Forms.Label
+        Me.cmbLimit1 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.btnShow = New System.Windows.Forms.Button
+        Me.cmbPerson2 = New System.Windows.Forms.TextBox
+        Me.cmbPerson1 = New System.Windows.Forms.TextBox
+        Me.CheckBox1 = New System.Windows.Forms.CheckBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.cmbDetail = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.cmbLimit2 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.tlbMenubar = New System.Windows.Forms.ToolBar
+        Me.ToolBarButton1 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton2 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton3 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton4 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton5 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton6 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton7 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton8 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton9 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton10 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton11 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton12 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton13 = New System.Windows.Forms.ToolBarButton
+        Me.ImageList4 = New System.Windows.Forms.ImageList(Me.components)
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.chkresign = New System.Windows.Forms.CheckBox
+        CType(Me.StatusBarPanel3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.XpGradientPanel1.SuspendLayout()
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.cry1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage1.SuspendLayout()
+        CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.XpGradientPanel2.SuspendLayout()
+        Me.GroupBox4.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'StatusBarPanel3
+        '
+        Me.StatusBarPanel3.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel3.Name = "StatusBarPanel3"
+        Me.StatusBarPanel3.Width = 300
+        '
+        'StatusBarPanel5
+        '
+        Me.StatusBarPanel5.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel5.Name = "StatusBarPanel5"
+        Me.StatusBarPanel5.Width = 50
+        '
+        'StatusBarPanel4
+        '
+        Me.StatusBarPanel4.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel4.Icon = CType(resources.GetObject("StatusBarPanel4.Icon"), System.Drawing.Icon)
+        Me.StatusBarPanel4.Name = "StatusBarPanel4"
+        Me.StatusBarPanel4.Width = 30
+        '
+        'StatusBarPanel2
+        '
+        Me.StatusBarPanel2.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel2.Name = "StatusBarPanel2"
+        '
+        'StatusBarPanel1
+        '
+        Me.StatusBarPanel1.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel1.Name = "StatusBarPanel1"
+        Me.StatusBarPanel1.Width = 150
+        '
+        'StatusBar1
+        '
+        Me.StatusBar1.Location = New System.Drawing.Point(0, 482)
+        Me.StatusBar1.Name = "StatusBar1"
+        Me.StatusBar1.Panels.AddRange(New System.Windows.Forms.StatusBarPanel() {Me.StatusBarPanel1, Me.StatusBarPanel2, Me.StatusBarPanel4, Me.StatusBarPanel5, Me.StatusBarPanel3})
+        Me.StatusBar1.ShowPanels = True
+        Me.StatusBar1.Size = New System.Drawing.Size(784, 30)
+        Me.StatusBar1.TabIndex = 13
+        Me.StatusBar1.Text = "StatusBar1"
+        '
+        'XpGradientPanel1
+        '
+        Me.XpGradientPanel1.Controls.Add(Me.GroupBox1)
+        Me.XpGradientPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.XpGradientPanel1.EndColor = System.Drawing.Color.DarkSeaGreen
+        Me.XpGradientPanel1.Location = New System.Drawing.Point(0, 0)
+        Me.XpGradientPanel1.Name = "XpGradientPanel1"
+        Me.XpGradientPanel1.Size = New System.Drawing.Size(784, 482)
+        Me.XpGradientPanel1.StartColor = System.Drawing.Color.White
+        Me.XpGradientPanel1.TabIndex = 14
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox1.Controls.Add(Me.cry1)
+        Me.GroupBox1.Controls.Add(Me.TabControl1)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 64)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(764, 408)
+        Me.GroupBox1.TabIndex = 0
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "ตรวจสอบข้อมูลเงินค้ำประกันหลังการประมวลผล แต่ละคน"
+        '
+        'cry1
+        '
+        Me.cry1.Enabled = True
+        Me.cry1.Location = New System.Drawing.Point(503, 349)
+        Me.cry1.Name = "cry1"
+        Me.cry1.OcxState = CType(resources.GetObject("cry1.OcxState"), System.Windows.Forms.AxHost.State)
+        Me.cry1.Size = New System.Drawing.Size(28, 28)
+        Me.cry1.TabIndex = 444
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Location = New System.Drawing.Point(8, 16)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(748, 376)
+        Me.TabControl1.TabIndex = 30
+        '
+        'TabPage1
+        '
+        Me.TabPage1.BackColor = System.Drawing.Color.AliceBlue
+        Me.TabPage1.Controls.Add(Me.txtSum)
+        Me.TabPage1.Controls.Add(Me.txtInDeName)
+        Me.TabPage1.Controls.Add(Me.GridEX1)
+        Me.TabPage1.Controls.Add(Me.XpGradientPanel2)
+        Me.TabPage1.Location = New System.Drawing.Point(4, 22)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Size = New System.Drawing.Size(740, 350)
+        Me.TabPage1.TabIndex = 0
+        Me.TabPage1.Text = "เงินค้ำประกัน"
+        Me.TabPage1.UseVisualStyleBackColor = True
+        '
+        'txtSum
+        '
+        Me.txtSum.Anchor = CType(((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtSum.Location = New System.Drawing.Point(616, 320)
+        Me.txtSum.Name = "txtSum"
+        Me.txtSum.Size = New System.Drawing.Size(100, 20)
+        Me.txtSum.TabIndex = 81
+        '
+        'txtInDeName
+        '
+        Me.txtInDeName.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.txtInDeName.BackColor = System.Drawing.Color.AntiqueWhite
+        Me.txtInDeName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.txtInDeName.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.txtInDeName.Location = New System.Drawing.Point(315, 8)
+        Me.txtInDeName.Name = "txtInDeName"
+        Me.txtInDeName.Size = New System.Drawing.Size(417, 22)
+        Me.txtInDeName.TabIndex = 80
+        Me.txtInDeName.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'GridEX1
+        '
+        Me.GridEX1.AlternatingColors = True
+        Me.GridEX1.AlternatingRowFormatStyle.BackColor = System.Drawing.Color.Honeydew
+        Me.GridEX1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        GridEX1_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout1.LayoutString")
+        Me.GridEX1.DesignTimeLayout = GridEX1_DesignTimeLayout
+        Me.GridEX1.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        Me.GridEX1.FilterMode = Janus.Windows.GridEX.FilterMode.Manual
+        Me.GridEX1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.GridEX1.GroupByBoxVisible = False
+        Me.GridEX1.Location = New System.Drawing.Point(315, 32)
+        Me.GridEX1.Name = "GridEX1"
+        Me.GridEX1.RowHeaders = Janus.Windows.GridEX.InheritableBoolean.[True]
+        Me.GridEX1.Size = New System.Drawing.Size(417, 272)
+        Me.GridEX1.TabIndex = 13
+        '
+        'XpGradientPanel2
+        '
+        Me.XpGradientPanel2.Controls.Add(Me.Button1)
+        Me.XpGradientPanel2.Controls.Add(Me.GroupBox4)
+        Me.XpGradientPanel2.Controls.Add(Me.GroupBox2)
+        Me.XpGradientPanel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.XpGradientPanel2.EndColor = System.Drawing.Color.DarkSeaGreen
+        Me.XpGradientPanel2.Location = New System.Drawing.Point(0, 0)
+        Me.XpGradientPanel2.Name = "XpGradientPanel2"
+        Me.XpGradientPanel2.Size = New System.Drawing.Size(740, 350)
+        Me.XpGradientPanel2.StartColor = System.Drawing.Color.White
+        Me.XpGradientPanel2.TabIndex = 82
+        '
+        'Button1
+        '
+        Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Button1.BackColor = System.Drawing.SystemColors.Control
+        Me.Button1.Location = New System.Drawing.Point(315, 310)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(160, 32)
+        Me.Button1.TabIndex = 15
+        Me.Button1.Text = "Print"
+        Me.Button1.UseVisualStyleBackColor = False
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox4.Controls.Add(Me.cmbPeriod_To)
+        Me.GroupBox4.Controls.Add(Me.Label10)
+        Me.GroupBox4.Controls.Add(Me.cmbMonth_TO)
+        Me.GroupBox4.Controls.Add(Me.Label11)
+        Me.GroupBox4.Controls.Add(Me.cmbYear_TO)
+        Me.GroupBox4.Controls.Add(Me.Label12)
+        Me.GroupBox4.Controls.Add(Me.cmbPeriod)
+        Me.GroupBox4.Controls.Add(Me.Label8)
+        Me.GroupBox4.Controls.Add(Me.cmbMonth)
+        Me.GroupBox4.Controls.Add(Me.Label7)
+        Me.GroupBox4.Controls.Add(Me.cmbYear)
+        Me.GroupBox4.Controls.Add(Me.Label9)
+        Me.GroupBox4.Location = New System.Drawing.Point(7, 3)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(302, 85)
+        Me.GroupBox4.TabIndex = 14
+        Me.GroupBox4.TabStop = False
+        '
+        'cmbPeriod_To
+        '
+        Me.cmbPeriod_To.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbPeriod_To.Location = New System.Drawing.Point(249, 53)
+        Me.cmbPeriod_To.Name = "cmbPeriod_To"
+        Me.cmbPeriod_To.Size = New System.Drawing.Size(47, 21)
+        Me.cmbPeriod_To.TabIndex = 54
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Location = New System.Drawing.Point(222, 57)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(25, 13)
+        Me.Label10.TabIndex = 53
+        Me.Label10.Text = "งวด"
+        '
+        'cmbMonth_TO
+        '
+        Me.cmbMonth_TO.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbMonth_TO.Items.AddRange(New Object() {"มกราคม(January)", "กุมภาพันธ์(February)", "มีนาคม(March)", "เมษายน(April)", "พฤษภาคม(May)", "มิถุนายน(June)", "กรกฏาคม(July)", "สิงหาคม(August)", "กันยายน(September)", "ตุลาคม(October)", "พฤศจิกายน(November)", "ธันวาคม(December)"})
+        Me.cmbMonth_TO.Location = New System.Drawing.Point(134, 54)
+        Me.cmbMonth_TO.Name = "cmbMonth_TO"
+        Me.cmbMonth_TO.Size = New System.Drawing.Size(84, 21)
+        Me.cmbMonth_TO.TabIndex = 52
+        '
+        'Label11
+        '
+        Me.Label11.AutoSize = True
+        Me.Label11.Location = New System.Drawing.Point(98, 58)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(33, 13)
+        Me.Label11.TabIndex = 51
+        Me.Label11.Text = "เดือน"
+        '
+        'cmbYear_TO
+        '
+        Me.cmbYear_TO.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbYear_TO.Location = New System.Drawing.Point(33, 54)
+        Me.cmbYear_TO.Name = "cmbYear_TO"
+        Me.cmbYear_TO.Size = New System.Drawing.Size(62, 21)
+        Me.cmbYear_TO.TabIndex = 50
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Location = New System.Drawing.Point(4, 58)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(26, 13)
+        Me.Label12.TabIndex = 49
+        Me.Label12.Text = "ถึงปี"
+        '
+        'cmbPeriod
+        '
+        Me.cmbPeriod.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbPeriod.Location = New System.Drawing.Point(249, 17)
+        Me.cmbPeriod.Name = "cmbPeriod"
+        Me.cmbPeriod.Size = New System.Drawing.Size(47, 21)
+        Me.cmbPeriod.TabIndex = 48
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(222, 21)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(25, 13)
+        Me.Label8.TabIndex = 47
+        Me.Label8.Text = "งวด"
+        '
+        'cmbMonth
+        '
+        Me.cmbMonth.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbMonth.Items.AddRange(New Object() {"มกราคม(January)", "กุมภาพันธ์(February)", "มีนาคม(March)", "เมษายน(April)", "พฤษภาคม(May)", "มิถุนายน(June)", "กรกฏาคม(July)", "สิงหาคม(August)", "กันยายน(September)", "ตุลาคม(October)", "พฤศจิกายน(November)", "ธันวาคม(December)"})
+        Me.cmbMonth.Location = New System.Drawing.Point(134, 18)
+        Me.cmbMonth.Name = "cmbMonth"
+        Me.cmbMonth.Size = New System.Drawing.Size(84, 21)
+        Me.cmbMonth.TabIndex = 46
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(98, 22)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(33, 13)
+        Me.Label7.TabIndex = 45
+        Me.Label7.Text = "เดือน"
+        '
+        'cmbYear
+        '
+        Me.cmbYear.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbYear.Location = New System.Drawing.Point(33, 18)
+        Me.cmbYear.Name = "cmbYear"
+        Me.cmbYear.Size = New System.Drawing.Size(62, 21)
+        Me.cmbYear.TabIndex = 44
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(8, 22)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(14, 13)
+        Me.Label9.TabIndex = 43
+        Me.Label9.Text = "ปี"
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox2.BackColor = System.Drawing.Color.Transparent
+        Me.GroupBox2.Controls.Add(Me.btnShow)
+        Me.GroupBox2.Controls.Add(Me.chkresign)
+        Me.GroupBox2.Controls.Add(Me.ChkBring)
+        Me.GroupBox2.Controls.Add(Me.cmbGroup)
+        Me.GroupBox2.Controls.Add(Me.Label1)
+        Me.GroupBox2.Controls.Add(Me.cmbLimit21)
+        Me.GroupBox2.Controls.Add(Me.cmbGroup2)
+        Me.GroupBox2.Controls.Add(Me.CheckBox2)
+        Me.GroupBox2.Controls.Add(Me.cmbLimit22)
+        Me.GroupBox2.Controls.Add(Me.Label14)
+        Me.GroupBox2.Controls.Add(Me.Label15)
+        Me.GroupBox2.Controls.Add(Me.cmbLimit1)
+        Me.GroupBox2.Controls.Add(Me.cmbPerson2)
+        Me.GroupBox2.Controls.Add(Me.cmbPerson1)
+        Me.GroupBox2.Controls.Add(Me.CheckBox1)
+        Me.GroupBox2.Controls.Add(Me.Label6)
+        Me.GroupBox2.Controls.Add(Me.cmbDetail)
+        Me.GroupBox2.Controls.Add(Me.Label4)
+        Me.GroupBox2.Controls.Add(Me.Label5)
+        Me.GroupBox2.Controls.Add(Me.cmbLimit2)
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.Label3)
+        Me.GroupBox2.Location = New System.Drawing.Point(7, 84)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(302, 261)
+        Me.GroupBox2.TabIndex = 12
+        Me.GroupBox2.TabStop = False
+        '
+        'ChkBring
+        '
+        Me.ChkBring.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.ChkBring.AutoSize = True
+        Me.ChkBring.Location = New System.Drawing.Point(17, 209)
+        Me.ChkBring.Name = "ChkBring"
+        Me.ChkBring.Size = New System.Drawing.Size(98, 17)
+        Me.ChkBring.TabIndex = 55
+        Me.ChkBring.Text = "แสดงยอดยกมา"
+        Me.ChkBring.UseVisualStyleBackColor = True
+        '
+        'cmbGroup
+        '
+        Me.cmbGroup.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbGroup.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbGroup.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbGroup_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout2.LayoutString")
+        Me.cmbGroup.DesignTimeLayout = cmbGroup_DesignTimeLayout
+        Me.cmbGroup.DisplayMember = "tblLabelT"
+        Me.cmbGroup.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbGroup.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbGroup.Location = New System.Drawing.Point(75, 60)
+        Me.cmbGroup.Name = "cmbGroup"
+        Me.cmbGroup.Size = New System.Drawing.Size(208, 20)
+        Me.cmbGroup.TabIndex = 13
+        Me.cmbGroup.ValueMember = "ID"
+        '
+        'Label1
+        '
+        Me.Label1.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Location = New System.Drawing.Point(19, 63)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(56, 16)
+        Me.Label1.TabIndex = 1
+        Me.Label1.Text = "กลุ่มข้อมูล"
+        '
+        'cmbLimit21
+        '
+        Me.cmbLimit21.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbLimit21.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbLimit21.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbLimit21_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout3.LayoutString")
+        Me.cmbLimit21.DesignTimeLayout = cmbLimit21_DesignTimeLayout
+        Me.cmbLimit21.DisplayMember = ""
+        Me.cmbLimit21.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbLimit21.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbLimit21.Location = New System.Drawing.Point(75, 138)
+        Me.cmbLimit21.Name = "cmbLimit21"
+        Me.cmbLimit21.Size = New System.Drawing.Size(104, 20)
+        Me.cmbLimit21.TabIndex = 434
+        Me.cmbLimit21.ValueMember = ""
+        '
+        'cmbGroup2
+        '
+        Me.cmbGroup2.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbGroup2.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbGroup2.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbGroup2_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout4.LayoutString")
+        Me.cmbGroup2.DesignTimeLayout = cmbGroup2_DesignTimeLayout
+        Me.cmbGroup2.DisplayMember = "tblLabelT"
+        Me.cmbGroup2.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbGroup2.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbGroup2.Location = New System.Drawing.Point(75, 112)
+        Me.cmbGroup2.Name = "cmbGroup2"
+        Me.cmbGroup2.Size = New System.Drawing.Size(208, 20)
+        Me.cmbGroup2.TabIndex = 436
+        Me.cmbGroup2.ValueMember = "ID"
+        '
+        'CheckBox2
+        '
+        Me.CheckBox2.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.CheckBox2.Location = New System.Drawing.Point(163, 114)
+        Me.CheckBox2.Name = "CheckBox2"
+        Me.CheckBox2.Size = New System.Drawing.Size(96, 24)
+        Me.CheckBox2.TabIndex = 437
+        Me.CheckBox2.Text = "CheckBox2"
+        Me.CheckBox2.Visible = False
+        '
+        'cmbLimit22
+        '
+        Me.cmbLimit22.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbLimit22.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbLimit22.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbLimit22_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout5.LayoutString")
+        Me.cmbLimit22.DesignTimeLayout = cmbLimit22_DesignTimeLayout
+        Me.cmbLimit22.DisplayMember = ""
+        Me.cmbLimit22.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbLimit22.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbLimit22.Location = New System.Drawing.Point(179, 138)
+        Me.cmbLimit22.Name = "cmbLimit22"
+        Me.cmbLimit22.Size = New System.Drawing.Size(104, 20)
+        Me.cmbLimit22.TabIndex = 433
+        Me.cmbLimit22.ValueMember = ""
+        '
+        'Label14
+        '
+        Me.Label14.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label14.BackColor = System.Drawing.Color.Transparent
+        Me.Label14.Location = New System.Drawing.Point(19, 142)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(56, 16)
+        Me.Label14.TabIndex = 435
+        Me.Label14.Text = "ขอบเขต"
+        '
+        'Label15
+        '
+        Me.Label15.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label15.BackColor = System.Drawing.Color.Transparent
+        Me.Label15.Location = New System.Drawing.Point(19, 115)
+        Me.Label15.Name = "Label15"
+        Me.Label15.Size = New System.Drawing.Size(56, 16)
+        Me.Label15.TabIndex = 432
+        Me.Label15.Text = "กลุ่มข้อมูล"
+        '
+        'cmbLimit1
+        '
+        Me.cmbLimit1.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbLimit1.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbLimit1.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbLimit1_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout6.LayoutString")
+        Me.cmbLimit1.DesignTimeLayout = cmbLimit1_DesignTimeLayout
+        Me.cmbLimit1.DisplayMember = ""
+        Me.cmbLimit1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbLimit1.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbLimit1.Location = New System.Drawing.Point(75, 86)
+        Me.cmbLimit1.Name = "cmbLimit1"
+        Me.cmbLimit1.Size = New System.Drawing.Size(104, 20)
+        Me.cmbLimit1.TabIndex = 4
+        Me.cmbLimit1.ValueMember = ""
+        '
+        'btnShow
+        '
+        Me.btnShow.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.btnShow.BackColor = System.Drawing.SystemColors.Control
+        Me.btnShow.Location = New System.Drawing.Point(135, 205)
+        Me.btnShow.Name = "btnShow"
+        Me.btnShow.Size = New System.Drawing.Size(149, 32)
+        Me.btnShow.TabIndex = 12
+        Me.btnShow.Text = "แสดง"
+        Me.btnShow.UseVisualStyleBackColor = False
+        '
+        'cmbPerson2
+        '
+        Me.cmbPerson2.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbPerson2.Location = New System.Drawing.Point(171, 179)
+        Me.cmbPerson2.Name = "cmbPerson2"
+        Me.cmbPerson2.Size = New System.Drawing.Size(112, 20)
+        Me.cmbPerson2.TabIndex = 431
+        '
+        'cmbPerson1
+        '
+        Me.cmbPerson1.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbPerson1.Location = New System.Drawing.Point(19, 179)
+        Me.cmbPerson1.Name = "cmbPerson1"
+        Me.cmbPerson1.Size = New System.Drawing.Size(112, 20)
+        Me.cmbPerson1.TabIndex = 430
+        '
+        'CheckBox1
+        '
+        Me.CheckBox1.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.CheckBox1.Location = New System.Drawing.Point(163, 61)
+        Me.CheckBox1.Name = "CheckBox1"
+        Me.CheckBox1.Size = New System.Drawing.Size(96, 24)
+        Me.CheckBox1.TabIndex = 429
+        Me.CheckBox1.Text = "CheckBox1"
+        Me.CheckBox1.Visible = False
+        '
+        'Label6
+        '
+        Me.Label6.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label6.BackColor = System.Drawing.Color.Transparent
+        Me.Label6.Location = New System.Drawing.Point(19, 18)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(144, 16)
+        Me.Label6.TabIndex = 11
+        Me.Label6.Text = "รายการหักเงินค้ำประกัน"
+        '
+        'cmbDetail
+        '
+        Me.cmbDetail.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbDetail.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbDetail.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbDetail_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout7.LayoutString")
+        Me.cmbDetail.DesignTimeLayout = cmbDetail_DesignTimeLayout
+        Me.cmbDetail.DisplayMember = "IncomeNameT"
+        Me.cmbDetail.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbDetail.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbDetail.Location = New System.Drawing.Point(19, 34)
+        Me.cmbDetail.Name = "cmbDetail"
+        Me.cmbDetail.Size = New System.Drawing.Size(264, 20)
+        Me.cmbDetail.TabIndex = 10
+        Me.cmbDetail.ValueMember = "IncomeAuto"
+        '
+        'Label4
+        '
+        Me.Label4.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(140, 182)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(24, 16)
+        Me.Label4.TabIndex = 7
+        Me.Label4.Text = "ถึง"
+        '
+        'Label5
+        '
+        Me.Label5.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(19, 163)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(128, 16)
+        Me.Label5.TabIndex = 9
+        Me.Label5.Text = "รหัสพนักงาน"
+        '
+        'cmbLimit2
+        '
+        Me.cmbLimit2.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.cmbLimit2.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbLimit2.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Default
+        cmbLimit2_DesignTimeLayout.LayoutString = resources.GetString("GridEXLayout8.LayoutString")
+        Me.cmbLimit2.DesignTimeLayout = cmbLimit2_DesignTimeLayout
+        Me.cmbLimit2.DisplayMember = ""
+        Me.cmbLimit2.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbLimit2.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+        Me.cmbLimit2.Location = New System.Drawing.Point(179, 86)
+        Me.cmbLimit2.Name = "cmbLimit2"
+        Me.cmbLimit2.Size = New System.Drawing.Size(104, 20)
+        Me.cmbLimit2.TabIndex = 2
+        Me.cmbLimit2.ValueMember = ""
+        '
+        'Label2
+        '
+        Me.Label2.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label2.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.Label2.Location = New System.Drawing.Point(163, 89)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(24, 16)
+        Me.Label2.TabIndex = 3
+        Me.Label2.Text = "ถึง"
+        '
+        'Label3
+        '
+        Me.Label3.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(19, 89)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(56, 16)
+        Me.Label3.TabIndex = 5
+        Me.Label3.Text = "ขอบเขต"
+        '
+        'tlbMenubar
+        '
+        Me.tlbMenubar.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
+        Me.tlbMenubar.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.ToolBarButton1, Me.ToolBarButton2, Me.ToolBarButton3, Me.ToolBarButton4, Me.ToolBarButton5, Me.ToolBarButton6, Me.ToolBarButton7, Me.ToolBarButton8, Me.ToolBarButton9, Me.ToolBarButton10, Me.ToolBarButton11, Me.ToolBarButton12, Me.ToolBarButton13})
+        Me.tlbMenubar.ButtonSize = New System.Drawing.Size(32, 32)
+        Me.tlbMenubar.DropDownArrows = True
+        Me.tlbMenubar.ImageList = Me.ImageList4
+        Me.tlbMenubar.Location = New System.Drawing.Point(0, 0)
+        Me.tlbMenubar.Name = "tlbMenubar"
+        Me.tlbMenubar.ShowToolTips = True
+        Me.tlbMenubar.Size = New System.Drawing.Size(784, 58)
+        Me.tlbMenubar.TabIndex = 13
+        '
+        'ToolBarButton1
+        '
+        Me.ToolBarButton1.ImageIndex = 0
+        Me.ToolBarButton1.Name = "ToolBarButton1"
+        Me.ToolBarButton1.Text = "เพิ่ม"
+        '
+        'ToolBarButton2
+        '
+        Me.ToolBarButton2.ImageIndex = 1
+        Me.ToolBarButton2.Name = "ToolBarButton2"
+        Me.ToolBarButton2.Text = "แก้ไข"
+        '
+        'ToolBarButton3
+        '
+        Me.ToolBarButton3.ImageIndex = 2
+        Me.ToolBarButton3.Name = "ToolBarButton3"
+        Me.ToolBarButton3.Text = "ลบ"
+        '
+        'ToolBarButton4
+        '
+        Me.ToolBarButton4.ImageIndex = 3
+        Me.ToolBarButton4.Name = "ToolBarButton4"
+        Me.ToolBarButton4.Text = "บันทึก"
+        '
+        'ToolBarButton5
+        '
+        Me.ToolBarButton5.ImageIndex = 4
+        Me.ToolBarButton5.Name = "ToolBarButton5"
+        Me.ToolBarButton5.Text = "ยกเลิก"
+        '
+        'ToolBarButton6
+        '
+        Me.ToolBarButton6.ImageIndex = 5
+        Me.ToolBarButton6.Name = "ToolBarButton6"
+        Me.ToolBarButton6.Text = "แรก"
+        '
+        'ToolBarButton7
+        '
+        Me.ToolBarButton7.ImageIndex = 6
+        Me.ToolBarButton7.Name = "ToolBarButton7"
+        Me.ToolBarButton7.Text = "ก่อนหน้า"
+        '
+        'ToolBarButton8
+        '
+        Me.ToolBarButton8.ImageIndex = 7
+        Me.ToolBarButton8.Name = "ToolBarButton8"
+        Me.ToolBarButton8.Text = "ถัดไป"
+        '
+        'ToolBarButton9
+        '
+        Me.ToolBarButton9.ImageIndex = 8
+        Me.ToolBarButton9.Name = "ToolBarButton9"
+        Me.ToolBarButton9.Text = "สุดท้าย"
+        '
+        'ToolBarButton10
+        '
+        Me.ToolBarButton10.ImageIndex = 9
+        Me.ToolBarButton10.Name = "ToolBarButton10"
+        Me.ToolBarButton10.Text = "ค้นหา"
+        '
+        'ToolBarButton11
+        '
+        Me.ToolBarButton11.Name = "ToolBarButton11"
+        Me.ToolBarButton11.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        '
+        'ToolBarButton12
+        '
+        Me.ToolBarButton12.Name = "ToolBarButton12"
+        Me.ToolBarButton12.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        '
+        'ToolBarButton13
+        '
+        Me.ToolBarButton13.ImageIndex = 10
+        Me.ToolBarButton13.Name = "ToolBarButton13"
+        Me.ToolBarButton13.Text = "ออก"
+        '
+        'ImageList4
+        '
+        Me.ImageList4.ImageStream = CType(resources.GetObject("ImageList4.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList4.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList4.Images.SetKeyName(0, "")
+        Me.ImageList4.Images.SetKeyName(1, "")
+        Me.ImageList4.Images.SetKeyName(2, "")
+        Me.ImageList4.Images.SetKeyName(3, "")
+        Me.ImageList4.Images.SetKeyName(4, "")
+        Me.ImageList4.Images.SetKeyName(5, "")
+        Me.ImageList4.Images.SetKeyName(6, "")
+        Me.ImageList4.Images.SetKeyName(7, "")
+        Me.ImageList4.Images.SetKeyName(8, "")
+        Me.ImageList4.Images.SetKeyName(9, "")
+        Me.ImageList4.Images.SetKeyName(10, "")
+        '
+        'Panel2
+        '
+        Me.Panel2.BackColor = System.Drawing.Color.DarkSeaGreen
+        Me.Panel2.Controls.Add(Me.tlbMenubar)
+        Me.Panel2.Controls.Add(Me.XpGradientPanel1)
+        Me.Panel2.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.Panel2.Location = New System.Drawing.Point(0, 0)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(784, 482)
+        Me.Panel2.TabIndex = 17
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        Me.ImageList1.Images.SetKeyName(0, "")
+        Me.ImageList1.Images.SetKeyName(1, "")
+        '
+        'chkresign
+        '
+        Me.chkresign.Anchor = System.Windows.Forms.AnchorStyles.None
+        Me.chkresign.AutoSize = True
+        Me.chkresign.Location = New System.Drawing.Point(17, 229)
+        Me.chkresign.Name = "chkresign"
+        Me.chkresign.Size = New System.Drawing.Size(123, 17)
+        Me.chkresign.TabIndex = 438
+        Me.chkresign.Text = "แสดงพนักงานลาออก"
+        Me.chkresign.UseVisualStyleBackColor = True
+        '
+        'frmCheckIncomeAfterALL
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(784, 512)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.StatusBar1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmCheckIncomeAfterALL"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "frmCheckIncomeAfterALL"
+        CType(Me.StatusBarPanel3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.XpGradientPanel1.ResumeLayout(False)
+        Me.GroupBox1.ResumeLayout(False)
+        CType(Me.cry1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPage1.ResumeLayout(False)
+        Me.TabPage1.PerformLayout()
+        CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.XpGradientPanel2.ResumeLayout(False)
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox4.PerformLayout()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.ResumeLayout(False)
+
+    End Sub
+End Class

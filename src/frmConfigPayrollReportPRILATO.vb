@@ -1,0 +1,182 @@
+Option Compare Text
+Imports PayrollNet.ModulClass
+Imports CrystalDecisions
+Imports CrystalDecisions.Shared
+Imports CrystalDecisions.CrystalReports.Engine
+Partial Public Class frmConfigPayrollReportPRILATO
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' Loads the saved layout for txtReportCode into the form. It does nothing if the code is
+    ''' empty. If no layout row matches, it stops after clearing the Write list, so the list is left
+    ''' empty.
+    ''' </summary>
+    Private Sub ShowData()
+        If txtReportCode.Text = "" Then Return
+        Try
+            ' The Try keeps a first call from failing when the Write table does not exist yet.
+            ' Clearing comes before the lookup, so a stale list never survives a code change.
+            ds.Tables("Write").Clear()
+        Catch ex As Exception
+        End Try
+        ' Single quotes are doubled so a code that contains an apostrophe stays inside the Select
+        ' string literal. Only the first matching row is used after this.
+        ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+        If ndr.Length = 0 Then
+            Return
+        End If
+        ' Builds the income list for the selected column from its two fields. For example, Field
+        ' "1,2" and FieldE "5" give "1,2,5". An empty Field gives FieldE alone. Appending "" turns
+        ' DBNull into an empty string.
+        ColumnName = ndr(0)("Column" + ColName + "Field") & ""
+        If ndr(0)("Column" + ColName + "Field") & "" <> "" Then
+            ' Trim keeps a blank FieldE from adding a trailing comma, which would turn "1,2" into
+            ' "1,2," and break the IN list.
+            If Trim(ndr(0)("Column" + ColName + "FieldE") & "") <> "" Then
+                ColumnName = ColumnName & "," & ndr(0)("Column" + ColName + "FieldE") & ""
+            End If
+        Else
+            ColumnName = ndr(0)("Column" + ColName + "FieldE") & ""
+        End If
+        txtReportNameT.Text = ndr(0)("ReportNameT") & ""
+        txtReportNameE.Text = ndr(0)("ReportNameE") & ""
+        txtColumnNameT.Text = ndr(0)("Column" + ColName + "NameT") & ""
+        txtColumnNameE.Text = ndr(0)("Column" + ColName + "NameE") & ""
+        ' The stored values are used directly as list positions. Each one must be a valid index
+        ' for its ComboBox, or setting SelectedIndex throws.
+        ComboBox1.SelectedIndex = ndr(0)("ReportType")
+        ComboBox2.SelectedIndex = ndr(0)("PeperType")
+        ComboBox3.SelectedIndex = ndr(0)("nLine")
+        ' A label is replaced only when its value is not DBNull. A null keeps the button's current
+        ' text, which may be left over from a layout loaded earlier.
+        If Not IsDBNull(ndr(0)("Column11NameT")) Then RadioButton1.Text = ndr(0)("Column11NameT")
+        If Not IsDBNull(ndr(0)("Column12NameT")) Then RadioButton2.Text = ndr(0)("Column12NameT")
+        If Not IsDBNull(ndr(0)("Column13NameT")) Then RadioButton3.Text = ndr(0)("Column13NameT")
+        If Not IsDBNull(ndr(0)("Column14NameT")) Then RadioButton4.Text = ndr(0)("Column14NameT")
+        If Not IsDBNull(ndr(0)("Column15NameT")) Then RadioButton5.Text = ndr(0)("Column15NameT")
+        If Not IsDBNull(ndr(0)("Column16NameT")) Then RadioButton6.Text = ndr(0)("Column16NameT")
+        If Not IsDBNull(ndr(0)("Column17NameT")) Then RadioButton7.Text = ndr(0)("Column17NameT")
+        If Not IsDBNull(ndr(0)("Column18NameT")) Then RadioButton8.Text = ndr(0)("Column18NameT")
+        If Not IsDBNull(ndr(0)("Column19NameT")) Then RadioButton9.Text = ndr(0)("Column19NameT")
+        If Not IsDBNull(ndr(0)("Column110NameT")) Then RadioButton10.Text = ndr(0)("Column110NameT")
+        If Not IsDBNull(ndr(0)("Column111NameT")) Then RadioButton11.Text = ndr(0)("Column111NameT")
+        If Not IsDBNull(ndr(0)("Column112NameT")) Then RadioButton12.Text = ndr(0)("Column112NameT")
+        If Not IsDBNull(ndr(0)("Column113NameT")) Then RadioButton13.Text = ndr(0)("Column113NameT")
+        If Not IsDBNull(ndr(0)("Column114NameT")) Then RadioButton14.Text = ndr(0)("Column114NameT")
+        If Not IsDBNull(ndr(0)("Column115NameT")) Then RadioButton15.Text = ndr(0)("Column115NameT")
+        If Not IsDBNull(ndr(0)("Column116NameT")) Then RadioButton16.Text = ndr(0)("Column116NameT")
+        If Not IsDBNull(ndr(0)("Column117NameT")) Then RadioButton17.Text = ndr(0)("Column117NameT")
+        If Not IsDBNull(ndr(0)("Column118NameT")) Then RadioButton18.Text = ndr(0)("Column118NameT")
+        If Not IsDBNull(ndr(0)("Column119NameT")) Then RadioButton19.Text = ndr(0)("Column119NameT")
+        If Not IsDBNull(ndr(0)("Column120NameT")) Then RadioButton20.Text = ndr(0)("Column120NameT")
+        ' This group is wired in reverse. Column21 feeds RadioButton40 and Column220 feeds
+        ' RadioButton21. Keep that pairing if buttons are renamed.
+        If Not IsDBNull(ndr(0)("Column21NameT")) Then RadioButton40.Text = ndr(0)("Column21NameT")
+        If Not IsDBNull(ndr(0)("Column22NameT")) Then RadioButton39.Text = ndr(0)("Column22NameT")
+        If Not IsDBNull(ndr(0)("Column23NameT")) Then RadioButton38.Text = ndr(0)("Column23NameT")
+        If Not IsDBNull(ndr(0)("Column24NameT")) Then RadioButton37.Text = ndr(0)("Column24NameT")
+        If Not IsDBNull(ndr(0)("Column25NameT")) Then RadioButton36.Text = ndr(0)("Column25NameT")
+        If Not IsDBNull(ndr(0)("Column26NameT")) Then RadioButton35.Text = ndr(0)("Column26NameT")
+        If Not IsDBNull(ndr(0)("Column27NameT")) Then RadioButton34.Text = ndr(0)("Column27NameT")
+        If Not IsDBNull(ndr(0)("Column28NameT")) Then RadioButton33.Text = ndr(0)("Column28NameT")
+        If Not IsDBNull(ndr(0)("Column29NameT")) Then RadioButton32.Text = ndr(0)("Column29NameT")
+        If Not IsDBNull(ndr(0)("Column210NameT")) Then RadioButton31.Text = ndr(0)("Column210NameT")
+        If Not IsDBNull(ndr(0)("Column211NameT")) Then RadioButton30.Text = ndr(0)("Column211NameT")
+        If Not IsDBNull(ndr(0)("Column212NameT")) Then RadioButton29.Text = ndr(0)("Column212NameT")
+        If Not IsDBNull(ndr(0)("Column213NameT")) Then RadioButton28.Text = ndr(0)("Column213NameT")
+        If Not IsDBNull(ndr(0)("Column214NameT")) Then RadioButton27.Text = ndr(0)("Column214NameT")
+        If Not IsDBNull(ndr(0)("Column215NameT")) Then RadioButton26.Text = ndr(0)("Column215NameT")
+        If Not IsDBNull(ndr(0)("Column216NameT")) Then RadioButton25.Text = ndr(0)("Column216NameT")
+        If Not IsDBNull(ndr(0)("Column217NameT")) Then RadioButton24.Text = ndr(0)("Column217NameT")
+        If Not IsDBNull(ndr(0)("Column218NameT")) Then RadioButton23.Text = ndr(0)("Column218NameT")
+        If Not IsDBNull(ndr(0)("Column219NameT")) Then RadioButton22.Text = ndr(0)("Column219NameT")
+        If Not IsDBNull(ndr(0)("Column220NameT")) Then RadioButton21.Text = ndr(0)("Column220NameT")
+        ' From Column41 onward, each column number matches its RadioButton number one to one.
+        If Not IsDBNull(ndr(0)("Column41NameT")) Then RadioButton41.Text = ndr(0)("Column41NameT")
+        If Not IsDBNull(ndr(0)("Column42NameT")) Then RadioButton42.Text = ndr(0)("Column42NameT")
+        If Not IsDBNull(ndr(0)("Column43NameT")) Then RadioButton43.Text = ndr(0)("Column43NameT")
+        If Not IsDBNull(ndr(0)("Column44NameT")) Then RadioButton44.Text = ndr(0)("Column44NameT")
+        If Not IsDBNull(ndr(0)("Column45NameT")) Then RadioButton45.Text = ndr(0)("Column45NameT")
+        If Not IsDBNull(ndr(0)("Column46NameT")) Then RadioButton46.Text = ndr(0)("Column46NameT")
+        If Not IsDBNull(ndr(0)("Column47NameT")) Then RadioButton47.Text = ndr(0)("Column47NameT")
+        If Not IsDBNull(ndr(0)("Column48NameT")) Then RadioButton48.Text = ndr(0)("Column48NameT")
+        If Not IsDBNull(ndr(0)("Column49NameT")) Then RadioButton49.Text = ndr(0)("Column49NameT")
+        If Not IsDBNull(ndr(0)("Column50NameT")) Then RadioButton50.Text = ndr(0)("Column50NameT")
+        If Not IsDBNull(ndr(0)("Column51NameT")) Then RadioButton51.Text = ndr(0)("Column51NameT")
+        If Not IsDBNull(ndr(0)("Column52NameT")) Then RadioButton52.Text = ndr(0)("Column52NameT")
+        If Not IsDBNull(ndr(0)("Column53NameT")) Then RadioButton53.Text = ndr(0)("Column53NameT")
+        If Not IsDBNull(ndr(0)("Column54NameT")) Then RadioButton54.Text = ndr(0)("Column54NameT")
+        If Not IsDBNull(ndr(0)("Column55NameT")) Then RadioButton55.Text = ndr(0)("Column55NameT")
+        If Not IsDBNull(ndr(0)("Column56NameT")) Then RadioButton56.Text = ndr(0)("Column56NameT")
+        If Not IsDBNull(ndr(0)("Column57NameT")) Then RadioButton57.Text = ndr(0)("Column57NameT")
+        If Not IsDBNull(ndr(0)("Column58NameT")) Then RadioButton58.Text = ndr(0)("Column58NameT")
+        If Not IsDBNull(ndr(0)("Column59NameT")) Then RadioButton59.Text = ndr(0)("Column59NameT")
+        If Not IsDBNull(ndr(0)("Column60NameT")) Then RadioButton60.Text = ndr(0)("Column60NameT")
+        If Not IsDBNull(ndr(0)("Column61NameT")) Then RadioButton61.Text = ndr(0)("Column61NameT")
+        If Not IsDBNull(ndr(0)("Column62NameT")) Then RadioButton62.Text = ndr(0)("Column62NameT")
+        If Not IsDBNull(ndr(0)("Column63NameT")) Then RadioButton63.Text = ndr(0)("Column63NameT")
+        If Not IsDBNull(ndr(0)("Column64NameT")) Then RadioButton64.Text = ndr(0)("Column64NameT")
+        If Not IsDBNull(ndr(0)("Column65NameT")) Then RadioButton65.Text = ndr(0)("Column65NameT")
+        If Not IsDBNull(ndr(0)("Column66NameT")) Then RadioButton66.Text = ndr(0)("Column66NameT")
+        If Not IsDBNull(ndr(0)("Column67NameT")) Then RadioButton67.Text = ndr(0)("Column67NameT")
+        If Not IsDBNull(ndr(0)("Column68NameT")) Then RadioButton68.Text = ndr(0)("Column68NameT")
+        If Not IsDBNull(ndr(0)("Column69NameT")) Then RadioButton69.Text = ndr(0)("Column69NameT")
+        If Not IsDBNull(ndr(0)("Column70NameT")) Then RadioButton70.Text = ndr(0)("Column70NameT")
+        If Not IsDBNull(ndr(0)("Column71NameT")) Then RadioButton71.Text = ndr(0)("Column71NameT")
+        If Not IsDBNull(ndr(0)("Column72NameT")) Then RadioButton72.Text = ndr(0)("Column72NameT")
+        If Not IsDBNull(ndr(0)("Column73NameT")) Then RadioButton73.Text = ndr(0)("Column73NameT")
+        If Not IsDBNull(ndr(0)("Column74NameT")) Then RadioButton74.Text = ndr(0)("Column74NameT")
+        If Not IsDBNull(ndr(0)("Column75NameT")) Then RadioButton75.Text = ndr(0)("Column75NameT")
+        If Not IsDBNull(ndr(0)("Column76NameT")) Then RadioButton76.Text = ndr(0)("Column76NameT")
+        If Not IsDBNull(ndr(0)("Column77NameT")) Then RadioButton77.Text = ndr(0)("Column77NameT")
+        If Not IsDBNull(ndr(0)("Column78NameT")) Then RadioButton78.Text = ndr(0)("Column78NameT")
+        If Not IsDBNull(ndr(0)("Column79NameT")) Then RadioButton79.Text = ndr(0)("Column79NameT")
+        If Not IsDBNull(ndr(0)("Column80NameT")) Then RadioButton80.Text = ndr(0)("Column80NameT")
+        If Not IsDBNull(ndr(0)("Column81NameT")) Then RadioButton81.Text = ndr(0)("Column81NameT")
+        If Not IsDBNull(ndr(0)("Column82NameT")) Then RadioButton82.Text = ndr(0)("Column82NameT")
+        If Not IsDBNull(ndr(0)("Column83NameT")) Then RadioButton83.Text = ndr(0)("Column83NameT")
+        If Not IsDBNull(ndr(0)("Column84NameT")) Then RadioButton84.Text = ndr(0)("Column84NameT")
+        If Not IsDBNull(ndr(0)("Column85NameT")) Then RadioButton85.Text = ndr(0)("Column85NameT")
+        If Not IsDBNull(ndr(0)("Column86NameT")) Then RadioButton86.Text = ndr(0)("Column86NameT")
+        If Not IsDBNull(ndr(0)("Column87NameT")) Then RadioButton87.Text = ndr(0)("Column87NameT")
+        If Not IsDBNull(ndr(0)("Column88NameT")) Then RadioButton88.Text = ndr(0)("Column88NameT")
+        If Not IsDBNull(ndr(0)("Column89NameT")) Then RadioButton89.Text = ndr(0)("Column89NameT")
+        If Not IsDBNull(ndr(0)("Column90NameT")) Then RadioButton90.Text = ndr(0)("Column90NameT")
+        If Not IsDBNull(ndr(0)("Column91NameT")) Then RadioButton91.Text = ndr(0)("Column91NameT")
+        If Not IsDBNull(ndr(0)("Column92NameT")) Then RadioButton92.Text = ndr(0)("Column92NameT")
+        If Not IsDBNull(ndr(0)("Column93NameT")) Then RadioButton93.Text = ndr(0)("Column93NameT")
+        If Not IsDBNull(ndr(0)("Column94NameT")) Then RadioButton94.Text = ndr(0)("Column94NameT")
+        If Not IsDBNull(ndr(0)("Column95NameT")) Then RadioButton95.Text = ndr(0)("Column95NameT")
+        If Not IsDBNull(ndr(0)("Column96NameT")) Then RadioButton96.Text = ndr(0)("Column96NameT")
+        If Not IsDBNull(ndr(0)("Column97NameT")) Then RadioButton97.Text = ndr(0)("Column97NameT")
+
+        ' When the column has no income items chosen, the list is filled by GetIncome instead.
+        If ColumnName = "" Then
+            GetIncome()
+        Else
+            Try
+                ' Clears rows left from the previous report before reloading. The Try covers the
+                ' first load, when Show does not exist yet.
+                ds.Tables("Show").Clear()
+            Catch ex As Exception
+            End Try
+            ' ColumnName goes into the IN list as-is, so it must be a comma-separated list of
+            ' IncomeAuto values. For example, "3,7" gives IN(3,7). Results are limited to the
+            ' current CompanyID.
+            sql = "select * from PR_configIncome where ID_Company = " & CompanyID & " and IncomeAuto IN(" & ColumnName & ")"
+            da.GetDataset(ds, sql, "Show")
+            GetDesGrid()
+
+            ' Only IncomeAuto, IncomeNameT and IncomeType are copied into Write. Rows are added in
+            ' the order the query returns them, since the query sets no ORDER BY.
+            For i As Integer = 0 To ds.Tables("Show").Rows.Count - 1
+                dr = ds.Tables("Write").NewRow
+                dr("IncomeAuto") = ds.Tables("Show").Rows(i)("IncomeAuto")
+                dr("IncomeNameT") = ds.Tables("Show").Rows(i)("IncomeNameT")
+                dr("IncomeType") = ds.Tables("Show").Rows(i)("IncomeType")
+                ds.Tables("Write").Rows.Add(dr)
+            Next
+        End If
+    End Sub
+
+End Class

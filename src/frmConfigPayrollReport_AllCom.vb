@@ -1,0 +1,398 @@
+Option Compare Text
+Imports System.Data.SqlClient
+Imports System.Data.OleDb
+Partial Public Class frmConfigPayrollReport_AllCom
+    Inherits System.Windows.Forms.Form
+
+    Dim da, daConfig As Mydata
+    Dim ds As DataSet
+    Dim sql As String
+    Dim ndr() As DataRow
+    Dim ColumnName As String
+    Dim IncomeAuto As String
+    Dim CountList As Integer
+
+    Public chkAllcom As Boolean
+
+    Friend WithEvents RadioButton21 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton22 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtColumnNameE As System.Windows.Forms.TextBox
+    Friend WithEvents txtColumnNameT As System.Windows.Forms.TextBox
+    Friend WithEvents btnSettingTotal As System.Windows.Forms.Button
+    Friend WithEvents txtReportNameT As System.Windows.Forms.TextBox
+    Friend WithEvents RadioButton23 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton24 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton25 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton26 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton27 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton28 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton29 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton30 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton31 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton32 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton33 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton34 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton35 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton36 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton37 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton38 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton39 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton40 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton20 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton19 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton18 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton17 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton16 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton15 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton14 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton13 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton12 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton11 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton10 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton9 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton8 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton7 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton6 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton5 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
+    Friend WithEvents GridEX2 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents ComboBox2 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtReportNameE As System.Windows.Forms.TextBox
+    Friend WithEvents txtReportCode As System.Windows.Forms.TextBox
+    Friend WithEvents rdAdd As System.Windows.Forms.RadioButton
+
+    Private Sub GetDesGridDefault()
+        ' An empty list would produce "NOT IN()", which is not valid SQL, so nothing is loaded and
+        ' the grid keeps its old binding.
+        If ColumnName = "" Then Return
+        Try
+            ' The Income table does not exist before the first load, so a failed Clear is ignored.
+            ds.Tables("Income").Clear()
+        Catch ex As Exception
+
+        End Try
+
+        ' ColumnName is placed straight inside NOT IN, so it must already be a comma-separated
+        ' list of IncomeAuto values. Unlike GetDesGrid, rows here are limited to the current
+        ' company.
+        sql = "select * from PR_ConfigIncome where IncomeAuto Not IN(" & ColumnName & ") and IncomeShow= 1  and ID_Company = " & ModulClass.CompanyID & " Order by IncomeType,IncomeID"
+        da.GetDataset(ds, sql, "Income")
+        GridEX1.SetDataBinding(ds, "Income")
+
+    End Sub
+
+    Private Sub GetDesGrid()
+
+        ' An empty list would produce "NOT IN()", which is not valid SQL, so nothing is loaded.
+        If ColumnName = "" Then Return
+        Try
+            ds.Tables("Income").Clear()
+        Catch ex As Exception
+
+        End Try
+
+
+
+        ' Rows come from every company, limited to IncomeCodeFix = '1'. The join adds the company
+        ' name shown when rdAdd is checked. It is a LEFT OUTER join, so an income row with no
+        ' matching company still appears.
+        sql = "select * from PR_ConfigIncome LEFT OUTER JOIN " & _
+        " COM_Company ON PR_ConfigIncome.ID_Company = COM_Company.ID_Company" & _
+        " where IncomeAuto Not IN(" & ColumnName & ") and IncomeShow= 1  and IncomeCodeFix='1' Order by IncomeType,IncomeID"
+        da.GetDataset(ds, sql, "Income")
+        GridEX1.SetDataBinding(ds, "Income")
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Leaving the code box reloads the report for whatever code was typed.
+    ''' </summary>
+    Private Sub txtReportCode_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ShowData(CountList)
+
+
+    End Sub
+
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Me.Close()
+    End Sub
+
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        Dim frm1 As frmReportCode = New frmReportCode()
+        ' frmReportCode reads chkAllcom and ReportType, so both are set before the dialog opens.
+        ' The chosen code comes back through ModulClass.ReportCode.
+        frm1.chkAllcom = chkAllcom
+        ModulClass.ReportType = "0" 'รายงานพนักงานรายเดือน
+        frm1.ShowDialog()
+        txtReportCode.Text = ModulClass.ReportCode
+        ShowData(CountList)
+
+    End Sub
+
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        If Lang = "E" Then
+            Dim Answer As Boolean
+            ' Answer is True when the user picks No, and the delete stops there.
+            Answer = MsgBox("Do you want Delete Report ? ", MsgBoxStyle.YesNo, "Alert") = MsgBoxResult.No
+            If Answer = True Then Exit Sub
+        Else
+            Dim Answer As Boolean
+            Answer = MsgBox("ต้องการลบรายงาน ? ", MsgBoxStyle.YesNo, "คำเตือน") = MsgBoxResult.No
+            If Answer = True Then Exit Sub
+        End If
+
+
+        ' The password form reads ChkForm, so it must be set before ShowDialog. The result comes
+        ' back through ChkPass after the dialog closes.
+        ModulClass.ChkForm = "DeleteReport"
+        Dim frm As New frmInputPWS
+        frm.ShowDialog()
+        If ChkPass = False Then
+            Exit Sub
+        End If
+
+        ' Config is loaded before the lookup, so the row to delete is taken from the latest data.
+        GetConfig()
+
+        Try
+            ' If no Config row has this report code, ndr(0) throws. The catch then shows the error
+            ' and the not-deleted message, and the form keeps its values.
+            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+            ndr(0).Delete()
+            ' Delete only marks the row. Update is the step that removes it from the database.
+            daConfig.Update(ds, "Config")
+            App.msgBoxNew.msgDeleteComplete()
+            ' The controls are cleared and column captions reset only after the delete succeeds.
+            ClearCtrl()
+            SetDefault()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            App.msgBoxNew.msgDoNotDelete()
+        End Try
+
+    End Sub
+
+    Private Sub ClearCtrl()
+
+        txtReportCode.Text = ""
+        txtReportNameE.Text = ""
+        txtReportNameT.Text = ""
+        txtColumnNameT.Text = ""
+        txtColumnNameE.Text = ""
+
+        ' The Write table may not exist yet, so a failed Clear is ignored.
+        Try
+            ds.Tables("Write").Clear()
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Resets both groups of 20 column captions to their default names, Column1 to Column20.
+    ''' </summary>
+    Private Sub SetDefault()
+        RadioButton1.Text = "Column1"
+        RadioButton2.Text = "Column2"
+        RadioButton3.Text = "Column3"
+        RadioButton4.Text = "Column4"
+        RadioButton5.Text = "Column5"
+        RadioButton6.Text = "Column6"
+        RadioButton7.Text = "Column7"
+        RadioButton8.Text = "Column8"
+        RadioButton9.Text = "Column9"
+        RadioButton10.Text = "Column10"
+        RadioButton11.Text = "Column11"
+        RadioButton12.Text = "Column12"
+        RadioButton13.Text = "Column13"
+        RadioButton14.Text = "Column14"
+        RadioButton15.Text = "Column15"
+        RadioButton16.Text = "Column16"
+        RadioButton17.Text = "Column17"
+        RadioButton18.Text = "Column18"
+        RadioButton19.Text = "Column19"
+        RadioButton20.Text = "Column20"
+
+        ' In the second group the numbering runs backwards. RadioButton40 is Column1 and
+        ' RadioButton21 is Column20.
+        RadioButton40.Text = "Column1"
+        RadioButton39.Text = "Column2"
+        RadioButton38.Text = "Column3"
+        RadioButton37.Text = "Column4"
+        RadioButton36.Text = "Column5"
+        RadioButton35.Text = "Column6"
+        RadioButton34.Text = "Column7"
+        RadioButton33.Text = "Column8"
+        RadioButton32.Text = "Column9"
+        RadioButton31.Text = "Column10"
+        RadioButton30.Text = "Column11"
+        RadioButton29.Text = "Column12"
+        RadioButton28.Text = "Column13"
+        RadioButton27.Text = "Column14"
+        RadioButton26.Text = "Column15"
+        RadioButton25.Text = "Column16"
+        RadioButton24.Text = "Column17"
+        RadioButton23.Text = "Column18"
+        RadioButton22.Text = "Column19"
+        RadioButton21.Text = "Column20"
+
+    End Sub
+
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+        EnableColumn()
+
+    End Sub
+
+
+    Private Overloads Sub EnableColumn1(ByVal c1 As Boolean, ByVal c2 As Boolean, ByVal c3 As Boolean, ByVal c4 As Boolean, ByVal c5 As Boolean, _
+                              ByVal c6 As Boolean, ByVal c7 As Boolean, ByVal c8 As Boolean, ByVal c9 As Boolean, ByVal c10 As Boolean, _
+                              ByVal c11 As Boolean, ByVal c12 As Boolean, ByVal c13 As Boolean, ByVal c14 As Boolean, ByVal c15 As Boolean, _
+                              ByVal c16 As Boolean, ByVal c17 As Boolean, ByVal c18 As Boolean, ByVal c19 As Boolean, ByVal c20 As Boolean)
+        'Enable Column
+        RadioButton1.Enabled = c1
+        RadioButton2.Enabled = c2
+        RadioButton3.Enabled = c3
+        RadioButton4.Enabled = c4
+        RadioButton5.Enabled = c5
+        RadioButton6.Enabled = c6
+        RadioButton7.Enabled = c7
+        RadioButton8.Enabled = c8
+        RadioButton9.Enabled = c9
+        RadioButton10.Enabled = c10
+        RadioButton11.Enabled = c11
+        RadioButton12.Enabled = c12
+        RadioButton13.Enabled = c13
+        RadioButton14.Enabled = c14
+        RadioButton15.Enabled = c15
+        RadioButton16.Enabled = c16
+        RadioButton17.Enabled = c17
+        RadioButton18.Enabled = c18
+        RadioButton19.Enabled = c19
+        RadioButton20.Enabled = c20
+    End Sub
+    ''' <summary>
+    ''' The second group runs in reverse order, so c1 drives RadioButton40 and c20 drives
+    ''' RadioButton21. This matches the captions in SetDefault.
+    ''' </summary>
+    Private Overloads Sub EnableColumn2(ByVal c1 As Boolean, ByVal c2 As Boolean, ByVal c3 As Boolean, ByVal c4 As Boolean, ByVal c5 As Boolean, _
+                                  ByVal c6 As Boolean, ByVal c7 As Boolean, ByVal c8 As Boolean, ByVal c9 As Boolean, ByVal c10 As Boolean, _
+                                  ByVal c11 As Boolean, ByVal c12 As Boolean, ByVal c13 As Boolean, ByVal c14 As Boolean, ByVal c15 As Boolean, _
+                                  ByVal c16 As Boolean, ByVal c17 As Boolean, ByVal c18 As Boolean, ByVal c19 As Boolean, ByVal c20 As Boolean)
+        'Enable Column
+        RadioButton40.Enabled = c1
+        RadioButton39.Enabled = c2
+        RadioButton38.Enabled = c3
+        RadioButton37.Enabled = c4
+        RadioButton36.Enabled = c5
+        RadioButton35.Enabled = c6
+        RadioButton34.Enabled = c7
+        RadioButton33.Enabled = c8
+        RadioButton32.Enabled = c9
+        RadioButton31.Enabled = c10
+        RadioButton30.Enabled = c11
+        RadioButton29.Enabled = c12
+        RadioButton28.Enabled = c13
+        RadioButton27.Enabled = c14
+        RadioButton26.Enabled = c15
+        RadioButton25.Enabled = c16
+        RadioButton24.Enabled = c17
+        RadioButton23.Enabled = c18
+        RadioButton22.Enabled = c19
+        RadioButton21.Enabled = c20
+
+    End Sub
+
+    ''' <summary>
+    ''' Each layout index enables the same count of columns in both groups. Index 0 gives all 20,
+    ''' indexes 1, 3 and 5 give 9, index 2 gives 15, and index 4 gives 14. Any other index,
+    ''' including -1 with no selection, leaves the columns as they were.
+    ''' </summary>
+    Private Sub EnableColumn()
+        Select Case ComboBox2.SelectedIndex
+            Case 0
+                EnableColumn1(True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True)
+                EnableColumn2(True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True)
+            Case 1
+                EnableColumn1(True, True, True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False)
+                EnableColumn2(True, True, True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False)
+            Case 2
+                EnableColumn1(True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, False, False, False, False, False)
+                EnableColumn2(True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, False, False, False, False, False)
+            Case 3
+                EnableColumn1(True, True, True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False)
+                EnableColumn2(True, True, True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False)
+            Case 4
+                EnableColumn1(True, True, True, True, True, True, True, True, True, True, True, True, True, True, False, False, False, False, False, False)
+                EnableColumn2(True, True, True, True, True, True, True, True, True, True, True, True, True, True, False, False, False, False, False, False)
+            Case 5
+                EnableColumn1(True, True, True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False)
+                EnableColumn2(True, True, True, True, True, True, True, True, True, False, False, False, False, False, False, False, False, False, False, False)
+        End Select
+
+    End Sub
+
+
+    ''' <summary>
+    ''' Gives the main window its module caption back when this form closes.
+    ''' </summary>
+    Private Sub frmConfigPayrollReport_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+        FMain.Text = ModulClass.ModuleNameCompany
+    End Sub
+
+    Private Sub btnSettingTotal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        ' With no report code, the user must pick one first. The lookup below then uses whatever
+        ' code the dialog returned.
+        If txtReportCode.Text = "" Then
+            MsgBox("กรุณาเลือกเลขที่รายงานก่อน")
+            Dim frm1 As frmReportCode = New frmReportCode()
+            ModulClass.ReportType = "0" 'รายงานพนักงานรายเดือน
+            frm1.ShowDialog()
+            txtReportCode.Text = ModulClass.ReportCode
+            ShowData(CountList)
+        End If
+
+        ' Reportid and Reportcode are taken by position, from columns 1 and 2 of the Config row.
+        ' Changing the column order of Config changes what is passed.
+        ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+        Dim mainfrm As New frmConfigTotalIncome
+        mainfrm.Reportid = ndr(0)(1)
+        mainfrm.Reportcode = ndr(0)(2)
+        mainfrm.ShowDialog()
+
+    End Sub
+
+    ''' <summary>
+    ''' The totals button only becomes visible after a double-click on this label.
+    ''' </summary>
+    Private Sub Label5_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        btnSettingTotal.Visible = True
+    End Sub
+
+    ''' <summary>
+    ''' Checked shows the shared items, with the company name column visible. Unchecked loads the
+    ''' default items and hides it. Both grids must have a company_NameT column in their layout.
+    ''' </summary>
+    Private Sub rdAdd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If rdAdd.Checked Then
+            GridEX1.RootTable.Columns("company_NameT").Visible = True
+            GridEX2.RootTable.Columns("company_NameT").Visible = True
+            GetIncome()
+        Else
+            GridEX1.RootTable.Columns("company_NameT").Visible = False
+            GridEX2.RootTable.Columns("company_NameT").Visible = False
+            GetIncomeDefault()
+        End If
+    End Sub
+
+End Class

@@ -1,0 +1,849 @@
+Partial Public Class frmDiskPFBKK
+     Inherits System.Windows.Forms.Form
+
+     'NOTE: The following procedure is required by the Windows Form Designer
+     'It can be modified using the Windows Form Designer.  
+     'Do not modify it using the code editor.
+     <System.Diagnostics.DebuggerStepThrough()> _
+     Private Sub InitializeComponent()
+          Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmDiskPFBKK))
+          Dim GridEXLayout1 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Dim GridEXLayout2 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Dim GridEXLayout3 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Dim GridEXLayout4 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Dim GridEXLayout5 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Dim GridEXLayout6 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Dim GridEXLayout7 As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+          Me.TabControl1 = New System.Windows.Forms.TabControl
+          Me.TabPage1 = New System.Windows.Forms.TabPage
+          Me.XpGradientPanel2 = New mdobler.XPCommonControls.XPGradientPanel
+          Me.GroupBox1 = New System.Windows.Forms.GroupBox
+          Me.XtraProgressBar1 = New GotXtraCC.XtraProgressBar
+          Me.cry1 = New AxCrystal.AxCrystalReport
+          Me.Button4 = New System.Windows.Forms.Button
+          Me.Button3 = New System.Windows.Forms.Button
+          Me.GroupBox4 = New System.Windows.Forms.GroupBox
+          Me.chkAll = New System.Windows.Forms.CheckBox
+          Me.cmbYear = New System.Windows.Forms.ComboBox
+          Me.cmbMonth = New System.Windows.Forms.ComboBox
+          Me.cmbPeriod = New System.Windows.Forms.ComboBox
+          Me.Label9 = New System.Windows.Forms.Label
+          Me.Label7 = New System.Windows.Forms.Label
+          Me.Label8 = New System.Windows.Forms.Label
+          Me.GroupBox2 = New System.Windows.Forms.GroupBox
+          Me.Button5 = New System.Windows.Forms.Button
+          Me.chkOvrPF = New System.Windows.Forms.CheckBox
+          Me.ChkNoPay = New System.Windows.Forms.CheckBox
+          Me.cmbLimit2 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+          Me.cmbLimit1 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+          Me.rdiPersonCode = New System.Windows.Forms.RadioButton
+          Me.rdiGroup = New System.Windows.Forms.RadioButton
+          Me.rdiAll = New System.Windows.Forms.RadioButton
+          Me.cmbPerson2 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+          Me.cmbGroup = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+          Me.Label4 = New System.Windows.Forms.Label
+          Me.cmbPerson1 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+          Me.Label2 = New System.Windows.Forms.Label
+          Me.Label3 = New System.Windows.Forms.Label
+          Me.Label1 = New System.Windows.Forms.Label
+          Me.mccBankName = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+          Me.Button2 = New System.Windows.Forms.Button
+          Me.btnCancel = New System.Windows.Forms.Button
+          Me.btnOK = New System.Windows.Forms.Button
+          Me.GroupBox3 = New System.Windows.Forms.GroupBox
+          Me.textnew = New System.Windows.Forms.CheckBox
+          Me.txtNew = New System.Windows.Forms.CheckBox
+          Me.chkExcelnew = New System.Windows.Forms.CheckBox
+          Me.Label16 = New System.Windows.Forms.Label
+          Me.txtPCode = New System.Windows.Forms.TextBox
+          Me.DTPEffDate = New System.Windows.Forms.DateTimePicker
+          Me.Label15 = New System.Windows.Forms.Label
+          Me.Label12 = New System.Windows.Forms.Label
+          Me.txtECode = New System.Windows.Forms.TextBox
+          Me.txtPFCode = New System.Windows.Forms.TextBox
+          Me.rbPFCode = New System.Windows.Forms.RadioButton
+          Me.rbEmpCode = New System.Windows.Forms.RadioButton
+          Me.txtDrive = New System.Windows.Forms.TextBox
+          Me.Label14 = New System.Windows.Forms.Label
+          Me.txtFileName = New System.Windows.Forms.TextBox
+          Me.Label13 = New System.Windows.Forms.Label
+          Me.cldSent = New Janus.Windows.CalendarCombo.CalendarCombo
+          Me.Label11 = New System.Windows.Forms.Label
+          Me.txtBranchCode = New System.Windows.Forms.TextBox
+          Me.Label10 = New System.Windows.Forms.Label
+          Me.txtComCode = New System.Windows.Forms.TextBox
+          Me.Label6 = New System.Windows.Forms.Label
+          Me.lblFtype = New System.Windows.Forms.Label
+          Me.Cal = New Janus.Windows.CalendarCombo.CalendarCombo
+          Me.Label5 = New System.Windows.Forms.Label
+          Me.TabPage2 = New System.Windows.Forms.TabPage
+          Me.Button1 = New System.Windows.Forms.Button
+          Me.GridEX1 = New Janus.Windows.GridEX.GridEX
+          Me.XpGradientPanel1 = New mdobler.XPCommonControls.XPGradientPanel
+          Me.TabControl1.SuspendLayout()
+          Me.TabPage1.SuspendLayout()
+          Me.XpGradientPanel2.SuspendLayout()
+          Me.GroupBox1.SuspendLayout()
+          CType(Me.cry1, System.ComponentModel.ISupportInitialize).BeginInit()
+          Me.GroupBox4.SuspendLayout()
+          Me.GroupBox2.SuspendLayout()
+          Me.GroupBox3.SuspendLayout()
+          Me.TabPage2.SuspendLayout()
+          CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).BeginInit()
+          Me.SuspendLayout()
+          '
+          'TabControl1
+          '
+          Me.TabControl1.Controls.Add(Me.TabPage1)
+          Me.TabControl1.Controls.Add(Me.TabPage2)
+          Me.TabControl1.Location = New System.Drawing.Point(8, 8)
+          Me.TabControl1.Name = "TabControl1"
+          Me.TabControl1.SelectedIndex = 0
+          Me.TabControl1.Size = New System.Drawing.Size(784, 496)
+          Me.TabControl1.TabIndex = 2
+          '
+          'TabPage1
+          '
+          Me.TabPage1.Controls.Add(Me.XpGradientPanel2)
+          Me.TabPage1.Location = New System.Drawing.Point(4, 22)
+          Me.TabPage1.Name = "TabPage1"
+          Me.TabPage1.Size = New System.Drawing.Size(776, 470)
+          Me.TabPage1.TabIndex = 0
+          Me.TabPage1.Text = "รายงานนำส่งกองทุน"
+          '
+          'XpGradientPanel2
+          '
+          Me.XpGradientPanel2.Controls.Add(Me.GroupBox1)
+          Me.XpGradientPanel2.Dock = System.Windows.Forms.DockStyle.Fill
+          Me.XpGradientPanel2.EndColor = System.Drawing.Color.DarkSeaGreen
+          Me.XpGradientPanel2.Location = New System.Drawing.Point(0, 0)
+          Me.XpGradientPanel2.Name = "XpGradientPanel2"
+          Me.XpGradientPanel2.Size = New System.Drawing.Size(776, 470)
+          Me.XpGradientPanel2.StartColor = System.Drawing.Color.White
+          Me.XpGradientPanel2.TabIndex = 279
+          '
+          'GroupBox1
+          '
+          Me.GroupBox1.BackColor = System.Drawing.Color.Transparent
+          Me.GroupBox1.Controls.Add(Me.XtraProgressBar1)
+          Me.GroupBox1.Controls.Add(Me.cry1)
+          Me.GroupBox1.Controls.Add(Me.Button4)
+          Me.GroupBox1.Controls.Add(Me.Button3)
+          Me.GroupBox1.Controls.Add(Me.GroupBox4)
+          Me.GroupBox1.Controls.Add(Me.GroupBox2)
+          Me.GroupBox1.Controls.Add(Me.Button2)
+          Me.GroupBox1.Controls.Add(Me.btnCancel)
+          Me.GroupBox1.Controls.Add(Me.btnOK)
+          Me.GroupBox1.Controls.Add(Me.GroupBox3)
+          Me.GroupBox1.Location = New System.Drawing.Point(8, 8)
+          Me.GroupBox1.Name = "GroupBox1"
+          Me.GroupBox1.Size = New System.Drawing.Size(760, 456)
+          Me.GroupBox1.TabIndex = 1
+          Me.GroupBox1.TabStop = False
+          '
+          'XtraProgressBar1
+          '
+          Me.XtraProgressBar1.Location = New System.Drawing.Point(36, 208)
+          Me.XtraProgressBar1.Name = "XtraProgressBar1"
+          Me.XtraProgressBar1.Size = New System.Drawing.Size(688, 40)
+          Me.XtraProgressBar1.TabIndex = 447
+          Me.XtraProgressBar1.Visible = False
+          '
+          'cry1
+          '
+          Me.cry1.Enabled = True
+          Me.cry1.Location = New System.Drawing.Point(134, 408)
+          Me.cry1.Name = "cry1"
+          Me.cry1.OcxState = CType(resources.GetObject("cry1.OcxState"), System.Windows.Forms.AxHost.State)
+          Me.cry1.Size = New System.Drawing.Size(28, 28)
+          Me.cry1.TabIndex = 446
+          '
+          'Button4
+          '
+          Me.Button4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+          Me.Button4.FlatStyle = System.Windows.Forms.FlatStyle.System
+          Me.Button4.Location = New System.Drawing.Point(208, 408)
+          Me.Button4.Name = "Button4"
+          Me.Button4.Size = New System.Drawing.Size(80, 32)
+          Me.Button4.TabIndex = 445
+          Me.Button4.Text = "รายงาน"
+          Me.Button4.Visible = False
+          '
+          'Button3
+          '
+          Me.Button3.FlatStyle = System.Windows.Forms.FlatStyle.System
+          Me.Button3.Location = New System.Drawing.Point(424, 408)
+          Me.Button3.Name = "Button3"
+          Me.Button3.Size = New System.Drawing.Size(104, 32)
+          Me.Button3.TabIndex = 62
+          Me.Button3.Text = "บันทึกลงแฟ้ม (พนักงานใหม่)"
+          Me.Button3.Visible = False
+          '
+          'GroupBox4
+          '
+          Me.GroupBox4.BackColor = System.Drawing.Color.Transparent
+          Me.GroupBox4.Controls.Add(Me.chkAll)
+          Me.GroupBox4.Controls.Add(Me.cmbYear)
+          Me.GroupBox4.Controls.Add(Me.cmbMonth)
+          Me.GroupBox4.Controls.Add(Me.cmbPeriod)
+          Me.GroupBox4.Controls.Add(Me.Label9)
+          Me.GroupBox4.Controls.Add(Me.Label7)
+          Me.GroupBox4.Controls.Add(Me.Label8)
+          Me.GroupBox4.Location = New System.Drawing.Point(16, 16)
+          Me.GroupBox4.Name = "GroupBox4"
+          Me.GroupBox4.Size = New System.Drawing.Size(732, 64)
+          Me.GroupBox4.TabIndex = 61
+          Me.GroupBox4.TabStop = False
+          '
+          'chkAll
+          '
+          Me.chkAll.AutoSize = True
+          Me.chkAll.Location = New System.Drawing.Point(560, 29)
+          Me.chkAll.Name = "chkAll"
+          Me.chkAll.Size = New System.Drawing.Size(89, 17)
+          Me.chkAll.TabIndex = 56
+          Me.chkAll.Text = "ข้อมูลทั้งเดือน"
+          '
+          'cmbYear
+          '
+          Me.cmbYear.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbYear.Location = New System.Drawing.Point(192, 29)
+          Me.cmbYear.Name = "cmbYear"
+          Me.cmbYear.Size = New System.Drawing.Size(72, 21)
+          Me.cmbYear.TabIndex = 55
+          '
+          'cmbMonth
+          '
+          Me.cmbMonth.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbMonth.Items.AddRange(New Object() {"มกราคม (January)", "กุมภาพันธ์ (February)", "มีนาคม (March)", "เมษายน (April)", "พฤษภาคม (May)", "มิถุนายน (June)", "กรกฏาคม (July)", "สิงหาคม (August)", "กันยายน (September)", "ตุลาคม (October)", "พฤศจิกายน (November)", "ธันวาคม (December)"})
+          Me.cmbMonth.Location = New System.Drawing.Point(336, 29)
+          Me.cmbMonth.Name = "cmbMonth"
+          Me.cmbMonth.Size = New System.Drawing.Size(120, 21)
+          Me.cmbMonth.TabIndex = 54
+          '
+          'cmbPeriod
+          '
+          Me.cmbPeriod.ItemHeight = 13
+          Me.cmbPeriod.Location = New System.Drawing.Point(496, 29)
+          Me.cmbPeriod.Name = "cmbPeriod"
+          Me.cmbPeriod.Size = New System.Drawing.Size(56, 21)
+          Me.cmbPeriod.TabIndex = 53
+          '
+          'Label9
+          '
+          Me.Label9.AutoSize = True
+          Me.Label9.Location = New System.Drawing.Point(168, 33)
+          Me.Label9.Name = "Label9"
+          Me.Label9.Size = New System.Drawing.Size(14, 13)
+          Me.Label9.TabIndex = 52
+          Me.Label9.Text = "ปี"
+          '
+          'Label7
+          '
+          Me.Label7.AutoSize = True
+          Me.Label7.Location = New System.Drawing.Point(288, 33)
+          Me.Label7.Name = "Label7"
+          Me.Label7.Size = New System.Drawing.Size(33, 13)
+          Me.Label7.TabIndex = 50
+          Me.Label7.Text = "เดือน"
+          '
+          'Label8
+          '
+          Me.Label8.AutoSize = True
+          Me.Label8.Location = New System.Drawing.Point(463, 33)
+          Me.Label8.Name = "Label8"
+          Me.Label8.Size = New System.Drawing.Size(25, 13)
+          Me.Label8.TabIndex = 51
+          Me.Label8.Text = "งวด"
+          '
+          'GroupBox2
+          '
+          Me.GroupBox2.BackColor = System.Drawing.Color.Transparent
+          Me.GroupBox2.Controls.Add(Me.Button5)
+          Me.GroupBox2.Controls.Add(Me.chkOvrPF)
+          Me.GroupBox2.Controls.Add(Me.ChkNoPay)
+          Me.GroupBox2.Controls.Add(Me.cmbLimit2)
+          Me.GroupBox2.Controls.Add(Me.cmbLimit1)
+          Me.GroupBox2.Controls.Add(Me.rdiPersonCode)
+          Me.GroupBox2.Controls.Add(Me.rdiGroup)
+          Me.GroupBox2.Controls.Add(Me.rdiAll)
+          Me.GroupBox2.Controls.Add(Me.cmbPerson2)
+          Me.GroupBox2.Controls.Add(Me.cmbGroup)
+          Me.GroupBox2.Controls.Add(Me.Label4)
+          Me.GroupBox2.Controls.Add(Me.cmbPerson1)
+          Me.GroupBox2.Controls.Add(Me.Label2)
+          Me.GroupBox2.Controls.Add(Me.Label3)
+          Me.GroupBox2.Controls.Add(Me.Label1)
+          Me.GroupBox2.Controls.Add(Me.mccBankName)
+          Me.GroupBox2.Location = New System.Drawing.Point(16, 205)
+          Me.GroupBox2.Name = "GroupBox2"
+          Me.GroupBox2.Size = New System.Drawing.Size(732, 192)
+          Me.GroupBox2.TabIndex = 56
+          Me.GroupBox2.TabStop = False
+          '
+          'Button5
+          '
+          Me.Button5.FlatStyle = System.Windows.Forms.FlatStyle.System
+          Me.Button5.Location = New System.Drawing.Point(625, 114)
+          Me.Button5.Name = "Button5"
+          Me.Button5.Size = New System.Drawing.Size(80, 48)
+          Me.Button5.TabIndex = 72
+          Me.Button5.Text = "   คำนวณ      (หลายกองทุน)"
+          Me.Button5.Visible = False
+          '
+          'chkOvrPF
+          '
+          Me.chkOvrPF.AutoSize = True
+          Me.chkOvrPF.Location = New System.Drawing.Point(502, 170)
+          Me.chkOvrPF.Name = "chkOvrPF"
+          Me.chkOvrPF.Size = New System.Drawing.Size(84, 17)
+          Me.chkOvrPF.TabIndex = 71
+          Me.chkOvrPF.Text = "หลายกองทุน"
+          Me.chkOvrPF.Visible = False
+          '
+          'ChkNoPay
+          '
+          Me.ChkNoPay.AutoSize = True
+          Me.ChkNoPay.Location = New System.Drawing.Point(200, 168)
+          Me.ChkNoPay.Name = "ChkNoPay"
+          Me.ChkNoPay.Size = New System.Drawing.Size(140, 17)
+          Me.ChkNoPay.TabIndex = 62
+          Me.ChkNoPay.Text = "ไม่รวมพนักงานระงับจ่าย"
+          '
+          'cmbLimit2
+          '
+          Me.cmbLimit2.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbLimit2.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+          GridEXLayout1.LayoutString = resources.GetString("GridEXLayout1.LayoutString")
+          Me.cmbLimit2.DesignTimeLayout = GridEXLayout1
+          Me.cmbLimit2.DisplayMember = ""
+          Me.cmbLimit2.ForeColor = System.Drawing.SystemColors.WindowText
+          Me.cmbLimit2.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+          Me.cmbLimit2.Location = New System.Drawing.Point(432, 72)
+          Me.cmbLimit2.Name = "cmbLimit2"
+          Me.cmbLimit2.Size = New System.Drawing.Size(184, 20)
+          Me.cmbLimit2.TabIndex = 47
+          Me.cmbLimit2.ValueMember = ""
+          '
+          'cmbLimit1
+          '
+          Me.cmbLimit1.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbLimit1.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+          GridEXLayout2.LayoutString = resources.GetString("GridEXLayout2.LayoutString")
+          Me.cmbLimit1.DesignTimeLayout = GridEXLayout2
+          Me.cmbLimit1.DisplayMember = ""
+          Me.cmbLimit1.ForeColor = System.Drawing.SystemColors.WindowText
+          Me.cmbLimit1.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+          Me.cmbLimit1.Location = New System.Drawing.Point(200, 72)
+          Me.cmbLimit1.Name = "cmbLimit1"
+          Me.cmbLimit1.Size = New System.Drawing.Size(184, 20)
+          Me.cmbLimit1.TabIndex = 46
+          Me.cmbLimit1.ValueMember = ""
+          '
+          'rdiPersonCode
+          '
+          Me.rdiPersonCode.BackColor = System.Drawing.Color.Transparent
+          Me.rdiPersonCode.Location = New System.Drawing.Point(96, 104)
+          Me.rdiPersonCode.Name = "rdiPersonCode"
+          Me.rdiPersonCode.Size = New System.Drawing.Size(80, 16)
+          Me.rdiPersonCode.TabIndex = 43
+          Me.rdiPersonCode.Text = "รหัสพนักงาน"
+          Me.rdiPersonCode.UseVisualStyleBackColor = False
+          '
+          'rdiGroup
+          '
+          Me.rdiGroup.BackColor = System.Drawing.Color.Transparent
+          Me.rdiGroup.Location = New System.Drawing.Point(96, 48)
+          Me.rdiGroup.Name = "rdiGroup"
+          Me.rdiGroup.Size = New System.Drawing.Size(72, 24)
+          Me.rdiGroup.TabIndex = 42
+          Me.rdiGroup.Text = "กลุ่มข้อมูล"
+          Me.rdiGroup.UseVisualStyleBackColor = False
+          '
+          'rdiAll
+          '
+          Me.rdiAll.BackColor = System.Drawing.Color.Transparent
+          Me.rdiAll.Checked = True
+          Me.rdiAll.Location = New System.Drawing.Point(96, 24)
+          Me.rdiAll.Name = "rdiAll"
+          Me.rdiAll.Size = New System.Drawing.Size(104, 24)
+          Me.rdiAll.TabIndex = 41
+          Me.rdiAll.TabStop = True
+          Me.rdiAll.Text = "ทั้งหมด"
+          Me.rdiAll.UseVisualStyleBackColor = False
+          '
+          'cmbPerson2
+          '
+          Me.cmbPerson2.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbPerson2.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+          GridEXLayout3.LayoutString = resources.GetString("GridEXLayout3.LayoutString")
+          Me.cmbPerson2.DesignTimeLayout = GridEXLayout3
+          Me.cmbPerson2.DisplayMember = "PersonCode"
+          Me.cmbPerson2.ForeColor = System.Drawing.SystemColors.WindowText
+          Me.cmbPerson2.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+          Me.cmbPerson2.Location = New System.Drawing.Point(432, 104)
+          Me.cmbPerson2.Name = "cmbPerson2"
+          Me.cmbPerson2.Size = New System.Drawing.Size(184, 20)
+          Me.cmbPerson2.TabIndex = 40
+          Me.cmbPerson2.ValueMember = "PersonCode"
+          '
+          'cmbGroup
+          '
+          Me.cmbGroup.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbGroup.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+          GridEXLayout4.LayoutString = resources.GetString("GridEXLayout4.LayoutString")
+          Me.cmbGroup.DesignTimeLayout = GridEXLayout4
+          Me.cmbGroup.DisplayMember = "tblLabelT"
+          Me.cmbGroup.ForeColor = System.Drawing.SystemColors.WindowText
+          Me.cmbGroup.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+          Me.cmbGroup.Location = New System.Drawing.Point(200, 48)
+          Me.cmbGroup.Name = "cmbGroup"
+          Me.cmbGroup.Size = New System.Drawing.Size(416, 20)
+          Me.cmbGroup.TabIndex = 39
+          Me.cmbGroup.ValueMember = "ID"
+          '
+          'Label4
+          '
+          Me.Label4.BackColor = System.Drawing.Color.Transparent
+          Me.Label4.Location = New System.Drawing.Point(400, 104)
+          Me.Label4.Name = "Label4"
+          Me.Label4.Size = New System.Drawing.Size(24, 16)
+          Me.Label4.TabIndex = 37
+          Me.Label4.Text = "ถึง"
+          '
+          'cmbPerson1
+          '
+          Me.cmbPerson1.BackColor = System.Drawing.SystemColors.Window
+          Me.cmbPerson1.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+          GridEXLayout5.LayoutString = resources.GetString("GridEXLayout5.LayoutString")
+          Me.cmbPerson1.DesignTimeLayout = GridEXLayout5
+          Me.cmbPerson1.DisplayMember = "PersonCode"
+          Me.cmbPerson1.ForeColor = System.Drawing.SystemColors.WindowText
+          Me.cmbPerson1.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+          Me.cmbPerson1.Location = New System.Drawing.Point(200, 104)
+          Me.cmbPerson1.Name = "cmbPerson1"
+          Me.cmbPerson1.Size = New System.Drawing.Size(184, 20)
+          Me.cmbPerson1.TabIndex = 38
+          Me.cmbPerson1.ValueMember = "PersonCode"
+          '
+          'Label2
+          '
+          Me.Label2.BackColor = System.Drawing.Color.Transparent
+          Me.Label2.Location = New System.Drawing.Point(400, 80)
+          Me.Label2.Name = "Label2"
+          Me.Label2.Size = New System.Drawing.Size(24, 16)
+          Me.Label2.TabIndex = 35
+          Me.Label2.Text = "ถึง"
+          '
+          'Label3
+          '
+          Me.Label3.BackColor = System.Drawing.Color.Transparent
+          Me.Label3.Location = New System.Drawing.Point(120, 72)
+          Me.Label3.Name = "Label3"
+          Me.Label3.Size = New System.Drawing.Size(40, 16)
+          Me.Label3.TabIndex = 36
+          Me.Label3.Text = "ขอบเขต"
+          '
+          'Label1
+          '
+          Me.Label1.AutoSize = True
+          Me.Label1.BackColor = System.Drawing.Color.Transparent
+          Me.Label1.Location = New System.Drawing.Point(104, 144)
+          Me.Label1.Name = "Label1"
+          Me.Label1.Size = New System.Drawing.Size(40, 13)
+          Me.Label1.TabIndex = 60
+          Me.Label1.Text = "กองทุน"
+          '
+          'mccBankName
+          '
+          Me.mccBankName.BackColor = System.Drawing.SystemColors.Window
+          Me.mccBankName.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+          GridEXLayout6.LayoutString = resources.GetString("GridEXLayout6.LayoutString")
+          Me.mccBankName.DesignTimeLayout = GridEXLayout6
+          Me.mccBankName.DisplayMember = "BranchPFNameT"
+          Me.mccBankName.ForeColor = System.Drawing.SystemColors.WindowText
+          Me.mccBankName.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Far
+          Me.mccBankName.Location = New System.Drawing.Point(200, 136)
+          Me.mccBankName.Name = "mccBankName"
+          Me.mccBankName.Size = New System.Drawing.Size(416, 20)
+          Me.mccBankName.TabIndex = 59
+          Me.mccBankName.ValueMember = "BranchPFID"
+          '
+          'Button2
+          '
+          Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.System
+          Me.Button2.Location = New System.Drawing.Point(304, 408)
+          Me.Button2.Name = "Button2"
+          Me.Button2.Size = New System.Drawing.Size(112, 32)
+          Me.Button2.TabIndex = 60
+          Me.Button2.Text = "บันทึกพนักงานใหม่"
+          Me.Button2.Visible = False
+          '
+          'btnCancel
+          '
+          Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
+          Me.btnCancel.Location = New System.Drawing.Point(656, 408)
+          Me.btnCancel.Name = "btnCancel"
+          Me.btnCancel.Size = New System.Drawing.Size(80, 30)
+          Me.btnCancel.TabIndex = 30
+          Me.btnCancel.Text = "ปิด"
+          '
+          'btnOK
+          '
+          Me.btnOK.FlatStyle = System.Windows.Forms.FlatStyle.System
+          Me.btnOK.Location = New System.Drawing.Point(536, 408)
+          Me.btnOK.Name = "btnOK"
+          Me.btnOK.Size = New System.Drawing.Size(112, 30)
+          Me.btnOK.TabIndex = 29
+          Me.btnOK.Text = "บันทึกลงแฟ้ม "
+          '
+          'GroupBox3
+          '
+          Me.GroupBox3.BackColor = System.Drawing.Color.Transparent
+          Me.GroupBox3.Controls.Add(Me.textnew)
+          Me.GroupBox3.Controls.Add(Me.txtNew)
+          Me.GroupBox3.Controls.Add(Me.chkExcelnew)
+          Me.GroupBox3.Controls.Add(Me.Label16)
+          Me.GroupBox3.Controls.Add(Me.txtPCode)
+          Me.GroupBox3.Controls.Add(Me.DTPEffDate)
+          Me.GroupBox3.Controls.Add(Me.Label15)
+          Me.GroupBox3.Controls.Add(Me.Label12)
+          Me.GroupBox3.Controls.Add(Me.txtECode)
+          Me.GroupBox3.Controls.Add(Me.txtPFCode)
+          Me.GroupBox3.Controls.Add(Me.rbPFCode)
+          Me.GroupBox3.Controls.Add(Me.rbEmpCode)
+          Me.GroupBox3.Controls.Add(Me.txtDrive)
+          Me.GroupBox3.Controls.Add(Me.Label14)
+          Me.GroupBox3.Controls.Add(Me.txtFileName)
+          Me.GroupBox3.Controls.Add(Me.Label13)
+          Me.GroupBox3.Controls.Add(Me.cldSent)
+          Me.GroupBox3.Controls.Add(Me.Label11)
+          Me.GroupBox3.Controls.Add(Me.txtBranchCode)
+          Me.GroupBox3.Controls.Add(Me.Label10)
+          Me.GroupBox3.Controls.Add(Me.txtComCode)
+          Me.GroupBox3.Controls.Add(Me.Label6)
+          Me.GroupBox3.Controls.Add(Me.lblFtype)
+          Me.GroupBox3.Controls.Add(Me.Cal)
+          Me.GroupBox3.Controls.Add(Me.Label5)
+          Me.GroupBox3.Location = New System.Drawing.Point(16, 79)
+          Me.GroupBox3.Name = "GroupBox3"
+          Me.GroupBox3.Size = New System.Drawing.Size(732, 127)
+          Me.GroupBox3.TabIndex = 59
+          Me.GroupBox3.TabStop = False
+          '
+          'textnew
+          '
+          Me.textnew.AutoSize = True
+          Me.textnew.Location = New System.Drawing.Point(574, 41)
+          Me.textnew.Name = "textnew"
+          Me.textnew.Size = New System.Drawing.Size(70, 17)
+          Me.textnew.TabIndex = 86
+          Me.textnew.Text = "Text ใหม่"
+          '
+          'txtNew
+          '
+          Me.txtNew.Location = New System.Drawing.Point(574, 80)
+          Me.txtNew.Name = "txtNew"
+          Me.txtNew.Size = New System.Drawing.Size(144, 24)
+          Me.txtNew.TabIndex = 85
+          Me.txtNew.Text = "Text Formate FAS_CB"
+          '
+          'chkExcelnew
+          '
+          Me.chkExcelnew.AutoSize = True
+          Me.chkExcelnew.Location = New System.Drawing.Point(574, 61)
+          Me.chkExcelnew.Name = "chkExcelnew"
+          Me.chkExcelnew.Size = New System.Drawing.Size(110, 17)
+          Me.chkExcelnew.TabIndex = 58
+          Me.chkExcelnew.Text = "Excel รูปแบบใหม่"
+          '
+          'Label16
+          '
+          Me.Label16.AutoSize = True
+          Me.Label16.BackColor = System.Drawing.Color.Transparent
+          Me.Label16.Location = New System.Drawing.Point(384, 76)
+          Me.Label16.Name = "Label16"
+          Me.Label16.Size = New System.Drawing.Size(65, 13)
+          Me.Label16.TabIndex = 84
+          Me.Label16.Text = "รหัสนโยบาย"
+          '
+          'txtPCode
+          '
+          Me.txtPCode.Location = New System.Drawing.Point(455, 72)
+          Me.txtPCode.Name = "txtPCode"
+          Me.txtPCode.Size = New System.Drawing.Size(105, 20)
+          Me.txtPCode.TabIndex = 83
+          '
+          'DTPEffDate
+          '
+          Me.DTPEffDate.CustomFormat = "dd/MMM/yyyy"
+          Me.DTPEffDate.Format = System.Windows.Forms.DateTimePickerFormat.Custom
+          Me.DTPEffDate.Location = New System.Drawing.Point(464, 22)
+          Me.DTPEffDate.Name = "DTPEffDate"
+          Me.DTPEffDate.Size = New System.Drawing.Size(112, 20)
+          Me.DTPEffDate.TabIndex = 82
+          '
+          'Label15
+          '
+          Me.Label15.AutoSize = True
+          Me.Label15.BackColor = System.Drawing.Color.Transparent
+          Me.Label15.Location = New System.Drawing.Point(184, 76)
+          Me.Label15.Name = "Label15"
+          Me.Label15.Size = New System.Drawing.Size(55, 13)
+          Me.Label15.TabIndex = 81
+          Me.Label15.Text = "รหัสลูกจ้าง"
+          Me.Label15.Visible = False
+          '
+          'Label12
+          '
+          Me.Label12.AutoSize = True
+          Me.Label12.BackColor = System.Drawing.Color.Transparent
+          Me.Label12.ForeColor = System.Drawing.Color.RoyalBlue
+          Me.Label12.Location = New System.Drawing.Point(184, 52)
+          Me.Label12.Name = "Label12"
+          Me.Label12.Size = New System.Drawing.Size(72, 13)
+          Me.Label12.TabIndex = 80
+          Me.Label12.Text = "รหัสย่อกองทุน"
+          '
+          'txtECode
+          '
+          Me.txtECode.Location = New System.Drawing.Point(256, 72)
+          Me.txtECode.Name = "txtECode"
+          Me.txtECode.Size = New System.Drawing.Size(112, 20)
+          Me.txtECode.TabIndex = 79
+          Me.txtECode.Visible = False
+          '
+          'txtPFCode
+          '
+          Me.txtPFCode.Location = New System.Drawing.Point(256, 48)
+          Me.txtPFCode.Name = "txtPFCode"
+          Me.txtPFCode.Size = New System.Drawing.Size(112, 20)
+          Me.txtPFCode.TabIndex = 78
+          '
+          'rbPFCode
+          '
+          Me.rbPFCode.AutoSize = True
+          Me.rbPFCode.Location = New System.Drawing.Point(416, 104)
+          Me.rbPFCode.Name = "rbPFCode"
+          Me.rbPFCode.Size = New System.Drawing.Size(122, 17)
+          Me.rbPFCode.TabIndex = 77
+          Me.rbPFCode.Text = "ใช้รหัสสมาชิกกองทุน"
+          '
+          'rbEmpCode
+          '
+          Me.rbEmpCode.AutoSize = True
+          Me.rbEmpCode.Checked = True
+          Me.rbEmpCode.Location = New System.Drawing.Point(264, 104)
+          Me.rbEmpCode.Name = "rbEmpCode"
+          Me.rbEmpCode.Size = New System.Drawing.Size(98, 17)
+          Me.rbEmpCode.TabIndex = 76
+          Me.rbEmpCode.TabStop = True
+          Me.rbEmpCode.Text = "ใช้รหัสพนักงาน"
+          '
+          'txtDrive
+          '
+          Me.txtDrive.Location = New System.Drawing.Point(344, 22)
+          Me.txtDrive.Name = "txtDrive"
+          Me.txtDrive.Size = New System.Drawing.Size(48, 20)
+          Me.txtDrive.TabIndex = 75
+          Me.txtDrive.Text = "A:\"
+          '
+          'Label14
+          '
+          Me.Label14.AutoSize = True
+          Me.Label14.BackColor = System.Drawing.Color.Transparent
+          Me.Label14.Location = New System.Drawing.Point(301, 26)
+          Me.Label14.Name = "Label14"
+          Me.Label14.Size = New System.Drawing.Size(41, 13)
+          Me.Label14.TabIndex = 74
+          Me.Label14.Text = "Drive : "
+          '
+          'txtFileName
+          '
+          Me.txtFileName.Location = New System.Drawing.Point(176, 22)
+          Me.txtFileName.Name = "txtFileName"
+          Me.txtFileName.Size = New System.Drawing.Size(112, 20)
+          Me.txtFileName.TabIndex = 73
+          Me.txtFileName.Text = "PVDMonth.TXT"
+          '
+          'Label13
+          '
+          Me.Label13.AutoSize = True
+          Me.Label13.BackColor = System.Drawing.Color.Transparent
+          Me.Label13.Location = New System.Drawing.Point(101, 26)
+          Me.Label13.Name = "Label13"
+          Me.Label13.Size = New System.Drawing.Size(74, 13)
+          Me.Label13.TabIndex = 72
+          Me.Label13.Text = "ชื่อแฟ้มข้อมูล :"
+          '
+          'cldSent
+          '
+          Me.cldSent.BindableValue = New Date(2005, 3, 22, 0, 0, 0, 0)
+          Me.cldSent.CustomFormat = "dd/MMM/yyyy"
+          Me.cldSent.DateFormat = Janus.Windows.CalendarCombo.DateFormat.DayMonthYear
+          '
+          '
+          '
+          Me.cldSent.DropDownCalendar.Location = New System.Drawing.Point(0, 0)
+          Me.cldSent.DropDownCalendar.Name = ""
+          Me.cldSent.DropDownCalendar.Size = New System.Drawing.Size(166, 169)
+          Me.cldSent.DropDownCalendar.TabIndex = 0
+          Me.cldSent.Location = New System.Drawing.Point(264, 160)
+          Me.cldSent.Name = "cldSent"
+          Me.cldSent.Size = New System.Drawing.Size(112, 20)
+          Me.cldSent.TabIndex = 69
+          Me.cldSent.Value = New Date(2005, 3, 22, 0, 0, 0, 0)
+          Me.cldSent.Visible = False
+          '
+          'Label11
+          '
+          Me.Label11.AutoSize = True
+          Me.Label11.Location = New System.Drawing.Point(405, 26)
+          Me.Label11.Name = "Label11"
+          Me.Label11.Size = New System.Drawing.Size(52, 13)
+          Me.Label11.TabIndex = 68
+          Me.Label11.Text = "วันที่นำส่ง"
+          '
+          'txtBranchCode
+          '
+          Me.txtBranchCode.Location = New System.Drawing.Point(456, 136)
+          Me.txtBranchCode.Name = "txtBranchCode"
+          Me.txtBranchCode.Size = New System.Drawing.Size(112, 20)
+          Me.txtBranchCode.TabIndex = 67
+          Me.txtBranchCode.Visible = False
+          '
+          'Label10
+          '
+          Me.Label10.AutoSize = True
+          Me.Label10.BackColor = System.Drawing.Color.LightSteelBlue
+          Me.Label10.Location = New System.Drawing.Point(392, 144)
+          Me.Label10.Name = "Label10"
+          Me.Label10.Size = New System.Drawing.Size(48, 13)
+          Me.Label10.TabIndex = 66
+          Me.Label10.Text = "รหัสสาขา"
+          Me.Label10.Visible = False
+          '
+          'txtComCode
+          '
+          Me.txtComCode.Location = New System.Drawing.Point(456, 48)
+          Me.txtComCode.Name = "txtComCode"
+          Me.txtComCode.Size = New System.Drawing.Size(104, 20)
+          Me.txtComCode.TabIndex = 65
+          '
+          'Label6
+          '
+          Me.Label6.AutoSize = True
+          Me.Label6.ForeColor = System.Drawing.Color.RoyalBlue
+          Me.Label6.Location = New System.Drawing.Point(384, 52)
+          Me.Label6.Name = "Label6"
+          Me.Label6.Size = New System.Drawing.Size(54, 13)
+          Me.Label6.TabIndex = 64
+          Me.Label6.Text = "รหัสบริษัท"
+          '
+          'lblFtype
+          '
+          Me.lblFtype.Location = New System.Drawing.Point(16, 80)
+          Me.lblFtype.Name = "lblFtype"
+          Me.lblFtype.Size = New System.Drawing.Size(24, 16)
+          Me.lblFtype.TabIndex = 63
+          Me.lblFtype.Text = "รูปแบบ :"
+          Me.lblFtype.Visible = False
+          '
+          'Cal
+          '
+          Me.Cal.BindableValue = New Date(2005, 3, 9, 0, 0, 0, 0)
+          Me.Cal.CustomFormat = "dd/MMM/yyyy"
+          Me.Cal.DateFormat = Janus.Windows.CalendarCombo.DateFormat.DayMonthYear
+          '
+          '
+          '
+          Me.Cal.DropDownCalendar.Location = New System.Drawing.Point(0, 0)
+          Me.Cal.DropDownCalendar.Name = ""
+          Me.Cal.DropDownCalendar.Size = New System.Drawing.Size(166, 169)
+          Me.Cal.DropDownCalendar.TabIndex = 0
+          Me.Cal.Location = New System.Drawing.Point(456, 160)
+          Me.Cal.Name = "Cal"
+          Me.Cal.Size = New System.Drawing.Size(112, 20)
+          Me.Cal.TabIndex = 62
+          Me.Cal.Value = New Date(2005, 3, 9, 0, 0, 0, 0)
+          Me.Cal.Visible = False
+          '
+          'Label5
+          '
+          Me.Label5.AutoSize = True
+          Me.Label5.Location = New System.Drawing.Point(392, 168)
+          Me.Label5.Name = "Label5"
+          Me.Label5.Size = New System.Drawing.Size(64, 13)
+          Me.Label5.TabIndex = 61
+          Me.Label5.Text = "วันที่จ่ายเงิน"
+          Me.Label5.Visible = False
+          '
+          'TabPage2
+          '
+          Me.TabPage2.Controls.Add(Me.Button1)
+          Me.TabPage2.Controls.Add(Me.GridEX1)
+          Me.TabPage2.Controls.Add(Me.XpGradientPanel1)
+          Me.TabPage2.Location = New System.Drawing.Point(4, 22)
+          Me.TabPage2.Name = "TabPage2"
+          Me.TabPage2.Size = New System.Drawing.Size(776, 470)
+          Me.TabPage2.TabIndex = 1
+          Me.TabPage2.Text = "รูปแบบรายงาน"
+          '
+          'Button1
+          '
+          Me.Button1.Location = New System.Drawing.Point(680, 440)
+          Me.Button1.Name = "Button1"
+          Me.Button1.Size = New System.Drawing.Size(80, 24)
+          Me.Button1.TabIndex = 36
+          Me.Button1.Text = "บันทึก"
+          '
+          'GridEX1
+          '
+          Me.GridEX1.AllowAddNew = Janus.Windows.GridEX.InheritableBoolean.True
+          Me.GridEX1.AlternatingRowFormatStyle.BackColor = System.Drawing.Color.Honeydew
+          Me.GridEX1.Cursor = System.Windows.Forms.Cursors.Default
+          GridEXLayout7.LayoutString = resources.GetString("GridEXLayout7.LayoutString")
+          Me.GridEX1.DesignTimeLayout = GridEXLayout7
+          Me.GridEX1.Enabled = False
+          Me.GridEX1.GroupByBoxVisible = False
+          Me.GridEX1.Location = New System.Drawing.Point(8, 16)
+          Me.GridEX1.Name = "GridEX1"
+          Me.GridEX1.Size = New System.Drawing.Size(760, 416)
+          Me.GridEX1.TabIndex = 2
+          '
+          'XpGradientPanel1
+          '
+          Me.XpGradientPanel1.Dock = System.Windows.Forms.DockStyle.Fill
+          Me.XpGradientPanel1.EndColor = System.Drawing.Color.DarkSeaGreen
+          Me.XpGradientPanel1.Location = New System.Drawing.Point(0, 0)
+          Me.XpGradientPanel1.Name = "XpGradientPanel1"
+          Me.XpGradientPanel1.Size = New System.Drawing.Size(776, 470)
+          Me.XpGradientPanel1.StartColor = System.Drawing.Color.White
+          Me.XpGradientPanel1.TabIndex = 279
+          '
+          'frmDiskPFBKK
+          '
+          Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+          Me.ClientSize = New System.Drawing.Size(800, 511)
+          Me.Controls.Add(Me.TabControl1)
+          Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+          Me.Name = "frmDiskPFBKK"
+          Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+          Me.Text = "ส่งธนาคาร"
+          Me.TabControl1.ResumeLayout(False)
+          Me.TabPage1.ResumeLayout(False)
+          Me.XpGradientPanel2.ResumeLayout(False)
+          Me.GroupBox1.ResumeLayout(False)
+          CType(Me.cry1, System.ComponentModel.ISupportInitialize).EndInit()
+          Me.GroupBox4.ResumeLayout(False)
+          Me.GroupBox4.PerformLayout()
+          Me.GroupBox2.ResumeLayout(False)
+          Me.GroupBox2.PerformLayout()
+          Me.GroupBox3.ResumeLayout(False)
+          Me.GroupBox3.PerformLayout()
+          Me.TabPage2.ResumeLayout(False)
+          CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).EndInit()
+          Me.ResumeLayout(False)
+
+     End Sub
+End Class

@@ -1,0 +1,140 @@
+Option Compare Text
+
+Partial Public Class frmEvp_Tscore
+    Inherits System.Windows.Forms.Form
+
+    Dim ConfigGrade As Integer
+    Dim objmax As Object
+    Dim objmax_T As Object
+    Dim objstdev As Object
+    Dim objmin As Object
+    Dim objAvg As Object
+    Dim objmin_T As Object
+
+    Friend WithEvents gb4 As System.Windows.Forms.GroupBox
+    Friend WithEvents xp4 As mdobler.XPCommonControls.XPGradientPanel
+
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            Dim f As New frmGraph
+            Dim dt As New DataView(ds.Tables("Getscore"))
+            If RadioButton1.Checked = True Then
+                ' RadioButton1 selects ascending order for the chart.
+                dt.Sort = "Finalpoint asc"
+            Else
+                dt.Sort = "Finalpoint desc"
+            End If
+            f.dt = dt
+            f.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False
+            If f.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False Then
+                f.Chart1.ChartAreas(0).AxisX.MajorGrid.Enabled = False
+                f.Chart1.ChartAreas(0).BorderDashStyle = DataVisualization.Charting.ChartDashStyle.Dash
+                f.Chart1.Series(0).ShadowOffset = 5
+                f.Chart1.Series(0)("PointWidth") = 0.7
+            End If
+            f.CK_Show = {"PersonCode", "FnameT", "Finalpoint", "T_Score"}
+            f.ShowDialog()
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        gb4.Visible = False
+        xp4.Visible = False
+    End Sub
+
+    Sub Calculat()
+        If rdbTscore.Checked = True Then
+            If GridEX2.RowCount = 0 Then Exit Sub
+
+            ' The combo text must convert to a whole number of grade bands.
+            ConfigGrade = ComboBox1.Text
+            ClearData()
+            'คำนวน z-Score,T-Score, max_T ,min_T
+            'คำนวณค่าสถิติ 
+
+            Dim dt As DataTable = ds.Tables("Getscore")
+
+            'maximum : ค่าสูงสุด
+            objmax = dt.Compute("Max(Finalpoint)", True)
+            ' Compute returns DBNull when no row has a Finalpoint, and DBNull joined with "" is
+            ' empty, so the calculation stops here.
+            If objmax & "" = "" Then Exit Sub
+            ' Each statistic is rounded to two decimals before use, so the Z-scores below use the
+            ' rounded mean and SD.
+            max = Format(objmax, "#,###.00") ' maximum : ค่าสูงสุด
+
+            'minimum : ค่าต่ำสุด
+            objmin = dt.Compute("Min(Finalpoint)", True)
+            min = Format(objmin, "#,###.00") 'minimum : ค่าต่ำสุด
+            'SD : ค่าเบี่ยงเบนมาตรฐาน
+            objstdev = dt.Compute("stdev(Finalpoint)", True)
+            ' With only one row there is no sample deviation; if the conversion fails, SD becomes
+            ' 0 and the check below stops the run.
+            Try
+                SD = Format(objstdev, "#,###.00")
+            Catch ex As Exception
+                SD = 0 'มีค่า = 0
+            End Try
+            'mean : ค่าเฉลี่ย
+            objAvg = dt.Compute("avg(Finalpoint)", True)
+            mean = Format(objAvg, "#,###.00") 'mean : ค่าเฉลี่ย
+            'Calculate value
+
+            If SD = 0 Then
+                MessageBox.Show("ไม่สามารถหาค่าได้เนื่องจากค่าเบี่ยงเบนมาตรฐาน = 0", "แจ้งเตือน")
+                ' SD is the divisor of every Z-score, so zero must stop the calculation.
+                Exit Sub
+            End If
+            For Each dr In ds.Tables("Getscore").Rows
+                ' Fields of a deleted row cannot be read, so those rows are skipped.
+                If dr.RowState = DataRowState.Deleted Then Continue For
+                Z_Score = (dr("Finalpoint") - mean) / SD
+                ' The T-score is 10 × Z + 50; for example, points 80 with mean 70 and SD 5 give Z
+                ' = 2 and T = 70.
+                dr("T_Score") = Format((10 * Z_Score + 50), "#.00")
+            Next
+
+            'max_T : ค่าคะแนนมากสุด
+            objmax_T = dt.Compute("Max(T_Score)", True)
+            max_T = Format(objmax_T, "#,###.00") ' maximum : ค่าสูงสุด
+
+            'min_T : ค่าคะแนนน้อยสุด
+            objmin_T = dt.Compute("Min(T_Score)", True)
+            min_T = Format(objmin_T, "#,###.00") 'minimum : ค่าต่ำสุด
+
+            ' Band width per grade; for example, T from 30 to 70 with 5 grades gives (70 - 30 + 1)
+            ' / 5 = 8.2.
+            range = (max_T - min_T + 1) / ConfigGrade
+
+            ShowDetail(ConfigGrade)
+
+        ElseIf rdbFinal.Checked = True Then
+            ShowDetail(ComboBox1.Text)
+        End If
+    End Sub
+
+    Private Sub rdbFinal_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Calculat()
+    End Sub
+
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If CheckBox1.Checked = True Then
+            rdbScore.Enabled = False
+            rdbAverage.Enabled = False
+            GetGrid2()
+            Load_DataOption()
+        Else
+            rdbScore.Enabled = True
+            rdbAverage.Enabled = True
+            GetGrid2()
+            Load_DataOption()
+            GridEX2.MoveFirst()
+        End If
+    End Sub
+
+    Private Sub mccMev_No_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+End Class

@@ -1,0 +1,884 @@
+Partial Class frmImportInDe
+    Inherits System.Windows.Forms.Form
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmImportInDe))
+        Dim GridEX1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim mccPayType_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim mccReceiveType_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim mccPaytypetana_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbGroup_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim mccInt_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbPerson2_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbPerson1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbLimit2_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim cmbLimit1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Dim MultiColumnCombo1_DesignTimeLayout As Janus.Windows.GridEX.GridEXLayout = New Janus.Windows.GridEX.GridEXLayout
+        Me.StatusBar1 = New System.Windows.Forms.StatusBar
+        Me.StatusBarPanel1 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel2 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel4 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel5 = New System.Windows.Forms.StatusBarPanel
+        Me.StatusBarPanel3 = New System.Windows.Forms.StatusBarPanel
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.GroupBox3 = New System.Windows.Forms.GroupBox
+        Me.Label14 = New System.Windows.Forms.Label
+        Me.Label13 = New System.Windows.Forms.Label
+        Me.GridEX1 = New Janus.Windows.GridEX.GridEX
+        Me.Label11 = New System.Windows.Forms.Label
+        Me.Button2 = New System.Windows.Forms.Button
+        Me.mccPayType = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.mccReceiveType = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.GroupBox4 = New System.Windows.Forms.GroupBox
+        Me.ccb2 = New Janus.Windows.CalendarCombo.CalendarCombo
+        Me.ccb1 = New Janus.Windows.CalendarCombo.CalendarCombo
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.ccmYear1 = New Janus.Windows.CalendarCombo.CalendarCombo
+        Me.cmbPeriod = New System.Windows.Forms.ComboBox
+        Me.Label8 = New System.Windows.Forms.Label
+        Me.cmbMonth = New System.Windows.Forms.ComboBox
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.cmbYear = New System.Windows.Forms.ComboBox
+        Me.Label9 = New System.Windows.Forms.Label
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox
+        Me.Label12 = New System.Windows.Forms.Label
+        Me.mccPaytypetana = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.cmbGroup = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.GroupBox5 = New System.Windows.Forms.GroupBox
+        Me.chkNetLoan = New System.Windows.Forms.CheckBox
+        Me.chkInt = New System.Windows.Forms.CheckBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.mccInt = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.L1 = New System.Windows.Forms.Label
+        Me.RadioButton3 = New System.Windows.Forms.RadioButton
+        Me.RadioButton2 = New System.Windows.Forms.RadioButton
+        Me.RadioButton1 = New System.Windows.Forms.RadioButton
+        Me.txtPerson2 = New System.Windows.Forms.TextBox
+        Me.txtPerson1 = New System.Windows.Forms.TextBox
+        Me.rdiGroup = New System.Windows.Forms.RadioButton
+        Me.rdiPerson = New System.Windows.Forms.RadioButton
+        Me.rdiAll = New System.Windows.Forms.RadioButton
+        Me.cmbPerson2 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.cmbPerson1 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.cmbLimit2 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.cmbLimit1 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.btnShow = New System.Windows.Forms.Button
+        Me.btnInsert = New System.Windows.Forms.Button
+        Me.GroupBox6 = New System.Windows.Forms.GroupBox
+        Me.Label10 = New System.Windows.Forms.Label
+        Me.MultiColumnCombo1 = New Janus.Windows.GridEX.EditControls.MultiColumnCombo
+        Me.Button3 = New System.Windows.Forms.Button
+        Me.ImageList4 = New System.Windows.Forms.ImageList(Me.components)
+        Me.tlbMenubar = New System.Windows.Forms.ToolBar
+        Me.ToolBarButton1 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton2 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton3 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton4 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton5 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton6 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton7 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton8 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton9 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton10 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton11 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton12 = New System.Windows.Forms.ToolBarButton
+        Me.ToolBarButton13 = New System.Windows.Forms.ToolBarButton
+        CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.StatusBarPanel3, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox3.SuspendLayout()
+        CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox4.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.GroupBox5.SuspendLayout()
+        Me.GroupBox6.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'StatusBar1
+        '
+        Me.StatusBar1.Location = New System.Drawing.Point(0, 487)
+        Me.StatusBar1.Name = "StatusBar1"
+        Me.StatusBar1.Panels.AddRange(New System.Windows.Forms.StatusBarPanel() {Me.StatusBarPanel1, Me.StatusBarPanel2, Me.StatusBarPanel4, Me.StatusBarPanel5, Me.StatusBarPanel3})
+        Me.StatusBar1.ShowPanels = True
+        Me.StatusBar1.Size = New System.Drawing.Size(784, 25)
+        Me.StatusBar1.TabIndex = 5
+        Me.StatusBar1.Text = "StatusBar1"
+        '
+        'StatusBarPanel1
+        '
+        Me.StatusBarPanel1.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel1.Width = 150
+        '
+        'StatusBarPanel2
+        '
+        Me.StatusBarPanel2.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'StatusBarPanel4
+        '
+        Me.StatusBarPanel4.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel4.Icon = CType(resources.GetObject("StatusBarPanel4.Icon"), System.Drawing.Icon)
+        Me.StatusBarPanel4.Width = 30
+        '
+        'StatusBarPanel5
+        '
+        Me.StatusBarPanel5.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel5.Width = 50
+        '
+        'StatusBarPanel3
+        '
+        Me.StatusBarPanel3.Alignment = System.Windows.Forms.HorizontalAlignment.Center
+        Me.StatusBarPanel3.Width = 300
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox1.Controls.Add(Me.GroupBox3)
+        Me.GroupBox1.Controls.Add(Me.GroupBox4)
+        Me.GroupBox1.Controls.Add(Me.GroupBox2)
+        Me.GroupBox1.Location = New System.Drawing.Point(16, 64)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(760, 416)
+        Me.GroupBox1.TabIndex = 6
+        Me.GroupBox1.TabStop = False
+        '
+        'GroupBox3
+        '
+        Me.GroupBox3.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox3.BackColor = System.Drawing.Color.AliceBlue
+        Me.GroupBox3.Controls.Add(Me.Label14)
+        Me.GroupBox3.Controls.Add(Me.Label13)
+        Me.GroupBox3.Controls.Add(Me.GridEX1)
+        Me.GroupBox3.Controls.Add(Me.Label11)
+        Me.GroupBox3.Controls.Add(Me.Button2)
+        Me.GroupBox3.Controls.Add(Me.mccPayType)
+        Me.GroupBox3.Controls.Add(Me.mccReceiveType)
+        Me.GroupBox3.Location = New System.Drawing.Point(408, 14)
+        Me.GroupBox3.Name = "GroupBox3"
+        Me.GroupBox3.Size = New System.Drawing.Size(344, 394)
+        Me.GroupBox3.TabIndex = 18
+        Me.GroupBox3.TabStop = False
+        '
+        'Label14
+        '
+        Me.Label14.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label14.Location = New System.Drawing.Point(32, 340)
+        Me.Label14.Name = "Label14"
+        Me.Label14.Size = New System.Drawing.Size(64, 16)
+        Me.Label14.TabIndex = 435
+        Me.Label14.Text = "รายการหัก"
+        '
+        'Label13
+        '
+        Me.Label13.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label13.Location = New System.Drawing.Point(32, 316)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(64, 16)
+        Me.Label13.TabIndex = 434
+        Me.Label13.Text = "รายการได้"
+        '
+        'GridEX1
+        '
+        Me.GridEX1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left) _
+                    Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.GridEX1.Cursor = System.Windows.Forms.Cursors.Default
+        GridEX1_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""IncomeNameT""><Caption>รายการหัก</Caption><DataMember>IncomeNameT</DataMember><Key>IncomeNameT</Key><Position>0</Position><Selectable>False</Selectable><Visible>False</Visible><Width>64</Width></Column0><Column1 ID=""PersonID""><Caption>รหัสพนักงาน</Caption><DataMember>PersonID</DataMember><Key>PersonID</Key><Position>1</Position><Selectable>False</Selectable><Visible>False</Visible></Column1><Column2 ID=""PersonCode""><Caption>รหัสพนักงาน</Caption><DataMember>PersonCode</DataMember><Key>PersonCode</Key><Position>2</Position><Selectable>False</Selectable><Width>64</Width></Column2><Column3 ID=""FNameT""><Caption>ชื่อ</Caption><DataMember>FNameT</DataMember><Key>FNameT</Key><Position>3</Position><Selectable>False</Selectable><Width>71</Width></Column3><Column4 ID=""LNameT""><Caption>นามสกุล</Caption><DataMember>LNameT</DataMember><Key>LNameT</Key><Position>4</Position><Selectable>False</Selectable><Width>99</Width></Column4><Column5 ID=""PayAmount""><Caption>จำนวนเงิน</Caption><DataMember>InDeAmount</DataMember><FormatString>n</FormatString><Key>PayAmount</Key><Position>5</Position><Selectable>False</Selectable><Width>61</Width></Column5></Columns><GroupCondition ID="""" /><SortKeys Collection=""true""><SortKey0 ID=""SortKey0""><ColIndex>4</ColIndex></SortKey0></SortKeys></RootTable></GridEXLayoutData>"
+        Me.GridEX1.DesignTimeLayout = GridEX1_DesignTimeLayout
+        Me.GridEX1.EditorsControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        Me.GridEX1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!)
+        Me.GridEX1.GroupByBoxVisible = False
+        Me.GridEX1.Location = New System.Drawing.Point(11, 16)
+        Me.GridEX1.Name = "GridEX1"
+        Me.GridEX1.Size = New System.Drawing.Size(325, 272)
+        Me.GridEX1.TabIndex = 0
+        '
+        'Label11
+        '
+        Me.Label11.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label11.Location = New System.Drawing.Point(16, 296)
+        Me.Label11.Name = "Label11"
+        Me.Label11.Size = New System.Drawing.Size(80, 16)
+        Me.Label11.TabIndex = 3
+        Me.Label11.Text = "โอนไปรายการ"
+        '
+        'Button2
+        '
+        Me.Button2.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.Button2.Enabled = False
+        Me.Button2.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Button2.Location = New System.Drawing.Point(256, 360)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(80, 24)
+        Me.Button2.TabIndex = 20
+        Me.Button2.Text = "โอนข้อมูล"
+        '
+        'mccPayType
+        '
+        Me.mccPayType.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.mccPayType.BackColor = System.Drawing.SystemColors.Window
+        Me.mccPayType.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        mccPayType_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""Column1""><Caption>เลขที่ประเภท</Caption><DataMember>IncomeCode</DataMember><Key>Column1</Key><Position>0</Position></Column0><Column1 ID=""IncomeNameT""><Caption>ชื่อไทย</Caption><DataMember>IncomeNameT</DataMember><Key>IncomeNameT</Key><Position>1</Position></Column1><Column2 ID=""IncomeNameE""><Caption>ชื่ออังกฤษ</Caption><DataMember>IncomeNameE</DataMember><Key>IncomeNameE</Key><Position>2</Position></Column2></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>IncomeNameT</DisplayMember><ValueMember>IncomeAuto</ValueMember></GridEXLayoutData>"
+        Me.mccPayType.DesignTimeLayout = mccPayType_DesignTimeLayout
+        Me.mccPayType.DisplayMember = "IncomeNameT"
+        Me.mccPayType.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.mccPayType.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.mccPayType.Location = New System.Drawing.Point(104, 336)
+        Me.mccPayType.Name = "mccPayType"
+        Me.mccPayType.Size = New System.Drawing.Size(232, 20)
+        Me.mccPayType.TabIndex = 433
+        Me.mccPayType.ValueMember = "IncomeAuto"
+        '
+        'mccReceiveType
+        '
+        Me.mccReceiveType.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.mccReceiveType.BackColor = System.Drawing.SystemColors.Window
+        Me.mccReceiveType.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        mccReceiveType_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""Column1""><Caption>เลขที่ประเภท</Caption><DataMember>IncomeCode</DataMember><Key>Column1</Key><Position>0</Position></Column0><Column1 ID=""Column2""><Caption>ชื่อไทย</Caption><DataMember>IncomeNameT</DataMember><Key>Column2</Key><Position>1</Position></Column1><Column2 ID=""Column3""><Caption>ชื่ออังกฤษ</Caption><DataMember>IncomeNameE</DataMember><Key>Column3</Key><Position>2</Position></Column2></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>IncomeNameT</DisplayMember><ValueMember>IncomeAuto</ValueMember></GridEXLayoutData>"
+        Me.mccReceiveType.DesignTimeLayout = mccReceiveType_DesignTimeLayout
+        Me.mccReceiveType.DisplayMember = "IncomeNameT"
+        Me.mccReceiveType.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.mccReceiveType.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.mccReceiveType.Location = New System.Drawing.Point(104, 312)
+        Me.mccReceiveType.Name = "mccReceiveType"
+        Me.mccReceiveType.Size = New System.Drawing.Size(232, 20)
+        Me.mccReceiveType.TabIndex = 431
+        Me.mccReceiveType.ValueMember = "IncomeAuto"
+        '
+        'GroupBox4
+        '
+        Me.GroupBox4.BackColor = System.Drawing.Color.AliceBlue
+        Me.GroupBox4.Controls.Add(Me.ccb2)
+        Me.GroupBox4.Controls.Add(Me.ccb1)
+        Me.GroupBox4.Controls.Add(Me.Label5)
+        Me.GroupBox4.Controls.Add(Me.Label1)
+        Me.GroupBox4.Controls.Add(Me.ccmYear1)
+        Me.GroupBox4.Controls.Add(Me.cmbPeriod)
+        Me.GroupBox4.Controls.Add(Me.Label8)
+        Me.GroupBox4.Controls.Add(Me.cmbMonth)
+        Me.GroupBox4.Controls.Add(Me.Label7)
+        Me.GroupBox4.Controls.Add(Me.cmbYear)
+        Me.GroupBox4.Controls.Add(Me.Label9)
+        Me.GroupBox4.Location = New System.Drawing.Point(8, 14)
+        Me.GroupBox4.Name = "GroupBox4"
+        Me.GroupBox4.Size = New System.Drawing.Size(400, 90)
+        Me.GroupBox4.TabIndex = 17
+        Me.GroupBox4.TabStop = False
+        '
+        'ccb2
+        '
+        Me.ccb2.BindableValue = New Date(2006, 3, 31, 0, 0, 0, 0)
+        '
+        '
+        '
+        Me.ccb2.DropDownCalendar.Location = New System.Drawing.Point(0, 0)
+        Me.ccb2.DropDownCalendar.Name = ""
+        Me.ccb2.DropDownCalendar.Size = New System.Drawing.Size(166, 169)
+        Me.ccb2.DropDownCalendar.TabIndex = 0
+        Me.ccb2.Location = New System.Drawing.Point(239, 56)
+        Me.ccb2.Name = "ccb2"
+        Me.ccb2.Size = New System.Drawing.Size(128, 20)
+        Me.ccb2.TabIndex = 57
+        Me.ccb2.Value = New Date(2006, 3, 31, 0, 0, 0, 0)
+        '
+        'ccb1
+        '
+        Me.ccb1.BindableValue = New Date(2006, 3, 31, 0, 0, 0, 0)
+        '
+        '
+        '
+        Me.ccb1.DropDownCalendar.Location = New System.Drawing.Point(0, 0)
+        Me.ccb1.DropDownCalendar.Name = ""
+        Me.ccb1.DropDownCalendar.Size = New System.Drawing.Size(166, 169)
+        Me.ccb1.DropDownCalendar.TabIndex = 0
+        Me.ccb1.Location = New System.Drawing.Point(87, 56)
+        Me.ccb1.Name = "ccb1"
+        Me.ccb1.Size = New System.Drawing.Size(120, 20)
+        Me.ccb1.TabIndex = 56
+        Me.ccb1.Value = New Date(2006, 3, 31, 0, 0, 0, 0)
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Location = New System.Drawing.Point(215, 60)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(15, 16)
+        Me.Label5.TabIndex = 53
+        Me.Label5.Text = "ถึง"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(8, 60)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(70, 16)
+        Me.Label1.TabIndex = 52
+        Me.Label1.Text = "วันที่ (Invoice)"
+        '
+        'ccmYear1
+        '
+        Me.ccmYear1.BindableValue = New Date(2004, 12, 13, 0, 0, 0, 0)
+        Me.ccmYear1.CustomFormat = "yyyy"
+        Me.ccmYear1.DateFormat = Janus.Windows.CalendarCombo.DateFormat.CustomFormat
+        '
+        '
+        '
+        Me.ccmYear1.DropDownCalendar.Location = New System.Drawing.Point(0, 0)
+        Me.ccmYear1.DropDownCalendar.Name = ""
+        Me.ccmYear1.DropDownCalendar.Size = New System.Drawing.Size(166, 169)
+        Me.ccmYear1.DropDownCalendar.TabIndex = 0
+        Me.ccmYear1.Location = New System.Drawing.Point(40, 24)
+        Me.ccmYear1.Name = "ccmYear1"
+        Me.ccmYear1.ShowDropDown = False
+        Me.ccmYear1.ShowUpDown = True
+        Me.ccmYear1.Size = New System.Drawing.Size(64, 20)
+        Me.ccmYear1.TabIndex = 49
+        Me.ccmYear1.Value = New Date(2004, 12, 13, 0, 0, 0, 0)
+        '
+        'cmbPeriod
+        '
+        Me.cmbPeriod.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbPeriod.Location = New System.Drawing.Point(328, 24)
+        Me.cmbPeriod.Name = "cmbPeriod"
+        Me.cmbPeriod.Size = New System.Drawing.Size(48, 21)
+        Me.cmbPeriod.TabIndex = 48
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(288, 32)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(21, 16)
+        Me.Label8.TabIndex = 47
+        Me.Label8.Text = "งวด"
+        '
+        'cmbMonth
+        '
+        Me.cmbMonth.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbMonth.Items.AddRange(New Object() {"มกราคม", "กุมภาพันธ์", "มีนาคม", "เมษายน", "พฤษภาคม", "มิถุนายน", "กรกฏาคม", "สิงหาคม", "กันยายน", "ตุลาคม", "พฤศจิกายน", "ธันวาคม"})
+        Me.cmbMonth.Location = New System.Drawing.Point(160, 24)
+        Me.cmbMonth.Name = "cmbMonth"
+        Me.cmbMonth.Size = New System.Drawing.Size(104, 21)
+        Me.cmbMonth.TabIndex = 46
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Location = New System.Drawing.Point(120, 32)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(27, 16)
+        Me.Label7.TabIndex = 45
+        Me.Label7.Text = "เดือน"
+        '
+        'cmbYear
+        '
+        Me.cmbYear.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbYear.Items.AddRange(New Object() {"2005", "2006", "2007", "2008"})
+        Me.cmbYear.Location = New System.Drawing.Point(56, 104)
+        Me.cmbYear.Name = "cmbYear"
+        Me.cmbYear.Size = New System.Drawing.Size(112, 21)
+        Me.cmbYear.TabIndex = 44
+        Me.cmbYear.Visible = False
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Location = New System.Drawing.Point(8, 32)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(11, 16)
+        Me.Label9.TabIndex = 43
+        Me.Label9.Text = "ปี"
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                    Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.GroupBox2.BackColor = System.Drawing.Color.AliceBlue
+        Me.GroupBox2.Controls.Add(Me.Label12)
+        Me.GroupBox2.Controls.Add(Me.mccPaytypetana)
+        Me.GroupBox2.Controls.Add(Me.cmbGroup)
+        Me.GroupBox2.Controls.Add(Me.GroupBox5)
+        Me.GroupBox2.Controls.Add(Me.txtPerson2)
+        Me.GroupBox2.Controls.Add(Me.txtPerson1)
+        Me.GroupBox2.Controls.Add(Me.rdiGroup)
+        Me.GroupBox2.Controls.Add(Me.rdiPerson)
+        Me.GroupBox2.Controls.Add(Me.rdiAll)
+        Me.GroupBox2.Controls.Add(Me.cmbPerson2)
+        Me.GroupBox2.Controls.Add(Me.cmbPerson1)
+        Me.GroupBox2.Controls.Add(Me.Label4)
+        Me.GroupBox2.Controls.Add(Me.cmbLimit2)
+        Me.GroupBox2.Controls.Add(Me.Label2)
+        Me.GroupBox2.Controls.Add(Me.Label3)
+        Me.GroupBox2.Controls.Add(Me.cmbLimit1)
+        Me.GroupBox2.Controls.Add(Me.btnShow)
+        Me.GroupBox2.Controls.Add(Me.btnInsert)
+        Me.GroupBox2.Controls.Add(Me.GroupBox6)
+        Me.GroupBox2.Controls.Add(Me.Button3)
+        Me.GroupBox2.Location = New System.Drawing.Point(8, 105)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(400, 303)
+        Me.GroupBox2.TabIndex = 15
+        Me.GroupBox2.TabStop = False
+        '
+        'Label12
+        '
+        Me.Label12.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.Label12.Location = New System.Drawing.Point(80, 208)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(72, 12)
+        Me.Label12.TabIndex = 437
+        Me.Label12.Text = "เลือกรายการ"
+        '
+        'mccPaytypetana
+        '
+        Me.mccPaytypetana.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.mccPaytypetana.BackColor = System.Drawing.SystemColors.Window
+        Me.mccPaytypetana.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        mccPaytypetana_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""Column1""><DataMember>PayTypeID</DataMember><Key>Column1</Key><Position>0</Position></Column0><Column1 ID=""IncomeNameT""><Caption>ชื่อไทย</Caption><DataMember>PayTypeNameT</DataMember><Key>IncomeNameT</Key><Position>1</Position></Column1><Column2 ID=""IncomeNameE""><Caption>ชื่ออังกฤษ</Caption><DataMember>PayTypeNameE</DataMember><Key>IncomeNameE</Key><Position>2</Position></Column2></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>PayTypeNameT</DisplayMember><ValueMember>PayTypeID</ValueMember></GridEXLayoutData>"
+        Me.mccPaytypetana.DesignTimeLayout = mccPaytypetana_DesignTimeLayout
+        Me.mccPaytypetana.DisplayMember = "PayTypeNameT"
+        Me.mccPaytypetana.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.mccPaytypetana.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.mccPaytypetana.Location = New System.Drawing.Point(160, 200)
+        Me.mccPaytypetana.Name = "mccPaytypetana"
+        Me.mccPaytypetana.Size = New System.Drawing.Size(232, 20)
+        Me.mccPaytypetana.TabIndex = 436
+        Me.mccPaytypetana.ValueMember = "PayTypeID"
+        '
+        'cmbGroup
+        '
+        Me.cmbGroup.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbGroup.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        cmbGroup_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""tblLabelT""><DataMember>tblLabelT</DataMember><Key>tblLabelT</Key><Position>0</Position><Width>200</Width></Column0></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ColumnHeaders>False</ColumnHeaders><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>tblLabelT</DisplayMember><ValueMember>ID</ValueMember></GridEXLayoutData>"
+        Me.cmbGroup.DesignTimeLayout = cmbGroup_DesignTimeLayout
+        Me.cmbGroup.DisplayMember = "tblLabelT"
+        Me.cmbGroup.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbGroup.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.cmbGroup.Location = New System.Drawing.Point(24, 128)
+        Me.cmbGroup.Name = "cmbGroup"
+        Me.cmbGroup.Size = New System.Drawing.Size(160, 20)
+        Me.cmbGroup.TabIndex = 13
+        Me.cmbGroup.ValueMember = "ID"
+        '
+        'GroupBox5
+        '
+        Me.GroupBox5.Controls.Add(Me.chkNetLoan)
+        Me.GroupBox5.Controls.Add(Me.chkInt)
+        Me.GroupBox5.Controls.Add(Me.Label6)
+        Me.GroupBox5.Controls.Add(Me.mccInt)
+        Me.GroupBox5.Controls.Add(Me.L1)
+        Me.GroupBox5.Controls.Add(Me.RadioButton3)
+        Me.GroupBox5.Controls.Add(Me.RadioButton2)
+        Me.GroupBox5.Controls.Add(Me.RadioButton1)
+        Me.GroupBox5.Location = New System.Drawing.Point(64, 256)
+        Me.GroupBox5.Name = "GroupBox5"
+        Me.GroupBox5.Size = New System.Drawing.Size(24, 8)
+        Me.GroupBox5.TabIndex = 19
+        Me.GroupBox5.TabStop = False
+        Me.GroupBox5.Visible = False
+        '
+        'chkNetLoan
+        '
+        Me.chkNetLoan.Checked = True
+        Me.chkNetLoan.CheckState = System.Windows.Forms.CheckState.Checked
+        Me.chkNetLoan.Location = New System.Drawing.Point(96, 96)
+        Me.chkNetLoan.Name = "chkNetLoan"
+        Me.chkNetLoan.Size = New System.Drawing.Size(136, 16)
+        Me.chkNetLoan.TabIndex = 438
+        Me.chkNetLoan.Text = "เงินกู้สุทธิไม่แยกดอกเบี้ย"
+        '
+        'chkInt
+        '
+        Me.chkInt.Location = New System.Drawing.Point(240, 96)
+        Me.chkInt.Name = "chkInt"
+        Me.chkInt.Size = New System.Drawing.Size(128, 16)
+        Me.chkInt.TabIndex = 437
+        Me.chkInt.Text = "เงินต้น รวมดอกเบี้ย"
+        '
+        'Label6
+        '
+        Me.Label6.Location = New System.Drawing.Point(16, 48)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(96, 32)
+        Me.Label6.TabIndex = 436
+        Me.Label6.Text = "ดอกเบี้ย (กรณีแยกเงินต้น / ดอกเบี้ย)"
+        '
+        'mccInt
+        '
+        Me.mccInt.BackColor = System.Drawing.SystemColors.Window
+        Me.mccInt.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        mccInt_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""Column1""><Caption>เลขที่ประเภท</Caption><DataMember>IncomeCode</DataMember><Key>Column1</Key><Position>0</Position></Column0><Column1 ID=""IncomeNameT""><Caption>ชื่อไทย</Caption><DataMember>IncomeNameT</DataMember><Key>IncomeNameT</Key><Position>1</Position></Column1><Column2 ID=""IncomeNameE""><Caption>ชื่ออังกฤษ</Caption><DataMember>IncomeNameE</DataMember><Key>IncomeNameE</Key><Position>2</Position></Column2></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>IncomeNameT</DisplayMember><ValueMember>IncomeAuto</ValueMember></GridEXLayoutData>"
+        Me.mccInt.DesignTimeLayout = mccInt_DesignTimeLayout
+        Me.mccInt.DisplayMember = "IncomeNameT"
+        Me.mccInt.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.mccInt.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.mccInt.Location = New System.Drawing.Point(120, 56)
+        Me.mccInt.Name = "mccInt"
+        Me.mccInt.Size = New System.Drawing.Size(248, 20)
+        Me.mccInt.TabIndex = 435
+        Me.mccInt.ValueMember = "IncomeAuto"
+        '
+        'L1
+        '
+        Me.L1.Location = New System.Drawing.Point(16, 24)
+        Me.L1.Name = "L1"
+        Me.L1.Size = New System.Drawing.Size(64, 16)
+        Me.L1.TabIndex = 434
+        Me.L1.Text = "รายการหัก"
+        '
+        'RadioButton3
+        '
+        Me.RadioButton3.Location = New System.Drawing.Point(8, 16)
+        Me.RadioButton3.Name = "RadioButton3"
+        Me.RadioButton3.Size = New System.Drawing.Size(8, 16)
+        Me.RadioButton3.TabIndex = 432
+        Me.RadioButton3.Text = "รายการหัก"
+        Me.RadioButton3.Visible = False
+        '
+        'RadioButton2
+        '
+        Me.RadioButton2.Location = New System.Drawing.Point(8, 16)
+        Me.RadioButton2.Name = "RadioButton2"
+        Me.RadioButton2.Size = New System.Drawing.Size(16, 16)
+        Me.RadioButton2.TabIndex = 430
+        Me.RadioButton2.Text = "รายการได้"
+        Me.RadioButton2.Visible = False
+        '
+        'RadioButton1
+        '
+        Me.RadioButton1.Checked = True
+        Me.RadioButton1.Location = New System.Drawing.Point(16, 19)
+        Me.RadioButton1.Name = "RadioButton1"
+        Me.RadioButton1.Size = New System.Drawing.Size(8, 16)
+        Me.RadioButton1.TabIndex = 0
+        Me.RadioButton1.TabStop = True
+        Me.RadioButton1.Text = "ทั้งหมด"
+        Me.RadioButton1.Visible = False
+        '
+        'txtPerson2
+        '
+        Me.txtPerson2.Location = New System.Drawing.Point(232, 72)
+        Me.txtPerson2.Name = "txtPerson2"
+        Me.txtPerson2.Size = New System.Drawing.Size(160, 20)
+        Me.txtPerson2.TabIndex = 434
+        Me.txtPerson2.Text = ""
+        '
+        'txtPerson1
+        '
+        Me.txtPerson1.Location = New System.Drawing.Point(24, 72)
+        Me.txtPerson1.Name = "txtPerson1"
+        Me.txtPerson1.Size = New System.Drawing.Size(168, 20)
+        Me.txtPerson1.TabIndex = 433
+        Me.txtPerson1.Text = ""
+        '
+        'rdiGroup
+        '
+        Me.rdiGroup.Location = New System.Drawing.Point(8, 112)
+        Me.rdiGroup.Name = "rdiGroup"
+        Me.rdiGroup.Size = New System.Drawing.Size(120, 16)
+        Me.rdiGroup.TabIndex = 432
+        Me.rdiGroup.Text = "เลือกกลุ่มข้อมูล"
+        '
+        'rdiPerson
+        '
+        Me.rdiPerson.Location = New System.Drawing.Point(8, 48)
+        Me.rdiPerson.Name = "rdiPerson"
+        Me.rdiPerson.Size = New System.Drawing.Size(120, 16)
+        Me.rdiPerson.TabIndex = 431
+        Me.rdiPerson.Text = "รหัสพนักงาน"
+        '
+        'rdiAll
+        '
+        Me.rdiAll.Checked = True
+        Me.rdiAll.Location = New System.Drawing.Point(8, 24)
+        Me.rdiAll.Name = "rdiAll"
+        Me.rdiAll.Size = New System.Drawing.Size(80, 16)
+        Me.rdiAll.TabIndex = 430
+        Me.rdiAll.TabStop = True
+        Me.rdiAll.Text = "ทั้งหมด"
+        '
+        'cmbPerson2
+        '
+        Me.cmbPerson2.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbPerson2.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        cmbPerson2_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""PersonCode""><Caption>รหัสพนักงาน</Caption><DataMember>PersonCode</DataMember><HeaderAlignment>Center</HeaderAlignment><Key>PersonCode</Key><Position>0</Position></Column0><Column1 ID=""FNameT""><Caption>ชื่อ</Caption><DataMember>FNameT</DataMember><HeaderAlignment>Center</HeaderAlignment><Key>FNameT</Key><Position>1</Position></Column1><Column2 ID=""LNameT""><Caption>นามสกุล</Caption><DataMember>LNameT</DataMember><HeaderAlignment>Center</HeaderAlignment><Key>LNameT</Key><Position>2</Position></Column2></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>FNameT</DisplayMember><ValueMember>PersonID</ValueMember></GridEXLayoutData>"
+        Me.cmbPerson2.DesignTimeLayout = cmbPerson2_DesignTimeLayout
+        Me.cmbPerson2.DisplayMember = "FNameT"
+        Me.cmbPerson2.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbPerson2.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.cmbPerson2.Location = New System.Drawing.Point(400, 16)
+        Me.cmbPerson2.Name = "cmbPerson2"
+        Me.cmbPerson2.Size = New System.Drawing.Size(120, 20)
+        Me.cmbPerson2.TabIndex = 427
+        Me.cmbPerson2.ValueMember = "PersonID"
+        Me.cmbPerson2.Visible = False
+        '
+        'cmbPerson1
+        '
+        Me.cmbPerson1.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbPerson1.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        cmbPerson1_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""PersonCode""><Caption>รหัสพนักงาน</Caption><DataMember>PersonCode</DataMember><HeaderAlignment>Center</HeaderAlignment><Key>PersonCode</Key><Position>0</Position></Column0><Column1 ID=""FNameT""><Caption>ชื่อ</Caption><DataMember>FNameT</DataMember><HeaderAlignment>Center</HeaderAlignment><Key>FNameT</Key><Position>1</Position></Column1><Column2 ID=""LNameT""><Caption>นามสกุล</Caption><DataMember>LNameT</DataMember><HeaderAlignment>Center</HeaderAlignment><Key>LNameT</Key><Position>2</Position></Column2></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection><DisplayMember>FNameT</DisplayMember><ValueMember>PersonID</ValueMember></GridEXLayoutData>"
+        Me.cmbPerson1.DesignTimeLayout = cmbPerson1_DesignTimeLayout
+        Me.cmbPerson1.DisplayMember = "FNameT"
+        Me.cmbPerson1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbPerson1.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.cmbPerson1.Location = New System.Drawing.Point(24, 248)
+        Me.cmbPerson1.Name = "cmbPerson1"
+        Me.cmbPerson1.Size = New System.Drawing.Size(112, 20)
+        Me.cmbPerson1.TabIndex = 426
+        Me.cmbPerson1.ValueMember = "PersonID"
+        Me.cmbPerson1.Visible = False
+        '
+        'Label4
+        '
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(200, 156)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(24, 16)
+        Me.Label4.TabIndex = 7
+        Me.Label4.Text = "ถึง"
+        '
+        'cmbLimit2
+        '
+        Me.cmbLimit2.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbLimit2.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        cmbLimit2_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""Column1""><Caption>รหัส</Caption><Key>Column1</Key><Position>0</Position></Column0><Column1 ID=""Column2""><Caption>ชื่อ</Caption><Key>Column2</Key><Position>1</Position></Column1></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection></GridEXLayoutData>"
+        Me.cmbLimit2.DesignTimeLayout = cmbLimit2_DesignTimeLayout
+        Me.cmbLimit2.DisplayMember = ""
+        Me.cmbLimit2.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbLimit2.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.cmbLimit2.Location = New System.Drawing.Point(232, 152)
+        Me.cmbLimit2.Name = "cmbLimit2"
+        Me.cmbLimit2.Size = New System.Drawing.Size(160, 20)
+        Me.cmbLimit2.TabIndex = 2
+        Me.cmbLimit2.ValueMember = ""
+        '
+        'Label2
+        '
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Location = New System.Drawing.Point(200, 76)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(24, 16)
+        Me.Label2.TabIndex = 3
+        Me.Label2.Text = "ถึง"
+        '
+        'Label3
+        '
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(32, 256)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(72, 16)
+        Me.Label3.TabIndex = 5
+        Me.Label3.Text = "เลือกข้อมูล"
+        Me.Label3.Visible = False
+        '
+        'cmbLimit1
+        '
+        Me.cmbLimit1.BackColor = System.Drawing.SystemColors.Window
+        Me.cmbLimit1.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        cmbLimit1_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><Columns Collection=""true""><Column0 ID=""Column1""><Caption>รหัส</Caption><Key>Column1</Key><Position>0</Position></Column0><Column1 ID=""Column2""><Caption>ชื่อ</Caption><Key>Column2</Key><Position>1</Position></Column1></Columns><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection></GridEXLayoutData>"
+        Me.cmbLimit1.DesignTimeLayout = cmbLimit1_DesignTimeLayout
+        Me.cmbLimit1.DisplayMember = ""
+        Me.cmbLimit1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.cmbLimit1.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.cmbLimit1.Location = New System.Drawing.Point(24, 152)
+        Me.cmbLimit1.Name = "cmbLimit1"
+        Me.cmbLimit1.Size = New System.Drawing.Size(160, 20)
+        Me.cmbLimit1.TabIndex = 4
+        Me.cmbLimit1.ValueMember = ""
+        '
+        'btnShow
+        '
+        Me.btnShow.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnShow.BackColor = System.Drawing.SystemColors.Control
+        Me.btnShow.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnShow.Location = New System.Drawing.Point(72, 256)
+        Me.btnShow.Name = "btnShow"
+        Me.btnShow.Size = New System.Drawing.Size(88, 24)
+        Me.btnShow.TabIndex = 428
+        Me.btnShow.Text = "แสดง"
+        Me.btnShow.Visible = False
+        '
+        'btnInsert
+        '
+        Me.btnInsert.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.btnInsert.BackColor = System.Drawing.SystemColors.Control
+        Me.btnInsert.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.btnInsert.Location = New System.Drawing.Point(288, 264)
+        Me.btnInsert.Name = "btnInsert"
+        Me.btnInsert.Size = New System.Drawing.Size(104, 24)
+        Me.btnInsert.TabIndex = 429
+        Me.btnInsert.Text = "ดึงข้อมูล"
+        '
+        'GroupBox6
+        '
+        Me.GroupBox6.BackColor = System.Drawing.Color.AliceBlue
+        Me.GroupBox6.Controls.Add(Me.Label10)
+        Me.GroupBox6.Controls.Add(Me.MultiColumnCombo1)
+        Me.GroupBox6.Location = New System.Drawing.Point(72, 248)
+        Me.GroupBox6.Name = "GroupBox6"
+        Me.GroupBox6.Size = New System.Drawing.Size(8, 24)
+        Me.GroupBox6.TabIndex = 435
+        Me.GroupBox6.TabStop = False
+        Me.GroupBox6.Text = "เลือกรายการ"
+        Me.GroupBox6.Visible = False
+        '
+        'Label10
+        '
+        Me.Label10.Location = New System.Drawing.Point(16, 28)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(80, 16)
+        Me.Label10.TabIndex = 2
+        Me.Label10.Text = "ดึงข้อมูลรายการ"
+        '
+        'MultiColumnCombo1
+        '
+        Me.MultiColumnCombo1.BackColor = System.Drawing.SystemColors.Window
+        Me.MultiColumnCombo1.ControlStyle.ButtonAppearance = Janus.Windows.GridEX.ButtonAppearance.Regular
+        MultiColumnCombo1_DesignTimeLayout.LayoutString = "<GridEXLayoutData><RootTable><GroupCondition ID="""" /></RootTable><WatermarkImage /><AllowEdit>False</AllowEdit><ExpandableGroups>False</ExpandableGroups><GroupByBoxVisible>False</GroupByBoxVisible><HideSelection>Highlight</HideSelection></GridEXLayoutData>"
+        Me.MultiColumnCombo1.DesignTimeLayout = MultiColumnCombo1_DesignTimeLayout
+        Me.MultiColumnCombo1.DisplayMember = ""
+        Me.MultiColumnCombo1.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.MultiColumnCombo1.ImageVerticalAlignment = Janus.Windows.GridEX.ImageVerticalAlignment.Near
+        Me.MultiColumnCombo1.Location = New System.Drawing.Point(104, 24)
+        Me.MultiColumnCombo1.Name = "MultiColumnCombo1"
+        Me.MultiColumnCombo1.Size = New System.Drawing.Size(224, 20)
+        Me.MultiColumnCombo1.TabIndex = 0
+        Me.MultiColumnCombo1.ValueMember = ""
+        '
+        'Button3
+        '
+        Me.Button3.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.Button3.FlatStyle = System.Windows.Forms.FlatStyle.System
+        Me.Button3.Location = New System.Drawing.Point(24, 248)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(88, 24)
+        Me.Button3.TabIndex = 21
+        Me.Button3.Text = "พิมพ์รายงาน"
+        Me.Button3.Visible = False
+        '
+        'ImageList4
+        '
+        Me.ImageList4.ImageSize = New System.Drawing.Size(32, 32)
+        Me.ImageList4.ImageStream = CType(resources.GetObject("ImageList4.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList4.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'tlbMenubar
+        '
+        Me.tlbMenubar.Appearance = System.Windows.Forms.ToolBarAppearance.Flat
+        Me.tlbMenubar.Buttons.AddRange(New System.Windows.Forms.ToolBarButton() {Me.ToolBarButton1, Me.ToolBarButton2, Me.ToolBarButton3, Me.ToolBarButton4, Me.ToolBarButton5, Me.ToolBarButton6, Me.ToolBarButton7, Me.ToolBarButton8, Me.ToolBarButton9, Me.ToolBarButton10, Me.ToolBarButton11, Me.ToolBarButton12, Me.ToolBarButton13})
+        Me.tlbMenubar.ButtonSize = New System.Drawing.Size(25, 25)
+        Me.tlbMenubar.DropDownArrows = True
+        Me.tlbMenubar.ImageList = Me.ImageList4
+        Me.tlbMenubar.Location = New System.Drawing.Point(0, 0)
+        Me.tlbMenubar.Name = "tlbMenubar"
+        Me.tlbMenubar.ShowToolTips = True
+        Me.tlbMenubar.Size = New System.Drawing.Size(784, 58)
+        Me.tlbMenubar.TabIndex = 16
+        '
+        'ToolBarButton1
+        '
+        Me.ToolBarButton1.ImageIndex = 0
+        Me.ToolBarButton1.Text = "เพิ่ม"
+        '
+        'ToolBarButton2
+        '
+        Me.ToolBarButton2.ImageIndex = 1
+        Me.ToolBarButton2.Text = "แก้ไข"
+        '
+        'ToolBarButton3
+        '
+        Me.ToolBarButton3.ImageIndex = 2
+        Me.ToolBarButton3.Text = "ลบ"
+        '
+        'ToolBarButton4
+        '
+        Me.ToolBarButton4.ImageIndex = 3
+        Me.ToolBarButton4.Text = "บันทึก"
+        '
+        'ToolBarButton5
+        '
+        Me.ToolBarButton5.ImageIndex = 4
+        Me.ToolBarButton5.Text = "ยกเลิก"
+        '
+        'ToolBarButton6
+        '
+        Me.ToolBarButton6.ImageIndex = 5
+        Me.ToolBarButton6.Text = "แรก"
+        '
+        'ToolBarButton7
+        '
+        Me.ToolBarButton7.ImageIndex = 6
+        Me.ToolBarButton7.Text = "ก่อนหน้า"
+        '
+        'ToolBarButton8
+        '
+        Me.ToolBarButton8.ImageIndex = 7
+        Me.ToolBarButton8.Text = "ถัดไป"
+        '
+        'ToolBarButton9
+        '
+        Me.ToolBarButton9.ImageIndex = 8
+        Me.ToolBarButton9.Text = "สุดท้าย"
+        '
+        'ToolBarButton10
+        '
+        Me.ToolBarButton10.ImageIndex = 9
+        Me.ToolBarButton10.Text = "ค้นหา"
+        '
+        'ToolBarButton11
+        '
+        Me.ToolBarButton11.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        '
+        'ToolBarButton12
+        '
+        Me.ToolBarButton12.Style = System.Windows.Forms.ToolBarButtonStyle.Separator
+        '
+        'ToolBarButton13
+        '
+        Me.ToolBarButton13.ImageIndex = 10
+        Me.ToolBarButton13.Text = "ออก"
+        '
+        'frmImportInDe
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.ClientSize = New System.Drawing.Size(784, 512)
+        Me.Controls.Add(Me.tlbMenubar)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.StatusBar1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.Name = "frmImportInDe"
+        Me.Text = "frmBeforeProcess"
+        CType(Me.StatusBarPanel1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.StatusBarPanel3, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox3.ResumeLayout(False)
+        CType(Me.GridEX1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox4.ResumeLayout(False)
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox5.ResumeLayout(False)
+        Me.GroupBox6.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,179 @@
+Option Compare Text
+Partial Public Class frmKTB_Check
+    Inherits System.Windows.Forms.Form
+
+    Dim ds As DataSet
+    Dim da As Mydata
+    Dim dsName As DataSet
+    Dim daName As Mydata
+    Dim W_Y As String
+    Dim W_M As String
+    Dim W_P As String
+    Dim xIncome() As String
+
+
+    Public WhGroup As String
+    Dim WhGroup2 As String
+
+    Friend WithEvents cmbPerson22 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents cmbPerson11 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents cmbGroup2 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbYear As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPeriod As System.Windows.Forms.ComboBox
+
+
+    Sub PRT_Payment()
+        whereG(WhGroup, WhGroup2)
+        Try
+            dsName.Tables("chkPR_ConfigIncome").Clear()
+        Catch ex As Exception
+        End Try
+        sqlStr = "SELECT PRT_Payment.PayPeriod, PRT_Payment.PayMonth, PRT_Payment.PayYear, PRT_Payment.IncomeAuto, PRT_Payment.PersonID, PRT_Payment.Amount, '' as A0 , PRT_PayKTB.Remark_Code "
+
+        sqlStr = sqlStr & ", PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_Person.FnameE, PNT_Person.LnameE, PNT_Person.ResignStatus,PNT_Person.IdentityID "
+
+
+        sqlStr = sqlStr & ",PNM_Cmb1.Cmb1Code, PNM_Cmb2.Cmb2Code, PNM_Cmb3.Cmb3Code,   PNM_Cmb4.Cmb4Code, PNM_Cmb5.Cmb5Code, PNM_Cmb6.Cmb6Code, PNM_Position.PositionCode, PNM_Level.LevelCode, PNM_Contract.ContractID, PNM_EmpType.EmpTypeCode "
+
+        sqlStr = sqlStr & " FROM    PNM_Cmb2 RIGHT OUTER JOIN         PRT_PayKTB RIGHT OUTER JOIN        PNT_Person ON PRT_PayKTB.PersonID = PNT_Person.PersonID LEFT OUTER JOIN      PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID LEFT OUTER JOIN       PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN    PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN     PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID ON PNM_Cmb2.Cmb2ID = PNT_Person.Cmb2ID RIGHT OUTER JOIN     PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID LEFT OUTER JOIN       PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN     PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN       PNM_Level ON PNT_Person.LevelID = PNM_Level.LevelID LEFT OUTER JOIN          PNM_Contract ON PNT_Person.ContractID = PNM_Contract.ContractID "
+        sqlStr = sqlStr & " Where (PRT_Payment.PayYear ='" & Trim(W_Y & "") & "' and PRT_Payment.PayMonth ='" & Trim(W_M & "") & "' and PRT_Payment.PayPeriod ='" & Trim(W_P & "") & "' and  PRT_Payment.IncomeAuto in('" & Trim(xIncome(1) & "") & "','" & Trim(xIncome(2) & "") & "')) "
+        sqlStr = sqlStr & " "
+
+        sqlStr = sqlStr & " and PNT_Person.ChkDeletePerson=1  and  PNT_Person.CompanyId =" & CompanyID
+
+        If CheckBox1.Checked = True Then
+        Else
+            sqlStr = sqlStr & "  and PNT_Person.ResignStatus = 1 "
+        End If
+
+        sqlStr = sqlStr & WhGroup & WhGroup2 & " order by  PNT_Person.PersonID" & " , PRT_Payment.PayPeriod "
+        daName.GetDataset(dsName, sqlStr, "chkPR_ConfigIncome")
+    End Sub
+
+    Sub PRT_PaymentM()
+        whereG(WhGroup, WhGroup2)
+        Try
+            dsName.Tables("chkPR_ConfigIncome").Clear()
+        Catch ex As Exception
+        End Try
+        sqlStr = "SELECT PRT_Payment.PayPeriod, PRT_Payment.PayMonth, PRT_Payment.PayYear, PRT_Payment.IncomeAuto, PRT_Payment.PersonID, PRT_Payment.Amount, '' as A0 , PRT_PayKTB.Remark_Code "
+
+        sqlStr = sqlStr & ", PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_Person.FnameE, PNT_Person.LnameE, PNT_Person.ResignStatus,PNT_Person.IdentityID "
+
+
+        sqlStr = sqlStr & ",PNM_Cmb1.Cmb1Code, PNM_Cmb2.Cmb2Code, PNM_Cmb3.Cmb3Code,   PNM_Cmb4.Cmb4Code, PNM_Cmb5.Cmb5Code, PNM_Cmb6.Cmb6Code, PNM_Position.PositionCode, PNM_Level.LevelCode, PNM_Contract.ContractID, PNM_EmpType.EmpTypeCode "
+
+        sqlStr = sqlStr & " FROM    PNM_Cmb2 RIGHT OUTER JOIN         PRT_PayKTB RIGHT OUTER JOIN        PNT_Person ON PRT_PayKTB.PersonID = PNT_Person.PersonID LEFT OUTER JOIN      PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID LEFT OUTER JOIN       PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN    PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN     PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID ON PNM_Cmb2.Cmb2ID = PNT_Person.Cmb2ID RIGHT OUTER JOIN     PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID LEFT OUTER JOIN       PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN     PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN       PNM_Level ON PNT_Person.LevelID = PNM_Level.LevelID LEFT OUTER JOIN          PNM_Contract ON PNT_Person.ContractID = PNM_Contract.ContractID "
+        sqlStr = sqlStr & " Where (PRT_Payment.PayYear ='" & Trim(W_Y & "") & "' and PRT_Payment.PayMonth ='" & Trim(W_M & "") & "' and  PRT_Payment.IncomeAuto in('" & Trim(xIncome(1) & "") & "','" & Trim(xIncome(2) & "") & "')) "
+        sqlStr = sqlStr & " "
+
+        sqlStr = sqlStr & " and PNT_Person.ChkDeletePerson=1  and  PNT_Person.CompanyId =" & CompanyID
+
+        If CheckBox1.Checked = True Then
+        Else
+            sqlStr = sqlStr & "  and PNT_Person.ResignStatus = 1 "
+        End If
+
+        sqlStr = sqlStr & WhGroup & WhGroup2 & " order by  PNT_Person.PersonID" & " , PRT_Payment.PayPeriod "
+        daName.GetDataset(dsName, sqlStr, "chkPR_ConfigIncome")
+    End Sub
+
+
+    Sub PR_ConfigIncome()
+        Try
+            ds.Tables("chkPR_ConfigIncome").Clear()
+        Catch ex As Exception
+        End Try
+
+        sqlStr = LoadSQLPayroll.sqlPeriod & "  where incomeCode ='KTB1' and IncomeType = 'E' and InComeShow=1 " & " and ID_Company=" & CompanyID & " " & " and IncomeFix = 0 " & " and IncomeCodeFix='1' order by IncomeType , IncomeAuto "
+        da.GetDataset(ds, sqlStr, "chkPR_ConfigIncome")
+
+        If ds.Tables("chkPR_ConfigIncome").Rows.Count = 1 Then
+
+            xIncome(1) = Trim((ds.Tables("chkPR_ConfigIncome").Rows(0).Item("IncomeAuto") & "") & "")
+        Else
+            MessageBox.Show("กรุณาตั้งรายการหัก รหัส KTB1 " & Tmsg.ให้เรียบร้อย, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        Try
+            ds.Tables("chkPR_ConfigIncome2").Clear()
+        Catch ex As Exception
+        End Try
+
+        sqlStr = LoadSQLPayroll.sqlPeriod & "  where incomeCode ='KTB2' and IncomeType = 'E' and InComeShow=1 " & " and ID_Company=" & CompanyID & " " & " and IncomeFix = 0 " & " and IncomeCodeFix='1' order by IncomeType , IncomeAuto "
+        da.GetDataset(ds, sqlStr, "chkPR_ConfigIncome2")
+
+        If ds.Tables("chkPR_ConfigIncome2").Rows.Count = 1 Then
+
+            xIncome(2) = Trim((ds.Tables("chkPR_ConfigIncome2").Rows(0).Item("IncomeAuto") & "") & "")
+
+
+        Else
+            MessageBox.Show("กรุณาตั้งรายการหัก รหัส KTB2 " & Tmsg.ให้เรียบร้อย, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
+    End Sub
+    Private Sub GetPeriod()
+        Dim i As Int32
+        Try
+            ds.Tables("Period").Clear()
+        Catch ex As Exception
+        End Try
+
+        cmbPeriod.Items.Clear()
+
+        i = 0
+        ComboPayroll.GetPeriod(ds, da)
+        For i = 0 To ds.Tables("Period").Rows.Count - 1
+            cmbPeriod.Items.Insert(i, ds.Tables("Period").Rows(i).Item("SetPeriodPeriod"))
+        Next
+
+        Try
+            ds.Tables("Period").Clear()
+        Catch ex As Exception
+        End Try
+
+        sqlStr = "select distinct SetPeriodYear from PR_ConfigSetPeriod order by SetPeriodYear "
+        da.GetDataset(ds, sqlStr, "Period")
+        For i = 0 To ds.Tables("Period").Rows.Count - 1
+            cmbYear.Items.Insert(i, ds.Tables("Period").Rows(i).Item("SetPeriodYear"))
+        Next
+    End Sub
+    Private Sub GetLabelGroup()
+
+        Try
+            ds.Tables("LabelGroup_S").Clear()
+        Catch ex As Exception
+
+        End Try
+
+        ComboPayroll.GetLabelGroup_S(ds, da)
+
+        cmbGroup2.SetDataBinding(ds, "LabelGroup_S")
+    End Sub
+    Public Sub GetPersonList()
+        If Lang = "E" Then
+            sqlStr = "select PersonID,PersonCode,FnameE as FnameT,LnameE as LnameT from PNT_Person where " & WhereUser & WhereCompany & WherePersonStatus1 & WhereChkDelete1 & " order by Pnt_Person.Personcode"
+            Try
+                ds.Tables("Person").Clear()
+            Catch ex As Exception
+            End Try
+            da.GetDataset(ds, sqlStr, "Person")
+        Else
+            sqlStr = "select PersonID,PersonCode,FnameT,LnameT from PNT_Person where " & WhereUser & WhereCompany & WherePersonStatus1 & WhereChkDelete1 & " order by Pnt_Person.Personcode"
+
+            Try
+                ds.Tables("Person").Clear()
+            Catch ex As Exception
+            End Try
+        End If
+
+
+        da.GetDataset(ds, sqlStr, "Person")
+        cmbPerson11.SetDataBinding(ds, "Person")
+        cmbPerson22.SetDataBinding(ds, "Person")
+    End Sub
+
+
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmMainCyber
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuItem192 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem184 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem25 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem124 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem127 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem130 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem170 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem118 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem27 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem26 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem51 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem296 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem186 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem28 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem131 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem114 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem35 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem36 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem111 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem37 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem327 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem105 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem41 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem39 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem56 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem38 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem106 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem110 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem200 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem59 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem175 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem31 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem32 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem33 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem42 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem43 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem44 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem64 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem80 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem45 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem46 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem157 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem47 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem49 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem75 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem116 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem122 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem321 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem123 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem138 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem139 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem57 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmMainCyber
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuItem55 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem58 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem73 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem167 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem159 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem34 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem113 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem121 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem81 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem30 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem199 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem147 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem146 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem63 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AppearanceControl1 As TigerMenu.AppearanceControl
+    Friend WithEvents MenuItem320 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem140 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem150 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem155 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem156 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem158 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem183 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem87 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem152 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem108 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem135 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem136 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem137 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem306 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem241 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem212 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem230 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem350 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem227 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem210 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem143 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem228 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem226 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem242 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem359 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem247 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem345 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem318 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem282 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem340 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem341 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem342 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem60 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem187 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.ToolStripMenuItem
+End Class

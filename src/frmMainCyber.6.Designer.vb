@@ -1,0 +1,57 @@
+Partial Class frmMainCyber
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem74 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem79 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem133 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem148 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem313 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem91 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem201 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem82 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem29 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem294 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem292 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem95 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem96 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem176 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem362 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem94 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem165 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem177 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem270 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem301 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem195 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem194 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem196 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem203 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem204 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem283 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem280 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem299 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem326 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem134 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem351 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem352 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem353 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem144 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem145 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem312 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem311 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem316 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem317 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem322 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem323 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem163 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem61 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem309 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem344 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem151 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem245 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem193 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem250 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem279 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem255 As System.Windows.Forms.ToolStripSeparator
+End Class

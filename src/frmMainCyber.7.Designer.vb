@@ -1,0 +1,55 @@
+Partial Class frmMainCyber
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuItem356 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem251 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem252 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem254 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem181 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem153 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem154 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem346 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem347 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem348 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem297 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem325 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem343 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem305 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem304 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem53 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem169 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem141 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem298 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem329 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem331 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem332 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem333 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem334 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem335 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem336 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem337 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem338 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem339 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem287 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem286 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem284 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem285 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem307 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem308 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem102 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem99 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem100 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem101 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem268 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem269 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem54 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem172 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents MenuItem166 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem168 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem173 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem174 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem355 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem357 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem358 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem237 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,52 @@
+Partial Class frmMainCyber
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem369 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem370 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem371 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem372 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem368 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem373 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem374 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem375 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem376 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem377 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem378 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem379 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem380 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem381 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem382 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem383 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem384 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProcessToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem401 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem402 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem403 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem391 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestPayrollReportToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestSlipNewVersionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem405 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem406 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem407 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem408 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem409 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem410 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem385 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem386 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem387 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem388 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem389 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem390 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem392 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem418 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem419 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem411 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem416 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem412 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem413 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem414 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem415 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem417 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItem420 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,53 @@
+Partial Class frmMainETelbeLio
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PR3_12_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AppearanceControl1 As TigerMenu.AppearanceControl
+    Friend WithEvents PR3_12_3_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19_3_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19_3_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_20_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_20_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_3_18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TestToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR2_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_8_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_8_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_13_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_13_2 As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,54 @@
+Partial Class frmMainEco
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ขอมลทะเบยนประวตพนกงานลาออกToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ตรวจสอบเลขทบญชToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR4_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR4_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator16 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR4_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR4_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR4_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR5_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR5_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR5_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR5_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR5_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator18 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR5_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR5_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR5_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator19 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR5_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_1_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_1_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_1_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_2_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_2_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_2_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator23 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_5 As System.Windows.Forms.ToolStripMenuItem
+End Class

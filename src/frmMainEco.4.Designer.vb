@@ -1,0 +1,52 @@
+Partial Class frmMainEco
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents PR3_11_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_11_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_11 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_11_13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_12_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_13_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_13_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator25 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_13_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_8 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator26 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_14_4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_5 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_15 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_16 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PR3_17 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_18 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_19 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_20 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_21 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_21_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_21_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_21_3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AppearanceControl1 As TigerMenu.AppearanceControl
+    Friend WithEvents PR3_14_3_9 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PR3_14_3_11 As System.Windows.Forms.ToolStripMenuItem
+End Class
