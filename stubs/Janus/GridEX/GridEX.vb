@@ -1,0 +1,696 @@
+' Stand-in for Janus.Windows.GridEX.GridEX (Janus GridEX grid control), built on a DataGridView.
+' It binds to a DataSet table or DataTable through the form's BindingContext (so controls bound to
+' the same table follow its current row), shows the RootTable columns, and offers the current-row
+' API the program uses (GetValue/SetValue, Move*, RowCount, Delete, UpdateData, GetTotal, Find).
+' Row formatting comes from the FormattingRow event and the RootTable's format conditions.
+' With TotalRow on, a bar under the grid shows the sums of the columns whose AggregateFunction is
+' Sum. Groups, card view and the lost design-time layouts are accepted and not shown.
+Imports System.ComponentModel
+
+Namespace Janus.Windows.GridEX
+
+    Public Class GridEX
+        Inherits Control
+        Implements ISupportInitialize, IColumnOwner
+
+        Private WithEvents _grid As New GridView
+        Private _dataSource As Object
+        Private _dataMember As String = ""
+        Private ReadOnly _ownContext As New BindingContext
+        Private ReadOnly _root As New GridEXTable
+        Private ReadOnly _formatted As New Dictionary(Of Integer, GridEXRow)
+        Private _validated As String
+        Private _sorted As Boolean
+        Private _allowEdit As InheritableBoolean = InheritableBoolean.Default
+        Private _allowDelete As InheritableBoolean = InheritableBoolean.Default
+        Private _allowAddNew As InheritableBoolean = InheritableBoolean.Default
+        Private _borderStyle As BorderStyle = BorderStyle.Sunken
+        Private _gridLines As GridLines = GridLines.Both
+        Private _rowHeaders As InheritableBoolean = InheritableBoolean.Default
+        Private _columnHeaders As InheritableBoolean = InheritableBoolean.Default
+        Private _selectionMode As SelectionMode = SelectionMode.SingleSelection
+        Private _columnAutoResize As Boolean
+        Private _alternatingColors As Boolean
+        Private _gridLineColor As Color = Color.Empty
+        Private _totalRow As InheritableBoolean = InheritableBoolean.Default
+        Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
+
+        ' The DataGridView underneath; clears the per-paint row formatting before each paint.
+        Private Class GridView
+            Inherits DataGridView
+            Friend Painting As Action
+            Protected Overrides Sub OnPaint(e As PaintEventArgs)
+                If Painting IsNot Nothing Then Painting()
+                MyBase.OnPaint(e)
+            End Sub
+        End Class
+
+        ' The total row: each summed column's total drawn under that column.
+        Private Class TotalBar
+            Inherits Control
+            Friend Owner As GridEX
+            Protected Overrides Sub OnPaint(e As PaintEventArgs)
+                MyBase.OnPaint(e)
+                e.Graphics.DrawLine(SystemPens.ControlDark, 0, 0, Width, 0)
+                For Each c In Owner._root.Columns.List
+                    If c.AggregateFunction <> AggregateFunction.Sum OrElse c.ViewColumn Is Nothing OrElse Not c.ViewColumn.Visible Then Continue For
+                    Dim r = Owner._grid.GetColumnDisplayRectangle(c.ViewColumn.Index, False)
+                    If r.Width <= 0 Then Continue For
+                    Dim total = CDec(Owner.GetTotal(c, AggregateFunction.Sum))
+                    Dim text = total.ToString(If(c.FormatString = "", "#,##0.00", c.FormatString))
+                    Dim border = (Owner._grid.Width - Owner._grid.ClientSize.Width) \ 2
+                    TextRenderer.DrawText(e.Graphics, text, Font, New Rectangle(r.X + border, 0, r.Width - 2, Height), ForeColor, TextFormatFlags.Right Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine)
+                Next
+            End Sub
+        End Class
+
+        Public Sub New()
+            _grid.Dock = DockStyle.Fill
+            _grid.AutoGenerateColumns = False
+            _grid.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            _grid.MultiSelect = False
+            _grid.RowHeadersWidth = 22
+            _grid.BackgroundColor = SystemColors.Window
+            _grid.Painting = Sub()
+                                 _formatted.Clear()
+                                 If _totals.Visible Then _totals.Invalidate()
+                             End Sub
+            _totals.Owner = Me
+            Controls.Add(_grid)
+            Controls.Add(_totals)
+            _root.Columns.Owner = Me
+            _root.Changed = Sub()
+                                ApplySettings()
+                                ApplySort()
+                            End Sub
+            For Each s In New GridEXFormatStyle() {AlternatingRowFormatStyle, HeaderFormatStyle, RowFormatStyle, SelectedFormatStyle}
+                s.Changed = AddressOf ApplySettings
+            Next
+            ApplySettings()
+        End Sub
+
+        Public Sub BeginInit() Implements ISupportInitialize.BeginInit
+        End Sub
+
+        Public Sub EndInit() Implements ISupportInitialize.EndInit
+        End Sub
+
+#Region "Binding"
+        Public Property DataSource As Object
+            Get
+                Return _dataSource
+            End Get
+            Set(value As Object)
+                _dataSource = value
+                Rebind()
+            End Set
+        End Property
+
+        Public Property DataMember As String
+            Get
+                Return _dataMember
+            End Get
+            Set(value As String)
+                _dataMember = If(value, "")
+                Rebind()
+            End Set
+        End Property
+
+        Public Sub SetDataBinding(dataSource As Object, dataMember As String)
+            _dataSource = dataSource
+            _dataMember = If(dataMember, "")
+            Rebind()
+        End Sub
+
+        Private Sub Rebind()
+            _grid.DataSource = Nothing
+            _root.Columns.Fill(BoundTable())
+            If _dataSource IsNot Nothing Then
+                _grid.DataMember = _dataMember
+                _grid.DataSource = _dataSource
+                ApplySort()
+            End If
+            Rebound()
+        End Sub
+
+        ' Told after every change of the binding (a MultiColumnCombo's list follows it).
+        Friend Overridable Sub Rebound()
+        End Sub
+
+        Public Sub RetrieveStructure()
+            _root.Columns.Clear()
+            _root.Columns.Fill(BoundTable())
+        End Sub
+
+        Public Sub ClearStructure()
+            _root.Columns.Clear()
+        End Sub
+
+        Public Sub Refetch()
+            Dim cm = Manager()
+            If cm IsNot Nothing Then cm.Refresh()
+        End Sub
+
+        Public Function UpdateData() As Boolean
+            Try
+                _grid.EndEdit()
+                Dim cm = Manager()
+                If cm IsNot Nothing Then cm.EndCurrentEdit()
+                Return True
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                Return False
+            End Try
+        End Function
+
+        ' The CurrencyManager of the bound list, shared with the form's other bindings.
+        Private Function Manager() As CurrencyManager
+            If _dataSource Is Nothing Then Return Nothing
+            Dim bc = If(BindingContext, _ownContext)
+            Try
+                Return DirectCast(bc(_dataSource, _dataMember), CurrencyManager)
+            Catch ex As ArgumentException
+                Return Nothing
+            End Try
+        End Function
+
+        Friend Function BoundTable() As DataTable Implements IColumnOwner.BoundTable
+            Return DataHelp.TableOf(_dataSource, _dataMember)
+        End Function
+
+        Protected Overrides Sub OnBindingContextChanged(e As EventArgs)
+            MyBase.OnBindingContextChanged(e)
+            If _dataSource IsNot Nothing AndAlso BindingContext IsNot Nothing Then Rebind()
+        End Sub
+#End Region
+
+#Region "Current row"
+        ' Set by a MultiColumnCombo: its selected row instead of the current row (Nothing when none).
+        Friend RowSource As Func(Of DataRowView)
+
+        Private Function CurrentRowView() As DataRowView
+            If RowSource IsNot Nothing Then Return RowSource()
+            If _grid.CurrentRow IsNot Nothing AndAlso _grid.CurrentRow.IsNewRow Then Return Nothing
+            Dim cm = Manager()
+            If cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0 Then Return Nothing
+            Return TryCast(cm.Current, DataRowView)
+        End Function
+
+        Public Function GetValue(column As Object) As Object
+            Return DataHelp.ValueOf(CurrentRowView(), FieldOf(column))
+        End Function
+
+        ' The field behind a column given as GridEXColumn, index, key, field name or "ColumnN".
+        Private Function FieldOf(column As Object) As String
+            If TypeOf column Is GridEXColumn Then Return DirectCast(column, GridEXColumn).DataMember
+            If TypeOf column Is String Then Return _root.Columns.Lookup(CStr(column)).DataMember
+            Return _root.Columns.Lookup("Column" & CInt(column)).DataMember
+        End Function
+
+        Public Sub SetValue(column As Object, value As Object)
+            Dim row = CurrentRowView()
+            Dim field = FieldOf(column)
+            If row Is Nothing OrElse field = "" OrElse Not row.DataView.Table.Columns.Contains(field) Then Return
+            row(field) = If(value, DBNull.Value)
+            _grid.Invalidate()
+        End Sub
+
+        Public ReadOnly Property RowCount As Integer
+            Get
+                Dim cm = Manager()
+                Return If(cm Is Nothing, 0, cm.Count)
+            End Get
+        End Property
+
+        Public ReadOnly Property RecordCount As Integer
+            Get
+                Return RowCount
+            End Get
+        End Property
+
+        Public Sub MoveTo(position As Integer)
+            Dim cm = Manager()
+            If cm IsNot Nothing AndAlso cm.Count > 0 Then cm.Position = Math.Max(0, Math.Min(position, cm.Count - 1))
+        End Sub
+
+        Public Sub MoveFirst()
+            MoveTo(0)
+        End Sub
+
+        Public Sub MoveLast()
+            MoveTo(RowCount - 1)
+        End Sub
+
+        Public Sub MoveNext()
+            Dim cm = Manager()
+            If cm IsNot Nothing Then MoveTo(cm.Position + 1)
+        End Sub
+
+        Public Sub MovePrevious()
+            Dim cm = Manager()
+            If cm IsNot Nothing Then MoveTo(cm.Position - 1)
+        End Sub
+
+        ' Starts a new record (when adding is allowed) and makes it the current row; it is
+        ' committed to the table when the row is left or UpdateData is called.
+        Public Sub MoveToNewRecord()
+            Dim cm = Manager()
+            If cm Is Nothing OrElse Not _grid.AllowUserToAddRows Then Return
+            ' (Mono's DataGridView fails on AddNew while it shows its own new-row line.)
+            _grid.AllowUserToAddRows = False
+            Try
+                cm.AddNew()
+            Finally
+                ApplySettings()
+            End Try
+        End Sub
+
+        Public Sub Delete()
+            Dim cm = Manager()
+            If cm IsNot Nothing AndAlso cm.Count > 0 AndAlso cm.Position >= 0 Then cm.RemoveAt(cm.Position)
+        End Sub
+
+        Public Function GetRow() As GridEXRow
+            If _grid.CurrentRow IsNot Nothing AndAlso _grid.CurrentRow.IsNewRow Then Return New GridEXRow(_root, Nothing, RowType.NewRecord)
+            Return MakeRow(CurrentRowView())
+        End Function
+
+        Public Function GetRows() As GridEXRow()
+            Dim cm = Manager()
+            Dim rows As New List(Of GridEXRow)
+            If cm IsNot Nothing Then
+                For i = 0 To cm.Count - 1
+                    rows.Add(MakeRow(TryCast(cm.List(i), DataRowView)))
+                Next
+            End If
+            Return rows.ToArray()
+        End Function
+
+        Private Function MakeRow(row As DataRowView) As GridEXRow
+            Return New GridEXRow(_root, row, If(row IsNot Nothing AndAlso row.IsNew, RowType.NewRecord, RowType.Record))
+        End Function
+
+        ' Moves to the first row from startRow on (direction 1 forward, -1 backward) whose value
+        ' meets the condition; False when there is none.
+        Public Function Find(column As GridEXColumn, conditionOperator As ConditionOperator, value As Object, Optional startRow As Integer = -1, Optional direction As Integer = 1) As Boolean
+            Dim cm = Manager()
+            If cm Is Nothing OrElse column Is Nothing OrElse cm.Count = 0 Then Return False
+            Dim stepBy = If(direction < 0, -1, 1)
+            Dim i = If(startRow < 0, If(stepBy > 0, 0, cm.Count - 1), startRow)
+            While i >= 0 AndAlso i < cm.Count
+                If DataHelp.SameValue(DataHelp.ValueOf(TryCast(cm.List(i), DataRowView), column.DataMember), value) Then
+                    cm.Position = i
+                    Return True
+                End If
+                i += stepBy
+            End While
+            Return False
+        End Function
+
+        Public Function GetTotal(column As GridEXColumn, aggregateFunction As AggregateFunction) As Object
+            Dim cm = Manager()
+            Dim sum As Decimal = 0
+            If cm Is Nothing OrElse column Is Nothing Then Return sum
+            For i = 0 To cm.Count - 1
+                Dim v = DataHelp.ValueOf(TryCast(cm.List(i), DataRowView), column.DataMember)
+                If v IsNot Nothing AndAlso Not TypeOf v Is DBNull AndAlso IsNumeric(v) Then sum += CDec(v)
+            Next
+            Return sum
+        End Function
+
+        Public Property CurrentColumn As GridEXColumn
+            Get
+                If _grid.CurrentCell Is Nothing Then Return Nothing
+                For Each c As GridEXColumn In _root.Columns
+                    If c.ViewColumn Is _grid.Columns(_grid.CurrentCell.ColumnIndex) Then Return c
+                Next
+                Return Nothing
+            End Get
+            Set(value As GridEXColumn)
+                If value Is Nothing OrElse value.ViewColumn Is Nothing OrElse _grid.CurrentRow Is Nothing Then Return
+                If value.ViewColumn.Visible Then _grid.CurrentCell = _grid.CurrentRow.Cells(value.ViewColumn.Index)
+            End Set
+        End Property
+#End Region
+
+#Region "Columns"
+        Public ReadOnly Property RootTable As GridEXTable
+            Get
+                Return _root
+            End Get
+        End Property
+
+        Public ReadOnly Property DropDowns As New GridEXDropDownCollection
+
+        Private Sub ColumnsChanged() Implements IColumnOwner.ColumnsChanged
+            _grid.Columns.Clear()
+            For Each c In _root.Columns.List
+                c.ViewColumn = Nothing
+                ColumnChanged(c)
+            Next
+            ApplySort()
+        End Sub
+
+        Private Sub ColumnChanged(c As GridEXColumn) Implements IColumnOwner.ColumnChanged
+            If c.Owner IsNot _root.Columns Then Return
+            If c.ViewColumn Is Nothing Then
+                c.ViewColumn = New DataGridViewTextBoxColumn()
+                c.ViewColumn.Name = c.Key
+                c.ViewColumn.SortMode = If(AutomaticSort, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
+                _grid.Columns.Add(c.ViewColumn)
+            End If
+            Dim v = c.ViewColumn
+            v.DataPropertyName = c.DataMember
+            v.HeaderText = c.Caption
+            v.Visible = c.Visible
+            v.Width = Math.Max(c.Width, 2)
+            v.FillWeight = Math.Max(c.Width, 1)
+            v.ReadOnly = c.EditType = EditType.NoEdit
+            v.DefaultCellStyle.Format = c.FormatString
+            If Not c.CellStyle.BackColor.IsEmpty Then v.DefaultCellStyle.BackColor = c.CellStyle.BackColor
+            If Not c.CellStyle.ForeColor.IsEmpty Then v.DefaultCellStyle.ForeColor = c.CellStyle.ForeColor
+            If c.FormatString <> "" Then v.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        End Sub
+
+        Private Sub ApplySort()
+            Dim table = BoundTable()
+            Dim cm = Manager()
+            If table Is Nothing OrElse cm Is Nothing OrElse Not TypeOf cm.List Is DataView Then Return
+            ' Rows are kept in group order (groups are not drawn), then in sort-key order.
+            Dim parts As New List(Of String)
+            For Each g In _root.Groups.List
+                If g.Column IsNot Nothing AndAlso table.Columns.Contains(g.Column.DataMember) Then parts.Add("[" & g.Column.DataMember & "]")
+            Next
+            For Each k In _root.SortKeys.List
+                If k.Column IsNot Nothing AndAlso table.Columns.Contains(k.Column.DataMember) Then parts.Add("[" & k.Column.DataMember & "]")
+            Next
+            If parts.Count > 0 OrElse _sorted Then DirectCast(cm.List, DataView).Sort = String.Join(",", parts)
+            _sorted = parts.Count > 0
+        End Sub
+#End Region
+
+#Region "Row formatting and events"
+        Public Event FormattingRow As EventHandler(Of RowLoadEventArgs)
+        Public Event SelectionChanged As EventHandler
+        Public Event AddingRecord As CancelEventHandler
+        Public Event RecordAdded As EventHandler
+        Public Event UpdatingRecord As CancelEventHandler
+        Public Event RecordUpdated As EventHandler
+        Public Event DeletingRecords As CancelEventHandler
+        Public Event UpdatingCell As EventHandler(Of UpdatingCellEventArgs)
+        Public Event CellUpdated As EventHandler(Of ColumnActionEventArgs)
+        Public Event ColumnButtonClick As EventHandler(Of ColumnActionEventArgs)
+        Public Event DropDown As EventHandler(Of ColumnActionEventArgs)
+        Public Event InitCustomEdit As EventHandler(Of InitCustomEditEventArgs)
+        Public Event EndCustomEdit As EventHandler(Of EndCustomEditEventArgs)
+        Public Event ExpandingRow As EventHandler(Of RowActionCancelEventArgs)
+
+        Private Function FormattedRow(index As Integer) As GridEXRow
+            Dim r As GridEXRow = Nothing
+            If _formatted.TryGetValue(index, r) Then Return r
+            Dim cm = Manager()
+            If cm Is Nothing OrElse index >= cm.Count Then Return Nothing
+            r = MakeRow(TryCast(cm.List(index), DataRowView))
+            RaiseEvent FormattingRow(Me, New RowLoadEventArgs(r))
+            _formatted(index) = r
+            Return r
+        End Function
+
+        Private Sub Grid_CellFormatting(sender As Object, e As DataGridViewCellFormattingEventArgs) Handles _grid.CellFormatting
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim r = FormattedRow(e.RowIndex)
+            If r Is Nothing Then Return
+            For Each fc In _root.FormatConditions.List
+                If fc.Matches(r.DataRow) Then
+                    If Not fc.FormatStyle.BackColor.IsEmpty Then e.CellStyle.BackColor = fc.FormatStyle.BackColor
+                    If Not fc.FormatStyle.ForeColor.IsEmpty Then e.CellStyle.ForeColor = fc.FormatStyle.ForeColor
+                End If
+            Next
+            For Each cell In r.Cells.Cells.Values
+                If cell.TextSet AndAlso cell.Column.ViewColumn IsNot Nothing AndAlso cell.Column.ViewColumn.Index = e.ColumnIndex Then
+                    e.Value = cell.Text
+                    e.FormattingApplied = True
+                End If
+            Next
+        End Sub
+
+        Private Sub Grid_SelectionChanged(sender As Object, e As EventArgs) Handles _grid.SelectionChanged
+            RaiseEvent SelectionChanged(Me, e)
+        End Sub
+
+        Private Sub Grid_RowValidating(sender As Object, e As DataGridViewCellCancelEventArgs) Handles _grid.RowValidating
+            Dim row = TryCast(If(e.RowIndex < _grid.Rows.Count, _grid.Rows(e.RowIndex).DataBoundItem, Nothing), DataRowView)
+            If row Is Nothing Then Return
+            Dim c As New CancelEventArgs
+            If row.IsNew Then
+                RaiseEvent AddingRecord(Me, c)
+                _validated = If(c.Cancel, Nothing, "added")
+            ElseIf row.IsEdit Then
+                RaiseEvent UpdatingRecord(Me, c)
+                _validated = If(c.Cancel, Nothing, "updated")
+            End If
+            e.Cancel = c.Cancel
+        End Sub
+
+        Private Sub Grid_RowValidated(sender As Object, e As DataGridViewCellEventArgs) Handles _grid.RowValidated
+            Dim kind = _validated
+            _validated = Nothing
+            If kind = "added" Then RaiseEvent RecordAdded(Me, EventArgs.Empty)
+            If kind = "updated" Then RaiseEvent RecordUpdated(Me, EventArgs.Empty)
+        End Sub
+
+        Private Sub Grid_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles _grid.UserDeletingRow
+            Dim c As New CancelEventArgs
+            RaiseEvent DeletingRecords(Me, c)
+            e.Cancel = c.Cancel
+        End Sub
+
+        Private Sub Grid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles _grid.CellValueChanged
+            If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            For Each c In _root.Columns.List
+                If c.ViewColumn IsNot Nothing AndAlso c.ViewColumn.Index = e.ColumnIndex Then RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(c))
+            Next
+        End Sub
+
+        Private Sub Grid_DoubleClick(sender As Object, e As EventArgs) Handles _grid.DoubleClick
+            OnDoubleClick(e)
+        End Sub
+
+        Private Sub Grid_Click(sender As Object, e As EventArgs) Handles _grid.Click
+            OnClick(e)
+        End Sub
+
+        Private Sub Grid_KeyUp(sender As Object, e As KeyEventArgs) Handles _grid.KeyUp
+            OnKeyUp(e)
+        End Sub
+
+        Protected Overrides Sub OnGotFocus(e As EventArgs)
+            MyBase.OnGotFocus(e)
+            _grid.Focus()
+        End Sub
+
+        Protected Overrides Sub OnContextMenuChanged(e As EventArgs)
+            MyBase.OnContextMenuChanged(e)
+            _grid.ContextMenu = ContextMenu
+        End Sub
+
+        Protected Overrides Sub OnContextMenuStripChanged(e As EventArgs)
+            MyBase.OnContextMenuStripChanged(e)
+            _grid.ContextMenuStrip = ContextMenuStrip
+        End Sub
+#End Region
+
+#Region "Appearance"
+        Private Shared Function IsOn(table As InheritableBoolean, grid As InheritableBoolean, byDefault As Boolean) As Boolean
+            If table <> InheritableBoolean.Default Then Return table = InheritableBoolean.True
+            If grid <> InheritableBoolean.Default Then Return grid = InheritableBoolean.True
+            Return byDefault
+        End Function
+
+        Private Sub ApplySettings()
+            _grid.ReadOnly = Not IsOn(_root.AllowEdit, _allowEdit, True)
+            _grid.AllowUserToAddRows = IsOn(_root.AllowAddNew, _allowAddNew, False)
+            _grid.AllowUserToDeleteRows = IsOn(_root.AllowDelete, _allowDelete, False)
+            Select Case _borderStyle
+                Case BorderStyle.None : _grid.BorderStyle = System.Windows.Forms.BorderStyle.None
+                Case BorderStyle.Flat, BorderStyle.FixedSingle, BorderStyle.SingleBorder : _grid.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+                Case Else : _grid.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+            End Select
+            Select Case _gridLines
+                Case GridLines.None : _grid.CellBorderStyle = DataGridViewCellBorderStyle.None
+                Case GridLines.Horizontal : _grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleHorizontal
+                Case GridLines.Vertical : _grid.CellBorderStyle = DataGridViewCellBorderStyle.SingleVertical
+                Case Else : _grid.CellBorderStyle = DataGridViewCellBorderStyle.Single
+            End Select
+            If Not _gridLineColor.IsEmpty Then _grid.GridColor = _gridLineColor
+            _grid.RowHeadersVisible = _rowHeaders = InheritableBoolean.True
+            _grid.ColumnHeadersVisible = _columnHeaders <> InheritableBoolean.False
+            _grid.MultiSelect = _selectionMode = SelectionMode.MultipleSelection
+            _grid.AutoSizeColumnsMode = If(_columnAutoResize, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+            Dim alt = If(_alternatingColors AndAlso Not AlternatingRowFormatStyle.BackColor.IsEmpty, AlternatingRowFormatStyle.BackColor, Color.Empty)
+            _grid.AlternatingRowsDefaultCellStyle.BackColor = alt
+            If Not RowFormatStyle.BackColor.IsEmpty Then _grid.DefaultCellStyle.BackColor = RowFormatStyle.BackColor
+            If Not RowFormatStyle.ForeColor.IsEmpty Then _grid.DefaultCellStyle.ForeColor = RowFormatStyle.ForeColor
+            If Not SelectedFormatStyle.BackColor.IsEmpty Then _grid.DefaultCellStyle.SelectionBackColor = SelectedFormatStyle.BackColor
+            If Not SelectedFormatStyle.ForeColor.IsEmpty Then _grid.DefaultCellStyle.SelectionForeColor = SelectedFormatStyle.ForeColor
+            If Not HeaderFormatStyle.BackColor.IsEmpty Then
+                _grid.EnableHeadersVisualStyles = False
+                _grid.ColumnHeadersDefaultCellStyle.BackColor = HeaderFormatStyle.BackColor
+            End If
+            If Not HeaderFormatStyle.ForeColor.IsEmpty Then _grid.ColumnHeadersDefaultCellStyle.ForeColor = HeaderFormatStyle.ForeColor
+        End Sub
+
+        Public Property AllowEdit As InheritableBoolean
+            Get
+                Return _allowEdit
+            End Get
+            Set(value As InheritableBoolean)
+                _allowEdit = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property AllowDelete As InheritableBoolean
+            Get
+                Return _allowDelete
+            End Get
+            Set(value As InheritableBoolean)
+                _allowDelete = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property AllowAddNew As InheritableBoolean
+            Get
+                Return _allowAddNew
+            End Get
+            Set(value As InheritableBoolean)
+                _allowAddNew = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property BorderStyle As BorderStyle
+            Get
+                Return _borderStyle
+            End Get
+            Set(value As BorderStyle)
+                _borderStyle = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property GridLines As GridLines
+            Get
+                Return _gridLines
+            End Get
+            Set(value As GridLines)
+                _gridLines = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property GridLineColor As Color
+            Get
+                Return _gridLineColor
+            End Get
+            Set(value As Color)
+                _gridLineColor = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property RowHeaders As InheritableBoolean
+            Get
+                Return _rowHeaders
+            End Get
+            Set(value As InheritableBoolean)
+                _rowHeaders = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property ColumnHeaders As InheritableBoolean
+            Get
+                Return _columnHeaders
+            End Get
+            Set(value As InheritableBoolean)
+                _columnHeaders = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property SelectionMode As SelectionMode
+            Get
+                Return _selectionMode
+            End Get
+            Set(value As SelectionMode)
+                _selectionMode = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property ColumnAutoResize As Boolean
+            Get
+                Return _columnAutoResize
+            End Get
+            Set(value As Boolean)
+                _columnAutoResize = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public Property AlternatingColors As Boolean
+            Get
+                Return _alternatingColors
+            End Get
+            Set(value As Boolean)
+                _alternatingColors = value
+                ApplySettings()
+            End Set
+        End Property
+
+        Public ReadOnly Property AlternatingRowFormatStyle As New GridEXFormatStyle
+        Public ReadOnly Property HeaderFormatStyle As New GridEXFormatStyle
+        Public ReadOnly Property RowFormatStyle As New GridEXFormatStyle
+        Public ReadOnly Property SelectedFormatStyle As New GridEXFormatStyle
+        Public ReadOnly Property GroupRowFormatStyle As New GridEXFormatStyle
+        Public ReadOnly Property RowWithErrorsFormatStyle As New GridEXFormatStyle
+        Public ReadOnly Property ControlStyle As New GridEXControlStyle
+        Public ReadOnly Property EditorsControlStyle As New EditorsControlStyle
+
+        Public Property DesignTimeLayout As GridEXLayout
+        Public Property TotalRow As InheritableBoolean
+            Get
+                Return _totalRow
+            End Get
+            Set(value As InheritableBoolean)
+                _totalRow = value
+                _totals.Visible = value = InheritableBoolean.True
+            End Set
+        End Property
+
+        Public Property GroupByBoxVisible As Boolean
+        Public Property RecordNavigator As Boolean
+        Public Property RecordNavigatorText As String
+        Public Property EmptyRows As Boolean
+        Public Property GridLineStyle As GridLineStyle
+        Public Property FlatBorderColor As Color
+        Public Property FlatBorderInHeaders As Boolean
+        Public Property HasEditorsControlStyle As Boolean
+        Public Property ThemedAreas As ThemedArea
+        Public Property GroupMode As GroupMode
+        Public Property RepeatHeaders As InheritableBoolean
+        Public Property AutomaticSort As Boolean = True
+        Public Property ExternalImageList As ImageList
+        Public Property FilterMode As FilterMode
+        Public Property CardWidth As Integer
+        Public Property View As View
+        Public Property TableSpacing As Integer
+        Public Property ExpandableCards As Boolean
+        Public Property BlendColor As Color
+#End Region
+
+    End Class
+
+End Namespace
