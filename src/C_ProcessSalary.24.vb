@@ -32,20 +32,20 @@ Partial Public Class C_ProcessSalary
             If C_Salary.V_Month = "01" And CkPeriodSP = 0 Then
                 SumOldAmount = 0
             ElseIf CkPeriodSP = 1 And C_Salary.V_Month = "01" Then
-                sqlStr = sqlSumAmount & " where " & TmpYearPastSP & " and PRT_Payment.IncomeAuto='" & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & " "
+                sqlStr = LoadSQLPayroll.sqlSumAmount & " where " & TmpYearPastSP & " and PRT_Payment.IncomeAuto='" & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & " "
                 daTmp.GetDataset(dsTmp, sqlStr, "Tmp")
                 SumOldAmount = Val(dsTmp.Tables("Tmp").Rows(0).Item("Sum") & "")
             ElseIf CkPeriodSP = 1 And (ChkCust = "isuzuoperation" Or ChkCust = "jalmetec") And Type = "E8" Then
-                sqlStr = sqlSumAmount & " where " & TmpYearPastSP & " and PRT_Payment.IncomeAuto='" & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & " "
+                sqlStr = LoadSQLPayroll.sqlSumAmount & " where " & TmpYearPastSP & " and PRT_Payment.IncomeAuto='" & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & " "
                 daTmp.GetDataset(dsTmp, sqlStr, "Tmp")
                 SumOldAmount = Val(dsTmp.Tables("Tmp").Rows(0).Item("Sum") & "")
             Else
-                sqlStr = sqlSumAmount & " where " & TmpYearPast & " and PRT_Payment.IncomeAuto='" & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & " "
+                sqlStr = LoadSQLPayroll.sqlSumAmount & " where " & TmpYearPast & " and PRT_Payment.IncomeAuto='" & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & " "
                 daTmp.GetDataset(dsTmp, sqlStr, "Tmp")
                 SumOldAmount = Val(dsTmp.Tables("Tmp").Rows(0).Item("Sum") & "")
             End If
 
-            sqlStr = sqlSumAmount & " where PayYear + PayMonth =  '" & YM & "' and PRT_Payment.IncomeAuto='" _
+            sqlStr = LoadSQLPayroll.sqlSumAmount & " where PayYear + PayMonth =  '" & YM & "' and PRT_Payment.IncomeAuto='" _
             & Type & "' and PR_ConfigIncome.ID_Company = " & CompanyID & "  and PRT_Payment.PersonID='" _
             & C_Salary.V_PersonID & "' "
             daPay.GetDataset(dsPay, sqlStr, "Pay")

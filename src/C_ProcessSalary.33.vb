@@ -91,7 +91,7 @@ Partial Public Class C_ProcessSalary
             If ds.Tables("TmpIncomeAuto").Rows.Count > 0 Then
                 IncomeFFC_E_1_5 = CLng(ds.Tables("TmpIncomeauto").Rows(0).Item("IncomeAuto"))
             End If
-            chk_Flagsnc = V_FCChk And ChkCust = "snc"
+            chk_Flagsnc = C_Salary.V_FCChk And ChkCust = "snc"
             If chk_Flagsnc = True Then
                 ' The loop below copies V_FCPayCom and V_FCPayEmp into matching rows, so this call
                 ' has to come before the loop.
@@ -134,11 +134,11 @@ Partial Public Class C_ProcessSalary
             If ds.Tables("TmpIncomeAuto").Rows.Count > 0 Then
                 IncomeAutoShare_E_1_5 = CLng(ds.Tables("TmpIncomeauto").Rows(0).Item("IncomeAuto"))
             End If
-            chk_Flagtransition = V_ShareType <> "" And ChkCust = "Transition"
+            chk_Flagtransition = C_Salary.V_ShareType <> "" And ChkCust = "Transition"
             If chk_Flagtransition = True Then
                 Call Cal_ProvidentFShare()
             End If
-            chk_Flagtransition = V_ShareType <> ""
+            chk_Flagtransition = C_Salary.V_ShareType <> ""
             If chk_Flagtransition = True Then
                 Call Cal_ProvidentFShare()
             End If
@@ -151,8 +151,8 @@ Partial Public Class C_ProcessSalary
                 ' In SSFPay mode for these clients the row is built from V_IncomeAutoYkk and the
                 ' other V_*Ykk settings instead of dr. LoadAllow must contain that IncomeAuto; an
                 ' empty Select result makes drAllow(0) throw.
-                If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                    Dim drAllow As DataRow() = dsLoadAllow.Tables("LoadAllow").Select("IncomeAuto='" & V_IncomeAutoYkk & "'")
+                If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                    Dim drAllow As DataRow() = dsLoadAllow.Tables("LoadAllow").Select("IncomeAuto='" & C_Salary.V_IncomeAutoYkk & "'")
                     chkString = "" & drAllow(0).Item("IncomeAuto") & "  " & drAllow(0).Item("IncomeNameT") & "" : Call File_WriteLine(chkString)
                 Else
                     Dim drAllow As DataRow() = dsLoadAllow.Tables("LoadAllow").Select("IncomeAuto='" & dr("IncomeAuto") & "'")
@@ -166,32 +166,32 @@ Partial Public Class C_ProcessSalary
                 dsAmount.Clear()
             Catch ex As Exception
             End Try
-            If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                sqlStr = "select  PRT_Amount.PersonID, PRT_Amount.AmountPeriod, PRT_Amount.AmountMonth,PRT_Amount.AmountYear, PRT_Amount.IncomeAuto, PRT_Amount.AmountMoney, PR_ConfigIncome.IncomeType from PRT_Amount INNER JOIN PR_ConfigIncome ON PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto where AmountPeriod = '" & Trim(V_Period).PadLeft(2, "0") & "' and AmountMonth='" & Trim(V_Month).PadLeft(2, "0") & "' and AmountYear='" & V_Year & "' and PRT_Amount.IncomeAuto='" & V_IncomeAutoYkk & "'  and PersonID='" & V_PersonID & "'  and PR_ConfigIncome.ID_Company = " & CompanyID & "   "
+            If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                sqlStr = "select  PRT_Amount.PersonID, PRT_Amount.AmountPeriod, PRT_Amount.AmountMonth,PRT_Amount.AmountYear, PRT_Amount.IncomeAuto, PRT_Amount.AmountMoney, PR_ConfigIncome.IncomeType from PRT_Amount INNER JOIN PR_ConfigIncome ON PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto where AmountPeriod = '" & Trim(C_Salary.V_Period).PadLeft(2, "0") & "' and AmountMonth='" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and AmountYear='" & C_Salary.V_Year & "' and PRT_Amount.IncomeAuto='" & C_Salary.V_IncomeAutoYkk & "'  and PersonID='" & C_Salary.V_PersonID & "'  and PR_ConfigIncome.ID_Company = " & CompanyID & "   "
             Else
                 sqlStr = "select  PRT_Amount.PersonID, PRT_Amount.AmountPeriod, PRT_Amount.AmountMonth,PRT_Amount.AmountYear, PRT_Amount.IncomeAuto, PR_ConfigIncome.IncomeCode, PRT_Amount.AmountMoney, PR_ConfigIncome.IncomeType, 0 as AmountTotalnissinthai ,0 as AmountTotalBaseOTFix, PRT_Amount.CurrencyID" & _
-                " from PRT_Amount INNER JOIN PR_ConfigIncome ON PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto where AmountPeriod = '" & Trim(V_Period).PadLeft(2, "0") & "' and AmountMonth='" & Trim(V_Month).PadLeft(2, "0") & "' and AmountYear='" & V_Year & "' and PRT_Amount.IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "'  and PR_ConfigIncome.ID_Company = " & CompanyID & "   "
+                " from PRT_Amount INNER JOIN PR_ConfigIncome ON PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto where AmountPeriod = '" & Trim(C_Salary.V_Period).PadLeft(2, "0") & "' and AmountMonth='" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and AmountYear='" & C_Salary.V_Year & "' and PRT_Amount.IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "'  and PR_ConfigIncome.ID_Company = " & CompanyID & "   "
             End If
             daAmount.GetDataset(dsAmount, sqlStr, "Amount")
-            If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
+            If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
                 ' Flag settings come from the V_*Ykk variables, so the flags of the config row dr
                 ' play no part in this mode.
-                dAmount = _dTAmount.NewRow
-                dAmount.Item("IncomeAuto") = V_IncomeAutoYkk
-                dAmount.Item("IncomeFix") = V_IncomeFixYkk
-                dAmount.Item("IncomeTax") = V_IncomeTaxYkk
-                dAmount.Item("IncomeSSF") = V_IncomeSSFYkk
-                dAmount.Item("IncomePF") = V_IncomePFYkk
-                dAmount.Item("IncomeOT") = V_IncomeOTYkk
-                dAmount.Item("IncomeType") = V_IncomeTypeYkk
-                dAmount.Item("IncomeAB") = V_IncomeABYkk
-                dAmount.Item("IncomeLE") = V_IncomeLEYkk
-                dAmount.Item("IncomeLA") = V_IncomeLAYkk
-                dAmount.Item("IncomeER") = V_IncomeERYkk
-                dAmount.Item("Prorate") = V_ProrateYkk
-                dAmount.Item("Income20") = V_Income20Ykk
+                dAmount = C_Salary._dTAmount.NewRow
+                dAmount.Item("IncomeAuto") = C_Salary.V_IncomeAutoYkk
+                dAmount.Item("IncomeFix") = C_Salary.V_IncomeFixYkk
+                dAmount.Item("IncomeTax") = C_Salary.V_IncomeTaxYkk
+                dAmount.Item("IncomeSSF") = C_Salary.V_IncomeSSFYkk
+                dAmount.Item("IncomePF") = C_Salary.V_IncomePFYkk
+                dAmount.Item("IncomeOT") = C_Salary.V_IncomeOTYkk
+                dAmount.Item("IncomeType") = C_Salary.V_IncomeTypeYkk
+                dAmount.Item("IncomeAB") = C_Salary.V_IncomeABYkk
+                dAmount.Item("IncomeLE") = C_Salary.V_IncomeLEYkk
+                dAmount.Item("IncomeLA") = C_Salary.V_IncomeLAYkk
+                dAmount.Item("IncomeER") = C_Salary.V_IncomeERYkk
+                dAmount.Item("Prorate") = C_Salary.V_ProrateYkk
+                dAmount.Item("Income20") = C_Salary.V_Income20Ykk
             Else
-                dAmount = _dTAmount.NewRow
+                dAmount = C_Salary._dTAmount.NewRow
                 dAmount.Item("IncomeAuto") = dr("IncomeAuto")
                 dAmount.Item("IncomeFix") = dr("IncomeFix")
                 dAmount.Item("IncomeTax") = dr("IncomeTax")
@@ -207,7 +207,7 @@ Partial Public Class C_ProcessSalary
                 dAmount.Item("Income20") = dr("Income20")
                 dAmount.Item("AmountTotalnissinthai") = Val(dr("AmountTotalnissinthai") & "")
                 dAmount.Item("IncomeCode") = Val(dr("IncomeCode") & "")
-                V_IncomeCode = dAmount.Item("IncomeCode")
+                C_Salary.V_IncomeCode = dAmount.Item("IncomeCode")
                 dAmount.Item("AmountTotalBaseOTFix") = Val(dr("AmountTotalBaseOTFix") & "")
                 If ChkCust = "agcauto" Then
                     Try
@@ -222,8 +222,8 @@ Partial Public Class C_ProcessSalary
             If dsAmount.Tables("Amount").Rows.Count > 0 Then
                 ' For these clients a non-zero V_SSFAddIncomYKK replaces the stored amount.
                 ' H_AmountSalary below still takes the stored amount.
-                If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_SSFAddIncomYKK <> 0 Then
-                    dAmount.Item("AmountMoney") = V_SSFAddIncomYKK
+                If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_SSFAddIncomYKK <> 0 Then
+                    dAmount.Item("AmountMoney") = C_Salary.V_SSFAddIncomYKK
                 Else
                     dAmount.Item("AmountMoney") = dsAmount.Tables("Amount").Rows(0).Item("AmountMoney")
                 End If
@@ -251,19 +251,19 @@ Partial Public Class C_ProcessSalary
             ' Either override replaces the PRT_Amount value and any currency conversion.
             Select Case dAmount.Item("IncomeAuto")
                 Case IncomeFFC_C_1_5
-                    dAmount.Item("AmountMoney") = V_FCPayCom
+                    dAmount.Item("AmountMoney") = C_Salary.V_FCPayCom
                 Case IncomeFFC_C_5_UP
-                    dAmount.Item("AmountMoney") = V_FCPayCom
+                    dAmount.Item("AmountMoney") = C_Salary.V_FCPayCom
                 Case IncomeFFC_E_1_5
-                    dAmount.Item("AmountMoney") = V_FCPayEmp
+                    dAmount.Item("AmountMoney") = C_Salary.V_FCPayEmp
             End Select
             Select Case dAmount.Item("IncomeAuto")
                 Case IncomeAutoShare_C_1_5
-                    dAmount.Item("AmountMoney") = V_SharePayCom
+                    dAmount.Item("AmountMoney") = C_Salary.V_SharePayCom
                 Case IncomeAutoShare_C_5_UP
-                    dAmount.Item("AmountMoney") = V_SharePayCom
+                    dAmount.Item("AmountMoney") = C_Salary.V_SharePayCom
                 Case IncomeAutoShare_E_1_5
-                    dAmount.Item("AmountMoney") = V_SharePayEmp
+                    dAmount.Item("AmountMoney") = C_Salary.V_SharePayEmp
             End Select
 
             ' Val(x & "") reads a DBNull AmountTotal as 0, so on a new row AmountTotal starts as
@@ -288,15 +288,15 @@ Partial Public Class C_ProcessSalary
                 If CK_File = True Then
                     If ChkRoundFlag = True Then chkString = "มีการปัดเศษเป็น =  " & dAmount.Item("AmountTotal") : Call File_WriteLine(chkString)
                 End If
-                A_SumTax = A_SumTax + dAmount.Item("AmountTotal")
+                C_Salary.A_SumTax = C_Salary.A_SumTax + dAmount.Item("AmountTotal")
 
-                If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                    dvPersonTaxCom.RowFilter = "IncomeAuto= '" & V_IncomeAutoYkk & "' "
+                If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                    dvPersonTaxCom.RowFilter = "IncomeAuto= '" & C_Salary.V_IncomeAutoYkk & "' "
                 Else
                     dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                 End If
                 If dvPersonTaxCom.Count <> 0 Then
-                    A_SumTaxCom = A_SumTaxCom + dAmount.Item("AmountTotal")
+                    C_Salary.A_SumTaxCom = C_Salary.A_SumTaxCom + dAmount.Item("AmountTotal")
                 End If
             Else
                 Call IncomeRound(dr("IncomeAuto"), dAmount.Item("AmountTotal"), dAmount.Item("AmountTotal"), ChkRoundFlag)
@@ -307,20 +307,20 @@ Partial Public Class C_ProcessSalary
             dAmount.Item("ChkTax") = False
             ' Each Chk flag needs both the income's own setting and the matching employee switch.
             ' Either one False leaves the flag False.
-            If dAmount.Item("IncomeTax") = True And V_TaxChk = True Then
+            If dAmount.Item("IncomeTax") = True And C_Salary.V_TaxChk = True Then
                 dAmount.Item("ChkTax") = True
             End If
             dAmount.Item("ChkSSF") = False
-            If dAmount.Item("IncomeSSF") = True And V_SSFChk = True Then
+            If dAmount.Item("IncomeSSF") = True And C_Salary.V_SSFChk = True Then
                 dAmount.Item("ChkSSF") = True
             End If
             dAmount.Item("ChkPF") = False
-            If dAmount.Item("IncomePF") = True And V_PFChk = True Then
+            If dAmount.Item("IncomePF") = True And C_Salary.V_PFChk = True Then
                 dAmount.Item("ChkPF") = True
             End If
 
             dAmount.Item("Chk20") = False
-            If dAmount.Item("Income20") = True And V_20Chk = True Then
+            If dAmount.Item("Income20") = True And C_Salary.V_20Chk = True Then
                 dAmount.Item("Chk20") = True
             End If
             ' iAmountTotalAllow is assigned only further down in this iteration. At this point
@@ -342,9 +342,9 @@ Partial Public Class C_ProcessSalary
             ' In a normal run (CkPeriodSP = 0) fixed records with PeriodTotal 0 are left out. A
             ' special run reads every record for the income.
             If CkPeriodSP = 0 Then
-                sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID= " & V_PersonID & " and ( PeriodTotal <> 0  or  PeriodTotal = null) "
+                sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID= " & C_Salary.V_PersonID & " and ( PeriodTotal <> 0  or  PeriodTotal = null) "
             Else
-                sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID= " & V_PersonID & " "
+                sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID= " & C_Salary.V_PersonID & " "
             End If
             daAmountFix.GetDataset(dsAmountFix, sqlStr, "AmountFix")
             ' Position-based fixed income for this client: a non-zero PRT_IncomePosition amount
@@ -394,13 +394,13 @@ Partial Public Class C_ProcessSalary
                         End If
                         'Prorate 
                         If dAmount.Item("Prorate") = False Then
-                            V_ProAmountFix = "N"
+                            C_Salary.V_ProAmountFix = "N"
                             ' Format with "#0.00" rounds to two decimals through a string before
                             ' the value is stored in a Double. Example: 1234.567 becomes "1234.57"
                             ' and then 1234.57.
                             TmpMonthAmountFix = Format(FuncGetAmountFixNProrateDaicel(dr("IncomeAuto")), "#0.00")
                         Else
-                            V_ProAmountFix = "Y"
+                            C_Salary.V_ProAmountFix = "Y"
                             TmpMonthAmountFix = Format(FuncGetAmountFixDaicel(dr("IncomeAuto")), "#0.00")
                         End If
                         If iAmountTotalAllow = 0 Then
@@ -418,19 +418,19 @@ Partial Public Class C_ProcessSalary
                                 dAmount.Item("AmountMoney") = TmpMonthAmountFix
                                 PeriodTotalFixAmount = TmpMonthAmountFix
                             End If
-                            A_SumFixTax = A_SumFixTax + dAmount.Item("AmountMoney")
+                            C_Salary.A_SumFixTax = C_Salary.A_SumFixTax + dAmount.Item("AmountMoney")
                             If dAmount.Item("IncomeFix") = True Then
                                 PeriodMaxFix = 1
-                                A_SumTotalTax = A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                C_Salary.A_SumTotalTax = C_Salary.A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                                 dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                                 If dvPersonTaxCom.Count <> 0 Then
-                                    A_SumTotalTaxCom = A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                    C_Salary.A_SumTotalTaxCom = C_Salary.A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                                 End If
                             Else
-                                A_SumTax = A_SumTax + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumTax = C_Salary.A_SumTax + dAmount.Item("AmountMoney")
                                 dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                                 If dvPersonTaxCom.Count <> 0 Then
-                                    A_SumTaxCom = A_SumTaxCom + dAmount.Item("AmountMoney")
+                                    C_Salary.A_SumTaxCom = C_Salary.A_SumTaxCom + dAmount.Item("AmountMoney")
                                 End If
                             End If
                         End If
@@ -438,7 +438,7 @@ Partial Public Class C_ProcessSalary
                         ' the other totals keep the amount even when the current period is
                         ' switched off; only AmountMoney and PeriodTotalFixAmount are cleared. A
                         ' DBNull or False flag, or any period outside 01 to 05, zeroes the amount.
-                        Select Case V_Period
+                        Select Case C_Salary.V_Period
                             Case "01"
                                 If IsDBNull(dsAmountFix.Tables("AmountFixdaicel").Rows(0).Item("Period1")) Then
                                     dAmount.Item("AmountMoney") = 0
@@ -515,7 +515,7 @@ Partial Public Class C_ProcessSalary
                             Else
                                 TmpAmtFix = 0
                             End If
-                            sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "' "
+                            sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "' "
                             Try
                                 ds.Tables("MonthAmountFix").Clear()
                             Catch ex As Exception
@@ -524,7 +524,7 @@ Partial Public Class C_ProcessSalary
                             If iAmountTotalAllow = 0 Then
                                 dAmount.Item("MonthAmountMoney") = 0
                             Else
-                                If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" And ds.Tables("MonthAmountFix").Rows.Count = 0 Then
+                                If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" And ds.Tables("MonthAmountFix").Rows.Count = 0 Then
                                     dAmount.Item("MonthAmountMoney") = 0
                                 Else
                                     If ChkEdit = "yes" Then
@@ -536,10 +536,10 @@ Partial Public Class C_ProcessSalary
                             End If
                             'Prorate 
                             If dAmount.Item("Prorate") = False Then
-                                V_ProAmountFix = "N"
+                                C_Salary.V_ProAmountFix = "N"
                                 TmpMonthAmountFix = Format(FuncGetAmountFixNProrate(dr("IncomeAuto")), "#0.00")
                             Else
-                                V_ProAmountFix = "Y"
+                                C_Salary.V_ProAmountFix = "Y"
                                 ' TmpAmountFixNew is the per-period share of the monthly amount.
                                 ' Example: 3000 with PeriodTotal 2 gives 1500.
                                 TmpAmountFixNew = ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") / PeriodTotalAmountFix
@@ -571,41 +571,41 @@ Partial Public Class C_ProcessSalary
                                 If CK_File = True Then
                                     If ChkRoundFlag = True Then chkString = "มีการปัดเศษเป็น =  " & dAmount.Item("AmountMoney") : Call File_WriteLine(chkString)
                                 End If
-                                A_SumFixTax = A_SumFixTax + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumFixTax = C_Salary.A_SumFixTax + dAmount.Item("AmountMoney")
                                 ' Partial month: when the record's PeriodTotal differs from
                                 ' V_TotalPeriod, a non-null Period1 in period 01 or Period3 in
                                 ' period 03 resets A_SumFixTaxPer to 0 instead of adding. In a
                                 ' full month the amount is always added.
-                                If PeriodTotalAmountFix <> V_TotalPeriod Then ' คิดเงินไม่เต็มเดือน
+                                If PeriodTotalAmountFix <> C_Salary.V_TotalPeriod Then ' คิดเงินไม่เต็มเดือน
                                     If Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1")) And TmpPeriod = "01" Then
-                                        A_SumFixTaxPer = 0
+                                        C_Salary.A_SumFixTaxPer = 0
                                     ElseIf Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period3")) And TmpPeriod = "03" Then
-                                        A_SumFixTaxPer = 0
+                                        C_Salary.A_SumFixTaxPer = 0
                                     Else
-                                        A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                        C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                                     End If
                                 Else
-                                    A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                    C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                                 End If
                                 If dAmount.Item("IncomeFix") = True Then
                                     PeriodMaxFix = dsAmountFix.Tables("AmountFix").Rows(0).Item("PeriodMax")
-                                    A_SumTotalTax = A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                    C_Salary.A_SumTotalTax = C_Salary.A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                                     dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                                     If dvPersonTaxCom.Count <> 0 Then
-                                        A_SumTotalTaxCom = A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                        C_Salary.A_SumTotalTaxCom = C_Salary.A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                                     End If
                                 Else
-                                    A_SumTax = A_SumTax + dAmount.Item("AmountMoney")
+                                    C_Salary.A_SumTax = C_Salary.A_SumTax + dAmount.Item("AmountMoney")
                                     dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                                     If dvPersonTaxCom.Count <> 0 Then
-                                        A_SumTaxCom = A_SumTaxCom + dAmount.Item("AmountMoney")
+                                        C_Salary.A_SumTaxCom = C_Salary.A_SumTaxCom + dAmount.Item("AmountMoney")
                                     End If
                                 End If
                             End If
                             ' Same period rule as the position-based branch. The tax sums above
                             ' have already taken the amount, so zeroing here affects only the row
                             ' and PeriodTotalFixAmount.
-                            Select Case V_Period
+                            Select Case C_Salary.V_Period
                                 Case "01"
                                     If IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1")) Then
                                         dAmount.Item("AmountMoney") = 0
@@ -667,7 +667,7 @@ Partial Public Class C_ProcessSalary
                         ' V_EmpEndDate = Date.MinValue means no end date. An end date on or before
                         ' the period start zeroes the fixed amount even when the record says to
                         ' pay it.
-                        If V_EmpEndDate <> Date.MinValue And V_EmpEndDate <= V_PeriodDateStartWork Then
+                        If C_Salary.V_EmpEndDate <> Date.MinValue And C_Salary.V_EmpEndDate <= C_Salary.V_PeriodDateStartWork Then
                             dAmount.Item("AmountMoney") = 0
                             PeriodTotalFixAmount = 0
                         End If
@@ -688,7 +688,7 @@ Partial Public Class C_ProcessSalary
                         Else
                             TmpAmtFix = 0
                         End If
-                        sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "' "
+                        sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "' "
                         Try
                             ds.Tables("MonthAmountFix").Clear()
                         Catch ex As Exception
@@ -705,10 +705,10 @@ Partial Public Class C_ProcessSalary
                         End If
                         'Prorate 
                         If dAmount.Item("Prorate") = False Then
-                            V_ProAmountFix = "N"
+                            C_Salary.V_ProAmountFix = "N"
                             TmpMonthAmountFix = Format(FuncGetAmountFixNProrate(dr("IncomeAuto")), "#0.00")
                         Else
-                            V_ProAmountFix = "Y"
+                            C_Salary.V_ProAmountFix = "Y"
                             TmpAmountFixNew = ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") / PeriodTotalAmountFix
                             TmpMonthAmountFix = Format(FuncGetAmountFix(dr("IncomeAuto")), "#0.00")
                             If ChkEdit = "yes" Then TmpMonthAmountFix = H_AmountEdit
@@ -738,38 +738,38 @@ Partial Public Class C_ProcessSalary
                             If CK_File = True Then
                                 If ChkRoundFlag = True Then chkString = "มีการปัดเศษเป็น =  " & dAmount.Item("AmountMoney") : Call File_WriteLine(chkString)
                             End If
-                            A_SumFixTax = A_SumFixTax + dAmount.Item("AmountMoney")
+                            C_Salary.A_SumFixTax = C_Salary.A_SumFixTax + dAmount.Item("AmountMoney")
                             ' Same partial-month rule as above. Only a non-null flag is tested,
                             ' not its value.
-                            If PeriodTotalAmountFix <> V_TotalPeriod Then ' คิดเงินไม่เต็มเดือน
+                            If PeriodTotalAmountFix <> C_Salary.V_TotalPeriod Then ' คิดเงินไม่เต็มเดือน
                                 If Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1")) And TmpPeriod = "01" Then
-                                    A_SumFixTaxPer = 0
+                                    C_Salary.A_SumFixTaxPer = 0
                                 ElseIf Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period3")) And TmpPeriod = "03" Then
-                                    A_SumFixTaxPer = 0
+                                    C_Salary.A_SumFixTaxPer = 0
                                 Else
-                                    A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                    C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                                 End If
                             Else
-                                A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                             End If
                             If dAmount.Item("IncomeFix") = True Then
                                 PeriodMaxFix = dsAmountFix.Tables("AmountFix").Rows(0).Item("PeriodMax")
-                                A_SumTotalTax = A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                C_Salary.A_SumTotalTax = C_Salary.A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                                 dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                                 If dvPersonTaxCom.Count <> 0 Then
-                                    A_SumTotalTaxCom = A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                    C_Salary.A_SumTotalTaxCom = C_Salary.A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                                 End If
                             Else
-                                A_SumTax = A_SumTax + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumTax = C_Salary.A_SumTax + dAmount.Item("AmountMoney")
                                 dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                                 If dvPersonTaxCom.Count <> 0 Then
-                                    A_SumTaxCom = A_SumTaxCom + dAmount.Item("AmountMoney")
+                                    C_Salary.A_SumTaxCom = C_Salary.A_SumTaxCom + dAmount.Item("AmountMoney")
                                 End If
                             End If
                         End If
                         ' Same period rule. The tax totals were taken before this point and are
                         ' not reduced when the period flag is off.
-                        Select Case V_Period
+                        Select Case C_Salary.V_Period
                             Case "01"
                                 If IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1")) Then
                                     dAmount.Item("AmountMoney") = 0
@@ -830,7 +830,7 @@ Partial Public Class C_ProcessSalary
                     End If
                     ' Same end-date rule: leaving on or before the period start zeroes the fixed
                     ' amount.
-                    If V_EmpEndDate <> Date.MinValue And V_EmpEndDate <= V_PeriodDateStartWork Then
+                    If C_Salary.V_EmpEndDate <> Date.MinValue And C_Salary.V_EmpEndDate <= C_Salary.V_PeriodDateStartWork Then
                         dAmount.Item("AmountMoney") = 0
                         PeriodTotalFixAmount = 0
                     End If
@@ -851,10 +851,10 @@ Partial Public Class C_ProcessSalary
                     Else
                         TmpAmtFix = 0
                     End If
-                    If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                        sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & V_IncomeAutoYkk & "'  and PersonID='" & V_PersonID & "' "
+                    If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                        sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & C_Salary.V_IncomeAutoYkk & "'  and PersonID='" & C_Salary.V_PersonID & "' "
                     Else
-                        sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "' "
+                        sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "' "
                     End If
                     Try
                         ds.Tables("MonthAmountFix").Clear()
@@ -871,7 +871,7 @@ Partial Public Class C_ProcessSalary
                         End Try
                         If TmpAmtFix Then
                             dAmountReal = dsReal.Tables("Real_AmountFix").NewRow
-                            dAmountReal.Item("PersonidReal") = V_PersonID
+                            dAmountReal.Item("PersonidReal") = C_Salary.V_PersonID
                             dAmountReal.Item("IncomeAutoReal") = dr("IncomeAuto")
                             dAmountReal.Item("AmountFixReal") = Val(ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") & "")
                             dsReal.Tables("Real_AmountFix").Rows.Add(dAmountReal)
@@ -882,7 +882,7 @@ Partial Public Class C_ProcessSalary
                         ' is "Y" and PercentSalary is non-zero, the record is read again with
                         ' AmountMoney computed as PercentSalary × base / 100. Example: 5 percent
                         ' of 30000 gives 1500.
-                        If Val(ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") & "") = 0 And V_chkpercent = "Y" Then
+                        If Val(ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") & "") = 0 And C_Salary.V_chkpercent = "Y" Then
                             If Val(ds.Tables("MonthAmountFix").Rows(0).Item("PercentSalary") & "") <> 0 Then
                                 Try
                                     ds.Tables("MonthAmountFix").Clear()
@@ -894,12 +894,12 @@ Partial Public Class C_ProcessSalary
                                 ' change the base is the Salary column of PNT_Person.
                                 If ChkChangeSalaryWork = True Then
                                     If dAmount.Item("Prorate") = True Then
-                                        sqlStr = "select PRT_AmountFix.PersonID,IncomeAuto,Period1,Period2,Period3,Period4,Period5,DateStart,DateEnd,PeriodMax,PeriodTotal,(PercentSalary * " & V_SumSalaryNet & ")/100 as AmountMoney  from PRT_AmountFix  LEFT OUTER JOIN  PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PRT_AmountFix.PersonID='" & V_PersonID & "' "
+                                        sqlStr = "select PRT_AmountFix.PersonID,IncomeAuto,Period1,Period2,Period3,Period4,Period5,DateStart,DateEnd,PeriodMax,PeriodTotal,(PercentSalary * " & C_Salary.V_SumSalaryNet & ")/100 as AmountMoney  from PRT_AmountFix  LEFT OUTER JOIN  PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PRT_AmountFix.PersonID='" & C_Salary.V_PersonID & "' "
                                     Else
-                                        sqlStr = "select PRT_AmountFix.PersonID,IncomeAuto,Period1,Period2,Period3,Period4,Period5,DateStart,DateEnd,PeriodMax,PeriodTotal,(PercentSalary * " & V_SalaryWorkP & ")/100 as AmountMoney  from PRT_AmountFix  LEFT OUTER JOIN  PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PRT_AmountFix.PersonID='" & V_PersonID & "' "
+                                        sqlStr = "select PRT_AmountFix.PersonID,IncomeAuto,Period1,Period2,Period3,Period4,Period5,DateStart,DateEnd,PeriodMax,PeriodTotal,(PercentSalary * " & C_Salary.V_SalaryWorkP & ")/100 as AmountMoney  from PRT_AmountFix  LEFT OUTER JOIN  PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PRT_AmountFix.PersonID='" & C_Salary.V_PersonID & "' "
                                     End If
                                 Else
-                                    sqlStr = "select PRT_AmountFix.PersonID,IncomeAuto,Period1,Period2,Period3,Period4,Period5,DateStart,DateEnd,PeriodMax,PeriodTotal,(PercentSalary * Salary)/100 as AmountMoney   from PRT_AmountFix  LEFT OUTER JOIN  PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PRT_AmountFix.PersonID='" & V_PersonID & "' "
+                                    sqlStr = "select PRT_AmountFix.PersonID,IncomeAuto,Period1,Period2,Period3,Period4,Period5,DateStart,DateEnd,PeriodMax,PeriodTotal,(PercentSalary * Salary)/100 as AmountMoney   from PRT_AmountFix  LEFT OUTER JOIN  PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PRT_AmountFix.PersonID='" & C_Salary.V_PersonID & "' "
                                 End If
                                 da.GetDataset(ds, sqlStr, "MonthAmountFix")
                             End If
@@ -908,7 +908,7 @@ Partial Public Class C_ProcessSalary
                     If iAmountTotalAllow = 0 Then
                         dAmount.Item("MonthAmountMoney") = 0
                     Else
-                        If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" And ds.Tables("MonthAmountFix").Rows.Count = 0 Then
+                        If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" And ds.Tables("MonthAmountFix").Rows.Count = 0 Then
                             dAmount.Item("MonthAmountMoney") = 0
                         Else
 
@@ -933,17 +933,17 @@ Partial Public Class C_ProcessSalary
                     ' calAmountFix runs. Example: 5000 − 300 − 200 = 4500.
                     If ChkCust = "akra" Then
                         If dAmount.Item("Prorate") = False Then
-                            V_ProAmountFix = "N"
+                            C_Salary.V_ProAmountFix = "N"
                             TmpMonthAmountFix = Format(FuncGetAmountFixNProrate(dr("IncomeAuto")), "#0.00")
-                            V_AmountFixALLB = TmpMonthAmountFix
+                            C_Salary.V_AmountFixALLB = TmpMonthAmountFix
                             Call calAmountFix()
-                            TmpMonthAmountFix = V_AmountFixALLB - V_AmountFixAbsent - V_AmountFixLeave
+                            TmpMonthAmountFix = C_Salary.V_AmountFixALLB - C_Salary.V_AmountFixAbsent - C_Salary.V_AmountFixLeave
                         Else
-                            V_ProAmountFix = "Y"
+                            C_Salary.V_ProAmountFix = "Y"
                             TmpMonthAmountFix = Format(FuncGetAmountFix(dr("IncomeAuto")), "#0.00")
-                            V_AmountFixALLB = TmpMonthAmountFix
+                            C_Salary.V_AmountFixALLB = TmpMonthAmountFix
                             Call calAmountFix()
-                            TmpMonthAmountFix = V_AmountFixALLB - V_AmountFixAbsent - V_AmountFixLeave
+                            TmpMonthAmountFix = C_Salary.V_AmountFixALLB - C_Salary.V_AmountFixAbsent - C_Salary.V_AmountFixLeave
                         End If
                         If iAmountTotalAllow = 0 Then
                             dAmount.Item("AmountMoney") = 0
@@ -957,12 +957,12 @@ Partial Public Class C_ProcessSalary
                         TmpPeriodTotalFix = iAmountTotalAllow
                         ' In SSFPay mode the fixed part is always 0; the pay comes only from the
                         ' period amount read earlier.
-                        If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
+                        If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
                             If dAmount.Item("Prorate") = False Then
-                                V_ProAmountFix = "N"
+                                C_Salary.V_ProAmountFix = "N"
                                 TmpMonthAmountFix = 0
                             Else
-                                V_ProAmountFix = "Y"
+                                C_Salary.V_ProAmountFix = "Y"
                                 TmpMonthAmountFix = 0
                             End If
                             If iAmountTotalAllow = 0 Then
@@ -975,15 +975,15 @@ Partial Public Class C_ProcessSalary
 
                         Else
                             If dAmount.Item("Prorate") = False Then
-                                V_ProAmountFix = "N"
+                                C_Salary.V_ProAmountFix = "N"
                                 TmpMonthAmountFix = Format(FuncGetAmountFixNProrate(dr("IncomeAuto")), "#0.00")
                                 If ChkEdit = "yes" Then TmpMonthAmountFix = H_AmountEdit
                             Else
-                                V_ProAmountFix = "Y"
+                                C_Salary.V_ProAmountFix = "Y"
                                 ' With V_ChkOTFixProrate = "Y" the OT base is the whole monthly
                                 ' amount. Otherwise it is divided by PeriodTotal, so 3000 over 2
                                 ' periods gives 1500.
-                                If V_ChkOTFixProrate = "Y" Then
+                                If C_Salary.V_ChkOTFixProrate = "Y" Then
                                     TmpAmountFixNew = ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney")
                                 Else
                                     TmpAmountFixNew = ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") / PeriodTotalAmountFix
@@ -996,7 +996,7 @@ Partial Public Class C_ProcessSalary
                                 dAmount.Item("AmountMoney") = 0
                                 PeriodTotalFixAmount = 0
                             Else
-                                If V_ChkOTFixProrate = "Y" Then
+                                If C_Salary.V_ChkOTFixProrate = "Y" Then
                                     TmpAmountFixNew = ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney")
                                 Else
                                     TmpAmountFixNew = ds.Tables("MonthAmountFix").Rows(0).Item("AmountMoney") / PeriodTotalAmountFix
@@ -1014,7 +1014,7 @@ Partial Public Class C_ProcessSalary
                     End If
                     If ChkCust = "tsubaki" Then
                         If CkPeriodSP = 0 Then
-                            sqlStr = "select * from PRT_Cal_incomeFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID= " & V_PersonID & " and  Payyear ='" & V_Year & "' and  PayMonth = '" & V_Month & "' and  PayPeriod = '" & V_Period & "'"
+                            sqlStr = "select * from PRT_Cal_incomeFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID= " & C_Salary.V_PersonID & " and  Payyear ='" & C_Salary.V_Year & "' and  PayMonth = '" & C_Salary.V_Month & "' and  PayPeriod = '" & C_Salary.V_Period & "'"
                         End If
 
                         Try
@@ -1031,8 +1031,8 @@ Partial Public Class C_ProcessSalary
                             dAmount.Item("AmountMoney") = dAmount.Item("AmountMoney") - Val(dsAmountFix.Tables("AmountFixtsubaki").Rows(0).Item("Amount_Deduct") & "")
                         End If
                     End If
-                    If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                        Call IncomeRound(V_IncomeAutoYkk, dAmount.Item("AmountMoney"), dAmount.Item("AmountMoney"), ChkRoundFlag)
+                    If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                        Call IncomeRound(C_Salary.V_IncomeAutoYkk, dAmount.Item("AmountMoney"), dAmount.Item("AmountMoney"), ChkRoundFlag)
                     Else
                         Call IncomeRound(dr("IncomeAuto"), dAmount.Item("AmountMoney"), dAmount.Item("AmountMoney"), ChkRoundFlag)
                     End If
@@ -1051,8 +1051,8 @@ Partial Public Class C_ProcessSalary
                             dAmount.Item("AmountMoney") = TmpMonthAmountFix
                             PeriodTotalFixAmount = TmpMonthAmountFix
                         End If
-                        If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                            Call IncomeRound(V_IncomeAutoYkk, dAmount.Item("AmountMoney"), dAmount.Item("AmountMoney"), ChkRoundFlag)
+                        If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                            Call IncomeRound(C_Salary.V_IncomeAutoYkk, dAmount.Item("AmountMoney"), dAmount.Item("AmountMoney"), ChkRoundFlag)
                         Else
                             Call IncomeRound(dr("IncomeAuto"), dAmount.Item("AmountMoney"), dAmount.Item("AmountMoney"), ChkRoundFlag)
                         End If
@@ -1060,38 +1060,38 @@ Partial Public Class C_ProcessSalary
                         If CK_File = True Then
                             If ChkRoundFlag = True Then chkString = "มีการปัดเศษเป็น =  " & dAmount.Item("AmountMoney") : Call File_WriteLine(chkString)
                         End If
-                        A_SumFixTax = A_SumFixTax + dAmount.Item("AmountMoney")
+                        C_Salary.A_SumFixTax = C_Salary.A_SumFixTax + dAmount.Item("AmountMoney")
                         ' Here the period flag must be True, not just present. In a partial month
                         ' the amount is added only when the current period, 01 to 04, is enabled.
                         ' Any other case resets A_SumFixTaxPer to 0 and discards what earlier rows
                         ' added.
-                        If PeriodTotalAmountFix <> V_TotalPeriod Then ' คิดเงินไม่เต็มเดือน
+                        If PeriodTotalAmountFix <> C_Salary.V_TotalPeriod Then ' คิดเงินไม่เต็มเดือน
                             If Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1")) AndAlso dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1") = True And TmpPeriod = "01" Then
-                                A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                             ElseIf Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period2")) AndAlso dsAmountFix.Tables("AmountFix").Rows(0).Item("Period2") = True And TmpPeriod = "02" Then
-                                A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                             ElseIf Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period3")) AndAlso dsAmountFix.Tables("AmountFix").Rows(0).Item("Period3") = True And TmpPeriod = "03" Then
-                                A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                             ElseIf Not IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period4")) AndAlso dsAmountFix.Tables("AmountFix").Rows(0).Item("Period4") = True And TmpPeriod = "04" Then
-                                A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                             Else
-                                A_SumFixTaxPer = 0
+                                C_Salary.A_SumFixTaxPer = 0
                             End If
                         Else
-                            A_SumFixTaxPer = A_SumFixTaxPer + dAmount.Item("AmountMoney")
+                            C_Salary.A_SumFixTaxPer = C_Salary.A_SumFixTaxPer + dAmount.Item("AmountMoney")
                         End If
                         If dAmount.Item("IncomeFix") = True Then
                             PeriodMaxFix = dsAmountFix.Tables("AmountFix").Rows(0).Item("PeriodMax")
-                            A_SumTotalTax = A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                            C_Salary.A_SumTotalTax = C_Salary.A_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                             dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                             If dvPersonTaxCom.Count <> 0 Then
-                                A_SumTotalTaxCom = A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
+                                C_Salary.A_SumTotalTaxCom = C_Salary.A_SumTotalTaxCom + Cal_SumAllowFix(dr("IncomeAuto"), dAmount.Item("AmountMoney"), "Y", iAmountTotalAllow, PeriodMaxFix)
                             End If
                         Else
-                            A_SumTax = A_SumTax + dAmount.Item("AmountMoney")
+                            C_Salary.A_SumTax = C_Salary.A_SumTax + dAmount.Item("AmountMoney")
                             dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dAmount.Item("IncomeAuto") & "' "
                             If dvPersonTaxCom.Count <> 0 Then
-                                A_SumTaxCom = A_SumTaxCom + dAmount.Item("AmountMoney")
+                                C_Salary.A_SumTaxCom = C_Salary.A_SumTaxCom + dAmount.Item("AmountMoney")
                             End If
                         End If
 
@@ -1099,7 +1099,7 @@ Partial Public Class C_ProcessSalary
                     ' TmpAmountForDay, TmpAmountForOTFix and TmpAmountForAB_L are captured before
                     ' the period flag is tested. The day, OT and absence bases therefore keep this
                     ' period's amount even when the payment itself is zeroed.
-                    Select Case V_Period
+                    Select Case C_Salary.V_Period
                         Case "01"
                             TmpAmountForDay = dAmount.Item("AmountMoney")
                             TmpAmountForOTFix = TmpAmountFixNew
@@ -1197,7 +1197,7 @@ Partial Public Class C_ProcessSalary
                 End If
                 ' Same end-date rule. The day, OT and absence bases are cleared as well, so they
                 ' do not reach the period totals.
-                If V_EmpEndDate <> Date.MinValue And V_EmpEndDate <= V_PeriodDateStartWork Then
+                If C_Salary.V_EmpEndDate <> Date.MinValue And C_Salary.V_EmpEndDate <= C_Salary.V_PeriodDateStartWork Then
                     dAmount.Item("AmountMoney") = 0
                     PeriodTotalFixAmount = 0
                     TmpAmountForDay = 0
@@ -1212,9 +1212,9 @@ Partial Public Class C_ProcessSalary
             ' AmountTotalnissinthai, and AmountTotal gets no fixed part. For an OTFix income in
             ' other periods the day amount is added to AmountTotal, and the OT and absence bases
             ' are not.
-            If ChkCust = "nisshinthai" And V_TypeProcessSalary = "D" And V_Period = "01" Then
+            If ChkCust = "nisshinthai" And C_Salary.V_TypeProcessSalary = "D" And C_Salary.V_Period = "01" Then
                 dAmount.Item("AmountTotalnissinthai") = Val(dAmount.Item("AmountTotalnissinthai") & "") + TmpAmountForDay
-            ElseIf ChkCust = "nisshinthai" And V_TypeProcessSalary = "D" And V_IncomeCode = "OTFix" Then
+            ElseIf ChkCust = "nisshinthai" And C_Salary.V_TypeProcessSalary = "D" And C_Salary.V_IncomeCode = "OTFix" Then
                 dAmount.Item("AmountTotal") = Val(dAmount.Item("AmountTotal") & "") + TmpAmountForDay
             Else
                 dAmount.Item("AmountTotalBaseOTFix") = Val(dAmount.Item("AmountTotalBaseOTFix") & "") + TmpAmountForOTFix
@@ -1225,8 +1225,8 @@ Partial Public Class C_ProcessSalary
                 chkString = "รายการได้ประจำ + รายการได้ต่อเดือน =" & dAmount.Item("AmountTotal") : Call File_WriteLine(chkString)
             End If
 
-            If (ChkCust = "ykk" Or ChkCust = "kobelco") And V_IncomeCode = "SSFPay" Then
-                Call CheckTemp(V_IncomeAutoYkk, TmpTotalEdit, TmpTmpChkEdit)
+            If (ChkCust = "ykk" Or ChkCust = "kobelco") And C_Salary.V_IncomeCode = "SSFPay" Then
+                Call CheckTemp(C_Salary.V_IncomeAutoYkk, TmpTotalEdit, TmpTmpChkEdit)
             Else
                 Call CheckTemp(dAmount.Item("IncomeAuto"), TmpTotalEdit, TmpTmpChkEdit)
             End If
@@ -1241,134 +1241,134 @@ Partial Public Class C_ProcessSalary
             End If
             ''หมายเหตุ
             ' ถ้าประมวลผลต่อเดือน(เงินเดือน)ไม่ให้แสดง เงินประกันสังคม,ภาษี,กองทุนสำรองเลี้ยงชีพ สะสม ในเมนูเงินเดือน
-            If CkPeriodSP = 0 Or (V_Period = "11" And ChkCust = "pruksa") Then
-                _dTAmount.Rows.Add(dAmount)
+            If CkPeriodSP = 0 Or (C_Salary.V_Period = "11" And ChkCust = "pruksa") Then
+                C_Salary._dTAmount.Rows.Add(dAmount)
 
-                A_SumTaxSalary = A_SumTaxSalary + dAmount.Item("AmountTotal")
+                C_Salary.A_SumTaxSalary = C_Salary.A_SumTaxSalary + dAmount.Item("AmountTotal")
 
-                A_SumOTDaynisshin = A_SumOTDaynisshin + TmpAmountForDay
-                A_SumBaseOTFixDay = A_SumBaseOTFixDay + TmpAmountForOTFix
+                C_Salary.A_SumOTDaynisshin = C_Salary.A_SumOTDaynisshin + TmpAmountForDay
+                C_Salary.A_SumBaseOTFixDay = C_Salary.A_SumBaseOTFixDay + TmpAmountForOTFix
             Else
                 ' In a special run the computed total is kept only when ChkEdit is "yes" or
                 ' getChkRoundSP reports rounding for the income. Otherwise AmountTotal falls back
                 ' to the raw period amount in H_AmountSalary, dropping the fixed part, the
                 ' overrides and the rounding.
                 If ChkEdit = "yes" Then
-                    A_SumTaxSalary = A_SumTaxSalary + dAmount.Item("AmountTotal")
+                    C_Salary.A_SumTaxSalary = C_Salary.A_SumTaxSalary + dAmount.Item("AmountTotal")
                 Else
                     Call getChkRoundSP(dAmount.Item("IncomeAuto"), ChkRoundFlagSP)
                     If ChkRoundFlagSP = True Then
                         dAmount.Item("AmountTotal") = dAmount.Item("AmountTotal")
-                        A_SumTaxSalary = A_SumTaxSalary + dAmount.Item("AmountTotal")
+                        C_Salary.A_SumTaxSalary = C_Salary.A_SumTaxSalary + dAmount.Item("AmountTotal")
                     Else
                         dAmount.Item("AmountTotal") = H_AmountSalary
-                        A_SumTaxSalary = A_SumTaxSalary + H_AmountSalary
+                        C_Salary.A_SumTaxSalary = C_Salary.A_SumTaxSalary + H_AmountSalary
                     End If
                 End If
 
-                _dTAmount.Rows.Add(dAmount)
+                C_Salary._dTAmount.Rows.Add(dAmount)
             End If
 
 
             ' In this mode the loop handles one row and returns here. The SSF, PF, OT and
             ' AB/LA/LE/ER totals after the loop are then not added for this call. dvAmount is
             ' rebuilt first so it still shows the row just added.
-            If V_IncomeCode = "SSFPay" And (ChkCust = "ykk" Or ChkCust = "kobelco") Then
-                dvAmount = New DataView(_dTAmount)
+            If C_Salary.V_IncomeCode = "SSFPay" And (ChkCust = "ykk" Or ChkCust = "kobelco") Then
+                dvAmount = New DataView(C_Salary._dTAmount)
                 Exit Sub
             End If
         Next
 
         ' These sums run once, after the loop. SSF and PF are also added to the Sp totals at the
         ' end, so each call adds them to both sets.
-        A_SumSSFC = A_SumSSFC + Sum_dTAmount("SSF", True, "A")
-        A_SumPFC = A_SumPFC + Sum_dTAmount("PF", True, "A")
+        C_Salary.A_SumSSFC = C_Salary.A_SumSSFC + C_Salary.Sum_dTAmount("SSF", True, "A")
+        C_Salary.A_SumPFC = C_Salary.A_SumPFC + C_Salary.Sum_dTAmount("PF", True, "A")
 
 
-        If ChkCust = "agcauto" Then Sum_dTAmountagc_S("Per5", True, "A")
+        If ChkCust = "agcauto" Then C_Salary.Sum_dTAmountagc_S("Per5", True, "A")
 
         ' With V_MonthAmountFix = "Y" in daily processing, the monthly OT base is spread over
         ' V_MonthProcess. Example: 6000 over 2 gives 3000.00. The same figure is added to both
         ' A_SumOTC and A_SumOTCP.
-        If V_MonthAmountFix = "Y" Then
-            If V_TypeProcessSalary = "D" Then
+        If C_Salary.V_MonthAmountFix = "Y" Then
+            If C_Salary.V_TypeProcessSalary = "D" Then
                 TmpAmountOT = 0
                 ' The "#.00" format writes values below 1 without a leading zero, so 0.5 becomes
                 ' ".50", which still converts back to 0.5.
-                TmpAmountOT = Format((Sum_dTAmountMonth("OT", True, "A") / V_MonthProcess), "#.00")
-                A_SumOTC = A_SumOTC + TmpAmountOT
+                TmpAmountOT = Format((C_Salary.Sum_dTAmountMonth("OT", True, "A") / C_Salary.V_MonthProcess), "#.00")
+                C_Salary.A_SumOTC = C_Salary.A_SumOTC + TmpAmountOT
                 TmpAmountOT = 0
-                TmpAmountOT = Format((Sum_dTAmountMonth("OT", True, "A") / V_MonthProcess), "#.00")
-                A_SumOTCP = A_SumOTCP + TmpAmountOT
+                TmpAmountOT = Format((C_Salary.Sum_dTAmountMonth("OT", True, "A") / C_Salary.V_MonthProcess), "#.00")
+                C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + TmpAmountOT
             Else
                 ' TmpMonthAmountFix and iAmountTotalAllow are not reset for each row. These tests
                 ' see the values left by the last income that had a fixed record. Example: a last
                 ' PeriodTotal of 2 with a non-zero fixed amount doubles the OT sum.
                 If TmpMonthAmountFix <> 0 And iAmountTotalAllow = 2 Then
-                    A_SumOTC = A_SumOTC + Sum_dTAmountMonth("OT", True, "A") * 2
-                    A_SumOTCP = A_SumOTCP + Sum_dTAmountMonth("OT", True, "A") * 2
+                    C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountMonth("OT", True, "A") * 2
+                    C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmountMonth("OT", True, "A") * 2
                 Else
-                    A_SumOTC = A_SumOTC + Sum_dTAmountMonth("OT", True, "A")
-                    A_SumOTCP = A_SumOTCP + Sum_dTAmountMonth("OT", True, "A")
+                    C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountMonth("OT", True, "A")
+                    C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmountMonth("OT", True, "A")
                 End If
             End If
             ' PeriodMaxFix keeps the PeriodMax of the last tax-flagged fixed income read. A value
             ' of 2 doubles the AB, LA, LE and ER sums.
             If PeriodMaxFix = 2 Then
-                A_SumAB = A_SumAB + Sum_dTAmountMonth("AB", True, "A") * 2
-                A_SumLA = A_SumLA + Sum_dTAmountMonth("LA", True, "A") * 2
-                A_SumLE = A_SumLE + Sum_dTAmountMonth("LE", True, "A") * 2
-                A_SumER = A_SumER + Sum_dTAmountMonth("ER", True, "A") * 2
+                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountMonth("AB", True, "A") * 2
+                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountMonth("LA", True, "A") * 2
+                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountMonth("LE", True, "A") * 2
+                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountMonth("ER", True, "A") * 2
             Else
-                A_SumAB = A_SumAB + Sum_dTAmountMonth("AB", True, "A")
-                A_SumLA = A_SumLA + Sum_dTAmountMonth("LA", True, "A")
-                A_SumLE = A_SumLE + Sum_dTAmountMonth("LE", True, "A")
-                A_SumER = A_SumER + Sum_dTAmountMonth("ER", True, "A")
+                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountMonth("AB", True, "A")
+                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountMonth("LA", True, "A")
+                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountMonth("LE", True, "A")
+                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountMonth("ER", True, "A")
             End If
 
         Else
             ' Daily processing in period 01 with a non-zero day OT amount uses the client-specific
             ' sum for A_SumOTC only; A_SumOTCP is handled after this block.
-            If ChkCust = "nisshinthai" And V_TypeProcessSalary = "D" And V_Period = "01" And A_SumOTDaynisshin <> 0 Then
-                A_SumOTC = A_SumOTC + Sum_dTAmountnissinthai("OT", True, "A")
+            If ChkCust = "nisshinthai" And C_Salary.V_TypeProcessSalary = "D" And C_Salary.V_Period = "01" And C_Salary.A_SumOTDaynisshin <> 0 Then
+                C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountnissinthai("OT", True, "A")
             Else    '_______OT____________--------------------_____________
                 ' With OT proration, the OT base comes from Sum_dTAmountFixnew. Apart from the
                 ' client with its own rule, AB/LA/LE/ER are added here too, doubled when the last
                 ' fixed record ran over two periods.
-                If V_ChkOTFixProrate = "Y" Then
+                If C_Salary.V_ChkOTFixProrate = "Y" Then
                     If ChkCust = "oilthai" Then
                         If TmpMonthAmountFix <> 0 And TmpPeriodOT = 2 Then
-                            A_SumOTC = A_SumOTC + Sum_dTAmountFixnew("OT", True, "A") * 2
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountFixnew("OT", True, "A") * 2
                         Else
-                            A_SumOTC = A_SumOTC + Sum_dTAmountFixnew("OT", True, "A")
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountFixnew("OT", True, "A")
                         End If
                     Else
                         If TmpMonthAmountFix <> 0 And iAmountTotalAllow = 2 Then
-                            A_SumOTC = A_SumOTC + Sum_dTAmountFixnew("OT", True, "A") * 2
-                            If V_ChkAB_LFixProrate = "Y" Then
-                                A_SumAB = A_SumAB + Sum_dTAmountFixnew_ABLE("AB", True, "A") * 2
-                                A_SumLA = A_SumLA + Sum_dTAmountFixnew_ABLE("LA", True, "A") * 2
-                                A_SumLE = A_SumLE + Sum_dTAmountFixnew_ABLE("LE", True, "A") * 2
-                                A_SumER = A_SumER + Sum_dTAmountFixnew_ABLE("ER", True, "A") * 2
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountFixnew("OT", True, "A") * 2
+                            If C_Salary.V_ChkAB_LFixProrate = "Y" Then
+                                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountFixnew_ABLE("AB", True, "A") * 2
+                                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountFixnew_ABLE("LA", True, "A") * 2
+                                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountFixnew_ABLE("LE", True, "A") * 2
+                                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountFixnew_ABLE("ER", True, "A") * 2
                             Else
-                                A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A") * 2
-                                A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A") * 2
-                                A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A") * 2
-                                A_SumER = A_SumER + Sum_dTAmount("ER", True, "A") * 2
+                                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A") * 2
+                                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A") * 2
+                                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A") * 2
+                                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A") * 2
                             End If
 
                         Else
-                            A_SumOTC = A_SumOTC + Sum_dTAmountFixnew("OT", True, "A")
-                            If V_ChkAB_LFixProrate = "Y" Then
-                                A_SumAB = A_SumAB + Sum_dTAmountFixnew_ABLE("AB", True, "A")
-                                A_SumLA = A_SumLA + Sum_dTAmountFixnew_ABLE("LA", True, "A")
-                                A_SumLE = A_SumLE + Sum_dTAmountFixnew_ABLE("LE", True, "A")
-                                A_SumER = A_SumER + Sum_dTAmountFixnew_ABLE("ER", True, "A")
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmountFixnew("OT", True, "A")
+                            If C_Salary.V_ChkAB_LFixProrate = "Y" Then
+                                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountFixnew_ABLE("AB", True, "A")
+                                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountFixnew_ABLE("LA", True, "A")
+                                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountFixnew_ABLE("LE", True, "A")
+                                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountFixnew_ABLE("ER", True, "A")
                             Else
-                                A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A")
-                                A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A")
-                                A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A")
-                                A_SumER = A_SumER + Sum_dTAmount("ER", True, "A")
+                                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A")
+                                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A")
+                                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A")
+                                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A")
                             End If
 
                         End If
@@ -1376,81 +1376,81 @@ Partial Public Class C_ProcessSalary
                 Else
                     If ChkCust = "oilthai" Then
                         If TmpMonthAmountFix <> 0 And TmpPeriodOT = 2 Then
-                            A_SumOTC = A_SumOTC + Sum_dTAmount("OT", True, "A") * 2
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmount("OT", True, "A") * 2
                         Else
-                            A_SumOTC = A_SumOTC + Sum_dTAmount("OT", True, "A")
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmount("OT", True, "A")
                         End If
                     Else
                         If TmpMonthAmountFix <> 0 And iAmountTotalAllow = 2 Then
-                            A_SumOTC = A_SumOTC + Sum_dTAmount("OT", True, "A") * 2
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmount("OT", True, "A") * 2
                             ' For this client the doubled AB/LA/LE/ER sums are added in the
                             ' V_MonthProcessOT block below instead of here.
                             If ChkCust <> "carabao" Then
-                                If V_ChkAB_LFixProrate = "Y" Then
-                                    A_SumAB = A_SumAB + Sum_dTAmountFixnew_ABLE("AB", True, "A") * 2
-                                    A_SumLA = A_SumLA + Sum_dTAmountFixnew_ABLE("LA", True, "A") * 2
-                                    A_SumLE = A_SumLE + Sum_dTAmountFixnew_ABLE("LE", True, "A") * 2
-                                    A_SumER = A_SumER + Sum_dTAmountFixnew_ABLE("ER", True, "A") * 2
+                                If C_Salary.V_ChkAB_LFixProrate = "Y" Then
+                                    C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountFixnew_ABLE("AB", True, "A") * 2
+                                    C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountFixnew_ABLE("LA", True, "A") * 2
+                                    C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountFixnew_ABLE("LE", True, "A") * 2
+                                    C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountFixnew_ABLE("ER", True, "A") * 2
                                 Else
-                                    A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A") * 2
-                                    A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A") * 2
-                                    A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A") * 2
-                                    A_SumER = A_SumER + Sum_dTAmount("ER", True, "A") * 2
+                                    C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A") * 2
+                                    C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A") * 2
+                                    C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A") * 2
+                                    C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A") * 2
                                 End If
 
                             End If
 
                         Else
-                            A_SumOTC = A_SumOTC + Sum_dTAmount("OT", True, "A")
+                            C_Salary.A_SumOTC = C_Salary.A_SumOTC + C_Salary.Sum_dTAmount("OT", True, "A")
                         End If
                     End If
 
                     Call FindSalary_ChangeSalaryOT()
                     ' This assigns rather than adds, so any A_SumOTCP collected earlier is
                     ' replaced by A_SumOTC when FindSalary_ChangeSalaryOT reports a salary change.
-                    If ChkChangeSalaryOT = True Then A_SumOTCP = A_SumOTC
+                    If ChkChangeSalaryOT = True Then C_Salary.A_SumOTCP = C_Salary.A_SumOTC
                 End If
             End If
 
             ' When V_MonthProcessOT is 15, OT and AB/LA/LE/ER are added once, whatever the period
             ' count.
-            If V_MonthProcessOT <> 15 Then
+            If C_Salary.V_MonthProcessOT <> 15 Then
                 ' The two halves together reduce to iAmountTotalAllow = 2, so a zero or non-zero
                 ' fixed amount does not change the outcome. iAmountTotalAllow holds the
                 ' PeriodTotal of the last fixed record the loop read.
                 If TmpMonthAmountFix <> 0 And iAmountTotalAllow = 2 Or (TmpMonthAmountFix = 0 And iAmountTotalAllow = 2) Then
-                    If ChkCust = "cni" And V_TypeProcessSalary <> "D" Then
-                        A_SumOTCP = A_SumOTCP + Sum_dTAmount("OT", True, "A") * 2
-                        A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A") * 2
-                        A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A") * 2
-                        A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A") * 2
-                        A_SumER = A_SumER + Sum_dTAmount("ER", True, "A") * 2
+                    If ChkCust = "cni" And C_Salary.V_TypeProcessSalary <> "D" Then
+                        C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmount("OT", True, "A") * 2
+                        C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A") * 2
+                        C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A") * 2
+                        C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A") * 2
+                        C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A") * 2
                     ElseIf ChkCust = "carabao" Then
-                        A_SumOTCP = A_SumOTCP + Sum_dTAmount("OT", True, "A") * 2
-                        A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A") * 2
-                        A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A") * 2
-                        A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A") * 2
-                        A_SumER = A_SumER + Sum_dTAmount("ER", True, "A") * 2
+                        C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmount("OT", True, "A") * 2
+                        C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A") * 2
+                        C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A") * 2
+                        C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A") * 2
+                        C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A") * 2
 
                     Else
 
-                        A_SumOTCP = A_SumOTCP + Sum_dTAmount("OT", True, "A")
+                        C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmount("OT", True, "A")
                         ' With a non-zero fixed amount over two periods, this block adds no
                         ' AB/LA/LE/ER.
                         If TmpMonthAmountFix <> 0 And iAmountTotalAllow = 2 Then
 
                         Else
-                            If V_ChkAB_LFixProrate = "Y" Then
-                                A_SumAB = A_SumAB + Sum_dTAmountFixnew_ABLE("AB", True, "A")
-                                A_SumLA = A_SumLA + Sum_dTAmountFixnew_ABLE("LA", True, "A")
-                                A_SumLE = A_SumLE + Sum_dTAmountFixnew_ABLE("LE", True, "A")
-                                A_SumER = A_SumER + Sum_dTAmountFixnew_ABLE("ER", True, "A")
+                            If C_Salary.V_ChkAB_LFixProrate = "Y" Then
+                                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountFixnew_ABLE("AB", True, "A")
+                                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountFixnew_ABLE("LA", True, "A")
+                                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountFixnew_ABLE("LE", True, "A")
+                                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountFixnew_ABLE("ER", True, "A")
 
                             Else
-                                A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A")
-                                A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A")
-                                A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A")
-                                A_SumER = A_SumER + Sum_dTAmount("ER", True, "A")
+                                C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A")
+                                C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A")
+                                C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A")
+                                C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A")
                             End If
 
                         End If
@@ -1458,22 +1458,22 @@ Partial Public Class C_ProcessSalary
                     End If
 
                 Else
-                    A_SumOTCP = A_SumOTCP + Sum_dTAmount("OT", True, "A")
-                    If V_ChkAB_LFixProrate = "Y" Then
-                        A_SumAB = A_SumAB + Sum_dTAmountFixnew_ABLE("AB", True, "A")
-                        A_SumLA = A_SumLA + Sum_dTAmountFixnew_ABLE("LA", True, "A")
-                        A_SumLE = A_SumLE + Sum_dTAmountFixnew_ABLE("LE", True, "A")
-                        A_SumER = A_SumER + Sum_dTAmountFixnew_ABLE("ER", True, "A")
+                    C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmount("OT", True, "A")
+                    If C_Salary.V_ChkAB_LFixProrate = "Y" Then
+                        C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountFixnew_ABLE("AB", True, "A")
+                        C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountFixnew_ABLE("LA", True, "A")
+                        C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountFixnew_ABLE("LE", True, "A")
+                        C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountFixnew_ABLE("ER", True, "A")
 
                     Else
                         ' With OT proration on and AB/LA/LE/ER proration off, this block adds no
                         ' AB/LA/LE/ER.
-                        If V_ChkOTFixProrate = "Y" Then
+                        If C_Salary.V_ChkOTFixProrate = "Y" Then
                         Else
-                            A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A")
-                            A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A")
-                            A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A")
-                            A_SumER = A_SumER + Sum_dTAmount("ER", True, "A")
+                            C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A")
+                            C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A")
+                            C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A")
+                            C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A")
                         End If
 
                     End If
@@ -1481,27 +1481,27 @@ Partial Public Class C_ProcessSalary
                 End If
 
             Else
-                A_SumOTCP = A_SumOTCP + Sum_dTAmount("OT", True, "A")
-                If V_ChkAB_LFixProrate = "Y" Then
-                    A_SumAB = A_SumAB + Sum_dTAmountFixnew_ABLE("AB", True, "A")
-                    A_SumLA = A_SumLA + Sum_dTAmountFixnew_ABLE("LA", True, "A")
-                    A_SumLE = A_SumLE + Sum_dTAmountFixnew_ABLE("LE", True, "A")
-                    A_SumER = A_SumER + Sum_dTAmountFixnew_ABLE("ER", True, "A")
+                C_Salary.A_SumOTCP = C_Salary.A_SumOTCP + C_Salary.Sum_dTAmount("OT", True, "A")
+                If C_Salary.V_ChkAB_LFixProrate = "Y" Then
+                    C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmountFixnew_ABLE("AB", True, "A")
+                    C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmountFixnew_ABLE("LA", True, "A")
+                    C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmountFixnew_ABLE("LE", True, "A")
+                    C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmountFixnew_ABLE("ER", True, "A")
                 Else
-                    A_SumAB = A_SumAB + Sum_dTAmount("AB", True, "A")
-                    A_SumLA = A_SumLA + Sum_dTAmount("LA", True, "A")
-                    A_SumLE = A_SumLE + Sum_dTAmount("LE", True, "A")
-                    A_SumER = A_SumER + Sum_dTAmount("ER", True, "A")
+                    C_Salary.A_SumAB = C_Salary.A_SumAB + C_Salary.Sum_dTAmount("AB", True, "A")
+                    C_Salary.A_SumLA = C_Salary.A_SumLA + C_Salary.Sum_dTAmount("LA", True, "A")
+                    C_Salary.A_SumLE = C_Salary.A_SumLE + C_Salary.Sum_dTAmount("LE", True, "A")
+                    C_Salary.A_SumER = C_Salary.A_SumER + C_Salary.Sum_dTAmount("ER", True, "A")
                 End If
             End If
         End If
 
-        A_SumSSFCSp = A_SumSSFCSp + Sum_dTAmount("SSF", True, "A")
-        A_SumPFCSp = A_SumPFCSp + Sum_dTAmount("PF", True, "A")
-        A_Sum20CSp = A_Sum20CSp + Sum_dTAmount("20", True, "A")
+        C_Salary.A_SumSSFCSp = C_Salary.A_SumSSFCSp + C_Salary.Sum_dTAmount("SSF", True, "A")
+        C_Salary.A_SumPFCSp = C_Salary.A_SumPFCSp + C_Salary.Sum_dTAmount("PF", True, "A")
+        C_Salary.A_Sum20CSp = C_Salary.A_Sum20CSp + C_Salary.Sum_dTAmount("20", True, "A")
 
         ' Rebuilt so that views over _dTAmount include the rows added during this call.
-        dvAmount = New DataView(_dTAmount)
+        dvAmount = New DataView(C_Salary._dTAmount)
 
     End Sub
 

@@ -72,7 +72,7 @@ Partial Public Class C_ProcessSalary
 
             ' Called ahead of the loop, which copies V_FCPayCom and V_FCPayEmp into the matching
             ' items.
-            If V_FCChk = True And ChkCust = "callalio" Then
+            If C_Salary.V_FCChk = True And ChkCust = "callalio" Then
 
                 Dim PFGroup As String = "E"
                 Call Cal_ProvidentFFC(PFGroup)
@@ -113,11 +113,11 @@ Partial Public Class C_ProcessSalary
                 SSO_S1 = ds.Tables("TmpIncomeauto").Rows(0).Item("IncomeAuto")
             End If
 
-            If V_ShareType <> "" And ChkCust = "Transition" Then
+            If C_Salary.V_ShareType <> "" And ChkCust = "Transition" Then
                 Call Cal_ProvidentFShare()
             End If
 
-            If V_ShareType <> "" Then
+            If C_Salary.V_ShareType <> "" Then
                 Call Cal_ProvidentFShare()
             End If
         End If
@@ -142,11 +142,11 @@ Partial Public Class C_ProcessSalary
             sqlStr = "select PRT_Amount.PersonID, PRT_Amount.AmountPeriod, PRT_Amount.AmountMonth, " & _
                      "                      PRT_Amount.AmountYear, PRT_Amount.IncomeAuto, PRT_Amount.AmountMoney, PR_ConfigIncome.IncomeType, PRT_Amount.CurrencyID " & _
                      " from PRT_Amount INNER JOIN PR_ConfigIncome ON PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _
-                     "where AmountPeriod = '" & Trim(V_Period).PadLeft(2, "0"c) & "' and AmountMonth='" & Trim(V_Month).PadLeft(2, "0"c) & "' and AmountYear='" & V_Year & "' and PRT_Amount.IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "'  and PR_ConfigIncome.ID_Company = " & ModulClass.CompanyID & "   "
+                     "where AmountPeriod = '" & Trim(C_Salary.V_Period).PadLeft(2, "0"c) & "' and AmountMonth='" & Trim(C_Salary.V_Month).PadLeft(2, "0"c) & "' and AmountYear='" & C_Salary.V_Year & "' and PRT_Amount.IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "'  and PR_ConfigIncome.ID_Company = " & ModulClass.CompanyID & "   "
             daAmount.GetDataset(dsAmount, sqlStr, "Amount")
 
             Dim dRow As DataRow
-            dRow = _dTAmount.NewRow
+            dRow = C_Salary._dTAmount.NewRow
             dRow("IncomeAuto") = dr("IncomeAuto")
             dRow("IncomeFix") = dr("IncomeFix")
             dRow("IncomeTax") = dr("IncomeTax")
@@ -192,23 +192,23 @@ Partial Public Class C_ProcessSalary
             ' this override.
             Select Case dRow("IncomeAuto")
                 Case SSO_Em
-                    dRow("AmountMoney") = V_FCPayCom
+                    dRow("AmountMoney") = C_Salary.V_FCPayCom
 
                 Case SSO_Com
-                    dRow("AmountMoney") = V_FCPayCom
+                    dRow("AmountMoney") = C_Salary.V_FCPayCom
 
                 Case SSO_S
-                    dRow("AmountMoney") = V_FCPayEmp
+                    dRow("AmountMoney") = C_Salary.V_FCPayEmp
             End Select
             ' This block is checked separately from the one above. If an item matched in both,
             ' this one's value would stand.
             Select Case dRow("IncomeAuto")
                 Case SSO_Em1
-                    dRow("AmountMoney") = V_SharePayCom
+                    dRow("AmountMoney") = C_Salary.V_SharePayCom
                 Case SSO_Com1
-                    dRow("AmountMoney") = V_SharePayCom
+                    dRow("AmountMoney") = C_Salary.V_SharePayCom
                 Case SSO_S1
-                    dRow("AmountMoney") = V_SharePayEmp
+                    dRow("AmountMoney") = C_Salary.V_SharePayEmp
             End Select
 
 
@@ -226,22 +226,22 @@ Partial Public Class C_ProcessSalary
             ' E_SumTax grows for every taxable item whatever V_TaxChk is. Only the ChkTax flag
             ' needs both.
             If dRow("IncomeTax") = True Then
-                E_SumTax = E_SumTax + dRow("AmountTotal")
+                C_Salary.E_SumTax = C_Salary.E_SumTax + dRow("AmountTotal")
             End If
             dRow("ChkTax") = False
-            If dRow("IncomeTax") = True And V_TaxChk = True Then
+            If dRow("IncomeTax") = True And C_Salary.V_TaxChk = True Then
                 dRow("ChkTax") = True
             End If
             dRow("ChkSSF") = False
-            If dRow("IncomeSSF") = True And V_SSFChk = True Then
+            If dRow("IncomeSSF") = True And C_Salary.V_SSFChk = True Then
                 dRow("ChkSSF") = True
             End If
             dRow("ChkPF") = False
-            If dRow("IncomePF") = True And V_PFChk = True Then
+            If dRow("IncomePF") = True And C_Salary.V_PFChk = True Then
                 dRow("ChkPF") = True
             End If
             dRow("Chk20") = False
-            If dRow("Income20") = True And V_20Chk = True Then
+            If dRow("Income20") = True And C_Salary.V_20Chk = True Then
                 dRow("Chk20") = True
             End If
             If CK_File = True Then
@@ -256,9 +256,9 @@ Partial Public Class C_ProcessSalary
             ' With CkPeriodSP 0, only fixed rows enabled in the V_PeriodFix column are read.
             ' Otherwise all of the person's rows for this item are read.
             If CkPeriodSP = 0 Then
-                sqlStr = "select * from PRT_AmountFix  where " & V_PeriodFix & "= 1 and IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "' "
+                sqlStr = "select * from PRT_AmountFix  where " & C_Salary.V_PeriodFix & "= 1 and IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "' "
             Else
-                sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & V_PersonID & "' "
+                sqlStr = "select * from PRT_AmountFix  where  IncomeAuto='" & dr("IncomeAuto") & "'  and PersonID='" & C_Salary.V_PersonID & "' "
             End If
 
             daAmountFix.GetDataset(dsAmountFix, sqlStr, "AmountFix")
@@ -278,34 +278,34 @@ Partial Public Class C_ProcessSalary
                 ' calAmountFix. For example, 3000 - 200 - 100 = 2700.
                 If ChkCust = "evrevel" Then
                     If dRow("Prorate") = False Then
-                        V_ProAmountFix = "N"
+                        C_Salary.V_ProAmountFix = "N"
 
 
                         ' Format to "#0.00" rounds to two decimals before storing back as Double,
                         ' so 1234.567 becomes 1234.57.
                         Cal_Fix = Format(FuncGetAmountFixNProrate(dr("IncomeAuto")), "#0.00")
-                        V_AmountFixALLB = Cal_Fix
+                        C_Salary.V_AmountFixALLB = Cal_Fix
                         Call calAmountFix()
-                        Cal_Fix = V_AmountFixALLB - V_AmountFixAbsent - V_AmountFixLeave
+                        Cal_Fix = C_Salary.V_AmountFixALLB - C_Salary.V_AmountFixAbsent - C_Salary.V_AmountFixLeave
 
 
                     Else
-                        V_ProAmountFix = "Y"
+                        C_Salary.V_ProAmountFix = "Y"
 
 
                         Cal_Fix = Format(FuncGetAmountFix(dr("IncomeAuto")), "#0.00")
-                        V_AmountFixALLB = Cal_Fix
+                        C_Salary.V_AmountFixALLB = Cal_Fix
                         Call calAmountFix()
-                        Cal_Fix = V_AmountFixALLB - V_AmountFixAbsent - V_AmountFixLeave
+                        Cal_Fix = C_Salary.V_AmountFixALLB - C_Salary.V_AmountFixAbsent - C_Salary.V_AmountFixLeave
 
 
                     End If
                 Else
                     If dRow("Prorate") = False Then
-                        V_ProAmountFix = "N"
+                        C_Salary.V_ProAmountFix = "N"
                         Cal_Fix = Format(FuncGetAmountFixNProrate(dr("IncomeAuto")), "#0.00")
                     Else
-                        V_ProAmountFix = "Y"
+                        C_Salary.V_ProAmountFix = "Y"
                         Cal_Fix = Format(FuncGetAmountFix(dr("IncomeAuto")), "#0.00")
                     End If
                 End If
@@ -330,14 +330,14 @@ Partial Public Class C_ProcessSalary
                         End If
 
                         PeriodMaxFix = dsAmountFix.Tables("AmountFix").Rows(0).Item("PeriodMax")
-                        E_SumTotalTax = E_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dRow("AmountMoney"), "Y", PeriodTotal, PeriodMaxFix)
-                        E_SumFixTax = E_SumFixTax + dRow("AmountMoney")
+                        C_Salary.E_SumTotalTax = C_Salary.E_SumTotalTax + Cal_SumAllowFix(dr("IncomeAuto"), dRow("AmountMoney"), "Y", PeriodTotal, PeriodMaxFix)
+                        C_Salary.E_SumFixTax = C_Salary.E_SumFixTax + dRow("AmountMoney")
                     Else
 
-                        E_SumTax = E_SumTax + dRow("AmountMoney")
+                        C_Salary.E_SumTax = C_Salary.E_SumTax + dRow("AmountMoney")
                         dvPersonTaxCom.RowFilter = "IncomeAuto= '" & dRow("IncomeAuto") & "' "
                         If dvPersonTaxCom.Count <> 0 Then
-                            E_SumTaxCom = E_SumTaxCom + dRow("AmountMoney")
+                            C_Salary.E_SumTaxCom = C_Salary.E_SumTaxCom + dRow("AmountMoney")
                         End If
                     End If
                 End If
@@ -352,7 +352,7 @@ Partial Public Class C_ProcessSalary
             ' before this filter, so zeroing here does not take them back.
             If dsAmountFix.Tables("AmountFix").Rows.Count > 0 Then
                 ' V_Period is compared as two-digit text, so "1" falls to Case Else and is zeroed.
-                Select Case V_Period
+                Select Case C_Salary.V_Period
                     Case "01"
                         If IsDBNull(dsAmountFix.Tables("AmountFix").Rows(0).Item("Period1")) Then
                             dRow("AmountMoney") = 0
@@ -418,7 +418,7 @@ Partial Public Class C_ProcessSalary
                 Cal_Pront = 0
             End If
             ' An employee who ended before the period start gets no fixed amount.
-            If V_EmpEndDate <> Nothing And V_EmpEndDate < V_PeriodDateStartWork Then
+            If C_Salary.V_EmpEndDate <> Nothing And C_Salary.V_EmpEndDate < C_Salary.V_PeriodDateStartWork Then
                 dRow("AmountMoney") = 0
                 Cal_Pront = 0
             End If
@@ -439,13 +439,13 @@ Partial Public Class C_ProcessSalary
                         If dv1.Count > 0 Then
 
                             PLoanCode = dv1(0)("Loan_Code")
-                            dRow("AmountMoney") = GetLoan(dr("IncomeAuto"), V_PersonID, PLoanCode)
+                            dRow("AmountMoney") = GetLoan(dr("IncomeAuto"), C_Salary.V_PersonID, PLoanCode)
 
                         ElseIf dv2.Count > 0 Then
 
                             Try
                                 PLoanCode = dv2(0)("Loan_Code")
-                                dRow("AmountMoney") = GetLoanint(dr("IncomeAuto"), V_PersonID, PLoanCode)
+                                dRow("AmountMoney") = GetLoanint(dr("IncomeAuto"), C_Salary.V_PersonID, PLoanCode)
                             Catch ex As Exception
                                 PLoanCode = ""
                             End Try
@@ -456,7 +456,7 @@ Partial Public Class C_ProcessSalary
 
                         If dv1.Count > 0 Then
                             PLoanCode = dv1(0)("Loan_Code")
-                            dRow("AmountMoney") = GetLoan(dr("IncomeAuto"), V_PersonID, PLoanCode)
+                            dRow("AmountMoney") = GetLoan(dr("IncomeAuto"), C_Salary.V_PersonID, PLoanCode)
                         End If
                     End If
                 End If
@@ -502,19 +502,19 @@ Partial Public Class C_ProcessSalary
             ' False, the total falls back to Cal. Cal is the per-period amount only, so fixed,
             ' loan, share overrides, edits and rounding are dropped. For example, Cal 500 plus
             ' fixed 1000 gives 500.
-            If CkPeriodSP = 0 Or (V_Period = "11" And ChkCust = "miralin") Then
-                _dTAmount.Rows.Add(dRow)
-                E_SumTaxSalary = E_SumTaxSalary + dRow("AmountTotal")
+            If CkPeriodSP = 0 Or (C_Salary.V_Period = "11" And ChkCust = "miralin") Then
+                C_Salary._dTAmount.Rows.Add(dRow)
+                C_Salary.E_SumTaxSalary = C_Salary.E_SumTaxSalary + dRow("AmountTotal")
             Else
                 Call getChkRoundSP(dRow("IncomeAuto"), chkRoundSP)
                 If chkRoundSP = True Then
                     dRow("AmountTotal") = dRow("AmountTotal")
-                    _dTAmount.Rows.Add(dRow)
-                    E_SumTaxSalary = E_SumTaxSalary + dRow("AmountTotal")
+                    C_Salary._dTAmount.Rows.Add(dRow)
+                    C_Salary.E_SumTaxSalary = C_Salary.E_SumTaxSalary + dRow("AmountTotal")
                 Else
                     dRow("AmountTotal") = Cal
-                    _dTAmount.Rows.Add(dRow)
-                    E_SumTaxSalary = E_SumTaxSalary + Cal
+                    C_Salary._dTAmount.Rows.Add(dRow)
+                    C_Salary.E_SumTaxSalary = C_Salary.E_SumTaxSalary + Cal
                 End If
             End If
 
@@ -523,28 +523,28 @@ Partial Public Class C_ProcessSalary
         Next
         ' Summed after the loop, so each total covers every row added. OT is added to both
         ' E_SumOTC and E_SumOTCP.
-        E_SumAB = E_SumAB + Sum_dTAmount("AB", True, "E")
-        E_SumLA = E_SumLA + Sum_dTAmount("LA", True, "E")
-        E_SumLE = E_SumLE + Sum_dTAmount("LE", True, "E")
-        E_SumER = E_SumER + Sum_dTAmount("ER", True, "E")
-        E_SumSSFC = E_SumSSFC + Sum_dTAmount("SSF", True, "E")
-        E_Sum20C = E_Sum20C + Sum_dTAmount("20", True, "E")
-        E_SumPFC = E_SumPFC + Sum_dTAmount("PF", True, "E")
-        E_SumOTC = E_SumOTC + Sum_dTAmount("OT", True, "E")
+        C_Salary.E_SumAB = C_Salary.E_SumAB + C_Salary.Sum_dTAmount("AB", True, "E")
+        C_Salary.E_SumLA = C_Salary.E_SumLA + C_Salary.Sum_dTAmount("LA", True, "E")
+        C_Salary.E_SumLE = C_Salary.E_SumLE + C_Salary.Sum_dTAmount("LE", True, "E")
+        C_Salary.E_SumER = C_Salary.E_SumER + C_Salary.Sum_dTAmount("ER", True, "E")
+        C_Salary.E_SumSSFC = C_Salary.E_SumSSFC + C_Salary.Sum_dTAmount("SSF", True, "E")
+        C_Salary.E_Sum20C = C_Salary.E_Sum20C + C_Salary.Sum_dTAmount("20", True, "E")
+        C_Salary.E_SumPFC = C_Salary.E_SumPFC + C_Salary.Sum_dTAmount("PF", True, "E")
+        C_Salary.E_SumOTC = C_Salary.E_SumOTC + C_Salary.Sum_dTAmount("OT", True, "E")
 
-        E_SumOTCP = E_SumOTCP + Sum_dTAmount("OT", True, "E")
+        C_Salary.E_SumOTCP = C_Salary.E_SumOTCP + C_Salary.Sum_dTAmount("OT", True, "E")
 
 
         'sso เพิ่ม
-        E_SumSSFCSp = E_SumSSFCSp + Sum_dTAmount("SSF", True, "E")
-        E_SumPFCSp = E_SumPFCSp + Sum_dTAmount("PF", True, "E")
+        C_Salary.E_SumSSFCSp = C_Salary.E_SumSSFCSp + C_Salary.Sum_dTAmount("SSF", True, "E")
+        C_Salary.E_SumPFCSp = C_Salary.E_SumPFCSp + C_Salary.Sum_dTAmount("PF", True, "E")
 
         If ChkCust = "agcauto" Then
-            Sum_dTAmountagc_S("Per5", True, "E")
+            C_Salary.Sum_dTAmountagc_S("Per5", True, "E")
 
         End If
         ' The view is rebuilt on the table after all rows are in.
-        dvAmount = New DataView(_dTAmount)
+        dvAmount = New DataView(C_Salary._dTAmount)
     End Function
 
 End Class

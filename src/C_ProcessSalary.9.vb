@@ -50,9 +50,9 @@ Partial Public Class C_ProcessSalary
         End Try
         ' When V_ChkNation is False the banded calculation runs; otherwise the flat rate at the
         ' end applies.
-        If Not V_ChkNation Then
+        If Not C_Salary.V_ChkNation Then
             ' With a single period the sums use TmpSqlNoPeriod without a PayPeriod filter.
-            If V_TotalPeriod = 1 Then
+            If C_Salary.V_TotalPeriod = 1 Then
                 sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & Me.WhereAllow
                 daAllow.GetDataset(dsAllow, sqlStr, "Allow")
                 sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & Me.WhereExp
@@ -61,9 +61,9 @@ Partial Public Class C_ProcessSalary
                 ' PayExp and PayExpEmp are filtered by year, month and PersonID only, never by
                 ' PayPeriod, so in every branch they cover the whole month. Trim runs before
                 ' PadLeft so " 3" becomes "03" rather than staying " 3".
-                sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & V_Year & "' and PRT_Payment.PayMonth = '" & Trim(V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & V_PersonID & WhereTax_Allow
+                sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & C_Salary.V_Year & "' and PRT_Payment.PayMonth = '" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & C_Salary.V_PersonID & WhereTax_Allow
                 daTaxcomP.GetDataset(dsTaxcomP, sqlStr, "TaxcomP")
-                sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & V_Year & "' and PRT_Payment.PayMonth = '" & Trim(V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & V_PersonID & TmpTax_Exp
+                sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & C_Salary.V_Year & "' and PRT_Payment.PayMonth = '" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & C_Salary.V_PersonID & TmpTax_Exp
                 daTaxcomEmp.GetDataset(dsTaxcomEmp, sqlStr, "TaxcomEmp")
 
                 ' Row 0 must exist. A DBNull sum becomes "" after & "", and Val("") is 0, so a
@@ -83,157 +83,157 @@ Partial Public Class C_ProcessSalary
                 ' lower bound; only the cap StepN and the rate TaxN change. When PayAllow exceeds
                 ' T5 no band matches, and V_TaxPayCom and V_TaxPayEmp keep the values they held
                 ' before this call.
-                If PayAllow <= T1 Then
-                    If Step1 <> 0 And Tax1 <> 0 Then
-                        If Step1 = 0 And Tax1 <> 0 Then
-                            V_TaxPayCom = 0
+                If PayAllow <= C_Salary.T1 Then
+                    If C_Salary.Step1 <> 0 And Tax1 <> 0 Then
+                        If C_Salary.Step1 = 0 And Tax1 <> 0 Then
+                            C_Salary.V_TaxPayCom = 0
                         Else
                             ' 0.05263157894736842 is 1/19, so this is (PayAllow - T1) / 19.
                             ' Because 1/19 = 5/95, the result t satisfies t = 5% of (PayAllow - T1
                             ' + t). With PayAllow 3,000,000 and T1 1,100,000 it gives 100,000.
                             ' Format rounds to two decimals, and the string is converted back on
                             ' assignment.
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step1 Then
-                                V_TaxPayCom = Step1
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step1 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step1
                             End If
                         End If
                         ' PayExp is taken off after the Step1 cap, so 100,000 capped to a Step1 of
                         ' 80,000, with PayExp 10,000, leaves 70,000. The result goes negative when
                         ' PayExp exceeds the capped amount.
-                        V_TaxPayCom = V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
                         ' Adding PayExp back cancels the subtraction above, so the base is
                         ' PayAllow plus the capped amount, less T1. Continuing the example
                         ' uncapped with Tax1 = 10: (3,000,000 + 100,000 - 1,100,000) * 0.10 =
                         ' 200,000, before PayExpEmp is taken off.
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax1 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                    ElseIf Step1 <> 0 And Tax1 = 0 Then
-                        V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                        If V_TaxPayCom > Step1 Then
-                            V_TaxPayCom = Step1
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (Tax1 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                    ElseIf C_Salary.Step1 <> 0 And Tax1 = 0 Then
+                        C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                        If C_Salary.V_TaxPayCom > C_Salary.Step1 Then
+                            C_Salary.V_TaxPayCom = C_Salary.Step1
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax1 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (Tax1 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                     Else
-                        V_TaxPayCom = 0
-                        V_TaxPayEmp = 0
+                        C_Salary.V_TaxPayCom = 0
+                        C_Salary.V_TaxPayEmp = 0
                     End If
-                ElseIf PayAllow <= T2 Then
-                    If Step2 <> 0 And Tax2 <> 0 Then
-                        If Step2 = 0 And Tax2 <> 0 Then
-                            V_TaxPayCom = 0
+                ElseIf PayAllow <= C_Salary.T2 Then
+                    If C_Salary.Step2 <> 0 And C_Salary.Tax2 <> 0 Then
+                        If C_Salary.Step2 = 0 And C_Salary.Tax2 <> 0 Then
+                            C_Salary.V_TaxPayCom = 0
                         Else
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step2 Then
-                                V_TaxPayCom = Step2
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step2 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step2
                             End If
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax2 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                    ElseIf Step2 <> 0 And Tax2 = 0 Then
-                        V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                        If V_TaxPayCom > Step2 Then
-                            V_TaxPayCom = Step2
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax2 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                    ElseIf C_Salary.Step2 <> 0 And C_Salary.Tax2 = 0 Then
+                        C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                        If C_Salary.V_TaxPayCom > C_Salary.Step2 Then
+                            C_Salary.V_TaxPayCom = C_Salary.Step2
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax2 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax2 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                     Else
-                        V_TaxPayCom = 0
-                        V_TaxPayEmp = 0
+                        C_Salary.V_TaxPayCom = 0
+                        C_Salary.V_TaxPayEmp = 0
                     End If
-                ElseIf PayAllow <= T3 Then
-                    If Step3 <> 0 And Tax3 <> 0 Then
-                        If Step3 = 0 And Tax3 <> 0 Then
-                            V_TaxPayCom = 0
+                ElseIf PayAllow <= C_Salary.T3 Then
+                    If C_Salary.Step3 <> 0 And C_Salary.Tax3 <> 0 Then
+                        If C_Salary.Step3 = 0 And C_Salary.Tax3 <> 0 Then
+                            C_Salary.V_TaxPayCom = 0
                         Else
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step3 Then
-                                V_TaxPayCom = Step3
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step3 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step3
                             End If
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax3 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                    ElseIf Step3 <> 0 And Tax3 = 0 Then
-                        V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                        If V_TaxPayCom > Step3 Then
-                            V_TaxPayCom = Step3
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax3 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                    ElseIf C_Salary.Step3 <> 0 And C_Salary.Tax3 = 0 Then
+                        C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                        If C_Salary.V_TaxPayCom > C_Salary.Step3 Then
+                            C_Salary.V_TaxPayCom = C_Salary.Step3
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax3 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax3 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                     Else
-                        V_TaxPayCom = 0
-                        V_TaxPayEmp = 0
+                        C_Salary.V_TaxPayCom = 0
+                        C_Salary.V_TaxPayEmp = 0
                     End If
-                ElseIf PayAllow <= T4 Then
-                    If Step4 <> 0 And Tax4 <> 0 Then
-                        If Step4 = 0 And Tax4 <> 0 Then
-                            V_TaxPayCom = 0
+                ElseIf PayAllow <= C_Salary.T4 Then
+                    If C_Salary.Step4 <> 0 And C_Salary.Tax4 <> 0 Then
+                        If C_Salary.Step4 = 0 And C_Salary.Tax4 <> 0 Then
+                            C_Salary.V_TaxPayCom = 0
                         Else
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step4 Then
-                                V_TaxPayCom = Step4
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step4 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step4
                             End If
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax4 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                    ElseIf Step4 <> 0 And Tax4 = 0 Then
-                        V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                        If V_TaxPayCom > Step4 Then
-                            V_TaxPayCom = Step4
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax4 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                    ElseIf C_Salary.Step4 <> 0 And C_Salary.Tax4 = 0 Then
+                        C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                        If C_Salary.V_TaxPayCom > C_Salary.Step4 Then
+                            C_Salary.V_TaxPayCom = C_Salary.Step4
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax4 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax4 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                     Else
-                        V_TaxPayCom = 0
-                        V_TaxPayEmp = 0
+                        C_Salary.V_TaxPayCom = 0
+                        C_Salary.V_TaxPayEmp = 0
                     End If
-                ElseIf PayAllow <= T5 Then
-                    If Step5 <> 0 And Tax5 <> 0 Then
-                        If Step5 = 0 And Tax5 <> 0 Then
-                            V_TaxPayCom = 0
+                ElseIf PayAllow <= C_Salary.T5 Then
+                    If C_Salary.Step5 <> 0 And C_Salary.Tax5 <> 0 Then
+                        If C_Salary.Step5 = 0 And C_Salary.Tax5 <> 0 Then
+                            C_Salary.V_TaxPayCom = 0
                         Else
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step5 Then
-                                V_TaxPayCom = Step5
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step5 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step5
                             End If
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax5 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                    ElseIf Step5 <> 0 And Tax5 = 0 Then
-                        V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                        If V_TaxPayCom > Step5 Then
-                            V_TaxPayCom = Step5
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax5 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                    ElseIf C_Salary.Step5 <> 0 And C_Salary.Tax5 = 0 Then
+                        C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                        If C_Salary.V_TaxPayCom > C_Salary.Step5 Then
+                            C_Salary.V_TaxPayCom = C_Salary.Step5
                         End If
-                        V_TaxPayCom = V_TaxPayCom - PayExp
-                        V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax5 / 100), "#.00")
-                        V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                        C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                        C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax5 / 100), "#.00")
+                        C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                     Else
-                        V_TaxPayCom = 0
-                        V_TaxPayEmp = 0
+                        C_Salary.V_TaxPayCom = 0
+                        C_Salary.V_TaxPayEmp = 0
 
                     End If
                 End If
             Else
                 ' Val(V_Period) & "" yields a string such as "2", compared numerically with
                 ' V_TotalPeriod. This branch uses the bands without any T1 offset.
-                If V_TotalPeriod = Val(V_Period) & "" Then
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & V_Period & "'" & Me.WhereAllow
+                If C_Salary.V_TotalPeriod = Val(C_Salary.V_Period) & "" Then
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & C_Salary.V_Period & "'" & Me.WhereAllow
                     daAllow.GetDataset(dsAllow, sqlStr, "Allow")
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & V_Period & "'" & Me.WhereExp
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & C_Salary.V_Period & "'" & Me.WhereExp
                     daExp.GetDataset(dsExp, sqlStr, "Exp")
 
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & V_Year & "' and PRT_Payment.PayMonth = '" & Trim(V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & V_PersonID & WhereTax_Allow
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & C_Salary.V_Year & "' and PRT_Payment.PayMonth = '" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & C_Salary.V_PersonID & WhereTax_Allow
                     daTaxcomP.GetDataset(dsTaxcomP, sqlStr, "TaxcomP")
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & V_Year & "' and PRT_Payment.PayMonth = '" & Trim(V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & V_PersonID & TmpTax_Exp
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & C_Salary.V_Year & "' and PRT_Payment.PayMonth = '" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & C_Salary.V_PersonID & TmpTax_Exp
                     daTaxcomEmp.GetDataset(dsTaxcomEmp, sqlStr, "TaxcomEmp")
                     Sum_Allow = Val(dsAllow.Tables("Allow").Rows(0).Item("Sum") & "")
                     Sum_Exp = Val(dsExp.Tables("Exp").Rows(0).Item("Sum") & "")
@@ -242,151 +242,151 @@ Partial Public Class C_ProcessSalary
 
                     PayExp = Val(dsTaxcomP.Tables("TaxcomP").Rows(0).Item("Sum") & "")
                     Dim PayExpEmp As Double = Val(dsTaxcomEmp.Tables("TaxcomEmp").Rows(0).Item("Sum") & "")
-                    If PayAllow <= T1 Then
-                        If Step1 <> 0 And Tax1 <> 0 Then
-                            If Step1 = 0 And Tax1 <> 0 Then
-                                V_TaxPayCom = 0
+                    If PayAllow <= C_Salary.T1 Then
+                        If C_Salary.Step1 <> 0 And Tax1 <> 0 Then
+                            If C_Salary.Step1 = 0 And Tax1 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
                                 ' Here the factor applies to all of PayAllow with no T1 offset:
                                 ' PayAllow 1,900,000 gives 100,000.
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
                                 ' The cap covers V_TaxPayCom and PayExp together, so V_TaxPayCom
                                 ' never exceeds Step1 - PayExp. With 100,000, PayExp 30,000 and
                                 ' Step1 120,000 it becomes 90,000. When the cap does not apply,
                                 ' PayExp is not subtracted at all.
-                                If V_TaxPayCom + PayExp > Step1 Then
-                                    V_TaxPayCom = Step1 - PayExp
+                                If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step1 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step1 - PayExp
                                 End If
                             End If
                             ' This base has no T1 offset and PayExpEmp is not subtracted:
                             ' (1,900,000 + 90,000) * 10% = 199,000.
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax1 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (Tax1 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
 
-                        ElseIf Step1 <> 0 And Tax1 = 0 Then
+                        ElseIf C_Salary.Step1 <> 0 And Tax1 = 0 Then
                             ' For Tax1 = 0 the cap is Step1 alone and PayExp is subtracted
                             ' afterwards; V_TaxPayEmp comes out zero either way.
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
-                            If V_TaxPayCom > Step1 Then
-                                V_TaxPayCom = Step1
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step1 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step1
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax1 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (Tax1 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T2 Then
-                        If Step2 <> 0 And Tax2 <> 0 Then
-                            If Step2 = 0 And Tax2 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T2 Then
+                        If C_Salary.Step2 <> 0 And C_Salary.Tax2 <> 0 Then
+                            If C_Salary.Step2 = 0 And C_Salary.Tax2 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
 
-                                If V_TaxPayCom + PayExp > Step2 Then
-                                    V_TaxPayCom = Step2 - PayExp
+                                If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step2 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step2 - PayExp
                                 End If
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax2 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
-                        ElseIf Step2 <> 0 And Tax2 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
-                            If V_TaxPayCom + PayExp > Step2 Then
-                                V_TaxPayCom = Step2 - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax2 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
+                        ElseIf C_Salary.Step2 <> 0 And C_Salary.Tax2 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                            If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step2 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step2 - PayExp
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax2 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax2 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T3 Then
-                        If Step3 <> 0 And Tax3 <> 0 Then
-                            If Step3 = 0 And Tax3 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T3 Then
+                        If C_Salary.Step3 <> 0 And C_Salary.Tax3 <> 0 Then
+                            If C_Salary.Step3 = 0 And C_Salary.Tax3 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
-                                If V_TaxPayCom + PayExp > Step3 Then
-                                    V_TaxPayCom = Step3 - PayExp
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                                If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step3 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step3 - PayExp
                                 End If
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax3 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
-                        ElseIf Step3 <> 0 And Tax3 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
-                            If V_TaxPayCom + PayExp > Step3 Then
-                                V_TaxPayCom = Step3 - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax3 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
+                        ElseIf C_Salary.Step3 <> 0 And C_Salary.Tax3 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                            If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step3 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step3 - PayExp
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax3 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax3 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T4 Then
-                        If Step4 <> 0 And Tax4 <> 0 Then
-                            If Step4 = 0 And Tax4 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T4 Then
+                        If C_Salary.Step4 <> 0 And C_Salary.Tax4 <> 0 Then
+                            If C_Salary.Step4 = 0 And C_Salary.Tax4 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
 
-                                If V_TaxPayCom + PayExp > Step4 Then
-                                    V_TaxPayCom = Step4 - PayExp
+                                If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step4 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step4 - PayExp
                                 End If
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax4 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
-                        ElseIf Step4 <> 0 And Tax4 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax4 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
+                        ElseIf C_Salary.Step4 <> 0 And C_Salary.Tax4 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
 
-                            If V_TaxPayCom + PayExp > Step4 Then
-                                V_TaxPayCom = Step4 - PayExp
+                            If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step4 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step4 - PayExp
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax4 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax4 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T5 Then
-                        If Step5 <> 0 And Tax5 <> 0 Then
-                            If Step5 = 0 And Tax5 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T5 Then
+                        If C_Salary.Step5 <> 0 And C_Salary.Tax5 <> 0 Then
+                            If C_Salary.Step5 = 0 And C_Salary.Tax5 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
 
-                                If V_TaxPayCom + PayExp > Step5 Then
-                                    V_TaxPayCom = Step5 - PayExp
+                                If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step5 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step5 - PayExp
                                 End If
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax5 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
-                        ElseIf Step5 <> 0 And Tax5 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax5 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
+                        ElseIf C_Salary.Step5 <> 0 And C_Salary.Tax5 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow, "#.00")
 
-                            If V_TaxPayCom + PayExp > Step5 Then
-                                V_TaxPayCom = Step5 - PayExp
+                            If C_Salary.V_TaxPayCom + PayExp > C_Salary.Step5 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step5 - PayExp
                             End If
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom) * (Tax5 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom) * (C_Salary.Tax5 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
 
                         End If
                     End If
                 Else
                     ' Same formula as the V_TotalPeriod = 1 path, but the allowance and deduction
                     ' sums are limited to PayPeriod = V_Period.
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & V_Period & "'" & Me.WhereAllow
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & C_Salary.V_Period & "'" & Me.WhereAllow
                     daAllow.GetDataset(dsAllow, sqlStr, "Allow")
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & V_Period & "'" & Me.WhereExp
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where " & Me.TmpSqlNoPeriod & " and PRT_Payment.PayPeriod = '" & C_Salary.V_Period & "'" & Me.WhereExp
                     daExp.GetDataset(dsExp, sqlStr, "Exp")
 
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & V_Year & "' and PRT_Payment.PayMonth = '" & Trim(V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & V_PersonID & WhereTax_Allow
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & C_Salary.V_Year & "' and PRT_Payment.PayMonth = '" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & C_Salary.V_PersonID & WhereTax_Allow
                     daTaxcomP.GetDataset(dsTaxcomP, sqlStr, "TaxcomP")
-                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & V_Year & "' and PRT_Payment.PayMonth = '" & Trim(V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & V_PersonID & TmpTax_Exp
+                    sqlStr = LoadSQLPayroll.sqlSumAmount & " Where PRT_Payment.PayYear = '" & C_Salary.V_Year & "' and PRT_Payment.PayMonth = '" & Trim(C_Salary.V_Month).PadLeft(2, "0") & "' and PRT_Payment.PersonID=" & C_Salary.V_PersonID & TmpTax_Exp
                     daTaxcomEmp.GetDataset(dsTaxcomEmp, sqlStr, "TaxcomEmp")
                     Sum_Allow = Val(dsAllow.Tables("Allow").Rows(0).Item("Sum") & "")
                     Sum_Exp = Val(dsExp.Tables("Exp").Rows(0).Item("Sum") & "")
@@ -396,130 +396,130 @@ Partial Public Class C_ProcessSalary
                     PayExp = Val(dsTaxcomP.Tables("TaxcomP").Rows(0).Item("Sum") & "")
                     Dim PayExpEmp As Double = Val(dsTaxcomEmp.Tables("TaxcomEmp").Rows(0).Item("Sum") & "")
 
-                    If PayAllow <= T1 Then
-                        If Step1 <> 0 And Tax1 <> 0 Then
-                            If Step1 = 0 And Tax1 <> 0 Then
-                                V_TaxPayCom = 0
+                    If PayAllow <= C_Salary.T1 Then
+                        If C_Salary.Step1 <> 0 And Tax1 <> 0 Then
+                            If C_Salary.Step1 = 0 And Tax1 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                                If V_TaxPayCom > Step1 Then
-                                    V_TaxPayCom = Step1
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                                If C_Salary.V_TaxPayCom > C_Salary.Step1 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step1
                                 End If
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax1 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                        ElseIf Step1 <> 0 And Tax1 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step1 Then
-                                V_TaxPayCom = Step1
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (Tax1 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                        ElseIf C_Salary.Step1 <> 0 And Tax1 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step1 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step1
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax1 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (Tax1 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T2 Then
-                        If Step2 <> 0 And Tax2 <> 0 Then
-                            If Step2 = 0 And Tax2 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T2 Then
+                        If C_Salary.Step2 <> 0 And C_Salary.Tax2 <> 0 Then
+                            If C_Salary.Step2 = 0 And C_Salary.Tax2 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                                If V_TaxPayCom > Step2 Then
-                                    V_TaxPayCom = Step2
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                                If C_Salary.V_TaxPayCom > C_Salary.Step2 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step2
                                 End If
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax2 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                        ElseIf Step2 <> 0 And Tax2 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step2 Then
-                                V_TaxPayCom = Step2
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax2 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                        ElseIf C_Salary.Step2 <> 0 And C_Salary.Tax2 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step2 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step2
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax2 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax2 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T3 Then
-                        If Step3 <> 0 And Tax3 <> 0 Then
-                            If Step3 = 0 And Tax3 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T3 Then
+                        If C_Salary.Step3 <> 0 And C_Salary.Tax3 <> 0 Then
+                            If C_Salary.Step3 = 0 And C_Salary.Tax3 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                                If V_TaxPayCom > Step3 Then
-                                    V_TaxPayCom = Step3
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                                If C_Salary.V_TaxPayCom > C_Salary.Step3 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step3
                                 End If
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax3 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                        ElseIf Step3 <> 0 And Tax3 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step3 Then
-                                V_TaxPayCom = Step3
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax3 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                        ElseIf C_Salary.Step3 <> 0 And C_Salary.Tax3 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step3 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step3
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax3 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax3 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T4 Then
-                        If Step4 <> 0 And Tax4 <> 0 Then
-                            If Step4 = 0 And Tax4 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T4 Then
+                        If C_Salary.Step4 <> 0 And C_Salary.Tax4 <> 0 Then
+                            If C_Salary.Step4 = 0 And C_Salary.Tax4 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                                If V_TaxPayCom > Step4 Then
-                                    V_TaxPayCom = Step4
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                                If C_Salary.V_TaxPayCom > C_Salary.Step4 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step4
                                 End If
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax4 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                        ElseIf Step4 <> 0 And Tax4 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step4 Then
-                                V_TaxPayCom = Step4
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax4 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                        ElseIf C_Salary.Step4 <> 0 And C_Salary.Tax4 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step4 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step4
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax4 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax4 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
                         End If
-                    ElseIf PayAllow <= T5 Then
-                        If Step5 <> 0 And Tax5 <> 0 Then
-                            If Step5 = 0 And Tax5 <> 0 Then
-                                V_TaxPayCom = 0
+                    ElseIf PayAllow <= C_Salary.T5 Then
+                        If C_Salary.Step5 <> 0 And C_Salary.Tax5 <> 0 Then
+                            If C_Salary.Step5 = 0 And C_Salary.Tax5 <> 0 Then
+                                C_Salary.V_TaxPayCom = 0
                             Else
-                                V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                                If V_TaxPayCom > Step5 Then
-                                    V_TaxPayCom = Step5
+                                C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                                If C_Salary.V_TaxPayCom > C_Salary.Step5 Then
+                                    C_Salary.V_TaxPayCom = C_Salary.Step5
                                 End If
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax5 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
-                        ElseIf Step5 <> 0 And Tax5 = 0 Then
-                            V_TaxPayCom = Format(0.05263157894736842 * PayAllow - T1 / 19, "#.00")
-                            If V_TaxPayCom > Step5 Then
-                                V_TaxPayCom = Step5
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax5 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
+                        ElseIf C_Salary.Step5 <> 0 And C_Salary.Tax5 = 0 Then
+                            C_Salary.V_TaxPayCom = Format(0.05263157894736842 * PayAllow - C_Salary.T1 / 19, "#.00")
+                            If C_Salary.V_TaxPayCom > C_Salary.Step5 Then
+                                C_Salary.V_TaxPayCom = C_Salary.Step5
                             End If
-                            V_TaxPayCom = V_TaxPayCom - PayExp
-                            V_TaxPayEmp = Format((PayAllow + V_TaxPayCom + PayExp - T1) * (Tax5 / 100), "#.00")
-                            V_TaxPayEmp = V_TaxPayEmp - PayExpEmp
+                            C_Salary.V_TaxPayCom = C_Salary.V_TaxPayCom - PayExp
+                            C_Salary.V_TaxPayEmp = Format((PayAllow + C_Salary.V_TaxPayCom + PayExp - C_Salary.T1) * (C_Salary.Tax5 / 100), "#.00")
+                            C_Salary.V_TaxPayEmp = C_Salary.V_TaxPayEmp - PayExpEmp
                         Else
-                            V_TaxPayCom = 0
-                            V_TaxPayEmp = 0
+                            C_Salary.V_TaxPayCom = 0
+                            C_Salary.V_TaxPayEmp = 0
 
                         End If
                     End If
@@ -540,19 +540,19 @@ Partial Public Class C_ProcessSalary
             ' The highest-numbered nonzero rate wins: Tax5 = 0, Tax4 = 20 and PayAllow 2,000,000
             ' give 400,000. The result is not rounded, and if all five rates are zero V_TaxPayEmp
             ' keeps its earlier value.
-            If Tax5 <> 0 Then
-                V_TaxPayEmp = PayAllow * Tax5 / 100
-            ElseIf Tax4 <> 0 Then
-                V_TaxPayEmp = PayAllow * Tax4 / 100
-            ElseIf Tax3 <> 0 Then
-                V_TaxPayEmp = PayAllow * Tax3 / 100
-            ElseIf Tax2 <> 0 Then
-                V_TaxPayEmp = PayAllow * Tax2 / 100
+            If C_Salary.Tax5 <> 0 Then
+                C_Salary.V_TaxPayEmp = PayAllow * C_Salary.Tax5 / 100
+            ElseIf C_Salary.Tax4 <> 0 Then
+                C_Salary.V_TaxPayEmp = PayAllow * C_Salary.Tax4 / 100
+            ElseIf C_Salary.Tax3 <> 0 Then
+                C_Salary.V_TaxPayEmp = PayAllow * C_Salary.Tax3 / 100
+            ElseIf C_Salary.Tax2 <> 0 Then
+                C_Salary.V_TaxPayEmp = PayAllow * C_Salary.Tax2 / 100
             ElseIf Tax1 <> 0 Then
-                V_TaxPayEmp = PayAllow * Tax1 / 100
+                C_Salary.V_TaxPayEmp = PayAllow * Tax1 / 100
             End If
             ' Nothing is assigned to V_TaxPayCom on this path beyond zero.
-            V_TaxPayCom = 0
+            C_Salary.V_TaxPayCom = 0
 
         End If
     End Sub

@@ -11,10 +11,6 @@ Partial Public Class C_ProcessSalary
     ''' </summary>
     Private TotalIncomeSP As Double
     Private PeriodTotalAmountFix As Integer
-    ''' <summary>
-    ''' Field initializers run when the object is constructed, so adoConn must already be set by
-    ''' then. Every Mydata field in this class captures it at that moment.
-    ''' </summary>
     Private daConfigLoan As New Mydata(adoConn)
     Private dsConfigLoan As New DataSet
     Private daConfigLoanInt As New Mydata(adoConn)

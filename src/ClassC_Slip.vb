@@ -17,6 +17,8 @@ Partial Public Class ClassC_Slip
     Public TPP As String
     Public PersonidWeb As Integer
     Public ReportWeb As Integer
+    ' Extra filter InsertReportTax91 appends to its person query; empty means none.
+    Public Wh As String = ""
 
     ''' <summary>
     ''' The methods below test their own Headcolumn parameter, not this field, and never change it.

@@ -16,7 +16,7 @@ Public Class Cls_GetMasterData
     ''' Loads whatever query the caller passes into the "Master" table. Each call replaces the rows
     ''' left by the previous GetData call.
     ''' </summary>
-    Public Function GetData(ByVal dsName As DataSet, ByVal daName, ByVal sql As String) As DataSet
+    Public Function GetData(ByVal dsName As DataSet, ByVal daName As Object, ByVal sql As String) As DataSet
         Try
             ' When the named table does not exist yet, DataTableCollection returns Nothing and
             ' Clear throws. The empty Catch swallows that, so the first call still goes on to load
@@ -35,7 +35,7 @@ Public Class Cls_GetMasterData
     ''' Fills the same "WelfareYear" table as GetWelfareYear, but from WFM_Year. Whichever of the
     ''' two runs last decides which rows the table holds.
     ''' </summary>
-    Public Function GetWFYear(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetWFYear(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             ' Unlike the other loaders, this one does not call FileSystem.Reset.
             dsName.Tables("WelfareYear").Clear()
@@ -54,7 +54,7 @@ Public Class Cls_GetMasterData
     ''' <summary>
     ''' Loaders for evaluation lists. Each one clears its table and then reloads it in full.
     ''' </summary>
-    Public Function GetSkillAdvance(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetSkillAdvance(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("SkillAdvance").Clear()
             ' FileSystem.Reset closes every file opened with the Visual Basic FileOpen functions,
@@ -68,7 +68,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "SkillAdvance")
         Return dsName
     End Function
-    Public Function GetSkillCom(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetSkillCom(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("SkillCom").Clear()
             FileSystem.Reset()
@@ -78,7 +78,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "SkillCom")
         Return dsName
     End Function
-    Public Function GetTrainingType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetTrainingType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("TrainingType").Clear()
             FileSystem.Reset()
@@ -88,7 +88,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "TrainingType")
         Return dsName
     End Function
-    Public Function GetJG(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetJG(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("JG").Clear()
             FileSystem.Reset()
@@ -101,7 +101,7 @@ Public Class Cls_GetMasterData
 #End Region
 
 
-    Public Function GettblLabel(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GettblLabel(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("tblLabel").Clear()
             FileSystem.Reset()
@@ -112,7 +112,7 @@ Public Class Cls_GetMasterData
         Return dsName
     End Function
 #Region "PNM_ เริ่มตรงนี้"
-    Public Function GetBehave1(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetBehave1(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Behave").Clear()
             FileSystem.Reset()
@@ -123,7 +123,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "Behave")
         Return dsName
     End Function
-    Public Function GetMemoType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetMemoType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("MemoType").Clear()
             FileSystem.Reset()
@@ -135,7 +135,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "MemoType")
         Return dsName
     End Function
-    Public Function GetResignType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetResignType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("ResignType").Clear()
             FileSystem.Reset()
@@ -149,7 +149,7 @@ Public Class Cls_GetMasterData
     ''' Shares the "WelfareYear" table with GetWFYear. Calling one replaces the rows the other
     ''' loaded.
     ''' </summary>
-    Public Function GetWelfareYear(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetWelfareYear(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("WelfareYear").Clear()
             FileSystem.Reset()
@@ -162,7 +162,7 @@ Public Class Cls_GetMasterData
         Return dsName
     End Function
 
-    Public Function GetProperty(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetProperty(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Property").Clear()
             FileSystem.Reset()
@@ -172,7 +172,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "Property")
         Return dsName
     End Function
-    Public Function GetWelfareType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetWelfareType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("WelfareType").Clear()
             FileSystem.Reset()
@@ -183,7 +183,7 @@ Public Class Cls_GetMasterData
         Return dsName
     End Function
 
-    Public Function GetBodyPart(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetBodyPart(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BodyPart").Clear()
             FileSystem.Reset()
@@ -193,7 +193,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "BodyPart")
         Return dsName
     End Function
-    Public Function GetAccType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetAccType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("AccType").Clear()
             FileSystem.Reset()
@@ -203,7 +203,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "AccType")
         Return dsName
     End Function
-    Public Function GetBehaveDetail(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetBehaveDetail(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BehaveDetail").Clear()
             FileSystem.Reset()
@@ -213,7 +213,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "BehaveDetail")
         Return dsName
     End Function
-    Public Function GetBehaveType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetBehaveType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BehaveType").Clear()
             FileSystem.Reset()
@@ -223,7 +223,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "BehaveType")
         Return dsName
     End Function
-    Public Function GetHealthType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetHealthType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("HealthType").Clear()
             FileSystem.Reset()
@@ -233,7 +233,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "HealthType")
         Return dsName
     End Function
-    Public Function GetHealthResult(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetHealthResult(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("HealthResult").Clear()
             FileSystem.Reset()
@@ -243,7 +243,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "HealthResult")
         Return dsName
     End Function
-    Public Function GetPerson(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPerson(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Person").Clear()
             FileSystem.Reset()
@@ -254,7 +254,7 @@ Public Class Cls_GetMasterData
         daName.GetDataset(dsName, sql, "Person")
         Return dsName
     End Function
-    Public Function GetPersonDetail(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPersonDetail(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("PersonDetail").Clear()
             FileSystem.Reset()
@@ -265,7 +265,7 @@ Public Class Cls_GetMasterData
         Return dsName
     End Function
 
-    Public Function GetMilitary(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetMilitary(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Military").Clear()
             FileSystem.Reset()
@@ -277,7 +277,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Military")
         Return dsName
     End Function
-    Public Function GetMarital(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetMarital(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Marital").Clear()
             FileSystem.Reset()
@@ -287,7 +287,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Marital")
         Return dsName
     End Function
-    Public Function GetReligion(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetReligion(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Religion").Clear()
             FileSystem.Reset()
@@ -297,7 +297,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Religion")
         Return dsName
     End Function
-    Public Function GetCitizen(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCitizen(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Citizen").Clear()
             FileSystem.Reset()
@@ -307,7 +307,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Citizen")
         Return dsName
     End Function
-    Public Function GetBlood(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetBlood(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Blood").Clear()
             FileSystem.Reset()
@@ -317,7 +317,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Blood")
         Return dsName
     End Function
-    Public Function GetSkillLevel(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetSkillLevel(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("SkillLevel").Clear()
             FileSystem.Reset()
@@ -327,7 +327,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "SkillLevel")
         Return dsName
     End Function
-    Public Function GetLanguage(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetLanguage(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Language").Clear()
             FileSystem.Reset()
@@ -337,7 +337,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Language")
         Return dsName
     End Function
-    Public Function GetSex(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetSex(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Sex").Clear()
             FileSystem.Reset()
@@ -347,7 +347,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Sex")
         Return dsName
     End Function
-    Public Function GetOccupation(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetOccupation(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Occupation").Clear()
             FileSystem.Reset()
@@ -357,7 +357,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Occupation")
         Return dsName
     End Function
-    Public Function GetMajor(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetMajor(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Major").Clear()
             FileSystem.Reset()
@@ -367,7 +367,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Major")
         Return dsName
     End Function
-    Public Function GetDegree(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetDegree(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Degree").Clear()
             FileSystem.Reset()
@@ -377,7 +377,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Degree")
         Return dsName
     End Function
-    Public Function GetInstitute(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetInstitute(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Institute").Clear()
             FileSystem.Reset()
@@ -387,7 +387,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Institute")
         Return dsName
     End Function
-    Public Function GetMedal(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetMedal(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Medal").Clear()
             FileSystem.Reset()
@@ -397,7 +397,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Medal")
         Return dsName
     End Function
-    Public Function GetBure(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetBure(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Bure").Clear()
             FileSystem.Reset()
@@ -409,7 +409,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Bure")
         Return dsName
     End Function
-    Public Function GetProvince(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetProvince(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Province").Clear()
             FileSystem.Reset()
@@ -423,7 +423,7 @@ Public Class Cls_GetMasterData
     ''' Amphur and District are loaded whole and not filtered by province. Any narrowing to a parent
     ''' item has to be done by the caller.
     ''' </summary>
-    Public Function GetAmphur(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetAmphur(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Amphur").Clear()
             FileSystem.Reset()
@@ -433,7 +433,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Amphur")
         Return dsName
     End Function
-    Public Function GetDistrict(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetDistrict(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("District").Clear()
             FileSystem.Reset()
@@ -443,7 +443,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "District")
         Return dsName
     End Function
-    Public Function GetNation(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetNation(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Nation").Clear()
             FileSystem.Reset()
@@ -458,7 +458,7 @@ Public Class Cls_GetMasterData
     ''' A two-column list for showing code and name together. GetCmb1 loads the full rows of the
     ''' same source table into "Cmb1".
     ''' </summary>
-    Public Function GetCmb1_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb1_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb1_Code").Clear()
             FileSystem.Reset()
@@ -475,7 +475,7 @@ Public Class Cls_GetMasterData
     ''' <summary>
     ''' Ordered by Cmb1Code to match Cmb1_Code, so both lists show items in the same order.
     ''' </summary>
-    Public Function GetCmb1(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb1(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb1").Clear()
             FileSystem.Reset()
@@ -488,7 +488,7 @@ Public Class Cls_GetMasterData
     ''' <summary>
     ''' Same pattern as GetCmb1_Code, applied to PNM_Cmb2. Cmb3 through Cmb6 follow it as well.
     ''' </summary>
-    Public Function GetCmb2_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb2_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb2_Code").Clear()
             FileSystem.Reset()
@@ -500,7 +500,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb2_Code")
         Return dsName
     End Function
-    Public Function GetCmb2(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb2(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb2").Clear()
             FileSystem.Reset()
@@ -510,7 +510,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb2")
         Return dsName
     End Function
-    Public Function GetCmb3_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb3_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb3_Code").Clear()
             FileSystem.Reset()
@@ -520,7 +520,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb3_Code")
         Return dsName
     End Function
-    Public Function GetCmb3(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb3(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb3").Clear()
             FileSystem.Reset()
@@ -530,7 +530,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb3")
         Return dsName
     End Function
-    Public Function GetCmb4_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb4_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb4_Code").Clear()
             FileSystem.Reset()
@@ -540,7 +540,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb4_Code")
         Return dsName
     End Function
-    Public Function GetCmb4(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb4(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb4").Clear()
             FileSystem.Reset()
@@ -551,7 +551,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb4")
         Return dsName
     End Function
-    Public Function GetCmb5_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb5_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb5_Code").Clear()
             FileSystem.Reset()
@@ -562,7 +562,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb5_Code")
         Return dsName
     End Function
-    Public Function GetCmb5(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb5(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb5").Clear()
             FileSystem.Reset()
@@ -573,7 +573,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb5")
         Return dsName
     End Function
-    Public Function GetCmb6_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb6_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb6_Code").Clear()
             FileSystem.Reset()
@@ -584,7 +584,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb6_Code")
         Return dsName
     End Function
-    Public Function GetCmb6(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetCmb6(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb6").Clear()
             FileSystem.Reset()
@@ -595,7 +595,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Cmb6")
         Return dsName
     End Function
-    Public Function GetContract(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetContract(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Contract").Clear()
             FileSystem.Reset()
@@ -606,7 +606,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Contract")
         Return dsName
     End Function
-    Public Function GetInitial(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetInitial(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Initial").Clear()
             FileSystem.Reset()
@@ -624,7 +624,7 @@ Public Class Cls_GetMasterData
     ''' Position list with code and name combined into one display column. GetPosition loads the
     ''' full rows in the same code order.
     ''' </summary>
-    Public Function GetPosition_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPosition_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Position_Code").Clear()
             FileSystem.Reset()
@@ -637,7 +637,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Position_Code")
         Return dsName
     End Function
-    Public Function GetPosition(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPosition(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Position").Clear()
             FileSystem.Reset()
@@ -649,7 +649,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Position")
         Return dsName
     End Function
-    Public Function GetLevel(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetLevel(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Level").Clear()
             FileSystem.Reset()
@@ -660,7 +660,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "Level")
         Return dsName
     End Function
-    Public Function GetEmpType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetEmpType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("EmpType").Clear()
             FileSystem.Reset()
@@ -672,7 +672,7 @@ Public Class Cls_GetMasterData
         daName.getDataset(dsName, sql, "EmpType")
         Return dsName
     End Function
-    Public Function GetHospital(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetHospital(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Hospital").Clear()
             FileSystem.Reset()

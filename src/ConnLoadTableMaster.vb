@@ -8,7 +8,7 @@ Public Class ConnLoadTableMaster
 
 #Region "Define 1.ADM_GroupUser, 2.PNM_Province"
 
-    Function TAM_SelectGroup(ByVal ds_Table As DataSet) As DataSet
+    Shared Function TAM_SelectGroup(ByVal ds_Table As DataSet) As DataSet
         Dim dtr As DataRow
         Dim dt As New DataTable
 
@@ -61,7 +61,7 @@ Public Class ConnLoadTableMaster
     ''' da_Table has no declared type, so GetDataset is bound at run time. An object without that
     ''' method fails only when this line runs.
     ''' </summary>
-    Function ADM_GroupUser(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function ADM_GroupUser(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         ' Before the first load the table is not in the DataSet, so Clear throws. The empty Catch
         ' lets the load go ahead, and FileSystem.Reset is then skipped.
         Try
@@ -80,7 +80,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Province(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Province(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Province").Clear()
@@ -97,7 +97,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Amphur(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Amphur(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Amphur").Clear()
@@ -114,7 +114,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_District(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_District(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_District").Clear()
@@ -132,7 +132,7 @@ Public Class ConnLoadTableMaster
     End Function
 
 
-    Function PNM_Cmb1(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Cmb1(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Cmb1").Clear()
@@ -149,7 +149,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Cmb2(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Cmb2(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Cmb2").Clear()
@@ -166,7 +166,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Cmb3(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Cmb3(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Cmb3").Clear()
@@ -183,7 +183,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Cmb4(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Cmb4(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Cmb4").Clear()
@@ -200,7 +200,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Cmb5(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Cmb5(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Cmb5").Clear()
@@ -217,7 +217,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PNM_Cmb6(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PNM_Cmb6(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PNM_Cmb6").Clear()
@@ -236,7 +236,7 @@ Public Class ConnLoadTableMaster
 #End Region
 
 #Region "Other Table"
-    Function PRM_GroupReport(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PRM_GroupReport(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Dim dtr As DataRow
         Dim dt As New DataTable
         Dim sp(), P_Name() As String
@@ -323,7 +323,7 @@ Public Class ConnLoadTableMaster
 
     End Function
 
-    Function PRM_Month(ByVal ds_Table As DataSet) As DataSet
+    Shared Function PRM_Month(ByVal ds_Table As DataSet) As DataSet
         Dim dtr As DataRow
         Dim dt As New DataTable
         Dim P_Name1() As String = {"มกราคม", "กุมภาพันธ์", "มีนาคม", "เมษายน", "พฤษภาคม", "มิถุนายน", _
@@ -374,7 +374,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PRM_AllowanceSection(ByVal ds_Table As DataSet, ByVal da_Table) As DataSet
+    Shared Function PRM_AllowanceSection(ByVal ds_Table As DataSet, ByVal da_Table As Object) As DataSet
         Try
             'Delete All Data on Dataset
             ds_Table.Tables("PRM_AllowanceSection").Clear()
@@ -392,7 +392,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function PRM_PeriodSP(ByVal ds_Table As DataSet) As DataSet
+    Shared Function PRM_PeriodSP(ByVal ds_Table As DataSet) As DataSet
         Dim dtr As DataRow
         Dim dt As New DataTable
         Dim P_Name() As String
@@ -467,7 +467,7 @@ Public Class ConnLoadTableMaster
 
     End Function
 
-    Function PRM_Year(ByVal ds_Table As DataSet) As DataSet
+    Shared Function PRM_Year(ByVal ds_Table As DataSet) As DataSet
         Dim dtr As DataRow
         Dim dt As New DataTable
         Dim startY As Integer
@@ -505,7 +505,7 @@ Public Class ConnLoadTableMaster
         Return ds_Table
     End Function
 
-    Function Func_Case(ByVal ds_Table As DataSet) As DataSet
+    Shared Function Func_Case(ByVal ds_Table As DataSet) As DataSet
         Dim dtr As DataRow
         Dim dt As New DataTable
         Dim P_Name() As String = {"=", ">", "<", "<>", "OR", "AND", "BETWEEN", "IN", "NOT IN", "(  )"}

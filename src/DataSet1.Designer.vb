@@ -250,6 +250,524 @@ Partial Public Class DataSet1
         Public Event _TableRowDeleted As _TableRowChangeEventHandler
         
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PersonIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPersonID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PersonCodeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPersonCode
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PersonCardIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPersonCardID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property InitialIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnInitialID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property FnameTColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFnameT
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property LnameTColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLnameT
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property FnameEColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnFnameE
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property LnameEColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLnameE
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property Cmb1IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCmb1ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property Cmb2IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCmb2ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property Cmb3IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCmb3ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property Cmb4IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCmb4ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property Cmb5IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCmb5ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property cmb6IDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columncmb6ID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PositionIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPositionID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property EmpTypeIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEmpTypeID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property ContractIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContractID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property ContractBeginColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContractBegin
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property ContractExpireColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContractExpire
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property AgeColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAge
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property BirthDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnBirthDate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property StartDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnStartDate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PassDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPassDate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property numProofColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnnumProof
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property EndDateColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnEndDate
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property WorkOldColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnWorkOld
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property TaxIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnTaxID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property SSFIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSSFID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property HospitalIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnHospitalID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property ContactNoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnContactNo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property IdentityIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentityID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property IdentityExpireColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnIdentityExpire
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PFIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPFID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property SexIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnSexID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property LevelIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnLevelID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CompanyIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCompanyID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property ChkNationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnChkNation
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PassportIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPassportID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PassportPlaceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPassportPlace
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PassportStartColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPassportStart
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PassportExpireColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPassportExpire
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property PassportMemoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnPassportMemo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property VisaIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnVisaID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property VisaPlaceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnVisaPlace
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property VisaStartColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnVisaStart
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property VisaExpireColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnVisaExpire
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property VisaMemoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnVisaMemo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property AwworkIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAwworkID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property AwworkPlaceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAwworkPlace
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property AwworkStartColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAwworkStart
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property AwworkExpireColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAwworkExpire
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property AwworkMemoColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnAwworkMemo
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentAddressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentAddress
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentBuildingColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentBuilding
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentSoiColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentSoi
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentRoadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentRoad
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentDistricColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentDistric
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentAmphurColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentAmphur
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentProvinceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentProvince
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentPostIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentPostID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentTelColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentTel
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CurrentNationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCurrentNation
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardAddressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardAddress
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardBuildingColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardBuilding
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardSoiColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardSoi
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardRoadColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardRoad
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardDistricColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardDistric
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardAmphurColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardAmphur
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardProvinceColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardProvince
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardPostIDColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardPostID
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardTelColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardTel
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property CardNationColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnCardNation
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property MateNameColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMateName
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
+        Public ReadOnly Property MateAddressColumn() As Global.System.Data.DataColumn
+            Get
+                Return Me.columnMateAddress
+            End Get
+        End Property
+        
+        <Global.System.Diagnostics.DebuggerNonUserCodeAttribute()>  _
         Public ReadOnly Property MateAgeColumn() As Global.System.Data.DataColumn
             Get
                 Return Me.columnMateAge

@@ -22,6 +22,25 @@ Public Enum mDBType
     Edit_Exit
     NoEdit
     EditOnlynew
+    ' The names ModuleToolBar tests: each stands for the state above whose toolbar pattern it sets.
+    A = Add
+    E = Edit
+    AE = NORMAL
+    S = NODATA
+    Vi = EditOnly
+    D = NoDataNoADE
+    Sa = EditOnly_NoData
+    United = ExitOnly
+    Save = Save_Cancel
+    VA = SaveOnly
+    Approve_CalendarC = MoveData
+    AE_P = NOMoveData
+    ApproveVac2 = Edit_Serch
+    AE_Calendar = NormalNoEdit
+    ReA = Cancel
+    E_P = Edit_Exit
+    ApproveVac1 = NoEdit
+    Approve_Calendar = EditOnlynew
 End Enum
 ''' <summary>
 ''' Values 0 to 5 match mDBType, but 6 and 7 mean AddOnly and AED here, not EditOnly_NoData and
@@ -36,7 +55,15 @@ Public Enum mDBTypeCh
     NoDataNoADE = 5   'ไม่มีข้อมูล และไม่รวมการ เพิ่ม แก้ไข ลบ
     AddOnly = 6
     AED = 7
-    
+    ' The names ModuleToolBar tests, as in mDBType.
+    A = Add
+    E = Edit
+    AE = NORMAL
+    S = NODATA
+    Vi = EditOnly
+    D = NoDataNoADE
+    VA = AED
+    Save = 8
 End Enum
 
 Public Enum Enm_Db

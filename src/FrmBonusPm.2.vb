@@ -21,7 +21,7 @@ Partial Public Class FrmBonusPm
     ''' Recalculates AmountBonus for every grid row from the person's TypeProcessSalary. Persons
     ''' whose type is neither "M" nor "D" keep whatever the row already held.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim drA As DataRow
         If GridEX1.RowCount = 0 Then Exit Sub
         ' Commits pending cell edits so the GetValue reads below see what the user typed.
@@ -123,7 +123,7 @@ Partial Public Class FrmBonusPm
     End Sub
 
 #Region "Create Where"
-    Private Sub btnToPayroll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnToPayroll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnToPayroll.Click
         ' The record date and round are the key FrmSenTopayroll works on, so nothing is sent
         ' without them.
         If mccRecDate.Text = "" Then

@@ -119,7 +119,7 @@ Partial Public Class FrmBonusPm
     End Sub
 
 
-    Private Sub mccRecDate_CloseUp(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mccRecDate_CloseUp(ByVal sender As Object, ByVal e As EventArgs) Handles mccRecDate.CloseUp
         mccRecDate.Value = Format(mccRecDate.Value, "dd/MMM/yyyy")
 
         If Trim(mccRecDate.Value) & "" = "" Then Exit Sub
@@ -173,7 +173,7 @@ Partial Public Class FrmBonusPm
     End Sub
 
 
-    Private Sub mccOrd_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mccOrd_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mccOrd.ValueChanged
 
         ' The grid loads only once a receive date is chosen. A round alone is not enough.
         If Trim(mccOrd.Value) & "" = "" And Trim(mccRecDate.Value) & "" = "" Then

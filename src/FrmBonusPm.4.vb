@@ -65,7 +65,7 @@ Partial Public Class FrmBonusPm
         XpGradientPanel1.Visible = False
     End Sub
 
-    Private Sub ComboBox1_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedValueChanged
         GridEX2.SetValue("PlanName", ComboBox1.Text)
         loadPlan()
     End Sub
@@ -106,12 +106,12 @@ Partial Public Class FrmBonusPm
         End If
     End Sub
 
-    Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.AddingRecord
         ' New bands take the selected plan's name, so they are saved under the plan being shown.
         GridEX2.SetValue("PlanName", ComboBox1.Text)
     End Sub
 
-    Private Sub GridEX2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub GridEX2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridEX2.KeyUp
         ' Enter commits the grid edit, saves it, then reloads so the row is shown in S_Score
         ' order.
         If e.KeyCode = Keys.Enter Or e.KeyValue = 13 Then
@@ -145,23 +145,23 @@ Partial Public Class FrmBonusPm
         cry1.Action = 1
     End Sub
 
-    Private Sub mccOrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccOrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccOrd.Click
 
     End Sub
 
-    Private Sub mccRecDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccRecDate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccRecDate.Click
 
     End Sub
 
-    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
 
     End Sub
 
-    Private Sub cmbPeriod_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPeriod.SelectedIndexChanged
 
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
 
     End Sub
 End Class

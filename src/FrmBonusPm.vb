@@ -65,7 +65,7 @@ Partial Public Class FrmBonusPm
         Next
 
     End Sub
-    Private Sub FrmBonusPm_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FrmBonusPm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Dock = DockStyle.Fill
 
         CalendarCombo1.Value = Date.Today
@@ -133,7 +133,7 @@ Partial Public Class FrmBonusPm
         sqlStr = "select * from EVM_ConfigPlan where PlanName = 'A'"
         da.GetDataset(ds, sqlStr, "PlanA")
     End Sub
-    Private Sub cmbYear_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbYear_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbYear.SelectedValueChanged
 
         cmbMonth.Enabled = True
 
@@ -260,7 +260,7 @@ Partial Public Class FrmBonusPm
         dv.RowFilter = " S_Score <='" & Score_ & "' and E_Score >= '" & Score_ & "'"
         Return dv
     End Function
-    Private Sub cmbMonth_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedValueChanged
 
         cmbPeriod.Enabled = True
         If cmbYear.Text <> "" And cmbMonth.Text <> "" And cmbPeriod.Text <> "" Then Call getBonus()
@@ -269,7 +269,7 @@ Partial Public Class FrmBonusPm
     ''' <summary>
     ''' Unlike the year and month handlers, this reloads even when the year or month is blank.
     ''' </summary>
-    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.SelectedValueChanged
 
 
         getBonus()
@@ -281,12 +281,12 @@ Partial Public Class FrmBonusPm
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim frm As New FrmImportPbonus
         frm.StartPosition = FormStartPosition.CenterParent
         frm.ShowDialog()
     End Sub
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Toolbar buttons are numbered from 1 here, and button 13 closes the form.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
             Case 1

@@ -52,13 +52,6 @@ Partial Public Class FrmConfigperBonus
         dac.GetDataset(ds, sql, "TrainPerson")
         GridEX5.DataSource = ds.Tables("TrainPerson")
     End Sub
-    ''' <summary>
-    ''' Doubles single quotes so a value stays inside its quoted SQL literal. For example, O'Neil
-    ''' becomes O''Neil.
-    ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
     Private Sub unlockbutom()
         Button6.Enabled = True
         Button5.Enabled = True

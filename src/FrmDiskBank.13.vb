@@ -111,10 +111,10 @@ L0:
         GridEX1.Refresh()
     End Sub
 
-    Private Sub cmbGroup_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.CloseUp
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         If cmbGroup.Text = "" Then Exit Sub
         Dim Table_Name, Field_Name As String
         Try
@@ -265,24 +265,24 @@ L0:
         cmbLimit2.SetDataBinding(dsCmbGroup, "Limit")
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If ChkCust = "elvivik" Then
             If rdiPersonCode.Checked = True Then
                 Call ChkPeriod()
@@ -317,17 +317,17 @@ L0:
         End If
     End Sub
 
-    Private Sub frmDiskBank_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskBank_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim tmp_frmConfigReportBank As frmConfigReportBank = New frmConfigReportBank()
         tmp_frmConfigReportBank.ShowDialog()
         Call GetComboReport()
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim Acc2 As Boolean = False
         Dim Oth As Boolean = False
         Dim tmp_FrmReportPayroll As New FrmReportPayroll
@@ -357,7 +357,7 @@ L0:
         tmp_FrmReportPayroll.ShowDialog()
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         ChkForm = "addbank"
         Dim tmp_frmInputPWS As New frmInputPWS
         tmp_frmInputPWS.ShowDialog()
@@ -367,7 +367,7 @@ L0:
         GridEX1.Enabled = True
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ChkForm = "addbank"
         Dim tmp_frmInputPWS As New frmInputPWS
         tmp_frmInputPWS.ShowDialog()
@@ -405,4 +405,32 @@ L0:
         End If
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Private Sub ChkPeriod()
+        Dim k As Integer
+        PeriodStr = ""
+        GridEX3.MoveFirst()
+        For k = 0 To GridEX3.RowCount - 1
+            If GridEX3.GetValue(0) = True Then
+                PeriodStr = PeriodStr & "," & "'" & GridEX3.GetValue(1) & "'"
+            End If
+            GridEX3.MoveNext()
+        Next
+
+
+        If (ChkCust = "rex" Or ChkCust = "garlarex") And (rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี) Then
+
+        Else
+            If PeriodStr = "" Then
+                MsgBox("ระบุงงวดการจ่ายเงิน ", MsgBoxStyle.Information, "")
+                Exit Sub
+            End If
+        End If
+        If PeriodStr <> "" Then
+            PeriodStr = PeriodStr.Substring(1)
+        End If
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportMelbevan.
+    Public rpt_Name As String
 End Class

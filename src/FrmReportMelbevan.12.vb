@@ -17,7 +17,7 @@ Partial Public Class FrmReportMelbevan
     ''' Builds and runs the report chosen in rpt_Name from the period, grouping, language and option
     ''' controls on the form. Any exception is shown in a message box.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim rptSub2 As ReportDocument
 
@@ -681,4 +681,67 @@ Partial Public Class FrmReportMelbevan
     End Sub
 
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Private WhYMPTimeSheet As String
+    Private Sub ChkPeriod()
+        Dim k As Integer
+        PeriodStr = ""
+        GridEX3.MoveFirst()
+        For k = 0 To GridEX3.RowCount - 1
+            If GridEX3.GetValue(0) = True Then
+                PeriodStr = PeriodStr & "," & "'" & GridEX3.GetValue(1) & "'"
+            End If
+            GridEX3.MoveNext()
+        Next
+
+
+        If (ChkCust = "rex" Or ChkCust = "garlarex") And (rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี) Then
+
+        Else
+            If PeriodStr = "" Then
+                MsgBox("ระบุงงวดการจ่ายเงิน ", MsgBoxStyle.Information, "")
+                Exit Sub
+            End If
+        End If
+        If PeriodStr <> "" Then
+            PeriodStr = PeriodStr.Substring(1)
+        End If
+    End Sub
+    Public Function FindReportISO(ByVal TmpRpt As String) As String
+        Dim da As New Mydata(adoConn)
+        Dim ds As New DataSet
+
+        sqlStr = " Select * from PRT_ISOReport " & _
+                 "where ReportT = '" & Replace(TmpRpt, "'", "''") & "' "
+        Try
+            ds.Tables("RPT").Clear()
+        Catch
+        End Try
+        da.GetDataset(ds, sqlStr, "RPT")
+        If ds.Tables("RPT").Rows.Count > 0 Then
+            Return Trim(ds.Tables("RPT").Rows(0)("ISONo") & " ")
+        Else
+            Return ""
+        End If
+    End Function
+    Public Function FindReportNo(ByVal TmpRpt As String) As String
+        Dim da As New Mydata(adoConn)
+        Dim ds As New DataSet
+
+        sqlStr = " Select * from PRT_ISOReport " & _
+                 "where ReportT = '" & Replace(TmpRpt, "'", "''") & "' "
+        Try
+            ds.Tables("RPT").Clear()
+        Catch
+        End Try
+        da.GetDataset(ds, sqlStr, "RPT")
+        If ds.Tables("RPT").Rows.Count > 0 Then
+            Return (ds.Tables("RPT").Rows(0)("ReportNo") & "")
+        Else
+            Return ""
+        End If
+    End Function
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Private PeriodStr As String
 End Class

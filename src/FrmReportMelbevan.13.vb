@@ -33,7 +33,7 @@ Partial Public Class FrmReportMelbevan
         cmdExecute(sqlStr)
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim CG As New frmProcessWelfare
         CG.ShowDialog()
     End Sub
@@ -51,7 +51,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub Button1_ContextMenuChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_ContextMenuChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.ContextMenuChanged
 
     End Sub
 
@@ -59,7 +59,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub XpGradientPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub XpGradientPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles XpGradientPanel1.Paint
 
     End Sub
 
@@ -67,7 +67,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub rbJob_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbJob_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbJob.CheckedChanged
         If rbJob.Checked = True Then
             ChkNoEmp.Visible = True
         Else
@@ -75,7 +75,7 @@ Partial Public Class FrmReportMelbevan
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Call GetConfigReportExcel()
 
     End Sub
@@ -121,7 +121,7 @@ Partial Public Class FrmReportMelbevan
         Return hasil
     End Function
 
-    Private Sub ChkModify_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkModify_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkModify.CheckedChanged
     End Sub
 
 End Class

@@ -58,7 +58,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim fr As New FrmGroupReport
         fr.ShowDialog()
         Call LoadTableMaster.PRM_GroupReport(ds_Table, da_Table)
@@ -127,7 +127,7 @@ Partial Public Class FrmReportMelbevan
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง Then
             Dim f As New frmConfigSLip
             f.ShowDialog()
@@ -146,11 +146,11 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxX.CheckedChanged
         chkWork.Checked = False
         chkWork.Enabled = False
     End Sub
-    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxA.CheckedChanged
 
         ' The work check box is offered only for these self-built payroll report types and is
         ' hidden for every other report.
@@ -163,17 +163,17 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub rbSum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbSum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSum.Click
         cmbPeriod2.Enabled = True
         MccMonth2.Enabled = True
     End Sub
 
-    Private Sub rbCompare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbCompare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbCompare.Click
         cmbPeriod2.Enabled = True
         MccMonth2.Enabled = True
     End Sub
 
-    Private Sub rbDv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbDv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbDv.Click
         cmbPeriod2.Enabled = False
         MccMonth2.Enabled = False
     End Sub
@@ -183,7 +183,7 @@ Partial Public Class FrmReportMelbevan
     ''' en-US while the export formats dates. The original culture is restored afterwards.
     ''' WriteToExcel handles its own errors, so the restore line is always reached.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim language As String = System.Globalization.CultureInfo.CurrentCulture.Name
         If language = "th-TH" Then
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
@@ -320,4 +320,33 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollnew.
+    Public Sub GetComboReport()
+        Dim Mydata As New Mydata(adoConn)
+        Dim ds As New DataSet
+        ds.Clear()
+        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแบบใหม่ Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองสะสม _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite_เงินคืน _
+            Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลา Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงาน Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงานรายวัน Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท Then
+            ' Rows with a null CompanyID are included for every company alongside that company's
+            ' own rows. CompanyID is concatenated into the SQL text, so it must hold a numeric
+            ' value.
+            sqlStr = "Select ReportID , ReportCode , ReportNameT  From PRT_ConfigPayrollReport  where ReportType = 0 " & _
+        " and (CompanyID = " & CompanyID & " or CompanyID is null )  "
+
+        Else
+            sqlStr = "Select ReportID , ReportCode , ReportNameT  From PRT_ConfigPayrollReport " & _
+        " Where ReportType = 1  and (CompanyID = " & CompanyID & " or CompanyID is null )  "
+        End If
+
+        ' The table name "MccReport" given here must match the data member passed to
+        ' SetDataBinding, or the combo binds to nothing.
+        Mydata.GetDataset(ds, sqlStr, "MccReport")
+        MccConfigReport.SetDataBinding(ds, "MccReport")
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Friend WithEvents MccConfigReport As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 End Class

@@ -134,7 +134,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         If Trim(gexLoanDetail.GetValue(0) & "") = "" Then
             Exit Sub
         End If
@@ -268,7 +268,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub FrmReportMelbevan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FrmReportMelbevan_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ccmYear.Value = Now
         ccmYear2.Value = Now
@@ -447,7 +447,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Close()
     End Sub
 End Class

@@ -272,7 +272,7 @@ Partial Public Class FrmReportPayroll
         mcc_Company.Value = ds.Tables("COM_Company").Rows(0).Item("ID_Company")
     End Sub
 
-    Private Sub MccConfigReport_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MccConfigReport_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles MccConfigReport.CloseUp
         TmpkeyIncome = ""
         TmpkeyDeduct = ""
     End Sub

@@ -118,7 +118,7 @@ Partial Public Class FrmReportPayroll
         End If
     End Sub
 #End Region
-    Private Sub ChkModify_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkModify_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkModify.CheckedChanged
         ' Only this customer with the box ticked gets the full list; any other customer, or the
         ' box cleared, reloads the standard list. The string comparisons here ignore case because
         ' of Option Compare Text.

@@ -70,7 +70,7 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    Private Sub chkChage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkChage_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkChage.CheckedChanged
 
         If chkChage.Checked = True Then
 
@@ -84,7 +84,7 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    Private Sub ChkRePF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkRePF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkRePF.CheckedChanged
 
         If ChkRePF.Checked = True Then
 
@@ -312,7 +312,7 @@ Partial Public Class FrmReportPayroll
     End Sub
 
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
 
         ' Only these two customer settings run the send checks. For any other value the button
         ' does nothing.

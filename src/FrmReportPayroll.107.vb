@@ -646,4 +646,13 @@ Partial Public Class FrmReportPayroll
 
 #End Region
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollDiff.
+    Public Sub GetConfigReport()
+
+        PaperSize = drConfigReportPR("PeperType") & ""
+        NColumn = drConfigReportPR("nLine") & ""
+        ReportNameT = drConfigReportPR("ReportNameT") & ""
+        ReportNameE = drConfigReportPR("ReportNameE") & ""
+        ReportType = drConfigReportPR("ReportType") & ""
+    End Sub
 End Class

@@ -84,7 +84,7 @@ Partial Public Class FrmReportPayroll
     ''' and year must be chosen; the report must have RPT_StatusSend = 1; the user confirms; an open
     ''' ERR row blocks; a FINAL row blocks; only then are the SND row and its file removed.
     ''' </summary>
-    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
         Dim sql As String
         If mccMonth.Text = "" Then
             If _TorE = "T" Then
@@ -339,12 +339,12 @@ Partial Public Class FrmReportPayroll
     ''' <summary>
     ''' Double-clicking the group box is the only place here that shows the delete button.
     ''' </summary>
-    Private Sub GroupBox13_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox13_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox13.DoubleClick
         btnDel.Visible = True
 
     End Sub
 
-    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.Click
         GroupBox13.Visible = False
     End Sub
 
@@ -352,9 +352,6 @@ Partial Public Class FrmReportPayroll
     ''' Doubles single quotes so a value can sit inside a '...' literal, for example "O'Neil"
     ''' becomes "O''Neil". Only values passed through here are escaped.
     ''' </summary>
-    Private Function SqlLiteralText(ByVal value As String) As String
-        Return (value & "").Replace("'", "''")
-    End Function
 
     Private Sub getdata_fee()
         ' The month is padded to two digits, "3" becomes "03", to match Paymonth.
@@ -408,4 +405,8 @@ Partial Public Class FrmReportPayroll
         End If
 
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollPerInout.
+    Public Function GetQuery(ByVal TmpRptName As String, ByVal TmpWh As String) As String
+    End Function
 End Class

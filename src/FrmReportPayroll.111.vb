@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Partial Public Class FrmReportPayroll
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         'เพิ่ม Remark บนสลิป PRT_Remarktmp
         'เลือก เดือน งวด ปี 
         'เลือกไฟล์  text ที่download มาจก e-mailของผู้ใช้

@@ -208,7 +208,7 @@ Partial Public Class FrmReportPayroll
 
 #Region " ค้นหาคอลัมน์ "
 
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         If ChkCust = "zalvotra" And rpt_Name = "รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท" Then
             If Trim(gexLoanDetail.GetValue(0) & "") = "" Then Exit Sub
             Select Case e.Column.Index

@@ -94,7 +94,7 @@ Partial Public Class FrmReportPayroll
     End Sub
 
 
-    Private Sub FrmReportPayroll_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub FrmReportPayroll_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Put back the main window's title when this report closes.
         FMain.Text = ModuleNameCompany
     End Sub

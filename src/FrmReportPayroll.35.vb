@@ -247,7 +247,7 @@ Partial Public Class FrmReportPayroll
     End Sub
 
 
-    Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' dalvavan opens the loyalty-bonus import form without blocking, while every other
         ' customer gets the welfare form as a modal dialog.
         If ChkCust = "dalvavan" Then
@@ -259,29 +259,29 @@ Partial Public Class FrmReportPayroll
         End If
     End Sub
 
-    Private Sub MccInDe_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MccInDe_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MccInDe.Click
 
     End Sub
-    Private Sub MccInDe_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MccInDe_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MccInDe.ValueChanged
 
     End Sub
     ''' <summary>
     ''' Resetting TmpIncomeEng first stops an earlier pick from remaining when rpt_Name is a
     ''' different report. Appending "" turns a null cell value into an empty string.
     ''' </summary>
-    Private Sub MccInDe_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MccInDe_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles MccInDe.CloseUp
         TmpIncomeEng = ""
         If rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละรายการ Then TmpIncomeEng = MccInDe.DropDownList.GetValue("IncomeNameE") & ""
     End Sub
-    Private Sub Button1_ContextMenuChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_ContextMenuChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.ContextMenuChanged
 
     End Sub
 
-    Private Sub GroupBox7_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox7_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox7.Enter
 
     End Sub
 
-    Private Sub rbJob_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rbJob_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbJob.CheckedChanged
         ' ChkNoEmp is shown only while rbJob is checked.
         If rbJob.Checked = True Then
             ChkNoEmp.Visible = True
@@ -290,7 +290,7 @@ Partial Public Class FrmReportPayroll
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         ' SlipAllLang opens the shift-group setup form, and every other report goes to the Excel
         ' report config.
         If rpt_Name = "SlipAllLang" Then

@@ -70,7 +70,7 @@ Partial Public Class FrmReportPayroll
         Return String.Join(",", TmpIds)
     End Function
 
-    Private Sub btnEmailConfig_Click(sender As Object, e As EventArgs)
+    Private Sub btnEmailConfig_Click(sender As Object, e As EventArgs) Handles btnEmailConfig.Click
         If ChkCust = "custa" Then
             Dim FrmCEF As New frmConfigEmail
             FrmCEF.ShowDialog()

@@ -24,7 +24,7 @@ Partial Public Class FrmReportPayroll
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub btnSendMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSendMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendMail.Click
         Try
             System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls Or System.Net.SecurityProtocolType.Tls11 Or System.Net.SecurityProtocolType.Tls12
         Catch ex As Exception

@@ -47,7 +47,7 @@ Partial Public Class FrmReportPayroll
         ccb2.Value = Now
         ccb2.Visible = False
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         Me.Close()
     End Sub

@@ -26,7 +26,7 @@ Partial Public Class FrmReportPayroll
     ''' The button caption holds the paused state. Cancelling is enabled only while the caption
     ''' reads Continue.
     ''' </summary>
-    Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         If btnStop.Text = "Pause" Then
             btnStop.Text = "Continue"
 
@@ -39,7 +39,7 @@ Partial Public Class FrmReportPayroll
         End If
     End Sub
 
-    Private Sub btnCancelProcess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancelProcess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelProcess.Click
         If MessageBox.Show("คุณแน่ใจ หรือไม่? ที่จะยกเลิก และออกจากการส่ง Mail นี้", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
         Else
             ' CancelAsync only requests a stop. The form closes without waiting for the worker to
@@ -53,7 +53,7 @@ Partial Public Class FrmReportPayroll
     ''' Runs on the worker thread. The slip files are deleted only after ComputeFibonacci returns,
     ''' so they stay on disk while it is still using them.
     ''' </summary>
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
 
         e.Result = ComputeFibonacci(CInt(e.Argument), e)
@@ -77,7 +77,7 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
         ' The percentage must lie within the bar's Minimum and Maximum, or the assignment throws.
         ProgressBar1.Value = e.ProgressPercentage
     End Sub
@@ -86,7 +86,7 @@ Partial Public Class FrmReportPayroll
     ''' Both branches show the same messages. Only customers other than "fenroro" get Button8 shown
     ''' again.
     ''' </summary>
-    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If ChkCust = "fenroro" Then
             If e.Error IsNot Nothing Then
                 MessageBox.Show(e.Error.Message)

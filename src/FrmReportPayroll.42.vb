@@ -56,7 +56,7 @@ Partial Public Class FrmReportPayroll
         End If
         Return Nothing
     End Function
-    Private Sub chkEval_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkEval_CheckedChanged(sender As Object, e As EventArgs) Handles chkEval.CheckedChanged
         If Me.chkEval.Checked = True Then
             Me.mccEvolution.Enabled = True
         Else
@@ -64,7 +64,7 @@ Partial Public Class FrmReportPayroll
         End If
     End Sub
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs)
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         GroupBox9.Visible = False
         Me.ProgressBar1.Visible = False
         Me.Button8.Visible = False
@@ -119,10 +119,7 @@ Partial Public Class FrmReportPayroll
     ''' Doubles single quotes so the value stays inside a SQL string literal, so O'Neil becomes
     ''' O''Neil. A Nothing value becomes an empty string.
     ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
-    Private Sub ccmPeriod_SelectedValueChanged(sender As Object, e As EventArgs)
+    Private Sub ccmPeriod_SelectedValueChanged(sender As Object, e As EventArgs) Handles ccmPeriod.SelectedValueChanged
         Dim checkOT As Boolean
         If rpt_Name <> Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
             If ChkCust = "quavibex" Then
@@ -164,7 +161,7 @@ Or rpt_Name = Report_Name.Tax_Allowance_Reconcilliation) Then
     ''' <summary>
     ''' The dtpOut range and the gbStartdate group are never enabled together.
     ''' </summary>
-    Private Sub ChkOut_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkOut_CheckedChanged(sender As Object, e As EventArgs) Handles ChkOut.CheckedChanged
         If ChkOut.Checked = True Then
             dtpOut1.Enabled = True
             dtpOut2.Enabled = True
@@ -179,7 +176,7 @@ Or rpt_Name = Report_Name.Tax_Allowance_Reconcilliation) Then
     ''' <summary>
     ''' The dtpIN range and the gbDate group are never enabled together.
     ''' </summary>
-    Private Sub ChkIn_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub ChkIn_CheckedChanged(sender As Object, e As EventArgs) Handles ChkIn.CheckedChanged
         If ChkIn.Checked = True Then
             dtpIN1.Enabled = True
             dtpIN2.Enabled = True
@@ -190,7 +187,7 @@ Or rpt_Name = Report_Name.Tax_Allowance_Reconcilliation) Then
             gbDate.Enabled = True
         End If
     End Sub
-    Private Sub MccMonth2_CloseUp(sender As Object, e As EventArgs)
+    Private Sub MccMonth2_CloseUp(sender As Object, e As EventArgs) Handles MccMonth2.CloseUp
         If rpt_Name <> Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
             If ChkCust = "quavibex" Then
 
@@ -210,7 +207,7 @@ Or rpt_Name = Report_Name.Tax_Allowance_Reconcilliation) Then
     ''' Applies the same period-versus-second-month rule as ccmPeriod_SelectedValueChanged, without
     ''' loading the period.
     ''' </summary>
-    Private Sub mccMonth_CloseUp(sender As Object, e As EventArgs)
+    Private Sub mccMonth_CloseUp(sender As Object, e As EventArgs) Handles mccMonth.CloseUp
         If rpt_Name <> Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
             If ChkCust = "quavibex" Then
                 If ccmPeriod.Text <> "" Then

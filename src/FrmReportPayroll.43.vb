@@ -8,7 +8,7 @@ Imports System.Threading
 Partial Public Class FrmReportPayroll
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         ' Option Compare Text makes every ChkCust comparison in this handler case-insensitive, so
         ' "Transition" also matches "transition". The Select Case below follows the same rule.
         If ChkCust = "cyrirel" And rpt_Name = Report_Name.รายงานแสดงการปรับเงินเดือน Then

@@ -146,10 +146,5 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    Private Function QuoteLiteral(ByVal value As String) As String
-        ' Doubling single quotes keeps the value inside its '...' literal, e.g. O'Neil becomes
-        ' O''Neil.
-        Return value.Replace("'", "''")
-    End Function
 
 End Class

@@ -301,10 +301,6 @@ Partial Public Class FrmReportPayroll
     ''' Doubles single quotes so the value can sit inside an SQL string literal, e.g. O'Neil becomes
     ''' O''Neil. Nothing gives "".
     ''' </summary>
-    Private Shared Function SqlLiteralText(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("'", "''")
-    End Function
 #End Region
 
 End Class

@@ -134,9 +134,5 @@ Partial Public Class FrmReportPayroll
     ''' <summary>
     ''' Doubles single quotes for SQL and DataTable.Select literals. Nothing gives an empty string.
     ''' </summary>
-    Private Shared Function QuoteLiteral(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("'", "''")
-    End Function
 
 End Class

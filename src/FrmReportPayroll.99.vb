@@ -194,7 +194,7 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         getreport()
         GetheadCollumn()
         ' This sets en-US formatting on the current thread after the report and column headers are
@@ -204,14 +204,14 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    Private Sub btntaxbonus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btntaxbonus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btntaxbonus.Click
         Dim frm As New frmBonusMoney
         ' The shared flag is set before Show so it is already in place when the bonus form loads.
         TmpRenteren = "T"
         frm.Show()
     End Sub
 
-    Private Sub chkYear_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkYear_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkYear.CheckedChanged
         ' chkold is shown only while chkYear is checked.
         If chkYear.Checked = True Then
             chkold.Visible = True

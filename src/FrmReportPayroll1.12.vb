@@ -275,10 +275,6 @@ Partial Public Class FrmReportPayroll1
     ''' This doubles single quotes so a value cannot end the SQL string literal. Nothing becomes an
     ''' empty string.
     ''' </summary>
-    Private Function SqlLiteral(ByVal value As String) As String
-        If value Is Nothing Then Return ""
-        Return value.Replace("'", "''")
-    End Function
 #End Region
 
 End Class

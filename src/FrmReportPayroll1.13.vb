@@ -29,7 +29,7 @@ Partial Public Class FrmReportPayroll1
     '############## 2013-03-05 ##############
 
     Public Event RunWorkerCompleted As RunWorkerCompletedEventHandler
-    Private Sub backgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs)
+    Private Sub backgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ' An error takes priority over cancellation, so a run that fails is never reported as
         ' cancelled.
         If (Not (e.Error) Is Nothing) Then

@@ -56,7 +56,7 @@ Partial Public Class FrmReportPayroll1
     End Sub
    
     
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 

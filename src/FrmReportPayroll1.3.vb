@@ -132,4 +132,13 @@ Partial Public Class FrmReportPayroll1
     End Sub
 #End Region
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Public Function GetFCol1(ByVal TmpF As String) As String
+        TmpF = Replace(TmpF, "'", " '") & ""
+        TmpF = TmpF
+        If Trim(TmpF) <> "" Then
+            GetFCol1 = TmpF
+            Return GetFCol1
+        End If
+    End Function
 End Class

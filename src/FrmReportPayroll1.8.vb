@@ -118,4 +118,7 @@ Partial Public Class FrmReportPayroll1
         Me.XtraProgressBar1.Visible = False
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollPerInout.
+    Public Function GetQuery(ByVal TmpRptName As String, ByVal TmpWh As String) As String
+    End Function
 End Class

@@ -49,8 +49,6 @@ Partial Public Class FrmReportPayrollDiff
     Friend WithEvents calenPayDate As Janus.Windows.CalendarCombo.CalendarCombo
     Friend WithEvents chkmonth As System.Windows.Forms.CheckBox
     Friend WithEvents chkWork As System.Windows.Forms.CheckBox
-    Friend WithEvents gbSSFYear As System.Windows.Forms.GroupBox
-    Friend WithEvents chkZero As System.Windows.Forms.CheckBox
 
     Sub Col_NameDetail(ByVal TmpFid As String, ByVal TmpFName As String, ByVal TmpFCode As String, ByVal S1 As String, ByVal S2 As String, ByVal S3 As String, ByVal S4 As String, ByVal TOrd As Integer)
         'TOrd แทนเลขที่ลอง  order  ค่าที่กำหนดใน condition
@@ -112,7 +110,7 @@ Partial Public Class FrmReportPayrollDiff
 
     End Sub
 
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         If (Trim(gexLoanDetail.GetValue(0) & "")) = "" Then
 
             Exit Sub
@@ -215,7 +213,7 @@ Partial Public Class FrmReportPayrollDiff
             ccmPeriod1.Items.Insert(i, ds.Tables("Period").Rows(i)("SetPeriodPeriod"))
         Next
     End Sub
-    Private Sub FrmReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FrmReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Top = (FMain.Height / 2) - (Me.Height / 2)
         Me.Left = (FMain.Width / 2) - (Me.Width / 2)
@@ -330,7 +328,7 @@ Partial Public Class FrmReportPayrollDiff
         ccb2.Visible = False
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 

@@ -12,7 +12,6 @@ Partial Public Class FrmReportPayrollDiff
     Dim dsConfigReportPR As DataSet
     Dim drConfigReportPR As DataRow
     Friend WithEvents MccConfigReport As Janus.Windows.GridEX.EditControls.MultiColumnCombo
-    Public WithEvents cry1 As AxCrystal.AxCrystalReport
 
     Private Sub GetCol()
 
@@ -113,4 +112,24 @@ Partial Public Class FrmReportPayrollDiff
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Public Function GetFCol(ByVal TmpF As String, ByVal TmpFE As String) As String
+        TmpF = Replace(TmpF, "'", " '") & ""
+        TmpFE = Replace(TmpFE, "'", " '") & ""
+
+        TmpF = TmpF
+        TmpFE = TmpFE
+
+        GetFCol = ""
+        If Trim(TmpF) <> "" And Trim(TmpFE) <> "" Then
+            GetFCol = TmpF & " , " & TmpFE
+            Return GetFCol
+        ElseIf Trim(TmpF) <> "" Then
+            GetFCol = TmpF
+            Return GetFCol
+        Else
+            GetFCol = TmpFE
+            Return GetFCol
+        End If
+    End Function
 End Class

@@ -37,10 +37,8 @@ Partial Public Class FrmReportPayrollDiff
     Friend WithEvents cknewp3 As System.Windows.Forms.CheckBox
     Friend WithEvents cknewp2 As System.Windows.Forms.CheckBox
     Friend WithEvents cknewp1 As System.Windows.Forms.CheckBox
-    Friend WithEvents TxtInc As System.Windows.Forms.TextBox
-    Friend WithEvents txtRate As System.Windows.Forms.TextBox
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim FieldAmt As Integer
         Dim BurInc As Integer
         Dim RptName As String

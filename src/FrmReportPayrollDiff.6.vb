@@ -3,7 +3,6 @@ Option Compare Text
 Partial Public Class FrmReportPayrollDiff
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
 
     Dim dtPayment As DataTable
 
@@ -153,4 +152,151 @@ Partial Public Class FrmReportPayrollDiff
         XtraProgressBar1.Visible = False
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from cFrmReportPayroll.
+    Sub CreateDataTable()
+        ' Clear removes rows only. Columns are added rather than replaced, so dtPayment must not
+        ' already hold these columns or belong to a DataSet before this runs.
+        dtPayment.Clear()
+        ' The table is registered in dsPayment under this name.
+        dtPayment.TableName = "PRT_TmpReportPayroll"
+        dtPayment.Columns.Add(New DataColumn("PRYear", GetType(String)))
+        dtPayment.Columns.Add(New DataColumn("PRMonth", GetType(String)))
+        dtPayment.Columns.Add(New DataColumn("PRPeriod", GetType(String)))
+        dtPayment.Columns.Add(New DataColumn("PersonID", GetType(Long)))
+        ' Col101 to Col120 and Col201 to Col220 hold the values whose headings GetConfigReport
+        ' sends as Hcol101 to Hcol220.
+        dtPayment.Columns.Add(New DataColumn("Col101", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col102", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col103", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col104", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col105", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col106", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col107", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col108", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col109", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col110", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col111", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col112", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col113", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col114", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col115", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col116", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col117", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col118", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col119", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col120", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col201", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col202", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col203", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col204", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col205", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col206", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col207", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col208", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col209", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col210", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col211", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col212", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col213", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col214", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col215", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col216", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col217", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col218", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col219", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("Col220", GetType(Double)))
+        ' The year-to-date totals follow the forty item columns.
+        dtPayment.Columns.Add(New DataColumn("YTDIncTax", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("YTDTax", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("YTDSSF", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("YTDPF", GetType(Double)))
+        dtPayment.Columns.Add(New DataColumn("YTDPFC", GetType(Double)))
+        dsPayment.Tables.Add(dtPayment)
+    End Sub
+    Function GetAmount(ByVal TmpIncome As String, ByVal TmpIncomeE As String, ByVal TmpPersonID As Long) As Double
+        Dim Mydata As New Mydata(adoConn)
+        Dim mDs As New DataSet
+        Try
+            ' When both lists are blank, the function exits before any query runs and returns 0.
+            If Trim(TmpIncome & "") = "" And Trim(TmpIncomeE & "") = "" Then
+                Exit Function
+            Else
+                ' Joins the two lists with a comma when both are filled; for example, "3,5" and
+                ' "7" become "3,5,7". When only one list is filled, that list is used alone.
+                If TmpIncome = "" Then
+                    TmpIncome = TmpIncomeE
+                Else
+                    If TmpIncomeE = "" Then
+                    Else
+                        TmpIncome = TmpIncome & "," & TmpIncomeE
+                    End If
+                End If
+            End If
+            ' The merged list goes unchanged inside IN(...), so it must be comma-separated
+            ' IncomeAuto values. WhYMPPayment is appended after it and must be empty or extend the
+            ' WHERE clause.
+            sqlStr = "select Sum(Amount * IncomeTypeNum )  as Amount from PRT_Payment " & _
+                  "INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _
+                  "where PersonID = " & TmpPersonID & " and  PR_ConfigIncome.ID_Company = " & CompanyID & "  and PRT_Payment.IncomeAuto  IN(" & TmpIncome & ")  " & WhYMPPayment
+            Mydata.GetDataset(mDs, sqlStr, "TAmount")
+            If mDs.Tables("TAmount").Rows.Count > 0 Then
+                GetAmount = mDs.Tables("TAmount").Rows(0)!Amount
+            Else
+                GetAmount = 0
+            End If
+        Catch ex As Exception
+            ' After the message is shown, the function returns its default of 0.
+            MsgBox(ex.Message)
+        End Try
+    End Function
+    Function GetAmount2(ByVal TmpIncome As String, ByVal TmpIncomeE As String, ByVal TmpPersonID As Long) As Double
+        Dim da As New Mydata(adoConn)
+
+        Dim ds As New DataSet
+        Dim Damount As Double
+        Try
+            If Trim(TmpIncome & "") = "" And Trim(TmpIncomeE & "") = "" Then Exit Function
+
+            sqlStr = "select Sum(Amount  )  as Amount from PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " _
+                & "where PersonID = " & TmpPersonID & " and PRT_Payment.IncomeAuto  IN('" & TmpIncome & "') " _
+                & "and PAyYear + PayMonth + PayPeriod <= " & TYY & TMM & TPP & "   and PR_ConfigIncome.ID_Company = " & CompanyID & "  "
+
+            da.GetDataset(ds, sqlStr, "TAmount")
+            If ds.Tables("TAmount").Rows.Count > 0 AndAlso Not IsDBNull(ds.Tables("TAmount").Rows(0).Item("Amount")) Then
+                Damount = ds.Tables("TAmount").Rows(0).Item("Amount")
+            Else
+                Damount = 0
+            End If
+
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+
+        Return Damount
+    End Function
+    Function GetAmount3(ByVal TmpIncome As String, ByVal TmpIncomeE As String, ByVal TmpPersonID As Long) As Double
+        Dim da As New Mydata(adoConn)
+
+        Dim ds As New DataSet
+        Dim Damount As Double
+        Try
+            sqlStr = "select Sum(Amount  )  as Amount from PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " _
+                & "where PersonID = " & TmpPersonID & " and  PRT_Payment.ChkTax = 1   and PR_ConfigIncome.ID_Company = " & CompanyID & " "
+
+            da.GetDataset(ds, sqlStr, "TAmount")
+            If ds.Tables("TAmount").Rows.Count > 0 AndAlso Not IsDBNull(ds.Tables("TAmount").Rows(0).Item("Amount")) Then
+                Damount = ds.Tables("TAmount").Rows(0).Item("Amount")
+            Else
+                Damount = 0
+            End If
+
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+
+        Return Damount
+    End Function
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Dim dsPayment As DataSet
 End Class

@@ -61,7 +61,7 @@ Partial Public Class FrmReportPayrollDiff
         fr._ReportFile.DataDefinition.FormulaFields("_NGroup3").Text = _NGroup(3)
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frm As New FrmGroupReport
         frm.ShowDialog()
 
@@ -134,7 +134,7 @@ Partial Public Class FrmReportPayrollDiff
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' This Report_Name entry has its own setup dialog. Every other report uses
         ' frmConfigPayrollReport, and both then refresh the combo.
         If rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง Then
@@ -152,20 +152,20 @@ Partial Public Class FrmReportPayrollDiff
 
 
 
-    Private Sub MccConfigReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MccConfigReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MccConfigReport.Click
 
     End Sub
 
-    Private Sub XpGradientPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub XpGradientPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles XpGradientPanel1.Paint
 
     End Sub
 
-    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxX.CheckedChanged
         chkWork.Checked = False
         chkWork.Enabled = False
     End Sub
 
-    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxA.CheckedChanged
         ' Re-enables chkWork but leaves it unchecked after rdbTaxX cleared it.
         chkWork.Enabled = True
     End Sub

@@ -804,4 +804,16 @@ Partial Class FrmReportPayrollDiff
         Me.ResumeLayout(False)
 
     End Sub
+
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ccbYear As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents RadioButton2 As System.Windows.Forms.RadioButton
+    Friend WithEvents txtReportName As System.Windows.Forms.TextBox
+    Friend WithEvents ccbSelect As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
 End Class

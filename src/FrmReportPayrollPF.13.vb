@@ -237,7 +237,7 @@ Partial Public Class FrmReportPayrollPF
 
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim frm As New frmProcessWelfare
         frm.ShowDialog()
     End Sub

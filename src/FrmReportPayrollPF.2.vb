@@ -109,7 +109,7 @@ Partial Public Class FrmReportPayrollPF
         col_Name()
     End Sub
 
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         Select Case Trim(gexLoanDetail.GetValue(0) & "")
             Case ""
             Case Else

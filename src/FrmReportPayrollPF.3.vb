@@ -1152,4 +1152,12 @@ Partial Public Class FrmReportPayrollPF
         End Select
         Return sQuery
     End Function
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Public CkIncome As String
+    Public M As String
+    Public P As String
+    Private TmpAge As String
+    Public TmpWhReport As String
+    Public Y As String
 End Class

@@ -11,7 +11,7 @@ Partial Public Class FrmReportPayrollPerInout
     ''' chosen, loads the employees, fills the item's amount for each period, works out the
     ''' difference and shows the report.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Try
             If mccMonth.Text = "" Or MccMonth2.Text = "" Then
@@ -404,4 +404,41 @@ Partial Public Class FrmReportPayrollPerInout
             MsgBox(ex.Message & Err.Description)
         End Try
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Private TmpCompanyName As String
+    Public Function FindReportISO(ByVal TmpRpt As String) As String
+        Dim da As New Mydata(adoConn)
+        Dim ds As New DataSet
+
+        sqlStr = " Select * from PRT_ISOReport " & _
+                 "where ReportT = '" & Replace(TmpRpt, "'", "''") & "' "
+        Try
+            ds.Tables("RPT").Clear()
+        Catch
+        End Try
+        da.GetDataset(ds, sqlStr, "RPT")
+        If ds.Tables("RPT").Rows.Count > 0 Then
+            Return Trim(ds.Tables("RPT").Rows(0)("ISONo") & " ")
+        Else
+            Return ""
+        End If
+    End Function
+    Public Function FindReportNo(ByVal TmpRpt As String) As String
+        Dim da As New Mydata(adoConn)
+        Dim ds As New DataSet
+
+        sqlStr = " Select * from PRT_ISOReport " & _
+                 "where ReportT = '" & Replace(TmpRpt, "'", "''") & "' "
+        Try
+            ds.Tables("RPT").Clear()
+        Catch
+        End Try
+        da.GetDataset(ds, sqlStr, "RPT")
+        If ds.Tables("RPT").Rows.Count > 0 Then
+            Return (ds.Tables("RPT").Rows(0)("ReportNo") & "")
+        Else
+            Return ""
+        End If
+    End Function
 End Class

@@ -198,4 +198,24 @@ Partial Public Class FrmReportPayrollPerInout
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll, FrmReportPayrollDiff.
+    Public Sub GetConfigReport()
+
+        PaperSize = drConfigReportPR("PeperType") & ""
+        NColumn = drConfigReportPR("nLine") & ""
+        ReportNameT = drConfigReportPR("ReportNameT") & ""
+        ReportNameE = drConfigReportPR("ReportNameE") & ""
+        ReportType = drConfigReportPR("ReportType") & ""
+    End Sub
+    Public Function GetFCol1(ByVal TmpF As String) As String
+        TmpF = Replace(TmpF, "'", " '") & ""
+        TmpF = TmpF
+        If Trim(TmpF) <> "" Then
+            GetFCol1 = TmpF
+            Return GetFCol1
+        End If
+    End Function
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollPF.
+    Dim ReportNameE As String
 End Class

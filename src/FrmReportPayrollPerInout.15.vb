@@ -257,14 +257,14 @@ Partial Public Class FrmReportPayrollPerInout
         End Try
     End Sub
 
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim i As Integer
         Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
         e.Result = ComputeFibonacci(e.Argument, e)
         Try : For i = 0 To file_path.Length : Try : File.Delete(file_path(i)) : Catch ex As Exception : End Try : Next : Catch ex As Exception : End Try
     End Sub
 
-    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
         ProgressBar1.Value = e.ProgressPercentage
 
     End Sub
@@ -369,4 +369,39 @@ Partial Public Class FrmReportPayrollPerInout
 
     End Function
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll, FrmReportPayrollPF.
+    Public File1 As String
+    Public file_path() As String
+    Private highestPercentageReached As Integer
+    Private numberToCompute As Integer
+    Public P As String
+    Dim ReportNameT As String
+    Dim WhYMPTimeSheet As String
+    Private Sub ChkPeriod()
+        Dim k As Integer
+        PeriodStr = ""
+        GridEX3.MoveFirst()
+        For k = 0 To GridEX3.RowCount - 1
+            If GridEX3.GetValue(0) = True Then
+                PeriodStr = PeriodStr & "," & "'" & GridEX3.GetValue(1) & "'"
+            End If
+            GridEX3.MoveNext()
+        Next
+
+
+        If (ChkCust = "rex" Or ChkCust = "garlarex") And (rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี) Then
+
+        Else
+            If PeriodStr = "" Then
+                MsgBox("ระบุงงวดการจ่ายเงิน ", MsgBoxStyle.Information, "")
+                Exit Sub
+            End If
+        End If
+        If PeriodStr <> "" Then
+            PeriodStr = PeriodStr.Substring(1)
+        End If
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Private PeriodStr As String
 End Class

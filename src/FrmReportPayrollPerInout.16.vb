@@ -61,7 +61,7 @@ Partial Public Class FrmReportPayrollPerInout
 
     End Sub
 
-    Private Sub ccmPeriod_SelectedValueChanged(sender As Object, e As EventArgs)
+    Private Sub ccmPeriod_SelectedValueChanged(sender As Object, e As EventArgs) Handles ccmPeriod.SelectedValueChanged
         ' Option Compare Text makes this check case-insensitive.
         If ChkCust = "quavibex" Then
             If ccbYear.Text <> "" And mccMonth.Text <> "" And ccmPeriod.Text <> "" Then
@@ -76,7 +76,7 @@ Partial Public Class FrmReportPayrollPerInout
             End If
         End If
     End Sub
-    Private Sub MccMonth2_CloseUp(sender As Object, e As EventArgs)
+    Private Sub MccMonth2_CloseUp(sender As Object, e As EventArgs) Handles MccMonth2.CloseUp
         If ChkCust = "quavibex" Then
             If MccMonth2.Text <> "" Then
                 ccmPeriod.Enabled = False
@@ -88,7 +88,7 @@ Partial Public Class FrmReportPayrollPerInout
 
     End Sub
 
-    Private Sub mccMonth_CloseUp(sender As Object, e As EventArgs)
+    Private Sub mccMonth_CloseUp(sender As Object, e As EventArgs) Handles mccMonth.CloseUp
         If ChkCust = "quavibex" Then
             If ccmPeriod.Text <> "" Then
                 MccMonth2.Enabled = False

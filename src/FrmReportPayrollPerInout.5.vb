@@ -173,4 +173,24 @@ Partial Public Class FrmReportPayrollPerInout
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Public Function GetFCol(ByVal TmpF As String, ByVal TmpFE As String) As String
+        TmpF = Replace(TmpF, "'", " '") & ""
+        TmpFE = Replace(TmpFE, "'", " '") & ""
+
+        TmpF = TmpF
+        TmpFE = TmpFE
+
+        GetFCol = ""
+        If Trim(TmpF) <> "" And Trim(TmpFE) <> "" Then
+            GetFCol = TmpF & " , " & TmpFE
+            Return GetFCol
+        ElseIf Trim(TmpF) <> "" Then
+            GetFCol = TmpF
+            Return GetFCol
+        Else
+            GetFCol = TmpFE
+            Return GetFCol
+        End If
+    End Function
 End Class

@@ -39,7 +39,7 @@ Partial Public Class FrmReportPayrollPerInout
         fr._ReportFile.DataDefinition.FormulaFields("_NGroup2").Text = _NGroup(2)
         fr._ReportFile.DataDefinition.FormulaFields("_NGroup3").Text = _NGroup(3)
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim Command As New FrmGroupReport
         Command.ShowDialog()
         ' Reloads the group settings after the dialog closes, so changes made there apply to the
@@ -95,7 +95,7 @@ Partial Public Class FrmReportPayrollPerInout
         fr1._ReportFile.DataDefinition.FormulaFields("Lang").Text = " '" & _TorE & "'  "
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง Then
             Dim Cmd As New frmConfigSLip
             Cmd.ShowDialog()
@@ -127,7 +127,7 @@ Partial Public Class FrmReportPayrollPerInout
         MccMonth2.Enabled = False
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim tmpCultureName = CultureInfo.CurrentCulture.Name
         If tmpCultureName = "th-TH" Then Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         If rpt_Name = Report_Name.รายงานนำส่งธนาคาร Then
@@ -232,4 +232,30 @@ Partial Public Class FrmReportPayrollPerInout
         XtraProgressBar1.Visible = False
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollnew.
+    Public Sub GetComboReport()
+        Dim Mydata As New Mydata(adoConn)
+        Dim ds As New DataSet
+        ds.Clear()
+        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแบบใหม่ Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองสะสม _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite_เงินคืน _
+            Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลา Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงาน Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงานรายวัน Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท Then
+            ' Rows with a null CompanyID are included for every company alongside that company's
+            ' own rows. CompanyID is concatenated into the SQL text, so it must hold a numeric
+            ' value.
+            sqlStr = "Select ReportID , ReportCode , ReportNameT  From PRT_ConfigPayrollReport  where ReportType = 0 " & _
+        " and (CompanyID = " & CompanyID & " or CompanyID is null )  "
+
+        Else
+            sqlStr = "Select ReportID , ReportCode , ReportNameT  From PRT_ConfigPayrollReport " & _
+        " Where ReportType = 1  and (CompanyID = " & CompanyID & " or CompanyID is null )  "
+        End If
+
+        ' The table name "MccReport" given here must match the data member passed to
+        ' SetDataBinding, or the combo binds to nothing.
+        Mydata.GetDataset(ds, sqlStr, "MccReport")
+        MccConfigReport.SetDataBinding(ds, "MccReport")
+    End Sub
 End Class

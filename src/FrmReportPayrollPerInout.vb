@@ -120,7 +120,7 @@ Partial Public Class FrmReportPayrollPerInout
         col_Name()
     End Sub
 
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         If Trim(gexLoanDetail.GetValue(0) & "") = "" Then Exit Sub
         Select Case e.Column.Index
             Case 2, 3
@@ -243,7 +243,7 @@ Partial Public Class FrmReportPayrollPerInout
         End If
     End Sub
 
-    Private Sub FrmReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FrmReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ccmYear.Value = Now
         ccmYear2.Value = Now
         calenPayDate.Value = Now
@@ -329,7 +329,7 @@ Partial Public Class FrmReportPayrollPerInout
     End Sub
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 

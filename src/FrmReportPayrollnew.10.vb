@@ -55,7 +55,7 @@ Partial Public Class FrmReportPayrollnew
         fr._ReportFile.DataDefinition.FormulaFields("_NGroup2").Text = _NGroup(2)
         fr._ReportFile.DataDefinition.FormulaFields("_NGroup3").Text = _NGroup(3)
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim rptg As New FrmGroupReport
         rptg.ShowDialog()
         ' Reloads the group settings after the dialog closes so later reports pick up the changes.
@@ -111,7 +111,7 @@ Partial Public Class FrmReportPayrollnew
         ' Quoted so the formula reads the language code as a string literal.
         fr1._ReportFile.DataDefinition.FormulaFields.Item("Lang").Text = " '" & _TorE & "'  "
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' Which setup dialog opens depends on the report type; every path refreshes the report
         ' combo afterwards.
         If rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่ Then
@@ -131,11 +131,11 @@ Partial Public Class FrmReportPayrollnew
         GetComboReport()
     End Sub
 
-    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxX.CheckedChanged
         chkWork.Checked = False
         chkWork.Enabled = False
     End Sub
-    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxA.CheckedChanged
         ' The work checkbox is offered only for these three report types.
         If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแบบใหม่ Or rptName = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล _
             Or rptName = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ Then
@@ -147,7 +147,7 @@ Partial Public Class FrmReportPayrollnew
     End Sub
 
 #End Region
-    Private Sub rbSum_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rbSum_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbSum.Click
         cmbPeriod2.Enabled = True
         MccMonth2.Enabled = True
     End Sub
@@ -156,17 +156,17 @@ Partial Public Class FrmReportPayrollnew
     ''' The second month and period are needed for sum and compare reports, but not for the divided
     ''' report.
     ''' </summary>
-    Private Sub rbCompare_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rbCompare_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbCompare.Click
         cmbPeriod2.Enabled = True
         MccMonth2.Enabled = True
     End Sub
 
-    Private Sub rbDv_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rbDv_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbDv.Click
         cmbPeriod2.Enabled = False
         MccMonth2.Enabled = False
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' The culture is switched from th-TH to en-US for the export and restored at the end. The
         ' restore is not in a Finally block, so an export that throws leaves en-US in place.
         Dim CTM As String = Globalization.CultureInfo.CurrentCulture.Name

@@ -296,4 +296,16 @@ Partial Public Class FrmReportPayrollnew
     End Sub
 #End Region
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollDiff.
+    Public Sub GetConfigReport()
+
+        PaperSize = drConfigReportPR("PeperType") & ""
+        NColumn = drConfigReportPR("nLine") & ""
+        ReportNameT = drConfigReportPR("ReportNameT") & ""
+        ReportNameE = drConfigReportPR("ReportNameE") & ""
+        ReportType = drConfigReportPR("ReportType") & ""
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Private ReportNameE As String
 End Class

@@ -576,4 +576,10 @@ Partial Public Class FrmReportPayrollnew
 
 
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Dim NameOT1 As String
+    Dim NameOT2 As String
+    Dim NAmeOT3 As String
+    Dim NameOT4 As String
+    Dim NameOT5 As String
 End Class

@@ -228,7 +228,7 @@ Partial Public Class FrmReportPayrollnew
 
 
 
-    Private Sub chkEval_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkEval_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEval.CheckedChanged
         If chkEval.Checked = True Then
             mccEvolution.Enabled = True
         Else
@@ -237,11 +237,11 @@ Partial Public Class FrmReportPayrollnew
 
     End Sub
 
-    Private Sub XpGradientPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub XpGradientPanel1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles XpGradientPanel1.Paint
 
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         GroupBox9.Visible = False
         ProgressBar1.Visible = False
         Button8.Visible = False
@@ -282,7 +282,7 @@ Partial Public Class FrmReportPayrollnew
     End Sub
 
 
-    Private Sub ccmPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ccmPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ccmPeriod.SelectedValueChanged
         ' Only runs for this ChkCust value, and only once year, month and period are all filled.
         If ChkCust = "quavibex" Then
             If ccbYear.Text <> "" And mccMonth.Text <> "" And ccmPeriod.Text <> "" Then

@@ -58,7 +58,7 @@ Partial Public Class FrmReportPayrollnew
 
 #Region "Button"
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 #End Region

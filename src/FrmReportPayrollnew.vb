@@ -121,7 +121,7 @@ Partial Public Class FrmReportPayrollnew
     End Sub
 
 
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         If Trim((gexLoanDetail.GetValue(0)) & "") = "" Then
 
         Else

@@ -33,20 +33,20 @@ Partial Public Class FrmReportPayrollnew
         ' Untyped ByRef, so the value is passed back as it was read.
         ProvidentFDate = ds.Tables("ProvidentFDate").Rows(0).Item("ProvidentFDate")
     End Sub
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim obj As New frmProcessWelfare
         obj.ShowDialog()
     End Sub
 
-    Private Sub MccInDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MccInDe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MccInDe.Click
 
     End Sub
 
-    Private Sub MccInDe_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MccInDe_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MccInDe.ValueChanged
 
     End Sub
 
-    Private Sub MccInDe_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MccInDe_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles MccInDe.CloseUp
         ' Reset first so the English income name stays empty for every other report.
         TmpIncomeEng = ""
         If rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละรายการ Then
@@ -54,15 +54,15 @@ Partial Public Class FrmReportPayrollnew
         End If
     End Sub
 
-    Private Sub Button1_ContextMenuChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_ContextMenuChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.ContextMenuChanged
 
     End Sub
 
-    Private Sub GroupBox7_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox7_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox7.Enter
 
     End Sub
 
-    Private Sub rbJob_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbJob_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbJob.CheckedChanged
         If rbJob.Checked Then
             ChkNoEmp.Visible = True
         Else
@@ -70,7 +70,7 @@ Partial Public Class FrmReportPayrollnew
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         GetConfigReportExcel()
     End Sub
 
@@ -123,7 +123,7 @@ Partial Public Class FrmReportPayrollnew
         Return GetIncPerson
     End Function
 
-    Private Sub btnEmailConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnEmailConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmailConfig.Click
         Dim obj As New frmConfigEmail
         obj.ShowDialog()
         ' Re-read after the dialog closes so the send-mail button follows the saved setting.

@@ -731,4 +731,10 @@ SkipRows:
         Next
         XtraProgressBar1.Visible = False
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from ClassC_Slip.
+    Dim da91 As New Mydata(adoConn)
+    Dim daSumCPS As New Mydata(adoConn)
+    Dim ds91 As New DataSet
+    Dim dsSumCPS As New DataSet
 End Class

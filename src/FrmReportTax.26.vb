@@ -23,7 +23,7 @@ Partial Public Class FrmReportTax
         fr._ReportFile.DataDefinition.FormulaFields("_NGroup3").Text = _NGroup(3)
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         Dim FrmG As New FrmGroupReport
         FrmG.ShowDialog()
         LoadTableMaster.PRM_GroupReport(ds_Table, da_Table)
@@ -55,7 +55,7 @@ Partial Public Class FrmReportTax
 
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         If Val(mccMonth.Value) = 0 Then
             MsgBox("ระบุเดือนที่ต้องการ")
             Exit Sub
@@ -84,7 +84,7 @@ Partial Public Class FrmReportTax
         End If
     End Sub
 
-    Private Sub chkTax_Click(sender As Object, e As EventArgs)
+    Private Sub chkTax_Click(sender As Object, e As EventArgs) Handles chkTax.Click
         If Val(mccMonth.Value) = 0 Then
             MsgBox("ระบุเดือนที่ต้องการ")
             Exit Sub

@@ -13,7 +13,7 @@ Partial Public Class FrmReportTax
   ''' Sets up which options, labels and lookups apply to rpt_Name, Lang, ChkCust and
   ''' Ck_TypeProgram_Eco. Later steps override earlier ones, so order matters throughout.
   ''' </summary>
-  Private Sub FrmReportTax_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub FrmReportTax_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
     ' App.SetCtrl runs only for English. The Thai branch sets the same send date and sort list
     ' without it.
     If Lang = "E" Then

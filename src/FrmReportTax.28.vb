@@ -4,7 +4,7 @@ Partial Public Class FrmReportTax
 
     Friend WithEvents clcSend As Janus.Windows.CalendarCombo.CalendarCombo
 
-    Private Sub mccMonth_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccMonth_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccMonth.CloseUp
         If System.Globalization.CultureInfo.CurrentCulture.Name = "en-US" Then
             ' The submission date is always the first day of the chosen month.
             Me.clcSend.Value = DateSerial(Me.ccmYear.Value.Year, mccMonth.Value, 1)
@@ -16,12 +16,12 @@ Partial Public Class FrmReportTax
     End Sub
 
 
-    Private Sub chkOldReport_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkOldReport_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkOldReport.CheckedChanged
   
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim oldCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
         If oldCulture = "th-TH" Then
             ' Only th-TH is switched to en-US for the export. Other cultures run unchanged.

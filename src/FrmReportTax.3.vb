@@ -53,7 +53,7 @@ Partial Public Class FrmReportTax
 
 
 
-    Private Sub CheckBox19_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox19_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox19.CheckedChanged
         Call ChkDateDetail()
     End Sub
 

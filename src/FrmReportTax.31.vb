@@ -155,7 +155,7 @@ Partial Public Class FrmReportTax
     ''' This picks a signature image and stores it in PRT_Signature.signature for the current
     ''' company.
     ''' </summary>
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         CkEditPic = True
         chkssig = "Y"
         With OpenFileDialog1
@@ -286,7 +286,7 @@ Partial Public Class FrmReportTax
 
     End Sub
 
-    Private Sub Btn20A_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Btn20A_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn20A.Click
         Dim pdt As New frmSetting20A
         pdt.ShowDialog()
     End Sub
@@ -460,7 +460,7 @@ Partial Public Class FrmReportTax
     ''' This picks a company stamp image and stores it in PRT_Signature.rubberstamp. It mirrors
     ''' Button6_Click but uses PictureBox2, im2, and SavePicture_1/SavePicture.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         CkEditPic = True
         chkTra = "Y"
         With OpenFileDialog1
@@ -563,7 +563,7 @@ Partial Public Class FrmReportTax
         End If
     End Sub
 
-    Private Sub btnDetail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDetail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDetail.Click
         Dim pdt As New frmSetDetail
         pdt.ShowDialog()
     End Sub

@@ -10,7 +10,7 @@ Partial Public Class FrmReportTax
     Friend WithEvents rb1 As System.Windows.Forms.RadioButton
     Friend WithEvents MccAllwSect As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         ' A month value of zero means none was chosen. The month combo is re-enabled so the user
         ' can pick one.
         If Val(mccMonth.Value) = 0 Then
@@ -42,7 +42,7 @@ Partial Public Class FrmReportTax
 
     End Sub
 
-    Private Sub rb2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rb2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb2.CheckedChanged
         If rb2.Checked Then
             chkShowBranch.Enabled = True
         Else
@@ -51,7 +51,7 @@ Partial Public Class FrmReportTax
         End If
     End Sub
 
-    Private Sub rb1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rb1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb1.CheckedChanged
         If rb1.Checked Then
             chkTaxAll.Visible = True
             chkTaxAll.Text = "ใบปะหน้า > 1 สาขา"
@@ -60,7 +60,7 @@ Partial Public Class FrmReportTax
         End If
     End Sub
 
-    Private Sub MccAllwSect_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MccAllwSect_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles MccAllwSect.CloseUp
         ' Shows the option only when the selected text matches exactly, ignoring case.
         If MccAllwSect.Text = "มาตรา 40(1) กรณีทั่วไป" Then
             chkNo402.Visible = True

@@ -352,4 +352,7 @@ Partial Public Class FrmReportTax
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Public file_path() As String
+    Private highestPercentageReached As Integer
 End Class

@@ -304,7 +304,7 @@ Partial Public Class FrmReportTax
         lblNum.Text = Val("" & dsName2.Tables("Num").Rows(0).Item("Num") & "")
     End Sub
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' Any other ChkCust value makes this click do nothing.
         If ChkCust = "Pelteno" Or ChkCust = "outsource" Then
             ' lblNum is filled only by Num, so an empty label means the preview step has not run

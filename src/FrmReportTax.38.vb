@@ -85,7 +85,7 @@ Partial Public Class FrmReportTax
     ''' then an existing SND row. Only after all of these does it delete the row and then the
     ''' uploaded FTP file.
     ''' </summary>
-    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
 
         If lblNum.Text = "" Then
             MessageBox.Show("กรุณากดปุ่ม ภาพก่อนพิมพ์  เพื่อหาข้อมูลเอกสารล่าสุด!!!", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -246,16 +246,16 @@ Partial Public Class FrmReportTax
 
     End Sub
 
-    Private Sub GroupBox13_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox13_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox13.DoubleClick
         ' The delete button stays hidden until the group box is double-clicked.
         btnDel.Visible = True
     End Sub
 
-    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnClose.Click
         GroupBox13.Visible = False
     End Sub
 
-    Private Sub btnEmailConfig_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnEmailConfig_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEmailConfig.Click
         Dim f As New frmConfigEmail
         f.formConfigM = "Tawi"
         f.ShowDialog()

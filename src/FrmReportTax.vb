@@ -330,7 +330,7 @@ ErrLavel:
         gexLoanDetail.SetDataBinding(ds_, "TmpSelect")
         Call col_Name()
     End Sub
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         If Trim(gexLoanDetail.GetValue(0) & "") = "" Then
             Exit Sub
         End If
@@ -453,7 +453,7 @@ ErrLavel:
         ccb2.Visible = False
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
 
     End Sub

@@ -14,16 +14,16 @@ Partial Public Class Frmprtpayroll
         Public Person As String
     End Class
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Me.Close()
     End Sub
 
-    Private Sub Frmprtpayroll_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub Frmprtpayroll_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Closing hands the main window's title back to ModuleNameCompany.
         Module1.FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub Frmprtpayroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frmprtpayroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Option Compare Text makes this test match "e" as well; any other Lang value leaves the
         ' button captions as they are.
         If Lang = "E" Then

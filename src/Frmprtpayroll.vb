@@ -15,7 +15,7 @@ Partial Public Class Frmprtpayroll
     Dim da As Mydata
     Dim ds As DataSet
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal ev As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal ev As System.EventArgs) Handles Button2.Click
         cExecute = New connExecute("")
         Dim k As Integer
         Dim m As Integer = ds.Tables(0).Columns.Count - 1

@@ -1,5 +1,5 @@
 Public Class LoadComboPayroll
-    Public Function GetPeriod(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPeriod(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             ' The table is emptied before it is refilled. On the first call it does not exist yet,
             ' so Tables returns Nothing, and the error from Clear is ignored.
@@ -10,7 +10,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sql, "Period")
         Return dsName
     End Function
-    Public Function GetPersonAll(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPersonAll(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("PersonAll").Clear()
         Catch ex As Exception
@@ -21,7 +21,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sqlStr, "PersonAll")
         Return dsName
     End Function
-    Public Function GetPersonPayment(ByVal dsName As DataSet, ByVal daName, ByVal TmpPeriod As String, ByVal TmpMonth As String, ByVal TmpYear As String) As DataSet
+    Public Function GetPersonPayment(ByVal dsName As DataSet, ByVal daName As Object, ByVal TmpPeriod As String, ByVal TmpMonth As String, ByVal TmpYear As String) As DataSet
         Try
             dsName.Tables("PersonPayment").Clear()
         Catch ex As Exception
@@ -39,7 +39,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sqlStr, "PersonPayment")
         Return dsName
     End Function
-    Public Function GetPersonPayment_New(ByVal dsName As DataSet, ByVal daName, ByVal TmpPeriod As String, ByVal TmpMonth As String, ByVal TmpYear As String) As DataSet
+    Public Function GetPersonPayment_New(ByVal dsName As DataSet, ByVal daName As Object, ByVal TmpPeriod As String, ByVal TmpMonth As String, ByVal TmpYear As String) As DataSet
         Try
             dsName.Tables("PersonPayment").Clear()
         Catch ex As Exception
@@ -56,7 +56,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sqlStr, "PersonPayment")
         Return dsName
     End Function
-    Public Function GetPersonPeriod(ByVal dsName As DataSet, ByVal daName, ByVal TmpPeriod As Integer) As DataSet
+    Public Function GetPersonPeriod(ByVal dsName As DataSet, ByVal daName As Object, ByVal TmpPeriod As Integer) As DataSet
         Dim TmpPeriodStr As String
         Try
             dsName.Tables("PersonPeriod").Clear()
@@ -85,7 +85,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sqlStr, "PersonPeriod")
         Return dsName
     End Function
-    Public Function GetPersonName(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPersonName(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("PersonName").Clear()
         Catch ex As Exception
@@ -96,7 +96,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sqlStr, "PersonName")
         Return dsName
     End Function
-    Public Function GetLabelGroup(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetLabelGroup(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("LabelGroup").Clear()
         Catch ex As Exception
@@ -105,7 +105,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sql, "LabelGroup")
         Return dsName
     End Function
-    Public Function GetLabelGroup_S(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetLabelGroup_S(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("LabelGroup_S").Clear()
         Catch ex As Exception
@@ -115,7 +115,7 @@ Public Class LoadComboPayroll
         daName.getDataset(dsName, sql, "LabelGroup_S")
         Return dsName
     End Function
-    Public Function GetPerson(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Function GetPerson(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Person").Clear()
         Catch ex As Exception

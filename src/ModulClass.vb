@@ -41,7 +41,7 @@ Module ModulClass
     Public cExecute As connExecute
     Public cExecutePub As connExecutePub
     Public cExecuteBUT As connExecuteBut ' ถ้าจะใช้แบบ Oracle Web ใช้ connExecuteBut 
-    Public cExecuteWeb As ConnExecuteWeb
+    Public cExecuteWeb As connExecute
     ' class ที่สร้างใหม่เพื่อใช้ในการ Debug แบบใช้ Oracle Web ให้เลือกว่าจะใช้แบบ Executeweb หรือ ExecuteBUT
     Public cExecuteBe As connExecute
     Public cmdsql As String

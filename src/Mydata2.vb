@@ -1,21 +1,33 @@
 Option Compare Text
 Imports System.Data.SqlClient
-Public Class Mydata2
-    Private da As New SqlDataAdapter
-    Private CCn As New SqlConnection(ModulClass.sqlcon)
-    Private Cmdbuilder As SqlCommandBuilder
-    Private CTR As SqlTransaction
+Imports System.Data.OleDb
+Imports System.Data.Common
+Namespace DataClass
+Public Class Mydata
+    Private da As DbDataAdapter = New SqlDataAdapter
+    Private CCn As DbConnection
+    Private Cmdbuilder As DbCommandBuilder
+    Private CTR As DbTransaction
     Private dv_Navigation As DataView
+    Private strConnect As String
     Public Sub New(ByVal xType As Byte, Optional ByVal strcon As String = "")
-        Select Case xType
-            Case 1 'Sql server ADO Connect
-                ' An empty strcon keeps the current shared connection string. Each method opens a
-                ' new connection from ModulClass.sqlcon, so a new value applies to later calls.
-                If strcon <> "" Then ModulClass.sqlcon = strcon
-            Case 2 'Access oleConnect
-                If strcon <> "" Then ModulClass.sycon = strcon
-        End Select
+        ' A non-empty strcon (sqlweb, sqlEn) serves this instance only. An empty one means the
+        ' shared ModulClass.sqlcon (sycon for Access), read at each call.
+        strConnect = strcon
     End Sub
+    Private Function NewConnection() As DbConnection
+        Select Case ModulClass.adoConn
+            Case 1 'Sql server ADO Connect
+                Return New SqlConnection(If(strConnect <> "", strConnect, ModulClass.sqlcon))
+            Case 2 'Access oleConnect
+                Return New OleDbConnection(If(strConnect <> "", strConnect, ModulClass.sycon))
+        End Select
+        Return Nothing
+    End Function
+    Private Function NewBuilder() As DbCommandBuilder
+        If TypeOf da Is OleDbDataAdapter Then Return New OleDbCommandBuilder(da)
+        Return New SqlCommandBuilder(da)
+    End Function
     ''' <summary>
     ''' Returns False on success and True on failure. Leaves the connection open and the transaction
     ''' pending, so TransactionCommit or TransactionRollback must follow. Rows are not accepted here
@@ -23,10 +35,11 @@ Public Class Mydata2
     ''' </summary>
     Public Function BeginTransactionUpdate(ByVal ds As DataSet, Optional ByVal tbName As String = "table1") As Boolean
         Select Case ModulClass.adoConn
-            Case 1 'ConnectType is ADO
-                CCn = New SqlConnection(ModulClass.sqlcon)
+            Case 1, 2 'ConnectType is ADO
+                ' The connection of the last GetDataset, which the select command uses.
+                CCn = da.SelectCommand.Connection
                 If CCn.State = ConnectionState.Closed Then CCn.Open()
-                Cmdbuilder = New SqlCommandBuilder(da)
+                Cmdbuilder = NewBuilder()
                 CTR = CCn.BeginTransaction(IsolationLevel.ReadCommitted)
                 ' The command builder's generated commands take their transaction from the select
                 ' command.
@@ -42,7 +55,7 @@ Public Class Mydata2
     End Function
     Public Function TransactionCommit() As Boolean
         Select Case ModulClass.adoConn
-            Case 1 'ConnectType is ADO
+            Case 1, 2 'ConnectType is ADO
                 Try
                     CTR.Commit()
                     CCn.Close()
@@ -54,7 +67,7 @@ Public Class Mydata2
     End Function
     Public Function TransactionRollback() As Boolean
         Select Case ModulClass.adoConn
-            Case 1 'ConnectType is ADO
+            Case 1, 2 'ConnectType is ADO
                 Try
                     CTR.Rollback()
                     CCn.Close()
@@ -82,17 +95,30 @@ Public Class Mydata2
         End Try
 
         Select Case ModulClass.adoConn
-            Case 1 'ConnectType is ADO
-                CCn = New SqlConnection(ModulClass.sqlcon)
+            Case 1, 2 'ConnectType is ADO
+                CCn = NewConnection()
                 If CCn.State = ConnectionState.Closed Then CCn.Open()
-                da = New SqlDataAdapter(strsql, CCn)
-                If _GetID Then
-                    da.SelectCommand.Transaction = CCn.BeginTransaction(IsolationLevel.ReadUncommitted)
+                If ModulClass.adoConn = 1 Then
+                    da = New SqlDataAdapter(strsql, CCn)
+                Else
+                    da = New OleDbDataAdapter(strsql, CCn)
                 End If
-                da.Fill(dataDS, tbName)
-                CCn.Close()
+                Try
+                    If _GetID Then
+                        da.SelectCommand.Transaction = CCn.BeginTransaction(IsolationLevel.ReadUncommitted)
+                    End If
+                    da.Fill(dataDS, tbName)
+                Finally
+                    CCn.Close()
+                End Try
                 Return dataDS
         End Select
+    End Function
+    ''' <summary>
+    ''' GetDataset on the connection string this instance was given (the web database).
+    ''' </summary>
+    Function GetDatasetweb(ByVal dataDS As DataSet, ByVal strsql As String, Optional ByVal tbName As String = "table1") As DataSet
+        Return GetDataset(dataDS, strsql, tbName)
     End Function
     ''' <summary>
     ''' Returns False on success and True on failure. Precondition: da holds the select command from
@@ -101,10 +127,10 @@ Public Class Mydata2
     ''' </summary>
     Function Update(ByVal ds As DataSet, Optional ByVal tbName As String = "table1") As Boolean
         Select Case ModulClass.adoConn
-            Case 1 'ConnectType is ADO
-                CCn = New SqlConnection(ModulClass.sqlcon)
+            Case 1, 2 'ConnectType is ADO
+                CCn = da.SelectCommand.Connection
                 If CCn.State = ConnectionState.Closed Then CCn.Open()
-                Dim Cmdbuilder As SqlCommandBuilder = New SqlCommandBuilder(da)
+                Dim Cmdbuilder As DbCommandBuilder = NewBuilder()
                 Try
                     da.Update(ds, tbName)
                     ' Marks the saved rows unchanged so the next Update does not send them again.
@@ -122,14 +148,17 @@ Public Class Mydata2
     ''' </summary>
     Function UpdateNoTry(ByVal ds As DataSet, Optional ByVal tbName As String = "table1") As Boolean
         Select Case ModulClass.adoConn
-            Case 1 'ConnectType is ADO
-                CCn = New SqlConnection(ModulClass.sqlcon)
+            Case 1, 2 'ConnectType is ADO
+                CCn = da.SelectCommand.Connection
                 If CCn.State = ConnectionState.Closed Then CCn.Open()
-                Dim Cmdbuilder As SqlCommandBuilder = New SqlCommandBuilder(da)
-                da.Update(ds, tbName)
+                Dim Cmdbuilder As DbCommandBuilder = NewBuilder()
+                Try
+                    da.Update(ds, tbName)
+                Finally
+                    CCn.Close()
+                End Try
                 ' Accepts changes in every table of the data set, not only tbName.
                 ds.AcceptChanges()
-                CCn.Close()
         End Select
     End Function
 
@@ -161,8 +190,8 @@ Public Class Mydata2
         ' Find searches the sorted column and returns -1 when there is no match.
         Dim intI As Double = dv_Navigation.Find(sFind)
         If intI >= 0 Then
-            ' Relies on P_ID matching row order: a row with P_ID 5 is bound at position 4.
-            M.BindingContext(ds_Navigation, tblTable).Position = dv_Navigation(intI)("P_ID") - 1
+            ' P_ID follows row order: the found row's P_ID minus the first row's gives its position.
+            M.BindingContext(ds_Navigation, tblTable).Position = dv_Navigation(intI)("P_ID") - ds_Navigation.Tables(tblTable).Rows(0)("P_ID")
             ckFind = True
 
         Else
@@ -171,3 +200,4 @@ Public Class Mydata2
         Return ds_Navigation
     End Function
 End Class
+End Namespace

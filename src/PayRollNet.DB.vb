@@ -8,7 +8,7 @@ Public Class GetMaster
     ''' The passed DataSet is filled in place and the same instance is returned, so callers may use
     ''' either reference.
     ''' </summary>
-    Public Function GetEmpType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetEmpType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             ' If the table is missing, Tables returns Nothing and Clear throws. The empty Catch
             ' turns that first-call case into a no-op, and the fill then creates the table. On
@@ -26,7 +26,7 @@ Public Class GetMaster
     ''' This fills the same "EmpType" table as GetEmpType. Whichever method runs last decides the
     ''' row order that bound screens see.
     ''' </summary>
-    Public Function GetEmpTypeCode(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetEmpTypeCode(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("EmpType").Clear()
         Catch ex As Exception
@@ -35,7 +35,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "EmpType")
         Return dsName
     End Function
-    Public Function GetEmpType_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetEmpType_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Emp_Code").Clear()
             ' Reset runs only when Clear succeeds. On the first call Clear throws, so Reset is
@@ -50,7 +50,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Position_Code")
         Return dsName
     End Function
-    Function GetCostCenter(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCostCenter(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("CostCenter").Clear()
         Catch ex As Exception
@@ -59,7 +59,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "CostCenter")
         Return dsName
     End Function
-    Function GetInitial(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetInitial(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Initial").Clear()
         Catch ex As Exception
@@ -68,7 +68,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Initial")
         Return dsName
     End Function
-    Public Function GetMarital(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetMarital(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Marital").Clear()
         Catch ex As Exception
@@ -77,7 +77,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Marital")
         Return dsName
     End Function
-    Function GetInitialStatus(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetInitialStatus(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("InitialStatus").Clear()
         Catch ex As Exception
@@ -93,7 +93,7 @@ Public Class GetMaster
     ''' column, and the _Code loader returns the id plus code-prefixed names. Each pair fills two
     ''' separate tables.
     ''' </summary>
-    Function GetCmb1(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb1(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb1").Clear()
             Reset()
@@ -104,7 +104,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb1")
         Return dsName
     End Function
-    Function GetCmb1_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb1_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb1_Code").Clear()
             Reset()
@@ -117,7 +117,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb1_Code")
         Return dsName
     End Function
-    Function GetCmb2(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb2(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb2").Clear()
             Reset()
@@ -128,7 +128,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb2")
         Return dsName
     End Function
-    Function GetCmb2_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb2_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb2_Code").Clear()
             Reset()
@@ -139,7 +139,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb2_Code")
         Return dsName
     End Function
-    Function GetCmb3(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb3(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb3").Clear()
             Reset()
@@ -150,7 +150,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb3")
         Return dsName
     End Function
-    Function GetCmb3_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb3_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb3_Code").Clear()
             Reset()
@@ -161,7 +161,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb3_Code")
         Return dsName
     End Function
-    Function GetCmb4(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb4(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb4").Clear()
             Reset()
@@ -172,7 +172,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb4")
         Return dsName
     End Function
-    Function GetCmb4_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb4_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb4_Code").Clear()
             Reset()
@@ -183,7 +183,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb4_Code")
         Return dsName
     End Function
-    Function GetCmb5(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb5(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb5").Clear()
             Reset()
@@ -194,7 +194,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb5")
         Return dsName
     End Function
-    Function GetCmb5_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb5_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb5_Code").Clear()
             Reset()
@@ -205,7 +205,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb5_Code")
         Return dsName
     End Function
-    Function GetCmb6(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb6(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb6").Clear()
             Reset()
@@ -216,7 +216,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb6")
         Return dsName
     End Function
-    Function GetCmb6_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function GetCmb6_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Cmb6_Code").Clear()
             Reset()
@@ -227,7 +227,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Cmb6_Code")
         Return dsName
     End Function
-    Public Function GetPosition(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetPosition(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Position").Clear()
             Reset()
@@ -237,7 +237,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Position")
         Return dsName
     End Function
-    Public Function GetPosition_Code(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetPosition_Code(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Position_Code").Clear()
             Reset()
@@ -247,7 +247,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "Position_Code")
         Return dsName
     End Function
-    Public Function GetBranchSSF(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetBranchSSF(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BranchSSF").Clear()
             Reset()
@@ -259,7 +259,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "BranchSSF")
         Return dsName
     End Function
-    Public Function GetBranchTaxadd(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetBranchTaxadd(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BranchTaxadd").Clear()
             Reset()
@@ -270,7 +270,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "BranchTaxadd")
         Return dsName
     End Function
-    Public Function GetBranchPF(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetBranchPF(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BranchPF").Clear()
             Reset()
@@ -281,7 +281,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "BranchPF")
         Return dsName
     End Function
-    Public Function GetPFRenvenex(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetPFRenvenex(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("PFRenvenex").Clear()
             Reset()
@@ -291,7 +291,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "PFRenvenex")
         Return dsName
     End Function
-    Public Function GetReportPayrollCol(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetReportPayrollCol(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("ReportPayrollCol").Clear()
             Reset()
@@ -301,7 +301,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "ReportPayrollCol")
         Return dsName
     End Function
-    Public Function GetBranchBank(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetBranchBank(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BranchBank").Clear()
             Reset()
@@ -311,7 +311,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "BranchBank")
         Return dsName
     End Function
-    Public Function GetBankName(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetBankName(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BankName").Clear()
             Reset()
@@ -321,7 +321,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "BankName")
         Return dsName
     End Function
-    Public Function GetTaxType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetTaxType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("TaxType").Clear()
             Reset()
@@ -332,7 +332,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "TaxType")
         Return dsName
     End Function
-    Public Function GetPayType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetPayType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("PayType").Clear()
             Reset()
@@ -342,7 +342,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "PayType")
         Return dsName
     End Function
-    Public Function GetWorkSpouse(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetWorkSpouse(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("WorkSpouse").Clear()
             Reset()
@@ -354,7 +354,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "WorkSpouse")
         Return dsName
     End Function
-    Public Function GetSpouseTaxType(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetSpouseTaxType(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("SpouseTaxType").Clear()
             Reset()
@@ -365,7 +365,7 @@ Public Class GetMaster
         daName.getDataset(dsName, sql, "SpouseTaxType")
         Return dsName
     End Function
-    Public Function GettblLabel(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GettblLabel(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("tblLabel").Clear()
             Reset()
@@ -376,7 +376,7 @@ Public Class GetMaster
         daName.GetDataset(dsName, sql, "tblLabel")
         Return dsName
     End Function
-    Public Function GetPerson(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetPerson(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("PerS").Clear()
             Reset()
@@ -389,7 +389,7 @@ Public Class GetMaster
         daName.GetDataset(dsName, sql, "PerS")
         Return dsName
     End Function
-    Public Function GetBranchTax(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetBranchTax(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("BranchTax").Clear()
             Reset()
@@ -401,7 +401,7 @@ Public Class GetMaster
         daName.GetDataset(dsName, sql, "BranchTax")
         Return dsName
     End Function
-    Public Function GetCurrency(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetCurrency(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Currency").Clear()
             Reset()
@@ -413,7 +413,7 @@ Public Class GetMaster
         daName.GetDataset(dsName, sql, "Currency")
         Return dsName
     End Function
-    Public Function GetSalaryCode(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Public Shared Function GetSalaryCode(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("SalaryCode").Clear()
             Reset()
@@ -426,7 +426,7 @@ Public Class GetMaster
         Return dsName
     End Function
 
-    Function Getlevel(ByVal dsName As DataSet, ByVal daName) As DataSet
+    Shared Function Getlevel(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
         Try
             dsName.Tables("Level").Clear()
             Reset()

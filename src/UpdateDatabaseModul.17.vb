@@ -653,6 +653,39 @@ Partial Public Module UpdateDatabaseModul
     End Sub
 
     ''' <summary>
+    ''' Steps 2 to 8: what they changed is not in this source. Each keeps the gate of its neighbours;
+    ''' the base schema already holds the tables and columns that the program reads.
+    ''' </summary>
+    Private Sub UPdate2()
+        If ckLase_UpdateinDataBase <= 2 Then
+        End If
+    End Sub
+    Private Sub UPdate3()
+        If ckLase_UpdateinDataBase <= 3 Then
+        End If
+    End Sub
+    Private Sub UPdate4()
+        If ckLase_UpdateinDataBase <= 4 Then
+        End If
+    End Sub
+    Private Sub UPdate5()
+        If ckLase_UpdateinDataBase <= 5 Then
+        End If
+    End Sub
+    Private Sub UPdate6()
+        If ckLase_UpdateinDataBase <= 6 Then
+        End If
+    End Sub
+    Private Sub UPdate7()
+        If ckLase_UpdateinDataBase <= 7 Then
+        End If
+    End Sub
+    Private Sub UPdate8()
+        If ckLase_UpdateinDataBase <= 8 Then
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Changes the Mbonus type and adds score and rate columns to the bonus tables. The added
     ''' columns start as NULL in existing rows.
     ''' </summary>

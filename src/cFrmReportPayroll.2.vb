@@ -166,7 +166,7 @@ Partial Public Class cFrmReportPayroll
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim temp As Integer
         Dim Fm As New FrmReportView
         Fm._ReportFile = New ReportClass

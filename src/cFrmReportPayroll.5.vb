@@ -27,7 +27,7 @@ Partial Public Class cFrmReportPayroll
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frmg As New FrmGroupReport
         frmg.ShowDialog()
         ' ShowDialog blocks, so the groups reload only after the dialog closes.
@@ -100,7 +100,7 @@ Partial Public Class cFrmReportPayroll
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim frmc As New frmConfigPayrollReport
         frmc.ShowDialog()
         ' The report list is refreshed only after the settings dialog closes.

@@ -88,7 +88,7 @@ Partial Public Class cFrmReportPayroll
         gexLoanDetail.SetDataBinding(ds_, "TmpSelect")
         col_Name()
     End Sub
-    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub gexLoanDetail_DropDown(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles gexLoanDetail.DropDown
         Dim S, Sq As String
         Dim Dt As DataTable
         If Trim(gexLoanDetail.GetValue(0) & "") = "" Then Exit Sub
@@ -170,7 +170,7 @@ Partial Public Class cFrmReportPayroll
         LoadTableMaster.PRM_GroupReport(ds_Table, da_Table)
         Me.mcc_GroupReport.SetDataBinding(ds_Table, "PRM_GroupReport")
     End Sub
-    Private Sub FrmReport_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub FrmReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Top = FMain.Height / 2 - Me.Height / 2
         Left = FMain.Width / 2 - Me.Width / 2
         Me.ccmYear.Value = Now
@@ -229,7 +229,7 @@ Partial Public Class cFrmReportPayroll
         ccb2.Visible = False
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 End Class

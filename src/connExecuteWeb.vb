@@ -1,6 +1,6 @@
 Option Compare Text
 Imports System.Data.SqlClient
-Public Class ConnExecuteWeb
+Public Class connExecute
     Public cnsql As SqlConnection
     Public sqlStr As String
     Public cmdsql As SqlCommand
@@ -10,21 +10,17 @@ Public Class ConnExecuteWeb
     'Id = 2 For ACCESS
     Public Sub New(Optional ByVal strcon As String = "")
         'SQL connection
-        Select Case adoConn
-            Case 1 'MS SQL server
-                If strcon <> "" Then
-                    ' A non-empty string replaces the shared sqlcon, so later instances built
-                    ' without an argument use it.
-                    sqlcon = strcon
-                    cnsql = New SqlConnection(strcon)
-                Else
-                    cnsql = New SqlConnection(sqlcon)
-                End If
-        End Select
+        ' A non-empty string (sqlweb, sqlEn) serves this instance only; "" means the shared sqlcon.
+        If strcon <> "" Then
+            cnsql = New SqlConnection(strcon)
+        Else
+            cnsql = New SqlConnection(sqlcon)
+        End If
     End Sub
    
     Public Sub sqlParameter_Value(ByVal xname As String, ByVal xtype2 As String, ByVal Fvalue As Object)
         xname = xname.ToLower()
+        If Fvalue Is Nothing Then Fvalue = DBNull.Value
         Dim sPara As SqlParameter
         Select Case adoConn
             Case 1 'MS SQL
@@ -35,7 +31,7 @@ Public Class ConnExecuteWeb
                     'SQL parameter
                     sPara = New SqlParameter
                     sPara.ParameterName = xname
-                    Select Case UCase(xtype2)
+                    Select Case UCase(Trim(xtype2))
                         Case "D" 'Date Time
                             sPara.SqlDbType = SqlDbType.DateTime
                         Case "C" 'Varchar
@@ -56,7 +52,7 @@ Public Class ConnExecuteWeb
                             sPara.SqlDbType = SqlDbType.Image
                         Case "VB" 'Varbinary
                             sPara.SqlDbType = SqlDbType.VarBinary
-                        Case "FL" 'Float
+                        Case "FL", "F", "DO" 'Float, Double
                             sPara.SqlDbType = SqlDbType.Float
                     End Select
                     cmdsql.Parameters.Add(sPara)
@@ -69,7 +65,8 @@ Public Class ConnExecuteWeb
     Public Sub parameter(ByVal Fpara As String, ByVal Fvalue As Object)
         Select Case adoConn
             Case 1 'MSSQL
-                cmdsql.Parameters(Fpara).Value = Fvalue
+                If Fvalue Is Nothing Then Fvalue = DBNull.Value
+                cmdsql.Parameters(Fpara.ToLower()).Value = Fvalue
             Case 2 'Access
         End Select
     End Sub
@@ -87,7 +84,7 @@ Public Class ConnExecuteWeb
                     Dim sPara As New SqlParameter
                     sPara.ParameterName = Xname
                     ' An unknown or empty code leaves the parameter's default type.
-                    Select Case UCase(sTemp(I))
+                    Select Case UCase(Trim(sTemp(I)))
                         Case "D" 'Date Time
                             sPara.SqlDbType = SqlDbType.DateTime
                         Case "C" 'Varchar
@@ -97,14 +94,14 @@ Public Class ConnExecuteWeb
                         Case "NV" 'Nvarchar
                             sPara.SqlDbType = SqlDbType.NVarChar
                         Case "NM" 'Numeric
-                            sPara.SqlDbType = SqlDbType.Int
+                            sPara.SqlDbType = SqlDbType.Decimal
                         Case "NT" 'NText
                             sPara.SqlDbType = SqlDbType.NText
                         Case "B" 'Bit
                             sPara.SqlDbType = SqlDbType.Bit
                         Case "T" ' Text
                             sPara.SqlDbType = SqlDbType.Text
-                        Case "FL" 'Float
+                        Case "FL", "F", "DO" 'Float, Double
                             sPara.SqlDbType = SqlDbType.Float
                         Case "TIN" 'TinyInt
                             sPara.SqlDbType = SqlDbType.TinyInt
@@ -160,7 +157,9 @@ Public Class ConnExecuteWeb
     Public Sub Rollback()
         Select Case adoConn
             Case 1
-                TRsql.Rollback()
+                ' Nothing to roll back when the failure came before BeginTransaction or the
+                ' server already ended the transaction.
+                If TRsql IsNot Nothing AndAlso TRsql.Connection IsNot Nothing Then TRsql.Rollback()
                 cnsql.Close()
         End Select
     End Sub
@@ -187,6 +186,21 @@ Public Class ConnExecuteWeb
             Case 1
                 cmdsql.ExecuteNonQuery()
         End Select
+    End Sub
+    Public Sub ExecuteNonQuery(ByVal strSql As String)
+        If strSql <> "" Then
+            ' The statement given replaces the command text; a pending transaction stays attached.
+            sqlStr = strSql
+            cmdConnection()
+            If TRsql IsNot Nothing AndAlso TRsql.Connection IsNot Nothing Then cmdsql.Transaction = TRsql
+        End If
+        ExecuteNonQuery()
+    End Sub
+    Public Function ExecuteReader(Optional ByVal behavior As CommandBehavior = CommandBehavior.Default) As SqlDataReader
+        Return cmdsql.ExecuteReader(behavior)
+    End Function
+    Public Sub close()
+        cnsql.Close()
     End Sub
     Public Sub cmdTxt()
         Select Case adoConn

@@ -843,4 +843,56 @@ Partial Class frmCheckIncomeAfterALL
         Me.ResumeLayout(False)
 
     End Sub
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel5 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel2 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel1 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
+    Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents cry1 As AxCrystal.AxCrystalReport
+    Friend WithEvents txtSum As System.Windows.Forms.TextBox
+    Friend WithEvents txtInDeName As System.Windows.Forms.TextBox
+    Friend WithEvents XpGradientPanel2 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents cmbLimit21 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents cmbLimit22 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents cmbLimit1 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents btnShow As System.Windows.Forms.Button
+    Friend WithEvents cmbPerson2 As System.Windows.Forms.TextBox
+    Friend WithEvents cmbPerson1 As System.Windows.Forms.TextBox
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents cmbLimit2 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton2 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton3 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton4 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton5 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton6 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton7 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton8 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton9 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton10 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton11 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton12 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton13 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ImageList4 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents chkresign As System.Windows.Forms.CheckBox
 End Class

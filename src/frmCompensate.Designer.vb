@@ -928,4 +928,63 @@ Partial Class frmCompensate
 
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents ButtonBarContainerControl1 As Janus.Windows.ButtonBar.ButtonBarContainerControl
+    Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents img As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImgView As System.Windows.Forms.ImageList
+    Friend WithEvents StatusBar1 As System.Windows.Forms.StatusBar
+    Friend WithEvents StatusBarPanel1 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel2 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel5 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents T1 As System.Windows.Forms.TabPage
+    Friend WithEvents T2 As System.Windows.Forms.TabPage
+    Friend WithEvents T3 As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnclose As System.Windows.Forms.Button
+    Friend WithEvents btnok As System.Windows.Forms.Button
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioButton3 As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioButton4 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents ButtonBar1 As Janus.Windows.ButtonBar.ButtonBar
+    Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton2 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton3 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton4 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton5 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton6 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton7 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton8 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton9 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton10 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton14 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton11 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton12 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton13 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ImageList4 As System.Windows.Forms.ImageList
+    Friend WithEvents smallIcons As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList3 As System.Windows.Forms.ImageList
 End Class

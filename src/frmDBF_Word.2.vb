@@ -106,7 +106,7 @@ Partial Public Class frmDBF_Word
 
 #End Region
 
-    Private Sub frmDBF_Word_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDBF_Word_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         Try
             ' Errors are ignored so that closing the form always completes.
             File.Delete("C:\Lanvavia\tmp.doc")
@@ -121,7 +121,7 @@ Partial Public Class frmDBF_Word
 
     End Sub
 
-    Private Sub mcc_SelectGroup_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mcc_SelectGroup_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcc_SelectGroup.CloseUp
 
         ' The level radio button resets even when nothing was picked.
         rdb_Cm1.Checked = True

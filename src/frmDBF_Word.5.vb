@@ -10,7 +10,7 @@ Imports ClosedXML
 Partial Public Class frmDBF_Word
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         ' openfile runs only while the list is empty; each exported row adds a name, so later runs
         ' skip it.
         If ListBox1.Items.Count = 0 Then openfile()

@@ -21,11 +21,11 @@ Partial Public Class frmDBF_Word
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents CheckBox3 As System.Windows.Forms.CheckBox
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         GroupBox3.Visible = False
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         If GroupBox3.Visible = True Then
             GroupBox3.Visible = False
         Else
@@ -222,12 +222,12 @@ Partial Public Class frmDBF_Word
     End Sub
 
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         save()
         Me.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         _salary = ""
         _salaryText = ""
         OldSalary = ""
@@ -249,16 +249,16 @@ Partial Public Class frmDBF_Word
         file1.Close()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ListBox1.Items.Clear()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         Load_DataOption()
         grd_Detail.SetDataBinding(ds_Navigation, "Navigation")
     End Sub
 
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         ' The date format is saved before the form closes. The message appears after the form is
         ' already closed.
         save()
@@ -270,7 +270,7 @@ Partial Public Class frmDBF_Word
         End If
     End Sub
 
-    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         If CheckBox3.Checked = False Then
             cmbYear.Enabled = False
             cmbMonth.Enabled = False
@@ -282,14 +282,14 @@ Partial Public Class frmDBF_Word
         End If
     End Sub
 
-    Private Sub Button14_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         XpGradientPanel2.Visible = True
         txtFileName.Enabled = False
 
         btnSave.Enabled = False
     End Sub
 
-    Private Sub GridEX1_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.RecordUpdated
         Try
 
             cExecute = New connExecute("")

@@ -60,7 +60,7 @@ Partial Public Class frmDBF_Word
         End If
     End Function
 
-    Private Sub frmDBF_Word_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub frmDBF_Word_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         ' For this customer value the certificate controls are shown and the stored-template
         ' controls are hidden.
         If ChkCust = "obnedor" Then
@@ -156,7 +156,7 @@ Partial Public Class frmDBF_Word
         da_Navigation.GetDataset(ds_Navigation, sqlStr, "ADM_WordReport")
     End Sub
 
-    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button3_Click(sender As System.Object, e As System.EventArgs) Handles Button3.Click
         Try
 
 
@@ -203,7 +203,7 @@ Partial Public Class frmDBF_Word
     End Sub
 
 
-    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
         If ChkCust = "obnedor" Then
             If ComboBox1.Text = "" Then
                 If Lang = "T" Then MessageBox.Show("กรุณาเลือกรูปแบบของหนังสือรับรอง")
@@ -264,7 +264,7 @@ Partial Public Class frmDBF_Word
     End Sub
 
 
-    Private Sub frmDBF_Word_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmDBF_Word_FormClosed(sender As Object, e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         If ChkCust = "obnedor" Then
             ' The index here picks which temporary copy to remove. Failures are ignored because
             ' the file may be absent or still open in the word processor.

@@ -83,7 +83,7 @@ Partial Public Class frmDiskBank
         SaveLogFile("-", 0, "ปิดสิ้นเดือน", "-", "-", ProcessPeriod)
     End Sub
 
-    Private Sub frmDiskBank_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskBank_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             App.SetCtrl(Me, XpGradientPanel1, GroupBox1, GroupBox2, GroupBox3, GroupBox4, GroupBox5, GroupBox6, GroupBox7, GroupBox8, GroupBox9, TabControl1)
             GridEX4.RootTable.Columns("Column2").DataMember = "EmpTypeNameE"
@@ -296,7 +296,7 @@ Partial Public Class frmDiskBank
         banknameSouce.SetDataBinding(ds, "BankName")
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         ' The order matters. The grid commits its edits, then the pending row edit is ended, and
         ' only then does the adapter write TGridEX. Skipping either of the first two steps loses

@@ -5,7 +5,7 @@ Imports System.Drawing.Printing
 Partial Public Class frmDiskBank
     Inherits System.Windows.Forms.Form
 
-    Private Sub mccBankName_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.CloseUp
 
         TmpBankName = mccBankName.DropDownList.GetValue("Column3")
 
@@ -300,7 +300,7 @@ Partial Public Class frmDiskBank
 
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
         ' Val gives 0 for an empty or non-numeric value, so with nothing selected the format
         ' loading below is skipped.
         BankID = Val(mccBankName.Value)

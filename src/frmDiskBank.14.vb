@@ -27,7 +27,7 @@ Partial Public Class frmDiskBank
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ModulClass.ChkForm = "addbank"
         Dim F As New frmInputPWS
         F.ShowDialog()
@@ -197,7 +197,7 @@ Partial Public Class frmDiskBank
         cmdExecute(sqlStr)
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ModulClass.ChkForm = "addbank"
         Dim F As New frmInputPWS
         F.ShowDialog()
@@ -284,7 +284,7 @@ Partial Public Class frmDiskBank
         End If
     End Sub
 
-    Private Sub cldSent_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cldSent_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cldSent.CloseUp
         If (mccBankName.DropDownList.GetValue("Column1") & "") = "067" Then
             Dim strCulture As String = CultureInfo.CurrentCulture.Name
             If (strCulture = "th-TH") Then
@@ -295,7 +295,7 @@ Partial Public Class frmDiskBank
         End If
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         cry1.Connect = "dsn=" & "SyrilioSybase" & ";uid=" & TUID & ";pwd=" & TPW
         Select Case TmpBankName
             Case "SCB"
@@ -312,13 +312,13 @@ Partial Public Class frmDiskBank
         cry1.Action = 1
     End Sub
 
-    Private Sub btnEmailConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnEmailConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEmailConfig.Click
         Dim frm As New frmConfigEmail
         frm.ShowDialog()
         btnSendMail.Enabled = ckEnable
     End Sub
 
-    Private Sub btnSendMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSendMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSendMail.Click
         Dim MyResult As Integer
         Dim ckDistricNull As Integer
         Dim MyNum As Integer = 37
@@ -399,16 +399,16 @@ Partial Public Class frmDiskBank
 
     End Sub
 
-    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
         e.Result = ComputeFibonacci(CInt(e.Argument), e)
     End Sub
 
-    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs)
+    Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged
         Me.ProgressBar1.Value = e.ProgressPercentage
     End Sub
 
-    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs)
+    Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         If Not (e.Error Is Nothing) Then
             MessageBox.Show(e.Error.Message)
             Button8.Visible = True

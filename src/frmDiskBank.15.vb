@@ -188,16 +188,16 @@ Partial Public Class frmDiskBank
     End Function
 #End Region
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         Panel1.Visible = False
 
     End Sub
 
-    Private Sub GroupBox3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox3.DoubleClick
 
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox2.CheckedChanged
         If CheckBox2.Checked = True Then
             GroupBox10.Visible = True
             GetBankName()

@@ -22,7 +22,7 @@ Partial Public Class frmDiskBank
 
     Friend WithEvents cmbMonth2 As System.Windows.Forms.ComboBox
 
-    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' With Option Compare Text these comparisons ignore case. Any other ChkCust value makes
         ' the click do nothing.
         If ChkCust = "Pelteno" Or ChkCust = "outsource" Then
@@ -321,4 +321,78 @@ Partial Public Class frmDiskBank
 
 
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Public Sub GetTMP_RptPelteno()
+        Try
+            dsName2.Tables("TMP_RptPelteno").Clear()
+        Catch ex As Exception
+
+        End Try
+
+        ' Only settings rows with RPT_StatusSend = 1 are read, and only the first row is used.
+        ' Single quotes in the code are doubled for the SQL literal.
+        sql2 = "select * from TMP_RptPelteno where RPT_StatusSend = 1 and  rpt_code ='" & Trim(chkRPT_Code & "").Replace("'", "''") & "'"
+
+        daName2.GetDataset(dsName2, sql2, "TMP_RptPelteno")
+
+        ' When no row is found, txtRPT_ID and the path fields keep their previous values.
+        If dsName2.Tables("TMP_RptPelteno").Rows.Count <> 0 Then
+
+            txtRPT_ID = Val(dsName2.Tables("TMP_RptPelteno").Rows(0)("RPT_ID") & "")
+            txtRPT_Code = Trim(dsName2.Tables("TMP_RptPelteno").Rows(0)("RPT_Code") & "")
+            txtRPT_PathAttach = Trim(dsName2.Tables("TMP_RptPelteno").Rows(0)("RPT_PathAttach") & "")
+            txtRPT_Spath = Trim(dsName2.Tables("TMP_RptPelteno").Rows(0)("RPT_Spath") & "")
+
+            ' Only these two report names check the code and path. Any other report passes with
+            ' whatever values were read.
+            Select Case rpt_Name
+
+                Case "รายงานกองทุนสำรองเลี้ยงชีพ"
+
+                    If txtRPT_Code = "" Then
+
+                        MessageBox.Show("กรุณาตั้งค่า รหัสชื่อรายงานกองทุนสำรองเลี้ยงชีพ ใน TMP_RptPelteno", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+                        Exit Sub
+
+                    End If
+
+                    If txtRPT_PathAttach = "" Then
+
+                        MessageBox.Show("กรุณาตั้งค่า Path รายงานกองทุนสำรองเลี้ยงชีพ  ใน TMP_RptPelteno", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+                        Exit Sub
+
+                    End If
+
+                Case "รายงานการจ่ายเงินเดือนสร้างเอง"
+
+                    If txtRPT_Code = "" Then
+
+                        MessageBox.Show("กรุณาตั้งค่า รหัสชื่อรายงานการจ่ายเงินเดือนสร้างเอง ใน TMP_RptPelteno", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+                        Exit Sub
+
+                    End If
+
+                    If txtRPT_PathAttach = "" Then
+
+                        MessageBox.Show("กรุณาตั้งค่า Path รายงานการจ่ายเงินเดือนสร้างเอง  ใน TMP_RptPelteno", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+                        Exit Sub
+
+                    End If
+
+
+                Case Else
+
+
+            End Select
+        Else
+
+            MessageBox.Show("กรุณาตั้งค่า Path บน Ftp", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+        End If
+
+    End Sub
 End Class

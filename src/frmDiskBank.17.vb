@@ -26,7 +26,7 @@ Partial Public Class frmDiskBank
     Dim dsLbN As DataSet
 #End Region
 
-    Private Sub btnDel_Click(sender As Object, e As EventArgs)
+    Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click
         Dim sqlstr As String
         If cmbMonth.Text = "" Then
             If Lang = "T" Then
@@ -203,7 +203,7 @@ Partial Public Class frmDiskBank
     End Sub
 
 
-    Private Sub GroupBox12_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub GroupBox12_DoubleClick(sender As Object, e As EventArgs) Handles GroupBox12.DoubleClick
         btnDel.Visible = True
     End Sub
     Private Sub AddPasswordToPDF(sourceFile As String, outputFile As String, password As String)
@@ -213,7 +213,7 @@ Partial Public Class frmDiskBank
         iTextSharp.text.pdf.PdfEncryptor.Encrypt(reader, New IO.FileStream(outputFile,
                  FileMode.CreateNew), True, password, Nothing, iTextSharp.text.pdf.PdfWriter.ALLOW_PRINTING)
     End Sub
-    Private Sub BtnClose_Click(sender As Object, e As EventArgs)
+    Private Sub BtnClose_Click(sender As Object, e As EventArgs) Handles BtnClose.Click
         GroupBox12.Visible = False
     End Sub
     Private Sub GetComboBankNameWork()

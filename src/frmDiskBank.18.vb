@@ -105,7 +105,7 @@ Partial Public Class frmDiskBank
         daPercent.GetDataset(dsPercent, sqlStr, "Percent_Acc")
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
 
         ChkForm = "addbank"
 
@@ -123,7 +123,7 @@ Partial Public Class frmDiskBank
 
     End Sub
 
-    Private Sub XpGradientPanel2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub XpGradientPanel2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles XpGradientPanel2.DoubleClick
         ' Double-clicking the panel shows the hidden setup button.
         Button11.Visible = True
     End Sub

@@ -1074,4 +1074,6 @@ Partial Public Class frmDiskBank
 
 #End Region
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskBankRet.
+    Dim daFormatBank As Mydata
 End Class

@@ -23,7 +23,7 @@ Partial Public Class frmDiskBank
     ''' staff count and total, and runs per-customer follow-up and logging steps. Every early Exit
     ''' Sub skips all of those follow-up steps.
     ''' </summary>
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim i As Integer
         Dim TabSelect As Boolean = False
         Dim m99 As String = ""
@@ -1659,4 +1659,103 @@ Partial Public Class frmDiskBank
         End If
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll, frmDiskBankRet, frmDiskPFAIA.
+    Dim Line As String
+    Dim SEQ As Integer
+    Public Sub getTMP_PayrollPelteno()
+
+        lblNum.Text = ""
+        Num()
+        Try
+            dsName2.Tables("chkFINAL").Clear()
+        Catch ex As Exception
+
+        End Try
+
+        ' The period is padded to two digits, e.g. "3" becomes "03", to match the text stored in
+        ' WP_Period.
+        sql2 = "select * from TMP_PayrollPelteno where RPT_ID =" & txtRPT_ID & " and WP_Status = 'FINAL' and WP_Year ='" & chkY & "' and WP_Month='" & txtMonth & "' and WP_Period ='" & Trim(ccmPeriod.Text).PadLeft(2, "0"c).Replace("'", "''") & "' and WP_Company = " & CompanyID
+        daName2.GetDataset(dsName2, sql2, "chkFINAL")
+
+
+        ' A FINAL row means this period was already approved, so the method stops here and the SND
+        ' rows below are not loaded.
+        If dsName2.Tables("chkFINAL").Rows.Count <> 0 Then
+
+            Select Case rpt_Name
+
+                Case "รายงานกองทุนสำรองเลี้ยงชีพ"
+
+                    MessageBox.Show("ไม่อนุญาตให้ส่งเอกสารที่มีการอนุมัติเอกสาร กองทุนสำรองเลี้ยงชีพ ในงวดนี้เรียบร้อยแล้ว", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+                    Exit Sub
+
+                Case "รายงานการจ่ายเงินเดือนสร้างเอง"
+
+                    MessageBox.Show("ไม่อนุญาตให้ส่งเอกสารที่มีการอนุมัติเอกสาร การจ่ายเงินเดือนสร้างเอง ในงวดนี้เรียบร้อยแล้ว", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+
+                    Exit Sub
+
+
+            End Select
+
+        End If
+
+        Try
+            dsName2.Tables("TMP_PayrollPelteno").Clear()
+        Catch ex As Exception
+
+        End Try
+
+        ' Loads the rows already sent (SND) for the same report, company and period.
+        sql2 = "select * from TMP_PayrollPelteno where RPT_ID =" & txtRPT_ID & " and WP_Status = 'SND' and WP_Year ='" & chkY & "' and WP_Month='" & txtMonth & "' and WP_Period ='" & Trim(ccmPeriod.Text).PadLeft(2, "0"c).Replace("'", "''") & "' and WP_Company = " & CompanyID
+
+        daName2.GetDataset(dsName2, sql2, "TMP_PayrollPelteno")
+
+    End Sub
+    Private Sub GetWhGroup()
+        ' This is reset on every call so filters from an earlier run are not carried over.
+        ModulClass.WhGroup = ""
+        If rdiGroup.Checked = True Then
+            ' Each clause starts with "and" because it is appended to an existing where clause.
+            ' Ranges include both ends and compare codes as strings, so "10" sorts before "9".
+            Select Case cmbGroup.Value
+                Case "1"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PNM_Cmb1.cmb1Code >= '" & SqlText(cmbLimit1.Value) & "' and PNM_Cmb1.cmb1Code  <= '" & SqlText(cmbLimit2.Value) & "'  "
+                Case "2"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PNM_Cmb2.cmb2Code >= '" & SqlText(cmbLimit1.Value) & "' and PNM_Cmb2.cmb2Code  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "3"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PNM_Cmb3.cmb3Code  >= '" & SqlText(cmbLimit1.Value) & "' and PNM_Cmb3.cmb3Code  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "4"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PNM_Cmb4.cmb4Code  >= '" & SqlText(cmbLimit1.Value) & "' and PNM_Cmb4.cmb4Code  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "5"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PNM_Cmb5.cmb5Code >= '" & SqlText(cmbLimit1.Value) & "' and PNM_Cmb5.cmb5Code  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "6"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PNM_Cmb6.cmb6Code >= '" & SqlText(cmbLimit1.Value) & "' and PNM_Cmb6.cmb6Code  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "7"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and PositionCode >= '" & SqlText(cmbLimit1.Value) & "' and PositionCode  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "8"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and LevelCode >= '" & SqlText(cmbLimit1.Value) & "' and LevelCode  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "9"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and ContractT >= '" & SqlText(cmbLimit1.Value) & "' and ContractT  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "10"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and EmpTypeCode >= '" & SqlText(cmbLimit1.Value) & "' and EmpTypeCode  <= '" & SqlText(cmbLimit2.Value) & "' "
+                Case "11"
+                    ModulClass.WhGroup = ModulClass.WhGroup & " and TypeProcessSalaryCode >= '" & SqlText(cmbLimit1.Value) & "' and TypeProcessSalaryCode  <= '" & SqlText(cmbLimit2.Value) & "' "
+            End Select
+        End If
+        ' This can apply together with the group filter, which narrows the result to rows that
+        ' match both.
+        If rdiPersonCode.Checked = True Then
+            ModulClass.WhGroup = ModulClass.WhGroup & "and PNT_Person.PersonCode >= '" & SqlText(cmbPerson1.Value) & "' and PNT_Person.PersonCode <= '" & SqlText(cmbPerson2.Value) & "'  "
+        End If
+        ' The bank branch filter applies only when the combo shows text, but it matches on the
+        ' selected Value.
+        If Trim(mccBankName.Text) <> "" Then
+            ModulClass.WhGroup = ModulClass.WhGroup & " and PRT_Datapay.branchPFid = '" & SqlText(mccBankName.Value) & "' "
+        End If
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskSSF.
+    Friend WithEvents ccmPeriod As System.Windows.Forms.ComboBox
 End Class

@@ -360,4 +360,13 @@ Partial Public Class frmDiskBankRet
     Dim AdviceForm As String
     Dim Line As String
     Dim PersonID As String
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
+    Public Function WriteZero(ByVal cnt As Integer)
+        Dim Str As String = ""
+        For i As Integer = 1 To cnt
+            Str = Str & "0"
+        Next
+        Return Str
+    End Function
 End Class

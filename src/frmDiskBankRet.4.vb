@@ -8,7 +8,7 @@ Imports ClosedXML.Excel
 Partial Public Class frmDiskBankRet
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmDiskBankRet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskBankRet_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0 : Me.Top = 0
         Cal.Value = Format(Now(), "dd/MMM/yyyy")
         cldSent.Value = Format(Now(), "dd/MMM/yyyy")
@@ -71,14 +71,14 @@ Partial Public Class frmDiskBankRet
         CType(mccBankName, Control).DataBindings.Clear()
         mccBankName.SetDataBinding(dsBankName, "TBankName")
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         GridEX1.UpdateData()
         Me.BindingContext(dsGridEX, "TGridEX").EndCurrentEdit()
         daGridEX.Update(dsGridEX, "TGridEX")
         CType(GridEX1, Control).Enabled = False
         MsgBox("บันทึกเรียบร้อย")
     End Sub
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
         BankID = Val(mccBankName.Value)
         If BankID <> 0 Then
             GetFormatBankGridEX()
@@ -135,7 +135,7 @@ Partial Public Class frmDiskBankRet
 
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim Tb, Fiel As String
         If CType(cmbGroup, Control).Text = "" Then
             Exit Sub
@@ -191,19 +191,19 @@ Partial Public Class frmDiskBankRet
         End If
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
             TM = Trim((cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c)
             TP = Trim(cmbPeriod.Text).PadLeft(2, "0"c)
@@ -216,15 +216,15 @@ Partial Public Class frmDiskBankRet
             End If
         End If
     End Sub
-    Private Sub frmDiskBankRet_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskBankRet_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModulClass.ModuleNameCompany
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim frm As New frmConfigReportBank
         frm.ShowDialog()
         GetComboReport()
     End Sub
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frm1 As New FrmReportPayroll
         If CType(MccConfigReport, Control).Text = "" Then
             ModulClass.ChkDiskBank = "A"
@@ -238,13 +238,13 @@ Partial Public Class frmDiskBankRet
 
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         If InputBox("ใส่ Password ", "รหัสผ่าน") = ModulClass.UserPWS Then
             CType(GridEX1, Control).Enabled = True
         End If
 
     End Sub
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If InputBox("ใส่ Password ", "รหัสผ่าน") = ModulClass.UserPWS Then
             Dim Line As String
             Dim fs As FileStream
@@ -307,7 +307,7 @@ Partial Public Class frmDiskBankRet
         End If
 
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If InputBox("ใส่ Password ", "รหัสผ่าน") = ModulClass.UserPWS Then
             Dim Line As String
             Dim fs As FileStream
@@ -370,7 +370,7 @@ Partial Public Class frmDiskBankRet
             End If
         End If
     End Sub
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         If InputBox("ใส่ Password ", "รหัสผ่าน") = ModulClass.UserPWS Then
             Dim Line As String
             Dim fs As FileStream
@@ -453,8 +453,21 @@ Partial Public Class frmDiskBankRet
         End If
     End Sub
 
-    Private Sub btnOK_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs)
+    Private Sub btnOK_DragOver(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles btnOK.DragOver
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskBank.
+    Private BankCode As String
+    Private BankID As Integer
+    Dim daBankName As Mydata
+    Private daCmbGroup As Mydata
+    Private daGridEX As Mydata
+    Dim daLabel As Mydata
+    Private daPersonID As Mydata
+    Dim dsBankName As DataSet
+    Private dsCmbGroup As DataSet
+    Private dsGridEX As DataSet
+    Dim dsLabel As DataSet
+    Private dsPersonID As DataSet
 End Class

@@ -861,4 +861,16 @@ Partial Class frmDiskPFAIA
 
     End Sub
 
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents ChkTotal As System.Windows.Forms.CheckBox
+    Friend WithEvents chkExcelCodePF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkper As System.Windows.Forms.CheckBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents rdiAll As System.Windows.Forms.RadioButton
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
 End Class

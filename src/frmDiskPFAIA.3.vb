@@ -660,4 +660,65 @@ Partial Public Class frmDiskPFAIA
 #End Region
 
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Function ConvM(ByVal m1 As Int32, ByVal L As String) As String
+
+        If L = "T" Then
+            Select Case m1
+                Case 1
+                    Return "มกราคม"
+                Case 2
+                    Return "กุมภาพันธ์"
+                Case 3
+                    Return "มีนาคม"
+                Case 4
+                    Return "เมษายน"
+                Case 5
+                    Return "พฤษภาคม"
+                Case 6
+                    Return "มิถุนายน"
+                Case 7
+                    Return "กรกฏาคม"
+                Case 8
+                    Return "สิงหาคม"
+                Case 9
+                    Return "กันยายน"
+                Case 10
+                    Return "ตุลาคม"
+                Case 11
+                    Return "พฤศจิกายน"
+                Case 12
+                    Return "ธันวาคม"
+            End Select
+        Else
+            Select Case m1
+                Case 1
+                    Return "January"
+                Case 2
+                    Return "February"
+                Case 3
+                    Return "March"
+                Case 4
+                    Return "April"
+                Case 5
+                    Return "May"
+                Case 6
+                    Return "June"
+                Case 7
+                    Return "July"
+                Case 8
+                    Return "August"
+                Case 9
+                    Return "September"
+                Case 10
+                    Return "October"
+                Case 11
+                    Return "November"
+                Case 12
+                    Return "December"
+            End Select
+
+        End If
+
+    End Function
 End Class

@@ -24,8 +24,7 @@ Partial Public Class frmDiskPFAIA
     Dim daBankName As Mydata
     Dim dsBankName As DataSet
 
-    Dim ComCode As String
-    Dim EmpCode, EmpNameInt, SexT, EmpFName, EmpLName, DeptCode, EmpTaxID, EmpSalary, EmpSalarystr, EmpIDCard As String
+    Dim SexT As String
     Dim EmpStartDate As String
     Dim EmpMemberDate As String
     Private GetMasterData As GetMaster
@@ -227,7 +226,7 @@ Partial Public Class frmDiskPFAIA
             MsgBox(Err.Description)
         End Try
     End Sub
-    Private Sub frmDiskPFBOA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFBOA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The en-US culture stays on the UI thread after this form loads. It fixes the Gregorian
         ' year and "." decimals in the Format calls and number strings of the export.
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
@@ -316,7 +315,7 @@ Partial Public Class frmDiskPFAIA
         Next
 
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
     Private Sub GetEmpType()
@@ -356,7 +355,7 @@ Partial Public Class frmDiskPFAIA
 
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 

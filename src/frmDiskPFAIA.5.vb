@@ -16,7 +16,7 @@ Partial Public Class frmDiskPFAIA
     Dim daPersonID As Mydata
     Dim dsPersonID As DataSet
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         ' No group chosen means no lookup is loaded and the limit lists keep their previous
         ' contents.
         If cmbGroup.Text = "" Then Exit Sub
@@ -367,11 +367,11 @@ Partial Public Class frmDiskPFAIA
     ''' <summary>
     ''' Picking a person switches the filter to person code, which reloads the person list.
     ''' </summary>
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
@@ -379,7 +379,7 @@ Partial Public Class frmDiskPFAIA
     ''' People are reloaded only when the option is checked, using the period currently in the
     ''' combos.
     ''' </summary>
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
             TM = Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c)
             TP = Trim(cmbPeriod.Text).PadLeft(2, "0"c)
@@ -396,15 +396,15 @@ Partial Public Class frmDiskPFAIA
         End If
     End Sub
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
     End Sub
 
-    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter
 
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' With the override on, a fund must be chosen before anything is deleted or written.
         If chkOvrPF.Checked = True And mccBankName.Text = "" Then
             MsgBox("เลือกชื่อกองทุน")
@@ -468,7 +468,7 @@ Partial Public Class frmDiskPFAIA
     ''' <summary>
     ''' While the override is on, btnOK stays off until the calculation has passed the fund check.
     ''' </summary>
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         If chkOvrPF.Checked = True Then
             btnOK.Enabled = False
         End If
@@ -480,7 +480,7 @@ Partial Public Class frmDiskPFAIA
     ''' <summary>
     ''' The report form reads the fund through TmpPFNameRpt and the screen through ChkForm.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
 
         Dim vPFReport As New FrmReportPayrollPF
         ' ChkForm is set before the report form is shown so that the form sees "AIA".
@@ -497,7 +497,7 @@ Partial Public Class frmDiskPFAIA
     ''' Both text export options drive the same group box. Unchecking either one hides it, even
     ''' while the other stays checked.
     ''' </summary>
-    Private Sub chkTxt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkTxt_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTxt.CheckedChanged
         If chkTxt.Checked = True Then
             GroupBox3.Visible = True
             txtFileName.Enabled = True
@@ -513,7 +513,7 @@ Partial Public Class frmDiskPFAIA
     ''' Shares GroupBox3 and the file fields with chkTxt, so the last option toggled decides what is
     ''' visible.
     ''' </summary>
-    Private Sub chktxt62_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chktxt62_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chktxt62.CheckedChanged
         If chktxt62.Checked = True Then
             GroupBox3.Visible = True
             txtFileName.Enabled = True
@@ -525,7 +525,7 @@ Partial Public Class frmDiskPFAIA
         End If
     End Sub
 
-    Private Sub chkpolicy_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkpolicy_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkpolicy.CheckedChanged
         If chkpolicy.Checked = True Then
             txtpolicy.Visible = True
         Else

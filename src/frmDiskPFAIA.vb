@@ -50,9 +50,6 @@ Partial Public Class frmDiskPFAIA
     ''' Doubling single quotes keeps the value inside its quoted SQL literal. Convert.ToString turns
     ''' Nothing into an empty string.
     ''' </summary>
-    Private Function SqlText(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
     ''' <summary>
     ''' A count of zero or less returns an empty string.
     ''' </summary>

@@ -88,7 +88,7 @@ Partial Public Class frmDiskPFBay
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Order matters here. UpdateData pushes the open grid cell into its row, then
         ' EndCurrentEdit commits the current row. Without these two steps, the adapter would not
         ' see the last edit.
@@ -99,7 +99,7 @@ Partial Public Class frmDiskPFBay
         daGridEX.Update(dsGridEX, "TGridEX")
         MsgBox("บันทึกเรียบร้อย")
     End Sub
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
     End Sub
     Private Sub GetFormatBank1()
 
@@ -159,7 +159,7 @@ Partial Public Class frmDiskPFBay
         GridEX1.SetDataBinding(dsGridEX, "TGridEX")
         GridEX1.Refresh()
     End Sub
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim TableName, FieldNameCode As String
         If cmbGroup.Text = "" Then Exit Sub
 
@@ -436,7 +436,7 @@ Partial Public Class frmDiskPFBay
     ''' <summary>
     ''' Opening the group combo switches the filter mode to group.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 
@@ -444,22 +444,22 @@ Partial Public Class frmDiskPFBay
     ''' Opening a person combo switches the filter mode to employee code. That raises
     ''' rdiPersonCode_CheckedChanged, which loads the people.
     ''' </summary>
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' The thread culture applies to the whole UI thread. This puts it back to the culture
         ' named by nowformat before the form closes, so the change does not outlast the form.
         Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(nowformat)
         Me.Close()
     End Sub
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
             ' SelectedIndex is zero-based, so the first month gives "01". With no month picked,
             ' the index is -1 and TM becomes "00". A period typed as "1" becomes "01".
@@ -477,7 +477,7 @@ Partial Public Class frmDiskPFBay
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         TM = Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
         TY = Trim(cmbYear.Text)
@@ -489,12 +489,12 @@ Partial Public Class frmDiskPFBay
         frm.ShowDialog()
     End Sub
 
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Puts the main window caption back when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.LostFocus
         ' For example, year 2567 and the third month give "C032567.Txt". This replaces any name
         ' GetFormatBank1 built from the bank layout, so the name shown is whichever of the two ran
         ' last.
@@ -506,7 +506,7 @@ Partial Public Class frmDiskPFBay
         txtFileName.Text = "C" & Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & TY & ".Txt"
     End Sub
 
-    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.LostFocus
         ' Same rule and file name pattern as cmbPeriod_LostFocus. Keep the two in step, because
         ' whichever field loses focus last decides the name.
         If Val(cmbYear.Text) < 2500 Then
@@ -517,13 +517,13 @@ Partial Public Class frmDiskPFBay
         txtFileName.Text = "C" & Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & TY & ".Txt"
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' ChkBtn is set before GetBay runs, so GetBay reads "New" for this button.
         ChkBtn = "New"
         Call GetBay()
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
     End Sub
 End Class

@@ -435,4 +435,16 @@ Partial Public Class frmDiskPFBKK
 #End Region
 
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFBay.
+    Dim BranchCode As String
+    Private daComPF As Mydata
+    Private daEmpPF As Mydata
+    Private daPersonCode As Mydata
+    Private daTotalComPF As Mydata
+    Private daTotalEmp As Mydata
+    Private daTotalEmpPF As Mydata
+    Private dsComPF As DataSet
+    Private dsEmpPF As DataSet
+    Private Line As String
+    Private SEQ As Integer
 End Class

@@ -10,7 +10,7 @@ Imports Microsoft.Office.Interop.Excel
 Partial Public Class frmDiskPFBKK
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' While this form is open, an en-US session is switched to th-TH, which uses the Thai
         ' Buddhist calendar by default. btnCancel_Click sets the culture back from nowformat.
@@ -133,7 +133,7 @@ Partial Public Class frmDiskPFBKK
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         ' Order matters here. UpdateData pushes a cell still being edited in the grid into the
         ' dataset, and EndCurrentEdit commits the current row. Without both steps, the adapter
@@ -145,7 +145,7 @@ Partial Public Class frmDiskPFBKK
 
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
 
 
     End Sub
@@ -234,7 +234,7 @@ Partial Public Class frmDiskPFBKK
     ''' Runs when the group changes. It loads that group's master table into both limit combos,
     ''' using column names for the current language.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         If cmbGroup.Text = "" Then Exit Sub
 
         Dim strMaster_Table As String
@@ -526,22 +526,22 @@ Partial Public Class frmDiskPFBKK
     ''' Touching a limit combo selects its matching radio button, so the run is limited by whichever
     ''' control the user used last.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 
     ''' <summary>
     ''' Either end of the employee range selects the range option.
     ''' </summary>
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
         ' Restores the culture that was active before the load changed it, then closes the form.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(nowformat)
@@ -550,4 +550,16 @@ Partial Public Class frmDiskPFBKK
     End Sub
 
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBay.
+    Dim BankCode As String
+    Dim BankID As Integer
+    Dim daBankName As Mydata
+    Dim daCmbGroup As Mydata
+    Dim daGridEX As Mydata
+    Dim daLabel As Mydata
+    Dim dsBankName As DataSet
+    Dim dsCmbGroup As DataSet
+    Dim dsGridEX As DataSet
+    Dim dsLabel As DataSet
+    Dim nowformat As String
 End Class

@@ -18,7 +18,7 @@ Partial Public Class frmDiskPFBKK
     Private TP As String
     Private TY As String
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
 
             ' SelectedIndex is zero-based, so the first month becomes "01" and the twelfth "12",
@@ -39,7 +39,7 @@ Partial Public Class frmDiskPFBKK
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
         TY = Trim(cmbYear.Text)
@@ -53,27 +53,27 @@ Partial Public Class frmDiskPFBKK
         frmNewEmp.ShowDialog()
     End Sub
 
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox3.Enter
     End Sub
 
-    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
-
-    End Sub
-
-    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.LostFocus
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.LostFocus
+
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ChkBtn = "New"
         GetBay()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' In override mode a fund must be picked, since every step below filters on
         ' mccBankName.Value.
         If chkOvrPF.Checked = True And mccBankName.Text = "" Then
@@ -118,7 +118,7 @@ Partial Public Class frmDiskPFBKK
     End Sub
 
 
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         ' Ticking disables btnOK until the calculation button has run.
         If chkOvrPF.Checked Then btnOK.Enabled = False
         If chkOvrPF.Checked = False Then btnOK.Enabled = True
@@ -126,7 +126,7 @@ Partial Public Class frmDiskPFBKK
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim frmReportPayrollPF As New FrmReportPayrollPF
         ChkForm = "ธนาคารเอเชีย"
 
@@ -186,7 +186,4 @@ Partial Public Class frmDiskPFBKK
     ''' Doubles single quotes so a value can sit inside a quoted SQL literal, for example O'Neil
     ''' becomes O''Neil. Nothing becomes an empty string.
     ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
 End Class

@@ -107,7 +107,7 @@ Partial Public Class frmDiskPFBKK
     End Sub
 #End Region
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ChkBtn = "Normal"
         GetBay()
     End Sub

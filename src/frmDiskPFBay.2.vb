@@ -55,9 +55,6 @@ Partial Public Class frmDiskPFBay
     ''' Doubles each single quote so the value can sit inside a '...' SQL literal. A Nothing value
     ''' becomes an empty string, which gives an empty range bound.
     ''' </summary>
-    Private Function SqlQuote(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
 
     ''' <summary>
     ''' Builds extra filters that each start with "and". They are appended after WhereUser and
@@ -119,7 +116,7 @@ Partial Public Class frmDiskPFBay
     Private Sub GetSum()
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ChkBtn = "Normal"
         GetBay()
     End Sub

@@ -317,7 +317,7 @@ Partial Public Class frmDiskPFBay
         EmpName = AddBlank(50, EmpNT & " " & EmpFName & " " & EmpLName, "L")
     End Sub
 
-    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Switching to th-TH changes date formatting from here on. "MMM" gives Thai month
         ' abbreviations, and "yyyy" gives the Buddhist-era year from the Thai calendar.
         If nowformat = "en-US" Then System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
@@ -365,4 +365,17 @@ Partial Public Class frmDiskPFBay
         cmbGroup.SetDataBinding(dsLabel, "LabelGroup")
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBKK.
+    Dim daLabel As Mydata
+    Dim dsLabel As DataSet
+    Dim EffDate As String
+    Dim EmpName As String
+    Dim PayDate As String
+    Dim TmpCompanyName As String
+    Dim TotalComStr As String
+    Dim TotalEmpCount As Double
+    Dim TotalEmpCountstr As String
+    Dim TotalEmpStr As String
+    Dim TotalPF As Double
+    Dim TotalPFStr As String
 End Class

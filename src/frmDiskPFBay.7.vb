@@ -17,7 +17,7 @@ Partial Public Class frmDiskPFBay
         Return Replace(CStr(value), "'", "''")
     End Function
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' SelectedIndex is zero-based, so January becomes "01". With no selection it becomes "00".
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
@@ -66,7 +66,7 @@ Partial Public Class frmDiskPFBay
         cmdExecute(sqlStr)
         MsgBox("คำนวณเรียบร้อย")
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' A fund is required only when the override is on. Passing this check re-enables btnOK.
         If chkOvrPF.Checked = True And mccBankName.Text = "" Then
             MsgBox("เลือกชื่อกองทุน")
@@ -116,7 +116,7 @@ Partial Public Class frmDiskPFBay
     ''' <summary>
     ''' While the override is on, btnOK stays disabled until this calculation has run.
     ''' </summary>
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         If chkOvrPF.Checked = True Then
             btnOK.Enabled = False
         End If
@@ -125,7 +125,7 @@ Partial Public Class frmDiskPFBay
         End If
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim FrmReportPayrollPF As New FrmReportPayrollPF
         ChkForm = "ธนาคารกรุงศรีอยุธยา"
         ' The report title takes the fund's display text, while TmpPFNameRpt below takes its
@@ -137,7 +137,7 @@ Partial Public Class frmDiskPFBay
         FrmReportPayrollPF.ShowDialog()
 
     End Sub
-    Private Sub ChkNew_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkNew_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkNew.CheckedChanged
         If ChkNew.Checked Then
             Chkexcel.Visible = True
         Else

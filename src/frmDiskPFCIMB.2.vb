@@ -165,7 +165,7 @@ Partial Public Class frmDiskPFCIMB
     End Sub
 
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim skipPF As String = ""
         If Me.chkOvrPF.Checked = True Then
             ' Removes people who appear in PRT_PFOvr, but only from the EmpPF and ComPF totals.

@@ -11,7 +11,7 @@ Imports System.IO.StringWriter
 Imports System.Data.OleDb
 Partial Public Class frmDiskPFCIMB
     Inherits System.Windows.Forms.Form
-    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
 
@@ -110,7 +110,7 @@ Partial Public Class frmDiskPFCIMB
     Private Sub GetComboBankName()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' UpdateData commits the cell being edited. EndCurrentEdit then ends the pending row edit.
         ' Without both, the last change would not reach the DataTable before the adapter writes
         ' it.
@@ -121,7 +121,7 @@ Partial Public Class frmDiskPFCIMB
         MsgBox("บันทึกเรียบร้อย")
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles mccBankName.ValueChanged
 
     End Sub
 
@@ -190,7 +190,7 @@ Partial Public Class frmDiskPFCIMB
         GridEX1.Refresh()
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
 
         ' An empty group text means nothing is selected, and the current limit lists are left as
         ' they are.
@@ -552,24 +552,35 @@ Partial Public Class frmDiskPFCIMB
         Me.cmbLimit2.SetDataBinding(dsCmbGroup, "Limit")
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         ' Clicking a combo selects its matching radio button, so the chosen filter mode follows
         ' the control last used.
         rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         ' Either person combo switches the filter to the person-code mode.
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBay.
+    Dim BankCode As String
+    Dim BankID As Integer
+    Dim daBankName As Mydata
+    Dim daCmbGroup As Mydata
+    Dim daGridEX As Mydata
+    Dim daLabel As Mydata
+    Dim dsBankName As DataSet
+    Dim dsCmbGroup As DataSet
+    Dim dsGridEX As DataSet
+    Dim dsLabel As DataSet
 End Class

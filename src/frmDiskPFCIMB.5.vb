@@ -11,12 +11,11 @@ Partial Public Class frmDiskPFCIMB
     Dim daPersonID As Mydata
     Dim dsPersonID As DataSet
 
-    Dim EmpCode As String
 
     Friend WithEvents btnOK As System.Windows.Forms.Button
     Public WithEvents cry1 As AxCrystal.AxCrystalReport
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
 
             TM = Trim((cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
@@ -36,7 +35,7 @@ Partial Public Class frmDiskPFCIMB
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         TM = Trim((cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
@@ -53,15 +52,15 @@ Partial Public Class frmDiskPFCIMB
         frm.ShowDialog()
     End Sub
 
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
 
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If chkOvrPF.Checked And mccBankName.Text = "" Then
             MsgBox("เลือกชื่อกองทุน")
             Exit Sub
@@ -115,7 +114,7 @@ Partial Public Class frmDiskPFCIMB
         MsgBox("คำนวณเรียบร้อย")
     End Sub
 
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         If chkOvrPF.Checked = True Then
             btnOK.Enabled = False
         End If
@@ -124,7 +123,7 @@ Partial Public Class frmDiskPFCIMB
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frm As New FrmReportPayrollPF
 
         ChkForm = "renvenex"
@@ -141,7 +140,7 @@ Partial Public Class frmDiskPFCIMB
         frm.ShowDialog()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         TM = Trim((cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")

@@ -313,7 +313,7 @@ Partial Public Class frmDiskPFING
     ''' start and PF dates gives Buddhist years, while DateTime.Year used for EffDate stays
     ''' Gregorian and gets +543 by hand.
     ''' </summary>
-    Private Sub frmDiskPFING_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFING_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If nowformat = "en-US" Then
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
         End If
@@ -384,4 +384,31 @@ Partial Public Class frmDiskPFING
         Next
 
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBKK, frmDiskPFBay, frmDiskPFCIMB, frmDiskPFKTC.
+    Dim daLabel As Mydata
+    Dim dsLabel As DataSet
+    Dim EffDate As String
+    Dim EmpBDate As String
+    Dim EmpFName As String
+    Dim EmpIdentId As String
+    Dim EmpLName As String
+    Dim EmpName As String
+    Dim EmpNT As String
+    Dim EmpResignDate As String
+    Dim EmpTaxID As String
+    Dim PayDate As String
+    Dim PFDate As String
+    Dim SDate As String
+    Dim TmpCompanyName As String
+    Dim TmpYMP As String
+    Dim TotalCntPF As Double
+    Dim TotalComStr As String
+    Dim TotalCPF As Double
+    Dim TotalEmpCount As Double
+    Dim TotalEmpCountstr As String
+    Dim TotalEmpStr As String
+    Dim TotalEPF As Double
+    Dim TotalPF As Double
+    Dim TotalPFstr As String
 End Class

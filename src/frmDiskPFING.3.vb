@@ -53,7 +53,7 @@ Partial Public Class frmDiskPFING
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' UpdateData pushes the grid's pending cell edit into dsGridEX and EndCurrentEdit commits
         ' the current row. Both must run before daGridEX.Update, or the row being edited is not
         ' saved.
@@ -64,7 +64,7 @@ Partial Public Class frmDiskPFING
     End Sub
 
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
     End Sub
 
     Private Sub GetFormatBank1()
@@ -131,7 +131,7 @@ Partial Public Class frmDiskPFING
     End Sub
 
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim TText, TID As String
 
         ' When no group is chosen, the limit combos keep whatever list they already had.
@@ -413,19 +413,19 @@ Partial Public Class frmDiskPFING
     ''' Clicking a selection combo checks its radio button, so the filter mode follows the combo the
     ''' user touched.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         ' The thread culture is set back from nowformat before the form closes. New CultureInfo
         ' throws if nowformat is Nothing, so it must hold a culture name by this point.
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(nowformat)
@@ -436,7 +436,7 @@ Partial Public Class frmDiskPFING
     ''' CheckedChanged fires only when the state changes. Clicking a person combo while
     ''' rdiPersonCode is already checked does not reload the list.
     ''' </summary>
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
             ' SelectedIndex is zero-based, so the third month (index 2) becomes "03". With no
             ' month selected the index is -1 and TM becomes "00".
@@ -456,7 +456,7 @@ Partial Public Class frmDiskPFING
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"c)
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0"c)
         TY = Trim(cmbYear.Text)
@@ -474,15 +474,15 @@ Partial Public Class frmDiskPFING
     ''' <summary>
     ''' On close the main window's title goes back to ModuleNameCompany.
     ''' </summary>
-    Private Sub frmDiskPFKtc_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFKtc_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox3.Enter
 
     End Sub
 
-    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.LostFocus
         If Val(cmbYear.Text) < 2500 Then
             TY = Val(cmbYear.Text) - 543
         Else
@@ -493,7 +493,7 @@ Partial Public Class frmDiskPFING
         txtFileName.Text = "Contribute.txt"
     End Sub
 
-    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.LostFocus
         If Val(cmbYear.Text) < 2500 Then
             TY = Val(cmbYear.Text) - 543
         Else
@@ -502,7 +502,7 @@ Partial Public Class frmDiskPFING
         txtFileName.Text = "Contribute.txt"
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' ChkBtn is set before GetBay is called. "New" here and "Out" in Button4_Click are the
         ' only difference between the two buttons.
         ChkBtn = "New"
@@ -511,21 +511,21 @@ Partial Public Class frmDiskPFING
     End Sub
 
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
     End Sub
 
 
-    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.Click
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ChkBtn = "Out"
 
         GetBay()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"c)
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0"c)
         ' TY here is the trimmed year text with no conversion, unlike the LostFocus handlers,

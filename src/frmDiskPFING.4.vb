@@ -20,7 +20,7 @@ Partial Public Class frmDiskPFING
         Return CStr(value).Replace("'", "''")
     End Function
 
-    Private Sub Button6_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button6_Click(sender As System.Object, e As System.EventArgs) Handles Button6.Click
         If chkOvrPF.Checked = True And mccBankName.Text = "" Then MsgBox("เลือกชื่อกองทุน") : Exit Sub
 
 
@@ -79,13 +79,13 @@ Partial Public Class frmDiskPFING
 
 
 
-    Private Sub chkOvrPF_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         ' Checking the box blocks OK until a calculation runs, and Button6_Click enables it again.
         If chkOvrPF.Checked = True Then btnOK.Enabled = False
         If chkOvrPF.Checked = False Then btnOK.Enabled = True
     End Sub
 
-    Private Sub Button7_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
         Dim cry As New FrmReportPayrollPF
         ChkForm = "บลจ. ING"
         cry.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"

@@ -136,7 +136,7 @@ Partial Public Class frmDiskPFING
     End Sub
 
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' "Normal" matches neither the "New" nor the "Out" branch in GetBay, so no membership
         ' filter is added.
         ChkBtn = "Normal"

@@ -260,7 +260,7 @@ Partial Public Class frmDiskPFKTC
 
     End Sub
 
-    Private Sub frmDiskPFKTC_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFKTC_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Switching to th-TH makes date formatting use the Thai Buddhist calendar. That is what
         ' lets the year checks below skip adding 543.
@@ -339,14 +339,26 @@ Partial Public Class frmDiskPFKTC
     ''' The grid and the current edit are committed first so that the adapter update includes the
     ''' last changed cell.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         GridEX1.UpdateData()
         Me.BindingContext(dsGridEX, "TGridEX").EndCurrentEdit()
         daGridEX.Update(dsGridEX, "TGridEX")
         MsgBox("บันทึกเรียบร้อย")
     End Sub
 
-    Private Sub mccBankName_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub mccBankName_ValueChanged(sender As Object, e As EventArgs) Handles mccBankName.ValueChanged
 
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBKK.
+    Dim daBankName As Mydata
+    Dim daLabel As Mydata
+    Dim dsBankName As DataSet
+    Dim dsLabel As DataSet
+    Dim PayDate As String
+    Dim TmpCompanyName As String
+    Dim TotalComStr As String
+    Dim TotalEmpCountstr As String
+    Dim TotalEmpStr As String
+    Dim TotalPFstr As String
 End Class

@@ -96,7 +96,7 @@ Partial Public Class frmDiskPFKTC
         GridEX1.Refresh()
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) 
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         ' With no group chosen, the handler returns before the Limit table is cleared, so the old
         ' limit lists stay as they were.
         If cmbGroup.Text = "" Then Exit Sub
@@ -380,25 +380,25 @@ Partial Public Class frmDiskPFKTC
         cmbLimit2.SetDataBinding(dsCmbGroup, "Limit")
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         ' Clicking a selector marks the matching radio button, so the chosen filter mode follows
         ' what the user last touched.
         rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
 
         ' If rdiPersonCode was not already checked, setting Checked raises CheckedChanged, which
         ' loads the person list.
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
 
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
 
         ' This restores the thread culture named by nowformat before the form closes. New
         ' CultureInfo throws if nowformat is not a valid culture name.
@@ -406,7 +406,7 @@ Partial Public Class frmDiskPFKTC
         Me.Close()
     End Sub
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         ' CheckedChanged also fires on uncheck. Only the checked state loads people.
         If rdiPersonCode.Checked = True Then
             ' The month comes from the list position, not the text. Index 0 gives "01" and index
@@ -426,7 +426,7 @@ Partial Public Class frmDiskPFKTC
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Month, period and year are built the same way as in rdiPersonCode_CheckedChanged, so the
         ' dialog gets the same format.
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
@@ -444,17 +444,17 @@ Partial Public Class frmDiskPFKTC
         f.ShowDialog()
     End Sub
 
-    Private Sub frmDiskPFKtc_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFKtc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
         FMain.Text = ModuleNameCompany
     End Sub
 
 
-    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox3.Enter
 
     End Sub
 
-    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.LostFocus
         If Val(cmbYear.Text) < 2500 Then
             TY = Val(cmbYear.Text) - 543
         Else
@@ -465,7 +465,7 @@ Partial Public Class frmDiskPFKTC
         txtFileName.Text = "C" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & TY & ".Txt"
     End Sub
 
-    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.LostFocus
         If Val(cmbYear.Text) < 2500 Then
             TY = Val(cmbYear.Text) - 543
         Else
@@ -476,26 +476,26 @@ Partial Public Class frmDiskPFKTC
         txtFileName.Text = "C" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & TY & ".Txt"
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' ChkBtn must be set before GetBay runs. "New" is used here and "Out" in Button4_Click.
         ChkBtn = "New"
         GetBay()
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
     End Sub
 
-    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.Click
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
         ChkBtn = "Out"
         GetBay()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
 
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")

@@ -18,7 +18,7 @@ Partial Public Class frmDiskPFKTC
         Return CStr(value).Replace("'", "''")
     End Function
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
 
 
         ' Every query below filters on the chosen fund, so a fund must be picked when the override
@@ -91,7 +91,7 @@ Partial Public Class frmDiskPFKTC
     ''' <summary>
     ''' OK stays disabled while the override is ticked, until a calculation re-enables it.
     ''' </summary>
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         Select Case chkOvrPF.Checked
             Case True
                 btnOK.Enabled = False
@@ -103,7 +103,7 @@ Partial Public Class frmDiskPFKTC
         End Select
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim FrmRpt1 As New FrmReportPayrollPF
         ChkForm = "ศูนย์รับฝากหลักทรัพย์"
         FrmRpt1.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"

@@ -389,4 +389,11 @@ Partial Public Class frmDiskPFKTC
         End If
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBay.
+    Dim daPersonCode As Mydata
+    Private daTotalComPF As Mydata
+    Private daTotalEmp As Mydata
+    Private daTotalEmpPF As Mydata
+    Dim Line As String
+    Dim SEQ As Integer
 End Class

@@ -83,7 +83,7 @@ Partial Public Class frmDiskPFKTC
     Private Sub GetSum()
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ChkBtn = "Normal"
         GetBay()
     End Sub

@@ -29,7 +29,7 @@ Partial Public Class frmDiskPFNFS
         Return Replace("" & value, "'", "''")
     End Function
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
 
         ' Every statement below filters on the fund, so an override run needs one chosen.
         If chkOvrPF.Checked = True And mccBankName.Text = "" Then
@@ -75,7 +75,7 @@ Partial Public Class frmDiskPFNFS
     ''' <summary>
     ''' Ticking the override disables OK until the calculation runs, which enables it again.
     ''' </summary>
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         If chkOvrPF.Checked = True Then
             btnOK.Enabled = False
         End If
@@ -83,7 +83,7 @@ Partial Public Class frmDiskPFNFS
             btnOK.Enabled = True
         End If
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim fNew As New FrmReportPayrollPF
 
         ChkForm = "บลจ.ธนชาต"

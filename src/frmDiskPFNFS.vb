@@ -125,7 +125,7 @@ Partial Public Class frmDiskPFNFS
 
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' "Normal" matches neither the "New" nor the "Out" branch in GetBay. The person list
         ' therefore comes from the payment-based queries with no PRT_NewPF restriction.
         ChkBtn = "Normal"

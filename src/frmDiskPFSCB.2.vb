@@ -51,7 +51,7 @@ Partial Public Class frmDiskPFSCB
 
 #End Region
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         If chkExcelnew.Checked = True Then
             ChkForm = "SCBnew"

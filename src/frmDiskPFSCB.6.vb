@@ -184,7 +184,7 @@ Partial Public Class frmDiskPFSCB
 
 #Region "EVENT CONTROL"
 
-    Private Sub frmDiskPFSCB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFSCB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
         Me.Left = 0
         Me.Top = 0
@@ -257,4 +257,7 @@ Partial Public Class frmDiskPFSCB
 
 #End Region
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
+    Dim daBankName As Mydata
+    Dim dsBankName As DataSet
 End Class

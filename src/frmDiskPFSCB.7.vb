@@ -106,11 +106,11 @@ Partial Public Class frmDiskPFSCB
 #End Region
 
 #Region "  Event  "
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.Click
 
     End Sub
 
@@ -118,11 +118,11 @@ Partial Public Class frmDiskPFSCB
     ''' Clicking the group list switches the filter mode to group, so the user need not pick the
     ''' radio button as well.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         Me.rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         If cmbGroup.Text = "" Then
             Exit Sub
         End If
@@ -403,7 +403,7 @@ Partial Public Class frmDiskPFSCB
         cmbLimit2.SetDataBinding(dsCmbGroup, "Limit")
     End Sub
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked Then
             ' Month, period and year are formatted the same way as in the calculation, so the
             ' person list matches the same pay period.
@@ -423,7 +423,7 @@ Partial Public Class frmDiskPFSCB
         End If
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' A fund name is required only while chkOvrPF is checked. When it is not checked, the
         ' calculation runs with whatever mccBankName holds.
         If chkOvrPF.Checked = True And mccBankName.Text = "" Then
@@ -493,7 +493,7 @@ Partial Public Class frmDiskPFSCB
 
     End Sub
 
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         ' While the override box is checked, OK stays disabled until the calculation has been run.
         If chkOvrPF.Checked = True Then
             btnOK.Enabled = False

@@ -7,7 +7,7 @@ Partial Public Class frmDiskPFSCB
     Public WithEvents cry1 As AxCrystal.AxCrystalReport
 
 #Region "    Save ComputerName_FileName"
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frm As New FrmReportPayrollPF
         ChkForm = "ธนาคารไทยพาณิชย์"
 

@@ -36,7 +36,7 @@ Partial Public Class frmDiskPFTFB
     Friend WithEvents txtCoName As System.Windows.Forms.TextBox
     Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
 
-    Private Sub frmDiskPFTFB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFTFB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Setting the culture on the current thread affects every later form on this UI thread,
         ' not just this screen. Parsing and formatting use en-US rules and the Gregorian calendar
@@ -145,7 +145,7 @@ Partial Public Class frmDiskPFTFB
             cmbYear.Items.Insert(i, (ds.Tables("Period").Rows(i).Item("SetPeriodYear")))
         Next
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
     Private Sub GetEmpType()
@@ -175,7 +175,7 @@ Partial Public Class frmDiskPFTFB
             EmpTypeID = EmpTypeID.Substring(1)
         End If
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' SelectedIndex is zero-based, so index 8 gives month "09". With no month selected, the
         ' index is -1 and the month becomes "00".
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")

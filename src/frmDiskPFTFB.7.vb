@@ -16,7 +16,7 @@ Partial Public Class frmDiskPFTFB
     Dim BranchCode As String
     Dim TmpNoPay As String
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim I, J, J2 As Integer
         Dim Progress As Long() = New Long(2) {}

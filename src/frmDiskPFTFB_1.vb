@@ -154,7 +154,7 @@ Partial Public Class frmDiskPFTFB
         TotalPFstr = WriteZero(9 - Len(Trim(TotalPFstr))) & Trim(TotalPFstr)
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim ns1, ns2, ns3 As Integer
         Dim PersonID(2) As Long
         ns1 = 0

@@ -41,7 +41,7 @@ Partial Public Class frmDiskPFTMB
     Friend WithEvents ChkNoPay As System.Windows.Forms.CheckBox
     Friend WithEvents cmbPeriod As System.Windows.Forms.ComboBox
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim tmpGroup As String = ""
 
         If chkOvrPF.Checked = True Then

@@ -32,7 +32,7 @@ Partial Public Class frmDiskPFTMB
     Friend WithEvents txtCoName As System.Windows.Forms.TextBox
     Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
 
-    Private Sub frmDiskPFBOA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPFBOA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This sets en-US on the UI thread so formatting and parsing on this screen do not follow
         ' the machine's regional settings. The setting stays on the thread after the form closes.
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
@@ -134,7 +134,7 @@ Partial Public Class frmDiskPFTMB
         Next
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
     Private Sub GetEmpType()
@@ -168,14 +168,14 @@ Partial Public Class frmDiskPFTMB
         EmpTypeID = EmpTypeID.Substring(1)
     End Sub
 
-    Private Sub mccBankName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccBankName.Click
 
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim Cmbsqlstr As String
         Dim Cmbvalmember As String
         ' An empty group text returns before anything is cleared or rebound, so the limit combos
@@ -452,7 +452,7 @@ Partial Public Class frmDiskPFTMB
 exit_line:
     End Sub
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         ' This event also fires when the button is unchecked. The person list is loaded only on
         ' checking, so it reflects the period, month and year chosen at that moment.
         If rdiPersonCode.Checked = True Then

@@ -12,7 +12,7 @@ Partial Public Class frmDiskPFTMB
         Return Replace(Convert.ToString(value), "'", "''")
     End Function
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
 
             ' With the override checked, every query below filters on the chosen fund, so a fund
             ' must be picked first.
@@ -78,7 +78,7 @@ Partial Public Class frmDiskPFTMB
 
     End Sub
 
-    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkOvrPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkOvrPF.CheckedChanged
         If chkOvrPF.Checked = True Then
             btnOK.Enabled = False
         End If
@@ -87,7 +87,7 @@ Partial Public Class frmDiskPFTMB
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim frmRPT As New FrmReportPayrollPF()
         ' ChkForm is set just above, so the branch below always runs.
         ChkForm = "ธนาคารทหารไทย"
@@ -106,7 +106,7 @@ Partial Public Class frmDiskPFTMB
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
         TY = Trim(cmbYear.Text)

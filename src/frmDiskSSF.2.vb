@@ -534,4 +534,7 @@ Partial Public Class frmDiskSSF
 
 
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskBankRet, frmDiskPFAIA.
+    Dim daPersonCode As Mydata
+    Dim SEQ As Integer
 End Class

@@ -569,4 +569,7 @@ Partial Public Class frmDiskSSF
 
     End Sub
 #End Region
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
+    Dim TmpNoPay As String
 End Class

@@ -95,7 +95,7 @@ Partial Public Class frmDiskSSF
     End Sub
 #End Region
 #Region "btnOK_Click"
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' Totals are reset so that a second run does not add to the first.
         TTSSFInc = 0 : TTSSF = 0 : TTSSFCom = 0 : TTSSFCount = 0 : TmpNation = ""
 
@@ -341,7 +341,7 @@ Partial Public Class frmDiskSSF
         cmbBranchSSF.DataSource = ds.Tables("BranchSSF")
     End Sub
 
-    Private Sub frmDiskSSF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskSSF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         If Lang = "E" Then SetCtrl(Me, XpGradientPanel1, GroupBox1, GroupBox2, GroupBox3, GroupBox4, GroupBox5, TabControl1)
         Me.Left = 0
@@ -411,7 +411,7 @@ Partial Public Class frmDiskSSF
 
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
 
     End Sub
 

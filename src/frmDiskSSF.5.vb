@@ -13,7 +13,7 @@ Partial Public Class frmDiskSSF
     ''' Loads the list of codes for the chosen grouping into both range combos, using English or
     ''' Thai name columns. An empty grouping text does nothing, so no query runs.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         If Me.cmbGroup.Text = "" Then
             Exit Sub
         End If
@@ -324,27 +324,27 @@ Partial Public Class frmDiskSSF
     ''' Clicking a grouping or person combo selects its matching option, so the active filter
     ''' follows the control last used.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         Me.rdiGroup.Checked = True
     End Sub
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         ' Setting Checked here also raises rdiPersonCode_CheckedChanged, which reloads the person
         ' lists.
         Me.rdiPersonCode.Checked = True
     End Sub
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         Me.rdiPersonCode.Checked = True
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
-    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.Click
 
     End Sub
-    Private Sub TabPage1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabPage1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabPage1.Click
 
     End Sub
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
         ' SelectedIndex is zero-based, so index 4 gives month 5, day 1. The year text is converted
         ' implicitly, so cmbYear must hold a number. A month must be selected, because index -1
         ' would give month 0.
@@ -384,7 +384,7 @@ Partial Public Class frmDiskSSF
     ''' also takes the pay period. This replaces the month-only list that GetPersonAll bound.
     ''' Unchecking the option does nothing.
     ''' </summary>
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If Me.rdiPersonCode.Checked = True Then
             ' The month and period are stored as two-digit text. Index 0 gives "01" and index 11
             ' gives "12"; a period of "1" gives "01".
@@ -400,7 +400,7 @@ Partial Public Class frmDiskSSF
             Me.cmbPerson2.DataSource = dsPersonID.Tables("PersonPayment")
         End If
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' These are built the same way as in rdiPersonCode_CheckedChanged, so both paths pass
         ' identical month, period and year text.
         TM = Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
@@ -415,15 +415,15 @@ Partial Public Class frmDiskSSF
         FNewEMPCC.ShowDialog()
     End Sub
 
-    Private Sub GroupBox4_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox4_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox4.Enter
 
     End Sub
 
-    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox3.Enter
 
     End Sub
 
-    Private Sub frmDiskSSF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskSSF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' On close, the main window caption is set back to ModuleNameCompany.
         FMain.Text = ModuleNameCompany
     End Sub

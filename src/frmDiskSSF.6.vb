@@ -329,4 +329,7 @@ Partial Public Class frmDiskSSF
         cExecuteBUT.Commit()
         XtraProgressBar1.Visible = False
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax91.
+    Private Wh As String
 End Class

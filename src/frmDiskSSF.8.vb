@@ -7,7 +7,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class frmDiskSSF
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         ' Totals are form fields, so each click zeroes them, or a second export would add onto the
         ' first.

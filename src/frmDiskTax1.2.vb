@@ -51,7 +51,7 @@ Partial Public Class frmDiskTax1
 
     Dim TmpNoPay As String
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         ' These totals are reset on every click so values from a previous run do not carry over.
         TotalIncShow = 0
         TotalTaxShow = 0

@@ -170,4 +170,226 @@ Partial Public Class frmDiskTax1
         End Try
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1_TELRELOR.
+    Private Sub PrepareDetailData()
+
+        '0.2 เลขประจำตัวประชาชน
+        TaxIDCom = Trim(txtTaxIDCom.Text)
+        Dim Tmplen As Integer
+        Dim TmpLeng As Integer
+        Tmplen = Len(TaxIDCom)
+        BranchCom = Trim(MultiColumnCombo1.Text)
+        Tmplen = Len(BranchCom)
+        ' A five-character branch drops its first character, e.g. "00001" becomes "0001".
+        If Tmplen = 5 Then
+            BranchCom = Trim(MultiColumnCombo1.Text).Substring(1)
+        End If
+
+        TaxID = Trim(drWrite("TaxID") & "")
+        Tmplen = Len(TaxID)
+        ' A foreigner with a 13-character TaxID uses it as the card ID; everyone else uses
+        ' IdentityID.
+        If drWrite("ChkNation") = True And Tmplen = 13 Then
+            CardID = Trim(drWrite("TaxID") & "")
+
+        Else
+            CardID = Trim(drWrite("IdentityID") & "")
+            ' ถ้าไม่ใช่รหัสต่างชาติ ให้เลขประจำตัวประชาชน
+        End If
+
+        Tmplen = Len(CardID)
+
+
+        ' Only rows with ChkNation = 0 are checked; a bad length warns and writes thirteen zeros.
+        If Tmplen <> 13 And drWrite("ChkNation") = 0 Then
+            MsgBox(EmpCode & "  :  เลขประจำตัวของผู้มีหน้าที่เสียภาษี ไม่ถูกต้อง " & "", MsgBoxStyle.OkOnly, "")
+            CardID = "0000000000000"
+        End If
+
+        TaxID = Trim(drWrite("TaxID") & "")
+        Tmplen = Len(TaxID)
+        ' Any TaxID that is not exactly 10 characters is written as ten zeros.
+        If Tmplen <> 10 Then
+            TaxID = "0000000000"
+        End If
+
+
+        '------ SEQ
+
+
+
+        SEQ = Trim(Str(TranNo))
+        Tmplen = Len(SEQ)
+        ' Characters short of five, e.g. TranNo 42 gives 3; above 99999 only the first five digits
+        ' are kept.
+        TmpLeng = 5 - Tmplen
+        If TmpLeng >= 0 Then
+            SEQ = WriteZero(TmpLeng) & SEQ
+        Else : SEQ = Mid(SEQ, 1, 5)
+        End If
+
+
+        '------
+        ' 0.4
+        If chkNation.Checked Then
+
+            NT = Trim(drWrite("InitialE") & "")
+            Tmplen = Len(NT)
+            TmpLeng = Tmplen
+            If TmpLeng >= 0 Then
+                ' English names get trailing spaces equal to their own length, e.g. "Ann" becomes
+                ' six characters.
+                NT = NT & Space(TmpLeng)
+            Else : NT = Mid(NT, 1, 1)
+            End If
+
+
+            ' 0.5   
+            FName = Trim(drWrite("FnameE") & "")
+            Tmplen = Len(FName)
+            TmpLeng = Tmplen
+            If TmpLeng >= 0 Then
+                FName = FName & Space(TmpLeng)
+            Else : FName = Mid(FName, 1, 1)
+            End If
+
+
+            ' 0.6   
+            LName = Trim(drWrite("LnameE") & "")
+            Tmplen = Len(LName)
+            TmpLeng = Tmplen
+            If TmpLeng >= 0 Then
+                LName = LName & Space(TmpLeng)
+            Else : LName = Mid(LName, 1, 1)
+            End If
+        Else
+            NT = Trim(drWrite("InitialT") & "")
+            Tmplen = Len(NT)
+            TmpLeng = Tmplen
+            If TmpLeng >= 0 Then
+                NT = NT
+            Else : NT = Mid(NT, 1, 1)
+            End If
+
+            ' 0.5   
+            FName = Trim(drWrite("FnameT") & "")
+            Tmplen = Len(FName)
+            TmpLeng = Tmplen
+            If TmpLeng >= 0 Then
+                FName = FName
+            Else : FName = Mid(FName, 1, 1)
+            End If
+
+
+            ' 0.6   
+            LName = Trim(drWrite("LnameT") & "")
+            Tmplen = Len(LName)
+            TmpLeng = Tmplen
+            If TmpLeng >= 0 Then
+                LName = LName
+            Else : LName = Mid(LName, 1, 1)
+            End If
+
+        End If
+
+
+
+        'OS   
+        Addr1 = Trim(drWrite("CurrentAddress") & "")
+        Tmplen = Len(Addr1)
+        TmpLeng = Tmplen
+        If TmpLeng >= 0 Then
+            Addr1 = Addr1
+        Else : Addr1 = Mid(Addr1, 1, 1)
+        End If
+
+        Soi = Trim(drWrite("CurrentSoi") & "")
+        Road = Trim(drWrite("CurrentRoad") & "")
+        District = Trim(drWrite("DistrictT") & "")
+        Amphur = Trim(drWrite("AmphurT") & "")
+        province = Trim(drWrite("ProveNameT") & "")
+
+
+        ZipCode = Trim(drWrite("CurrentPostID") & "")
+        Tmplen = Len(ZipCode)
+        TmpLeng = Tmplen
+        If TmpLeng >= 0 Then
+            ZipCode = ZipCode
+        Else : ZipCode = Mid(ZipCode, 1, 1)
+        End If
+        '------ TaxMonth 
+        If ChkForm = "tax1" Then
+            ' Two-digit month, e.g. 3 gives "03"; forms other than "tax1" write "00".
+            TaxMonth = Trim(Str(clcSend.Value.Month)).PadLeft(2, "0")
+        Else
+            TaxMonth = "00"
+
+        End If
+
+
+        '------ TaxYear
+        If ChkForm = "tax1" Then
+            ' Values above 2500 are taken as already Buddhist era; smaller ones get 543 added.
+            If clcSend.Value.Year > 2500 Then
+                TaxYear = clcSend.Value.Year
+            Else : TaxYear = clcSend.Value.Year + 543
+            End If
+        Else
+
+            If ccmYear.Value.Year > 2500 Then
+                TaxYear = ccmYear.Value.Year
+            Else : TaxYear = ccmYear.Value.Year + 543
+            End If
+
+        End If
+        '------ IncomeCode
+        IncomeCode = Trim(drWrite("IDAllwSect") & "")
+        ' Section codes map to income codes 1 to 6; any other code is written unchanged.
+        Select Case (IncomeCode)
+            Case "4010" : IncomeCode = "1"
+            Case "4011" : IncomeCode = "2"
+            Case "4012" : IncomeCode = "3"
+            Case "4020" : IncomeCode = "4"
+            Case "4021" : IncomeCode = "5"
+            Case "600" : IncomeCode = "6"
+        End Select
+
+
+        Dim TmpTaxYear As String
+        PayDate = Format(dtpPayDate.Value, "ddMMyyyy")
+        ' Characters 5 to 8 of ddMMyyyy are the year, converted to Buddhist era when below 2500
+        ' before being rejoined.
+        TmpTaxYear = Mid(PayDate, 5, 4)
+        If Val(TmpTaxYear) < 2500 Then
+            TmpTaxYear = Trim(Str(Val(TmpTaxYear) + 543))
+        Else
+        End If
+        PayDate = Mid(PayDate, 1, 2) & Mid(PayDate, 3, 2) & TmpTaxYear
+        TaxRate = "0.00"
+        Payment = Format(drWrite("IncTax"), "#0.00")
+        ' Income code 3 reports provident fund tax; every other code reports salary tax.
+        If IncomeCode = "3" Then
+            Tax = Format(EmpTaxCPS, "#0.00")
+        Else : Tax = Format(EmpTax, "#0.00")
+        End If
+
+        '------
+
+        If drWrite("TaxMode") & "" = "P" Then
+            ' TaxMode "P" gives 1, "C" gives 2, anything else a single space.
+            TaxCond = "1"
+        ElseIf drWrite("TaxMode") & "" = "C" Then
+            TaxCond = "2"
+        Else
+            TaxCond = " "
+        End If
+
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1_TELRELOR.
+    Private Amphur As String
+    Private District As String
+    Private province As String
+    Private Road As String
+    Private Soi As String
 End Class

@@ -100,7 +100,7 @@ Partial Public Class frmDiskTax1
     ''' the same table and column mapping. Lang "E" uses the ...E name columns; any other value uses
     ''' the ...T columns. Empty text returns before anything is cleared.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim tableName As String
         Dim filter As String
         If cmbGroup.Text = "" Then Exit Sub
@@ -463,7 +463,7 @@ Partial Public Class frmDiskTax1
     ''' Clicking a selector switches the range mode to match it, so the mode always follows the
     ''' control last used.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 
@@ -471,15 +471,15 @@ Partial Public Class frmDiskTax1
     ''' Checking rdiPersonCode here raises its CheckedChanged handler only if it was not already
     ''' checked, so the employee list loads on the first click only.
     ''' </summary>
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
@@ -488,7 +488,7 @@ Partial Public Class frmDiskTax1
     ''' button becomes checked. Changing the period afterwards does not reload the list until the
     ''' button is checked again. When no rows come back, the combos keep their earlier data source.
     ''' </summary>
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked Then
             ' Trim turns the integer index into text. With no month selected, SelectedIndex is -1,
             ' which gives "00".
@@ -512,7 +512,7 @@ Partial Public Class frmDiskTax1
     ''' the shared PFMM, PFYY and PFPP values before frmNewEmp opens; ShowDialog blocks until that
     ''' form closes.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
         TY = Trim(cmbYear.Text)
@@ -529,7 +529,7 @@ Partial Public Class frmDiskTax1
     ''' <summary>
     ''' Puts the main window caption back to ModuleNameCompany when this screen closes.
     ''' </summary>
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
@@ -537,7 +537,7 @@ Partial Public Class frmDiskTax1
     ''' Sets clcSend to the first day of the chosen month in ccmYear's year, then refreshes the
     ''' employee list.
     ''' </summary>
-    Private Sub cmbMonth_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub cmbMonth_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
         Dim OldCulture As String = CultureInfo.CurrentCulture.Name
         ' The default calendar of th-TH is the Thai Buddhist calendar. The date is therefore built
         ' under en-US, and only when the current culture is th-TH; any other culture is left as it
@@ -555,4 +555,22 @@ Partial Public Class frmDiskTax1
         GetPersonAll()
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
+    Private Sub GetPersonAll()
+        Try
+            ' This drops the previous month's rows so the person combos show only the current
+            ' selection. The catch covers the first call, before the table exists.
+            ds.Tables("PersonPayment").Clear()
+        Catch ex As Exception
+        End Try
+        ModulClass.sqlStr = " select Distinct PRT_Payment.PersonID , PersonCode,FNameT,LNameT ,PNT_Person.Cmb1ID,PNT_Person.Cmb2ID, PNT_Person.Cmb3ID, PNT_Person.Cmb4ID,PNT_Person.Cmb5ID,PNT_Person.Cmb6ID " & _
+                  " from ( PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID ) INNER JOIN PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID" & _
+                  " where " & ModulClass.WhereUser & ModulClass.WhereCompany & _
+            "  and    PayMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c) & "' " & _
+           " and PayYear = '" & SqlText(cmbYear.Text) & "'  "
+        da.GetDataset(ds, ModulClass.sqlStr, "PersonPayment")
+        ' Both combos share one table, so the from and to person lists always hold the same rows.
+        cmbPerson1.SetDataBinding(ds, "PersonPayment")
+        cmbPerson2.SetDataBinding(ds, "PersonPayment")
+    End Sub
 End Class

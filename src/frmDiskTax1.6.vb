@@ -593,4 +593,6 @@ Partial Public Class frmDiskTax1
         Return Convert.ToString(value).Replace("'", "''")
     End Function
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax91.
+    Private Wh As String
 End Class

@@ -11,7 +11,7 @@ Partial Public Class frmDiskTax1
     ''' person's income and three deduction sums before WritetoText is called. Every fragment must
     ''' be set before the queries that concatenate it.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         ' Reset on every click so figures from an earlier run do not carry into this one.
         TotalIncShow = 0.0
         TotalTaxShow = 0.0

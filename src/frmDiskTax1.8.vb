@@ -150,7 +150,7 @@ Partial Public Class frmDiskTax1
         End Try
     End Sub
 
-    Private Sub chkniti_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkniti_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkniti.CheckedChanged
         If chkniti.Checked = True Then
             Try
                 ds.Tables("Entity").Clear()
@@ -175,7 +175,7 @@ Partial Public Class frmDiskTax1
         End If
     End Sub
 
-    Private Sub rbDisk_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub rbDisk_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles rbDisk.CheckedChanged
         chkType()
     End Sub
     Private Sub chkType()
@@ -218,7 +218,7 @@ Partial Public Class frmDiskTax1
                 & Replace(UserName, "'", "''") & "'  , '" & ConvertDateTime(Now) & "'  )  "
         cmdExecute(sqlStr)
     End Sub
-    Private Sub btnTELRELOR_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnTELRELOR_Click(sender As System.Object, e As System.EventArgs) Handles btnTELRELOR.Click
         ' Both branches open the same form. Only the mode passed through ChkFormTELRELOR differs.
         If ChkForm = "tax1a" Then
             Dim frm As New frmDiskTax1_TELRELOR()
@@ -233,7 +233,7 @@ Partial Public Class frmDiskTax1
         End If
     End Sub
 
-    Private Sub Label14_DoubleClick(sender As System.Object, e As System.EventArgs)
+    Private Sub Label14_DoubleClick(sender As System.Object, e As System.EventArgs) Handles Label14.DoubleClick
         ' chkSumTaxEmp is shown only for tax1a in e-filing mode.
         If ChkForm = "tax1a" And rbNet.Checked = True Then
             chkSumTaxEmp.Visible = True

@@ -8,7 +8,7 @@ Imports Janus.Windows.GridEX
 Partial Public Class frmDiskTax1_TELRELOR
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         ' The display totals are reset so a second click does not add to the previous run.
         TotalIncShow = 0
@@ -438,4 +438,15 @@ Partial Public Class frmDiskTax1_TELRELOR
         Call SaveLogFile("-", 0, "Disk ส่ง สรรพากร (TELRELOR)", "-", "-", "Disk ส่ง สรรพากร (TELRELOR)") ' Log File 
 
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
+    Dim daEmpTax As Mydata
+    Dim daEmpTaxCom As Mydata
+    Dim daEmpTaxCPS As Mydata
+    Dim daPersonCode As Mydata
+    Dim daPersonEmp As Mydata
+    Dim dsPersonEmp As DataSet
+    Dim Line As String
+    Dim TmpNoPay As String
+    Dim TmpPerson As String
 End Class

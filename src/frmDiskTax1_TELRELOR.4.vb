@@ -322,4 +322,6 @@ Partial Public Class frmDiskTax1_TELRELOR
         CType(XtraProgressBar1, Control).Visible = False
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax91.
+    Private Wh As String
 End Class

@@ -508,4 +508,13 @@ Partial Public Class frmDiskTax1_TELRELOR
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
+    Function WriteZero(ByVal cnt As Integer)
+        Dim Str As String
+        Str = ""
+        For i As Integer = 1 To cnt
+            Str = Str & "0"
+        Next
+        Return Str
+    End Function
 End Class

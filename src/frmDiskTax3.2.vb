@@ -50,7 +50,7 @@ Partial Public Class frmDiskTax3
     Friend WithEvents clcSend As Janus.Windows.CalendarCombo.CalendarCombo
     Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
 
-    Private Sub frmDiskTax3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskTax3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The thread culture is swapped to th-TH only when it starts as en-US, and it is set back
         ' from TmpCulture at the end of the load.
         Dim TmpCulture As String = CultureInfo.CurrentCulture.Name
@@ -162,7 +162,7 @@ Partial Public Class frmDiskTax3
 
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
         ' Val returns 0 for an empty or non-numeric value, so no format lookup runs until a real
         ' bank format is picked.
         BankID = Val(mccBankName.Value)
@@ -224,7 +224,7 @@ Partial Public Class frmDiskTax3
 
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim sql As String
         Dim sqlID As String
 
@@ -427,19 +427,19 @@ Partial Public Class frmDiskTax3
     ''' Opening a group or person combo also selects its radio button, so the selection mode always
     ''' follows the control last used.
     ''' </summary>
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
@@ -447,7 +447,7 @@ Partial Public Class frmDiskTax3
     ''' Both person combos share one PersonPayment table for the chosen period, month and year. When
     ''' that period has no payments, the combos keep their previous data source.
     ''' </summary>
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
 
             ' The month is built from the list position, not the text. Index 2 becomes "03", and
@@ -469,7 +469,7 @@ Partial Public Class frmDiskTax3
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' The month, period and year are padded as in rdiPersonCode_CheckedChanged. They are
         ' stored in PFMM, PFYY and PFPP before frmNewEmp opens modally.
         TM = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
@@ -486,11 +486,11 @@ Partial Public Class frmDiskTax3
     ''' <summary>
     ''' Closing the form puts back the main window caption that was changed during load.
     ''' </summary>
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
         Dim TmpCulture As String = CultureInfo.CurrentCulture.Name
         If TmpCulture = "th-TH" Then
             Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
@@ -506,7 +506,26 @@ Partial Public Class frmDiskTax3
         GetPersonAll()
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
 
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
+    Private Sub GetPersonAll()
+        Try
+            ' This drops the previous month's rows so the person combos show only the current
+            ' selection. The catch covers the first call, before the table exists.
+            ds.Tables("PersonPayment").Clear()
+        Catch ex As Exception
+        End Try
+        ModulClass.sqlStr = " select Distinct PRT_Payment.PersonID , PersonCode,FNameT,LNameT ,PNT_Person.Cmb1ID,PNT_Person.Cmb2ID, PNT_Person.Cmb3ID, PNT_Person.Cmb4ID,PNT_Person.Cmb5ID,PNT_Person.Cmb6ID " & _
+                  " from ( PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID ) INNER JOIN PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID" & _
+                  " where " & ModulClass.WhereUser & ModulClass.WhereCompany & _
+            "  and    PayMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c) & "' " & _
+           " and PayYear = '" & SqlText(cmbYear.Text) & "'  "
+        da.GetDataset(ds, ModulClass.sqlStr, "PersonPayment")
+        ' Both combos share one table, so the from and to person lists always hold the same rows.
+        cmbPerson1.SetDataBinding(ds, "PersonPayment")
+        cmbPerson2.SetDataBinding(ds, "PersonPayment")
     End Sub
 End Class

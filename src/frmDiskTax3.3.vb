@@ -27,7 +27,7 @@ Partial Public Class frmDiskTax3
     Dim EmpTax, EmpTaxCPS, EmpTaxCom As Double
     Dim TaxID As String
     Dim TmpNoPay As String
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The shown totals are reset so a second run does not add to the first.
         TotalIncShow = 0
         TotalTaxShow = 0

@@ -1743,4 +1743,13 @@ Partial Public Class frmDiskTax91
         '------------------------------------------------------------------------------------------
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
+    Dim BranchCom As String
+    Dim CardID As String
+    Dim NT As String
+    Dim PayDate As String
+    Dim TaxIDCom As String
+    Dim TaxMonth As String
+    Dim TaxRate As String
+    Dim TaxYear As String
 End Class

@@ -38,7 +38,7 @@ Partial Public Class frmDiskTax91
     Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
     Friend WithEvents chkExcel As System.Windows.Forms.CheckBox
 
-    Private Sub frmDiskTax91_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskTax91_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Me.Left = 0
         Me.Top = 0
@@ -108,7 +108,7 @@ Partial Public Class frmDiskTax91
         Next
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
         ' Val gives 0 for an empty or non-numeric value, so clearing the combo skips the format
         ' lookups.
         BankID = Val(Me.mccBankName.Value)
@@ -174,7 +174,7 @@ Partial Public Class frmDiskTax91
     End Sub
 
     Private Sub cmbGroup_ValueChanged(ByVal sender As System.Object, _
-                                      ByVal e As System.EventArgs)
+                                      ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim sql As String
         Dim fld As String
         If cmbGroup.Text = "" Then Exit Sub
@@ -357,27 +357,27 @@ Partial Public Class frmDiskTax91
         Me.cmbLimit2.SetDataBinding(dsCmbGroup, "Limit")
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         Me.rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         Me.rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         Me.rdiPersonCode.Checked = True
     End Sub
 
-    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
-    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccBankName.Click
 
     End Sub
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
 
             ' TP and TM hold whatever Button2_Click last stored; only the year is taken from the
@@ -392,7 +392,7 @@ Partial Public Class frmDiskTax91
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         ' SelectedIndex is zero-based, so March (index 2) becomes "03". A period of "1" becomes
         ' "01".
@@ -413,13 +413,13 @@ Partial Public Class frmDiskTax91
 
 
 
-    Private Sub frmDiskTax91_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskTax91_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Puts the main window title back after the form set its own title while loading.
         FMain.Text = ModuleNameCompany
     End Sub
 
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Only the year of the calendar value is used; month and day are ignored.
         TYY = Me.ccmYear.Value.Year
         GetTax91()

@@ -39,7 +39,7 @@ Partial Public Class frmDiskTax91
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         Dim YYY As String
 
@@ -81,16 +81,16 @@ Partial Public Class frmDiskTax91
         cry1.Action = 1
     End Sub
 
-    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter
 
     End Sub
 
-    Private Sub rdiGroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiGroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiGroup.CheckedChanged
 
     End Sub
 
 
-    Private Sub cmbLimit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbLimit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLimit1.Click
 
     End Sub
 

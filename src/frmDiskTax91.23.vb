@@ -210,7 +210,7 @@ Partial Public Class frmDiskTax91
 
 
 
-    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button4_Click(sender As System.Object, e As System.EventArgs) Handles Button4.Click
 
 
 

@@ -95,7 +95,7 @@ Partial Public Class frmDiskTax91
 
     End Sub
 
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         Dim iCltr As String = System.Globalization.CultureInfo.CurrentCulture.Name
         If iCltr = "th-TH" Then

@@ -216,7 +216,7 @@ Partial Public Class frmDiskTax92
     End Sub
 
 
-    Private Sub frmDiskTax92_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskTax92_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
 
@@ -271,7 +271,7 @@ Partial Public Class frmDiskTax92
 
     End Sub
 
-    Private Sub mccBankName_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccBankName.ValueChanged
         BankID = Val(mccBankName.Value)
 
         ' Val returns 0 for an empty or non-numeric value, and that skips loading the bank format.
@@ -327,7 +327,7 @@ Partial Public Class frmDiskTax92
     Private Sub GetFormatBankGridEX()
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim objName As String
         Dim codeName As String
 
@@ -421,23 +421,39 @@ Partial Public Class frmDiskTax92
         cmbLimit2.SetDataBinding(dsCmbGroup, "Limit")
     End Sub
 
-    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
         ' Clicking a combo selects its matching radio button, so the chosen filter follows the
         ' control the user touched.
         rdiGroup.Checked = True
     End Sub
 
-    Private Sub cmbPerson1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPerson1.Click
         rdiPersonCode.Checked = True
     End Sub
-    Private Sub cmbPerson2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPerson2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPerson2.Click
         rdiPersonCode.Checked = True
     End Sub
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
 
     End Sub
-    Private Sub mccBankName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccBankName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccBankName.Click
 
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1, frmDiskTax91.
+    Dim BankCode As String
+    Dim BankID As Integer
+    Dim BranchCom As String
+    Dim CardID As String
+    Dim daCmbGroup As Mydata
+    Dim daLabel As Mydata
+    Dim dsCmbGroup As DataSet
+    Dim dsLabel As DataSet
+    Dim NT As String
+    Dim PayDate As String
+    Dim TaxIDCom As String
+    Dim TaxMonth As String
+    Dim TaxRate As String
+    Dim TaxYear As String
 End Class

@@ -26,7 +26,7 @@ Partial Public Class frmDiskTax92
     Dim TYY As String
 #End Region
 
-    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPersonCode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.CheckedChanged
         If rdiPersonCode.Checked = True Then
             ' SelectedIndex is zero-based, so index 0 gives "01" and index 11 gives "12". With
             ' nothing selected, the index is -1 and the result is "00".
@@ -42,7 +42,7 @@ Partial Public Class frmDiskTax92
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         TM = Microsoft.VisualBasic.Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"c)
         TP = Microsoft.VisualBasic.Trim(cmbPeriod.Text).PadLeft(2, "0"c)
         TY = Microsoft.VisualBasic.Trim(cmbYear.Text)
@@ -55,12 +55,12 @@ Partial Public Class frmDiskTax92
         dlg.ShowDialog()
     End Sub
 
-    Private Sub frmDiskTax92_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmDiskTax92_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' The main window title is set back to the company name when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Every sum query compares PayYear against this text form of the calendar year.
         TYY = ccmYear.Value.Year
         GetTax91()

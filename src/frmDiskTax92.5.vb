@@ -67,7 +67,7 @@ Partial Public Class frmDiskTax92
 
 
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' Only people listed in PRT_NoTax91 for the chosen year are reported. The inner joins drop
         ' anyone without a PRT_DataPay row or any of Cmb1 to Cmb6. The outer joins keep people
         ' with no title or address. WhGroup follows the where clause directly, so it must be empty
@@ -100,15 +100,15 @@ Partial Public Class frmDiskTax92
         cry1.Action = 1
     End Sub
 
-    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter
 
     End Sub
 
-    Private Sub rdiGroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiGroup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiGroup.CheckedChanged
 
     End Sub
 
-    Private Sub cmbLimit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbLimit1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLimit1.Click
 
     End Sub
 End Class

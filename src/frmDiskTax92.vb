@@ -148,7 +148,7 @@ Partial Public Class frmDiskTax92
             WhGroup = WhGroup & " and branchPFid = '" & Replace(mccBankName.Text, "'", "''") & "' "
         End If
     End Sub
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim EmpCount As Integer = 0
         Dim OtherCount As Integer = 0
         Dim PayPeriodCount As Integer = 0

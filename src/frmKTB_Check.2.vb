@@ -413,4 +413,10 @@ Partial Public Class frmKTB_Check
             MessageBox.Show("ไม่มีประวัติการประมวลผล ในรายการหักกองทุนเพื่อการศึกษา", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.None)
         End If
     End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from frmBeforeProcessEVSAVIO, frmDiskBank, frmPersonBeforeProcess.
+    Dim daName2 As Mydata
+    Dim dr2 As DataRow
+    Private dscom As DataSet
+    Dim dsName2 As DataSet
 End Class

@@ -665,4 +665,60 @@ Partial Class frmKTB_Check
         Me.PerformLayout()
 
     End Sub
+
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents cmbLimit21 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents cmbLimit22 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents btnShow As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents xgp1 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
+    Friend WithEvents xgp2 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnCheck As System.Windows.Forms.Button
+    Friend WithEvents calenPayDate As Janus.Windows.CalendarCombo.CalendarCombo
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkmonth As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cmbMonth As System.Windows.Forms.ComboBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnExport As System.Windows.Forms.Button
+    Friend WithEvents img As System.Windows.Forms.ImageList
+    Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList4 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents ImgView As System.Windows.Forms.ImageList
+    Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar
+    Friend WithEvents ToolBarButton1 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton2 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton3 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton4 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton5 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton6 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton7 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton8 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton9 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton10 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton11 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton12 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents ToolBarButton13 As System.Windows.Forms.ToolBarButton
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
 End Class

@@ -24,7 +24,7 @@ Partial Public Class frmMainCyber
     ''' Runs once the form has closed, so the window is gone by the time the pipe is released and
     ''' the logout is logged.
     ''' </summary>
-    Private Sub frmMainCyber_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmMainCyber_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' The pipe is closed only when automatic login was enabled and the server object exists. A
         ' session without automatic login skips this and never touches a null pipe.
         If MClsCklogin.OpenCkLoginAuto = True Then

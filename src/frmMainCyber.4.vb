@@ -10,7 +10,6 @@ Imports PayrollNet.IProc
 Imports DBConfig
 Imports System.Security.AccessControl
 Imports Microsoft.Office.Interop
-Imports Tiger
 
 Partial Public Class frmMainCyber
     Inherits System.Windows.Forms.Form

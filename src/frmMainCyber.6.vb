@@ -17,7 +17,7 @@ Partial Public Class frmMainCyber
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub frmMainCyber_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmMainCyber_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Auto login starts before anything is logged or any menu is set.
         If OpenCkLoginAuto = True Then

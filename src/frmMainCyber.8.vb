@@ -335,7 +335,7 @@ Partial Public Class frmMainCyber
         frm.ShowDialog()
     End Sub
 
-    Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
 
     End Sub
 
@@ -356,7 +356,7 @@ Partial Public Class frmMainCyber
         frm.Show()
     End Sub
 
-    Private Sub frmMain_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmMain_LocationChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.LocationChanged
 
     End Sub
 
@@ -388,7 +388,7 @@ Partial Public Class frmMainCyber
         frm.ShowDialog()
     End Sub
 
-    Private Sub MenuItem102_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem102_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem102.Click
 
     End Sub
 
@@ -548,7 +548,7 @@ Partial Public Class frmMainCyber
 
     End Sub
 
-    Private Sub MenuItem199_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem199_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem199.Click
 
     End Sub
 

@@ -345,6 +345,21 @@ Partial Public Class frmMainCyber
         Frm.ShowDialog()
     End Sub
 
+    ''' <summary>
+    ''' Default Company: the company of this session becomes the one the login offers first on
+    ''' this computer (value DefaultCompany of HKLM\Software\Tiger\HR).
+    ''' </summary>
+    Private Sub MenuItem151_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem151.Click
+        Try
+            Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+            key.SetValue("DefaultCompany", CompanyID)
+            key.Close()
+            MessageBox.Show(Tmsg.บันทึกข้อมูลเรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            MessageBox.Show(Tmsg.ไม่สามารถทำการบันทึกข้อมูลได้_กรุณาตรวจสอบข้อมูล & vbCrLf & ex.Message, Tmsg.เตือน, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End Try
+    End Sub
+
     Private Sub MenuItem359_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem359.Click
         Dim Frm As New FrmReportTax
         Frm.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบรายละเอียด
@@ -430,13 +445,13 @@ Partial Public Class frmMainCyber
 
     Private Sub MenuItem371_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem371.Click
         Dim Frm As New FrmReportPayroll
-        Frm.rpt_Name = Report_Name.รายงานโบนัส_ไทยนิชชินเซฟุง
+        Frm.rpt_Name = Report_Name.รายงานโบนัส_bridevex
         Frm.ShowDialog()
     End Sub
 
     Private Sub MenuItem372_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem372.Click
         Dim Frm As New FrmReportPayroll
-        Frm.rpt_Name = Report_Name.รายงานการจ่ายโบนัส_ไทยนิชชินเซฟุง
+        Frm.rpt_Name = Report_Name.รายงานการจ่ายโบนัส_bridevex
         Frm.ShowDialog()
     End Sub
 

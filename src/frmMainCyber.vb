@@ -59,8 +59,8 @@ Partial Public Class frmMainCyber
     ''' A DataSet keeps every table loaded into it in memory until the field is replaced or the form
     ''' is gone.
     ''' </summary>
-    Dim ds As DataSet
-    Dim da As Mydata
+    Dim ds As New DataSet
+    Dim da As New Mydata(adoConn)
     ''' <summary>
     ''' A Thread made with New Thread is a foreground thread unless IsBackground is set. If it is
     ''' still running when this window closes, it keeps the process alive. Code running on it must
@@ -84,10 +84,9 @@ Partial Public Class frmMainCyber
     ''' strings is exact and case-sensitive. Option Compare Text at the top of this file does not
     ''' change that, so "Menu" and "menu" count as different entries there. Duplicates are allowed
     ''' and each lookup scans the whole list. ArrayList is not thread-safe, so if t1 and the UI
-    ''' thread both touch it, every access needs a lock. It stays Nothing until something assigns
-    ''' it, and a Contains call before then throws NullReferenceException.
+    ''' thread both touch it, every access needs a lock.
     ''' </summary>
-    Public Mnu As ArrayList
+    Public Mnu As New ArrayList
     ''' <summary>
     ''' This field holds a C_Slip object, not a plain ID value, and it is Nothing until assigned.
     ''' </summary>

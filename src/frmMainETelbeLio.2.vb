@@ -8,7 +8,7 @@ Partial Public Class frmMainETelbeLio
     ''' loaded, then visibility, then English captions. ChkMenuE_TelbeLio runs last so its fixed
     ''' captions win.
     ''' </summary>
-    Private Sub frmMainETelbeLio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmMainETelbeLio_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The background is an MDI child of this form and fills the client area behind the screens
         ' opened from the menus.
         Dim s As New frmBackgroung
@@ -608,5 +608,10 @@ Partial Public Class frmMainETelbeLio
         ' Unlike the other child screens, this one is parented to this form rather than FMain.
         f.MdiParent = Me
         f.Show()
+    End Sub
+
+    Private Sub PR1_11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_11.Click
+        SaveLogFile("-", 0, "ออกจากระบบเงินเดือน", "-", "-", "ออกจากระบบเงินเดือน")
+        End
     End Sub
 End Class

@@ -416,13 +416,13 @@ Partial Public Class frmMainETelbeLio
         frmDiskPFTMB.Show()
     End Sub
 
-    Private Sub ธนาคารไทยพาณิชย์ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ธนาคารไทยพาณิชย์ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_12_3_10.Click
         Dim frmDiskPFSCB As New frmDiskPFSCB
         frmDiskPFSCB.MdiParent = FMain
         frmDiskPFSCB.Show()
     End Sub
 
-    Private Sub ไทยประกันภัยToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ไทยประกันภัยToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_12_3_11.Click
         Dim frmDiskPFThaiIns As New frmDiskPFThaiIns
         frmDiskPFThaiIns.MdiParent = FMain
         frmDiskPFThaiIns.Show()
@@ -434,7 +434,7 @@ Partial Public Class frmMainETelbeLio
         frmDiskPFING.Show()
     End Sub
 
-    Private Sub ศูนย์รับฝากหลักทรัพย์ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ศูนย์รับฝากหลักทรัพย์ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_12_3_13.Click
         Dim frmDiskPFKTC As New frmDiskPFKTC
         frmDiskPFKTC.MdiParent = FMain
         frmDiskPFKTC.Show()

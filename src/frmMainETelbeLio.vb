@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmMainETelbeLio
     Inherits System.Windows.Forms.Form
 
@@ -25,10 +26,10 @@ Partial Public Class frmMainETelbeLio
     Friend WithEvents PR3_21_5 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents PR3_21_6 As System.Windows.Forms.ToolStripMenuItem
 
-    ''' <summary>
-    ''' With no Handles clause, this runs only if attached with AddHandler.
-    ''' </summary>
-    Private Sub frmMainETelbeLio_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
+
+    Private Sub frmMainETelbeLio_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         ' TypeOf is False when fLogin is Nothing.
         If TypeOf fLogin Is frmLogin_Cyber Then

@@ -23,10 +23,9 @@ Partial Public Class frmMainEco
 
 #Region "Private 0000"
     ''' <summary>
-    ''' There is no Handles clause here, so this runs only if it is attached with AddHandler. It
-    ''' fires after the form has closed, so it cannot cancel the close.
+    ''' It fires after the form has closed, so it cannot cancel the close.
     ''' </summary>
-    Private Sub frmMainEco_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmMainEco_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' TypeOf is also True for classes derived from frmLogin_Cyber. It is False, with no
         ' exception, when fLogin is Nothing.
         If TypeOf fLogin Is frmLogin_Cyber Then

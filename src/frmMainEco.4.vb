@@ -733,13 +733,13 @@ Partial Public Class frmMainEco
         X.Show()
     End Sub
 
-    Private Sub ธนาคารไทยพาณิชย์ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ธนาคารไทยพาณิชย์ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_3_10.Click
         Dim X As New frmDiskPFSCB
         X.MdiParent = FMain
         X.Show()
     End Sub
 
-    Private Sub ไทยประกันภัยToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ไทยประกันภัยToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_3_11.Click
         Dim X As New frmDiskPFThaiIns
         X.MdiParent = FMain
         X.Show()
@@ -751,7 +751,7 @@ Partial Public Class frmMainEco
         X.Show()
     End Sub
 
-    Private Sub ศูนย์รับฝากหลักทรัพย์ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ศูนย์รับฝากหลักทรัพย์ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_3_13.Click
         Dim X As New frmDiskPFKTC
         X.MdiParent = FMain
         X.Show()
@@ -807,7 +807,7 @@ Partial Public Class frmMainEco
         X.ShowDialog()
     End Sub
 
-    Private Sub รายงานแสดงหมายเลขต่างๆToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub รายงานแสดงหมายเลขต่างๆToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_6.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานตรวจสอบเลขที่บัตร
         X.ShowDialog()

@@ -63,14 +63,13 @@ Partial Public Class frmMainEco
 
     ''' <summary>
     ''' This field is not WithEvents, so no Handles clause on this form can bind to events it
-    ''' raises. Both this field and the DataSet below start as Nothing, and any member access before
-    ''' they are assigned throws NullReferenceException.
+    ''' raises.
     ''' </summary>
-    Private da As Mydata
+    Private da As New Mydata(adoConn)
     ''' <summary>
     ''' A DataSet keeps its tables in memory, apart from the database. Edits made to it are not
     ''' stored until they are written back explicitly.
     ''' </summary>
-    Private ds As DataSet
+    Private ds As New DataSet
 
 End Class

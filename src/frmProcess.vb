@@ -505,4 +505,22 @@ Partial Public Class frmProcess
     End Sub
 #End Region
 
+    Friend WithEvents XtraProgressBar3 As GotXtraCC.XtraProgressBar
+    Friend WithEvents ProgressBar_Wait1 As WindowsApplication2.ProgressBar_Wait
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents ChkSSF As System.Windows.Forms.CheckBox
+    Friend WithEvents chkNoPay As System.Windows.Forms.CheckBox
+    Friend WithEvents chkTax As System.Windows.Forms.CheckBox
+    Friend WithEvents btnCancel As System.Windows.Forms.Button
+    Friend WithEvents btnOK As System.Windows.Forms.Button
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents P2 As System.Windows.Forms.Panel
+    Friend WithEvents P1 As System.Windows.Forms.Panel
+    Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
+    Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
 End Class

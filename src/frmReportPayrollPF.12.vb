@@ -15,7 +15,7 @@ Partial Public Class FrmReportPayrollPF
     ''' filters, language and sort order, then sets up cry1 for the chosen report and runs it. The
     ''' thread culture is swapped in places so Format and Year() produce the chosen language.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
 
 
@@ -1561,5 +1561,1695 @@ Partial Public Class FrmReportPayrollPF
     ''' </summary>
     Private Shared Function SqlText(ByVal value As Object) As String
         Return Convert.ToString(value).Replace("'", "''")
+    End Function
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll, FrmReportPayrollDiff, FrmReportPayrollPerInout, FrmReportPayrollnew.
+    Public IncomeName As String
+    Dim NameOT1 As String
+    Dim NameOT2 As String
+    Dim NAmeOT3 As String
+    Dim NameOT4 As String
+    Dim NameOT5 As String
+    Private TmpCompanyName As String
+    Private Sub GetCol1()  ''หัวลดท้ายลด,ท้ายเพิ่ม,รวมเต็ม,รายการแปลกๆ
+        Me.dsConfigReportPR.Clear()
+        sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & MccConfigReport.Value & "  "
+        Try
+            ' On the first run the ConfigReportPR table does not exist yet, so this lookup returns
+            ' Nothing and the Clear call throws. The empty Catch lets that first run continue.
+            Me.dsConfigReportPR.Tables("ConfigReportPR").Clear()
+        Catch ex As Exception
+
+        End Try
+        Me.daConfigReportPR.GetDataset(Me.dsConfigReportPR, sqlStr, "ConfigReportPR")
+        ' With no saved layout, the method exits before touching Cry1.Formulas, so any formulas
+        ' from an earlier run stay in place.
+        If Me.dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
+            MsgBox("ตั้งค่ารายงานก่อน")
+            Exit Sub
+        End If
+
+        ' Only the first matching row is used; any further rows with the same ReportID are
+        ' ignored.
+        drConfigReportPR = Me.dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
+        GetConfigReport()
+
+        ' Appending "" turns a DBNull column into an empty string before GetFCol1 sees it. FindFC
+        ' overwrites FC1 and FC2 on every call, so each pair must be read straight after its own
+        ' FindFC call.
+        FindFC(GetFCol1(drConfigReportPR("Column11field") & ""))
+        ' FC1 and FC2 are placed unquoted, so they must already be valid formula text. Slot for
+        ' the n-th column of the first 24 is 22 + 2*(n-1); for example, Column14field is the 4th,
+        ' giving 22 + 6 = 28 and 29.
+        Cry1.Formulas(22) = "FCol101  =" & FC1
+        Cry1.Formulas(23) = "FC101_1 = " & FC2
+        FindFC(GetFCol1(drConfigReportPR("Column12field") & ""))
+        Cry1.Formulas(24) = "FCol102  =" & FC1
+        Cry1.Formulas(25) = "FC102_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column13field") & ""))
+        Cry1.Formulas(26) = "FCol103  =" & FC1
+        Cry1.Formulas(27) = "FC103_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column14field") & ""))
+        Cry1.Formulas(28) = "FCol104  =" & FC1
+        Cry1.Formulas(29) = "FC104_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column15field") & ""))
+        Cry1.Formulas(30) = "FCol105  =" & FC1
+        Cry1.Formulas(31) = "FC105_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column16field") & ""))
+        Cry1.Formulas(32) = "FCol106  =" & FC1
+        Cry1.Formulas(33) = "FC106_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column17field") & ""))
+        Cry1.Formulas(34) = "FCol107  =" & FC1
+        Cry1.Formulas(35) = "FC107_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column18field") & ""))
+        Cry1.Formulas(36) = "FCol108 =" & FC1
+        Cry1.Formulas(37) = "FC108_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column19field") & ""))
+        Cry1.Formulas(38) = "FCol109 =" & FC1
+        Cry1.Formulas(39) = "FC109_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column110field") & ""))
+        Cry1.Formulas(40) = "FCol110 =" & FC1
+        Cry1.Formulas(41) = "FC110_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column111field") & ""))
+        Cry1.Formulas(42) = "FCol111 =" & FC1
+        Cry1.Formulas(43) = "FC111_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column112field") & ""))
+        Cry1.Formulas(44) = "FCol112 =" & FC1
+        Cry1.Formulas(45) = "FC112_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column113field") & ""))
+        Cry1.Formulas(46) = "FCol113 =" & FC1
+        Cry1.Formulas(47) = "FC113_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column114field") & ""))
+        Cry1.Formulas(48) = "FCol114 =" & FC1
+        Cry1.Formulas(49) = "FC114_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column115field") & ""))
+        Cry1.Formulas(50) = "FCol115 =" & FC1
+        Cry1.Formulas(51) = "FC115_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column116field") & ""))
+        Cry1.Formulas(52) = "FCol116 =" & FC1
+        Cry1.Formulas(53) = "FC116_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column117field") & ""))
+        Cry1.Formulas(54) = "FCol117 =" & FC1
+        Cry1.Formulas(55) = "FC117_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column118field") & ""))
+        Cry1.Formulas(56) = "FCol118 =" & FC1
+        Cry1.Formulas(57) = "FC118_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column119field") & ""))
+        Cry1.Formulas(58) = "FCol119 =" & FC1
+        Cry1.Formulas(59) = "FC119_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column120field") & ""))
+        Cry1.Formulas(60) = "FCol120 =" & FC1
+        Cry1.Formulas(61) = "FC120_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column21field") & ""))
+        Cry1.Formulas(62) = "FCol201 =" & FC1
+        Cry1.Formulas(63) = "FC201_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column22field") & ""))
+        Cry1.Formulas(64) = "FCol202 =" & FC1
+        Cry1.Formulas(65) = "FC202_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column23field") & ""))
+        Cry1.Formulas(66) = "FCol203 =" & FC1
+        Cry1.Formulas(67) = "FC203_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column24field") & ""))
+        Cry1.Formulas(68) = "FCol204 =" & FC1
+        Cry1.Formulas(69) = "FC204_1 = " & FC2
+
+
+        ' Slots 70 to 119 are not written here; from Column25field onward the pairs start at 120.
+        ' The slot is 120 + 2*(k-5) for Column2k, so Column29field gives 128 and 129, and
+        ' Column220field gives 150 and 151.
+        FindFC(GetFCol1(drConfigReportPR("Column25field") & ""))
+        Cry1.Formulas(120) = "FCol205 =" & FC1
+        Cry1.Formulas(121) = "FC205_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column26field") & ""))
+        Cry1.Formulas(122) = "FCol206 =" & FC1
+        Cry1.Formulas(123) = "FC206_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column27field") & ""))
+        Cry1.Formulas(124) = "FCol207 =" & FC1
+        Cry1.Formulas(125) = "FC207_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column28field") & ""))
+        Cry1.Formulas(126) = "FCol208 =" & FC1
+        Cry1.Formulas(127) = "FC208_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column29field") & ""))
+        Cry1.Formulas(128) = "FCol209 =" & FC1
+        Cry1.Formulas(129) = "FC209_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column210field") & ""))
+        Cry1.Formulas(130) = "FCol210 =" & FC1
+        Cry1.Formulas(131) = "FC210_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column211field") & ""))
+        Cry1.Formulas(132) = "FCol211 =" & FC1
+        Cry1.Formulas(133) = "FC211_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column212field") & ""))
+        Cry1.Formulas(134) = "FCol212 =" & FC1
+        Cry1.Formulas(135) = "FC212_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column213field") & ""))
+        Cry1.Formulas(136) = "FCol213 =" & FC1
+        Cry1.Formulas(137) = "FC213_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column214field") & ""))
+        Cry1.Formulas(138) = "FCol214 =" & FC1
+        Cry1.Formulas(139) = "FC214_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column215field") & ""))
+        Cry1.Formulas(140) = "FCol215 =" & FC1
+        Cry1.Formulas(141) = "FC215_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column216field") & ""))
+        Cry1.Formulas(142) = "FCol216 =" & FC1
+        Cry1.Formulas(143) = "FC216_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column217field") & ""))
+        Cry1.Formulas(144) = "FCol217 =" & FC1
+        Cry1.Formulas(145) = "FC217_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column218field") & ""))
+        Cry1.Formulas(146) = "FCol218 =" & FC1
+        Cry1.Formulas(147) = "FC218_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column219field") & ""))
+        Cry1.Formulas(148) = "FCol219 =" & FC1
+        Cry1.Formulas(149) = "FC219_1 = " & FC2
+
+        FindFC(GetFCol1(drConfigReportPR("Column220field") & ""))
+        Cry1.Formulas(150) = "FCol220 =" & FC1
+        Cry1.Formulas(151) = "FC220_1 = " & FC2
+
+        ' Captions follow the same column order in slots 152 to 191, one per column: 152 + (n-1)
+        ' for the first group and 172 + (k-1) for the second. Each caption is wrapped in double
+        ' quotes as a string literal, padded with two leading spaces and one trailing space. It
+        ' must not contain a double quote, because the text is inserted as is.
+        Cry1.Formulas(152) = "FCol101E = " & """" & "  " & GetFCol1(drConfigReportPR("Column11fieldE") & "") & " " & """"
+        Cry1.Formulas(153) = "FCol102E = " & """" & "  " & GetFCol1(drConfigReportPR("Column12fieldE") & "") & " " & """"
+        Cry1.Formulas(154) = "FCol103E = " & """" & "  " & GetFCol1(drConfigReportPR("Column13fieldE") & "") & " " & """"
+        Cry1.Formulas(155) = "FCol104E = " & """" & "  " & GetFCol1(drConfigReportPR("Column14fieldE") & "") & " " & """"
+        Cry1.Formulas(156) = "FCol105E = " & """" & "  " & GetFCol1(drConfigReportPR("Column15fieldE") & "") & " " & """"
+        Cry1.Formulas(157) = "FCol106E = " & """" & "  " & GetFCol1(drConfigReportPR("Column16fieldE") & "") & " " & """"
+        Cry1.Formulas(158) = "FCol107E = " & """" & "  " & GetFCol1(drConfigReportPR("Column17fieldE") & "") & " " & """"
+        Cry1.Formulas(159) = "FCol108E = " & """" & "  " & GetFCol1(drConfigReportPR("Column18fieldE") & "") & " " & """"
+        Cry1.Formulas(160) = "FCol109E = " & """" & "  " & GetFCol1(drConfigReportPR("Column19fieldE") & "") & " " & """"
+        Cry1.Formulas(161) = "FCol110E = " & """" & "  " & GetFCol1(drConfigReportPR("Column110fieldE") & "") & " " & """"
+        Cry1.Formulas(162) = "FCol111E = " & """" & "  " & GetFCol1(drConfigReportPR("Column111fieldE") & "") & " " & """"
+        Cry1.Formulas(163) = "FCol112E = " & """" & "  " & GetFCol1(drConfigReportPR("Column112fieldE") & "") & " " & """"
+        Cry1.Formulas(164) = "FCol113E = " & """" & "  " & GetFCol1(drConfigReportPR("Column113fieldE") & "") & " " & """"
+        Cry1.Formulas(165) = "FCol114E = " & """" & "  " & GetFCol1(drConfigReportPR("Column114fieldE") & "") & " " & """"
+        Cry1.Formulas(166) = "FCol115E = " & """" & "  " & GetFCol1(drConfigReportPR("Column115fieldE") & "") & " " & """"
+        Cry1.Formulas(167) = "FCol116E = " & """" & "  " & GetFCol1(drConfigReportPR("Column116fieldE") & "") & " " & """"
+        Cry1.Formulas(168) = "FCol117E = " & """" & "  " & GetFCol1(drConfigReportPR("Column117fieldE") & "") & " " & """"
+        Cry1.Formulas(169) = "FCol118E = " & """" & "  " & GetFCol1(drConfigReportPR("Column118fieldE") & "") & " " & """"
+        Cry1.Formulas(170) = "FCol119E = " & """" & "  " & GetFCol1(drConfigReportPR("Column119fieldE") & "") & " " & """"
+        Cry1.Formulas(171) = "FCol120E = " & """" & "  " & GetFCol1(drConfigReportPR("Column120fieldE") & "") & " " & """"
+
+        ' The second group's captions start at 172 right after the first group ends at 171. Adding
+        ' a column means shifting every slot that follows it.
+        Cry1.Formulas(172) = "FCol201E = " & """" & "  " & GetFCol1(drConfigReportPR("Column21fieldE") & "") & " " & """"
+        Cry1.Formulas(173) = "FCol202E = " & """" & "  " & GetFCol1(drConfigReportPR("Column22fieldE") & "") & " " & """"
+        Cry1.Formulas(174) = "FCol203E = " & """" & "  " & GetFCol1(drConfigReportPR("Column23fieldE") & "") & " " & """"
+        Cry1.Formulas(175) = "FCol204E = " & """" & "  " & GetFCol1(drConfigReportPR("Column24fieldE") & "") & " " & """"
+        Cry1.Formulas(176) = "FCol205E = " & """" & "  " & GetFCol1(drConfigReportPR("Column25fieldE") & "") & " " & """"
+        Cry1.Formulas(177) = "FCol206E = " & """" & "  " & GetFCol1(drConfigReportPR("Column26fieldE") & "") & " " & """"
+        Cry1.Formulas(178) = "FCol207E = " & """" & "  " & GetFCol1(drConfigReportPR("Column27fieldE") & "") & " " & """"
+        Cry1.Formulas(179) = "FCol208E = " & """" & "  " & GetFCol1(drConfigReportPR("Column28fieldE") & "") & " " & """"
+        Cry1.Formulas(180) = "FCol209E = " & """" & "  " & GetFCol1(drConfigReportPR("Column29fieldE") & "") & " " & """"
+        Cry1.Formulas(181) = "FCol210E = " & """" & "  " & GetFCol1(drConfigReportPR("Column210fieldE") & "") & " " & """"
+        Cry1.Formulas(182) = "FCol211E = " & """" & "  " & GetFCol1(drConfigReportPR("Column211fieldE") & "") & " " & """"
+        Cry1.Formulas(183) = "FCol212E = " & """" & "  " & GetFCol1(drConfigReportPR("Column212fieldE") & "") & " " & """"
+        Cry1.Formulas(184) = "FCol213E = " & """" & "  " & GetFCol1(drConfigReportPR("Column213fieldE") & "") & " " & """"
+        Cry1.Formulas(185) = "FCol214E = " & """" & "  " & GetFCol1(drConfigReportPR("Column214fieldE") & "") & " " & """"
+        Cry1.Formulas(186) = "FCol215E = " & """" & "  " & GetFCol1(drConfigReportPR("Column215fieldE") & "") & " " & """"
+        Cry1.Formulas(187) = "FCol216E = " & """" & "  " & GetFCol1(drConfigReportPR("Column216fieldE") & "") & " " & """"
+        Cry1.Formulas(188) = "FCol217E = " & """" & "  " & GetFCol1(drConfigReportPR("Column217fieldE") & "") & " " & """"
+        Cry1.Formulas(189) = "FCol218E = " & """" & "  " & GetFCol1(drConfigReportPR("Column218fieldE") & "") & " " & """"
+        Cry1.Formulas(190) = "FCol219E = " & """" & "  " & GetFCol1(drConfigReportPR("Column219fieldE") & "") & " " & """"
+        Cry1.Formulas(191) = "FCol220E = " & """" & "  " & GetFCol1(drConfigReportPR("Column220fieldE") & "") & " " & """"
+
+
+    End Sub
+    Public Function GetFileReportProject() As String
+        Dim tmpFile As String
+        ' PaperSize is a String tested against numeric cases, so it is converted to a number here
+        ' and must hold a numeric value. Any value outside 0 to 6 falls through to the
+        ' customer-specific layouts.
+        Select Case PaperSize
+            Case 0
+                ' Only zero selects the single-column layout. Any other NColumn value takes the
+                ' two-column branch.
+                If NColumn = 0 Then
+                    tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLE1L.rpt "
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLE1L.rpt "
+                    End If
+                Else
+                    ' Because of Option Compare Text at the top of the file, this comparison
+                    ' ignores case. Only in two-column mode does this report name switch to the
+                    ' "Com" layout; every other name gets "Site".
+                    If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LCom.rpt "
+                        If rdbTaxX.Checked Then
+                            tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2LCom.rpt "
+                        End If
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LSite.rpt "
+                        If rdbTaxX.Checked Then
+                            tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2LSite.rpt "
+                        End If
+                    End If
+                End If
+            Case 1
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2P.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLE1P.rpt "
+                    End If
+                Else
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2P.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLE2P.rpt "
+                    End If
+                End If
+
+            Case 2
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA41L.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA41L.rpt "
+                    End If
+                Else
+                    ' This is the same Com/Site split as the first paper size, applied to the A4
+                    ' two-column landscape layouts.
+                    If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท Then
+                        If rdbTaxX.Checked Then
+                            tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA42LCom.rpt "
+                        Else
+                            tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA42LCom.rpt "
+                        End If
+                    Else
+                        If rdbTaxX.Checked Then
+                            tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA42LSite.rpt "
+                        Else
+                            tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA42LSite.rpt "
+                        End If
+                    End If
+                End If
+            Case 3
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA41P.rpt"
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA41P.rpt "
+                    End If
+                Else
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA42P.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA42P.rpt "
+                    End If
+                End If
+            Case 4
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLA1L.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLA1L.rpt"
+                    End If
+                Else
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLA2L.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLA2L.rpt "
+                    End If
+                End If
+            Case 5
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLA1P.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLA1P.rpt"
+                    End If
+                Else
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportLA2P.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportLA2P.rpt "
+                    End If
+                End If
+
+            Case 6
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA31L.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA31L.rpt"
+                    End If
+                Else
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportA32L.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportA32L.rpt "
+                    End If
+                End If
+            ' In this case NColumn is not consulted. The layout comes only from ChkCust, plus
+            ' ChkMZero or the tax option for some customers.
+            Case Else
+                ' These are separate If blocks rather than ElseIf, but the names are distinct, so
+                ' at most one of them assigns. Option Compare Text makes each match
+                ' case-insensitive.
+                If ChkCust = "tellefen" Then
+                    If ChkMZero.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportCompareCompanyKV.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportAllComLE1L_KV.rpt "
+                    End If
+                End If
+                If ChkCust = "mac" Then
+                    tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportAllIncome_MC.rpt "
+                End If
+                If ChkCust = "zalvotra" Then
+                    tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportAllComLE1L_zalvotra.rpt "
+                End If
+                ' This is the only customer layout with a tax variant.
+                If ChkCust = "foodproject" Then
+                    If rdbTaxX.Checked Then
+                        tmpFile = Application.StartupPath + "\ReportPayroll\FPayrollReportAllComA41L_foodproject.rpt "
+                    Else
+                        tmpFile = Application.StartupPath + "\ReportPayroll\PayrollReportAllComA41L_foodproject.rpt "
+                    End If
+
+                End If
+
+        End Select
+        ' When the Else case is reached and ChkCust matches none of the names above, tmpFile was
+        ' never assigned and Nothing is returned.
+        Return tmpFile
+    End Function
+    Public Function GetFileReportSlip() As String
+        Select Case PaperSize
+            Case "0"
+                CkFormSlip = "N1"
+                If NColumn = 0 Then
+                    GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip1new.rpt "
+                Else
+                    GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip1Fnew.rpt "
+                End If
+
+            Case "1"
+                CkFormSlip = "N2"
+                If NColumn = 0 Then
+                    GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip2new.rpt "
+                    ' The customer-specific slip is used only when ChkCust matches this code and
+                    ' ChkModify is ticked. Otherwise the standard Slip2 path set just above
+                    ' stands. Under Option Compare Text the ChkCust match ignores case.
+                    If ChkCust = "zendatro" Then
+                        If ChkModify.Checked = True Then
+                            GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip2_zendatro.rpt"
+                        End If
+                    End If
+
+                Else
+                    GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip2Fnew.rpt "
+                    If ChkCust = "zendatro" Then
+                        If ChkModify.Checked = True Then
+                            GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip2F_zendatro.rpt"
+                        End If
+                    End If
+
+                End If
+            Case "2"
+                CkFormSlip = "N3"
+                If NColumn = 0 Then
+                    GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip3new.rpt "
+                Else
+                    GetFileReportSlip = Application.StartupPath & "\ReportPayroll\Slip3Fnew.rpt "
+                End If
+            Case "3"
+                CkFormSlip = "SP"
+                ' The multi-column special slip is used only if its file exists under StartupPath.
+                ' Otherwise both column settings fall back to SlipSpecnew.rpt, so a missing file
+                ' does not leave the path empty.
+                If System.IO.File.Exists(Application.StartupPath & "\ReportPayroll\SlipSpecnewF.rpt") Then
+                    If NColumn = 0 Then
+                        GetFileReportSlip = Application.StartupPath & "\ReportPayroll\SlipSpecnew.rpt "
+                    Else
+                        GetFileReportSlip = Application.StartupPath & "\ReportPayroll\SlipSpecnewF.rpt "
+                    End If
+                Else
+                    If NColumn = 0 Then
+                        GetFileReportSlip = Application.StartupPath & "\ReportPayroll\SlipSpecnew.rpt "
+                    Else
+                        GetFileReportSlip = Application.StartupPath & "\ReportPayroll\SlipSpecnew.rpt "
+                    End If
+                End If
+        End Select
+    End Function
+    Private Sub GetHCol()
+        ' The slot is 69 plus the heading number, so HCol101 goes to slot 70 and HCol120 to slot
+        ' 89. Source fields are not zero-padded: heading 1 reads Column11NameT, but heading 10
+        ' reads Column110NameT.
+        cry1.set_Formulas(70, "HCol101 = '" & drConfigReportPR("Column11NameT") & "'")
+        cry1.set_Formulas(71, "HCol102 = '" & drConfigReportPR("Column12NameT") & "'")
+        cry1.set_Formulas(72, "HCol103 = '" & drConfigReportPR("Column13NameT") & "'")
+        cry1.set_Formulas(73, "HCol104 = '" & drConfigReportPR("Column14NameT") & "'")
+        cry1.set_Formulas(74, "HCol105 = '" & drConfigReportPR("Column15NameT") & "'")
+        cry1.set_Formulas(75, "HCol106 = '" & drConfigReportPR("Column16NameT") & "'")
+        cry1.set_Formulas(76, "HCol107 = '" & drConfigReportPR("Column17NameT") & "'")
+        cry1.set_Formulas(77, "HCol108 = '" & drConfigReportPR("Column18NameT") & "'")
+        cry1.set_Formulas(78, "HCol109 = '" & drConfigReportPR("Column19NameT") & "'")
+        cry1.set_Formulas(79, "HCol110 = '" & drConfigReportPR("Column110NameT") & "'")
+        cry1.set_Formulas(80, "HCol111 = '" & drConfigReportPR("Column111NameT") & "'")
+        cry1.set_Formulas(81, "HCol112 = '" & drConfigReportPR("Column112NameT") & "'")
+        cry1.set_Formulas(82, "HCol113 = '" & drConfigReportPR("Column113NameT") & "'")
+        cry1.set_Formulas(83, "HCol114 = '" & drConfigReportPR("Column114NameT") & "'")
+        cry1.set_Formulas(84, "HCol115 = '" & drConfigReportPR("Column115NameT") & "'")
+        cry1.set_Formulas(85, "HCol116 = '" & drConfigReportPR("Column116NameT") & "'")
+        cry1.set_Formulas(86, "HCol117 = '" & drConfigReportPR("Column117NameT") & "'")
+        cry1.set_Formulas(87, "HCol118 = '" & drConfigReportPR("Column118NameT") & "'")
+        cry1.set_Formulas(88, "HCol119 = '" & drConfigReportPR("Column119NameT") & "'")
+        cry1.set_Formulas(89, "HCol120 = '" & drConfigReportPR("Column120NameT") & "'")
+        ' The second group starts at slot 90 (89 plus the heading number), right after the first
+        ' group's last slot. Shifting either range would make the two groups overwrite each
+        ' other's headings.
+        cry1.set_Formulas(90, "HCol201 = '" & drConfigReportPR("Column21NameT") & "'")
+        cry1.set_Formulas(91, "HCol202 = '" & drConfigReportPR("Column22NameT") & "'")
+        cry1.set_Formulas(92, "HCol203 = '" & drConfigReportPR("Column23NameT") & "'")
+        cry1.set_Formulas(93, "HCol204 = '" & drConfigReportPR("Column24NameT") & "'")
+        cry1.set_Formulas(94, "HCol205 = '" & drConfigReportPR("Column25NameT") & "'")
+        cry1.set_Formulas(95, "HCol206 = '" & drConfigReportPR("Column26NameT") & "'")
+        cry1.set_Formulas(96, "HCol207 = '" & drConfigReportPR("Column27NameT") & "'")
+        cry1.set_Formulas(97, "HCol208 = '" & drConfigReportPR("Column28NameT") & "'")
+        cry1.set_Formulas(98, "HCol209 = '" & drConfigReportPR("Column29NameT") & "'")
+        cry1.set_Formulas(99, "HCol210 = '" & drConfigReportPR("Column210NameT") & "'")
+        cry1.set_Formulas(100, "HCol211 = '" & drConfigReportPR("Column211NameT") & "'")
+        cry1.set_Formulas(101, "HCol212 = '" & drConfigReportPR("Column212NameT") & "'")
+        cry1.set_Formulas(102, "HCol213 = '" & drConfigReportPR("Column213NameT") & "'")
+        cry1.set_Formulas(103, "HCol214 = '" & drConfigReportPR("Column214NameT") & "'")
+        cry1.set_Formulas(104, "HCol215 = '" & drConfigReportPR("Column215NameT") & "'")
+        cry1.set_Formulas(105, "HCol216 = '" & drConfigReportPR("Column216NameT") & "'")
+        cry1.set_Formulas(106, "HCol217 = '" & drConfigReportPR("Column217NameT") & "'")
+        cry1.set_Formulas(107, "HCol218 = '" & drConfigReportPR("Column218NameT") & "'")
+        cry1.set_Formulas(108, "HCol219 = '" & drConfigReportPR("Column219NameT") & "'")
+        cry1.set_Formulas(109, "HCol220 = '" & drConfigReportPR("Column220NameT") & "'")
+
+    End Sub
+    Public Sub SaveTxtP()
+
+        Try
+            Dim Path As String = (Application.StartupPath & "\" & "PelberoComment.Txt")
+            ' Overwrites the file as UTF-8. The write order must match the read order in LoadTxtP.
+            Dim sr As New StreamWriter(Path, False, Encoding.UTF8)
+
+            sr.WriteLine(txtDateApprove.Text & "")
+            sr.WriteLine(txtPayer.Text & "")
+            sr.WriteLine(txtPosition.Text & "")
+            sr.WriteLine(txtfeebonus.Text & "")
+            sr.WriteLine(txtpath.Text & "")
+
+            sr.Close()
+        Catch e As Exception
+            MsgBox("ไม่สามารถสร้าง Text File ได้")
+        End Try
+
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll, FrmReportPayrollPerInout.
+    Dim FC1 As String
+    Dim FC2 As String
+    Friend WithEvents txtDateApprove As System.Windows.Forms.TextBox
+    Friend WithEvents txtfeebonus As System.Windows.Forms.TextBox
+    Friend WithEvents txtpath As System.Windows.Forms.TextBox
+    Friend WithEvents txtPayer As System.Windows.Forms.TextBox
+    Friend WithEvents txtPosition As System.Windows.Forms.TextBox
+    Private Sub FindFC(ByVal TmpFColumn As String)
+        Dim WordArre As String
+        Dim CountComa As Integer = 0
+        Dim STR As String = TmpFColumn
+        Dim TmpFC1 As String = ""
+        Dim TmpFC2 As String = ""
+
+        ' Both parts start as a pair of empty quotes, so a blank list leaves each as "".
+        FC1 = """" & """"
+        FC2 = """" & """"
+        ' Appending "" lets a Nothing list count as blank here.
+        If Trim(TmpFColumn & "") = "" Then Exit Sub
+
+        ' Only lists longer than 250 characters are split. Shorter lists go whole into FC1.
+        If Len(TmpFColumn) > 250 Then
+            While CountComa < 34
+                CountComa = CountComa + 1
+                ' The 34th entry is taken without its comma, so FC1 ends on an entry and FC2
+                ' starts at entry 35.
+                If CountComa = 34 Then
+                    WordArre = Microsoft.VisualBasic.Mid(STR, 1, InStr(STR, ",") - 1)
+                    STR = Microsoft.VisualBasic.Mid(STR, InStr(STR, ",") + 1, Len(STR))
+                Else
+                    WordArre = Microsoft.VisualBasic.Mid(STR, 1, InStr(STR, ","))
+                    STR = Microsoft.VisualBasic.Mid(STR, InStr(STR, ",") + 1, Len(STR))
+                End If
+                TmpFC1 = TmpFC1 & WordArre
+            End While
+            TmpFC2 = STR
+            FC1 = """" & TmpFC1 & """"
+            FC2 = """" & TmpFC2 & """"
+        Else
+            FC1 = """" & TmpFColumn & """"
+            FC2 = """" & """"
+        End If
+    End Sub
+    Public Function GetFCol1(ByVal TmpF As String) As String
+        TmpF = Replace(TmpF, "'", " '") & ""
+        TmpF = TmpF
+        If Trim(TmpF) <> "" Then
+            GetFCol1 = TmpF
+            Return GetFCol1
+        End If
+    End Function
+    Function GetFileReport() As String
+        Select Case PaperSize
+            Case reportpublic.PaperSize.Legal
+                ' NColumn 0 picks the one-line files. Any other value, not only 1, picks the
+                ' two-line files.
+                If NColumn = 0 Then
+                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L.rpt "
+                    ' Customer layouts apply only with ChkModify checked. Any other ChkCust keeps
+                    ' the base file. The one-line legal report has no configuration-driven layout.
+                    Select Case ChkCust
+                        Case "norvivio"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L_norvivio.rpt "
+                            End If
+                        Case "agc"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L_agc.rpt "
+                            End If
+                        Case "briberia"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L_briberia.rpt "
+                            End If
+                        Case "elnevio"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L_Dalveza.rpt "
+                            End If
+                        Case "torronex"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L_torronex.rpt "
+                            End If
+                    End Select
+                    ' With rdbTaxX checked, the plain customer layouts chosen just above are
+                    ' discarded. Only norvivio and torronex have tax versions in this branch.
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L.rpt "
+                        Select Case ChkCust
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L_norvivio.rpt "
+                                End If
+                            Case "torronex"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L_torronex.rpt "
+                                End If
+                        End Select
+                    End If
+                Else
+                    ' The plain two-line legal layout is set first, so every later block has a
+                    ' fallback to keep when it does not apply.
+                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L.rpt "
+                    'Modify
+                    Select Case ChkCust
+                        Case "norvivio"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_norvivio.rpt "
+                            End If
+                        Case "agc"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_agc.rpt "
+                            End If
+                        Case "snc"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_snc.rpt "
+                            End If
+                        Case "sync"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_torrerio.rpt "
+                            End If
+                        Case "alnonix"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_ALNONIX.rpt "
+                            End If
+                        Case "quavibex"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_Quavibex.rpt "
+                            End If
+                            ' showdate is set for quavibex even when ChkModify is unchecked, and
+                            ' this function never sets it back to False.
+                            showdate = True
+                        Case "jallalin"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_jallalin.rpt "
+                            End If
+                        Case "quaranex"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_quaranex.rpt "
+                            End If
+                        Case "cyrenor"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_cyrenor.rpt "
+                            End If
+                        Case "obnedor"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_obnedor.rpt "
+                            End If
+                        Case "msr"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_msr.rpt "
+                            End If
+                        Case "kc"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_kc.rpt "
+                            End If
+                        Case "valvario"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_valvario.rpt "
+                            End If
+                        Case "rubber"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_Rubber.rpt "
+                            End If
+                        Case "sg_miralia"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_sg_miralia.rpt "
+                            End If
+                        Case "torlelin"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_torlelin.rpt "
+                            End If
+                        Case "garbeno"
+                            If ChkModify.Checked Then
+                                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_garbeno.rpt "
+                            End If
+                    End Select
+                    ' With rdbSumP checked the configuration is not read, and the layout chosen
+                    ' above stays.
+                    If rdbSumP.Checked = False Then
+                        ' Any exception in this Try is swallowed and leaves the layout chosen
+                        ' above. That covers a missing TmpTotalIncomeDeduct table in ds and a
+                        ' ConfigReportPR table with no rows.
+                        Try
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                ' The new legal two-line layout needs at least one
+                                ' income/deduction row, and row 0 of the configuration must have
+                                ' PeperType 0 and nLine 1. Both sides of And are always evaluated.
+                                If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 0 And _
+                               dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 1) Then
+
+
+                                    ' This replaces any customer layout picked above. Only
+                                    ' renviza and msr keep a file of their own.
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_new.rpt"
+
+                                    If Module1.ChkCust = "renviza" Then
+                                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_renviza_new.rpt"
+                                    ElseIf Module1.ChkCust = "msr" Then
+                                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_msr_new.rpt"
+                                    End If
+
+                                End If
+                            End If
+                        Catch ex As Exception
+
+                        End Try
+                    End If
+                    '================ popup d=1 ปริ้นท์แบบนี้====================
+                    If (Ck_TypeProgram_Eco = 2) And (CkCountUser_.E_Tiger.E_TigerTypeCase_ForDatabase = 5) Then
+                        ' This check comes after the configuration check, so when it applies it
+                        ' wins over PayrollReportLE2L_new.rpt. The tax block below still replaces
+                        ' it when rdbTaxX is checked.
+                        If ChkModify.Checked Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2L_Obrenia.rpt "
+                        End If
+                    End If
+                    '=====================================================================
+                    If rdbTaxX.Checked = True Then
+                        ' The tax variant overwrites everything chosen so far in this branch,
+                        ' including customer, new and Obrenia layouts. It then applies its own
+                        ' customer and configuration rules.
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L.rpt "
+                        Select Case ChkCust
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_norvivio.rpt "
+                                End If
+                            Case "snc"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_snc.rpt "
+                                End If
+                            Case "sync"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_torrerio.rpt "
+                                End If
+                            Case "quavibex"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_Quavibex.rpt "
+                                End If
+                            Case "obnedor"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_obnedor.rpt "
+                                End If
+                            Case "valvario"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_valvario.rpt "
+                                End If
+                            Case "sg_miralia"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_sg_miralia.rpt "
+                                End If
+                            Case "garbeno"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_garbeno.rpt "
+                                End If
+                        End Select
+                        ' Unlike the plain branch, this check is not skipped when rdbSumP is
+                        ' checked. Its exceptions are likewise swallowed, keeping the tax layout
+                        ' chosen above.
+                        Try
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 0 And _
+                               dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 1) Then
+
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_new.rpt"
+                                    ' Only renviza keeps a customer file here. msr has one in the
+                                    ' plain branch but gets FPayrollReportLE2L_new.rpt under the
+                                    ' tax variant.
+                                    If Module1.ChkCust = "renviza" Then
+                                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2L_renviza_new.rpt"
+                                    End If
+                                End If
+                            End If
+                        Catch ex As Exception
+
+                        End Try
+                    End If
+
+                End If
+            ' In legal portrait only norvivio has customer layouts, and no configuration check
+            ' applies.
+            Case reportpublic.PaperSize.LegalPortrait
+                If NColumn = 0 Then
+
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2P.rpt "
+                        Select Case ChkCust
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2P_norvivio.rpt "
+                                End If
+                        End Select
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1P.rpt "
+                        Select Case ChkCust
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE1P_norvivio.rpt "
+                                End If
+                        End Select
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2P.rpt "
+                        Select Case ChkCust
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLE2P_norvivio.rpt "
+                                End If
+                        End Select
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2P.rpt "
+                        Select Case ChkCust
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLE2P_norvivio.rpt "
+                                End If
+                        End Select
+                    End If
+
+                End If
+            Case reportpublic.PaperSize.A4
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L.rpt "
+                        Select Case ChkCust
+                            Case "gen"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_gen.rpt "
+                                End If
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_norvivio.rpt "
+                                End If
+                            Case "rb"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_rb.rpt "
+                                End If
+                            Case "zalbelix"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_zalbelix.rpt "
+                                End If
+                            Case "zalnora"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_zalnora.rpt "
+                                End If
+                            Case "jalsania"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportOT_talnotor.rpt "
+                                End If
+                            Case "lin"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_lin.rpt "
+                                End If
+                            Case "zenvaria"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_zenvaria.rpt"
+                                End If
+                            Case "evlerix"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_evlerix.rpt"
+                                End If
+                            Case "telretec"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_zenvaria.rpt"
+                                End If
+                        End Select
+                        If rdbSumP.Checked = False Then
+                            Try
+                                If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                    ' The A4 one-line configuration layout needs PeperType 2 with
+                                    ' nLine 0. The two-line branch needs nLine 1, so one
+                                    ' configuration row enables at most one of them.
+                                    If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 2 And _
+                                     dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
+                                        ' This replaces every A4 one-line tax customer layout
+                                        ' chosen above. There is no customer exception.
+                                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_new.rpt"
+                                    End If
+
+                                End If
+                            Catch ex As Exception
+
+                            End Try
+
+                        End If
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L.rpt "
+                        Select Case ChkCust
+                            Case "tana"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_tana.rpt"
+                                End If
+                            Case "gen"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_gen.rpt"
+                                End If
+                            Case "norvivio"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_norvivio.rpt"
+                                End If
+                            Case "kpi"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_kpi.rpt"
+                                End If
+                            Case "rb"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_rb.rpt "
+                                End If
+                            Case "quavibex"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_Quavibex.rpt "
+                                End If
+                                ' As in the legal branch, showdate is set for quavibex whether or
+                                ' not ChkModify is checked.
+                                showdate = True
+                            Case "zalnora"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_zalnora.rpt "
+                                End If
+                            Case "sus"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_sus.rpt "
+                                End If
+                            Case "jalsania"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportOT_talnotor.rpt "
+                                End If
+                            Case "zenvaria"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_zenvaria.rpt"
+                                End If
+                            Case "selrivik"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_selrivik.rpt"
+                                End If
+                            Case "evlerix"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_evlerix.rpt"
+                                End If
+                            Case "telretec"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_telretec.rpt"
+                                End If
+                        End Select
+
+                        If rdbSumP.Checked = False Then
+                            Try
+                                If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                    If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 2 And _
+                                     dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
+                                        ' This replaces every A4 one-line plain customer layout
+                                        ' chosen above, including quavibex's. showdate stays as
+                                        ' set.
+                                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_new.rpt"
+                                    End If
+
+                                End If
+                            Catch ex As Exception
+
+                            End Try
+
+                        End If
+
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L.rpt "
+                        ' ChkModify is tested once before the Select here. The other branches test
+                        ' it inside each case, with the same effect.
+                        If ChkModify.Checked Then
+                            Select Case ChkCust
+                                Case "puma"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_puma.rpt "
+                                Case "gen"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_gen.rpt "
+                                Case "melbevan"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_melbevan.rpt "
+                                Case "norvivio"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_norvivio.rpt "
+                                Case "snc"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_snc.rpt "
+                                Case "quatedex"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_quatedex.rpt "
+                                Case "st"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_st.rpt "
+                                Case "quavibex"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_Quavibex.rpt "
+                                Case "zalnora"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_zalnora.rpt "
+                                Case "dallaren"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_dallaren.rpt "
+                                Case "lorbevel"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_lorbevel.rpt "
+                                Case "syraren"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_syraren.rpt "
+                                Case "appa"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_appa.rpt "
+
+                            End Select
+
+                        End If
+                        If rdbSumP.Checked = False Then
+                            Try
+                                If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                    ' Same PeperType 2 and nLine 1 rule as the plain two-line
+                                    ' branch. Every customer tax layout chosen above is replaced.
+                                    If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 2 And _
+                                    dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 1) Then
+
+                                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42L_new.rpt"
+                                    End If
+
+                                End If
+                            Catch ex As Exception
+
+                            End Try
+
+                        End If
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L.rpt "
+                        If ChkModify.Checked Then
+                            Select Case ChkCust
+                                Case "ars"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_ars.rpt "
+                                Case "puma"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_puma.rpt "
+                                Case "gen"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_gen.rpt "
+                                Case "melbevan"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_melbevan.rpt "
+                                Case "norvivio"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_norvivio.rpt "
+                                Case "quavibex"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_Quavibex.rpt "
+                                    ' Here showdate is set only when ChkModify is checked, unlike
+                                    ' the legal and A4 one-line branches.
+                                    showdate = True
+                                Case "agc"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_agc.rpt "
+                                Case "snc"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_snc.rpt "
+                                Case "evrevel"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_Zenteno.rpt "
+                                Case "solrario"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_Solrario.rpt "
+                                Case "zalnora"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_zalnora.rpt "
+                                Case "sus"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_sus.rpt "
+                                Case "gartenix"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_Gartenix.rpt "
+                                Case "dallaren"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_dallaren.rpt "
+                                Case "galvevex"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_com.rpt "
+                                Case "lorbevel"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_lorbevel.rpt "
+                                Case "syraren"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_syraren.rpt "
+                                Case "brasafen"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_brasafen.rpt "
+
+                                Case "kc"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_kc.rpt "
+                                Case "ant"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_ANT.rpt "
+                                Case "melrorel"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_melrorel.rpt "
+                                Case "appa"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_appa.rpt "
+                                Case "rubber"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_Rubber.rpt "
+                                Case "elriza"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_elriza.rpt "
+                                Case "cymemex"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_cymemex.rpt "
+                                Case "dalnevo"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_dalnevo.rpt "
+                                Case "brameto"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_brameto.rpt "
+
+                            End Select
+
+                        End If
+                        If rdbSumP.Checked = False Then
+                            Try
+                                If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                    ' Worked example: take kc with ChkModify checked on the plain
+                                    ' A4 two-line report. It first gets PayrollReportA42L_kc.rpt.
+                                    ' If income rows exist and row 0 has PeperType 2 and nLine 1,
+                                    ' it ends with PayrollReportA42L_new.rpt. Only dalnevo keeps
+                                    ' a file of its own.
+                                    If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 2 And _
+                                     dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 1) Then
+                                        'A42L_new 20 rows
+                                        If (ChkCust = "dalnevo") Then
+                                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_new_dalnevo.rpt "
+                                        Else
+                                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42L_new.rpt"
+                                        End If
+                                    End If
+
+                                End If
+                            Catch ex As Exception
+
+                            End Try
+
+                        End If
+
+                    End If
+                End If
+            Case reportpublic.PaperSize.A4Portrait
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        ' The A4 portrait tax layouts have no customer variants.
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41P.rpt"
+
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41P.rpt "
+                        Select Case ChkCust
+                            Case "kpi"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41P_kpi.rpt"
+                                End If
+                            Case "Transition"
+                                If ChkModify.Checked Then
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41P_Transition.rpt"
+                                End If
+                                ' chkNameRPT is set whenever ChkCust is Transition, in any letter
+                                ' case, even when ChkModify is unchecked.
+                                chkNameRPT = "PayrollReportA41P_Transition.rpt"
+                        End Select
+                    End If
+
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA42P.rpt "
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA42P.rpt "
+                    End If
+                End If
+            Case reportpublic.PaperSize.A4LANSCAPE_1L
+                ' In A4 landscape only the two-line layouts have customer versions, for puma and
+                ' norvivio.
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        'A4LA1
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLA1L.rpt "
+                    Else
+                        'A4LA1
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLA1L.rpt"
+                    End If
+                Else
+                    'A4LA2
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLA2L.rpt "
+                        If ChkModify.Checked Then
+                            Select Case ChkCust
+                                Case "puma"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLA2L_puma.rpt "
+                                Case "norvivio"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLA2L_norvivio.rpt "
+                            End Select
+                        End If
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLA2L.rpt "
+                        If ChkModify.Checked Then
+                            Select Case ChkCust
+                                Case "puma"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLA2L_puma.rpt "
+                                Case "norvivio"
+                                    GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLA2L_norvivio.rpt "
+
+                            End Select
+                        End If
+                    End If
+
+
+                End If
+            Case reportpublic.PaperSize.A4LANDSCAPE_1P
+
+                ' No customer variant or configuration check applies to this paper size.
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        'A4LA1
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLA1P.rpt "
+                    Else
+                        'A4LA1
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLA1P.rpt"
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        'A4LA2
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportLA2P.rpt "
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportLA2P.rpt "
+                    End If
+                End If
+
+            ' Every A3 customer layout requires ChkModify to be checked.
+            Case reportpublic.PaperSize.A3
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L.rpt "
+                        ' These are separate Ifs, not a Select. Each compares ChkCust with a
+                        ' different name, so at most one applies.
+                        If ChkCust = "pririnex" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L_PririNex.rpt"
+                        End If
+                        If ChkCust = "fenlador" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L_fenlador.rpt"
+                        End If
+                        If ChkCust = "velroren" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L_velroren.rpt "
+                        End If
+
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L.rpt"
+                        If ChkCust = "dorbenor" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_dorbenor.rpt"
+                        End If
+                        If ChkCust = "norvivio" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_norvivio.rpt"
+                        End If
+                        If ChkCust = "pririnex" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_PririNex.rpt"
+                        End If
+                        If ChkCust = "fenlador" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_fenlador.rpt"
+                        End If
+
+                        If ChkCust = "velroren" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_velroren.rpt "
+                        End If
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA32L.rpt "
+                        If ChkCust = "snc" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA32L_snc.rpt "
+                        End If
+                        If ChkCust = "gen" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA3_gen.rpt "
+                        End If
+                        If ChkCust = "ixmedor9" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA32L_BPK9.rpt "
+                        End If
+                        If ChkCust = "cyretix" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA43L_Daldazo.rpt "
+                        End If
+                        If ChkCust = "meltelor" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA32L_meltelor.rpt "
+                        End If
+                        If ChkCust = "velroren" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA32L_velroren.rpt "
+                        End If
+
+                    Else
+                        GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA32L.rpt "
+                        If ChkCust = "snc" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA32L_snc.rpt "
+                        End If
+
+                        If ChkCust = "ixmedor9" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA32L_BPK9.rpt "
+                        End If
+                        If ChkCust = "cyretix" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA43L_Daldazo.rpt "
+                        End If
+                        ' meltelor gets this layout only when chkWork is also checked. Otherwise
+                        ' it keeps PayrollReportA32L.rpt.
+                        If ChkCust = "meltelor" And ChkModify.Checked = True And chkWork.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA32L_meltelor_OT.rpt "
+                        End If
+                        If ChkCust = "velroren" And ChkModify.Checked = True Then
+                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA32L_velroren.rpt "
+                        End If
+                    End If
+                    ' This check sits in the two-line A3 branch and runs after both the tax and
+                    ' the plain choice. It needs PeperType 6 with nLine 0.
+                    If rdbSumP.Checked = False Then
+                        Try
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 6 And _
+                                dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
+                                    ' Only fenlador is redirected here. Other customers keep the
+                                    ' layout chosen above even when the configuration matches.
+                                    If Module1.ChkCust = "fenlador" Then
+                                        If rdbTaxX.Checked = True Then
+                                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L_fenlador_new.rpt"
+
+                                        Else
+                                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_fenlador_new.rpt"
+                                        End If
+                                    End If
+
+                                End If
+                            End If
+                        Catch ex As Exception
+
+                        End Try
+                    End If
+
+                End If
+        End Select
+        '======================================================
+        If (Module1.ChkCust = "Galdevex" And rpt_Name = Report_Name.รายงานCostCenter) Then
+            ' This runs after the paper-size selection. For Galdevex on the cost-center report it
+            ' replaces every layout chosen above, whatever the paper size, line count, tax choice
+            ' or ChkModify.
+            If rdbTaxX.Checked = True Then
+                GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA41L_Galdevex.rpt "
+            Else
+                GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA41L_Galdevex.rpt "
+            End If
+
+        End If
+        '=====================================================================
+
+
+    End Function
+    Public Function GetFileReport2() As String
+        ' PaperSize is a String compared with integers. VB converts the text to a number for each
+        ' Case test.
+        Select Case PaperSize
+            Case 0
+                If NColumn = 0 Then
+                    GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE1LYrAll.rpt "
+                    If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLE1LYrCmp.rpt "
+                    End If
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE1LYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLE1LYrCmp.rpt "
+                        End If
+                    Else
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE1LYrCmp.rpt "
+                        End If
+                    End If
+
+                Else
+                    GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAll.rpt "
+                    ' Option Compare Text makes this and the other customer tests
+                    ' case-insensitive. This choice survives only when the tax option is
+                    ' unchecked. The เปรียบเทียบ report, the tax option and the totals rows all
+                    ' replace it further down.
+                    If ChkCust = "dorrovik" Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAll_dorrovik.rpt "
+                    End If
+                    If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrCmp.rpt "
+                    End If
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2LYrCmp.rpt "
+                        End If
+
+                        ' The _new layouts are used only when the totals table has rows. With an
+                        ' empty table the AllF or FCmp choice above stays. If the table is missing
+                        ' from ds, Rows.Count throws instead.
+                        If Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then
+
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAllF_new" + ".rpt"
+                                ' Sits after the generic _new assignment so that the renviza
+                                ' layout wins for that customer.
+                                If ChkCust = "renviza" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAllF_renviza_new.rpt"
+                            End If
+
+                        ElseIf Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2LYrCmp_new" + ".rpt"
+                            End If
+                        End If
+                    Else
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrCmp.rpt "
+                        End If
+                        ' Must come after the generic เปรียบเทียบ assignment above so that the
+                        ' dorrovik layout replaces it.
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ And ChkCust = "dorrovik" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrCmp_dorrovik.rpt "
+                        ' For the _สรุปสิ้นปี report with totals rows, the _new layout replaces
+                        ' whatever dorrovik or generic layout was set earlier. The customer checks
+                        ' after it then pick the customer's own _new file.
+                        If Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAll_new" + ".rpt"
+                                If ChkCust = "renviza" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAll_renviza_new.rpt"
+                                If ChkCust = "dorrovik" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrAll_dorrovik_new.rpt"
+                            End If
+
+                        ElseIf Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            ' Same rule for the เปรียบเทียบ report: the _new layouts are used only
+                            ' when the totals table has rows, and the customer lines come last so
+                            ' they win.
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrCmp_new" + ".rpt"
+                                If ChkCust = "renviza" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrCmp_renviza_new.rpt"
+                                If ChkCust = "dorrovik" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2LYrCmp_dorrovik_new.rpt"
+                            End If
+                            
+                        End If
+
+
+                    End If
+
+                End If
+            Case 1
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2PYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLE1PYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE1PYr.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE1PYrCmp.rpt "
+                        End If
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2PYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLE2PYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2PYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLE2PYrCmp.rpt "
+                        End If
+                    End If
+                End If
+            Case 2
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41LYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA41LYrCmp.rpt "
+                        End If
+                        ' Only the _สรุปสิ้นปี report gets a _new layout here. The เปรียบเทียบ
+                        ' report keeps FPayrollReportA41LYrCmp even when totals rows exist.
+                        If Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then
+
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41LYrAllF_new" + ".rpt"
+
+                            End If
+
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41LYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41LYrCmp.rpt "
+                        End If
+                        ' Same rule without the tax option. An empty totals table leaves
+                        ' PayrollReportA41LYrAll.rpt.
+                        If Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41LYrAll_new" + ".rpt"
+                            End If
+                        End If
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA42LYrCmp.rpt "
+                        End If
+                        ' When the report is _สรุปสิ้นปี but the totals table is empty, neither
+                        ' the _new layout nor the gen lines in the Else apply, and
+                        ' PayrollReportA42LYrAllF.rpt stays.
+                        If Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then
+
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAllF_new" + ".rpt"
+
+                            End If
+                        Else
+                            ' This Else is reached when the report is not _สรุปสิ้นปี. For the gen
+                            ' customer it replaces the FCmp layout chosen above.
+                            If ChkCust = "gen" And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA42LYrCmp_gen.rpt "
+                            If ChkCust = "gen" And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAllF_gen.rpt "
+                        End If
+
+
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrCmp.rpt "
+                        End If
+                        If Not IsDBNull(ds.Tables("TmpTotalIncomeDeduct")) And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAll_new" + ".rpt"
+                            End If
+                        Else
+                            ' The gen override for the เปรียบเทียบ report without the tax option.
+                            ' It sits after the generic เปรียบเทียบ assignment so it wins.
+                            If ChkCust = "gen" And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrCmp_gen.rpt "
+                            If ChkCust = "gen" And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAll_gen.rpt "
+
+                        End If
+                    End If
+                End If
+            Case 3
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41PYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA41PYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41PYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA41PYrCmp.rpt "
+                        End If
+                    End If
+                Else
+
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42PYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA42PYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42PYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42PYrCmp.rpt "
+                        End If
+                    End If
+
+                End If
+            Case 4
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLA1LAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLA1LYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA1LYrAll.rpt"
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA1LYrCmp.rpt "
+                        End If
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA2LYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLA2LYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA2LYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA2LYrCmp.rpt "
+                        End If
+                    End If
+                End If
+            Case 5
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLA1PYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLA1PYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA1PYrAll.rpt"
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA1PYrCmp.rpt "
+                        End If
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA2PYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportLA2PYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA2PYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportLA2PYrCmp.rpt "
+                        End If
+                    End If
+                End If
+            Case 6
+                If NColumn = 0 Then
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA31LYrAllF.rpt "
+                        ' The fenlador layout is replaced for the เปรียบเทียบ report just below.
+                        ' The Try block after this If can also replace it.
+                        If ChkCust = "fenlador" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA31LYrAllF_fenlador.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA31LYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA31LYrAll.rpt"
+                        ' Same as the tax branch: the เปรียบเทียบ assignment below and the Try
+                        ' block can both replace this fenlador layout.
+                        If ChkCust = "fenlador" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA31LYrAll_fenlador.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA31LYrCmp.rpt "
+                        End If
+                        ' Sits after the เปรียบเทียบ check and only applies to the _สรุปสิ้นปี
+                        ' report with ChkModify checked. It is the last word for brasafen in this
+                        ' branch unless the Try block below replaces it.
+                        If ChkCust = "brasafen" And rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี And ChkModify.Checked = True Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA31LYrAll_brasafen.rpt "
+                    End If
+                Else
+                    If rdbTaxX.Checked = True Then
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA32LYrAllF.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\FPayrollReportA32LYrCmp.rpt "
+                        End If
+                    Else
+                        GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA32LYrAll.rpt "
+                        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
+                            GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA32LYrCmp.rpt "
+                        End If
+                    End If
+                End If
+
+                ' Runs after every Case 6 choice, whatever the report, so it can replace both
+                ' comparison and customer layouts. Any exception from a missing table, a missing
+                ' row 0 or a failed comparison is swallowed, and the path chosen above is kept.
+                Try
+                    If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                        ' These are checked against the first row of ConfigReportPR, not against
+                        ' PaperSize or NColumn. And does not short-circuit, so both Items are read
+                        ' even when PeperType is not 6.
+                        If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 6 And dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
+                            If ChkCust = "fenlador" Then
+                                If rdbTaxX.Checked = True Then
+                                    ' Applies only to fenlador, only when totals rows exist and
+                                    ' only when the config row gives 6 and 0. The tax option picks
+                                    ' between the F and plain _new files.
+                                    GetFileReport2 = Application.StartupPath & "\ReportPayroll\PayrollReportA31LYrAllF_fenlador_new.rpt"
+                                Else
+                                    GetFileReport2 = Application.StartupPath & "\ReportPayroll\PayrollReportA31LYrAll_fenlador_new.rpt"
+                                End If
+                            End If
+                        End If
+                    End If
+                Catch ex As Exception
+
+                End Try
+        End Select
     End Function
 End Class

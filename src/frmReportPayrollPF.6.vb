@@ -56,7 +56,7 @@ Partial Public Class FrmReportPayrollPF
     End Sub
 
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim fr As FrmGroupReport
         fr = New FrmGroupReport
 
@@ -126,7 +126,7 @@ Partial Public Class FrmReportPayrollPF
     End Sub
 
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         ' Each report family has its own layout setup form. The combo is reloaded after the form
         ' closes so that layout changes appear.
@@ -153,13 +153,13 @@ Partial Public Class FrmReportPayrollPF
     End Sub
 
 
-    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxX_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxX.CheckedChanged
         ' Unchecks chkWork so that a hidden or disabled check cannot carry into the report.
         chkWork.Checked = False
         chkWork.Enabled = False
     End Sub
 
-    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbTaxA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbTaxA.CheckedChanged
         If rpt_Name = Module1.Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง Or App.rptName = Module1.Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล Or App.rptName = Module1.Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ Then
             chkWork.Visible = True
             chkWork.Enabled = True
@@ -170,23 +170,23 @@ Partial Public Class FrmReportPayrollPF
 
     End Sub
 
-    Private Sub rbSum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbSum_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbSum.Click
         cmbPeriod2.Enabled = True
         MccMonth2.Enabled = True
     End Sub
 
-    Private Sub rbCompare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbCompare_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbCompare.Click
         cmbPeriod2.Enabled = True
         MccMonth2.Enabled = True
     End Sub
 
-    Private Sub rbDv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbDv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbDv.Click
         ' The rbDv mode uses one period, so the second period selectors are turned off.
         cmbPeriod2.Enabled = False
         MccMonth2.Enabled = False
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim CurrentLanguage As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
         If CurrentLanguage = "th-TH" Then
@@ -205,4 +205,30 @@ Partial Public Class FrmReportPayrollPF
 
     End Sub
 
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollnew.
+    Public Sub GetComboReport()
+        Dim Mydata As New Mydata(adoConn)
+        Dim ds As New DataSet
+        ds.Clear()
+        If rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแบบใหม่ Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองสะสม _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite _
+            Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite_เงินคืน _
+            Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลา Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงาน Or rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงานรายวัน Or rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท Then
+            ' Rows with a null CompanyID are included for every company alongside that company's
+            ' own rows. CompanyID is concatenated into the SQL text, so it must hold a numeric
+            ' value.
+            sqlStr = "Select ReportID , ReportCode , ReportNameT  From PRT_ConfigPayrollReport  where ReportType = 0 " & _
+        " and (CompanyID = " & CompanyID & " or CompanyID is null )  "
+
+        Else
+            sqlStr = "Select ReportID , ReportCode , ReportNameT  From PRT_ConfigPayrollReport " & _
+        " Where ReportType = 1  and (CompanyID = " & CompanyID & " or CompanyID is null )  "
+        End If
+
+        ' The table name "MccReport" given here must match the data member passed to
+        ' SetDataBinding, or the combo binds to nothing.
+        Mydata.GetDataset(ds, sqlStr, "MccReport")
+        MccConfigReport.SetDataBinding(ds, "MccReport")
+    End Sub
 End Class

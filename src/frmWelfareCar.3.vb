@@ -132,13 +132,6 @@ Partial Public Class frmWelfareCar
     End Sub
 
 
-    Private WithEvents pos_nal As CurrencyManager
-    Private WithEvents pos_dapd As CurrencyManager
-    Private WithEvents pos_dald As CurrencyManager
-    Private WithEvents pos_da As CurrencyManager
-    Private WithEvents pos_dagt As CurrencyManager
-
-
     ''' <summary>
     ''' Order matters. The adapter and data are loaded before the bindings and CurrencyManagers,
     ''' which need the tables in ds to exist.

@@ -17,7 +17,6 @@ Partial Public Class frmWelfareLoan
     Inherits System.Windows.Forms.Form
 
     Private dr As DataRow
-    Public Shared Property tmpPayDate_obj As Date
     Friend Shared tmpPayValue_obj
     Friend Shared tmpPayType_obj
     Friend Shared tmpRemark_obj

@@ -63,4 +63,48 @@ Partial Class frmWelfareLoan
     Friend WithEvents ToolBar1 As TD.SandBar.ToolBar
     Friend WithEvents ButtonItem13 As TD.SandBar.ButtonItem
     Friend WithEvents GroupBox_LoanDetail As System.Windows.Forms.GroupBox
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents ButtonBarContainerControl1 As Janus.Windows.ButtonBar.ButtonBarContainerControl
+    Friend WithEvents SandBarManager1 As TD.SandBar.SandBarManager
+    Friend WithEvents leftSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents rightSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents bottomSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents topSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents ImageList4 As System.Windows.Forms.ImageList
+    Friend WithEvents ButtonItem14 As TD.SandBar.ButtonItem
+    Friend WithEvents ButtonItem17 As TD.SandBar.ButtonItem
+    Friend WithEvents ButtonItem15 As TD.SandBar.ButtonItem
+    Friend WithEvents ButtonItem16 As TD.SandBar.ButtonItem
+    Friend WithEvents ButtonItem18 As TD.SandBar.ButtonItem
+    Friend WithEvents StatusText As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel2 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel5 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel6 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents ButtonBar1 As Janus.Windows.ButtonBar.ButtonBar
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents XpGradientPanel2 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents LimitLoan As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents ContextMenu2 As System.Windows.Forms.ContextMenu
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents CalPMT As System.Windows.Forms.CheckBox
+    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents CcboLoanApprove As System.Windows.Forms.DateTimePicker
+    Friend WithEvents DateTimePicker1 As System.Windows.Forms.DateTimePicker
+    Friend WithEvents grb_charge As System.Windows.Forms.GroupBox
+    Friend WithEvents cbint As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents XpGradientPanel3 As mdobler.XPCommonControls.XPGradientPanel
+    Friend WithEvents GroupBox_History As System.Windows.Forms.GroupBox
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
 End Class

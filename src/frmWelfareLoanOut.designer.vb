@@ -59,4 +59,38 @@ Partial Class frmWelfareLoanOut
     Friend WithEvents txtPersonID As System.Windows.Forms.TextBox
     Friend WithEvents StatusText As System.Windows.Forms.StatusBarPanel
     Friend WithEvents grb_charge As System.Windows.Forms.GroupBox
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents SandBarManager1 As TD.SandBar.SandBarManager
+    Friend WithEvents leftSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents rightSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents bottomSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents topSandBarDock As TD.SandBar.ToolBarContainer
+    Friend WithEvents ImageList4 As System.Windows.Forms.ImageList
+    Friend WithEvents ButtonItem14 As TD.SandBar.ButtonItem
+    Friend WithEvents StatusBarPanel2 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel3 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel4 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel5 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents StatusBarPanel6 As System.Windows.Forms.StatusBarPanel
+    Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents ContextMenu2 As System.Windows.Forms.ContextMenu
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents CcboLoanApprove As System.Windows.Forms.DateTimePicker
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
 End Class

@@ -1,0 +1,2719 @@
+-- Base schema of the payroll database (Microsoft SQL Server, T-SQL).
+-- The tables the program reads and writes but never creates itself; its own UpdateDatabase step
+-- (src/UpdateDatabaseModul*.vb) adds the columns and tables it creates. The columns and their
+-- types follow the program's SQL and code: names as the code spells them, IDs numeric(18, 0),
+-- amounts float, flags bit, periods varchar, names nvarchar. Every table has a key so that
+-- SqlCommandBuilder can write it back.
+-- The SQL Server stand-in (stubs/SqlServer) creates every new database from this script.
+--
+-- Seeded rows (only what logging in needs):
+--   ADM_User       ID_User 1, UserName 'admin', Pwd 'admin' (the login compares Pwd; Pwd2 stays empty)
+--   COM_Company    ID_Company 1, Company_Code '001', SetupPR '' (no customer variant)
+--   ADM_ckCompany  user 1 linked to company 1
+--
+-- dbo.date1 and dbo.date2 below are the program's database functions. The stand-in skips the
+-- CREATE FUNCTION batches and has both as built-in SQLite functions of the same behaviour
+-- (stubs/SqlServer/Functions.vb).
+GO
+
+CREATE TABLE [dbo].[ADM_ckCompany] (
+    [ID_Company] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckCompany] PRIMARY KEY ([ID_User], [ID_Company])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckMenu] (
+    [CkView] bit NULL,
+    [ID_Menu] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckMenu] PRIMARY KEY ([ID_User], [ID_Menu])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Cmb1] (
+    [Cmb1ID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Cmb2] (
+    [Cmb2ID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Cmb3] (
+    [Cmb3ID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Cmb4] (
+    [Cmb4ID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Cmb5] (
+    [Cmb5ID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Cmb6] (
+    [cmb6ID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_EmpType] (
+    [EmpTypeID] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckPNM_Level] (
+    [ID_User] numeric(18,0) NULL,
+    [LevelID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_CkProgram] (
+    [ProCode] nvarchar(255) NULL,
+    [UserID] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_CkProgram] PRIMARY KEY ([UserID], [ProCode])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_ckReport] (
+    [Export_Report] nvarchar(255) NULL,
+    [ID_Report] numeric(18,0) NULL,
+    [ID_User] numeric(18,0) NULL,
+    [Print_Report] nvarchar(255) NULL,
+    [View_Report] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_GroupUser] (
+    [ID_GroupUser] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [groupname] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_GroupUser] PRIMARY KEY ([ID_GroupUser])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_Menu] (
+    [ID_Menu] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [FormName] varchar(50) NULL,
+    [Menu_Code] varchar(10) NULL,
+    [Menu_NameE] varchar(200) NULL,
+    [Menu_NameT] varchar(200) NULL,
+    [Menu_Prog] varchar(3) NULL,
+    [Ord] int NULL,
+    CONSTRAINT [PK_ADM_Menu] PRIMARY KEY ([ID_Menu])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_Program] (
+    [ProCode] nvarchar(255) NULL,
+    [ProName] nvarchar(255) NULL,
+    [ProName_E] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_Program] PRIMARY KEY ([ProCode])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_Report] (
+    [ID_Report] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [FormName] varchar(50) NULL,
+    [Ord] int NULL,
+    [Report_Code] varchar(20) NULL,
+    [Report_NameE] nvarchar(255) NULL,
+    [Report_NameT] nvarchar(255) NULL,
+    [Report_Prog] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_Report] PRIMARY KEY ([ID_Report])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_Report_Eco] (
+    [FormName] varchar(50) NULL,
+    [Ord] int NULL,
+    [Report_Code] varchar(20) NULL,
+    [Report_NameE] nvarchar(255) NULL,
+    [Report_NameT] nvarchar(255) NULL,
+    [Report_Prog] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[ADM_tblLabel] (
+    [tblLabelE] nvarchar(255) NULL,
+    [tblLabelT] nvarchar(255) NULL,
+    [tblName] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_tblLabel] PRIMARY KEY ([tblName])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_User] (
+    [ID_User] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ID_GroupUser] numeric(18,0) NULL,
+    [Pwd] varchar(50) NULL,
+    [Pwd2] varchar(1000) NULL,
+    [UserName] varchar(50) NULL,
+    [WH_Person] nvarchar(max) NULL,
+    CONSTRAINT [PK_ADM_User] PRIMARY KEY ([ID_User])
+)
+GO
+
+CREATE TABLE [dbo].[ADM_UserPws] (
+    [ID_User] numeric(18,0) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Pws] varchar(50) NULL,
+    [User2PWD] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[BRITETO_Allocate_Cost] (
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayYear] varchar(4) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [ProJectID] numeric(30,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[BRITETO_Allocate_Report] (
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayYear] varchar(4) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [ProJectID] numeric(30,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[COM_Company] (
+    [ID_Company] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [BankEdit] nvarchar(255) NULL,
+    [BankPath] nvarchar(255) NULL,
+    [BankShow] nvarchar(255) NULL,
+    [Company_Add] nvarchar(255) NULL,
+    [Company_Amphur] nvarchar(255) NULL,
+    [Company_Code] nvarchar(255) NULL,
+    [Company_District] nvarchar(255) NULL,
+    [Company_NameE] nvarchar(255) NULL,
+    [Company_NameT] nvarchar(255) NULL,
+    [Company_PostalCode] nvarchar(255) NULL,
+    [Company_Province] nvarchar(255) NULL,
+    [Company_Soi] nvarchar(255) NULL,
+    [Company_Stree] nvarchar(255) NULL,
+    [SetupPR] varchar(50) NULL,
+    CONSTRAINT [PK_COM_Company] PRIMARY KEY ([ID_Company])
+)
+GO
+
+CREATE TABLE [dbo].[ConFigMicroTime] (
+    [CKKey] nvarchar(255) NULL,
+    [CKUSB] nvarchar(255) NULL,
+    [DateTime_] datetime NULL,
+    [DB_Status] nvarchar(255) NULL,
+    [NowTime] datetime NULL,
+    [Server_Status] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EN_SlipUser] (
+    [AccountNO] varchar(20) NULL,
+    [ActiveDirectoryPath] nvarchar(255) NULL,
+    [BankName] varchar(10) NULL,
+    [BankNameE] varchar(100) NULL,
+    [BankNameT] varchar(100) NULL,
+    [BirthDate] datetime NULL,
+    [ChildNOStudy] float NULL,
+    [ChildStudy] float NULL,
+    [ChkDeletePerson] bit NULL,
+    [ChkNation] bit NULL,
+    [CMD1_E] nvarchar(255) NULL,
+    [CMD1_T] nvarchar(255) NULL,
+    [CMD2_E] nvarchar(255) NULL,
+    [CMD2_T] nvarchar(255) NULL,
+    [CMD3_E] nvarchar(255) NULL,
+    [CMD3_T] nvarchar(255) NULL,
+    [CMD4_E] nvarchar(255) NULL,
+    [CMD4_T] nvarchar(255) NULL,
+    [CMD5_E] nvarchar(255) NULL,
+    [CMD5_T] nvarchar(255) NULL,
+    [CMD6_E] nvarchar(255) NULL,
+    [CMD6_T] nvarchar(255) NULL,
+    [Company_Code] nvarchar(255) NULL,
+    [CompanyAddressT] nvarchar(255) NULL,
+    [CompanyID] numeric(18,0) NULL,
+    [CompanyNameE] nvarchar(255) NULL,
+    [CompanyNameT] nvarchar(255) NULL,
+    [CurrentAddress] nvarchar(255) NULL,
+    [CurrentAmphurT] nvarchar(255) NULL,
+    [CurrentBuilding] nvarchar(255) NULL,
+    [CurrentDistrictT] nvarchar(255) NULL,
+    [CurrentPostID] numeric(18,0) NULL,
+    [CurrentProvinceT] nvarchar(255) NULL,
+    [CurrentRoad] nvarchar(255) NULL,
+    [CurrentSoi] nvarchar(255) NULL,
+    [CurrentTel] nvarchar(255) NULL,
+    [Email] nvarchar(255) NULL,
+    [EmpTypeNameE] nvarchar(255) NULL,
+    [EmpTypeNameT] nvarchar(255) NULL,
+    [EntityID] varchar(20) NULL,
+    [FatherIden] varchar(20) NULL,
+    [ID_GroupUser] numeric(18,0) NULL,
+    [IdenNStu1] varchar(20) NULL,
+    [IdenNStu2] varchar(20) NULL,
+    [IdenNStu3] varchar(20) NULL,
+    [IdenStu1] varchar(20) NULL,
+    [IdenStu2] varchar(20) NULL,
+    [IdenStu3] varchar(20) NULL,
+    [IdentityID] varchar(50) NULL,
+    [MaritalID] numeric(18,0) NULL,
+    [MateBirth] datetime NULL,
+    [MateFname] nvarchar(255) NULL,
+    [MateIdentity] varchar(20) NULL,
+    [MateInitial] nvarchar(50) NULL,
+    [MateLname] nvarchar(255) NULL,
+    [MotherIden] varchar(20) NULL,
+    [NameE] nvarchar(255) NULL,
+    [NameT] nvarchar(255) NULL,
+    [PersonCode] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PersonPic] image NULL,
+    [PositionE] nvarchar(255) NULL,
+    [PositionT] nvarchar(255) NULL,
+    [Pwd] varchar(50) NULL,
+    [Pwd2] varchar(1000) NULL,
+    [Pws] varbinary(max) NULL,
+    [PwsNew] varbinary(max) NULL,
+    [PwsTmp] varbinary(max) NULL,
+    [PwsTmpNew] varbinary(max) NULL,
+    [ResignStatus] int NULL,
+    [Salary] float NULL,
+    [SPFatherID] numeric(18,0) NULL,
+    [SPMatherID] numeric(18,0) NULL,
+    [SpouseTaxTypeID] numeric(18,0) NULL,
+    [StartDate] date NULL,
+    [StatusEncript] int NULL,
+    [TaxCom] float NULL,
+    [TaxID] varchar(20) NULL,
+    [TypeProcessSalary] nvarchar(10) NULL,
+    [WorkSpouseID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EN_tblLabel] (
+    [ID] numeric(18,0) NULL,
+    [tblLabelE] nvarchar(255) NULL,
+    [tblLabelT] nvarchar(255) NULL,
+    [tblName] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EN_TmpHeadPayrollSlip] (
+    [ColumnE1] nvarchar(255) NULL,
+    [ColumnE10] nvarchar(255) NULL,
+    [ColumnE11] nvarchar(255) NULL,
+    [ColumnE12] nvarchar(255) NULL,
+    [ColumnE13] nvarchar(255) NULL,
+    [ColumnE14] nvarchar(255) NULL,
+    [ColumnE15] nvarchar(255) NULL,
+    [ColumnE16] nvarchar(255) NULL,
+    [ColumnE17] nvarchar(255) NULL,
+    [ColumnE18] nvarchar(255) NULL,
+    [ColumnE19] nvarchar(255) NULL,
+    [ColumnE2] nvarchar(255) NULL,
+    [ColumnE20] nvarchar(255) NULL,
+    [ColumnE21] nvarchar(255) NULL,
+    [ColumnE22] nvarchar(255) NULL,
+    [ColumnE23] nvarchar(255) NULL,
+    [ColumnE24] nvarchar(255) NULL,
+    [ColumnE25] nvarchar(255) NULL,
+    [ColumnE26] nvarchar(255) NULL,
+    [ColumnE27] nvarchar(255) NULL,
+    [ColumnE28] nvarchar(255) NULL,
+    [ColumnE29] nvarchar(255) NULL,
+    [ColumnE3] nvarchar(255) NULL,
+    [ColumnE30] nvarchar(255) NULL,
+    [ColumnE31] nvarchar(255) NULL,
+    [ColumnE32] nvarchar(255) NULL,
+    [ColumnE33] nvarchar(255) NULL,
+    [ColumnE34] nvarchar(255) NULL,
+    [ColumnE35] nvarchar(255) NULL,
+    [ColumnE36] nvarchar(255) NULL,
+    [ColumnE37] nvarchar(255) NULL,
+    [ColumnE38] nvarchar(255) NULL,
+    [ColumnE39] nvarchar(255) NULL,
+    [ColumnE4] nvarchar(255) NULL,
+    [ColumnE40] nvarchar(255) NULL,
+    [ColumnE5] nvarchar(255) NULL,
+    [ColumnE6] nvarchar(255) NULL,
+    [ColumnE7] nvarchar(255) NULL,
+    [ColumnE8] nvarchar(255) NULL,
+    [ColumnE9] nvarchar(255) NULL,
+    [ColumnT1] nvarchar(255) NULL,
+    [ColumnT10] nvarchar(255) NULL,
+    [ColumnT11] nvarchar(255) NULL,
+    [ColumnT12] nvarchar(255) NULL,
+    [ColumnT13] nvarchar(255) NULL,
+    [ColumnT14] nvarchar(255) NULL,
+    [ColumnT15] nvarchar(255) NULL,
+    [ColumnT16] nvarchar(255) NULL,
+    [ColumnT17] nvarchar(255) NULL,
+    [ColumnT18] nvarchar(255) NULL,
+    [ColumnT19] nvarchar(255) NULL,
+    [ColumnT2] nvarchar(255) NULL,
+    [ColumnT20] nvarchar(255) NULL,
+    [ColumnT21] nvarchar(255) NULL,
+    [ColumnT22] nvarchar(255) NULL,
+    [ColumnT23] nvarchar(255) NULL,
+    [ColumnT24] nvarchar(255) NULL,
+    [ColumnT25] nvarchar(255) NULL,
+    [ColumnT26] nvarchar(255) NULL,
+    [ColumnT27] nvarchar(255) NULL,
+    [ColumnT28] nvarchar(255) NULL,
+    [ColumnT29] nvarchar(255) NULL,
+    [ColumnT3] nvarchar(255) NULL,
+    [ColumnT30] nvarchar(255) NULL,
+    [ColumnT31] nvarchar(255) NULL,
+    [ColumnT32] nvarchar(255) NULL,
+    [ColumnT33] nvarchar(255) NULL,
+    [ColumnT34] nvarchar(255) NULL,
+    [ColumnT35] nvarchar(255) NULL,
+    [ColumnT36] nvarchar(255) NULL,
+    [ColumnT37] nvarchar(255) NULL,
+    [ColumnT38] nvarchar(255) NULL,
+    [ColumnT39] nvarchar(255) NULL,
+    [ColumnT4] nvarchar(255) NULL,
+    [ColumnT40] nvarchar(255) NULL,
+    [ColumnT5] nvarchar(255) NULL,
+    [ColumnT6] nvarchar(255) NULL,
+    [ColumnT7] nvarchar(255) NULL,
+    [ColumnT8] nvarchar(255) NULL,
+    [ColumnT9] nvarchar(255) NULL,
+    [CompanyMonth] varchar(2) NULL,
+    [CompanyPeriod] varchar(2) NULL,
+    [CompanyYear] varchar(4) NULL,
+    [ID_Company] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EN_TmpPayrollSlip] (
+    [AbsentD] int NULL,
+    [AbsentH] int NULL,
+    [AbsentM] int NULL,
+    [Column1] float NULL,
+    [Column10] float NULL,
+    [Column11] float NULL,
+    [Column12] float NULL,
+    [Column13] float NULL,
+    [Column14] float NULL,
+    [Column15] float NULL,
+    [Column16] float NULL,
+    [Column17] float NULL,
+    [Column18] float NULL,
+    [Column19] float NULL,
+    [Column2] float NULL,
+    [Column20] float NULL,
+    [Column21] float NULL,
+    [Column22] float NULL,
+    [Column23] float NULL,
+    [Column24] float NULL,
+    [Column25] float NULL,
+    [Column26] float NULL,
+    [Column27] float NULL,
+    [Column28] float NULL,
+    [Column29] float NULL,
+    [Column3] float NULL,
+    [Column30] float NULL,
+    [Column31] float NULL,
+    [Column32] float NULL,
+    [Column33] float NULL,
+    [Column34] float NULL,
+    [Column35] float NULL,
+    [Column36] float NULL,
+    [Column37] float NULL,
+    [Column38] float NULL,
+    [Column39] float NULL,
+    [Column4] float NULL,
+    [Column40] float NULL,
+    [Column5] float NULL,
+    [Column6] float NULL,
+    [Column7] float NULL,
+    [Column8] float NULL,
+    [Column9] float NULL,
+    [CompanyMonth] varchar(2) NULL,
+    [CompanyPeriod] varchar(2) NULL,
+    [CompanyYear] varchar(4) NULL,
+    [ComputerName] varchar(15) NULL,
+    [Data_] varbinary(max) NULL,
+    [EarlyH] int NULL,
+    [EarlyM] int NULL,
+    [HolidayNoPay] int NULL,
+    [HolidayPay] int NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [LateH] int NULL,
+    [LateM] int NULL,
+    [LeaveDD] int NULL,
+    [LeaveDH] int NULL,
+    [LeaveDM] int NULL,
+    [LeaveID] int NULL,
+    [LeaveIH] int NULL,
+    [LeaveIM] int NULL,
+    [OT1B] float NULL,
+    [OT1H] int NULL,
+    [OT1M] int NULL,
+    [OT2B] float NULL,
+    [OT2H] int NULL,
+    [OT2M] int NULL,
+    [OT3B] float NULL,
+    [OT3H] int NULL,
+    [OT3M] int NULL,
+    [OT4B] float NULL,
+    [OT4H] int NULL,
+    [OT4M] int NULL,
+    [OT5B] float NULL,
+    [OT5H] int NULL,
+    [OT5M] int NULL,
+    [OT6B] float NULL,
+    [OT6H] int NULL,
+    [OT6M] int NULL,
+    [PayDate] datetime NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Remark1] nvarchar(255) NULL,
+    [WorkD] int NULL,
+    [WorkDec] int NULL,
+    [WorkH] int NULL,
+    [WorkHoliday] int NULL,
+    [WorkM] int NULL,
+    [YTDIncTax] float NULL,
+    [YTDNetIncome] float NULL,
+    [YTDPF] float NULL,
+    [YTDPFALL] float NULL,
+    [YTDPFC] float NULL,
+    [YTDPFCALL] float NULL,
+    [YTDSSF] float NULL,
+    [YTDSSFC] float NULL,
+    [YTDTax] float NULL,
+    [YTDTaxC] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[EN_TmpTawi50] (
+    [CompanyID] numeric(18,0) NULL,
+    [ForYear] varchar(4) NULL,
+    [Namestr] nvarchar(255) NULL,
+    [Pday] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PMonth] varchar(5) NULL,
+    [PYear] varchar(5) NULL,
+    [SumInc4010] float NULL,
+    [SumInc4012] float NULL,
+    [SumInc4020] float NULL,
+    [SumInc4030] float NULL,
+    [SumInc4041] float NULL,
+    [SumInc4042] float NULL,
+    [SumInc5000] float NULL,
+    [SumInc6000] float NULL,
+    [SumPF] float NULL,
+    [SumSSF] float NULL,
+    [SumTax4010] float NULL,
+    [SumTax4012] float NULL,
+    [SumTotalInc] float NULL,
+    [SumTotalTax] float NULL,
+    [Taxer] float NULL,
+    [Typetax] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EN_TmpTax91] (
+    [ANC] float NULL,
+    [CarRepair] float NULL,
+    [Confined] float NULL,
+    [CPS2Person] float NULL,
+    [Disabled] float NULL,
+    [Festival] float NULL,
+    [Festival_1] float NULL,
+    [Festival_2] float NULL,
+    [Festival_3] float NULL,
+    [Festival_4] float NULL,
+    [FirstHome] float NULL,
+    [FirstHomeNew] float NULL,
+    [Handicap] float NULL,
+    [Health] float NULL,
+    [Home] float NULL,
+    [HomeRepair] float NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [InsParent] float NULL,
+    [OvrAge] float NULL,
+    [OvrAgeSW] float NULL,
+    [PayChildNStudy] float NULL,
+    [PayChildYStudy] float NULL,
+    [PayComfort] float NULL,
+    [PayFatherPE] float NULL,
+    [PayFatherSW] float NULL,
+    [PayInsurePE] float NULL,
+    [PayInsureSW] float NULL,
+    [PayInterestPE] float NULL,
+    [PayLTFPE] float NULL,
+    [PayMatherPE] float NULL,
+    [PayMatherSW] float NULL,
+    [PayPensionIns] float NULL,
+    [PayPFKHPE] float NULL,
+    [PayPFKPE] float NULL,
+    [PayRMFPE] float NULL,
+    [PaySocialPE] float NULL,
+    [PaySpouse] float NULL,
+    [PaySSFPE] float NULL,
+    [PayYear] varchar(4) NULL,
+    [Person] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PersonMoney] float NULL,
+    [PFSavingnation] float NULL,
+    [Shopping] float NULL,
+    [SumTaxDonate] float NULL,
+    [SumTaxK] float NULL,
+    [SumTaxKH] float NULL,
+    [SumTaxSport] float NULL,
+    [SumTaxStudy] float NULL,
+    [SumTaxTotal1] float NULL,
+    [SumTaxTotal2] float NULL,
+    [SumTaxTotal3] float NULL,
+    [SumTaxTotal4] float NULL,
+    [SumTaxTotal5] float NULL,
+    [TaxAll] float NULL,
+    [TaxPay] float NULL,
+    [TaxSum] float NULL,
+    [TaxSumPayPast] float NULL,
+    [Tour] float NULL,
+    [tour_Secondary] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[Evm_Month] (
+    [mon_id] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[Evm_setevolution] (
+    [DateE] datetime NULL,
+    [DateF] datetime NULL,
+    [set_id] numeric(18,0) NULL,
+    [set_name] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[Evm_Year] (
+    [yea_id] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EVP_mainevolution] (
+    [ckSave] bit NULL,
+    [Finalpoint] float NULL,
+    [FinalPointEVP] float NULL,
+    [Grade_Name] nvarchar(255) NULL,
+    [leave2] float NULL,
+    [Memo_] nvarchar(255) NULL,
+    [mev_id] numeric(18,0) NULL,
+    [mev_no] nvarchar(50) NULL,
+    [mon_id] numeric(18,0) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [set_id] numeric(18,0) NULL,
+    [yea_id] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EVP_MainEvolutionDorrebex] (
+    [ckSave] bit NULL,
+    [ckstatus] bit NULL,
+    [Finalpoint] float NULL,
+    [Grade_Name] nvarchar(255) NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [Memo_Grade] nvarchar(255) NULL,
+    [mev_no] nvarchar(50) NULL,
+    [mon_id] numeric(18,0) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [set_id] numeric(18,0) NULL,
+    [UseGrade] nvarchar(255) NULL,
+    [yea_id] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[EVP_MainEvolutionNutrix] (
+    [ckSave] bit NULL,
+    [ckstatus] bit NULL,
+    [Grade_Name] nvarchar(255) NULL,
+    [Memo_Grade] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [UseGrade] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[GRP_JobWork] (
+    [cmb6ID] numeric(18,0) NULL,
+    [Month] varchar(2) NULL,
+    [Period] varchar(2) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Total_percen] float NULL,
+    [Year] varchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNM_AccType] (
+    [AccTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [acctypecode] nvarchar(255) NULL,
+    [acctypenamee] nvarchar(255) NULL,
+    [acctypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_AccType] PRIMARY KEY ([AccTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Amphur] (
+    [AmphurID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [AmphurE] nvarchar(255) NULL,
+    [AmphurT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Amphur] PRIMARY KEY ([AmphurID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_BehaveDetail] (
+    [BehaveDetailID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [behavedetailcode] nvarchar(255) NULL,
+    [behavedetailnamee] nvarchar(255) NULL,
+    [behavedetailnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_BehaveDetail] PRIMARY KEY ([BehaveDetailID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_BehaveType] (
+    [BehaveTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [behaveNameT] nvarchar(255) NULL,
+    [behavetypecode] nvarchar(255) NULL,
+    [behavetypenamee] nvarchar(255) NULL,
+    [behavetypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_BehaveType] PRIMARY KEY ([BehaveTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Blood] (
+    [BloodID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [bloodcode] nvarchar(255) NULL,
+    [bloodnamee] nvarchar(255) NULL,
+    [bloodnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Blood] PRIMARY KEY ([BloodID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_BodyPart] (
+    [partcode] nvarchar(255) NULL,
+    [PartID] numeric(18,0) NULL,
+    [partnamee] nvarchar(255) NULL,
+    [partnamet] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Bureaucrat] (
+    [burecode] nvarchar(255) NULL,
+    [BureID] numeric(18,0) NULL,
+    [burenamee] nvarchar(255) NULL,
+    [burenamet] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Citizen] (
+    [CitizenID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [citizencode] nvarchar(255) NULL,
+    [citizennamee] nvarchar(255) NULL,
+    [citizennamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Citizen] PRIMARY KEY ([CitizenID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Cmb1] (
+    [Cmb1ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Cmb1Code] varchar(100) NULL,
+    [Cmb1NameE] nvarchar(255) NULL,
+    [Cmb1NameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Cmb1] PRIMARY KEY ([Cmb1ID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Cmb2] (
+    [Cmb2ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Cmb2Code] varchar(100) NULL,
+    [Cmb2NameE] nvarchar(255) NULL,
+    [Cmb2NameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Cmb2] PRIMARY KEY ([Cmb2ID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Cmb3] (
+    [Cmb3ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Cmb3Code] varchar(100) NULL,
+    [Cmb3NameE] nvarchar(255) NULL,
+    [Cmb3NameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Cmb3] PRIMARY KEY ([Cmb3ID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Cmb4] (
+    [Cmb4ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Cmb4Code] varchar(100) NULL,
+    [Cmb4NameE] nvarchar(255) NULL,
+    [Cmb4NameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Cmb4] PRIMARY KEY ([Cmb4ID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Cmb5] (
+    [Cmb5ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Cmb5Code] varchar(100) NULL,
+    [Cmb5NameE] nvarchar(255) NULL,
+    [Cmb5NameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Cmb5] PRIMARY KEY ([Cmb5ID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Cmb6] (
+    [cmb6ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Cmb6Code] varchar(100) NULL,
+    [Cmb6NameE] nvarchar(255) NULL,
+    [Cmb6NameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Cmb6] PRIMARY KEY ([cmb6ID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Contract] (
+    [ContractID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ContractE] nvarchar(255) NULL,
+    [ContractT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Contract] PRIMARY KEY ([ContractID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Currency] (
+    [CurrencyID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [currencynamee] nvarchar(255) NULL,
+    [currencynamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Currency] PRIMARY KEY ([CurrencyID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Degree] (
+    [DegreeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [degreecode] nvarchar(255) NULL,
+    [degreenamee] nvarchar(255) NULL,
+    [degreenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Degree] PRIMARY KEY ([DegreeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_District] (
+    [DistrictID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [DistrictE] nvarchar(255) NULL,
+    [DistrictT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_District] PRIMARY KEY ([DistrictID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_EmpType] (
+    [EmpTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [EmpTypeCode] nvarchar(255) NULL,
+    [EmpTypeNameE] nvarchar(255) NULL,
+    [EmpTypeNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_EmpType] PRIMARY KEY ([EmpTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_HealthResult] (
+    [HealthResultID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [healthresultcode] nvarchar(255) NULL,
+    [healthresultnamee] nvarchar(255) NULL,
+    [healthresultnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_HealthResult] PRIMARY KEY ([HealthResultID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_HealthType] (
+    [HealthTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [healthtypecode] nvarchar(255) NULL,
+    [healthtypenamee] nvarchar(255) NULL,
+    [healthtypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_HealthType] PRIMARY KEY ([HealthTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Hospital] (
+    [HospitalID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [HospitalCode] varchar(10) NULL,
+    [HospitalNameE] varchar(50) NULL,
+    [HospitalNameT] varchar(50) NULL,
+    CONSTRAINT [PK_PNM_Hospital] PRIMARY KEY ([HospitalID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Initial] (
+    [InitialID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [InitialCode] nvarchar(255) NULL,
+    [InitialE] varchar(50) NULL,
+    [InitialNameOther] nvarchar(255) NULL,
+    [InitialT] varchar(50) NULL,
+    [Status] varchar(1) NULL,
+    CONSTRAINT [PK_PNM_Initial] PRIMARY KEY ([InitialID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Institute] (
+    [InstituteID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [institutecode] nvarchar(255) NULL,
+    [institutenamee] nvarchar(255) NULL,
+    [institutenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Institute] PRIMARY KEY ([InstituteID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_JG] (
+    [JGID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [JG] nvarchar(255) NULL,
+    [jgcode] nvarchar(255) NULL,
+    [jgnamee] nvarchar(255) NULL,
+    [jgnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_JG] PRIMARY KEY ([JGID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Label] (
+    [Form] nvarchar(255) NULL,
+    [LabelCode] nvarchar(255) NULL,
+    [labelnamee] nvarchar(255) NULL,
+    [labelnamet] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Language] (
+    [LanguageID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [languagecode] nvarchar(255) NULL,
+    [languagenamee] nvarchar(255) NULL,
+    [languagenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Language] PRIMARY KEY ([LanguageID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Level] (
+    [LevelID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [LevelCode] nvarchar(255) NULL,
+    [LevelE] varchar(50) NULL,
+    [LevelT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Level] PRIMARY KEY ([LevelID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Major] (
+    [MajorID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [majorcode] nvarchar(255) NULL,
+    [majornamee] nvarchar(255) NULL,
+    [majornamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Major] PRIMARY KEY ([MajorID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Marital] (
+    [MaritalID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [maritalcode] nvarchar(255) NULL,
+    [maritalnamee] nvarchar(255) NULL,
+    [maritalnamet] nvarchar(255) NULL,
+    [MaritalT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Marital] PRIMARY KEY ([MaritalID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Medal] (
+    [MedalID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [medalcode] nvarchar(255) NULL,
+    [medalnamee] nvarchar(255) NULL,
+    [medalnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Medal] PRIMARY KEY ([MedalID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_MemoType] (
+    [MemoTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [memotypecode] nvarchar(255) NULL,
+    [memotypenamee] nvarchar(255) NULL,
+    [memotypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_MemoType] PRIMARY KEY ([MemoTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Military] (
+    [MilitaryID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [militarycode] nvarchar(255) NULL,
+    [militarynamee] nvarchar(255) NULL,
+    [militarynamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Military] PRIMARY KEY ([MilitaryID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_MResign] (
+    [MResignID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [mresigncode] nvarchar(255) NULL,
+    [mresignnamee] nvarchar(255) NULL,
+    [mresignnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_MResign] PRIMARY KEY ([MResignID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Nationality] (
+    [NationalityID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [nationalitycode] nvarchar(255) NULL,
+    [nationalitynamee] nvarchar(255) NULL,
+    [nationalitynamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Nationality] PRIMARY KEY ([NationalityID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Occupation] (
+    [OccupationID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [occupationcode] nvarchar(255) NULL,
+    [occupationnamee] nvarchar(255) NULL,
+    [occupationnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Occupation] PRIMARY KEY ([OccupationID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Position] (
+    [PositionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [PositionCode] varchar(100) NULL,
+    [PositionNameE] nvarchar(255) NULL,
+    [PositionNameT] varchar(100) NULL,
+    CONSTRAINT [PK_PNM_Position] PRIMARY KEY ([PositionID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Property] (
+    [PropertyID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [propertycode] nvarchar(255) NULL,
+    [propertynamee] nvarchar(255) NULL,
+    [propertynamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Property] PRIMARY KEY ([PropertyID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Province] (
+    [ProvID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ProveNameE] nvarchar(255) NULL,
+    [ProveNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Province] PRIMARY KEY ([ProvID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Religion] (
+    [ReligionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [religioncode] nvarchar(255) NULL,
+    [religionnamee] nvarchar(255) NULL,
+    [religionnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Religion] PRIMARY KEY ([ReligionID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_ResignType] (
+    [ResignTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [resigntypecode] nvarchar(255) NULL,
+    [resigntypenamee] nvarchar(255) NULL,
+    [resigntypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_ResignType] PRIMARY KEY ([ResignTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_RunningDoc] (
+    [CompanyCode] nvarchar(20) NULL,
+    [CompanyID] numeric(18,0) NULL,
+    [CompanyNameE] nvarchar(255) NULL,
+    [CompanyNameT] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNM_Sex] (
+    [SexID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [sexcode] nvarchar(255) NULL,
+    [sexnamee] nvarchar(255) NULL,
+    [sexnamet] nvarchar(255) NULL,
+    [SexT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Sex] PRIMARY KEY ([SexID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_SkillLevel] (
+    [SkillLevelID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [skilllevelcode] nvarchar(255) NULL,
+    [skilllevelnamee] nvarchar(255) NULL,
+    [skilllevelnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_SkillLevel] PRIMARY KEY ([SkillLevelID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_TrainingType] (
+    [trainingtypeid] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [trainingtypenamee] nvarchar(255) NULL,
+    [trainingtypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_TrainingType] PRIMARY KEY ([trainingtypeid])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_TypeProcessSalary] (
+    [TypeProcessSalaryCode] varchar(2) NULL,
+    [TypeProcessSalaryName] nvarchar(255) NULL,
+    [typeprocesssalarynamee] nvarchar(255) NULL,
+    [typeprocesssalarynamet] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNM_WelfareType] (
+    [WelfareTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [welfaretypecode] nvarchar(255) NULL,
+    [welfaretypenamee] nvarchar(255) NULL,
+    [welfaretypenamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_WelfareType] PRIMARY KEY ([WelfareTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PNM_WelfareYear] (
+    [WelfareYearID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [welfareyearcode] nvarchar(255) NULL,
+    [welfareyearnamee] nvarchar(255) NULL,
+    [welfareyearnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_WelfareYear] PRIMARY KEY ([WelfareYearID])
+)
+GO
+
+CREATE TABLE [dbo].[PNT_Behave] (
+    [BehaveDate] datetime NULL,
+    [BehaveTypeID] numeric(18,0) NULL,
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNT_Bonus] (
+    [NewBonus] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    [ReceiveDate] datetime NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNT_ChangeSalary] (
+    [ChangeDate] datetime NULL,
+    [JGNew] nvarchar(255) NULL,
+    [JGOld] nvarchar(255) NULL,
+    [NewSalary] float NULL,
+    [OldSalary] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Salaryid] numeric(18,0) NULL,
+    [Savedate] date NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNT_Logfile] (
+    [EditType] varchar(100) NULL,
+    [IDCompany] numeric(18,0) NULL,
+    [LUP] datetime NULL,
+    [PersonCode] varchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNT_Person] (
+    [PersonID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [BirthDate] datetime NULL,
+    [CardAddress] nvarchar(255) NULL,
+    [CardAmphur] nvarchar(255) NULL,
+    [CardBuilding] nvarchar(255) NULL,
+    [CardDistric] nvarchar(255) NULL,
+    [CardProvince] nvarchar(255) NULL,
+    [CardRoad] nvarchar(255) NULL,
+    [CardSoi] nvarchar(255) NULL,
+    [ChkDeletePerson] bit NULL,
+    [ChkNation] bit NULL,
+    [Cmb1ID] numeric(18,0) NULL,
+    [Cmb2ID] numeric(18,0) NULL,
+    [Cmb3ID] numeric(18,0) NULL,
+    [Cmb4ID] numeric(18,0) NULL,
+    [Cmb5ID] numeric(18,0) NULL,
+    [cmb6ID] numeric(18,0) NULL,
+    [CompanyID] numeric(18,0) NULL,
+    [ContactNo] nvarchar(50) NULL,
+    [ContractID] numeric(18,0) NULL,
+    [CurrentAddress] nvarchar(255) NULL,
+    [CurrentAmphur] nvarchar(255) NULL,
+    [CurrentBuilding] nvarchar(255) NULL,
+    [CurrentDistric] nvarchar(255) NULL,
+    [CurrentPostID] numeric(18,0) NULL,
+    [CurrentProvince] nvarchar(255) NULL,
+    [CurrentRoad] nvarchar(255) NULL,
+    [CurrentSoi] nvarchar(255) NULL,
+    [CurrentTel] nvarchar(255) NULL,
+    [EmpTypeID] numeric(18,0) NULL,
+    [EndDate] datetime NULL,
+    [FatherID] numeric(18,0) NULL,
+    [FatherIden] varchar(20) NULL,
+    [FnameE] varchar(100) NULL,
+    [FnameT] varchar(50) NULL,
+    [HospitalID] numeric(18,0) NULL,
+    [IdentityID] varchar(50) NULL,
+    [InitialID] numeric(18,0) NULL,
+    [JGID] numeric(18,0) NULL,
+    [LevelID] numeric(18,0) NULL,
+    [LnameE] varchar(100) NULL,
+    [LnameT] varchar(50) NULL,
+    [MateBirth] datetime NULL,
+    [MateFname] nvarchar(255) NULL,
+    [MateIdentity] varchar(20) NULL,
+    [MateInitial] nvarchar(50) NULL,
+    [MateLname] nvarchar(255) NULL,
+    [MateTax] float NULL,
+    [MotherID] numeric(18,0) NULL,
+    [MotherIden] varchar(20) NULL,
+    [PassDate] datetime NULL,
+    [PersonCardID] varchar(20) NULL,
+    [PersonCode] varchar(50) NULL,
+    [PersonPic] image NULL,
+    [PFID] numeric(18,0) NULL,
+    [PositionID] numeric(18,0) NULL,
+    [Remarktmp_Month] varchar(2) NULL,
+    [Remarktmp_Period] varchar(2) NULL,
+    [Remarktmp_Year] varchar(4) NULL,
+    [ResignStatus] int NULL,
+    [Salary] float NULL,
+    [SexID] numeric(18,0) NULL,
+    [SSFID] numeric(18,0) NULL,
+    [StartDate] date NULL,
+    [TaxID] varchar(20) NULL,
+    [TmpRemark] varchar(max) NULL,
+    [TypeProcessSalary] nvarchar(10) NULL,
+    [WorkMPass] float NULL,
+    [WorkMStart] float NULL,
+    CONSTRAINT [PK_PNT_Person] PRIMARY KEY ([PersonID])
+)
+GO
+
+CREATE TABLE [dbo].[PNT_PersonBrilanixBank] (
+    [Account] nvarchar(255) NULL,
+    [Branch] nvarchar(255) NULL,
+    [FnameT] varchar(50) NULL,
+    [LnameT] varchar(50) NULL,
+    [PersonCode] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PNT_PersonDetail] (
+    [PersonDetailID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Email] nvarchar(255) NULL,
+    [MaritalID] numeric(18,0) NULL,
+    [NickName] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Tel] varchar(50) NULL,
+    CONSTRAINT [PK_PNT_PersonDetail] PRIMARY KEY ([PersonDetailID])
+)
+GO
+
+CREATE TABLE [dbo].[PNT_Personother] (
+    [CurrencyID] numeric(18,0) NULL,
+    [FName] nvarchar(80) NULL,
+    [LName] nvarchar(80) NULL,
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PNT_Personother] PRIMARY KEY ([PersonID])
+)
+GO
+
+CREATE TABLE [dbo].[PNT_Resign] (
+    [ResignID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [MResignID] numeric(18,0) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [ResignDate] datetime NULL,
+    [ResignStatus] int NULL,
+    [ResignTypeID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PNT_Resign] PRIMARY KEY ([ResignID])
+)
+GO
+
+CREATE TABLE [dbo].[PNT_TranferPerson] (
+    [CkTransferDate] datetime NULL,
+    [CompetencyID_New] float NULL,
+    [CompetencyID_Old] float NULL,
+    [DateIn] datetime NULL,
+    [DateOut] datetime NULL,
+    [LUP] datetime NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Savedate] date NULL,
+    [TranferDate] datetime NULL,
+    [TranferDetail] nvarchar(255) NULL,
+    [TranferFrom] nvarchar(255) NULL,
+    [TranferHead] nvarchar(255) NULL,
+    [TranferStatus] int NULL,
+    [TranferTo] nvarchar(255) NULL,
+    [UserName] varchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_Config_Loan] (
+    [IncomeAutoInt] varchar(50) NULL,
+    [TypePay] varchar(2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_configcompany] (
+    [AbsentD] int NULL,
+    [AbsentM] int NULL,
+    [AccountCom] varchar(20) NULL,
+    [BranchSSFID] varchar(20) NULL,
+    [ChkPrint] bit NULL,
+    [docpf] float NULL,
+    [EntityID] varchar(20) NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [LeaveD] float NULL,
+    [LeaveM] float NULL,
+    [OT1] nvarchar(10) NULL,
+    [OT2] nvarchar(10) NULL,
+    [OT3] nvarchar(10) NULL,
+    [OT4] nvarchar(10) NULL,
+    [OT5] nvarchar(10) NULL,
+    [PFCom] float NULL,
+    [SSFCom] float NULL,
+    [TaxCom] float NULL,
+    CONSTRAINT [PK_PR_configcompany] PRIMARY KEY ([ID_Company])
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigContribution] (
+    [ID_Company] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigIncome] (
+    [ConfigIncomeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [IDAllwSect] float NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [IncomeCode] varchar(10) NULL,
+    [IncomeCodeFix] nvarchar(255) NULL,
+    [IncomeFix] float NULL,
+    [IncomeID] numeric(18,0) NULL,
+    [IncomeNameE] varchar(100) NULL,
+    [IncomeNameT] varchar(50) NULL,
+    [IncomeOT] float NULL,
+    [IncomePF] float NULL,
+    [IncomeShow] float NULL,
+    [IncomeSSF] float NULL,
+    [IncomeTax] float NULL,
+    [IncomeType] varchar(1) NULL,
+    [IncomeTypeNum] float NULL,
+    [ReportCode1] nvarchar(255) NULL,
+    [ReportCode3] nvarchar(255) NULL,
+    [StatusFix] float NULL,
+    CONSTRAINT [PK_PR_ConfigIncome] PRIMARY KEY ([ConfigIncomeID])
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigPayroll] (
+    [ID_Company] numeric(18,0) NULL,
+    [PFCal] float NULL,
+    [SalaryCal] float NULL,
+    [SSF_SalaryMax] float NULL,
+    [SSF_SalaryMin] float NULL,
+    [SSF_SocialMax] float NULL,
+    [SSF_SocialMin] float NULL,
+    [SSFCal] float NULL,
+    [SSFComPay] float NULL,
+    [SSFEmpPay] float NULL,
+    [TaxCal] float NULL,
+    CONSTRAINT [PK_PR_ConfigPayroll] PRIMARY KEY ([ID_Company])
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigProvidentFund] (
+    [ID_Company] numeric(18,0) NULL,
+    [PAge1] float NULL,
+    [PAge2] float NULL,
+    [PAge3] float NULL,
+    [PAge4] float NULL,
+    [PAge5] float NULL,
+    [PAge6] float NULL,
+    [PAge7] float NULL,
+    [PAge8] float NULL,
+    [PAge9] float NULL,
+    [PFF1] float NULL,
+    [PFF2] float NULL,
+    [PFF3] float NULL,
+    [PFF4] float NULL,
+    [PFF5] float NULL,
+    [PFF6] float NULL,
+    [PFF7] float NULL,
+    [PFF8] float NULL,
+    [PFF9] float NULL,
+    [PFT1] float NULL,
+    [PFT2] float NULL,
+    [PFT3] float NULL,
+    [PFT4] float NULL,
+    [PFT5] float NULL,
+    [PFT6] float NULL,
+    [PFT7] float NULL,
+    [PFT8] float NULL,
+    [PFT9] float NULL,
+    [ProvidentFDate] datetime NULL,
+    [ProvidentFType] nvarchar(255) NULL,
+    CONSTRAINT [PK_PR_ConfigProvidentFund] PRIMARY KEY ([ID_Company])
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigReduce] (
+    [Child] nvarchar(255) NULL,
+    [ChildNStudy] float NULL,
+    [ChildYStudy] float NULL,
+    [Collect] float NULL,
+    [Comfort] float NULL,
+    [Donate] float NULL,
+    [Family] float NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [InsurePerson] float NULL,
+    [InsureSpouse] float NULL,
+    [Interest] float NULL,
+    [LTFMax] float NULL,
+    [LTFPay] float NULL,
+    [Person] float NULL,
+    [PersonMoney] float NULL,
+    [PersonPercent] float NULL,
+    [PF] float NULL,
+    [ProvidentMax] float NULL,
+    [ProvidentMaxPay] float NULL,
+    [ProvidentPay] float NULL,
+    [RMFMax] float NULL,
+    [RMFPay] float NULL,
+    [SocialMax] float NULL,
+    [SocialPay] float NULL,
+    [SPFamily] float NULL,
+    [Spouse] nvarchar(255) NULL,
+    [StudyMax] float NULL,
+    [StudyPay] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigRound] (
+    [F1] real NULL,
+    [F2] real NULL,
+    [F3] real NULL,
+    [F4] real NULL,
+    [F5] real NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [P1] bit NULL,
+    [P2] bit NULL,
+    [P3] bit NULL,
+    [P4] bit NULL,
+    [P5] bit NULL,
+    [RoundChk] bit NULL,
+    [RoundType] varchar(10) NULL,
+    [T1] real NULL,
+    [T2] real NULL,
+    [T3] real NULL,
+    [T4] real NULL,
+    [T5] real NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigSetPeriod] (
+    [ID_Company] numeric(18,0) NULL,
+    [SetPeriodDateEnd] datetime NULL,
+    [setperioddatepay] datetime NULL,
+    [SetPeriodDateStart] datetime NULL,
+    [SetPeriodMonth] varchar(4) NULL,
+    [SetPeriodPeriod] varchar(4) NULL,
+    [SetPeriodSpecial] float NULL,
+    [SetPeriodYear] varchar(4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_ConfigTax] (
+    [ID_Company] numeric(18,0) NULL,
+    [Tax1] float NULL,
+    [Tax2] float NULL,
+    [Tax3] float NULL,
+    [Tax4] float NULL,
+    [Tax5] float NULL,
+    [Tax6] float NULL,
+    [Tax7] float NULL,
+    [TaxF1] float NULL,
+    [TaxF2] float NULL,
+    [TaxF3] float NULL,
+    [TaxF4] float NULL,
+    [TaxF5] float NULL,
+    [TaxF6] float NULL,
+    [TaxF7] float NULL,
+    [TaxP1] float NULL,
+    [TaxP2] float NULL,
+    [TaxP3] float NULL,
+    [TaxP4] float NULL,
+    [TaxP5] float NULL,
+    [TaxP6] float NULL,
+    [TaxP7] float NULL,
+    [TaxStep1] float NULL,
+    [TaxStep2] float NULL,
+    [TaxStep3] float NULL,
+    [TaxStep4] float NULL,
+    [TaxStep5] float NULL,
+    [TaxStep6] float NULL,
+    [TaxStep7] float NULL,
+    [TaxT1] float NULL,
+    [TaxT2] float NULL,
+    [TaxT3] float NULL,
+    [TaxT4] float NULL,
+    [TaxT5] float NULL,
+    [TaxT6] float NULL,
+    [TaxT7] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[PR_TanaInvoice] (
+    [CompanyID] numeric(18,0) NULL,
+    [InvoiceDate] datetime NULL,
+    [Monney] float NULL,
+    [PayTypeID] varchar(1) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [StatusDel] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRM_AllowanceSection] (
+    [ASName] nvarchar(255) NULL,
+    [IDAllwSect] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRM_BranchBank] (
+    [BranchBankID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [BranchBankNameE] nvarchar(255) NULL,
+    [BranchBankNameT] varchar(100) NULL,
+    CONSTRAINT [PK_PRM_BranchBank] PRIMARY KEY ([BranchBankID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_BranchPF] (
+    [BranchPFID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [BranchPFNameE] nvarchar(255) NULL,
+    [BranchPFNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PRM_BranchPF] PRIMARY KEY ([BranchPFID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_BranchSSF] (
+    [BranchSSFID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [BranchSSFAdd] nvarchar(255) NULL,
+    [BranchSSFAmphur] nvarchar(255) NULL,
+    [BranchSSFDistrict] nvarchar(255) NULL,
+    [BranchSSFNameE] nvarchar(255) NULL,
+    [BranchSSFNameT] nvarchar(255) NULL,
+    [BranchSSFProv] nvarchar(255) NULL,
+    [BranchSSFSoi] nvarchar(255) NULL,
+    [BranchSSFStreet] nvarchar(255) NULL,
+    [Fax] varchar(50) NULL,
+    [Tel] varchar(50) NULL,
+    [ZipCode] varchar(10) NULL,
+    CONSTRAINT [PK_PRM_BranchSSF] PRIMARY KEY ([BranchSSFID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_CostCenter] (
+    [CostCenterID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [CostCenterCode] nvarchar(50) NULL,
+    [CostCenterNameE] varchar(100) NULL,
+    [CostCenterNameT] varchar(100) NULL,
+    CONSTRAINT [PK_PRM_CostCenter] PRIMARY KEY ([CostCenterID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_DetailPaymentSeltalix] (
+    [CodeFunds] nvarchar(50) NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [MatGroup] nvarchar(50) NULL,
+    [NameFunds] nvarchar(50) NULL,
+    [Remark] varchar(250) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRM_GroupReport] (
+    [Group1] nvarchar(255) NULL,
+    [Group2] nvarchar(255) NULL,
+    [Group3] nvarchar(255) NULL,
+    [ID_Company] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRM_PayType] (
+    [PayTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [PayTypeNameE] nvarchar(255) NULL,
+    [PayTypeNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PRM_PayType] PRIMARY KEY ([PayTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_SpouseTaxType] (
+    [SpouseTaxTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    CONSTRAINT [PK_PRM_SpouseTaxType] PRIMARY KEY ([SpouseTaxTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_TanaPayType] (
+    [PayTypeID] varchar(1) NULL,
+    [PayTypeNameE] nvarchar(255) NULL,
+    [PayTypeNameT] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRM_TaxType] (
+    [TaxTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [taxtypeNameE] nvarchar(255) NULL,
+    CONSTRAINT [PK_PRM_TaxType] PRIMARY KEY ([TaxTypeID])
+)
+GO
+
+CREATE TABLE [dbo].[PRM_WorkSpouse] (
+    [WorkSpouseID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    CONSTRAINT [PK_PRM_WorkSpouse] PRIMARY KEY ([WorkSpouseID])
+)
+GO
+
+CREATE TABLE [dbo].[PRT_Amount] (
+    [AmountMoney] float NULL,
+    [AmountMonth] varchar(2) NULL,
+    [AmountPeriod] varchar(2) NULL,
+    [AmountYear] varchar(4) NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [IncomeAutoInt] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_AmountFix] (
+    [AmountMoney] float NULL,
+    [DateEnd] smalldatetime NULL,
+    [DateStart] smalldatetime NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [newtotalPeriod] varchar(4) NULL,
+    [Period1] bit NULL,
+    [Period2] bit NULL,
+    [Period3] bit NULL,
+    [Period4] bit NULL,
+    [Period5] bit NULL,
+    [PeriodMax] int NULL,
+    [PeriodTotal] int NULL,
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_ConfigPayrollReport] (
+    [chkDefault] bit NULL,
+    [Column110Field] varchar(500) NULL,
+    [Column110FieldE] varchar(500) NULL,
+    [Column110NameE] varchar(50) NULL,
+    [Column110NameT] varchar(50) NULL,
+    [Column111Field] varchar(500) NULL,
+    [Column111FieldE] varchar(500) NULL,
+    [Column111NameE] varchar(50) NULL,
+    [Column111NameT] varchar(50) NULL,
+    [Column112Field] varchar(500) NULL,
+    [Column112FieldE] varchar(500) NULL,
+    [Column112NameE] varchar(50) NULL,
+    [Column112NameT] varchar(50) NULL,
+    [Column113Field] varchar(500) NULL,
+    [Column113FieldE] varchar(500) NULL,
+    [Column113NameE] varchar(50) NULL,
+    [Column113NameT] varchar(50) NULL,
+    [Column114Field] varchar(500) NULL,
+    [Column114FieldE] varchar(500) NULL,
+    [Column114NameE] varchar(50) NULL,
+    [Column114NameT] varchar(50) NULL,
+    [Column115Field] varchar(500) NULL,
+    [Column115FieldE] varchar(500) NULL,
+    [Column115NameE] varchar(50) NULL,
+    [Column115NameT] varchar(50) NULL,
+    [Column116Field] varchar(500) NULL,
+    [Column116FieldE] varchar(500) NULL,
+    [Column116NameE] varchar(50) NULL,
+    [Column116NameT] varchar(50) NULL,
+    [Column117Field] varchar(500) NULL,
+    [Column117FieldE] varchar(500) NULL,
+    [Column117NameE] varchar(50) NULL,
+    [Column117NameT] varchar(50) NULL,
+    [Column118Field] varchar(500) NULL,
+    [Column118FieldE] varchar(500) NULL,
+    [Column118NameE] varchar(50) NULL,
+    [Column118NameT] varchar(50) NULL,
+    [Column119Field] varchar(500) NULL,
+    [Column119FieldE] varchar(500) NULL,
+    [Column119NameE] varchar(50) NULL,
+    [Column119NameT] varchar(50) NULL,
+    [Column11Field] varchar(500) NULL,
+    [Column11FieldE] varchar(500) NULL,
+    [Column11NameE] varchar(50) NULL,
+    [Column11NameT] varchar(50) NULL,
+    [Column120Field] varchar(500) NULL,
+    [Column120FieldE] varchar(500) NULL,
+    [Column120NameE] varchar(50) NULL,
+    [Column120NameT] varchar(50) NULL,
+    [Column12Field] varchar(500) NULL,
+    [Column12FieldE] varchar(500) NULL,
+    [Column12NameE] varchar(50) NULL,
+    [Column12NameT] varchar(50) NULL,
+    [Column13Field] varchar(500) NULL,
+    [Column13FieldE] varchar(500) NULL,
+    [Column13NameE] varchar(50) NULL,
+    [Column13NameT] varchar(50) NULL,
+    [Column14Field] varchar(500) NULL,
+    [Column14FieldE] varchar(500) NULL,
+    [Column14NameE] varchar(50) NULL,
+    [Column14NameT] varchar(50) NULL,
+    [Column15Field] varchar(500) NULL,
+    [Column15FieldE] varchar(500) NULL,
+    [Column15NameE] varchar(50) NULL,
+    [Column15NameT] varchar(50) NULL,
+    [Column16Field] varchar(500) NULL,
+    [Column16FieldE] varchar(500) NULL,
+    [Column16NameE] varchar(50) NULL,
+    [Column16NameT] varchar(50) NULL,
+    [Column17Field] varchar(500) NULL,
+    [Column17FieldE] varchar(500) NULL,
+    [Column17NameE] varchar(50) NULL,
+    [Column17NameT] varchar(50) NULL,
+    [Column18Field] varchar(500) NULL,
+    [Column18FieldE] varchar(500) NULL,
+    [Column18NameE] varchar(50) NULL,
+    [Column18NameT] varchar(50) NULL,
+    [Column19Field] varchar(500) NULL,
+    [Column19FieldE] varchar(500) NULL,
+    [Column19NameE] varchar(50) NULL,
+    [Column19NameT] varchar(50) NULL,
+    [Column210Field] varchar(500) NULL,
+    [Column210FieldE] varchar(500) NULL,
+    [Column210NameE] varchar(50) NULL,
+    [Column210NameT] varchar(50) NULL,
+    [Column211Field] varchar(500) NULL,
+    [Column211FieldE] varchar(500) NULL,
+    [Column211NameE] varchar(50) NULL,
+    [Column211NameT] varchar(50) NULL,
+    [Column212Field] varchar(500) NULL,
+    [Column212FieldE] varchar(500) NULL,
+    [Column212NameE] varchar(50) NULL,
+    [Column212NameT] varchar(50) NULL,
+    [Column213Field] varchar(500) NULL,
+    [Column213FieldE] varchar(500) NULL,
+    [Column213NameE] varchar(50) NULL,
+    [Column213NameT] varchar(50) NULL,
+    [Column214Field] varchar(500) NULL,
+    [Column214FieldE] varchar(500) NULL,
+    [Column214NameE] varchar(50) NULL,
+    [Column214NameT] varchar(50) NULL,
+    [Column215Field] varchar(500) NULL,
+    [Column215FieldE] varchar(500) NULL,
+    [Column215NameE] varchar(50) NULL,
+    [Column215NameT] varchar(50) NULL,
+    [Column216Field] varchar(500) NULL,
+    [Column216FieldE] varchar(500) NULL,
+    [Column216NameE] varchar(50) NULL,
+    [Column216NameT] varchar(50) NULL,
+    [Column217Field] varchar(500) NULL,
+    [Column217FieldE] varchar(500) NULL,
+    [Column217NameE] varchar(50) NULL,
+    [Column217NameT] varchar(50) NULL,
+    [Column218Field] varchar(500) NULL,
+    [Column218FieldE] varchar(500) NULL,
+    [Column218NameE] varchar(50) NULL,
+    [Column218NameT] varchar(50) NULL,
+    [Column219Field] varchar(500) NULL,
+    [Column219FieldE] varchar(500) NULL,
+    [Column219NameE] varchar(50) NULL,
+    [Column219NameT] varchar(50) NULL,
+    [Column21Field] varchar(500) NULL,
+    [Column21FieldE] varchar(500) NULL,
+    [Column21NameE] varchar(50) NULL,
+    [Column21NameT] varchar(50) NULL,
+    [Column220Field] varchar(500) NULL,
+    [Column220FieldE] varchar(500) NULL,
+    [Column220NameE] varchar(50) NULL,
+    [Column220NameT] varchar(50) NULL,
+    [Column22Field] varchar(500) NULL,
+    [Column22FieldE] varchar(500) NULL,
+    [Column22NameE] varchar(50) NULL,
+    [Column22NameT] varchar(50) NULL,
+    [Column23Field] varchar(500) NULL,
+    [Column23FieldE] varchar(500) NULL,
+    [Column23NameE] varchar(50) NULL,
+    [Column23NameT] varchar(50) NULL,
+    [Column24Field] varchar(500) NULL,
+    [Column24FieldE] varchar(500) NULL,
+    [Column24NameE] varchar(50) NULL,
+    [Column24NameT] varchar(50) NULL,
+    [Column25Field] varchar(500) NULL,
+    [Column25FieldE] varchar(500) NULL,
+    [Column25NameE] varchar(50) NULL,
+    [Column25NameT] varchar(50) NULL,
+    [Column26Field] varchar(500) NULL,
+    [Column26FieldE] varchar(500) NULL,
+    [Column26NameE] varchar(50) NULL,
+    [Column26NameT] varchar(50) NULL,
+    [Column27Field] varchar(500) NULL,
+    [Column27FieldE] varchar(500) NULL,
+    [Column27NameE] varchar(50) NULL,
+    [Column27NameT] varchar(50) NULL,
+    [Column28Field] varchar(500) NULL,
+    [Column28FieldE] varchar(500) NULL,
+    [Column28NameE] varchar(50) NULL,
+    [Column28NameT] varchar(50) NULL,
+    [Column29Field] varchar(500) NULL,
+    [Column29FieldE] varchar(500) NULL,
+    [Column29NameE] varchar(50) NULL,
+    [Column29NameT] varchar(50) NULL,
+    [nLine] varchar(1) NULL,
+    [PeperType] varchar(1) NULL,
+    [ReportCode] varchar(20) NULL,
+    [ReportID] numeric(30,0) NULL,
+    [ReportNameE] varchar(50) NULL,
+    [ReportNameT] varchar(50) NULL,
+    [ReportType] varchar(1) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_DataPay] (
+    [AccountCode] nvarchar(250) NULL,
+    [AccountNO] varchar(20) NULL,
+    [BankNameID] numeric(30,0) NULL,
+    [BranchBankID] numeric(5,0) NULL,
+    [BranchPFID] varchar(20) NULL,
+    [BranchSSFID] varchar(20) NULL,
+    [ChildNOStudy] float NULL,
+    [ChildStudy] float NULL,
+    [ChkFather] bit NULL,
+    [ChkMather] bit NULL,
+    [chkPF] bit NULL,
+    [ChkSSF] bit NULL,
+    [ChkTax] bit NULL,
+    [Collect] float NULL,
+    [Comfort] float NULL,
+    [CostCenterID] numeric(18,0) NULL,
+    [Donate] float NULL,
+    [FatherID] numeric(18,0) NULL,
+    [HourMProcess] float NULL,
+    [InsurePerson] float NULL,
+    [Interest] float NULL,
+    [LTF] float NULL,
+    [MatherID] numeric(18,0) NULL,
+    [MaxPeriod] varchar(4) NULL,
+    [MonthProcess] float NULL,
+    [OT6] nvarchar(10) NULL,
+    [PayTypeID] varchar(1) NULL,
+    [Period1] bit NULL,
+    [Period2] bit NULL,
+    [Period3] bit NULL,
+    [Period4] bit NULL,
+    [Period5] bit NULL,
+    [PeriodSP] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PFComCal] varchar(1) NULL,
+    [PFCPay] float NULL,
+    [PFDateExit] datetime NULL,
+    [PFDateStart] datetime NULL,
+    [PFEmpCal] float NULL,
+    [PFPay] float NULL,
+    [RMF] float NULL,
+    [SPChkFather] bit NULL,
+    [SPChkMather] bit NULL,
+    [SPCollect] float NULL,
+    [SPComfort] float NULL,
+    [SPDonate] float NULL,
+    [SPFatherID] numeric(18,0) NULL,
+    [SPInsure] float NULL,
+    [SPInterest] float NULL,
+    [SPLTF] float NULL,
+    [SPMatherID] numeric(18,0) NULL,
+    [SpouseTaxTypeID] numeric(18,0) NULL,
+    [SPPF] float NULL,
+    [SPRMF] float NULL,
+    [SPSSF] float NULL,
+    [SPStudy] float NULL,
+    [SPTax] float NULL,
+    [SPTotalIncome] float NULL,
+    [Study] float NULL,
+    [TaxFix] float NULL,
+    [TaxMode] nvarchar(255) NULL,
+    [TaxPer] float NULL,
+    [TaxTypeID] numeric(18,0) NULL,
+    [TotalPeriod] varchar(4) NULL,
+    [WorkSpouseID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_DataPay] PRIMARY KEY ([PersonID])
+)
+GO
+
+CREATE TABLE [dbo].[PRT_Guarantee_meena] (
+    [Guarantee_bring] float NULL,
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_IncomePosition] (
+    [Amount] float NULL,
+    [AmountMoney] float NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [Period1] bit NULL,
+    [Period2] bit NULL,
+    [Period3] bit NULL,
+    [Period4] bit NULL,
+    [Period5] bit NULL,
+    [PeriodTotal] int NULL,
+    [PositionID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_NewPF] (
+    [PersonID] numeric(18,0) NULL,
+    [PStatus] varchar(2) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_Payment] (
+    [AccountNO_P] varchar(20) NULL,
+    [Amount] float NULL,
+    [BankName_P] varchar(10) NULL,
+    [BankNameCode_P] varchar(10) NULL,
+    [BaseAmountFix_P] float NULL,
+    [chkPF] bit NULL,
+    [ChkSSF] bit NULL,
+    [ChkTax] bit NULL,
+    [Cmb1ID] numeric(18,0) NULL,
+    [Cmb2ID] numeric(18,0) NULL,
+    [Cmb3ID] numeric(18,0) NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [maxid] numeric(18,0) NULL,
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayTypeID_P] varchar(1) NULL,
+    [PayYear] varchar(4) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PositionID] numeric(18,0) NULL,
+    [RatePFCom_P] float NULL,
+    [RatePFEmp_P] float NULL,
+    [RateSSFCom_P] float NULL,
+    [RateSSFEmp_P] float NULL,
+    [Salary] float NULL,
+    [SumPeriod] varchar(4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_PaymentCostcenter] (
+    [Amount] float NULL,
+    [Cmb1Code] varchar(100) NULL,
+    [Cmb1ID] numeric(18,0) NULL,
+    [Cmb1NameT] varchar(100) NULL,
+    [Cmb2Code] varchar(100) NULL,
+    [Cmb2ID] numeric(18,0) NULL,
+    [Cmb2NameT] varchar(100) NULL,
+    [Cmb3Code] varchar(100) NULL,
+    [Cmb3ID] numeric(18,0) NULL,
+    [Cmb3NameT] varchar(100) NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayYear] varchar(4) NULL,
+    [Per] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_Pbonus] (
+    [PbonusID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Bonusrate] float NULL,
+    [ckstatus] bit NULL,
+    [Grade] varchar(5) NULL,
+    [Mbonus] varchar(4) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [SetPeriodPeriod] varchar(4) NULL,
+    [Unit] nvarchar(10) NULL,
+    [yBonus] varchar(4) NULL,
+    CONSTRAINT [PK_PRT_Pbonus] PRIMARY KEY ([PbonusID])
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TimeSheet] (
+    [TimeSheetID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [AbsentB] float NULL,
+    [AbsentD] int NULL,
+    [AbsentH] int NULL,
+    [AbsentM] int NULL,
+    [EarlyB] float NULL,
+    [EarlyH] int NULL,
+    [EarlyM] int NULL,
+    [FoodN] float NULL,
+    [FoodOT] float NULL,
+    [FoodOVOT] float NULL,
+    [HolidayNoPay] int NULL,
+    [HolidayPay] int NULL,
+    [LateB] float NULL,
+    [LateH] int NULL,
+    [LateM] int NULL,
+    [LeaveDB] float NULL,
+    [LeaveDD] int NULL,
+    [LeaveDH] int NULL,
+    [LeaveDM] int NULL,
+    [LeaveIB] float NULL,
+    [LeaveID] int NULL,
+    [LeaveIH] int NULL,
+    [LeaveIM] int NULL,
+    [OH1] float NULL,
+    [OH2] float NULL,
+    [OH3] float NULL,
+    [OH4] float NULL,
+    [OH5] float NULL,
+    [OM1] float NULL,
+    [OM2] float NULL,
+    [OM3] float NULL,
+    [OM4] float NULL,
+    [OM5] float NULL,
+    [OT1B] float NULL,
+    [OT1H] int NULL,
+    [OT1H_B] float NULL,
+    [OT1H_H] float NULL,
+    [OT1H_M] float NULL,
+    [OT1M] int NULL,
+    [OT1N_B] float NULL,
+    [OT1N_H] float NULL,
+    [OT1N_M] float NULL,
+    [OT1WH_B] float NULL,
+    [OT1WH_H] float NULL,
+    [OT1WH_M] float NULL,
+    [OT2B] float NULL,
+    [OT2H] int NULL,
+    [OT2H_B] float NULL,
+    [OT2H_H] float NULL,
+    [OT2H_M] float NULL,
+    [OT2M] int NULL,
+    [OT2N_B] float NULL,
+    [OT2N_H] float NULL,
+    [OT2N_M] float NULL,
+    [OT2WH_B] float NULL,
+    [OT2WH_H] float NULL,
+    [OT2WH_M] float NULL,
+    [OT3B] float NULL,
+    [OT3H] int NULL,
+    [OT3H_B] float NULL,
+    [OT3H_H] float NULL,
+    [OT3H_M] float NULL,
+    [OT3M] int NULL,
+    [OT3N_B] float NULL,
+    [OT3N_H] float NULL,
+    [OT3N_M] float NULL,
+    [OT3WH_B] float NULL,
+    [OT3WH_H] float NULL,
+    [OT3WH_M] float NULL,
+    [OT4B] float NULL,
+    [OT4H] int NULL,
+    [OT4H_B] float NULL,
+    [OT4H_H] float NULL,
+    [OT4H_M] float NULL,
+    [OT4M] int NULL,
+    [OT4N_B] float NULL,
+    [OT4N_H] float NULL,
+    [OT4N_M] float NULL,
+    [OT4WH_B] float NULL,
+    [OT4WH_H] float NULL,
+    [OT4WH_M] float NULL,
+    [OT5B] float NULL,
+    [OT5H] int NULL,
+    [OT5H_B] float NULL,
+    [OT5H_H] float NULL,
+    [OT5H_M] float NULL,
+    [OT5M] int NULL,
+    [OT5N_B] float NULL,
+    [OT5N_H] float NULL,
+    [OT5N_M] float NULL,
+    [OT5WH_B] float NULL,
+    [OT5WH_H] float NULL,
+    [OT5WH_M] float NULL,
+    [OT6B] float NULL,
+    [OT6H] int NULL,
+    [OT6H_B] float NULL,
+    [OT6H_H] float NULL,
+    [OT6H_M] float NULL,
+    [OT6M] int NULL,
+    [OT6N_B] float NULL,
+    [OT6N_H] float NULL,
+    [OT6N_M] float NULL,
+    [OT6WH_B] float NULL,
+    [OT6WH_H] float NULL,
+    [OT6WH_M] float NULL,
+    [PersonCode] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [SDate] date NULL,
+    [ShiftN] float NULL,
+    [ShiftOT] float NULL,
+    [ShiftOVOT] float NULL,
+    [Special1] float NULL,
+    [Special2] float NULL,
+    [Special3] float NULL,
+    [Special4] float NULL,
+    [StatusType] nvarchar(255) NULL,
+    [TDate] datetime NULL,
+    [TSMonth] varchar(2) NULL,
+    [TSPeriod] varchar(2) NULL,
+    [TSYear] varchar(5) NULL,
+    [WorkB] float NULL,
+    [WorkD] int NULL,
+    [WorkDec] int NULL,
+    [WorkH] int NULL,
+    [WorkHoliday] int NULL,
+    [WorkM] int NULL,
+    CONSTRAINT [PK_PRT_TimeSheet] PRIMARY KEY ([TimeSheetID])
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpPayrollReport] (
+    [AB] nvarchar(20) NULL,
+    [CM1] nvarchar(200) NULL,
+    [CM2] nvarchar(200) NULL,
+    [CM3] nvarchar(200) NULL,
+    [CM4] nvarchar(200) NULL,
+    [CM5] nvarchar(200) NULL,
+    [CM6] nvarchar(200) NULL,
+    [Col101] float NULL,
+    [Col102] float NULL,
+    [Col103] float NULL,
+    [Col104] float NULL,
+    [Col105] float NULL,
+    [Col106] float NULL,
+    [Col107] float NULL,
+    [Col108] float NULL,
+    [Col109] float NULL,
+    [Col110] float NULL,
+    [Col111] float NULL,
+    [Col112] float NULL,
+    [Col113] float NULL,
+    [Col114] float NULL,
+    [Col115] float NULL,
+    [Col116] float NULL,
+    [Col117] float NULL,
+    [Col118] float NULL,
+    [Col119] float NULL,
+    [Col120] float NULL,
+    [Col201] float NULL,
+    [Col202] float NULL,
+    [Col203] float NULL,
+    [Col204] float NULL,
+    [Col205] float NULL,
+    [Col206] float NULL,
+    [Col207] float NULL,
+    [Col208] float NULL,
+    [Col209] float NULL,
+    [Col210] float NULL,
+    [Col211] float NULL,
+    [Col212] float NULL,
+    [Col213] float NULL,
+    [Col214] float NULL,
+    [Col215] float NULL,
+    [Col216] float NULL,
+    [Col217] float NULL,
+    [Col218] float NULL,
+    [Col219] float NULL,
+    [Col220] float NULL,
+    [Com_Name] nvarchar(200) NULL,
+    [CompanyMonth] varchar(2) NULL,
+    [CompanyPeriod] varchar(2) NULL,
+    [CompanyYear] varchar(4) NULL,
+    [ER] nvarchar(20) NULL,
+    [G1] numeric(30,0) NULL,
+    [G2] numeric(30,0) NULL,
+    [G3] nvarchar(200) NULL,
+    [ID_PayrollReport] numeric(18,0) NULL,
+    [LA] nvarchar(20) NULL,
+    [LE] nvarchar(20) NULL,
+    [OT1] nvarchar(10) NULL,
+    [OT2] nvarchar(10) NULL,
+    [OT3] nvarchar(10) NULL,
+    [OT4] nvarchar(10) NULL,
+    [OT5] nvarchar(10) NULL,
+    [OT6] nvarchar(10) NULL,
+    [PersonCode] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PersonName] nvarchar(200) NULL,
+    [Position] nvarchar(200) NULL,
+    [SumWork] nvarchar(20) NULL,
+    [typeEmp] nvarchar(200) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpPayrollSlip] (
+    [AB] nvarchar(20) NULL,
+    [CM1] nvarchar(200) NULL,
+    [CM2] nvarchar(200) NULL,
+    [CM3] nvarchar(200) NULL,
+    [CM4] nvarchar(200) NULL,
+    [CM5] nvarchar(200) NULL,
+    [CM6] nvarchar(200) NULL,
+    [Col101] float NULL,
+    [Col102] float NULL,
+    [Col103] float NULL,
+    [Col104] float NULL,
+    [Col105] float NULL,
+    [Col106] float NULL,
+    [Col107] float NULL,
+    [Col108] float NULL,
+    [Col109] float NULL,
+    [Col110] float NULL,
+    [Col111] float NULL,
+    [Col112] float NULL,
+    [Col113] float NULL,
+    [Col114] float NULL,
+    [Col115] float NULL,
+    [Col116] float NULL,
+    [Col117] float NULL,
+    [Col118] float NULL,
+    [Col119] float NULL,
+    [Col120] float NULL,
+    [Col201] float NULL,
+    [Col202] float NULL,
+    [Col203] float NULL,
+    [Col204] float NULL,
+    [Col205] float NULL,
+    [Col206] float NULL,
+    [Col207] float NULL,
+    [Col208] float NULL,
+    [Col209] float NULL,
+    [Col210] float NULL,
+    [Col211] float NULL,
+    [Col212] float NULL,
+    [Col213] float NULL,
+    [Col214] float NULL,
+    [Col215] float NULL,
+    [Col216] float NULL,
+    [Col217] float NULL,
+    [Col218] float NULL,
+    [Col219] float NULL,
+    [Col220] float NULL,
+    [Com_Name] nvarchar(200) NULL,
+    [CompanyMonth] varchar(2) NULL,
+    [CompanyPeriod] varchar(2) NULL,
+    [CompanyYear] varchar(4) NULL,
+    [ER] nvarchar(20) NULL,
+    [G1] numeric(30,0) NULL,
+    [G2] numeric(30,0) NULL,
+    [G3] nvarchar(200) NULL,
+    [ID_Slip] numeric(18,0) NULL,
+    [LA] nvarchar(20) NULL,
+    [LE] nvarchar(20) NULL,
+    [OT1] nvarchar(10) NULL,
+    [OT2] nvarchar(10) NULL,
+    [OT3] nvarchar(10) NULL,
+    [OT4] nvarchar(10) NULL,
+    [OT5] nvarchar(10) NULL,
+    [OT6] nvarchar(10) NULL,
+    [PersonCode] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PersonName] nvarchar(200) NULL,
+    [Position] nvarchar(200) NULL,
+    [SumDe] float NULL,
+    [SumIn] float NULL,
+    [SumNet] float NULL,
+    [SumWork] nvarchar(20) NULL,
+    [typeEmp] nvarchar(200) NULL,
+    [YTDInc] float NULL,
+    [YTDPF] float NULL,
+    [YTDPFC] float NULL,
+    [YTDSSF] float NULL,
+    [YTDSSFC] float NULL,
+    [YTDTax] float NULL,
+    [YTDTaxC] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpReport_Caretex] (
+    [Amount] float NULL,
+    [Cmb1Code] varchar(100) NULL,
+    [Cmb1ID] numeric(18,0) NULL,
+    [Cmb1NameT] varchar(100) NULL,
+    [Cmb2Code] varchar(100) NULL,
+    [Cmb2ID] numeric(18,0) NULL,
+    [Cmb2NameT] varchar(100) NULL,
+    [Cmb3Code] varchar(100) NULL,
+    [Cmb3ID] numeric(18,0) NULL,
+    [Cmb3NameT] varchar(100) NULL,
+    [Company_ID] numeric(18,0) NULL,
+    [IncomeAuto] varchar(5) NULL,
+    [NPerson] int NULL,
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayYear] varchar(4) NULL,
+    [TypeProcess] varchar(1) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpReportPayroll] (
+    [PersonID] numeric(18,0) NULL,
+    [PRMonth] varchar(4) NULL,
+    [PRPeriod] varchar(4) NULL,
+    [PRYear] varchar(4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpReportSSF] (
+    [TmpReportSSFID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [IncomeSSF] float NULL,
+    [IncSSF] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_TmpReportSSF] PRIMARY KEY ([TmpReportSSFID])
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpReportTax] (
+    [TmpReportTaxID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [AllwType1A] float NULL,
+    [AllwType2A] float NULL,
+    [AllwType3A] float NULL,
+    [AllwType4A] float NULL,
+    [IDAllwSect] float NULL,
+    [IdentityID] varchar(50) NULL,
+    [IncTax] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_TmpReportTax] PRIMARY KEY ([TmpReportTaxID])
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpTax] (
+    [DifTax] float NULL,
+    [PayChildNStudy] float NULL,
+    [PayChildYStudy] float NULL,
+    [PayDonatePE1] float NULL,
+    [PayFatherPE] float NULL,
+    [PayInsurePE] float NULL,
+    [PayInterestPE] float NULL,
+    [PayLTFPE] float NULL,
+    [PayLTFPE1] float NULL,
+    [PayMatherPE] float NULL,
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayPFKHPE] float NULL,
+    [PayPFKHPE1] float NULL,
+    [PayPFKPE] float NULL,
+    [PayPFKPE1] float NULL,
+    [PayRMFPE] float NULL,
+    [PayRMFPE1] float NULL,
+    [PaySocialPE] float NULL,
+    [PaySpouse] float NULL,
+    [PayYear] varchar(4) NULL,
+    [PeriodTotal] int NULL,
+    [Person] float NULL,
+    [Person1] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PersonMoney] float NULL,
+    [SumTaxDonate] float NULL,
+    [SumTaxK] float NULL,
+    [SumTaxK1] float NULL,
+    [SumTaxKH] float NULL,
+    [SumTaxKH1] float NULL,
+    [SumTaxStudy] float NULL,
+    [SumTaxStudy1] float NULL,
+    [SumTaxTotal1] float NULL,
+    [SumTaxTotal11] float NULL,
+    [SumTaxTotal2] float NULL,
+    [SumTaxTotal21] float NULL,
+    [SumTaxTotal3] float NULL,
+    [SumTaxTotal31] float NULL,
+    [SumTaxTotal4] float NULL,
+    [SumTaxTotal41] float NULL,
+    [SumTaxTotal5] float NULL,
+    [SumTaxTotal51] float NULL,
+    [TaxAll] float NULL,
+    [TaxPay] float NULL,
+    [TaxPay1] float NULL,
+    [TaxPayEmp] float NULL,
+    [TaxPeriod] float NULL,
+    [TaxSum] float NULL,
+    [TaxSum1] float NULL,
+    [TaxSumPayPast] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpTranferInDeWeb] (
+    [CompanyID] numeric(18,0) NULL,
+    [InDeAmount] float NULL,
+    [IndeDate] datetime NULL,
+    [InDePayID] numeric(18,0) NULL,
+    [InDePayName] nvarchar(255) NULL,
+    [MM] varchar(50) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [PP] varchar(50) NULL,
+    [YY] varchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[PRT_TmpZaltatroLoan] (
+    [PersonID] numeric(18,0) NULL
+)
+GO
+
+CREATE TABLE [dbo].[RE_SkillComputer] (
+    [skillcomputerid] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [skillcomputernamee] nvarchar(255) NULL,
+    [skillcomputernamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_RE_SkillComputer] PRIMARY KEY ([skillcomputerid])
+)
+GO
+
+CREATE TABLE [dbo].[RE_SkillSpecifition] (
+    [skillspecifitionid] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [skillspecifitionnamee] nvarchar(255) NULL,
+    [skillspecifitionnamet] nvarchar(255) NULL,
+    CONSTRAINT [PK_RE_SkillSpecifition] PRIMARY KEY ([skillspecifitionid])
+)
+GO
+
+CREATE TABLE [dbo].[SKIP_JobLogin] (
+    [hostname] nvarchar(128) NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAM_ConfigProgramTime] (
+    [keycode] nvarchar(255) NULL,
+    [keycodeuser] nvarchar(255) NULL,
+    [Type_Process] nvarchar(255) NULL,
+    [Type_Process_E_Tiger] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAM_SetPayment] (
+    [setpaymentid] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ID_Company] numeric(18,0) NULL,
+    CONSTRAINT [PK_TAM_SetPayment] PRIMARY KEY ([setpaymentid])
+)
+GO
+
+CREATE TABLE [dbo].[TAM_SETUPCompany] (
+    [ActiveDirectoryPath] nvarchar(255) NULL,
+    [Company_Machine] nvarchar(50) NULL,
+    [ID_Company] numeric(18,0) NULL,
+    [Name_Special1] nvarchar(255) NULL,
+    [Name_Special2] nvarchar(255) NULL,
+    [Name_Special3] nvarchar(255) NULL,
+    CONSTRAINT [PK_TAM_SETUPCompany] PRIMARY KEY ([ID_Company])
+)
+GO
+
+CREATE TABLE [dbo].[TAM_TimeDay] (
+    [leave4] float NULL,
+    [leave5] float NULL,
+    [leave7] float NULL,
+    [LeaveD2] int NULL,
+    [leaveD4] int NULL,
+    [leaveD5] int NULL,
+    [leaveD7] int NULL,
+    [LeaveI2] int NULL,
+    [LeaveI4] int NULL,
+    [LeaveI5] int NULL,
+    [LeaveI7] int NULL,
+    [PersonID] numeric(18,0) NULL,
+    [WorkDay] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAM_TimeDay_tmp] (
+    [Doc_Sick] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [WorkDay] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAP_DataTime] (
+    [ck_security] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [Special1] float NULL,
+    [Special2] float NULL,
+    [Special3] float NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAP_TimeSheet] (
+    [PersonID] numeric(18,0) NULL,
+    [TSMonth] varchar(2) NULL,
+    [TSPeriod] varchar(2) NULL,
+    [TSYear] varchar(5) NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAP_TotalCost] (
+    [CMDID] numeric(18,0) NULL,
+    [M_] varchar(4) NULL,
+    [OT1] nvarchar(10) NULL,
+    [OT2] nvarchar(10) NULL,
+    [OT3] nvarchar(10) NULL,
+    [OT4] nvarchar(10) NULL,
+    [OT5] nvarchar(10) NULL,
+    [OT6] nvarchar(10) NULL,
+    [P_] nvarchar(255) NULL,
+    [PersonID] numeric(18,0) NULL,
+    [POT1] float NULL,
+    [POT2] float NULL,
+    [POT3] float NULL,
+    [POT4] float NULL,
+    [POT5] float NULL,
+    [POT6] float NULL,
+    [TimeTotal] float NULL,
+    [TotalOT1] float NULL,
+    [TotalOT2] float NULL,
+    [TotalOT3] float NULL,
+    [TotalOT4] float NULL,
+    [TotalOT5] float NULL,
+    [TotalOT6] float NULL,
+    [WorkH] int NULL,
+    [WorkR] float NULL,
+    [Y_] int NULL
+)
+GO
+
+CREATE TABLE [dbo].[TAP_TotalTimeMachine] (
+    [MachineNo] nvarchar(255) NULL
+)
+GO
+
+CREATE TABLE [dbo].[TMP_PayrollPelteno] (
+    [Num] float NULL,
+    [OpenErorStatus] bit NULL,
+    [RPT_BankPathAttach] varchar(500) NULL,
+    [RPT_ID] numeric(18,0) NULL,
+    [RPT_PathAttach] varchar(500) NULL,
+    [Send_Date] datetime NULL,
+    [WP_Company] numeric(18,0) NULL,
+    [WP_Month] varchar(2) NULL,
+    [WP_NumSend] numeric(18,0) NULL,
+    [WP_Period] varchar(2) NULL,
+    [WP_Status] varchar(20) NULL,
+    [WP_UserSend] numeric(18,0) NULL,
+    [WP_Year] varchar(4) NULL
+)
+GO
+
+CREATE TABLE [dbo].[TMP_RptPelteno] (
+    [RPT_Code] varchar(500) NULL,
+    [RPT_ID] numeric(18,0) NULL,
+    [RPT_PathAttach] varchar(500) NULL,
+    [RPT_Spath] varchar(500) NULL,
+    [RPT_StatusSend] bit NULL
+)
+GO
+
+CREATE TABLE [dbo].[tmpExcelNippo] (
+    [Column1] float NULL,
+    [Column10] float NULL,
+    [Column11] float NULL,
+    [Column12] float NULL,
+    [Column13] float NULL,
+    [Column14] float NULL,
+    [Column15] float NULL,
+    [Column16] float NULL,
+    [Column17] float NULL,
+    [Column18] float NULL,
+    [Column19] float NULL,
+    [Column2] float NULL,
+    [Column20] float NULL,
+    [Column21] float NULL,
+    [Column22] float NULL,
+    [Column23] float NULL,
+    [Column24] float NULL,
+    [Column25] float NULL,
+    [Column26] float NULL,
+    [Column27] float NULL,
+    [Column28] float NULL,
+    [Column29] float NULL,
+    [Column3] float NULL,
+    [Column30] float NULL,
+    [Column31] float NULL,
+    [Column32] float NULL,
+    [Column33] float NULL,
+    [Column34] float NULL,
+    [Column35] float NULL,
+    [Column36] float NULL,
+    [Column37] float NULL,
+    [Column38] float NULL,
+    [Column39] float NULL,
+    [Column4] float NULL,
+    [Column40] float NULL,
+    [Column5] float NULL,
+    [Column6] float NULL,
+    [Column7] float NULL,
+    [Column8] float NULL,
+    [Column9] float NULL,
+    [ComName] varchar(50) NULL,
+    [CompanyID] numeric(18,0) NULL,
+    [CostCode] varchar(20) NULL,
+    [CostID] numeric(18,0) NULL,
+    [DateSave] datetime NULL,
+    [DepCode] varchar(20) NULL,
+    [DepID] numeric(18,0) NULL,
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayYear] varchar(4) NULL,
+    [PercentCost] float NULL,
+    [PercentType] float NULL,
+    [PersonID] numeric(18,0) NULL,
+    [TypeCode] varchar(20) NULL,
+    [TypeID] numeric(18,0) NULL,
+    [UserName] varchar(50) NULL
+)
+GO
+
+CREATE TABLE [dbo].[tmpExcelralvinex] (
+    [AcctCode] varchar(50) NULL,
+    [AcctName] varchar(100) NULL,
+    [BankAcctCode] varchar(100) NULL,
+    [ComName] varchar(50) NULL,
+    [Cr] float NULL,
+    [Date_Pay] varchar(50) NULL,
+    [DateSave] datetime NULL,
+    [Description] nvarchar(250) NULL,
+    [DocId] numeric(18,0) NULL,
+    [Dr] float NULL,
+    [LineNumber] numeric(18,0) NULL,
+    [OrgCode] varchar(50) NULL,
+    [PayMonth] varchar(2) NULL,
+    [PayPeriod] varchar(2) NULL,
+    [PayType] varchar(1) NULL,
+    [PayYear] varchar(4) NULL,
+    [UserName] varchar(50) NULL
+)
+GO
+
+-- The bank tables: the bank screens drop and re-create them (their own DDL, as they send it),
+-- so they must exist before the first import.
+CREATE TABLE [PRM_BankName] (
+    [BankNameID] [numeric](30, 0) IDENTITY (1, 1) NOT NULL ,
+    [BankNameT] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [BankNameE] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [BankName] [varchar] (10) COLLATE Thai_CI_AS NULL ,
+    [Detail] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [Detail2] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [BankNameCode] [varchar] (10) COLLATE Thai_CI_AS NULL ,
+    [BankNameType] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    CONSTRAINT [PK_PRM_BankName] PRIMARY KEY CLUSTERED ( [BankNameID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
+CREATE TABLE [PRM_FormatBank] (
+    [FormatBankID] [numeric](30, 0) IDENTITY (1, 1) NOT NULL ,
+    [BanknameID] [numeric](30, 0) NULL ,
+    [FFileName] [varchar] (20) COLLATE Thai_CI_AS NULL ,
+    [FTypeName] [varchar] (5) COLLATE Thai_CI_AS NULL ,
+    [FDrive] [varchar] (5) COLLATE Thai_CI_AS NULL ,
+    [FType] [varchar] (20) COLLATE Thai_CI_AS NULL ,
+    [ComCode] [int] NULL ,
+    [BankOnly] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [BranchCode] [int] NULL ,
+    CONSTRAINT [PK_PRM_FormatBank] PRIMARY KEY CLUSTERED ( [FormatBankID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
+CREATE TABLE [PRM_FormatBankDetail] (
+    [FormatBankDetailID] [numeric](30, 0) IDENTITY (1, 1) NOT NULL ,
+    [FormatBankID] [numeric](30, 0) NULL ,
+    [PosRecord] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [Ord] [int] NULL ,
+    [OrdDetail] [int] NULL ,
+    [DataName] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataField] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataVar] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataFix] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataType] [varchar] (50) COLLATE Thai_CI_AS NULL ,
+    [FStart] [int] NULL ,
+    [FLenght] [int] NULL ,
+    [FDecimal] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [FDot] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [FFormat] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [FDelimitd] [varchar] (5) COLLATE Thai_CI_AS NULL ,
+    [TypeYear] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [Near] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    CONSTRAINT [PK_PRM_FormatBankDetail] PRIMARY KEY CLUSTERED ( [FormatBankDetailID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
+CREATE TABLE [PRM_BankName_Tmp] (
+    [BankNameID] [numeric](30, 0) IDENTITY (1, 1) NOT NULL ,
+    [BankNameT] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [BankNameE] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [BankName] [varchar] (10) COLLATE Thai_CI_AS NULL ,
+    [Detail] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [Detail2] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [BankNameCode] [varchar] (10) COLLATE Thai_CI_AS NULL ,
+    [BankNameType] [varchar] (1) COLLATE Thai_CI_AS NULL ,editdate datetime NULL ,
+    CONSTRAINT [PK_PRM_BankName_Tmp] PRIMARY KEY CLUSTERED ( [BankNameID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
+CREATE TABLE [PRM_FormatBank_Tmp] (
+    [FormatBankID] [numeric](30, 0) IDENTITY (1, 1) NOT NULL ,
+    [BanknameID] [numeric](30, 0) NULL ,
+    [FFileName] [varchar] (20) COLLATE Thai_CI_AS NULL ,
+    [FTypeName] [varchar] (5) COLLATE Thai_CI_AS NULL ,
+    [FDrive] [varchar] (5) COLLATE Thai_CI_AS NULL ,
+    [FType] [varchar] (20) COLLATE Thai_CI_AS NULL ,
+    [ComCode] [int] NULL ,
+    [BankOnly] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [BranchCode] [int] NULL ,editdate datetime NULL,
+    CONSTRAINT [PK_PRM_FormatBank_Tmp] PRIMARY KEY CLUSTERED ( [FormatBankID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
+CREATE TABLE [PRM_FormatBankDetail_Tmp] (
+    [FormatBankDetailID] [numeric](30, 0) IDENTITY (1, 1) NOT NULL ,
+    [FormatBankID] [numeric](30, 0) NULL ,
+    [PosRecord] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [Ord] [int] NULL ,
+    [OrdDetail] [int] NULL ,
+    [DataName] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataField] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataVar] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataFix] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [DataType] [varchar] (50) COLLATE Thai_CI_AS NULL ,
+    [FStart] [int] NULL ,
+    [FLenght] [int] NULL ,
+    [FDecimal] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [FDot] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [FFormat] [varchar] (100) COLLATE Thai_CI_AS NULL ,
+    [FDelimitd] [varchar] (5) COLLATE Thai_CI_AS NULL ,
+    [TypeYear] [varchar] (1) COLLATE Thai_CI_AS NULL ,
+    [Near] [varchar] (1) COLLATE Thai_CI_AS NULL ,editdate datetime NULL,
+    CONSTRAINT [PK_PRM_FormatBankDetail_Tmp] PRIMARY KEY CLUSTERED ( [FormatBankDetailID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
+
+-- dbo.date1(from, to): the time from one date to another as 'years/months/days'
+-- (C_ProcessSalary splits it at the slashes).
+CREATE FUNCTION [dbo].[date1] (@d1 datetime, @d2 datetime)
+RETURNS varchar(20)
+AS
+BEGIN
+    DECLARE @m int, @d int
+    SET @m = DATEDIFF(month, @d1, @d2)
+    IF DATEADD(month, @m, @d1) > @d2 SET @m = @m - 1
+    SET @d = DATEDIFF(day, DATEADD(month, @m, @d1), @d2)
+    RETURN CAST(@m / 12 AS varchar(5)) + '/' + CAST(@m % 12 AS varchar(5)) + '/' + CAST(@d AS varchar(5))
+END
+GO
+
+-- dbo.date2(from, to): whole years from one date to another (the work age the bonus screens
+-- compare with the numbers the user types).
+CREATE FUNCTION [dbo].[date2] (@d1 datetime, @d2 datetime)
+RETURNS int
+AS
+BEGIN
+    DECLARE @m int
+    SET @m = DATEDIFF(month, @d1, @d2)
+    IF DATEADD(month, @m, @d1) > @d2 SET @m = @m - 1
+    RETURN @m / 12
+END
+GO
+
+
+-- Rows that logging in needs.
+INSERT INTO [dbo].[ADM_User] ([UserName], [Pwd]) VALUES ('admin', 'admin')
+INSERT INTO [dbo].[COM_Company] ([Company_Code], [Company_NameT], [Company_NameE], [SetupPR]) VALUES ('001', N'บริษัท', N'Company', '')
+INSERT INTO [dbo].[ADM_ckCompany] ([ID_User], [ID_Company]) VALUES (1, 1)
+GO

@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Import Commission KP.
+Public Class FormImportCommission
+    Inherits System.Windows.Forms.Form
+End Class

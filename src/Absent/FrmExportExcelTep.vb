@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Export salary/bonus data (meldelio) (menu "Export Data เงินเดือน/โบนัส (meldelio)").
+Public Class FrmExportExcelTep
+    Inherits System.Windows.Forms.Form
+End Class

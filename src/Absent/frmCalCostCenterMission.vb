@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Calculate cost centre (menu "คำนวณ Cost Center").
+Public Class frmCalCostCenterMission
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Calculate bonus (Tessaly) (menu "คำนวณโบนัส_Tessaly").
+Public Class frmCal_Bonus_Venus
+    Inherits System.Windows.Forms.Form
+End Class

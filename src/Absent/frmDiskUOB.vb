@@ -1,0 +1,4 @@
+' This screen's code is not in this source: UOB.
+Public Class frmDiskUOB
+    Inherits System.Windows.Forms.Form
+End Class

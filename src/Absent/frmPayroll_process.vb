@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Process.
+Public Class frmPayroll_process
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Performance evaluation (menu "ประเมินผล").
+Public Class frmRamEvp
+    Inherits System.Windows.Forms.Form
+End Class

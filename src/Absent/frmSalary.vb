@@ -1,0 +1,4 @@
+' This screen's code is not in this source: Encrypt Salary.
+Public Class frmSalary
+    Inherits System.Windows.Forms.Form
+End Class

@@ -1,0 +1,6 @@
+''' <summary>
+''' The entity of table PR_ConfigIncomeRound (UpdateDatabaseModul.14.vb). frmConfigRound only
+''' declares a field of this type; no member of it is used.
+''' </summary>
+Public Class PR_ConfigIncomeRound
+End Class
