@@ -32,50 +32,66 @@ CREATE TABLE [dbo].[ADM_ckMenu] (
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Cmb1] (
+    [ckPNM_Cmb1ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Cmb1ID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Cmb1] PRIMARY KEY ([ckPNM_Cmb1ID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Cmb2] (
+    [ckPNM_Cmb2ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Cmb2ID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Cmb2] PRIMARY KEY ([ckPNM_Cmb2ID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Cmb3] (
+    [ckPNM_Cmb3ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Cmb3ID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Cmb3] PRIMARY KEY ([ckPNM_Cmb3ID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Cmb4] (
+    [ckPNM_Cmb4ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Cmb4ID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Cmb4] PRIMARY KEY ([ckPNM_Cmb4ID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Cmb5] (
+    [ckPNM_Cmb5ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Cmb5ID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Cmb5] PRIMARY KEY ([ckPNM_Cmb5ID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Cmb6] (
+    [ckPNM_Cmb6ID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [cmb6ID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Cmb6] PRIMARY KEY ([ckPNM_Cmb6ID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_EmpType] (
+    [ckPNM_EmpTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [EmpTypeID] numeric(18,0) NULL,
-    [ID_User] numeric(18,0) NULL
+    [ID_User] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_EmpType] PRIMARY KEY ([ckPNM_EmpTypeID])
 )
 GO
 
 CREATE TABLE [dbo].[ADM_ckPNM_Level] (
+    [ckPNM_LevelID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ID_User] numeric(18,0) NULL,
-    [LevelID] numeric(18,0) NULL
+    [LevelID] numeric(18,0) NULL,
+    CONSTRAINT [PK_ADM_ckPNM_Level] PRIMARY KEY ([ckPNM_LevelID])
 )
 GO
 
@@ -87,11 +103,13 @@ CREATE TABLE [dbo].[ADM_CkProgram] (
 GO
 
 CREATE TABLE [dbo].[ADM_ckReport] (
+    [ckReportID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Export_Report] nvarchar(255) NULL,
     [ID_Report] numeric(18,0) NULL,
     [ID_User] numeric(18,0) NULL,
     [Print_Report] nvarchar(255) NULL,
-    [View_Report] nvarchar(255) NULL
+    [View_Report] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_ckReport] PRIMARY KEY ([ckReportID])
 )
 GO
 
@@ -135,12 +153,14 @@ CREATE TABLE [dbo].[ADM_Report] (
 GO
 
 CREATE TABLE [dbo].[ADM_Report_Eco] (
+    [Report_EcoID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [FormName] varchar(50) NULL,
     [Ord] int NULL,
     [Report_Code] varchar(20) NULL,
     [Report_NameE] nvarchar(255) NULL,
     [Report_NameT] nvarchar(255) NULL,
-    [Report_Prog] nvarchar(255) NULL
+    [Report_Prog] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_Report_Eco] PRIMARY KEY ([Report_EcoID])
 )
 GO
 
@@ -164,28 +184,34 @@ CREATE TABLE [dbo].[ADM_User] (
 GO
 
 CREATE TABLE [dbo].[ADM_UserPws] (
+    [UserPwsID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ID_User] numeric(18,0) NULL,
     [PersonID] numeric(18,0) NULL,
     [Pws] varchar(50) NULL,
-    [User2PWD] nvarchar(255) NULL
+    [User2PWD] nvarchar(255) NULL,
+    CONSTRAINT [PK_ADM_UserPws] PRIMARY KEY ([UserPwsID])
 )
 GO
 
 CREATE TABLE [dbo].[BRITETO_Allocate_Cost] (
+    [Allocate_CostID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [PayMonth] varchar(2) NULL,
     [PayPeriod] varchar(2) NULL,
     [PayYear] varchar(4) NULL,
     [PersonID] numeric(18,0) NULL,
-    [ProJectID] numeric(30,0) NULL
+    [ProJectID] numeric(30,0) NULL,
+    CONSTRAINT [PK_BRITETO_Allocate_Cost] PRIMARY KEY ([Allocate_CostID])
 )
 GO
 
 CREATE TABLE [dbo].[BRITETO_Allocate_Report] (
+    [Allocate_ReportID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [PayMonth] varchar(2) NULL,
     [PayPeriod] varchar(2) NULL,
     [PayYear] varchar(4) NULL,
     [PersonID] numeric(18,0) NULL,
-    [ProJectID] numeric(30,0) NULL
+    [ProJectID] numeric(30,0) NULL,
+    CONSTRAINT [PK_BRITETO_Allocate_Report] PRIMARY KEY ([Allocate_ReportID])
 )
 GO
 
@@ -592,24 +618,31 @@ CREATE TABLE [dbo].[EN_TmpTax91] (
 GO
 
 CREATE TABLE [dbo].[Evm_Month] (
-    [mon_id] numeric(18,0) NULL
+    [MonthID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [mon_id] numeric(18,0) NULL,
+    CONSTRAINT [PK_Evm_Month] PRIMARY KEY ([MonthID])
 )
 GO
 
 CREATE TABLE [dbo].[Evm_setevolution] (
+    [setevolutionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [DateE] datetime NULL,
     [DateF] datetime NULL,
     [set_id] numeric(18,0) NULL,
-    [set_name] nvarchar(255) NULL
+    [set_name] nvarchar(255) NULL,
+    CONSTRAINT [PK_Evm_setevolution] PRIMARY KEY ([setevolutionID])
 )
 GO
 
 CREATE TABLE [dbo].[Evm_Year] (
-    [yea_id] numeric(18,0) NULL
+    [YearID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [yea_id] numeric(18,0) NULL,
+    CONSTRAINT [PK_Evm_Year] PRIMARY KEY ([YearID])
 )
 GO
 
 CREATE TABLE [dbo].[EVP_mainevolution] (
+    [mainevolutionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ckSave] bit NULL,
     [Finalpoint] float NULL,
     [FinalPointEVP] float NULL,
@@ -621,11 +654,13 @@ CREATE TABLE [dbo].[EVP_mainevolution] (
     [mon_id] numeric(18,0) NULL,
     [PersonID] numeric(18,0) NULL,
     [set_id] numeric(18,0) NULL,
-    [yea_id] numeric(18,0) NULL
+    [yea_id] numeric(18,0) NULL,
+    CONSTRAINT [PK_EVP_mainevolution] PRIMARY KEY ([mainevolutionID])
 )
 GO
 
 CREATE TABLE [dbo].[EVP_MainEvolutionDorrebex] (
+    [MainEvolutionDorrebexID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ckSave] bit NULL,
     [ckstatus] bit NULL,
     [Finalpoint] float NULL,
@@ -637,35 +672,40 @@ CREATE TABLE [dbo].[EVP_MainEvolutionDorrebex] (
     [PersonID] numeric(18,0) NULL,
     [set_id] numeric(18,0) NULL,
     [UseGrade] nvarchar(255) NULL,
-    [yea_id] numeric(18,0) NULL
+    [yea_id] numeric(18,0) NULL,
+    CONSTRAINT [PK_EVP_MainEvolutionDorrebex] PRIMARY KEY ([MainEvolutionDorrebexID])
 )
 GO
 
 CREATE TABLE [dbo].[EVP_MainEvolutionNutrix] (
+    [MainEvolutionNutrixID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ckSave] bit NULL,
     [ckstatus] bit NULL,
     [Grade_Name] nvarchar(255) NULL,
     [Memo_Grade] nvarchar(255) NULL,
     [PersonID] numeric(18,0) NULL,
-    [UseGrade] nvarchar(255) NULL
+    [UseGrade] nvarchar(255) NULL,
+    CONSTRAINT [PK_EVP_MainEvolutionNutrix] PRIMARY KEY ([MainEvolutionNutrixID])
 )
 GO
 
 CREATE TABLE [dbo].[GRP_JobWork] (
+    [JobWorkID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [cmb6ID] numeric(18,0) NULL,
     [Month] varchar(2) NULL,
     [Period] varchar(2) NULL,
     [PersonID] numeric(18,0) NULL,
     [Total_percen] float NULL,
-    [Year] varchar(50) NULL
+    [Year] varchar(50) NULL,
+    CONSTRAINT [PK_GRP_JobWork] PRIMARY KEY ([JobWorkID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_AccType] (
     [AccTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [acctypecode] nvarchar(255) NULL,
-    [acctypenamee] nvarchar(255) NULL,
-    [acctypenamet] nvarchar(255) NULL,
+    [AccTypeCode] nvarchar(255) NULL,
+    [AccTypeNameE] nvarchar(255) NULL,
+    [AccTypeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_AccType] PRIMARY KEY ([AccTypeID])
 )
 GO
@@ -680,9 +720,9 @@ GO
 
 CREATE TABLE [dbo].[PNM_BehaveDetail] (
     [BehaveDetailID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [behavedetailcode] nvarchar(255) NULL,
-    [behavedetailnamee] nvarchar(255) NULL,
-    [behavedetailnamet] nvarchar(255) NULL,
+    [BehaveDetailCode] nvarchar(255) NULL,
+    [BehaveDetailNameE] nvarchar(255) NULL,
+    [BehaveDetailNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_BehaveDetail] PRIMARY KEY ([BehaveDetailID])
 )
 GO
@@ -690,43 +730,43 @@ GO
 CREATE TABLE [dbo].[PNM_BehaveType] (
     [BehaveTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [behaveNameT] nvarchar(255) NULL,
-    [behavetypecode] nvarchar(255) NULL,
-    [behavetypenamee] nvarchar(255) NULL,
-    [behavetypenamet] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_BehaveType] PRIMARY KEY ([BehaveTypeID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Blood] (
     [BloodID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [bloodcode] nvarchar(255) NULL,
-    [bloodnamee] nvarchar(255) NULL,
-    [bloodnamet] nvarchar(255) NULL,
+    [BloodCode] nvarchar(255) NULL,
+    [BloodNameE] nvarchar(255) NULL,
+    [BloodNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Blood] PRIMARY KEY ([BloodID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_BodyPart] (
-    [partcode] nvarchar(255) NULL,
-    [PartID] numeric(18,0) NULL,
-    [partnamee] nvarchar(255) NULL,
-    [partnamet] nvarchar(255) NULL
+    [PartID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [PartCode] nvarchar(255) NULL,
+    [PartNameE] nvarchar(255) NULL,
+    [PartNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_BodyPart] PRIMARY KEY ([PartID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Bureaucrat] (
-    [burecode] nvarchar(255) NULL,
+    [BureaucratID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [BureCode] nvarchar(255) NULL,
     [BureID] numeric(18,0) NULL,
-    [burenamee] nvarchar(255) NULL,
-    [burenamet] nvarchar(255) NULL
+    [BureNameE] nvarchar(255) NULL,
+    [BureNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_Bureaucrat] PRIMARY KEY ([BureaucratID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Citizen] (
     [CitizenID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [citizencode] nvarchar(255) NULL,
-    [citizennamee] nvarchar(255) NULL,
-    [citizennamet] nvarchar(255) NULL,
+    [CitizenCode] nvarchar(255) NULL,
+    [CitizenNameE] nvarchar(255) NULL,
+    [CitizenNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Citizen] PRIMARY KEY ([CitizenID])
 )
 GO
@@ -803,9 +843,9 @@ GO
 
 CREATE TABLE [dbo].[PNM_Degree] (
     [DegreeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [degreecode] nvarchar(255) NULL,
-    [degreenamee] nvarchar(255) NULL,
-    [degreenamet] nvarchar(255) NULL,
+    [DegreeCode] nvarchar(255) NULL,
+    [DegreeNameE] nvarchar(255) NULL,
+    [DegreeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Degree] PRIMARY KEY ([DegreeID])
 )
 GO
@@ -829,18 +869,18 @@ GO
 
 CREATE TABLE [dbo].[PNM_HealthResult] (
     [HealthResultID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [healthresultcode] nvarchar(255) NULL,
-    [healthresultnamee] nvarchar(255) NULL,
-    [healthresultnamet] nvarchar(255) NULL,
+    [HealthResultCode] nvarchar(255) NULL,
+    [HealthResultNameE] nvarchar(255) NULL,
+    [HealthResultNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_HealthResult] PRIMARY KEY ([HealthResultID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_HealthType] (
     [HealthTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [healthtypecode] nvarchar(255) NULL,
-    [healthtypenamee] nvarchar(255) NULL,
-    [healthtypenamet] nvarchar(255) NULL,
+    [HealthTypeCode] nvarchar(255) NULL,
+    [HealthTypeNameE] nvarchar(255) NULL,
+    [HealthTypeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_HealthType] PRIMARY KEY ([HealthTypeID])
 )
 GO
@@ -848,8 +888,6 @@ GO
 CREATE TABLE [dbo].[PNM_Hospital] (
     [HospitalID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [HospitalCode] varchar(10) NULL,
-    [HospitalNameE] varchar(50) NULL,
-    [HospitalNameT] varchar(50) NULL,
     CONSTRAINT [PK_PNM_Hospital] PRIMARY KEY ([HospitalID])
 )
 GO
@@ -867,9 +905,9 @@ GO
 
 CREATE TABLE [dbo].[PNM_Institute] (
     [InstituteID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [institutecode] nvarchar(255) NULL,
-    [institutenamee] nvarchar(255) NULL,
-    [institutenamet] nvarchar(255) NULL,
+    [InstituteCode] nvarchar(255) NULL,
+    [InstituteNameE] nvarchar(255) NULL,
+    [InstituteNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Institute] PRIMARY KEY ([InstituteID])
 )
 GO
@@ -877,26 +915,23 @@ GO
 CREATE TABLE [dbo].[PNM_JG] (
     [JGID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [JG] nvarchar(255) NULL,
-    [jgcode] nvarchar(255) NULL,
-    [jgnamee] nvarchar(255) NULL,
-    [jgnamet] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_JG] PRIMARY KEY ([JGID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Label] (
+    [LabelID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Form] nvarchar(255) NULL,
     [LabelCode] nvarchar(255) NULL,
-    [labelnamee] nvarchar(255) NULL,
-    [labelnamet] nvarchar(255) NULL
+    CONSTRAINT [PK_PNM_Label] PRIMARY KEY ([LabelID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Language] (
     [LanguageID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [languagecode] nvarchar(255) NULL,
-    [languagenamee] nvarchar(255) NULL,
-    [languagenamet] nvarchar(255) NULL,
+    [LanguageCode] nvarchar(255) NULL,
+    [LanguageNameE] nvarchar(255) NULL,
+    [LanguageNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Language] PRIMARY KEY ([LanguageID])
 )
 GO
@@ -912,18 +947,15 @@ GO
 
 CREATE TABLE [dbo].[PNM_Major] (
     [MajorID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [majorcode] nvarchar(255) NULL,
-    [majornamee] nvarchar(255) NULL,
-    [majornamet] nvarchar(255) NULL,
+    [MajorCode] nvarchar(255) NULL,
+    [MajorNameE] nvarchar(255) NULL,
+    [MajorNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Major] PRIMARY KEY ([MajorID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Marital] (
     [MaritalID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [maritalcode] nvarchar(255) NULL,
-    [maritalnamee] nvarchar(255) NULL,
-    [maritalnamet] nvarchar(255) NULL,
     [MaritalT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Marital] PRIMARY KEY ([MaritalID])
 )
@@ -931,54 +963,54 @@ GO
 
 CREATE TABLE [dbo].[PNM_Medal] (
     [MedalID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [medalcode] nvarchar(255) NULL,
-    [medalnamee] nvarchar(255) NULL,
-    [medalnamet] nvarchar(255) NULL,
+    [MedalCode] nvarchar(255) NULL,
+    [MedalNameE] nvarchar(255) NULL,
+    [MedalNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Medal] PRIMARY KEY ([MedalID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_MemoType] (
     [MemoTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [memotypecode] nvarchar(255) NULL,
-    [memotypenamee] nvarchar(255) NULL,
-    [memotypenamet] nvarchar(255) NULL,
+    [MemoTypeCode] nvarchar(255) NULL,
+    [MemoTypeNameE] nvarchar(255) NULL,
+    [MemoTypeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_MemoType] PRIMARY KEY ([MemoTypeID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Military] (
     [MilitaryID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [militarycode] nvarchar(255) NULL,
-    [militarynamee] nvarchar(255) NULL,
-    [militarynamet] nvarchar(255) NULL,
+    [MilitaryCode] nvarchar(255) NULL,
+    [MilitaryNameE] nvarchar(255) NULL,
+    [MilitaryNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Military] PRIMARY KEY ([MilitaryID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_MResign] (
     [MResignID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [mresigncode] nvarchar(255) NULL,
-    [mresignnamee] nvarchar(255) NULL,
-    [mresignnamet] nvarchar(255) NULL,
+    [MResignCode] nvarchar(255) NULL,
+    [MResignNameE] nvarchar(255) NULL,
+    [MResignNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_MResign] PRIMARY KEY ([MResignID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Nationality] (
     [NationalityID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [nationalitycode] nvarchar(255) NULL,
-    [nationalitynamee] nvarchar(255) NULL,
-    [nationalitynamet] nvarchar(255) NULL,
+    [NationalityCode] nvarchar(255) NULL,
+    [NationalityNameE] nvarchar(255) NULL,
+    [NationalityNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Nationality] PRIMARY KEY ([NationalityID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Occupation] (
     [OccupationID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [occupationcode] nvarchar(255) NULL,
-    [occupationnamee] nvarchar(255) NULL,
-    [occupationnamet] nvarchar(255) NULL,
+    [OccupationCode] nvarchar(255) NULL,
+    [OccupationNameE] nvarchar(255) NULL,
+    [OccupationNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Occupation] PRIMARY KEY ([OccupationID])
 )
 GO
@@ -994,9 +1026,9 @@ GO
 
 CREATE TABLE [dbo].[PNM_Property] (
     [PropertyID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [propertycode] nvarchar(255) NULL,
-    [propertynamee] nvarchar(255) NULL,
-    [propertynamet] nvarchar(255) NULL,
+    [PropertyCode] nvarchar(255) NULL,
+    [PropertyNameE] nvarchar(255) NULL,
+    [PropertyNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Property] PRIMARY KEY ([PropertyID])
 )
 GO
@@ -1011,35 +1043,34 @@ GO
 
 CREATE TABLE [dbo].[PNM_Religion] (
     [ReligionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [religioncode] nvarchar(255) NULL,
-    [religionnamee] nvarchar(255) NULL,
-    [religionnamet] nvarchar(255) NULL,
+    [ReligionCode] nvarchar(255) NULL,
+    [ReligionNameE] nvarchar(255) NULL,
+    [ReligionNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Religion] PRIMARY KEY ([ReligionID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_ResignType] (
     [ResignTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [resigntypecode] nvarchar(255) NULL,
-    [resigntypenamee] nvarchar(255) NULL,
-    [resigntypenamet] nvarchar(255) NULL,
+    [ResignTypeCode] nvarchar(255) NULL,
+    [ResignTypeNameE] nvarchar(255) NULL,
+    [ResignTypeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_ResignType] PRIMARY KEY ([ResignTypeID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_RunningDoc] (
+    [RunningDocID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [CompanyCode] nvarchar(20) NULL,
     [CompanyID] numeric(18,0) NULL,
     [CompanyNameE] nvarchar(255) NULL,
-    [CompanyNameT] nvarchar(255) NULL
+    [CompanyNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PNM_RunningDoc] PRIMARY KEY ([RunningDocID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_Sex] (
     [SexID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [sexcode] nvarchar(255) NULL,
-    [sexnamee] nvarchar(255) NULL,
-    [sexnamet] nvarchar(255) NULL,
     [SexT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_Sex] PRIMARY KEY ([SexID])
 )
@@ -1047,9 +1078,9 @@ GO
 
 CREATE TABLE [dbo].[PNM_SkillLevel] (
     [SkillLevelID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [skilllevelcode] nvarchar(255) NULL,
-    [skilllevelnamee] nvarchar(255) NULL,
-    [skilllevelnamet] nvarchar(255) NULL,
+    [SkillLevelCode] nvarchar(255) NULL,
+    [SkillLevelNameE] nvarchar(255) NULL,
+    [SkillLevelNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_SkillLevel] PRIMARY KEY ([SkillLevelID])
 )
 GO
@@ -1063,46 +1094,51 @@ CREATE TABLE [dbo].[PNM_TrainingType] (
 GO
 
 CREATE TABLE [dbo].[PNM_TypeProcessSalary] (
+    [TypeProcessSalaryID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [TypeProcessSalaryCode] varchar(2) NULL,
     [TypeProcessSalaryName] nvarchar(255) NULL,
-    [typeprocesssalarynamee] nvarchar(255) NULL,
-    [typeprocesssalarynamet] nvarchar(255) NULL
+    CONSTRAINT [PK_PNM_TypeProcessSalary] PRIMARY KEY ([TypeProcessSalaryID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_WelfareType] (
     [WelfareTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [welfaretypecode] nvarchar(255) NULL,
-    [welfaretypenamee] nvarchar(255) NULL,
-    [welfaretypenamet] nvarchar(255) NULL,
+    [WelfareTypeCode] nvarchar(255) NULL,
+    [WelfareTypeNameE] nvarchar(255) NULL,
+    [WelfareTypeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_WelfareType] PRIMARY KEY ([WelfareTypeID])
 )
 GO
 
 CREATE TABLE [dbo].[PNM_WelfareYear] (
     [WelfareYearID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
-    [welfareyearcode] nvarchar(255) NULL,
-    [welfareyearnamee] nvarchar(255) NULL,
-    [welfareyearnamet] nvarchar(255) NULL,
+    [WelfareYearCode] nvarchar(255) NULL,
+    [WelfareYearNameE] nvarchar(255) NULL,
+    [WelfareYearNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PNM_WelfareYear] PRIMARY KEY ([WelfareYearID])
 )
 GO
 
 CREATE TABLE [dbo].[PNT_Behave] (
+    [BehaveID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [BehaveDate] datetime NULL,
     [BehaveTypeID] numeric(18,0) NULL,
-    [PersonID] numeric(18,0) NULL
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PNT_Behave] PRIMARY KEY ([BehaveID])
 )
 GO
 
 CREATE TABLE [dbo].[PNT_Bonus] (
+    [BonusID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [NewBonus] float NULL,
     [PersonID] numeric(18,0) NULL,
-    [ReceiveDate] datetime NULL
+    [ReceiveDate] datetime NULL,
+    CONSTRAINT [PK_PNT_Bonus] PRIMARY KEY ([BonusID])
 )
 GO
 
 CREATE TABLE [dbo].[PNT_ChangeSalary] (
+    [ChangeSalaryID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ChangeDate] datetime NULL,
     [JGNew] nvarchar(255) NULL,
     [JGOld] nvarchar(255) NULL,
@@ -1110,15 +1146,18 @@ CREATE TABLE [dbo].[PNT_ChangeSalary] (
     [OldSalary] float NULL,
     [PersonID] numeric(18,0) NULL,
     [Salaryid] numeric(18,0) NULL,
-    [Savedate] date NULL
+    [Savedate] date NULL,
+    CONSTRAINT [PK_PNT_ChangeSalary] PRIMARY KEY ([ChangeSalaryID])
 )
 GO
 
 CREATE TABLE [dbo].[PNT_Logfile] (
+    [LogfileID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [EditType] varchar(100) NULL,
     [IDCompany] numeric(18,0) NULL,
     [LUP] datetime NULL,
-    [PersonCode] varchar(50) NULL
+    [PersonCode] varchar(50) NULL,
+    CONSTRAINT [PK_PNT_Logfile] PRIMARY KEY ([LogfileID])
 )
 GO
 
@@ -1197,12 +1236,14 @@ CREATE TABLE [dbo].[PNT_Person] (
 GO
 
 CREATE TABLE [dbo].[PNT_PersonBrilanixBank] (
+    [PersonBrilanixBankID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Account] nvarchar(255) NULL,
     [Branch] nvarchar(255) NULL,
     [FnameT] varchar(50) NULL,
     [LnameT] varchar(50) NULL,
     [PersonCode] varchar(50) NULL,
-    [PersonID] numeric(18,0) NULL
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PNT_PersonBrilanixBank] PRIMARY KEY ([PersonBrilanixBankID])
 )
 GO
 
@@ -1238,6 +1279,7 @@ CREATE TABLE [dbo].[PNT_Resign] (
 GO
 
 CREATE TABLE [dbo].[PNT_TranferPerson] (
+    [TranferPersonID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [CkTransferDate] datetime NULL,
     [CompetencyID_New] float NULL,
     [CompetencyID_Old] float NULL,
@@ -1252,13 +1294,16 @@ CREATE TABLE [dbo].[PNT_TranferPerson] (
     [TranferHead] nvarchar(255) NULL,
     [TranferStatus] int NULL,
     [TranferTo] nvarchar(255) NULL,
-    [UserName] varchar(50) NULL
+    [UserName] varchar(50) NULL,
+    CONSTRAINT [PK_PNT_TranferPerson] PRIMARY KEY ([TranferPersonID])
 )
 GO
 
 CREATE TABLE [dbo].[PR_Config_Loan] (
+    [Config_LoanID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [IncomeAutoInt] varchar(50) NULL,
-    [TypePay] varchar(2) NULL
+    [TypePay] varchar(2) NULL,
+    CONSTRAINT [PK_PR_Config_Loan] PRIMARY KEY ([Config_LoanID])
 )
 GO
 
@@ -1286,7 +1331,9 @@ CREATE TABLE [dbo].[PR_configcompany] (
 GO
 
 CREATE TABLE [dbo].[PR_ConfigContribution] (
-    [ID_Company] numeric(18,0) NULL
+    [ConfigContributionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ID_Company] numeric(18,0) NULL,
+    CONSTRAINT [PK_PR_ConfigContribution] PRIMARY KEY ([ConfigContributionID])
 )
 GO
 
@@ -1394,11 +1441,13 @@ CREATE TABLE [dbo].[PR_ConfigReduce] (
     [SPFamily] float NULL,
     [Spouse] nvarchar(255) NULL,
     [StudyMax] float NULL,
-    [StudyPay] float NULL
+    [StudyPay] float NULL,
+    CONSTRAINT [PK_PR_ConfigReduce] PRIMARY KEY ([ID_Company])
 )
 GO
 
 CREATE TABLE [dbo].[PR_ConfigRound] (
+    [ConfigRoundID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [F1] real NULL,
     [F2] real NULL,
     [F3] real NULL,
@@ -1416,11 +1465,13 @@ CREATE TABLE [dbo].[PR_ConfigRound] (
     [T2] real NULL,
     [T3] real NULL,
     [T4] real NULL,
-    [T5] real NULL
+    [T5] real NULL,
+    CONSTRAINT [PK_PR_ConfigRound] PRIMARY KEY ([ConfigRoundID])
 )
 GO
 
 CREATE TABLE [dbo].[PR_ConfigSetPeriod] (
+    [ConfigSetPeriodID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ID_Company] numeric(18,0) NULL,
     [SetPeriodDateEnd] datetime NULL,
     [setperioddatepay] datetime NULL,
@@ -1428,7 +1479,8 @@ CREATE TABLE [dbo].[PR_ConfigSetPeriod] (
     [SetPeriodMonth] varchar(4) NULL,
     [SetPeriodPeriod] varchar(4) NULL,
     [SetPeriodSpecial] float NULL,
-    [SetPeriodYear] varchar(4) NULL
+    [SetPeriodYear] varchar(4) NULL,
+    CONSTRAINT [PK_PR_ConfigSetPeriod] PRIMARY KEY ([ConfigSetPeriodID])
 )
 GO
 
@@ -1468,23 +1520,28 @@ CREATE TABLE [dbo].[PR_ConfigTax] (
     [TaxT4] float NULL,
     [TaxT5] float NULL,
     [TaxT6] float NULL,
-    [TaxT7] float NULL
+    [TaxT7] float NULL,
+    CONSTRAINT [PK_PR_ConfigTax] PRIMARY KEY ([ID_Company])
 )
 GO
 
 CREATE TABLE [dbo].[PR_TanaInvoice] (
+    [TanaInvoiceID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [CompanyID] numeric(18,0) NULL,
     [InvoiceDate] datetime NULL,
     [Monney] float NULL,
     [PayTypeID] varchar(1) NULL,
     [PersonID] numeric(18,0) NULL,
-    [StatusDel] bit NULL
+    [StatusDel] bit NULL,
+    CONSTRAINT [PK_PR_TanaInvoice] PRIMARY KEY ([TanaInvoiceID])
 )
 GO
 
 CREATE TABLE [dbo].[PRM_AllowanceSection] (
+    [AllowanceSectionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ASName] nvarchar(255) NULL,
-    [IDAllwSect] float NULL
+    [IDAllwSect] float NULL,
+    CONSTRAINT [PK_PRM_AllowanceSection] PRIMARY KEY ([AllowanceSectionID])
 )
 GO
 
@@ -1531,20 +1588,24 @@ CREATE TABLE [dbo].[PRM_CostCenter] (
 GO
 
 CREATE TABLE [dbo].[PRM_DetailPaymentSeltalix] (
+    [DetailPaymentSeltalixID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [CodeFunds] nvarchar(50) NULL,
     [ID_Company] numeric(18,0) NULL,
     [IncomeAuto] varchar(5) NULL,
     [MatGroup] nvarchar(50) NULL,
     [NameFunds] nvarchar(50) NULL,
-    [Remark] varchar(250) NULL
+    [Remark] varchar(250) NULL,
+    CONSTRAINT [PK_PRM_DetailPaymentSeltalix] PRIMARY KEY ([DetailPaymentSeltalixID])
 )
 GO
 
 CREATE TABLE [dbo].[PRM_GroupReport] (
+    [GroupReportID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Group1] nvarchar(255) NULL,
     [Group2] nvarchar(255) NULL,
     [Group3] nvarchar(255) NULL,
-    [ID_Company] numeric(18,0) NULL
+    [ID_Company] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRM_GroupReport] PRIMARY KEY ([GroupReportID])
 )
 GO
 
@@ -1563,9 +1624,11 @@ CREATE TABLE [dbo].[PRM_SpouseTaxType] (
 GO
 
 CREATE TABLE [dbo].[PRM_TanaPayType] (
+    [TanaPayTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [PayTypeID] varchar(1) NULL,
     [PayTypeNameE] nvarchar(255) NULL,
-    [PayTypeNameT] nvarchar(255) NULL
+    [PayTypeNameT] nvarchar(255) NULL,
+    CONSTRAINT [PK_PRM_TanaPayType] PRIMARY KEY ([TanaPayTypeID])
 )
 GO
 
@@ -1583,17 +1646,20 @@ CREATE TABLE [dbo].[PRM_WorkSpouse] (
 GO
 
 CREATE TABLE [dbo].[PRT_Amount] (
+    [AmountID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [AmountMoney] float NULL,
     [AmountMonth] varchar(2) NULL,
     [AmountPeriod] varchar(2) NULL,
     [AmountYear] varchar(4) NULL,
     [IncomeAuto] varchar(5) NULL,
     [IncomeAutoInt] varchar(50) NULL,
-    [PersonID] numeric(18,0) NULL
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_Amount] PRIMARY KEY ([AmountID])
 )
 GO
 
 CREATE TABLE [dbo].[PRT_AmountFix] (
+    [AmountFixID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [AmountMoney] float NULL,
     [DateEnd] smalldatetime NULL,
     [DateStart] smalldatetime NULL,
@@ -1606,11 +1672,13 @@ CREATE TABLE [dbo].[PRT_AmountFix] (
     [Period5] bit NULL,
     [PeriodMax] int NULL,
     [PeriodTotal] int NULL,
-    [PersonID] numeric(18,0) NULL
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_AmountFix] PRIMARY KEY ([AmountFixID])
 )
 GO
 
 CREATE TABLE [dbo].[PRT_ConfigPayrollReport] (
+    [ReportID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [chkDefault] bit NULL,
     [Column110Field] varchar(500) NULL,
     [Column110FieldE] varchar(500) NULL,
@@ -1775,10 +1843,10 @@ CREATE TABLE [dbo].[PRT_ConfigPayrollReport] (
     [nLine] varchar(1) NULL,
     [PeperType] varchar(1) NULL,
     [ReportCode] varchar(20) NULL,
-    [ReportID] numeric(30,0) NULL,
     [ReportNameE] varchar(50) NULL,
     [ReportNameT] varchar(50) NULL,
-    [ReportType] varchar(1) NULL
+    [ReportType] varchar(1) NULL,
+    CONSTRAINT [PK_PRT_ConfigPayrollReport] PRIMARY KEY ([ReportID])
 )
 GO
 
@@ -1853,12 +1921,15 @@ CREATE TABLE [dbo].[PRT_DataPay] (
 GO
 
 CREATE TABLE [dbo].[PRT_Guarantee_meena] (
+    [Guarantee_meenaID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Guarantee_bring] float NULL,
-    [PersonID] numeric(18,0) NULL
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_Guarantee_meena] PRIMARY KEY ([Guarantee_meenaID])
 )
 GO
 
 CREATE TABLE [dbo].[PRT_IncomePosition] (
+    [IncomePositionID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Amount] float NULL,
     [AmountMoney] float NULL,
     [ID_Company] numeric(18,0) NULL,
@@ -1869,17 +1940,21 @@ CREATE TABLE [dbo].[PRT_IncomePosition] (
     [Period4] bit NULL,
     [Period5] bit NULL,
     [PeriodTotal] int NULL,
-    [PositionID] numeric(18,0) NULL
+    [PositionID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_IncomePosition] PRIMARY KEY ([IncomePositionID])
 )
 GO
 
 CREATE TABLE [dbo].[PRT_NewPF] (
+    [NewPFID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [PersonID] numeric(18,0) NULL,
-    [PStatus] varchar(2) NULL
+    [PStatus] varchar(2) NULL,
+    CONSTRAINT [PK_PRT_NewPF] PRIMARY KEY ([NewPFID])
 )
 GO
 
 CREATE TABLE [dbo].[PRT_Payment] (
+    [PaymentID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [AccountNO_P] varchar(20) NULL,
     [Amount] float NULL,
     [BankName_P] varchar(10) NULL,
@@ -1892,7 +1967,6 @@ CREATE TABLE [dbo].[PRT_Payment] (
     [Cmb2ID] numeric(18,0) NULL,
     [Cmb3ID] numeric(18,0) NULL,
     [IncomeAuto] varchar(5) NULL,
-    [maxid] numeric(18,0) NULL,
     [PayMonth] varchar(2) NULL,
     [PayPeriod] varchar(2) NULL,
     [PayTypeID_P] varchar(1) NULL,
@@ -1904,11 +1978,13 @@ CREATE TABLE [dbo].[PRT_Payment] (
     [RateSSFCom_P] float NULL,
     [RateSSFEmp_P] float NULL,
     [Salary] float NULL,
-    [SumPeriod] varchar(4) NULL
+    [SumPeriod] varchar(4) NULL,
+    CONSTRAINT [PK_PRT_Payment] PRIMARY KEY ([PaymentID])
 )
 GO
 
 CREATE TABLE [dbo].[PRT_PaymentCostcenter] (
+    [PaymentCostcenterID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Amount] float NULL,
     [Cmb1Code] varchar(100) NULL,
     [Cmb1ID] numeric(18,0) NULL,
@@ -1924,7 +2000,8 @@ CREATE TABLE [dbo].[PRT_PaymentCostcenter] (
     [PayPeriod] varchar(2) NULL,
     [PayYear] varchar(4) NULL,
     [Per] nvarchar(255) NULL,
-    [PersonID] numeric(18,0) NULL
+    [PersonID] numeric(18,0) NULL,
+    CONSTRAINT [PK_PRT_PaymentCostcenter] PRIMARY KEY ([PaymentCostcenterID])
 )
 GO
 
@@ -2374,15 +2451,19 @@ CREATE TABLE [dbo].[RE_SkillSpecifition] (
 GO
 
 CREATE TABLE [dbo].[SKIP_JobLogin] (
-    [hostname] nvarchar(128) NULL
+    [JobLoginID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [hostname] nvarchar(128) NULL,
+    CONSTRAINT [PK_SKIP_JobLogin] PRIMARY KEY ([JobLoginID])
 )
 GO
 
 CREATE TABLE [dbo].[TAM_ConfigProgramTime] (
+    [ConfigProgramTimeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [keycode] nvarchar(255) NULL,
     [keycodeuser] nvarchar(255) NULL,
     [Type_Process] nvarchar(255) NULL,
-    [Type_Process_E_Tiger] nvarchar(255) NULL
+    [Type_Process_E_Tiger] nvarchar(255) NULL,
+    CONSTRAINT [PK_TAM_ConfigProgramTime] PRIMARY KEY ([ConfigProgramTimeID])
 )
 GO
 
@@ -2405,6 +2486,7 @@ CREATE TABLE [dbo].[TAM_SETUPCompany] (
 GO
 
 CREATE TABLE [dbo].[TAM_TimeDay] (
+    [TimeDayID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [leave4] float NULL,
     [leave5] float NULL,
     [leave7] float NULL,
@@ -2417,35 +2499,43 @@ CREATE TABLE [dbo].[TAM_TimeDay] (
     [LeaveI5] int NULL,
     [LeaveI7] int NULL,
     [PersonID] numeric(18,0) NULL,
-    [WorkDay] int NULL
+    [WorkDay] int NULL,
+    CONSTRAINT [PK_TAM_TimeDay] PRIMARY KEY ([TimeDayID])
 )
 GO
 
 CREATE TABLE [dbo].[TAM_TimeDay_tmp] (
+    [TimeDay_tmpID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Doc_Sick] nvarchar(255) NULL,
     [PersonID] numeric(18,0) NULL,
-    [WorkDay] int NULL
+    [WorkDay] int NULL,
+    CONSTRAINT [PK_TAM_TimeDay_tmp] PRIMARY KEY ([TimeDay_tmpID])
 )
 GO
 
 CREATE TABLE [dbo].[TAP_DataTime] (
+    [DataTimeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ck_security] nvarchar(255) NULL,
     [PersonID] numeric(18,0) NULL,
     [Special1] float NULL,
     [Special2] float NULL,
-    [Special3] float NULL
+    [Special3] float NULL,
+    CONSTRAINT [PK_TAP_DataTime] PRIMARY KEY ([DataTimeID])
 )
 GO
 
 CREATE TABLE [dbo].[TAP_TimeSheet] (
+    [TimeSheetID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [PersonID] numeric(18,0) NULL,
     [TSMonth] varchar(2) NULL,
     [TSPeriod] varchar(2) NULL,
-    [TSYear] varchar(5) NULL
+    [TSYear] varchar(5) NULL,
+    CONSTRAINT [PK_TAP_TimeSheet] PRIMARY KEY ([TimeSheetID])
 )
 GO
 
 CREATE TABLE [dbo].[TAP_TotalCost] (
+    [TotalCostID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [CMDID] numeric(18,0) NULL,
     [M_] varchar(4) NULL,
     [OT1] nvarchar(10) NULL,
@@ -2471,12 +2561,15 @@ CREATE TABLE [dbo].[TAP_TotalCost] (
     [TotalOT6] float NULL,
     [WorkH] int NULL,
     [WorkR] float NULL,
-    [Y_] int NULL
+    [Y_] int NULL,
+    CONSTRAINT [PK_TAP_TotalCost] PRIMARY KEY ([TotalCostID])
 )
 GO
 
 CREATE TABLE [dbo].[TAP_TotalTimeMachine] (
-    [MachineNo] nvarchar(255) NULL
+    [TotalTimeMachineID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [MachineNo] nvarchar(255) NULL,
+    CONSTRAINT [PK_TAP_TotalTimeMachine] PRIMARY KEY ([TotalTimeMachineID])
 )
 GO
 

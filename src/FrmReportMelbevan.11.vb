@@ -179,7 +179,7 @@ Partial  Public Class FrmReportMelbevan
 
         For Each Dr In Ds.Tables("PersonCode").Rows
             ' Lets the form repaint and the progress bar update during a long loop.
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             D(1) += 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
                 ' Percent done, e.g. the 3rd of 12 persons gives Int(3 / 12 * 100) = 25.

@@ -285,4 +285,7 @@ Partial Public Class FrmReportMelbevan
 
     End Sub
 
+    ' The code of this member is not in this source.
+    Private Sub GetName()
+    End Sub
 End Class

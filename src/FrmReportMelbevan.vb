@@ -450,4 +450,8 @@ Partial Public Class FrmReportMelbevan
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Close()
     End Sub
+
+    ' The code of this member is not in this source.
+    Private Sub GetComboShop()
+    End Sub
 End Class

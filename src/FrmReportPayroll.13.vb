@@ -1381,4 +1381,8 @@ Partial Public Class FrmReportPayroll
             End If
         End If
     End Sub
+
+    ' The code of this member is not in this source.
+    Private Sub Chksumincome()
+    End Sub
 End Class

@@ -445,9 +445,9 @@ Partial Public Class FrmReportPayroll
         End If
         ' Up to three grouping choices feed the sort. Empty ones are skipped, so no stray commas
         ' reach the ORDER BY.
-        GroupOrderby(1) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, GridEX)).GetValue("Group1")))
-        GroupOrderby(2) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, GridEX)).GetValue("Group2")))
-        GroupOrderby(3) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, GridEX)).GetValue("Group3")))
+        GroupOrderby(1) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, Janus.Windows.GridEX.GridEX)).GetValue("Group1")))
+        GroupOrderby(2) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, Janus.Windows.GridEX.GridEX)).GetValue("Group2")))
+        GroupOrderby(3) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, Janus.Windows.GridEX.GridEX)).GetValue("Group3")))
         GroupOrderby2 = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then
             GroupOrderby2 = GroupOrderby2 & "," & GroupOrderby(2) & ""
@@ -965,5 +965,15 @@ Partial Public Class FrmReportPayroll
         ' The workbook is handed to the user unsaved. The process only shows Excel and never
         ' closes it.
         MyApp.Visible = True
+    End Sub
+
+    ' The code of this member is not in this source.
+    Private Sub GetheadCollumn()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub taldevex_Detail()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub ExportExcel_PayrollReport3_New()
     End Sub
 End Class

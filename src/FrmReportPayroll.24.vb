@@ -321,4 +321,7 @@ Partial Public Class FrmReportPayroll
 
 #End Region
 
+    ' The code of this member is not in this source.
+    Private Sub GetName()
+    End Sub
 End Class

@@ -400,4 +400,5 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
+    Dim cien As New System.Globalization.CultureInfo("en-US")
 End Class

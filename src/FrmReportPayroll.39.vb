@@ -1240,4 +1240,7 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
+    ' The code of this member is not in this source.
+    Private Sub GetHCol_Mail()
+    End Sub
 End Class

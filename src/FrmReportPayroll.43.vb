@@ -410,4 +410,68 @@ Partial Public Class FrmReportPayroll
             Return False
         End If
     End Function
+
+    ' The code of this member is not in this source.
+    Private Sub Standard()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Standard_NEW()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Standard_AE()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Standard_NEW_AE()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Bags_Standard_NEW()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Meltelor()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Meltelor_new()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub EVREVAN()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub fenroro()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub pelbero()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub briberia()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Valdaro()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Speedy()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub selrivik()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub MelvotecExcel()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub brarevel()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub sysavik()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub LPS()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub selraria()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub Pelbezo()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub solvivik()
+    End Sub
 End Class

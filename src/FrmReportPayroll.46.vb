@@ -770,4 +770,7 @@ ff:
     End Function
 
 
+    Function ChangeMonthName(ByVal TmpMonth As Object) As String
+        Return New System.Globalization.CultureInfo("en-US").DateTimeFormat.GetMonthName(CInt(Val(TmpMonth & "")))
+    End Function
 End Class

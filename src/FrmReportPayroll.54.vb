@@ -1086,7 +1086,7 @@ Partial Public Class FrmReportPayroll
             If ds.Tables("Export").Rows.Count = 0 Then  ' condition else
             Else
 
-                For Each row In ds.Tables("Export").Rows
+                For Each row As DataRow In ds.Tables("Export").Rows
                     nColIncome = nColIncome + 1
                     totalnRow = totalnRow + 1
                     ConditionGrid = ""
@@ -1354,4 +1354,7 @@ Partial Public Class FrmReportPayroll
     End Sub
 
 
+    ' The code of this member is not in this source.
+    Private Sub GetFileExcelAppa()
+    End Sub
 End Class

@@ -135,4 +135,7 @@ Partial Public Class FrmReportPayroll
     ''' Doubles single quotes for SQL and DataTable.Select literals. Nothing gives an empty string.
     ''' </summary>
 
+    ' The code of this member is not in this source.
+    Private Sub Report_food(ByVal Costwhere As String)
+    End Sub
 End Class

@@ -1,5 +1,6 @@
 Option Compare Text
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmReportPayroll
     Inherits System.Windows.Forms.Form
 

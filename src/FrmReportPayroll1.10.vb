@@ -347,4 +347,8 @@ Partial Public Class FrmReportPayroll1
         Next
         Return String.Join(",", TmpIds)
     End Function
+
+    ' The code of this member is not in this source.
+    Private Sub GetName()
+    End Sub
 End Class

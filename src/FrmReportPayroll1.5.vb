@@ -179,8 +179,8 @@ Partial Public Class FrmReportPayroll1
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Public Function GetFCol(ByVal TmpF As String, ByVal TmpFE As String) As String
-        TmpF = Replace(TmpF, "'", " '") & ""
-        TmpFE = Replace(TmpFE, "'", " '") & ""
+        TmpF = Strings.Replace(TmpF, "'", " '") & ""
+        TmpFE = Strings.Replace(TmpFE, "'", " '") & ""
 
         TmpF = TmpF
         TmpFE = TmpFE

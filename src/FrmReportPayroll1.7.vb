@@ -385,10 +385,10 @@ Partial Public Class FrmReportPayroll1
         Dim model, GroupOrderby2, myGroup, strWhereCase, str, StrA As String
         Dim MyRow, rows As DataRow
         Dim StrWhereO As String
-        Dim MyApp As New Excel.ApplicationClass
-        Dim workbooks As Excel.Workbook
-        Dim worksheets As Excel.Worksheet
-        Dim Rng As Excel.Range
+        Dim MyApp As New Microsoft.Office.Interop.Excel.ApplicationClass
+        Dim workbooks As Microsoft.Office.Interop.Excel.Workbook
+        Dim worksheets As Microsoft.Office.Interop.Excel.Worksheet
+        Dim Rng As Microsoft.Office.Interop.Excel.Range
         Dim StatusRow(2) As Long
         Dim RowPermit As Integer
         Dim ValTimeSheet As Double
@@ -402,9 +402,9 @@ Partial Public Class FrmReportPayroll1
         End If
         ' Up to three grouping choices feed the sort. Empty ones are skipped, so no stray commas
         ' reach the ORDER BY.
-        GroupOrderby(1) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, GridEX)).GetValue("Group1")))
-        GroupOrderby(2) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, GridEX)).GetValue("Group2")))
-        GroupOrderby(3) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, GridEX)).GetValue("Group3")))
+        GroupOrderby(1) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, Janus.Windows.GridEX.GridEX)).GetValue("Group1")))
+        GroupOrderby(2) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, Janus.Windows.GridEX.GridEX)).GetValue("Group2")))
+        GroupOrderby(3) = _getGroupOrderby(CStr((CType(mcc_GroupReport.DropDownList, Janus.Windows.GridEX.GridEX)).GetValue("Group3")))
         GroupOrderby2 = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then
             GroupOrderby2 = GroupOrderby2 & "," & GroupOrderby(2) & ""

@@ -552,6 +552,8 @@ Partial Public Class FrmReportPayrollPF
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollPerInout.
     Dim NColumn As Integer
+
+    Private PaperSize As String
 End Class
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths
 #Enable Warning BC42105 ' Function doesn't return a value on all code paths

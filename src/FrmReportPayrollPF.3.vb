@@ -1160,4 +1160,6 @@ Partial Public Class FrmReportPayrollPF
     Private TmpAge As String
     Public TmpWhReport As String
     Public Y As String
+
+    Public TmpPFNameRpt As String
 End Class

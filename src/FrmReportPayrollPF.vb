@@ -3,6 +3,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Imports Janus.Windows.GridEX
 Imports System.Data.OleDb
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class FrmReportPayrollPF
     Inherits System.Windows.Forms.Form
 

@@ -533,4 +533,8 @@ Partial Public Class FrmReportPayrollPerInout
     Dim NAmeOT3 As String
     Dim NameOT4 As String
     Dim NameOT5 As String
+
+    ' The code of this member is not in this source.
+    Private Sub GetName()
+    End Sub
 End Class

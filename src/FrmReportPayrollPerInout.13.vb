@@ -441,4 +441,15 @@ Partial Public Class FrmReportPayrollPerInout
             Return ""
         End If
     End Function
+
+    Dim WhereResign As String
+    Dim WhYMPPayment2 As String
+    ' The code of this member is not in this source.
+    Private Function _getGroupFomulareportVPaymentCompare(ByVal TmpGroup As Object, ByVal TmpView As String) As String
+    End Function
+    ' The code of this member is not in this source.
+    Private Sub _GGroupView()
+    End Sub
+
+    Private rptDocument As New rptDocument
 End Class

@@ -43,7 +43,7 @@ Partial Public Class FrmReportPayrollPerInout
     Private Sub btnSendMail_Click(sender As System.Object, e As System.EventArgs)
         Dim _Wage As Integer
 
-        If MessageBox.Show("ต้องการส่งเมลตามเงื่อนไขนี้ใช่หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then Return
+        If MessageBox.Show("ต้องการส่งเมลตามเงื่อนไขนี้ใช่หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then Return
         ProgressBar1.Visible = True
         ProgressBar1.Value = 0
         Try
@@ -404,4 +404,11 @@ Partial Public Class FrmReportPayrollPerInout
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Private PeriodStr As String
+
+    Function ChangeMonthName(ByVal TmpMonth As Object) As String
+        Return New System.Globalization.CultureInfo("en-US").DateTimeFormat.GetMonthName(CInt(Val(TmpMonth & "")))
+    End Function
+    ' The code of this member is not in this source.
+    Private Sub GetHCol_Mail()
+    End Sub
 End Class

@@ -308,4 +308,8 @@ Partial Public Class FrmReportPayrollnew
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Private ReportNameE As String
+
+    ' The code of this member is not in this source.
+    Private Sub GetName()
+    End Sub
 End Class

@@ -314,4 +314,12 @@ Partial Public Class FrmReportPayrollnew
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Dim dsPayment As DataSet
+
+    ' Sum of one PRT_TimeSheet column for the person in the report period (TYY, TMM, TPP).
+    Function GetTimeSheet(ByVal TmpIncome As String, ByVal TmpIncomeE As String, ByVal TmpPersonID As Long, ByVal TmpField As String) As Double
+        Dim t As DataTable = QueryTable("select Sum(" & TmpField & ") as Amount from PRT_TimeSheet where PersonID = @PersonID and TSYear = @TSYear and TSMonth = @TSMonth and TSPeriod = @TSPeriod", _
+            "@PersonID", TmpPersonID, "@TSYear", TYY, "@TSMonth", TMM, "@TSPeriod", TPP)
+        If t Is Nothing OrElse t.Rows.Count = 0 Then Return 0
+        Return Val(t.Rows(0)!Amount & "")
+    End Function
 End Class

@@ -737,4 +737,6 @@ SkipRows:
     Dim daSumCPS As New Mydata(adoConn)
     Dim ds91 As New DataSet
     Dim dsSumCPS As New DataSet
+
+    Dim MaxSSF_Pro As Double
 End Class

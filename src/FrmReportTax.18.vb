@@ -529,4 +529,5 @@ Partial Public Class FrmReportTax
     End Sub
 
 
+    Dim TmpAllwSect As String
 End Class

@@ -796,4 +796,7 @@ Partial Public Class FrmReportTax
     MccAllwSect.SetDataBinding(ds_Table, "PRM_AllowanceSection")
 
   End Sub
+
+    ' The class behind Pic (pictures kept per company) is not in this source.
+    Dim Pic As Object
 End Class

@@ -355,4 +355,6 @@ Partial Public Class FrmReportTax
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Public file_path() As String
     Private highestPercentageReached As Integer
+
+    Dim File1_TaWi As String
 End Class

@@ -446,4 +446,7 @@ Partial Public Class FrmReportTax
         End If
 
     End Function
+
+    Dim cIth As New System.Globalization.CultureInfo("th-TH")
+    Dim cIus As New System.Globalization.CultureInfo("en-US")
 End Class

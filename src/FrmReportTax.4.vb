@@ -23,7 +23,7 @@ Partial Public Class FrmReportTax
         ' unchanged.
         On Error GoTo ErrPro
         Dim fs As FileStream
-        Dim source As String = Application.StartupPath & "\" & "20A.Txt"
+        Dim source As String = System.Windows.Forms.Application.StartupPath & "\" & "20A.Txt"
         fs = New FileStream(source, FileMode.Open, FileAccess.Read)
         Dim sr As New StreamReader(fs)
         ' Past end of file ReadLine returns Nothing; appending "" stores an empty string instead.

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form
 
@@ -2035,6 +2036,5 @@ Partial Public Class FrmReportTax
     Friend WithEvents btnSave As System.Windows.Forms.Button
     Friend WithEvents Label25 As System.Windows.Forms.Label
 
-    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Friend WithEvents XpGradientPanel1 As mdobler.XPCommonControls.XPGradientPanel
 End Class

@@ -93,3 +93,17 @@ Public Class ReportClass
         SetlogDatabase()
     End Sub
 End Class
+
+' Paper sizes of the payroll register, in the order of the paper list of the report setup
+' (PRT_ConfigPayrollReport.PeperType holds the list index).
+Public Class reportpublic
+    Public Enum PaperSize
+        Legal = 0
+        LegalPortrait = 1
+        A4 = 2
+        A4Portrait = 3
+        A4LANSCAPE_1L = 4
+        A4LANDSCAPE_1P = 5
+        A3 = 6
+    End Enum
+End Class

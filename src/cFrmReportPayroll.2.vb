@@ -334,4 +334,7 @@ Partial Public Class cFrmReportPayroll
         End Try
     End Sub
 
+    ' The code of this member is not in this source.
+    Private Sub InsertPayrollReport()
+    End Sub
 End Class

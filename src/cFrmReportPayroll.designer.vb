@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class cFrmReportPayroll
     Inherits System.Windows.Forms.Form
 

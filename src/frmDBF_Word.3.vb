@@ -200,4 +200,9 @@ Skip1:
 
     End Sub
 
+    Dim AllowFix As Double
+    ' The class behind c_money (ReadBaht: an amount as Thai text) is not in this source.
+    Dim c_money As Object
+
+    Dim str As String
 End Class

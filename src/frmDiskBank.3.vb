@@ -274,4 +274,8 @@ Partial Public Class frmDiskBank
         End If
 
     End Sub
+
+    Dim dsSumInc As New DataSet
+    Dim daSumInc As New Mydata(adoConn)
+    Dim TotalAmountInc As Double
 End Class

@@ -1758,4 +1758,20 @@ Partial Public Class frmDiskBank
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskSSF.
     Friend WithEvents ccmPeriod As System.Windows.Forms.ComboBox
+
+    Dim SEQD, SEQB As Integer
+    Dim dsPosRecord As New DataSet
+    Dim daPosRecord As New Mydata(adoConn)
+    Dim Hexagon, Hsbcnet, Authorization As String
+    Dim dsIncomeauto As New DataSet
+    Dim daIncomeauto As New Mydata(adoConn)
+    ' The code of this member is not in this source.
+    Private Sub GetPosRecord()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub GetFormatBank(ByVal F2 As String)
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub GetTMP_RptPelteno_O()
+    End Sub
 End Class

@@ -857,4 +857,5 @@ Partial Public Class frmDiskBank
 
 #End Region
 
+    Dim daRBank, daRAmt As New Mydata(adoConn)
 End Class

@@ -1340,7 +1340,7 @@ Partial Public Class frmDiskBankRet
         Dim fileaudit As String = Trim(txtDrive.Text) & "\" & "AccountError.txt"
         ' False overwrites the previous report, and Encoding.Default writes the system ANSI code
         ' page that Notepad reads by default.
-        W1 = New StreamWriter(fileaudit, False, System.Text.Encoding.Default)
+        W1 = New System.IO.StreamWriter(fileaudit, False, System.Text.Encoding.Default)
         ' Clearing drops rows from an earlier run; on the first run the table does not exist yet
         ' and the exception is ignored.
         Try
@@ -1384,4 +1384,24 @@ Partial Public Class frmDiskBankRet
         IsError = True
         W1.WriteLine(txt_WriteLine)
     End Sub
+
+    Dim dsPosRecord As New DataSet
+    Dim daPosRecord As New Mydata(adoConn)
+    Dim daRBank, daRAmt As New Mydata(adoConn)
+    ' The code of this member is not in this source.
+    Private Sub GetPosRecord()
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub GetFormatBank(ByVal F2 As String)
+    End Sub
+    ' The code of this member is not in this source.
+    Private Sub GetWhGroupNoCom()
+    End Sub
+
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Public IsError As Boolean
+    Private Function SqlText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
 End Class

@@ -13,6 +13,7 @@ Imports Janus.Windows.GridEX
 
 #End Region
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmDiskBankRet
     Inherits System.Windows.Forms.Form
 

@@ -218,7 +218,7 @@ Partial Public Class frmDiskPFAIA
 
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFKTC.
-    Private Sub WriteToExcel_New(ByVal TmpYMP As String)
+    Private Sub WriteToExcel_New(Optional ByVal TmpYMP As String = "")
         Dim oExcel As New Microsoft.Office.Interop.Excel.Application
         Dim daTb As New Mydata(adoConn)
         Dim dsTb As New DataSet

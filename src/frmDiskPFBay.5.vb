@@ -378,4 +378,6 @@ Partial Public Class frmDiskPFBay
     Dim TotalEmpStr As String
     Dim TotalPF As Double
     Dim TotalPFStr As String
+
+    Dim TotalP, LotNo As Integer
 End Class

@@ -2,6 +2,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports System.Data.SqlClient
 Imports System.Windows.Forms.Application
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmDiskPFBay
     Inherits System.Windows.Forms.Form
 

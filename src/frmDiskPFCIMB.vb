@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmDiskPFCIMB
     Inherits System.Windows.Forms.Form
 

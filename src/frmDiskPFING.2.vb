@@ -411,4 +411,6 @@ Partial Public Class frmDiskPFING
     Dim TotalEPF As Double
     Dim TotalPF As Double
     Dim TotalPFstr As String
+
+    Dim TotalP, LotNo As Integer
 End Class

@@ -361,4 +361,8 @@ Partial Public Class frmDiskPFKTC
     Dim TotalEmpCountstr As String
     Dim TotalEmpStr As String
     Dim TotalPFstr As String
+
+    Dim TotalP, LotNo As Integer
+    Dim EmpBDate_N, SDate_N, PFDate_N As Integer
+    Dim PF_policy As String
 End Class

@@ -437,4 +437,8 @@ Partial Public Class frmDiskPFNFS
     Dim TotalEPF As Double
     Dim TotalPF As Double
     Dim TotalPFstr As String
+
+    Dim TotalP, LotNo As Integer
+    Dim WDate As String
+    Dim PFCode2 As String
 End Class

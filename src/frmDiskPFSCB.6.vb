@@ -260,4 +260,6 @@ Partial Public Class frmDiskPFSCB
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
     Dim daBankName As Mydata
     Dim dsBankName As DataSet
+
+    Dim TotalFC, EmpFCTotal, ComFCTotal, AmountTotal As Double
 End Class

@@ -519,4 +519,6 @@ Partial Public Class frmDiskPFTFB
             cmbPerson2.DataSource = dsPersonID.Tables("PersonPayment")
         End If
     End Sub
+
+    Dim TmpForm As String
 End Class

@@ -537,4 +537,7 @@ Partial Public Class frmDiskSSF
     ' Members this part uses whose own copy is not in the source, taken from frmDiskBankRet, frmDiskPFAIA.
     Dim daPersonCode As Mydata
     Dim SEQ As Integer
+
+    Dim TmpBranchSSF As String
+    Dim daConfigCom, daEmpSSF, daComSSF, daIncomeSSF As New Mydata(adoConn)
 End Class

@@ -359,4 +359,11 @@ Partial Public Class frmDiskTax1
             MsgBox(Err.Description)
         End Try
     End Sub
+
+    Dim myText As String
+    Dim Addr3, Addr4, Addr5 As String
+    Dim dvPersonCode_D As DataView
+    ' The code of this member is not in this source.
+    Private Sub PrepareDetailData_NewALL()
+    End Sub
 End Class

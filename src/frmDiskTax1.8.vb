@@ -239,4 +239,6 @@ Partial Public Class frmDiskTax1
             chkSumTaxEmp.Visible = True
         End If
     End Sub
+
+    Dim CompanyTaxID As String
 End Class

@@ -1,5 +1,6 @@
 Imports Janus.Windows.GridEX
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmDiskTax1
     Inherits System.Windows.Forms.Form
 

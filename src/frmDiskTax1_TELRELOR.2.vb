@@ -449,4 +449,6 @@ Partial Public Class frmDiskTax1_TELRELOR
     Dim Line As String
     Dim TmpNoPay As String
     Dim TmpPerson As String
+
+    Dim daEmpTaxTELRELOR As New Mydata(adoConn)
 End Class

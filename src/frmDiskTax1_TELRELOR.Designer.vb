@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmDiskTax1_TELRELOR
     Inherits System.Windows.Forms.Form
 

@@ -528,4 +528,10 @@ Partial Public Class frmDiskTax3
         cmbPerson1.SetDataBinding(ds, "PersonPayment")
         cmbPerson2.SetDataBinding(ds, "PersonPayment")
     End Sub
+
+    Dim CompanyTaxID, CompanySSFID, CompanyAccID As String
+
+    Private Function SqlText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
 End Class

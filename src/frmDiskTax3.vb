@@ -651,4 +651,11 @@ Partial Public Class frmDiskTax3
     ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
     Friend WithEvents chk4020 As System.Windows.Forms.CheckBox
     Friend WithEvents chkSumTaxEmp As System.Windows.Forms.CheckBox
+
+    Dim myText As String
+    Dim Addr3, Addr4, Addr5 As String
+    Dim dvPersonCode_D As DataView
+    ' The code of this member is not in this source.
+    Private Sub PrepareDetailData_NewALL()
+    End Sub
 End Class

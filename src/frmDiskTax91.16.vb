@@ -1752,4 +1752,8 @@ Partial Public Class frmDiskTax91
     Dim TaxMonth As String
     Dim TaxRate As String
     Dim TaxYear As String
+
+    Dim FStatus As String
+    Dim FStatusSW As Integer
+    Dim SumINSPar As Double
 End Class

@@ -525,4 +525,5 @@ Partial Public Class frmDiskTax91
 
     End Sub
 
+    Dim CompanyTaxID, CompanySSFID, CompanyAccID As String
 End Class

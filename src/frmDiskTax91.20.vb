@@ -817,4 +817,6 @@ Partial Public Class frmDiskTax91
     Dim daSumCPS As New Mydata(adoConn)
     Dim ds91 As New DataSet
     Dim dsSumCPS As New DataSet
+
+    Dim MaxSSF_Pro As Double
 End Class

@@ -456,4 +456,10 @@ Partial Public Class frmDiskTax92
     Dim TaxMonth As String
     Dim TaxRate As String
     Dim TaxYear As String
+
+    Dim FStatus As String
+    Dim CompanyTaxID, CompanySSFID, CompanyAccID As String
+
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 End Class

@@ -419,4 +419,6 @@ Partial Public Class frmKTB_Check
     Dim dr2 As DataRow
     Private dscom As DataSet
     Dim dsName2 As DataSet
+
+    Dim txtBefore1, txtBefore2, txtAfter1, txtAfter2 As Double
 End Class

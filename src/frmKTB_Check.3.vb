@@ -176,4 +176,7 @@ Partial Public Class frmKTB_Check
     End Sub
 
 
+    ' The code of this member is not in this source.
+    Private Sub whereG(ByRef WhGroup As String, ByRef WhGroup2 As String)
+    End Sub
 End Class

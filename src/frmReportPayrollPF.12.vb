@@ -2086,7 +2086,7 @@ Partial Public Class FrmReportPayrollPF
         Try
             Dim Path As String = (Application.StartupPath & "\" & "PelberoComment.Txt")
             ' Overwrites the file as UTF-8. The write order must match the read order in LoadTxtP.
-            Dim sr As New StreamWriter(Path, False, Encoding.UTF8)
+            Dim sr As New System.IO.StreamWriter(Path, False, System.Text.Encoding.UTF8)
 
             sr.WriteLine(txtDateApprove.Text & "")
             sr.WriteLine(txtPayer.Text & "")
@@ -3252,4 +3252,25 @@ Partial Public Class FrmReportPayrollPF
                 End Try
         End Select
     End Function
+
+    Function ChangeMonthName(ByVal TmpMonth As Object) As String
+        Return New System.Globalization.CultureInfo("en-US").DateTimeFormat.GetMonthName(CInt(Val(TmpMonth & "")))
+    End Function
+    Function ChangeMonthNameL(ByVal TmpMonth As Object, ByVal TorE As String) As String
+        If TorE = "E" Then Return ChangeMonthName(TmpMonth)
+        Return New System.Globalization.CultureInfo("th-TH").DateTimeFormat.GetMonthName(CInt(Val(TmpMonth & "")))
+    End Function
+    Public TmpIDShow As Boolean
+    Dim TmpLangP As String
+    Dim EndDate As String
+    Dim CIEN As New System.Globalization.CultureInfo("en-US")
+    ' The code of this member is not in this source.
+    Private Sub GetName()
+    End Sub
+
+    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
+    Friend WithEvents ChkModify As System.Windows.Forms.CheckBox
+    Dim chkNameRPT As String
+    Friend WithEvents rdbSumP As System.Windows.Forms.RadioButton
+    Private showdate As Boolean
 End Class

@@ -1,4 +1,4 @@
-' This screen's code is not in this source: Bonus tax calculation (report screen, customer renteren).
+' This screen's code is not in this source: Bonus tax (the payroll report screen's tax-bonus button).
 Public Class frmBonusMoney
     Inherits System.Windows.Forms.Form
 End Class

@@ -217,7 +217,11 @@ Public Class Engine
                 results.Add(Fail(st.Arg, 102))
             Case "if"
                 Dim v = Scalar(st.Sql, pars)
-                If (CLng(v) <> 0) Xor (st.Arg = "not") Then results.AddRange(ExecuteBatch(st.Name, pars))
+                If (CLng(v) <> 0) Xor (st.Arg = "not") Then
+                    results.AddRange(ExecuteBatch(st.Name, pars))
+                ElseIf st.Columns.Count > 0 Then
+                    results.AddRange(ExecuteBatch(st.Columns(0).Sql, pars))
+                End If
             Case "createtable"
                 If fmtOnly Then Return
                 If ObjectExists(st.Name) Then
@@ -525,8 +529,9 @@ Public Class Engine
             For r = 0 To res.Rows.Count - 1
                 res.Rows(r)(i) = converted(r)
             Next
-            If c.Kind = ColKind.NVarChar AndAlso Not c.IsMax AndAlso res.Rows.Any(Function(x) TypeOf x(i) Is String AndAlso CStr(x(i)).Length > 4000) Then c.IsMax = True
-            If c.Kind = ColKind.VarBinary AndAlso Not c.IsMax AndAlso res.Rows.Any(Function(x) TypeOf x(i) Is Byte() AndAlso CType(x(i), Byte()).Length > 8000) Then c.IsMax = True
+            Dim col = i
+            If c.Kind = ColKind.NVarChar AndAlso Not c.IsMax AndAlso res.Rows.Any(Function(x) TypeOf x(col) Is String AndAlso CStr(x(col)).Length > 4000) Then c.IsMax = True
+            If c.Kind = ColKind.VarBinary AndAlso Not c.IsMax AndAlso res.Rows.Any(Function(x) TypeOf x(col) Is Byte() AndAlso CType(x(col), Byte()).Length > 8000) Then c.IsMax = True
         Next
     End Sub
 

@@ -56,7 +56,6 @@ Public Class Session
     Private packetSize As Integer = 4096
     Private engine As Engine
     Public Shared ReadOnly Collation As Byte() = {&H1E, &H4, &HD0, &H0, &H0} ' Thai_CI_AS, code page 874
-    Public Shared ReadOnly Thai As Encoding = Nothing
 
     Public Sub New(c As TcpClient)
         client = c
@@ -70,17 +69,26 @@ Public Class Session
                 Dim type As Byte, status As Byte
                 Dim msg = ReadMessage(type, status)
                 If msg Is Nothing Then Exit Do
-                Select Case type
-                    Case &H12 : Prelogin()
-                    Case &H10 : Login(msg)
-                    Case &H1 : SqlBatch(msg, status)
-                    Case &H3 : Rpc(msg, status)
-                    Case &HE : TransactionManager(msg, status)
-                    Case &H6
-                        Dim w As New TokenWriter()
-                        w.Done(&H20, 0, 0, &HFD)
-                        Send(w)
-                End Select
+                Try
+                    Select Case type
+                        Case &H12 : Prelogin()
+                        Case &H10 : Login(msg)
+                        Case &H1 : SqlBatch(msg, status)
+                        Case &H3 : Rpc(msg, status)
+                        Case &HE : TransactionManager(msg, status)
+                        Case &H6
+                            Dim w As New TokenWriter()
+                            w.Done(&H20, 0, 0, &HFD)
+                            Send(w)
+                    End Select
+                Catch ex As Exception When Not TypeOf ex Is IOException AndAlso Not TypeOf ex Is SocketException
+                    ' a request this server cannot read: an error for the client, the session goes on
+                    Console.Error.WriteLine("error: " & ex.ToString())
+                    Dim w As New TokenWriter()
+                    w.ErrorToken(50000, 1, 16, ex.Message)
+                    w.Done(2, 0, 0, &HFD)
+                    Send(w)
+                End Try
             Loop
         Catch ex As IOException
         Catch ex As SocketException
@@ -374,7 +382,8 @@ Public Class TdsReader
         Return ms.ToArray()
     End Function
 
-    Private Shared Function Text(data As Byte(), unicode As Boolean, coll As Byte()) As String
+    ' varchar parameters come in the code page of the collation the server announced (874).
+    Private Shared Function Text(data As Byte(), unicode As Boolean) As String
         If data Is Nothing Then Return Nothing
         If unicode Then Return Encoding.Unicode.GetString(data)
         Return Encoding.GetEncoding(874).GetString(data)
@@ -459,7 +468,7 @@ Public Class TdsReader
                 End If
                 If data Is Nothing Then Return DBNull.Value
                 If coll Is Nothing Then Return data
-                Return Text(data, t = &HE7 OrElse t = &HEF, coll)
+                Return Text(data, t = &HE7 OrElse t = &HEF)
             Case &H23, &H63, &H22
                 I32()
                 Dim coll As Byte() = Nothing
@@ -468,7 +477,7 @@ Public Class TdsReader
                 If n = -1 Then Return DBNull.Value
                 Dim data = Take(n)
                 If t = &H22 Then Return data
-                Return Text(data, t = &H63, coll)
+                Return Text(data, t = &H63)
             Case Else
                 Throw New NotSupportedException("parameter type 0x" & t.ToString("X2"))
         End Select

@@ -190,7 +190,8 @@ Public Module Translator
         Select Case w
             Case "SELECT"
                 If prev = "UNION" OrElse prev = "ALL" OrElse prev = "AS" OrElse prev = "EXCEPT" OrElse prev = "INTERSECT" Then Return False
-                If first = "INSERT" OrElse first = "CREATE" OrElse first = "IF" Then Return False
+                If first = "INSERT" Then Return cur.Any(Function(x) x.U = "VALUES") ' INSERT ... VALUES (...) SELECT @@IDENTITY
+                If first = "CREATE" Then Return cur.Count > 1 AndAlso cur(1).U = "TABLE"
                 Return True
             Case "SET"
                 If first = "UPDATE" Then Return cur.Any(Function(x) x.U = "SET")
@@ -201,10 +202,6 @@ Public Module Translator
                 Return True
             Case "UPDATE", "DELETE"
                 If prev = "ON" Then Return False
-                Return True
-            Case "ELSE"
-                Return True
-            Case "BEGIN", "COMMIT", "ROLLBACK"
                 Return True
             Case Else
                 Return True
@@ -282,7 +279,17 @@ Public Module Translator
         Dim cond = toks.GetRange(i + 2, close - i - 2)
         Dim rest = toks.Skip(close + 1).ToList()
         Dim st As New Stmt With {.Kind = "if", .Arg = If(neg, "not", ""), .Sql = "SELECT EXISTS (" & Join(Expr(cond)) & ")"}
-        st.Name = Join(rest)
+        ' IF ... statement ELSE statement: the ELSE outside CASE ... END and parentheses
+        Dim d = 0, cases = 0, elseAt = -1
+        For k = 0 To rest.Count - 1
+            If rest(k).T = "(" Then d += 1
+            If rest(k).T = ")" Then d -= 1
+            If rest(k).U = "CASE" Then cases += 1
+            If rest(k).U = "END" AndAlso cases > 0 Then cases -= 1
+            If d = 0 AndAlso cases = 0 AndAlso rest(k).U = "ELSE" Then elseAt = k : Exit For
+        Next
+        st.Name = Join(If(elseAt < 0, rest, rest.Take(elseAt)))
+        If elseAt >= 0 Then st.Columns.Add(New ColDef With {.Sql = Join(rest.Skip(elseAt + 1))})
         Return st
     End Function
 
@@ -823,6 +830,17 @@ Public Module Translator
         Dim q = """" & aliasName & """"
         Dim fromSql = Join(Expr(New List(Of Tok) From {W("FROM")}.Concat(fromToks).ToList()))
         Dim whereSql = If(whereAt >= 0, "(" & Join(Expr(whereToks)) & ")", "1")
+        If table Is Nothing Then
+            ' the target is not in FROM: its columns are the outer row's
+            Dim u As New StringBuilder("UPDATE " & q & " SET ")
+            For Each a In assigns
+                Dim eq = a.FindIndex(Function(x) x.T = "=")
+                If a IsNot assigns(0) Then u.Append(", ")
+                u.Append(Join(New List(Of Tok) From {a(eq - 1)}) & " = (SELECT " & Join(Expr(a.Skip(eq + 1).ToList())) & " " & fromSql & " WHERE " & whereSql & " LIMIT 1)")
+            Next
+            u.Append(" WHERE EXISTS (SELECT 1 " & fromSql & " WHERE " & whereSql & ")")
+            Return u.ToString()
+        End If
         Dim res As New StringBuilder("UPDATE """ & table & """ AS __t SET ")
         Dim firstA = True
         For Each a In assigns
@@ -847,7 +865,7 @@ Public Module Translator
             Return "DELETE FROM " & Join(Expr(rest))
         End If
         Dim fromToks = t.GetRange(fromAt + 1, If(whereAt >= 0, whereAt, t.Count) - fromAt - 1)
-        Dim table = FindTableOfAlias(fromToks, target)
+        Dim table = If(FindTableOfAlias(fromToks, target), target)
         Dim whereSql = If(whereAt >= 0, " WHERE " & Join(Expr(t.Skip(whereAt + 1).ToList())), "")
         Return "DELETE FROM """ & table & """ WHERE rowid IN (SELECT """ & target & """.rowid " & Join(Expr(New List(Of Tok) From {W("FROM")}.Concat(fromToks).ToList())) & whereSql & ")"
     End Function
@@ -860,8 +878,10 @@ Public Module Translator
             If nk < fromToks.Count AndAlso fromToks(nk).IsIdent AndAlso String.Equals(fromToks(nk).Name, aliasName, StringComparison.OrdinalIgnoreCase) AndAlso (k = 0 OrElse fromToks(k - 1).T <> ".") Then
                 If fromToks(k).U <> "JOIN" AndAlso fromToks(k).U <> "ON" Then Return fromToks(k).Name
             End If
+            ' the table itself, without an alias
+            If String.Equals(fromToks(k).Name, aliasName, StringComparison.OrdinalIgnoreCase) AndAlso (k = 0 OrElse fromToks(k - 1).T <> ".") AndAlso (k + 1 >= fromToks.Count OrElse fromToks(k + 1).T <> ".") Then Return fromToks(k).Name
         Next
-        Return aliasName
+        Return Nothing
     End Function
 
     Private Function IndexAt0(t As List(Of Tok), word As String, start As Integer) As Integer
