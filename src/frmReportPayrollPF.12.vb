@@ -3261,6 +3261,7 @@ Partial Public Class FrmReportPayrollPF
         Return New System.Globalization.CultureInfo("th-TH").DateTimeFormat.GetMonthName(CInt(Val(TmpMonth & "")))
     End Function
     Public TmpIDShow As Boolean
+    Public TmpComCode_tis As String
     Dim TmpLangP As String
     Dim EndDate As String
     Dim CIEN As New System.Globalization.CultureInfo("en-US")

@@ -1,7 +1,6 @@
-' Stand-in for Microsoft SQL Server: one session's databases in SQLite, the T-SQL functions SQLite lacks,
-' the catalogue of declared T-SQL column types (for COLMETADATA and browse mode) and sysprocesses.
-Imports System.Globalization
-Imports System.Security.Cryptography
+' Stand-in for Microsoft SQL Server: one session's work on SQLite (one file per database name), its
+' transactions, the catalogue of declared T-SQL column types (for COLMETADATA and browse mode) and
+' master.dbo.sysprocesses from the live sessions.
 
 Public Class Engine
     Private Shared ReadOnly Sessions As New List(Of Engine)

@@ -1,8 +1,6 @@
 ' Stand-in for Microsoft SQL Server: the T-SQL functions SQLite lacks, as SQLite functions, and the
 ' date collation that makes dates in any literal form compare as dates.
 ' dbo.date1 / dbo.date2 (the program's own database functions, see db/schema.sql) are here too.
-Imports System.Globalization
-Imports System.Security.Cryptography
 
 Public Module Functions
     Private ReadOnly Inv As CultureInfo = CultureInfo.InvariantCulture

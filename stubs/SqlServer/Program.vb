@@ -2,9 +2,6 @@
 ' (PRELOGIN without TLS, LOGIN7, SQL batches, RPC sp_executesql, transaction-manager requests,
 ' attention) that hands every statement, translated from T-SQL, to SQLite (Engine.vb, Translator.vb).
 ' Start: dotnet run --project stubs/SqlServer -- --port 1433 --data <dir> [--schema db/schema.sql]
-Imports System.Net
-Imports System.Net.Sockets
-Imports System.Threading
 
 Module Program
     Public DataDir As String

@@ -1,6 +1,5 @@
 ' Stand-in for Microsoft SQL Server: turns the T-SQL the program sends into SQLite statements.
 ' A token-level translator, not a full parser: it handles the forms the program uses.
-Imports System.Text.RegularExpressions
 
 Public Enum TokKind
     Word
