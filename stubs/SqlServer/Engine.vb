@@ -145,6 +145,7 @@ Public Class Engine
     ' ------------------------------------------------------------ batches
     Public Function ExecuteBatch(text As String, pars As Dictionary(Of String, Object)) As List(Of Result)
         Dim results As New List(Of Result)
+        Console.Error.WriteLine("TRACE " & fmtOnly & " | " & text) 'TRACEX
         Dim stmts As List(Of List(Of Tok))
         Try
             stmts = Translator.Split(text)
