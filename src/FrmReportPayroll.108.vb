@@ -393,7 +393,7 @@ Partial Public Class FrmReportPayroll
                 Me.cry1.ReportFileName = System.Windows.Forms.Application.StartupPath & "\ReportPayroll\AllocateSum_Quadatia.rpt"
             End If
 
-            Me.cry1.Formulas(124) = "Lang = '" & ModulClass.Lan & "'"
+            Me.cry1.Formulas(124) = "Lang = '" & ModulClass.Lang & "'"
             Me.cry1.Formulas(200) = "TigerNo =  '1'"
             Me.cry1.Formulas(201) = "ISONo =  '2' "
 

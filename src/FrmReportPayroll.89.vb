@@ -2,6 +2,7 @@ Option Compare Text
 
 Imports System.Globalization
 Imports Tiger
+Imports Mydata = PayrollNet.DataClass.Mydata
 Imports System.IO
 
 Partial Public Class FrmReportPayroll

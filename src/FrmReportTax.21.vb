@@ -1,5 +1,6 @@
 Option Compare Text
 Imports Tiger
+Imports Mydata = PayrollNet.DataClass.Mydata
 Imports Tiger.Common
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form

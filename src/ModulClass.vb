@@ -1329,7 +1329,7 @@ L0:
         Resume Next
     End Sub
 
-    Public Sub SaveLogFile(ByVal TmpPersonCode As String, ByVal TmpPos As Integer, ByVal TmpEditType As String, ByVal TmpOldValue As String, ByVal TmpNewValue As String, ByVal TmpMem As String)
+    Public Sub SaveLogFile(ByVal TmpPersonCode As String, ByVal TmpPos As Integer, ByVal TmpEditType As String, Optional ByVal TmpOldValue As String = "", Optional ByVal TmpNewValue As String = "", Optional ByVal TmpMem As String = "")
 
         sqlStr = " Insert into PRT_LogFile (PersonCode, EditType, OldValue, NewValue, UserName, LUP , Mem , ComName , CompanyName , companyID ) values ('" & Replace(TmpPersonCode, "'", "''") & "'  , '" & Replace(TmpEditType, "'", "''") & "'   , '" & Replace(TmpOldValue, "'", "''") & "'  ,  '" & Replace(TmpNewValue, "'", "''") & "' , '" & Replace(UserName, "'", "''") & "'  , '" & ConvertDateTime(Now) & "'  , '" & Replace(TmpMem, "'", "''") & "' , '" & Replace(ComName, "'", "''") & "'  , '" & Replace(CompanyNameT, "'", "''") & "', '" & CompanyID & "' )  "
         cmdExecute(sqlStr)
