@@ -1610,7 +1610,7 @@ CREATE TABLE [dbo].[PRM_GroupReport] (
 GO
 
 CREATE TABLE [dbo].[PRM_PayType] (
-    [PayTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [PayTypeID] varchar(1) NOT NULL,
     [PayTypeNameE] nvarchar(255) NULL,
     [PayTypeNameT] nvarchar(255) NULL,
     CONSTRAINT [PK_PRM_PayType] PRIMARY KEY ([PayTypeID])

@@ -145,7 +145,6 @@ Public Class Engine
     ' ------------------------------------------------------------ batches
     Public Function ExecuteBatch(text As String, pars As Dictionary(Of String, Object)) As List(Of Result)
         Dim results As New List(Of Result)
-        Console.Error.WriteLine("TRACE " & fmtOnly & " | " & text) 'TRACEX
         Dim stmts As List(Of List(Of Tok))
         Try
             stmts = Translator.Split(text)
@@ -159,6 +158,7 @@ Public Class Engine
             results.Add(Fail("Incorrect syntax: " & ex.Message, 102))
             Return results
         End Try
+        Dim f = fmtOnly, b = noBrowse
         For Each toks In stmts
             Dim before = results.Count
             Try
@@ -168,9 +168,26 @@ Public Class Engine
                 Console.Error.WriteLine("error: " & ex.Message & " | " & Translator.Join(toks))
                 results.Add(SqlError(ex))
             End Try
-            If results.Skip(before).Any(Function(x) x.ErrorMessage IsNot Nothing) Then Exit For
+            If results.Skip(before).Any(Function(x) x.ErrorMessage IsNot Nothing) Then
+                ' SQL Server would reject such a batch whole: no SET FMTONLY ON of it stays behind
+                fmtOnly = f
+                noBrowse = b
+                Exit For
+            End If
         Next
         Return results
+    End Function
+
+    ' sp_executesql: the SET options made inside it end with it, as in SQL Server (SqlCommandBuilder's
+    ' "SET FMTONLY ON; select ..." with parameters comes without the SET FMTONLY OFF).
+    Public Function ExecuteSql(text As String, pars As Dictionary(Of String, Object)) As List(Of Result)
+        Dim f = fmtOnly, b = noBrowse
+        Try
+            Return ExecuteBatch(text, pars)
+        Finally
+            fmtOnly = f
+            noBrowse = b
+        End Try
     End Function
 
     ' SQLite's messages in SQL Server's words where the meaning is the same.
@@ -440,6 +457,11 @@ Public Class Engine
                 End If
                 If declared Is Nothing Then declared = TryCast(row("DataTypeName"), String)
             End If
+            ' select @@identity / SCOPE_IDENTITY(): numeric(38, 0) without a name, as SQL Server gives it
+            If declared Is Nothing AndAlso String.Equals(c.Name, "last_insert_rowid()", StringComparison.OrdinalIgnoreCase) Then
+                c.Name = ""
+                declared = "numeric(38,0)"
+            End If
             SetKind(c, declared)
             cols.Add(c)
         Next
@@ -462,7 +484,8 @@ Public Class Engine
             args = t.Substring(t.IndexOf("("c) + 1).TrimEnd(")"c)
         End If
         Select Case baseName
-            Case "int", "smallint", "tinyint", "integer" : c.Kind = ColKind.Int
+            Case "int", "smallint", "integer" : c.Kind = ColKind.Int
+            Case "tinyint" : c.Kind = ColKind.TinyInt
             Case "bigint" : c.Kind = ColKind.BigInt
             Case "numeric", "decimal"
                 c.Kind = ColKind.Decimal
@@ -509,7 +532,7 @@ Public Class Engine
                     Exit For
                 End Try
             Next
-            If Not ok AndAlso c.Kind = ColKind.Int Then
+            If Not ok AndAlso (c.Kind = ColKind.Int OrElse c.Kind = ColKind.TinyInt) Then
                 c.Kind = ColKind.BigInt
                 ok = True
                 For r = 0 To res.Rows.Count - 1
@@ -570,6 +593,11 @@ Public Class Engine
             Case ColKind.BigInt
                 If TypeOf v Is String Then v = Double.Parse(CStr(v), Inv)
                 Return If(TypeOf v Is Double, CLng(Math.Truncate(CDbl(v))), CLng(v))
+            Case ColKind.TinyInt
+                If TypeOf v Is String Then v = Double.Parse(CStr(v), Inv)
+                Dim l = If(TypeOf v Is Double, CLng(Math.Truncate(CDbl(v))), CLng(v))
+                If l > 255 OrElse l < 0 Then Throw New OverflowException()
+                Return CByte(l)
             Case ColKind.Decimal
                 If TypeOf v Is String Then Return Decimal.Parse(CStr(v), NumberStyles.Float, Inv)
                 If TypeOf v Is Double Then Return CDec(CDbl(v))

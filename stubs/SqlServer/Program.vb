@@ -103,7 +103,7 @@ Public Class Session
         Do
             If Not ReadExact(header, 8) Then Return Nothing
             type = header(0)
-            status = header(1)
+            If ms.Length = 0 Then status = header(1) ' RESETCONNECTION comes in the first packet
             Dim len = (CInt(header(2)) << 8) Or header(3)
             Dim body(len - 9) As Byte
             If len > 8 AndAlso Not ReadExact(body, len - 8) Then Return Nothing
@@ -258,12 +258,13 @@ Public Class Session
         For i = 2 To values.Count - 1
             pars(values(i).Key) = values(i).Value
         Next
-        Dim results = engine.ExecuteBatch(sql, pars)
+        Dim results = engine.ExecuteSql(sql, pars)
         WriteResults(w, results, True)
         Send(w)
     End Sub
 
     Private Sub TransactionManager(msg As Byte(), status As Byte)
+        If (status And 8) <> 0 Then engine.ResetConnection() ' a pooled connection's first request
         Dim p = SkipHeaders(msg)
         Dim req = BitConverter.ToUInt16(msg, p)
         Dim w As New TokenWriter()

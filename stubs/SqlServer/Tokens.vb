@@ -3,6 +3,7 @@
 Public Enum ColKind
     Int
     BigInt
+    TinyInt
     [Decimal]
     Float
     Real
@@ -122,6 +123,7 @@ Public Class TokenWriter
             Select Case c.Kind
                 Case ColKind.Int : U8(&H26) : U8(4)
                 Case ColKind.BigInt : U8(&H26) : U8(8)
+                Case ColKind.TinyInt : U8(&H26) : U8(1)
                 Case ColKind.Decimal : U8(&H6A) : U8(DecimalSize(c.Precision)) : U8(c.Precision) : U8(c.Scale)
                 Case ColKind.Float : U8(&H6D) : U8(8)
                 Case ColKind.Real : U8(&H6D) : U8(4)
@@ -186,6 +188,8 @@ Public Class TokenWriter
                     If isNull Then U8(0) Else U8(4) : I32(CInt(v))
                 Case ColKind.BigInt
                     If isNull Then U8(0) Else U8(8) : I64(CLng(v))
+                Case ColKind.TinyInt
+                    If isNull Then U8(0) Else U8(1) : U8(CByte(v))
                 Case ColKind.Decimal
                     If isNull Then
                         U8(0)

@@ -67,6 +67,11 @@ Public Module Translator
     Private ReadOnly ClauseEnd As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "WHERE", "GROUP", "ORDER", "HAVING", "UNION", "EXCEPT", "INTERSECT", "LIMIT", "SET"}
 
+    ' SQLite keywords that SQLite takes for no identifier and T-SQL does not reserve: names, quoted.
+    Private ReadOnly SqliteOnlyKeywords As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
+        "LIMIT", "ISNULL", "NOTNULL", "NOTHING", "RAISE", "RETURNING", "DEFERRABLE", "CAST",
+        "USING", "GLOB", "REGEXP", "MATCH", "INDEXED", "NATURAL"}
+
     ' ---------------------------------------------------------------- tokens
     Public Function Tokenize(s As String) As List(Of Tok)
         Dim r As New List(Of Tok)
@@ -123,7 +128,14 @@ Public Module Translator
             ElseIf IsIdentChar(c) OrElse c = "#"c Then
                 Dim st = i
                 While i < n AndAlso (IsIdentChar(s(i)) OrElse s(i) = "#"c) : i += 1 : End While
-                r.Add(New Tok(TokKind.Word, s.Substring(st, i - st)))
+                Dim word = s.Substring(st, i - st)
+                Dim j = i
+                While j < n AndAlso Char.IsWhiteSpace(s(j)) : j += 1 : End While
+                If SqliteOnlyKeywords.Contains(word) AndAlso (j >= n OrElse s(j) <> "("c) Then
+                    r.Add(New Tok(TokKind.Quoted, """" & word & """")) ' a column named Limit
+                Else
+                    r.Add(New Tok(TokKind.Word, word))
+                End If
             Else
                 Dim two = If(i + 1 < n, s.Substring(i, 2), "")
                 If two = "<>" OrElse two = "<=" OrElse two = ">=" OrElse two = "!=" OrElse two = "!<" OrElse two = "!>" OrElse two = "||" Then
@@ -334,7 +346,36 @@ Public Module Translator
         toks = Joins(toks)
         toks = Plus(toks)
         NumericLiterals(toks)
-        Return toks
+        Return BitLiterals(toks)
+    End Function
+
+    ' col = 'True' / 'False' (also <>, !=): T-SQL converts the text for a bit column, SQLite would not.
+    ' A bit holds an integer, so: (col = 'True' OR typeof(col) = 'integer' AND col = 1).
+    Private Function BitLiterals(toks As List(Of Tok)) As List(Of Tok)
+        Dim r As New List(Of Tok)
+        For i = 0 To toks.Count - 1
+            Dim t = toks(i)
+            Dim v = t.T.ToLowerInvariant()
+            If t.Kind = TokKind.Str AndAlso (v = "'true'" OrElse v = "'false'") AndAlso i >= 2 AndAlso
+                {"=", "<>", "!="}.Contains(toks(i - 1).T) AndAlso toks(i - 2).IsIdent AndAlso Not IsBoundary(toks(i - 2)) AndAlso r.Count >= 2 Then
+                Dim col As New List(Of Tok) From {toks(i - 2)}
+                Dim k = i - 3
+                While k >= 1 AndAlso toks(k).T = "." AndAlso toks(k - 1).IsIdent
+                    col.InsertRange(0, {toks(k - 1), toks(k)})
+                    k -= 2
+                End While
+                r.RemoveRange(r.Count - col.Count - 1, col.Count + 1)
+                Dim e As New List(Of Tok) From {O("(")}
+                e.AddRange(col) : e.Add(O("=")) : e.Add(t) : e.Add(W("OR")) : e.Add(W("typeof")) : e.Add(O("("))
+                e.AddRange(col) : e.Add(O(")")) : e.Add(O("=")) : e.Add(S("integer")) : e.Add(W("AND"))
+                e.AddRange(col) : e.Add(O("=")) : e.Add(New Tok(TokKind.Num, If(v = "'true'", "1", "0"))) : e.Add(O(")"))
+                If toks(i - 1).T <> "=" Then r.Add(W("NOT"))
+                r.AddRange(e)
+            Else
+                r.Add(t)
+            End If
+        Next
+        Return r
     End Function
 
     ' f(...) >= '5' where f gives a number: T-SQL converts the text to the number, SQLite would not.
