@@ -7,7 +7,7 @@ Partial Public Class FrmConfigperBonus
     ''' Nothing runs unless both limit combos hold non-blank text. Both employee-type branches make
     ''' the same calls, so the type text never changes which refresh runs.
     ''' </summary>
-    Private Sub mccEmpType_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccEmpType_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccEmpType.CloseUp
         If Trim(cmbLimit1.Text) = "" Or Trim(cmbLimit2.Text) = "" Then
         Else
             If mccEmpType.Text <> "" Then
@@ -44,7 +44,7 @@ Partial Public Class FrmConfigperBonus
         End If
     End Sub
 
-    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
         ' A lone digit is numeric; '.' and '-' are not. Control keys such as Backspace still pass,
         ' so the box stays editable.
         If Not IsNumeric(e.KeyChar) Then
@@ -54,7 +54,7 @@ Partial Public Class FrmConfigperBonus
         End If
     End Sub
 
-    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox2.KeyPress
         If Not IsNumeric(e.KeyChar) Then
             If Not Char.IsControl(e.KeyChar) Then
                 e.Handled = True
@@ -66,7 +66,7 @@ Partial Public Class FrmConfigperBonus
     ''' CheckedChanged fires on check and uncheck, so each block acts only when its own radio is
     ''' checked. Text boxes are not trimmed here, unlike the combo tests.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked = True And TextBox1.Text = "" And TextBox2.Text = "" And cmbPeriod.Text = "" Then
             getpersonstr()
         ElseIf RadioButton1.Checked = True And TextBox1.Text = "" And TextBox2.Text = "" And cmbPeriod.Text <> "" Then
@@ -107,7 +107,7 @@ Partial Public Class FrmConfigperBonus
     ''' Same rules as mccEmpType_CloseUp; change both together so the two events pick the same
     ''' refresh.
     ''' </summary>
-    Private Sub mccEmpType_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccEmpType_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccEmpType.ValueChanged
 
         If Trim(cmbLimit1.Text) = "" Or Trim(cmbLimit2.Text) = "" Then
         Else
@@ -147,7 +147,7 @@ Partial Public Class FrmConfigperBonus
     End Sub
 
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         ' ShowDialog blocks this form until the import dialog closes; its result is not read.
         Dim fg As New frmImportGrade
         fg.ShowDialog()

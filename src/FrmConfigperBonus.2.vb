@@ -230,7 +230,7 @@ Partial Public Class FrmConfigperBonus
         End If
         
     End Sub
-    Private Sub Frmpersontest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frmpersontest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         ' For a Ck_TypeProgram_Eco value of 2 or 3, Button1 and Button8 are hidden before any data

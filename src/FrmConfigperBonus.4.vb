@@ -141,7 +141,7 @@ Partial Public Class FrmConfigperBonus
     End Sub
 
 
-    Private Sub cmbLimit2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbLimit2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLimit2.ValueChanged
         If Trim(cmbLimit2.Text) = "" Then
             Call getpersonstr()
         ElseIf Trim(cmbLimit2.Text) <> "" And Trim(cmbPeriod.Text) <> "" Then
@@ -205,7 +205,7 @@ Partial Public Class FrmConfigperBonus
     End Sub
 
 
-    Private Sub mcc_Company_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mcc_Company_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mcc_Company.ValueChanged
         ' The company list is reloaded into Grid5allow only while comp is True.
         If comp = True Then
             Call compa()
@@ -345,7 +345,7 @@ Partial Public Class FrmConfigperBonus
         End Try
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim dr As DataRow
         Dim j As Integer
 
@@ -385,7 +385,7 @@ Partial Public Class FrmConfigperBonus
     End Sub
 
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim dr As DataRow
         Dim i As Integer
 
@@ -418,7 +418,7 @@ Partial Public Class FrmConfigperBonus
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' The save is skipped only when the grid is empty and no year is chosen. Either one alone
         ' lets it continue.
         If GridEX4.RowCount = 0 And cmbYear.Text = "" Then
@@ -439,7 +439,7 @@ Partial Public Class FrmConfigperBonus
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Me.Close()
     End Sub
 

@@ -8,7 +8,7 @@ Partial Public Class FrmConfigperBonus
     Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents Button4 As System.Windows.Forms.Button
 
-    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
         ' The first three checks leave the list as it is while the filters are only partly filled
         ' in.
         If Not Trim(TextBox2.Text) = "" And cmbGroup.Text = "" And cmbLimit1.Text = "" And cmbLimit2.Text = "" And mccEmpType.Text = "" And cmbYear.Text = "" And cmbMonth.Text = "" And cmbPeriod.Text = "" Then
@@ -45,7 +45,7 @@ Partial Public Class FrmConfigperBonus
     End Sub
 
 
-    Private Sub Button27_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button27_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button27.Click
         'แถวบน
         Dim Row As DataRow
         If MultiColumnCombo1.Text = "" Then
@@ -118,7 +118,7 @@ Partial Public Class FrmConfigperBonus
         MultiColumnCombo1.DataSource = ds.Tables("Bonusrate")
     End Sub
 
-    Private Sub cmbYear_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbYear_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbYear.SelectedValueChanged
         ' Month is enabled only once a year is picked, and period only once a month is picked.
         cmbMonth.Enabled = True
         ' The lists reload only when year, month and period are all filled in.
@@ -128,7 +128,7 @@ Partial Public Class FrmConfigperBonus
         End If
     End Sub
 
-    Private Sub cmbMonth_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbMonth_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedValueChanged
         cmbPeriod.Enabled = True
         If Not cmbYear.Text = "" And Not cmbMonth.Text = "" And Not cmbPeriod.Text = "" Then
             getgrid4()
@@ -136,7 +136,7 @@ Partial Public Class FrmConfigperBonus
         End If
     End Sub
 
-    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPeriod.SelectedValueChanged
         ' Nothing reloads or gets enabled until a period is chosen.
         If cmbPeriod.Text = "" Then
             Exit Sub
@@ -170,7 +170,7 @@ Partial Public Class FrmConfigperBonus
         openblock()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim i As Integer
 
 
@@ -220,7 +220,7 @@ Partial Public Class FrmConfigperBonus
         Next
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' Pending grid edits are committed first so they are not lost when every rate is
         ' overwritten below.
         GridEX4.UpdateData()
@@ -262,16 +262,16 @@ Partial Public Class FrmConfigperBonus
         CType(GridEX4.DropDowns(3), GridEX).SetDataBinding(ds, "Unit")
     End Sub
 
-    Private Sub GridEX5_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX5_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX5.FormattingRow
         ' Only the shown text changes. The code and name columns keep their own values.
         e.Row.Cells.Item("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("InitialT").Text & "  " & e.Row.Cells("FnameT").Text & "    " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub GridEX4_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX4_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX4.FormattingRow
         e.Row.Cells.Item("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("InitialT").Text & "  " & e.Row.Cells("FnameT").Text & "    " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         If Trim(TextBox1.Text) = "" And Not cmbGroup.Text = "" And cmbLimit1.Text = "" And cmbLimit2.Text = "" Then
             Exit Sub
         ElseIf Trim(TextBox1.Text) = "" And Not Trim(TextBox2.Text) = "" Then
@@ -301,7 +301,7 @@ Partial Public Class FrmConfigperBonus
         End If
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim chksetupPR As String
         sqlStr = " select distinct setuppr from com_company where  id_Company = " & CompanyID & "  "
         Try
@@ -330,7 +330,7 @@ Partial Public Class FrmConfigperBonus
 
     End Sub
 
-    Private Sub cmbLimit1_ValueChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbLimit1_ValueChanged1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbLimit1.ValueChanged
 
         ' Clearing the limit still reloads the employee list. The period grid is refreshed only
         ' when a period is set.

@@ -450,7 +450,7 @@ Partial Public Class FrmConfigperBonus
     ''' Maps the chosen group to its table and filter column, then reloads the pickers; codes
     ''' outside 1 to 11 change nothing.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
 
         ' Val reads leading digits and gives 0 when the text doesn't start with a number. CInt
         ' then rounds the result, so "3abc" becomes 3, "2.6" becomes 3, and "abc" becomes 0. A 0

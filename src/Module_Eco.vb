@@ -2,7 +2,7 @@
 ''' The edition of the program and the menu rights of the Eco main windows.
 ''' Menus: ADM_Menu_Eco (Menu_Code = control name) and ADM_ckMenu_Eco (ID_User, ID_Menu, ckView).
 ''' Reports: ADM_Report_Eco (Report_Code = control name) and ADM_ckReport_Eco (ID_User, ID_Report,
-''' View_Report). A user with no rights rows at all sees every entry, as in the Cyber window.
+''' View_Report). A user with no rights rows sees every entry, as in the Cyber window.
 ''' </summary>
 Module Module_Eco
 
@@ -10,22 +10,19 @@ Module Module_Eco
     Public Ck_TypeProgram_Eco As Integer = 1
 
     Private dtMenu As DataTable
-    Private MenuAll As Boolean = True
+    Private dtMenuRight As DataTable
     Private dtReport As DataTable
-    Private ReportAll As Boolean = True
+    Private dtReportRight As DataTable
 
     ''' <summary>Loads the menus of program Prog with the rights of user ID_User.</summary>
     Public Sub Menu_ByUser(ByVal Prog As String, ByVal ID_User As String)
-        dtMenu = QueryTable("SELECT ADM_Menu_Eco.Menu_Code, ADM_Menu_Eco.Menu_NameT, ADM_Menu_Eco.Menu_NameE, ADM_ckMenu_Eco.ckView " & _
-                            "FROM ADM_Menu_Eco LEFT OUTER JOIN ADM_ckMenu_Eco ON ADM_ckMenu_Eco.ID_Menu = ADM_Menu_Eco.ID_Menu AND ADM_ckMenu_Eco.ID_User = @user " & _
-                            "WHERE ADM_Menu_Eco.Menu_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
-        Dim n As DataTable = QueryTable("SELECT COUNT(*) AS N FROM ADM_ckMenu_Eco INNER JOIN ADM_Menu_Eco ON ADM_ckMenu_Eco.ID_Menu = ADM_Menu_Eco.ID_Menu " & _
-                                        "WHERE ADM_ckMenu_Eco.ID_User = @user AND ADM_Menu_Eco.Menu_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
-        MenuAll = (n Is Nothing OrElse Val(n.Rows(0)("N") & "") = 0)
+        dtMenu = QueryTable("SELECT Menu_Code, Menu_NameT, Menu_NameE FROM ADM_Menu_Eco WHERE Menu_Prog = @prog", "@prog", Prog)
+        dtMenuRight = QueryTable("SELECT ADM_Menu_Eco.Menu_Code, ADM_ckMenu_Eco.ckView FROM ADM_ckMenu_Eco INNER JOIN ADM_Menu_Eco ON ADM_ckMenu_Eco.ID_Menu = ADM_Menu_Eco.ID_Menu " & _
+                                 "WHERE ADM_ckMenu_Eco.ID_User = @user AND ADM_Menu_Eco.Menu_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
     End Sub
 
     Public Function Menu_View(ByVal Menu_Code As String) As Boolean
-        Return RightOf(dtMenu, MenuAll, "Menu_Code", Menu_Code, "ckView")
+        Return RightOf(dtMenuRight, "Menu_Code", Menu_Code, "ckView")
     End Function
 
     ''' <summary>The English caption of a menu entry.</summary>
@@ -35,16 +32,13 @@ Module Module_Eco
 
     ''' <summary>Loads the reports of program Prog with the rights of user ID_User.</summary>
     Public Sub Report_ByUser(ByVal Prog As String, ByVal ID_User As String)
-        dtReport = QueryTable("SELECT ADM_Report_Eco.Report_Code, ADM_Report_Eco.Report_NameT, ADM_Report_Eco.Report_NameE, ADM_ckReport_Eco.View_Report " & _
-                              "FROM ADM_Report_Eco LEFT OUTER JOIN ADM_ckReport_Eco ON ADM_ckReport_Eco.ID_Report = ADM_Report_Eco.ID_Report AND ADM_ckReport_Eco.ID_User = @user " & _
-                              "WHERE ADM_Report_Eco.Report_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
-        Dim n As DataTable = QueryTable("SELECT COUNT(*) AS N FROM ADM_ckReport_Eco INNER JOIN ADM_Report_Eco ON ADM_ckReport_Eco.ID_Report = ADM_Report_Eco.ID_Report " & _
-                                        "WHERE ADM_ckReport_Eco.ID_User = @user AND ADM_Report_Eco.Report_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
-        ReportAll = (n Is Nothing OrElse Val(n.Rows(0)("N") & "") = 0)
+        dtReport = QueryTable("SELECT Report_Code, Report_NameT, Report_NameE FROM ADM_Report_Eco WHERE Report_Prog = @prog", "@prog", Prog)
+        dtReportRight = QueryTable("SELECT ADM_Report_Eco.Report_Code, ADM_ckReport_Eco.View_Report FROM ADM_ckReport_Eco INNER JOIN ADM_Report_Eco ON ADM_ckReport_Eco.ID_Report = ADM_Report_Eco.ID_Report " & _
+                                   "WHERE ADM_ckReport_Eco.ID_User = @user AND ADM_Report_Eco.Report_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
     End Sub
 
     Public Function Report_View(ByVal Report_Code As String) As Boolean
-        Return RightOf(dtReport, ReportAll, "Report_Code", Report_Code, "View_Report")
+        Return RightOf(dtReportRight, "Report_Code", Report_Code, "View_Report")
     End Function
 
     ''' <summary>The English caption of a report entry.</summary>
@@ -60,9 +54,10 @@ Module Module_Eco
         Return Nothing
     End Function
 
-    Private Function RightOf(ByVal t As DataTable, ByVal all As Boolean, ByVal codeCol As String, ByVal code As String, ByVal viewCol As String) As Boolean
-        If all Then Return True
-        Dim r As DataRow = FindRow(t, codeCol, code)
+    ''' <summary>No rights rows for the user (or no rights table) means every entry.</summary>
+    Private Function RightOf(ByVal rights As DataTable, ByVal codeCol As String, ByVal code As String, ByVal viewCol As String) As Boolean
+        If rights Is Nothing OrElse rights.Rows.Count = 0 Then Return True
+        Dim r As DataRow = FindRow(rights, codeCol, code)
         If r Is Nothing OrElse IsDBNull(r(viewCol)) Then Return False
         Return CBool(r(viewCol))
     End Function

@@ -7,6 +7,8 @@ Imports Janus.Windows.GridEX.EditControls
 Imports Tiger.MyData
 Partial Public Class frmaccident
     Inherits System.Windows.Forms.Form
+    Dim CmbE As String
+    Dim CmbT As String
 
     Friend WithEvents lblPersonData As System.Windows.Forms.Label
     Friend WithEvents txtPersonCode As System.Windows.Forms.TextBox
@@ -196,7 +198,7 @@ Partial Public Class frmaccident
 
 #End Region
 #Region "Control Events"
-    Private Sub da_DataLoad_m_OnRowUpdated(ByVal sender As Object, ByVal args As Tiger.Mydata.OrmEventArgs)
+    Private Sub da_DataLoad_m_OnRowUpdated(ByVal sender As Object, ByVal args As Tiger.Mydata.OrmEventArgs) Handles da.m_OnRowUpdated
         ' sender carries the table name. After an insert, the database-assigned ID replaces the
         ' temporary key held in the local row.
         If sender = "PersonAccident" AndAlso args.m_StatementType = StatementType.Insert Then
@@ -207,7 +209,7 @@ Partial Public Class frmaccident
             End If
         End If
     End Sub
-    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyEventArgs) Handles txtPersonCode.KeyUp
         If args.KeyCode = System.Windows.Forms.Keys.Enter Then
             If txtPersonCode.Text = "" Then
             Else
@@ -239,11 +241,11 @@ Partial Public Class frmaccident
     ''' <summary>
     ''' Returns to the first tab and rebinds the controls to the selected record.
     ''' </summary>
-    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal args As System.EventArgs)
+    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal args As System.EventArgs) Handles GridEX2.DoubleClick
         TabControl1.SelectedIndex = 0
         SetDataBindings()
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal args As System.EventArgs) Handles Button7.Click
         ModulClass.ChkForm = "Find"
         ModulClass.SearchForm = "Person"
         Dim itemdia As New frmSearchPerson2()
@@ -271,14 +273,26 @@ Partial Public Class frmaccident
             End Try
         End If
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal args As System.EventArgs) Handles Button5.Click
         Dim itemdia As New frmSettingMoney
         ' Opened modeless, so it runs alongside this form.
         itemdia.Show()
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal args As System.EventArgs) Handles Button2.Click
         Dim itemdia As New frmImportAcc
         itemdia.Show()
     End Sub
 #End Region
+
+    ' CmbDetail's code is not in this source.
+    Private Sub CmbDetail(ByVal PersonCode As String)
+    End Sub
+
+    ' SetDataBindings's code is not in this source.
+    Private Sub SetDataBindings()
+    End Sub
+
+    ' getmaxno's code is not in this source.
+    Private Sub getmaxno()
+    End Sub
 End Class

@@ -16,6 +16,18 @@ Imports Microsoft.VisualBasic
 
 Partial Public Class frmAllowExp
     Inherits System.Windows.Forms.Form
+    Dim PerSId As String
+    Dim W1 As System.IO.StreamWriter
+    Dim ckCount As Integer
+    Dim ckclick As Integer
+    Dim dscap As New DataSet
+    Dim dvLoad As New DataView
+    Dim mixNew() As String
+    Dim mixOld() As String
+    Dim nname As Object
+    Dim perSLang() As String
+    Dim xNew As String
+    Dim xOld As String
 
     Private Sub SaveData()
         Dim perID As String
@@ -219,4 +231,15 @@ Partial Public Class frmAllowExp
         End If
     End Sub
 
+    ' GetNameIncome's code is not in this source.
+    Private Sub GetNameIncome()
+    End Sub
+
+    ' OverCapmax's code is not in this source.
+    Private Sub OverCapmax(ByVal PersonID As String, ByVal AmountMoney As Double)
+    End Sub
+
+    Public Sub File_WriteLine(ByVal txt_WriteLine As String)
+        W1.WriteLine(txt_WriteLine)
+    End Sub
 End Class

@@ -8,6 +8,13 @@ Imports Microsoft.VisualBasic.DateAndTime
 
 Partial Public Class frmAllowExp
     Inherits System.Windows.Forms.Form
+    Dim IncomeLang() As String
+    Dim Money() As String
+    Dim aMoney As String
+    Dim drIncome As DataRow
+    Dim dsPerson As New DataSet
+    Dim dvPerson As New DataView
+    Dim iCome As String
 
     Private Sub SaveData2()
         Dim a, c As String

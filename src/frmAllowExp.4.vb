@@ -10,7 +10,14 @@ Partial Public Class frmAllowExp
         End If
     End Sub
 
-    Private Sub GridEX1_ColumnButtonClick(sender As Object, e As ColumnActionEventArgs)
+    Private Sub chkshowcontri_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkshowcontri.CheckedChanged
+        ComboDetailAllow()
+        If cmbDetail.Text <> "" Then
+            ShowData()
+        End If
+    End Sub
+
+    Private Sub GridEX1_ColumnButtonClick(sender As Object, e As ColumnActionEventArgs) Handles GridEX1.ColumnButtonClick
         If e.Column.Index = 5 Then 'Call New rate screen
             Dim ObjRate As New FormRate
             ObjRate.ShowDialog()
@@ -22,11 +29,15 @@ Partial Public Class frmAllowExp
     ''' <summary>
     ''' Same handling as the GridEX1 rate button.
     ''' </summary>
-    Private Sub GridEX2_ColumnButtonClick(sender As Object, e As ColumnActionEventArgs)
+    Private Sub GridEX2_ColumnButtonClick(sender As Object, e As ColumnActionEventArgs) Handles GridEX2.ColumnButtonClick
         If e.Column.Index = 5 Then 'Call New rate screen
             Dim ObjRate As New FormRate
             ObjRate.ShowDialog()
             GetCurrency()
         End If
+    End Sub
+
+    ' ShowInDenew's code is not in this source.
+    Private Sub ShowInDenew()
     End Sub
 End Class

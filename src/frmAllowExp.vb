@@ -32,7 +32,7 @@ Partial Public Class frmAllowExp
     Friend WithEvents cmbPerson32 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents cmbGroup2 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Private Sub frmAllowExp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmAllowExp_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             GetMain.Text = ModuleNameCompany & " [ Record income / deduction Individual ] "
         Else
@@ -214,7 +214,7 @@ Partial Public Class frmAllowExp
         End If
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Buttons are matched by their 1-based position in the toolbar, so adding, removing or
         ' reordering a button shifts every case below: 3 Edit, 5 Save, 6 Cancel, 7 to 10
         ' navigation, 14 Close.
@@ -268,9 +268,20 @@ Partial Public Class frmAllowExp
         End Select
     End Sub
 
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         ShowData()
         ChkClosePeriod()
     End Sub
 
+    ' ChkClosePeriod's code is not in this source.
+    Private Sub ChkClosePeriod()
+    End Sub
+
+    ' ShowData's code is not in this source.
+    Private Sub ShowData()
+    End Sub
+
+    ' Showdata2new's code is not in this source.
+    Private Sub Showdata2new()
+    End Sub
 End Class

@@ -5,6 +5,11 @@ Imports Microsoft.Office.Interop
 Imports Janus.Windows.GridEX
 Partial Public Class frmAllowExpEVSAVIO
     Inherits System.Windows.Forms.Form
+    Dim TmpName As String
+    Dim chkCommand As String
+    Dim daBonus As New Mydata(adoConn)
+    Dim dv As DataView
+    Dim ndr() As DataRow
 
     ''' <summary>
     ''' Colours rows by resign status. The column is looked up by its English or Thai header to
@@ -81,12 +86,12 @@ Partial Public Class frmAllowExpEVSAVIO
         cmbPerson22.SetDataBinding(ds, "Person")
     End Sub
 
-    Private Sub frmAllowExpEVSAVIO_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmAllowExpEVSAVIO_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub frmfrmAllowExpEVSAVIO_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmfrmAllowExpEVSAVIO_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Record income / deduction (Year/month/Period) ]"
         Else
@@ -348,7 +353,7 @@ Partial Public Class frmAllowExpEVSAVIO
 
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         Dim index As Integer
         ' Buttons are numbered from 1 by their position on the toolbar, so reordering the buttons
         ' changes which case runs.

@@ -4,8 +4,9 @@ Imports Janus.Windows.GridEX
 
 Partial Public Class frmAllowExpEVSAVIO
     Inherits System.Windows.Forms.Form
+    Dim dr2 As DataRow
 
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         ' Single-period mode needs month, period and year. Comparison mode also needs the second
         ' period and the item being compared. The first empty field shows its message and stops.
         If RadioButton1.Checked = True Then

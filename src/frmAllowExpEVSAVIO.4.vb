@@ -13,7 +13,7 @@ Partial Public Class frmAllowExpEVSAVIO
     Friend WithEvents Label4 As System.Windows.Forms.Label
 
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             Dim frmGraph As frmGraph = New frmGraph()
             Dim dvGraph As DataView
@@ -46,7 +46,7 @@ Partial Public Class frmAllowExpEVSAVIO
     ''' <summary>
     ''' Option 1 hides the year, month, period and item selectors and clears the grid layout.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked = True Then
             gexBeforeProcess.ClearStructure()
             Me.Label3.Visible = False
@@ -59,7 +59,7 @@ Partial Public Class frmAllowExpEVSAVIO
             Me.MultiColumnCombo1.Visible = False
         End If
     End Sub
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked = True Then
             Try
                 ' The Try covers the case where table Export does not exist yet.
@@ -107,7 +107,7 @@ Partial Public Class frmAllowExpEVSAVIO
     End Sub
 
 
-    Private Sub btnopenoffice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnopenoffice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnopenoffice.Click
         Dim frmProcess As New frmExportProcess()
         Dim CultureX As String = Globalization.CultureInfo.CurrentCulture.Name
         If RadioButton1.Checked = True Then

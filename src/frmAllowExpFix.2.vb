@@ -2,6 +2,11 @@ Option Compare Text
 
 Partial Public Class frmAllowExpFix
     Inherits Form
+    Dim ckCount As Integer
+    Dim dr As DataRow
+    Dim i As Integer
+    Dim dvAllow As New DataView
+    Dim dvExp As New DataView
 
     ''' <summary>
     ''' Saves the allowance grid and then the expense grid for the person in TmpID. For every row in

@@ -36,7 +36,7 @@ Partial Public Class frmAllowExpFix
 
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         If e.Row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then
 
             With e.Row
@@ -60,7 +60,7 @@ Partial Public Class frmAllowExpFix
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & "  " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
         Try
             ' The previous person's rows are dropped before the new person's rows are loaded.
             dsLoadAllow.Clear()
@@ -203,17 +203,17 @@ Partial Public Class frmAllowExpFix
 
     End Sub
 
-    Private Sub frmAllowExpFix_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmAllowExpFix_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Restores the main window title when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
 
 
-    Private Sub grpAllow_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs)
+    Private Sub grpAllow_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs) Handles grpAllow.UpdatingCell
 
     End Sub
 
-    Private Sub grpAllow_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grpAllow_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpAllow.SelectionChanged
         ' Repaints before reading IncomeFix so the rule below applies to the newly selected row.
         grpAllow.Refresh()
         ' Amount, period and date cells can be selected only on rows whose IncomeFix is true.
@@ -241,16 +241,16 @@ Partial Public Class frmAllowExpFix
         End If
     End Sub
 
-    Private Sub grpAllow_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grpAllow_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpAllow.Click
 
 
     End Sub
 
-    Private Sub grpAllow_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grpAllow_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpAllow.RecordUpdated
 
     End Sub
 
-    Private Sub grpExp_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grpExp_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpExp.SelectionChanged
         grpExp.Refresh()
         ' This is the same rule as for allowances: only fixed items have editable amounts and
         ' periods.
@@ -278,7 +278,7 @@ Partial Public Class frmAllowExpFix
         End If
     End Sub
 
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         Dim frm As New FormRate
         ' The dialog is modal, so GetCurrency runs only after it has closed and reads any rates
         ' changed in it.
@@ -286,7 +286,7 @@ Partial Public Class frmAllowExpFix
         GetCurrency()
     End Sub
 
-    Private Sub grpAllow_ColumnButtonClick(sender As Object, e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub grpAllow_ColumnButtonClick(sender As Object, e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles grpAllow.ColumnButtonClick
         ' Only the button in column index 3 opens the rate dialog.
         If e.Column.Index = 3 Then
             Dim frm As New FormRate

@@ -129,7 +129,7 @@ Partial Public Class frmAllowExpFix
         ' LoadLogE here, including when TmpID is 0 and nothing was reloaded.
         Me.grpLog.SetDataBinding(Me.dsLoadLogE, "LoadLogE")
     End Sub
-    Private Sub frmAllowExpFix_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmAllowExpFix_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Dock = DockStyle.Fill
         ' The employee list is moved into the first ButtonBar group so that it fills the side
         ' panel.
@@ -286,7 +286,7 @@ Partial Public Class frmAllowExpFix
         GridEX1.DropDowns(13).DataSource = ds.Tables("Cmb6_Code")
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Button positions are counted from 1. New (case 1) does nothing on this screen.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
 
@@ -328,7 +328,7 @@ Partial Public Class frmAllowExpFix
                 Me.Close()
         End Select
     End Sub
-    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         GroupBy = "PositionID"
         SetGroup()
     End Sub
@@ -343,36 +343,36 @@ Partial Public Class frmAllowExpFix
         ' The interval is set only on the group that was just added.
         If Not gStart = 0 Then GridEX1.RootTable.Groups(gStart - 1).GroupInterval = CType(2, Janus.Windows.GridEX.GroupInterval)
     End Sub
-    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         GroupBy = "Cmb3ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         GroupBy = "Cmb4ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         GroupBy = "Cmb5ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         GroupBy = "Cmb6ID"
         SetGroup()
     End Sub
-    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         GridEX1.RootTable.Groups.Clear()
     End Sub
 End Class

@@ -1,6 +1,5 @@
 Option Compare Text
 Imports System.Data.SqlClient
-Imports System.Text.StringBuilder
 Imports ClosedXML.Excel
 
 Imports Janus.Windows.GridEX

@@ -247,7 +247,7 @@ Partial Public Class frmApprovePromotion
 
 #End Region
 
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         GetdataPeriodPromotion()
         ' The group box is enabled only after data is loaded.
         GroupBox2.Enabled = True

@@ -339,4 +339,7 @@ Partial Public Class frmApprovePromotion
         GridEX1.Refetch()
     End Sub
 
+    ' GetCombo's code is not in this source.
+    Private Sub GetCombo()
+    End Sub
 End Class

@@ -72,7 +72,7 @@ Partial Public Class frmApprovePromotion
             NewLevel = ""
         End If
     End Sub
-    Private Sub BtnExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExcel.Click
         If GridEX1.RowCount = 0 Then
             Return
         End If

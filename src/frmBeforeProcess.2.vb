@@ -118,7 +118,7 @@ Partial Public Class frmBeforeProcess
         Return Replace(value & "", "'", "''")
     End Function
 
-    Private Sub frmBeforeProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmBeforeProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Dock = DockStyle.Fill
 
 
@@ -486,4 +486,7 @@ Partial Public Class frmBeforeProcess
 
     End Sub
 
+    ' ShowInDe's code is not in this source.
+    Private Sub ShowInDe()
+    End Sub
 End Class

@@ -5,10 +5,11 @@ Imports Janus.Windows.GridEX.EditControls
 
 Partial Public Class frmBeforeProcess
     Inherits System.Windows.Forms.Form
+    Dim ESA_EDITPRO As Boolean
 
 #Region "Shortcut Key"
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Case numbers are the button's position plus one, so reordering toolbar buttons changes
         ' which action runs. Positions 10 and 11 do nothing.
         Select Case (tlbMenubar.Buttons.IndexOf(e.Button) + 1)
@@ -213,7 +214,7 @@ Partial Public Class frmBeforeProcess
 
     End Sub
 
-    Private Sub btnProcess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnProcess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProcess.Click
         If cmbPeriod.Text = "" Then
             MessageBox.Show(Tmsg.กรุณาเลือกงวดที่ต้องการประมวลผล, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -314,5 +315,7 @@ Partial Public Class frmBeforeProcess
     End Sub
 #End Region
 
-
+    ' UpdateAfter's code is not in this source.
+    Private Sub UpdateAfter()
+    End Sub
 End Class

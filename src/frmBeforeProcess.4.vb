@@ -287,7 +287,7 @@ Partial Public Class frmBeforeProcess
     ''' updated when ShowHead gets past its empty-combo checks, so after an early return they still
     ''' hold the previous values, or Nothing on the first call.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         ShowHead()
         If ChkCust = "nordetia" Then
@@ -328,7 +328,7 @@ Partial Public Class frmBeforeProcess
     ''' made writable and visible each time it is attached. Any other column keeps the grid's
     ''' default editor.
     ''' </summary>
-    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs)
+    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs) Handles GridEX1.InitCustomEdit
         Dim ColumnEdit As String
 
         ColumnEdit = e.Column.Key

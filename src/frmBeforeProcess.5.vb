@@ -726,5 +726,13 @@ Partial Public Class frmBeforeProcess
         MessageBox.Show(Tmsg.บันทึกข้อมูลเรียบร้อย, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
     End Sub
 
-
+    ''' <summary>
+    ''' One entry of the change log: "Field old -> new, " when the value changed, else "".
+    ''' </summary>
+    Private Function CheckData(ByVal OldValue As Object, ByVal NewValue As Object, ByVal FieldName As String) As String
+        If (OldValue & "") = (NewValue & "") Then
+            Return ""
+        End If
+        Return FieldName & " " & OldValue & " -> " & NewValue & ", "
+    End Function
 End Class

@@ -51,7 +51,7 @@ Partial Public Class frmBeforeProcess
     ''' This only makes btnProcess visible on the first tab. Selecting another tab does not hide it
     ''' here.
     ''' </summary>
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         If Me.TabControl1.SelectedIndex = 0 Then
             Me.btnProcess.Visible = True
         End If
@@ -344,10 +344,17 @@ Partial Public Class frmBeforeProcess
     Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         CkValue = 3
     End Sub
-    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPeriod.SelectedValueChanged
     End Sub
 
     Private Sub cmbGroup_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
+    ' ShowAfterProcess_Temp's code is not in this source.
+    Private Sub ShowAfterProcess_Temp()
+    End Sub
+
+    ' ShowSettingOT's code is not in this source.
+    Private Sub ShowSettingOT()
+    End Sub
 End Class

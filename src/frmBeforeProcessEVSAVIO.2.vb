@@ -24,6 +24,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
     Friend WithEvents cmbPerson11 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents cmbPerson22 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents Button2 As System.Windows.Forms.Button
     Friend WithEvents cmbPeriod2 As System.Windows.Forms.ComboBox
     Friend WithEvents cmbYear2 As System.Windows.Forms.ComboBox
 
@@ -123,10 +124,10 @@ Partial Public Class frmBeforeProcessEVSAVIO
 
 #End Region
 
-    Private Sub frmBeforeProcessEVSAVIO_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmBeforeProcessEVSAVIO_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         FMain.Text = ModuleNameCompany
     End Sub
-    Private Sub frmBeforeProcessY_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frmBeforeProcessY_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Checking after processing the data(Year / Month / Period) ]"
         Else

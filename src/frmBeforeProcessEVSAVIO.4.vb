@@ -6,6 +6,18 @@ Imports VB = Microsoft.VisualBasic
 
 Partial Public Class frmBeforeProcessEVSAVIO
     Inherits Form
+    Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
+    Dim ColCompare As String
+    Dim ColCompare2 As String
+    Dim TMM As String
+    Dim TMM2 As String
+    Dim TPP As String
+    Dim TPP2 As String
+    Dim TYY As String
+    Dim TYY2 As String
+    Friend WithEvents cmbLimit21 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Friend WithEvents cmbLimit22 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
+    Dim dr2 As DataRow
 
 #Region "Show"
 

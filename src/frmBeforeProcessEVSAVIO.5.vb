@@ -314,7 +314,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
             MsgBox(Err.Description)
         End Try
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             Dim ng As New frmGraph
             Dim dv As DataView
@@ -345,7 +345,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
     ''' <summary>
     ''' Single-period mode hides every second-period control and the income picker.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked = True Then
             gexBeforeProcess.ClearStructure()
             If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
@@ -365,7 +365,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
         End If
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked = True Then
             Try
                 ' This throws when ds or the Export table does not exist yet; that is ignored so

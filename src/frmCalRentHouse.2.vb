@@ -8,7 +8,7 @@ Partial Public Class frmCalRentHouse
 
     Friend WithEvents Button2 As System.Windows.Forms.Button
 
-    Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnOK.Click
         ' This tests the form's GetPerson table, not the rent rows loaded below.
         If ds.Tables("GetPerson").Rows.Count <> 0 Then
             If MessageBox.Show("คุณต้องการโอนค่าเช่าบ้านเป็นเงินได้ประจำ ใช่หรือไม่", "ข้อความ", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub
@@ -229,7 +229,7 @@ Partial Public Class frmCalRentHouse
             MessageBox.Show("ไม่พบรายการค่าเช่าบ้าน", "ข้อความ")
         End If
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         XpGradientPanel2.Visible = False
     End Sub
 

@@ -3,6 +3,7 @@ Option Strict Off
 Option Explicit On
 Partial Public Class frmCalRentHouse
     Inherits System.Windows.Forms.Form
+    Dim Wh As String
 
     Dim da As Mydata
     Dim ds As DataSet
@@ -331,7 +332,7 @@ Partial Public Class frmCalRentHouse
     ''' <summary>
     ''' This opens the search panel with both search dates set to today.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         XpGradientPanel2.Visible = True
         DateStart.Value = Now.Date
         DateEnd.Value = Now.Date
@@ -442,7 +443,7 @@ Partial Public Class frmCalRentHouse
     End Sub
 #End Region
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         GetData()
         gexBeforeProcess.SetDataBinding(ds, "GetPerson")
     End Sub
@@ -453,7 +454,7 @@ Partial Public Class frmCalRentHouse
     ''' Setting the other boxes to False raises their handlers, but those do nothing while
     ''' unchecked. Unticking this box re-ticks nothing, so no period may be selected.
     ''' </summary>
-    Private Sub chkPeriod1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkPeriod1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPeriod1.CheckedChanged
         If chkPeriod1.Checked = True Then
             chkPeriod2.Checked = False
             chkPeriod3.Checked = False
@@ -462,7 +463,7 @@ Partial Public Class frmCalRentHouse
         End If
     End Sub
 
-    Private Sub chkPeriod2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkPeriod2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPeriod2.CheckedChanged
         If chkPeriod2.Checked = True Then
             chkPeriod1.Checked = False
             chkPeriod3.Checked = False
@@ -471,7 +472,7 @@ Partial Public Class frmCalRentHouse
         End If
     End Sub
 
-    Private Sub chkPeriod3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkPeriod3_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPeriod3.CheckedChanged
         If chkPeriod3.Checked = True Then
             chkPeriod1.Checked = False
             chkPeriod2.Checked = False
@@ -480,7 +481,7 @@ Partial Public Class frmCalRentHouse
         End If
     End Sub
 
-    Private Sub chkPeriod4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkPeriod4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkPeriod4.CheckedChanged
         If chkPeriod4.Checked = True Then
             chkPeriod1.Checked = False
             chkPeriod2.Checked = False
@@ -489,7 +490,7 @@ Partial Public Class frmCalRentHouse
         End If
     End Sub
 
-    Private Sub chkPeriod5_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub chkPeriod5_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChkPeriod5.CheckedChanged
         If ChkPeriod5.Checked = True Then
             chkPeriod1.Checked = False
             chkPeriod2.Checked = False
@@ -500,4 +501,12 @@ Partial Public Class frmCalRentHouse
 
 
 #End Region
+
+    ' GetData's code is not in this source.
+    Private Sub GetData()
+    End Sub
+
+    ' getwhere's code is not in this source.
+    Private Sub getwhere()
+    End Sub
 End Class

@@ -17,10 +17,12 @@ Imports CrystalDecisions.Shared
 Imports Microsoft.VisualBasic.Compatibility
 Partial Public Class frmChangeAllw
     Inherits System.Windows.Forms.Form
+    Dim CmbE As String
+    Dim CmbT As String
 
 #Region "Tool Menu"
 #Region "Insert"
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         tlbMenubar.Focus()
         ' The action is chosen by the button's position (1 to 12), so reordering toolbar buttons
         ' changes what each one does.
@@ -227,7 +229,7 @@ Partial Public Class frmChangeAllw
     ''' <summary>
     ''' Leaving the code box loads the person and the detail list. The label text follows Lang.
     ''' </summary>
-    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPersonCode.LostFocus
         FindPersonCode(txtPersonCode.Text)
         CmbDetail(txtPersonCode.Text)
         If Lang = "E" Then
@@ -241,7 +243,7 @@ Partial Public Class frmChangeAllw
     ''' <summary>
     ''' Enter on an empty code does nothing. This path always shows CmbT, whatever Lang is.
     ''' </summary>
-    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPersonCode.KeyUp
         If e.KeyCode = Keys.Enter Then
             If txtPersonCode.Text = "" Then
             Else
@@ -600,7 +602,7 @@ Partial Public Class frmChangeAllw
     ''' Group headers show their record count. Record rows get icon 2 when SexID is 1, otherwise
     ''' icon 4.
     ''' </summary>
-    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
 
         If e.Row.RowType = RowType.GroupHeader Then
 
@@ -639,5 +641,7 @@ Partial Public Class frmChangeAllw
 
     End Sub
 
-
+    ' CmbDetail's code is not in this source.
+    Private Sub CmbDetail(ByVal PersonCode As String)
+    End Sub
 End Class

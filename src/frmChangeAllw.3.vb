@@ -22,42 +22,42 @@ Partial Public Class frmChangeAllw
         filterCondition.Column = GridEX2.RootTable.Columns(GroupBy)
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         GridEX2.RootTable.Groups.Clear()
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         GroupBy = "PositionID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         GroupBy = "Cmb3ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         GroupBy = "Cmb4ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         GroupBy = "Cmb5ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         GroupBy = "Cmb6ID"
         SetGroup()
     End Sub
@@ -108,7 +108,7 @@ Partial Public Class frmChangeAllw
         GetMasterData.GetCmb6_Code(ds, da)
         GridEX2.DropDowns(6).DataSource = ds.Tables("Cmb6_Code")
     End Sub
-    Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.SelectionChanged
         If txtPersonID.Text = "" Then Exit Sub
 
         If chkModify() Then
@@ -120,7 +120,7 @@ Partial Public Class frmChangeAllw
         ShowGrid("")
 
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         SearchForm = "Person"
         Dim Serchform As New frmSearchPerson2
         Serchform.ShowDialog()
@@ -130,7 +130,7 @@ Partial Public Class frmChangeAllw
         lblPersonData.Text = CmbT
     End Sub
 
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
         If chkModify() Then
             dsGrid.Tables("ShowGrid").RejectChanges()
         End If
@@ -151,7 +151,7 @@ Partial Public Class frmChangeAllw
         cmbDetailName.SetDataBinding(ds, "DetailAll")
 
     End Sub
-    Private Sub cmbDetailName_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbDetailName_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbDetailName.CloseUp
         Select Case ChkCommand
             Case "Insert"
                 ShowDetailOld()

@@ -8,7 +8,7 @@ Partial Public Class frmChangeAllw
     Dim TmpMax As Integer
 
 
-    Private Sub chkPO1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPO1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPO1.CheckedChanged
     End Sub
 
     ''' <summary>

@@ -69,11 +69,11 @@ Partial Public Class frmChangeAllw
     ''' <summary>
     ''' Closing the form restores the main window title that Load extended with this screen's name.
     ''' </summary>
-    Private Sub frmChangeAllw_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmChangeAllw_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub frmChangeSalary_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmChangeSalary_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Record income / deduction regular ]"
         Else

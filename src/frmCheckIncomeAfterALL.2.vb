@@ -1,6 +1,16 @@
 Option Compare Text
 Partial Public Class frmCheckIncomeAfterALL
     Inherits System.Windows.Forms.Form
+    Dim TMM As String
+    Dim TMM2 As String
+    Dim TPP As String
+    Dim TPP2 As String
+    Dim TYY As String
+    Dim TYY2 As String
+    Dim TmpWH As String
+    Dim WhereYMP As String
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
 
     Public Sub ShowData()
         Dim SQLPayLoad As String

@@ -4,6 +4,19 @@ Imports Excel = Microsoft.Office.Interop.Excel
 Imports Microsoft.Office.Interop
 Partial Public Class frmCheckIncomeAfterALL
     Inherits System.Windows.Forms.Form
+    ' 1-based positions of the tlbMenubar buttons (11 and 12 are separators).
+    Private Enum mDBToolBar
+        tbAdd = 1
+        tbEdit = 2
+        tbDelete = 3
+        tbSave = 4
+        tbCancel = 5
+        tbFirst = 6
+        tbPre = 7
+        tbNext = 8
+        tbLast = 9
+        tbExit = 13
+    End Enum
 
     Dim da As Mydata
     Dim ds As DataSet
@@ -28,7 +41,7 @@ Partial Public Class frmCheckIncomeAfterALL
     Friend WithEvents ChkBring As System.Windows.Forms.CheckBox
 
 #Region "Form & ToolBar"
-    Private Sub frmCheckIncomeAfterALL_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmCheckIncomeAfterALL_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Checking after processing the guarantees(By employee) ] "
         Else
@@ -148,7 +161,7 @@ Partial Public Class frmCheckIncomeAfterALL
     End Sub
 
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based and the toolbar constants start at one, so the first button maps
         ' to 1. Only Exit does anything on this screen.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
@@ -168,7 +181,7 @@ Partial Public Class frmCheckIncomeAfterALL
 
 #End Region
 
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         If ChkBring.Checked = True Then
             ' The brought-forward column is shown or hidden before the data loads, so the grid
             ' layout matches the checkbox when the results appear.

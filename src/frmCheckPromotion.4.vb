@@ -238,7 +238,7 @@ Partial Public Class frmCheckPromotion
         Return Replace(Convert.ToString(value), "'", "''")
     End Function
 
-    Private Sub BtnExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnExcel.Click
         If GridEX1.RowCount = 0 Then
             Exit Sub
         End If

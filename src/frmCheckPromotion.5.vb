@@ -271,7 +271,7 @@ ifx1:
     End Sub
 
 
-    Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BtnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnPrint.Click
         Report()
     End Sub
     ''' <summary>

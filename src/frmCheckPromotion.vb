@@ -318,4 +318,11 @@ Partial Public Class frmCheckPromotion
         Me.GridEX1.Refetch()
     End Sub
 
+    ' CalForPromotion's code is not in this source.
+    Private Sub CalForPromotion(ByVal LevelE As Object, ByVal GradekubotaAllRows() As DataRow, ByVal GradekubotaRows() As DataRow, ByVal LevelStartRows() As DataRow, ByVal GroupEi As String, ByVal PersonID As Integer, ByVal Promotion As String, ByVal GroupText As String, ByVal LevelCurrentYear As Integer)
+    End Sub
+
+    ' GetCombo's code is not in this source.
+    Private Sub GetCombo()
+    End Sub
 End Class

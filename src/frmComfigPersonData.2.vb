@@ -4,6 +4,9 @@ Imports System.Data.OleDb
 
 Partial Public Class frmComfigPersonData
     Inherits System.Windows.Forms.Form
+    Dim FieldName As String
+    Dim TmpWhere As String
+    Dim TmpWhereIN As String
 
 #Region "Method Combo"
     Private Sub ShowCmb3()
@@ -344,7 +347,7 @@ Partial Public Class frmComfigPersonData
 
 #Region "Method Fill combo"
 
-    Private Sub mcctblLabel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mcctblLabel_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcctblLabel.SelectedIndexChanged
         Call SelectCombo()
         ' App.SetCtrl runs only for English. It runs after SelectCombo, so it sees the combos as
         ' they were just rebound.
@@ -584,7 +587,7 @@ Partial Public Class frmComfigPersonData
     ''' Builds matching and non-matching PersonID filters from the same condition. Callers use
     ''' TmpWhereIN or TmpWhereNotIN as appended clauses, which is why each one starts with " And".
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' WhereSelect must run first, because both filters embed TmpWhere. If no case matched, the
         ' text left over from the previous search is reused.
         Call WhereSelect()

@@ -209,17 +209,17 @@ Partial Public Class frmComfigPersonData
     ''' Rewrites only the shown PersonCode text, e.g. code 001, first name A, last name B shows as
     ''' "001 - A  B".
     ''' </summary>
-    Private Sub GridEX1_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
 
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         SelectOneRow()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' With an empty list there is no current row to read, so the move stops before MoveFirst.
         If GridEX1.RowCount <= 0 Then Exit Sub
         GridEX1.MoveFirst()
@@ -246,13 +246,13 @@ Partial Public Class frmComfigPersonData
 
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         RemoveOneRow()
     End Sub
     ''' <summary>
     ''' Moves every row of the selected list back to the available list.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
 
         GridEX2.MoveFirst()
         For i As Integer = 0 To GridEX2.RowCount - 1
@@ -279,14 +279,14 @@ Partial Public Class frmComfigPersonData
     ''' <summary>
     ''' Same display format as the available list: code, " - ", first name, two spaces, last name.
     ''' </summary>
-    Private Sub GridEX2_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
-    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.DoubleClick
         RemoveOneRow()
     End Sub
 
-    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
         SelectOneRow()
     End Sub
 
@@ -347,7 +347,7 @@ Partial Public Class frmComfigPersonData
 
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 

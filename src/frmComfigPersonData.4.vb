@@ -23,7 +23,7 @@ Partial Public Class frmComfigPersonData
     Friend WithEvents mccBranchPF2 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
         Dim MaxPeriod As Integer
         Dim chkxx As String
         Dim ChildStudy As Integer
@@ -271,7 +271,7 @@ Partial Public Class frmComfigPersonData
 
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim branchForm As New frmBranchPF
         branchForm.ShowDialog()
         GetBranchPF()
@@ -315,7 +315,7 @@ Partial Public Class frmComfigPersonData
 
     End Sub
 
-    Private Sub txtOver_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtOver_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtOver.TextChanged
         If txtOver.Text <> "100" Then
             mccBranchPF2.Enabled = True
             GroupBox5.Enabled = True
@@ -326,16 +326,16 @@ Partial Public Class frmComfigPersonData
 
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Panel2.Visible = False
     End Sub
 
-    Private Sub mccBranchPF2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccBranchPF2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccBranchPF2.ValueChanged
         txtRatePF1.Text = txtRatePF.Text
         txtRatePF1.Enabled = False
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Button10_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button10.Click
 
         Dim cnt As Integer = 0
         Dim PList As New ArrayList
@@ -357,7 +357,7 @@ Partial Public Class frmComfigPersonData
 
     End Sub
 
-    Private Sub chkPassdate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPassdate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPassdate.CheckedChanged
         If chkPassdate.Checked Then
             Label3.Text = "วันที่ผ่านทดลองงาน"
         Else

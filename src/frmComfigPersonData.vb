@@ -828,10 +828,9 @@ Partial Public Class frmComfigPersonData
     End Sub
 
     ''' <summary>
-    ''' There is no Handles clause, so this runs only if attached with AddHandler. It rebuilds the
-    ''' inputs on every change of setting.
+    ''' It rebuilds the inputs on every change of setting.
     ''' </summary>
-    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
         TypeSelect()
     End Sub
 

@@ -96,7 +96,7 @@ Partial Public Class frmCompensate
         K4 = Format(FindTax(Val(GridEXK.GetValue("K3") & "")), "0.00")
     End Sub
 
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridEX1.SelectionChanged
         ' While adding, an empty ID would match nothing, so the lookup is skipped.
         If txtPersonID.Text = "" And ChkCommand = "A" Then Exit Sub
         FindPersonID(txtPersonID.Text)
@@ -125,7 +125,7 @@ Partial Public Class frmCompensate
     Private Sub FindDetail(ByVal col As String)
     End Sub
 
-    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtPersonCode.LostFocus
         ChkAlert = "Y"
         FindPersonCode(txtPersonCode.Text, TmpFind)
         ' When adding, the code lookup runs but no detail is shown.
@@ -146,47 +146,47 @@ Partial Public Class frmCompensate
         End If
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem1.Click
         GridEX1.RootTable.Groups.Clear()
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem2.Click
         ' Each menu item sets the column name that SetGroup groups the list by.
         GroupBy = "PositionID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem5.Click
         GroupBy = "Cmb3ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem6.Click
         GroupBy = "Cmb4ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem7.Click
         GroupBy = "Cmb5ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItem8.Click
         GroupBy = "Cmb6ID"
         SetGroup()
     End Sub
 
-    Private Sub GridEXG_CellUpdated(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs)
+    Private Sub GridEXG_CellUpdated(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.ColumnActionEventArgs) Handles GridEXG.CellUpdated
         Dim Yrservice As String
 
         Yrservice = txtYrservice.Text
@@ -242,7 +242,7 @@ Partial Public Class frmCompensate
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             ' The Try is there because the table may not exist before the first load; the error is
             ' ignored.
@@ -333,7 +333,7 @@ Partial Public Class frmCompensate
         cmdExecute(sqlStr)
     End Sub
 
-    Private Sub GridEXKH_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEXKH_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEXKH.RecordAdded
         GridEXKH.UpdateData()
 
         ' A new KH row refreshes K2, K3 and K4, so that the gain and tax follow KH6.
@@ -342,11 +342,11 @@ Partial Public Class frmCompensate
         GridEXK.SetValue("K4", Format(FindTax(Val(GridEXK.GetValue("K3") & "")), "0.00"))
     End Sub
 
-    Private Sub GridEXK_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEXK_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEXK.RecordAdded
         GridEXK.UpdateData()
     End Sub
 
-    Private Sub GridEXG_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEXG_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEXG.RecordAdded
         Dim Yrservice As String
         Yrservice = txtYrservice.Text
         Dim Year As Integer
@@ -381,4 +381,31 @@ Partial Public Class frmCompensate
 
 #End Region
 
+    ' FindCompensate's code is not in this source.
+    Private Function FindCompensate() As Boolean
+        Return False
+    End Function
+
+    ' FindPersonCode's code is not in this source.
+    Private Sub FindPersonCode(ByVal PersonCode As String, ByVal TmpFind As Boolean)
+    End Sub
+
+    ' GetPerson's code is not in this source.
+    Private Sub GetPerson()
+    End Sub
+
+    ''' <summary>
+    ''' Adds a grouping level of GridEX1 on the column named in GroupBy, shown by its text.
+    ''' </summary>
+    Private Sub SetGroup()
+        Dim Tmp As New Janus.Windows.GridEX.GridEXGroup
+        Tmp.Column = GridEX1.RootTable.Columns.Item(GroupBy)
+        Tmp.GroupPrefix = ""
+        GridEX1.RootTable.Groups.Add(Tmp)
+        Tmp.GroupInterval = Janus.Windows.GridEX.GroupInterval.Text
+    End Sub
+
+    ' ShowDetailAdd's code is not in this source.
+    Private Sub ShowDetailAdd()
+    End Sub
 End Class

@@ -121,7 +121,7 @@ Partial Public Class frmCompensate
             Return K1
         End If
     End Function
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         SearchForm = "Person"
         Dim f As New frmSearchPerson2
         f.ShowDialog()
@@ -133,10 +133,10 @@ Partial Public Class frmCompensate
         If ChkCommand = "A" Then Exit Sub
         ShowDetail()
     End Sub
-    Private Sub frmCompensate_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub frmCompensate_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseWheel
 
     End Sub
-    Private Sub btnsendtopayroll_Click(sender As Object, e As EventArgs)
+    Private Sub btnsendtopayroll_Click(sender As Object, e As EventArgs) Handles btnsendtopayroll.Click
         ChkForm = "compensate"
         ' A nonzero K1 skips the grid read, so values from an earlier click are sent again.
         If K1 = 0 Then
@@ -160,13 +160,13 @@ Partial Public Class frmCompensate
     End Sub
     Dim GetQuery As String
     Dim chkyear As String
-    Private Sub btnok_Click(sender As Object, e As EventArgs)
+    Private Sub btnok_Click(sender As Object, e As EventArgs) Handles btnok.Click
         ' Only the year of the chosen date is kept.
         chkyear = ccmYear.Value.Year
         gbDate.Visible = False
         print()
     End Sub
-    Private Sub btnclose_Click(sender As Object, e As EventArgs)
+    Private Sub btnclose_Click(sender As Object, e As EventArgs) Handles btnclose.Click
         ' Clearing chkyear makes print do nothing until a year is confirmed again.
         chkyear = ""
         gbDate.Visible = False

@@ -315,12 +315,12 @@ Partial Public Class frmCompensate
         End If
     End Function
 
-    Private Sub dtpEndDate_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dtpEndDate_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpEndDate.CloseUp
         ' Picking an end date looks the person up again by code.
         FindPersonCode(txtPersonCode.Text, TmpFind)
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         Dim r As Janus.Windows.GridEX.GridEXRow
         If (e.Row.RowType = Janus.Windows.GridEX.RowType.GroupHeader) Then
             r = e.Row
@@ -339,7 +339,7 @@ Partial Public Class frmCompensate
 
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
 
         tlbMenubar.Focus()
         ' The case numbers are 1-based positions in tlbMenubar.Buttons, where every ToolBarButton
@@ -495,5 +495,20 @@ Partial Public Class frmCompensate
         End Select
     End Sub
 
+    ''' <summary>
+    ''' Old bindings are cleared first because Windows Forms throws when a second binding is added
+    ''' to the same property.
+    ''' </summary>
+    Private Sub BindingPerson()
+        txtPersonCode.DataBindings.Clear()
+        txtPersonID.DataBindings.Clear()
 
+        txtPersonCode.DataBindings.Add("text", ds, "Person.PersonCode")
+        txtPersonID.DataBindings.Add("text", ds, "Person.PersonID")
+
+    End Sub
+
+    ' chkIncomeFix_compensate's code is not in this source.
+    Private Sub chkIncomeFix_compensate(ByVal PersonID As String, ByVal IncomeFix_Compensate As Double)
+    End Sub
 End Class

@@ -6,6 +6,24 @@ Imports CrystalDecisions.Shared
 
 Partial Public Class frmConfigCal
     Inherits System.Windows.Forms.Form
+    ' 1-based positions of the tlbMenubar buttons. Undo, Redo, About and Help have no button of
+    ' their own here; their cases do nothing.
+    Private Enum mTblbutt
+        ButtAdd = 1
+        ButtEdit = 2
+        ButtSave = 4
+        ButtCancel = 5
+        ButtUndo = 6
+        ButtRedo = 7
+        ButtAbout = 8
+        ButtHelp = 9
+        ButtClose = 13
+    End Enum
+
+    ' Menu entry whose rights the toolbar follows: company settings (8), as in frmConfigTax.
+    Private Enum mMenu
+        mCal = 8
+    End Enum
 
     Private da_conFig As Mydata
     Private ds_conFig As DataSet
@@ -262,7 +280,7 @@ Partial Public Class frmConfigCal
     End Sub
 #End Region
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based, so adding 1 makes the position line up with the 1-based mTblbutt
         ' values and the literal cases 15 and 17.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
@@ -342,12 +360,12 @@ Partial Public Class frmConfigCal
         End Select
     End Sub
 
-    Private Sub frmConfigCal_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigCal_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Restores the main window title when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim i As Integer
         Dim rowQuery() As DataRow
         GridEX4.MoveFirst()
@@ -372,7 +390,7 @@ Partial Public Class frmConfigCal
     ''' Copies the current company's PR_ConfigPayroll rows and PR_ConfigCompany rates to every
     ''' checked company in the grid.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim i As Integer
         Dim rowOrigin As DataRow
 
@@ -476,7 +494,7 @@ Partial Public Class frmConfigCal
         End If
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' Hiding the panel keeps the grid's check marks, so they are still set if the panel is
         ' reopened.
         gbCopy.Visible = False

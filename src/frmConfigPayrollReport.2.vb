@@ -35,56 +35,56 @@ Partial Public Class frmConfigPayrollReport
     ''' CheckedChanged fires for the button being cleared as well as the one being checked. ShowData
     ''' therefore runs on both, and ColName changes only on the checked one.
     ''' </summary>
-    Private Sub RadioButton27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton27.CheckedChanged
         If RadioButton27.Checked = True Then
             ColName = "214"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton26.CheckedChanged
         If RadioButton26.Checked = True Then
             ColName = "215"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton25_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton25_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton25.CheckedChanged
         If RadioButton25.Checked = True Then
             ColName = "216"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton24.CheckedChanged
         If RadioButton24.Checked = True Then
             ColName = "217"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton23.CheckedChanged
         If RadioButton23.Checked = True Then
             ColName = "218"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton22.CheckedChanged
         If RadioButton22.Checked = True Then
             ColName = "219"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton21.CheckedChanged
         If RadioButton21.Checked = True Then
             ColName = "220"
         End If
         ShowData(CountList)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' The code is looked up with single quotes doubled, so a code containing an apostrophe
         ' still forms a valid filter. No match adds a new row; any match updates the first one.
         ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
@@ -253,7 +253,7 @@ Partial Public Class frmConfigPayrollReport
         End If
     End Sub
 
-    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
         SelectRow()
 
     End Sub

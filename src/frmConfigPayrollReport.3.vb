@@ -68,15 +68,15 @@ Partial Public Class frmConfigPayrollReport
         GridEX1.SetDataBinding(ds, "Income")
     End Sub
 
-    Private Sub txtReportCode_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub txtReportCode_LostFocus(sender As Object, e As System.EventArgs) Handles txtReportCode.LostFocus
         ShowData(CountList)
     End Sub
 
-    Private Sub Button6_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button6_Click(sender As System.Object, e As System.EventArgs) Handles Button6.Click
         Me.Close()
     End Sub
 
-    Private Sub Button7_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
         Dim frm As New frmReportCode
         ReportType = "0"
         frm.ShowDialog()
@@ -84,7 +84,7 @@ Partial Public Class frmConfigPayrollReport
         ShowData(CountList)
     End Sub
 
-    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button8_Click(sender As System.Object, e As System.EventArgs) Handles Button8.Click
         If Lang = "E" Then
             If MsgBox("Do you want Delete Report ? ", MsgBoxStyle.YesNo, "Alert") = MsgBoxResult.No Then
                 Exit Sub
@@ -175,7 +175,7 @@ Partial Public Class frmConfigPayrollReport
 
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
         EnableColumn()
     End Sub
 
@@ -265,11 +265,11 @@ Partial Public Class frmConfigPayrollReport
 
     End Sub
 
-    Private Sub frmConfigPayrollReport_Closed(sender As Object, e As System.EventArgs)
+    Private Sub frmConfigPayrollReport_Closed(sender As Object, e As System.EventArgs) Handles MyBase.Closed
         Module1.FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub btnSettingTotal_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSettingTotal_Click(sender As System.Object, e As System.EventArgs) Handles btnSettingTotal.Click
 
         If txtReportCode.Text = "" Then
             MsgBox("กรุณาเลือกเลขที่รายงานก่อน")
@@ -288,14 +288,14 @@ Partial Public Class frmConfigPayrollReport
 
     End Sub
 
-    Private Sub Label5_DoubleClick(sender As System.Object, e As System.EventArgs)
+    Private Sub Label5_DoubleClick(sender As System.Object, e As System.EventArgs) Handles Label5.DoubleClick
         If Ck_TypeProgram_Eco = 3 Then
             Exit Sub
         End If
         btnSettingTotal.Visible = True
     End Sub
 
-    Private Sub chkDefault_CheckedChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub chkDefault_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles chkDefault.CheckedChanged
         If chkDefault.Checked = True Then
             chkDefaultReport()
             If ds.Tables("chkDefault").Rows.Count <> 0 Then
@@ -315,7 +315,7 @@ Partial Public Class frmConfigPayrollReport
         daConfig.GetDataset(ds, sql, "chkDefault")
     End Sub
 
-    Private Sub Label2_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Label2_Click(sender As System.Object, e As System.EventArgs) Handles Label2.Click
         If txtReportCode.Text <> "" Then
             XpGradientPanel2.Visible = True
             txtReportCodeN.Text = txtReportCode.Text
@@ -324,7 +324,7 @@ Partial Public Class frmConfigPayrollReport
         End If
     End Sub
 
-    Private Sub Button9_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button9_Click(sender As System.Object, e As System.EventArgs) Handles Button9.Click
         XpGradientPanel2.Visible = False
     End Sub
     Sub getcompany()

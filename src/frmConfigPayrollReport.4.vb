@@ -12,7 +12,7 @@ Partial Public Class frmConfigPayrollReport
     ''' txtReportCodeN. Each column's income and deduction items are translated to the target
     ''' company's items.
     ''' </summary>
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         '-----------Copy สลิป-------------------
         Dim i As Integer
         Dim strTemp As String

@@ -16,7 +16,7 @@ Partial Public Class frmConfigPayrollReport
     ''' Sets up both grids for the customer and language: Thai, English, or Thai plus the O name.
     ''' Then it loads the available items and the saved layout.
     ''' </summary>
-    Private Sub frmConfigPayrollReport_Load(sender As Object, e As EventArgs)
+    Private Sub frmConfigPayrollReport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.ComboBox1.SelectedIndex = 0
         Me.ComboBox2.SelectedIndex = 0
@@ -414,20 +414,20 @@ Partial Public Class frmConfigPayrollReport
         CountList = CountList - 1
 
     End Sub
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Call SelectRow()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Call SelectAllRow()
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
         Call ReturnAllRow()
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         Call ReturnRow()
     End Sub
 
@@ -435,7 +435,7 @@ Partial Public Class frmConfigPayrollReport
     ''' CheckedChanged also fires when a button becomes unchecked. Then ColName is left as the other
     ''' button set it, and ShowData still runs.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton1_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked = True Then
             ' For RadioButton1 to RadioButton20, ColName is "1" followed by the button number:
             ' RadioButton1 gives "11", RadioButton10 gives "110".
@@ -444,133 +444,133 @@ Partial Public Class frmConfigPayrollReport
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton2_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked = True Then
             ColName = "12"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton3_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton3.CheckedChanged
         If RadioButton3.Checked = True Then
             ColName = "13"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton4_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton4_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton4.CheckedChanged
         If RadioButton4.Checked = True Then
             ColName = "14"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton5_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton5_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton5.CheckedChanged
         If RadioButton5.Checked = True Then
             ColName = "15"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton6_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton6_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton6.CheckedChanged
         If RadioButton6.Checked = True Then
             ColName = "16"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton7_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton7_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton7.CheckedChanged
         If RadioButton7.Checked = True Then
             ColName = "17"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton8_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton8_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton8.CheckedChanged
         If RadioButton8.Checked = True Then
             ColName = "18"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton9_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton9_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton9.CheckedChanged
         If RadioButton9.Checked = True Then
             ColName = "19"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton10_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton10_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton10.CheckedChanged
         If RadioButton10.Checked = True Then
             ColName = "110"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton11_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton11_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton11.CheckedChanged
         If RadioButton11.Checked = True Then
             ColName = "111"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton12_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton12_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton12.CheckedChanged
         If RadioButton12.Checked = True Then
             ColName = "112"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton13_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton13_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton13.CheckedChanged
         If RadioButton13.Checked = True Then
             ColName = "113"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton14_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton14_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton14.CheckedChanged
         If RadioButton14.Checked = True Then
             ColName = "114"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton15.CheckedChanged
         If RadioButton15.Checked = True Then
             ColName = "115"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton16.CheckedChanged
         If RadioButton16.Checked = True Then
             ColName = "116"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton17_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton17_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton17.CheckedChanged
         If RadioButton17.Checked = True Then
             ColName = "117"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton18_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton18_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton18.CheckedChanged
         If RadioButton18.Checked = True Then
             ColName = "118"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton19_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton19_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton19.CheckedChanged
         If RadioButton19.Checked = True Then
             ColName = "119"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton20_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton20_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton20.CheckedChanged
         If RadioButton20.Checked = True Then
             ColName = "120"
         End If
@@ -581,94 +581,98 @@ Partial Public Class frmConfigPayrollReport
     ''' The second group counts down by button number: RadioButton40 gives "21", RadioButton31 gives
     ''' "210", RadioButton28 gives "213".
     ''' </summary>
-    Private Sub RadioButton40_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton40_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton40.CheckedChanged
         If RadioButton40.Checked = True Then
             ColName = "21"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton39_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton39_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton39.CheckedChanged
         If RadioButton39.Checked = True Then
             ColName = "22"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton38_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton38_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton38.CheckedChanged
         If RadioButton38.Checked = True Then
             ColName = "23"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton37_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton37_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton37.CheckedChanged
         If RadioButton37.Checked = True Then
             ColName = "24"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton36_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton36_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton36.CheckedChanged
         If RadioButton36.Checked = True Then
             ColName = "25"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton35_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton35_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton35.CheckedChanged
         If RadioButton35.Checked = True Then
             ColName = "26"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton34_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton34_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton34.CheckedChanged
         If RadioButton34.Checked = True Then
             ColName = "27"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton33_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton33_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton33.CheckedChanged
         If RadioButton33.Checked = True Then
             ColName = "28"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton32_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton32_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton32.CheckedChanged
         If RadioButton32.Checked = True Then
             ColName = "29"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton31_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton31_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton31.CheckedChanged
         If RadioButton31.Checked = True Then
             ColName = "210"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton30_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton30_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton30.CheckedChanged
         If RadioButton30.Checked = True Then
             ColName = "211"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton29_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton29_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton29.CheckedChanged
         If RadioButton29.Checked = True Then
             ColName = "212"
         End If
         Call ShowData(CountList)
     End Sub
 
-    Private Sub RadioButton28_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton28_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton28.CheckedChanged
         If RadioButton28.Checked = True Then
             ColName = "213"
         End If
         Call ShowData(CountList)
+    End Sub
+
+    ' ShowData's code is not in this source.
+    Private Sub ShowData(ByVal CountList As Integer)
     End Sub
 End Class

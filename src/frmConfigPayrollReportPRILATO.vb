@@ -5,6 +5,12 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class frmConfigPayrollReportPRILATO
     Inherits System.Windows.Forms.Form
+    Dim ColName As String
+    Dim ColumnName As String
+    Dim dr As DataRow
+    Dim ndr() As DataRow
+    Dim ds As New DataSet
+    Dim da As New Mydata(adoConn)
 
     ''' <summary>
     ''' Loads the saved layout for txtReportCode into the form. It does nothing if the code is
@@ -179,4 +185,11 @@ Partial Public Class frmConfigPayrollReportPRILATO
         End If
     End Sub
 
+    ' GetDesGrid's code is not in this source.
+    Private Sub GetDesGrid()
+    End Sub
+
+    ' GetIncome's code is not in this source.
+    Private Sub GetIncome()
+    End Sub
 End Class

@@ -112,18 +112,18 @@ Partial Public Class frmConfigPayrollReport_AllCom
     ''' <summary>
     ''' Leaving the code box reloads the report for whatever code was typed.
     ''' </summary>
-    Private Sub txtReportCode_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtReportCode_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtReportCode.LostFocus
         ShowData(CountList)
 
 
     End Sub
 
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Me.Close()
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
 
         Dim frm1 As frmReportCode = New frmReportCode()
         ' frmReportCode reads chkAllcom and ReportType, so both are set before the dialog opens.
@@ -136,7 +136,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
 
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
 
         If Lang = "E" Then
             Dim Answer As Boolean
@@ -248,7 +248,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
 
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
 
         EnableColumn()
 
@@ -346,11 +346,11 @@ Partial Public Class frmConfigPayrollReport_AllCom
     ''' <summary>
     ''' Gives the main window its module caption back when this form closes.
     ''' </summary>
-    Private Sub frmConfigPayrollReport_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigPayrollReport_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModulClass.ModuleNameCompany
     End Sub
 
-    Private Sub btnSettingTotal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSettingTotal_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettingTotal.Click
         ' With no report code, the user must pick one first. The lookup below then uses whatever
         ' code the dialog returned.
         If txtReportCode.Text = "" Then
@@ -375,7 +375,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
     ''' <summary>
     ''' The totals button only becomes visible after a double-click on this label.
     ''' </summary>
-    Private Sub Label5_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label5_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label5.DoubleClick
         btnSettingTotal.Visible = True
     End Sub
 
@@ -383,7 +383,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
     ''' Checked shows the shared items, with the company name column visible. Unchecked loads the
     ''' default items and hides it. Both grids must have a company_NameT column in their layout.
     ''' </summary>
-    Private Sub rdAdd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdAdd_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdAdd.CheckedChanged
         If rdAdd.Checked Then
             GridEX1.RootTable.Columns("company_NameT").Visible = True
             GridEX2.RootTable.Columns("company_NameT").Visible = True
@@ -395,4 +395,19 @@ Partial Public Class frmConfigPayrollReport_AllCom
         End If
     End Sub
 
+    ' GetConfig's code is not in this source.
+    Private Sub GetConfig()
+    End Sub
+
+    ' GetIncome's code is not in this source.
+    Private Sub GetIncome()
+    End Sub
+
+    ' GetIncomeDefault's code is not in this source.
+    Private Sub GetIncomeDefault()
+    End Sub
+
+    ' ShowData's code is not in this source.
+    Private Sub ShowData(ByVal CountList As Integer)
+    End Sub
 End Class

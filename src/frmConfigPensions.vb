@@ -6,7 +6,7 @@ Partial Public Class frmConfigProvidentF
 
     Friend WithEvents grpSetPF As Janus.Windows.GridEX.GridEX
 
-    Private Sub BtnDelete_Click(sender As Object, e As EventArgs)
+    Private Sub BtnDelete_Click(sender As Object, e As EventArgs) Handles BtnDelete.Click
         If MessageBox.Show("ต้องการลบการตั้งค่ากองทุน? " & vbCrLf & "", "ยืนยัน", MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation) = DialogResult.OK Then
             Try
                 DeleteRound()
@@ -55,7 +55,7 @@ Partial Public Class frmConfigProvidentF
         End Try
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         Dim from As New frmDepartmentAxapta
         from.ShowDialog()
     End Sub

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Public Class frmConfigProvidentF
     Inherits System.Windows.Forms.Form
 
-    Private Sub frmConfigProvidentF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigProvidentF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
         If ModulClass.Lang = "E" Then

@@ -67,7 +67,7 @@ Partial Public Class frmConfigProvidentF
             cmbTypeC3.SelectedIndex = 1
         End If
     End Sub
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based, so adding 1 makes each Case the button's position counted from 1,
         ' separators included. Reordering toolbar buttons shifts every Case.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1

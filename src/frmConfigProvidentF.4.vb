@@ -206,7 +206,7 @@ Partial Public Class frmConfigProvidentF
 
     End Sub
 
-    Private Sub frmConfigProvidentF_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigProvidentF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Puts the main window title back to the company name when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
@@ -214,7 +214,7 @@ Partial Public Class frmConfigProvidentF
     ''' <summary>
     ''' Deletes the provident fund settings of every company ticked in column 0 of GridEX4.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button3.Click
         GridEX4.MoveFirst()
         For i As Integer = 0 To GridEX4.RowCount - 1
             If GridEX4.GetValue(0) = True Then
@@ -232,7 +232,7 @@ Partial Public Class frmConfigProvidentF
     ''' <summary>
     ''' Copies this company's PR_ConfigProvidentFund rows to every company ticked in GridEX4.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim dr() As DataRow
         Dim daOrigin As New Mydata(adoConn)
         Dim drg As DataRow
@@ -283,7 +283,7 @@ Partial Public Class frmConfigProvidentF
         End If
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
         gbCopy.Visible = False
     End Sub
 
@@ -336,7 +336,7 @@ Partial Public Class frmConfigProvidentF
 
     End Sub
 
-    Private Sub grpLevel_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub grpLevel_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grpLevel.SelectionChanged
         LoadgrpPFLevel()
     End Sub
 

@@ -1059,4 +1059,8 @@ Partial Public Class frmConfigSLip
         End If
 
     End Sub
+
+    ' GetDesGrid's code is not in this source.
+    Private Sub GetDesGrid()
+    End Sub
 End Class

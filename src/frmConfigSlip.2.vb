@@ -42,97 +42,97 @@ Partial Public Class frmConfigSLip
     Dim IncomeAuto As String
     Dim IncomeAutoE As String
 
-    Private Sub RadioButton37_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton37_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton37.CheckedChanged
         ' ShowData runs on both check and uncheck. When this button is unchecked, ColName keeps
         ' whatever slot was set last.
         If RadioButton37.Checked = True Then ColName = "24"
         ShowData()
     End Sub
 
-    Private Sub RadioButton36_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton36_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton36.CheckedChanged
         If RadioButton36.Checked = True Then ColName = "25"
         ShowData()
     End Sub
 
-    Private Sub RadioButton35_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton35_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton35.CheckedChanged
         If RadioButton35.Checked = True Then ColName = "26"
         ShowData()
     End Sub
 
-    Private Sub RadioButton34_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton34_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton34.CheckedChanged
         If RadioButton34.Checked = True Then ColName = "27"
         ShowData()
     End Sub
 
-    Private Sub RadioButton33_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton33_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton33.CheckedChanged
         If RadioButton33.Checked = True Then ColName = "28"
         ShowData()
     End Sub
 
-    Private Sub RadioButton32_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton32_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton32.CheckedChanged
         If RadioButton32.Checked = True Then ColName = "29"
         ShowData()
     End Sub
 
-    Private Sub RadioButton31_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton31_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton31.CheckedChanged
         ' From here on the suffix has three digits. "210" builds column names such as
         ' "Column210NameT", so these strings must match the Config column names exactly.
         If RadioButton31.Checked = True Then ColName = "210"
         ShowData()
     End Sub
 
-    Private Sub RadioButton30_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton30_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton30.CheckedChanged
         If RadioButton30.Checked = True Then ColName = "211"
         ShowData()
     End Sub
 
-    Private Sub RadioButton29_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton29_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton29.CheckedChanged
         If RadioButton29.Checked = True Then ColName = "212"
         ShowData()
     End Sub
 
-    Private Sub RadioButton28_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton28_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton28.CheckedChanged
         If RadioButton28.Checked = True Then ColName = "213"
         ShowData()
     End Sub
 
-    Private Sub RadioButton27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton27_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton27.CheckedChanged
         If RadioButton27.Checked = True Then ColName = "214"
         ShowData()
     End Sub
 
-    Private Sub RadioButton26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton26_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton26.CheckedChanged
         If RadioButton26.Checked = True Then ColName = "215"
         ShowData()
     End Sub
 
-    Private Sub RadioButton25_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton25_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton25.CheckedChanged
         If RadioButton25.Checked = True Then ColName = "216"
         ShowData()
     End Sub
 
-    Private Sub RadioButton24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton24_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton24.CheckedChanged
         If RadioButton24.Checked = True Then ColName = "217"
         ShowData()
     End Sub
 
-    Private Sub RadioButton23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton23_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton23.CheckedChanged
         If RadioButton23.Checked = True Then ColName = "218"
         ShowData()
     End Sub
 
-    Private Sub RadioButton22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton22_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton22.CheckedChanged
         If RadioButton22.Checked = True Then ColName = "219"
         ShowData()
     End Sub
 
-    Private Sub RadioButton21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton21_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton21.CheckedChanged
         If RadioButton21.Checked = True Then ColName = "220"
         ShowData()
     End Sub
 
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         If ModulClass.chkA = 1 Then
             ' When chkA is 1, the existence check looks in ConfigCode rather than Config, but
             ' AddData and UpdateData both write to Config.
@@ -338,7 +338,7 @@ Partial Public Class frmConfigSLip
         End If
     End Sub
 
-    Private Sub GridEX1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
         SelectRow()
     End Sub
 

@@ -6,7 +6,7 @@ Partial Public Class frmConfigTax
     ''' Sets the layout and language, loads this company's rows, and creates default rows when there
     ''' are none. The edit panels start locked.
     ''' </summary>
-    Private Sub frmConfigTax_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigTax_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
         Me.Dock = DockStyle.Fill
@@ -443,7 +443,7 @@ Partial Public Class frmConfigTax
 
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Case numbers are 1-based button positions. Buttons(16) is the 17th button, the copy
         ' button of Case 17. Reordering buttons shifts both.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
@@ -534,7 +534,7 @@ Partial Public Class frmConfigTax
     ''' <summary>
     ''' Restores the main window title when the form closes.
     ''' </summary>
-    Private Sub frmConfigTax_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmConfigTax_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 End Class

@@ -5,7 +5,7 @@ Imports System.Data.SqlClient
 Partial Public Class frmConfigTax
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         GridEX4.MoveFirst()
         Dim dr() As DataRow
@@ -24,11 +24,11 @@ Partial Public Class frmConfigTax
         MsgBox("ลบเรียบร้อย")
     End Sub
 
-    Private Sub gbCopy_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub gbCopy_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gbCopy.Enter
 
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim dr() As DataRow
 
         Dim BaseConfig As New Mydata(adoConn)
@@ -193,4 +193,7 @@ Partial Public Class frmConfigTax
         End Try
     End Sub
 
+    ' UpdateConfigtax's code is not in this source.
+    Private Sub UpdateConfigtax()
+    End Sub
 End Class

@@ -13,7 +13,7 @@ Partial Public Class frmEvp_Tscore
     ''' Recalculates Finalpoint and Memo_Grade for every row in the Navigation table over the period
     ''' picked in mccEvolution. It does nothing when the grid is empty.
     ''' </summary>
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         If grd_Detail.RowCount = 0 Then Exit Sub
         Dim Leave_rate As Double
         'เรียก progessbar 

@@ -28,7 +28,7 @@ Partial Public Class frmEvp_Tscore
     ''' same CM table picked by the group value 1 to 6. Any other value leaves the current binding
     ''' in place.
     ''' </summary>
-    Private Sub mcc_SelectGroup_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mcc_SelectGroup_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mcc_SelectGroup.CloseUp
         rdb_Cm1.Checked = True
         Select Case mcc_SelectGroup.Value
             Case 1
@@ -56,7 +56,7 @@ Partial Public Class frmEvp_Tscore
     ''' Moves the current available row into Getscore. Score mode fills FinalpointEVP and mev_id.
     ''' Average mode fills Finalpoint, UseGrade and Memo_Grade.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' An empty grid has no current row to read or delete.
         If grd_Detail.RowCount = 0 Then
             Exit Sub
@@ -131,7 +131,7 @@ Partial Public Class frmEvp_Tscore
     ''' <summary>
     ''' Moves every available row into Getscore, skipping staff already chosen.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If grd_Detail.RowCount = 0 Then
             Exit Sub
         End If
@@ -212,7 +212,7 @@ Partial Public Class frmEvp_Tscore
     ''' Moves the current chosen row back to Navigation. The fields copied depend on which mode is
     ''' checked.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         If GridEX2.RowCount = 0 Then
             Exit Sub
         End If
@@ -267,7 +267,7 @@ Partial Public Class frmEvp_Tscore
     ''' <summary>
     ''' Moves every chosen row back to Navigation.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         If GridEX2.RowCount = 0 Then
             Exit Sub
         End If
@@ -326,7 +326,7 @@ Partial Public Class frmEvp_Tscore
     ''' <summary>
     ''' Shows the overlay panel and locks the rest of the screen until it is dismissed elsewhere.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' The overlay is positioned before the check, so it moves even when the method exits
         ' early.
         GroupBox2.Left = 180

@@ -21,7 +21,7 @@ Partial Public Class frmEvp_Tscore
     Friend WithEvents Label21 As System.Windows.Forms.Label
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         If GridEX2.RowCount = 0 Then
             Exit Sub
         Else
@@ -331,7 +331,7 @@ Partial Public Class frmEvp_Tscore
     ''' <summary>
     ''' Assigns grades from the score ranges, then counts employees per grade.
     ''' </summary>
-    Private Sub btnCalT_Score_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCalT_Score_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCalT_Score.Click
 
         ' Every grade needs both a start and an end score before any grading is done.
         For Each dr As DataRow In dsShow.Tables("ShowDetail").Rows

@@ -516,11 +516,11 @@ Partial Public Class frmEvp_Tscore
         min_T = 0
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         Me.Close()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button9.Click
         GroupBox2.Hide()
         XpGradientPanel2.Hide()
         GroupBox1.Enabled = True
@@ -533,7 +533,7 @@ Partial Public Class frmEvp_Tscore
         Label21.Text = ""
     End Sub
 
-    Private Sub mccYear_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccYear_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccYear.ValueChanged
         ' All four selections must be filled before anything loads. Clearing any one of them
         ' disables CheckBox1 and leaves the grids as they were.
         If mccYear.Text = "" Or mccMonth.Text = "" Or mccEvolution.Text = "" Or mccMev_No.Text = "" Then
@@ -556,7 +556,7 @@ Partial Public Class frmEvp_Tscore
     End Sub
 
 
-    Private Sub ComboBox1_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ComboBox1_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedValueChanged
 
         ' Picking an entry from the list recalculates straight away. Typing waits for Enter,
         ' handled in KeyDown.
@@ -564,7 +564,7 @@ Partial Public Class frmEvp_Tscore
 
     End Sub
 
-    Private Sub ComboBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub ComboBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ComboBox1.KeyDown
         If ComboBox1.Text <> "" Then
             If e.KeyCode = Keys.Enter Then
                 Calculat()
@@ -575,7 +575,7 @@ Partial Public Class frmEvp_Tscore
         End If
     End Sub
 
-    Private Sub ComboBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub ComboBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBox1.KeyPress
         ' Keys that IsNumeric rejects are blocked unless they are control characters such as
         ' Backspace. The box therefore accepts only digit input.
         If Not IsNumeric(e.KeyChar) Then
@@ -585,7 +585,7 @@ Partial Public Class frmEvp_Tscore
         End If
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Try
             Dim frm As New frmGraph
             Dim dv As DataView

@@ -14,7 +14,7 @@ Partial Public Class frmEvp_Tscore
     Friend WithEvents gb4 As System.Windows.Forms.GroupBox
     Friend WithEvents xp4 As mdobler.XPCommonControls.XPGradientPanel
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Try
             Dim f As New frmGraph
             Dim dt As New DataView(ds.Tables("Getscore"))
@@ -39,7 +39,7 @@ Partial Public Class frmEvp_Tscore
         End Try
     End Sub
 
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         gb4.Visible = False
         xp4.Visible = False
     End Sub
@@ -115,11 +115,11 @@ Partial Public Class frmEvp_Tscore
         End If
     End Sub
 
-    Private Sub rdbFinal_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdbFinal_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdbFinal.CheckedChanged
         Calculat()
     End Sub
 
-    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         If CheckBox1.Checked = True Then
             rdbScore.Enabled = False
             rdbAverage.Enabled = False
@@ -134,7 +134,11 @@ Partial Public Class frmEvp_Tscore
         End If
     End Sub
 
-    Private Sub mccMev_No_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccMev_No_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccMev_No.Click
 
+    End Sub
+
+    ' Load_DataOption's code is not in this source.
+    Private Sub Load_DataOption()
     End Sub
 End Class

@@ -64,15 +64,15 @@ Partial Public Class frmExportAllowExpEmp
     ''' Rewrites the displayed PersonCode text as "code - first  last", with two spaces before the
     ''' last name, for example "A001 - Name  Surname".
     ''' </summary>
-    Private Sub GridEX1_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
         SelectOneRow()
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         RemoveOneRow()
     End Sub
 
@@ -110,7 +110,7 @@ Partial Public Class frmExportAllowExpEmp
     ''' Moves every row of GridEX2 back into the Person table, one current row per pass. A person
     ''' already in Person is only removed from GridEX2, so no duplicate row is added.
     ''' </summary>
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         GridEX2.MoveFirst()
         Dim i As Integer
         ' The upper bound is taken from RowCount once, when the loop starts.
@@ -146,7 +146,7 @@ loop1:
     ''' Writes one line per Write row as "PersonCode,AmountMoney", for example "A001,1500". The row
     ''' order is the order of the Write table.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             SaveFileDialog1.Filter = "Text File|*.Txt"
             SaveFileDialog1.InitialDirectory = "C:\"
@@ -175,14 +175,14 @@ loop1:
         End Try
     End Sub
 
-    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.DoubleClick
         RemoveOneRow()
     End Sub
 
     ''' <summary>
     ''' Restores the main window title when this form closes.
     ''' </summary>
-    Private Sub frmExportAllowExp_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmExportAllowExp_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
@@ -192,7 +192,7 @@ loop1:
     ''' back at the end. When the culture was not th-TH, that restore just sets the same culture
     ''' again.
     ''' </summary>
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim curThreaCurrentCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
         If curThreaCurrentCulture = "th-TH" Then
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")

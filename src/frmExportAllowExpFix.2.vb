@@ -33,7 +33,7 @@ Partial Public Class frmExportAllowExpFix
 
 #Region "Private Sub"
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim cultureName As String = System.Globalization.CultureInfo.CurrentCulture.Name
         If cultureName = "th-TH" Then
             Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
@@ -216,4 +216,7 @@ Partial Public Class frmExportAllowExpFix
 
 #End Region
 
+    ' WriteToExcel_NEW's code is not in this source.
+    Private Sub WriteToExcel_NEW()
+    End Sub
 End Class

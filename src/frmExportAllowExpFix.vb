@@ -11,7 +11,7 @@ Partial Public Class frmExportAllowExpFix
     Dim ndr() As DataRow
     Dim wh As String
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' With a criterion other than index 0 and both bounds empty, the search does nothing.
         ' Index 0 runs with the boxes empty.
         If mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0 Then
@@ -135,23 +135,23 @@ Partial Public Class frmExportAllowExpFix
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 
-    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
         ' Only the shown text of the code cell changes, giving "E001 - First  Last" with two
         ' spaces between the names. FnameT and LnameT must be columns of the grid.
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' The button and a double click share SelectOneRow, so both add the current row the same
         ' way.
         SelectOneRow()
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         GridEX1.MoveFirst()
         For i As Integer = 0 To GridEX1.RowCount - 1
             ndr = ds.Tables("Write").Select("PersonID='" & GridEX1.GetValue("PersonID") & "'")
@@ -215,17 +215,17 @@ Partial Public Class frmExportAllowExpFix
         End If
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         ' Same display format as the selection grid, so a person reads alike in both lists.
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
         ' A double click moves the current row to the selection list.
         SelectOneRow()
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
 
         RemoveOneRow()
     End Sub
@@ -263,7 +263,7 @@ Partial Public Class frmExportAllowExpFix
         End If
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         GridEX2.MoveFirst()
         For i As Integer = 0 To GridEX2.RowCount - 1
             ndr = ds.Tables("Person").Select("PersonID='" & GridEX2.GetValue("PersonID") & "'")
@@ -294,7 +294,7 @@ Partial Public Class frmExportAllowExpFix
         Next
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             SaveFileDialog1.Filter = "Text File|*.Txt"
             SaveFileDialog1.InitialDirectory = "C:\"
@@ -334,12 +334,12 @@ Partial Public Class frmExportAllowExpFix
         End Try
     End Sub
 
-    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.DoubleClick
         ' A double click moves the current row back to the search list.
         RemoveOneRow()
     End Sub
 
-    Private Sub frmExportAllowExp_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmExportAllowExp_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Closing this screen puts the company name back on the main window caption.
         FMain.Text = ModuleNameCompany
     End Sub

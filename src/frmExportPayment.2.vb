@@ -30,7 +30,7 @@ Partial Public Class frmExportPayment
     ''' Loads every dataset the export needs, then calls WriteToExcel while the thread culture is
     ''' still switched, and restores the culture only after the export returns.
     ''' </summary>
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim CurrentCulture As String = CultureInfo.CurrentCulture.Name
 
         ' Only th-TH is switched. Its default calendar is the Thai Buddhist one, so dates would

@@ -7,6 +7,9 @@ Imports System.Windows.Forms.DialogResult
 
 Partial Public Class frmExportPayment
     Inherits System.Windows.Forms.Form
+    Dim daExcel As New Mydata(ModulClass.adoConn)
+    Dim dsExcel As New DataSet
+    Dim tmpYMP As String
 
 
     ''' <summary>

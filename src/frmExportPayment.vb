@@ -22,7 +22,7 @@ Partial Public Class frmExportPayment
     Private dr, ndr() As DataRow
     Private wh As String
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         ' A range filter needs at least one of the From/To boxes filled. Only index 0 may search
         ' with both left empty.
@@ -98,24 +98,24 @@ Partial Public Class frmExportPayment
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 
-    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
         ' Only the displayed text changes, for example "E001 - First  Last". The PersonCode value
         ' read through GetValue stays as it is.
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         SelectOneRow()
     End Sub
     ''' <summary>
     ''' Applies the same duplicate check as SelectOneRow to each row in turn, starting from the
     ''' first.
     ''' </summary>
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         'add all row in Grid1 to Grid2
         GridEX1.MoveFirst()
         For i As Integer = 0 To GridEX1.RowCount - 1
@@ -159,15 +159,15 @@ Partial Public Class frmExportPayment
         End If
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
         SelectOneRow()
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         RemoveOneRow()
     End Sub
     ''' <summary>
@@ -192,7 +192,7 @@ Partial Public Class frmExportPayment
             End If
         End If
     End Sub
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         'Remove all row in Grid2
         GridEX2.MoveFirst()
         For i As Integer = 0 To GridEX2.RowCount - 1
@@ -216,7 +216,7 @@ Partial Public Class frmExportPayment
     ''' Writes one "PersonCode,AmountMoney" line per "Write" row, for example "E001,1500". There is
     ''' no header, and the rows go out in table order.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Try
             SaveFileDialog1.Filter = "Text File|*.Txt"
             SaveFileDialog1.InitialDirectory = "C:\"
@@ -243,14 +243,14 @@ Partial Public Class frmExportPayment
         End Try
     End Sub
 
-    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.DoubleClick
         RemoveOneRow()
     End Sub
 
     ''' <summary>
     ''' Puts the main window caption back to the company module name when this form closes.
     ''' </summary>
-    Private Sub frmExportAllowExp_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmExportAllowExp_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 End Class

@@ -11,7 +11,7 @@ Partial Public Class frmGuarantee
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents Button7 As System.Windows.Forms.Button
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Toolbar buttons are matched by position, counted from 1, so reordering or inserting
         ' buttons changes which action runs. Positions 11 and 12 run nothing.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1

@@ -305,9 +305,9 @@ Partial Public Class frmGuarantee
     End Function
 
 
-    Private Sub GridEX2_BindingContextChanged(sender As Object, e As System.EventArgs)
+    Private Sub GridEX2_BindingContextChanged(sender As Object, e As System.EventArgs) Handles GridEX2.BindingContextChanged
     End Sub
-    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
         ' Group headers get their record count appended. For example, a header "Manager" with 3
         ' rows becomes "Manager (3 คน)".
         If e.Row.RowType = RowType.GroupHeader Then
@@ -348,40 +348,40 @@ Partial Public Class frmGuarantee
 #Region "Groups"
 
 
-    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         GridEX2.RootTable.Groups.Clear()
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         ' GroupBy must be set before SetGroup, which reads it.
         GroupBy = "PositionID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         ' Cmb1ID through Cmb5ID must exist as columns in GridEX2's root table, or the column
         ' lookup in SetGroup fails.
         GroupBy = "Cmb1ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
     End Sub
 
 
-    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         GroupBy = "Cmb3ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         GroupBy = "Cmb4ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         GroupBy = "Cmb5ID"
         SetGroup()
     End Sub

@@ -13,7 +13,7 @@ Partial Public Class frmGuarantee
 
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         GroupBy = "Cmb6ID"
         SetGroup()
     End Sub
@@ -70,7 +70,7 @@ Partial Public Class frmGuarantee
     End Sub
 
 
-    Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.SelectionChanged
         If txtPersonID.Text = "" Then
             Exit Sub
         Else
@@ -80,7 +80,7 @@ Partial Public Class frmGuarantee
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
     
         ' SearchForm tells the shared search dialog what to look up; it returns its choice in
         ' PersonCode.
@@ -106,7 +106,7 @@ Partial Public Class frmGuarantee
         End If
     End Sub
 
-    Private Sub GridEX1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.Click
         Dim vId As Long = GridEX1.GetValue("GuaranteeID")
         sqlStr = "SELECT     * FROM         WFP_GuaranteeEmpDetail  Where  GuaranteeID = " & vId & "  "
         Try
@@ -121,7 +121,7 @@ Partial Public Class frmGuarantee
     End Sub
 
 
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
         ' Sorted on GuaranteeID because DataView.Find searches the sort key; it returns -1 when
         ' there is no match.
         dv = New DataView(dsLG.Tables("LG"))
@@ -132,7 +132,7 @@ Partial Public Class frmGuarantee
         End If
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         If chkCommand = "Update" Then
             If MsgBox("ต้องการคำนวณการชำระเงินใหม่ ", MsgBoxStyle.OkCancel, "Warning") = MsgBoxResult.Cancel = True Then
                 Exit Sub
@@ -410,14 +410,14 @@ Partial Public Class frmGuarantee
         End If
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' Commits the pending cell edit into the DataTable before the adapter writes it.
         GridEX3.Update()
         daGuaDetail.Update(dsGuaDetail, "GuaranteeDetail")
         MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim i, j As Integer
         Dim vid, delid As Long
         Dim vstartDate As Date
@@ -436,7 +436,7 @@ Partial Public Class frmGuarantee
         Next
         GridEX3.MovePrevious()
     End Sub
-    Private Sub GridEX3_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs)
+    Private Sub GridEX3_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs) Handles GridEX3.UpdatingCell
         
         ' Read before the closed check so the amount before the edit is always captured.
         TmpPayAmountOld = Val(GridEX3.GetValue("PayAmountDetail") & "")
@@ -457,12 +457,12 @@ Partial Public Class frmGuarantee
 
     End Sub
 
-    Private Sub GridEX3_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX3_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX3.UpdatingRecord
 
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim i As Integer
         Dim vOrd As Integer
         vOrd = GridEX3.GetValue("Ord")
@@ -478,7 +478,7 @@ Partial Public Class frmGuarantee
         Next
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ChkForm = "melbevan_guarantee"
         Dim oform As New frmInputPWS
         oform.ShowDialog()
@@ -492,15 +492,15 @@ Partial Public Class frmGuarantee
         End If
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
 
     End Sub
 
-    Private Sub GridEX3_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX3_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX3.FormattingRow
 
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim vid, delid As Long
         Dim vstartDate As Date
         Dim i, j, tmpOrd As Integer
@@ -522,7 +522,7 @@ Partial Public Class frmGuarantee
         End If
 
     End Sub
-    Private Sub ButtonBar1_ItemClick(ByVal sender As Object, ByVal e As Janus.Windows.ButtonBar.ItemEventArgs)
+    Private Sub ButtonBar1_ItemClick(ByVal sender As Object, ByVal e As Janus.Windows.ButtonBar.ItemEventArgs) Handles ButtonBar1.ItemClick
         
     End Sub
 End Class

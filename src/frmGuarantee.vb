@@ -61,7 +61,7 @@ Partial Public Class frmGuarantee
     Friend WithEvents txtGCash As System.Windows.Forms.TextBox
     Friend WithEvents clcCashDate As Janus.Windows.CalendarCombo.CalendarCombo
 
-    Private Sub frmGuarantee_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmGuarantee_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Me.Top = 0
         Me.Left = 0
         SetLabel()
@@ -342,13 +342,13 @@ Partial Public Class frmGuarantee
             Me.BindingContext(dsLG, "LG").Position() = n
         End If
     End Sub
-    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtPersonCode.LostFocus
         ' Leaving the field only resolves the ID. Names, summary and grids are refreshed only on
         ' Enter.
         FindPersonCode(txtPersonCode.Text)
     End Sub
 
-    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As KeyEventArgs) Handles txtPersonCode.KeyUp
         If e.KeyCode <> Keys.Enter Then
             Exit Sub
         End If

@@ -12,7 +12,7 @@ Partial Public Class frmGuaranteeOut
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button1 As System.Windows.Forms.Button
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' The case number is the button's position in the toolbar plus one, so reordering toolbar
         ' buttons changes which action runs. Positions 11 and 12 do nothing.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1

@@ -184,11 +184,11 @@ Partial Public Class frmGuaranteeOut
         FindPersonID(txtPersonID.Text)
 
     End Sub
-    Private Sub GridEX2_BindingContextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_BindingContextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.BindingContextChanged
 
 
     End Sub
-    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
         If e.Row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then
             ' Appends the number of records in the group, followed by the Thai word for persons.
             e.Row.GroupCaption = e.Row.GroupCaption & " (" & e.Row.GetRecordCount(e.Row.Table) & " คน)"
@@ -226,44 +226,44 @@ Partial Public Class frmGuaranteeOut
     ''' <summary>
     ''' Removes every grouping level that SetGroup has added.
     ''' </summary>
-    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         GridEX2.RootTable.Groups.Clear()
     End Sub
-    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         ' The grouping column is stored first because SetGroup reads GroupBy to pick the column.
         GroupBy = "PositionID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         GroupBy = "Cmb3ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         GroupBy = "Cmb4ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         GroupBy = "Cmb5ID"
         SetGroup()
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         GroupBy = "Cmb6ID"
         SetGroup()
     End Sub

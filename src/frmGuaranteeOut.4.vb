@@ -64,14 +64,14 @@ Partial Public Class frmGuaranteeOut
         GridEX2.DropDowns(6).DataSource = ds.Tables("Cmb6_Code")
     End Sub
 
-    Private Sub GridEX2_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_SelectionChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEX2.SelectionChanged
         If txtPersonID.Text = "" Then Exit Sub
         FindPersonID(txtPersonID.Text)
         FindDetail(txtPersonID.Text)
         ShowGrid()
 
     End Sub
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         SearchForm = "Person"
         Dim frm As New frmSearchPerson2
         frm.ShowDialog()
@@ -93,7 +93,7 @@ Partial Public Class frmGuaranteeOut
         End If
     End Sub
 
-    Private Sub GridEX1_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GridEX1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles GridEX1.Click
 
         Dim TmpGuaranteeID As Long
         TmpGuaranteeID = GridEX1.GetValue("GuaranteeID")
@@ -112,7 +112,7 @@ Partial Public Class frmGuaranteeOut
 
     End Sub
 
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles GridEX1.SelectionChanged
 
         dv = New DataView(dsLG.Tables("LG"))
         Dim idx As Double
@@ -127,7 +127,7 @@ Partial Public Class frmGuaranteeOut
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button3.Click
         If OptNonPeriod.Checked = True Then
             If NudPayAmount.Value = 0 Then
                 MsgBox("ระบุจำนวนเงินที่ต้องการจ่าย")
@@ -428,14 +428,14 @@ Partial Public Class frmGuaranteeOut
             TmpLossID = 0
         End If
     End Sub
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button5.Click
         GridEX3.Update()
         ' Date shifts and remaining-balance edits stay only in the grid until this save.
         daGuaDetail.Update(dsGuaDetail, "GuaranteeDetail")
         MsgBox("บันทึกเรียบร้อย")
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button4.Click
 
         Dim TmpGuaranteeID, TmpID As Long
         Dim PDate As Date
@@ -460,13 +460,13 @@ Partial Public Class frmGuaranteeOut
         GridEX3.MovePrevious()
     End Sub
 
-    Private Sub GridEX3_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs)
+    Private Sub GridEX3_UpdatingCell(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.UpdatingCellEventArgs) Handles GridEX3.UpdatingCell
         ' This captures the amount before the edit so Button2 can apply only the difference to
         ' later balances.
         TmpPayAmountOld = Val(GridEX3.GetValue("PayAmountDetail") & "")
     End Sub
 
-    Private Sub GridEX3_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX3_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX3.UpdatingRecord
 
         ' Paid installments cannot change. Refetch restores the row's stored values after the
         ' cancel.
@@ -480,7 +480,7 @@ Partial Public Class frmGuaranteeOut
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button2.Click
         Dim i, TmpOrd, CntRec As Integer
 
         TmpOrd = GridEX3.GetValue("Ord")
@@ -501,7 +501,7 @@ Partial Public Class frmGuaranteeOut
         Next
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button6.Click
         ChkForm = "melbevan_guarantee"
         Dim Frm As New frmInputPWS
         Frm.ShowDialog()
@@ -510,11 +510,11 @@ Partial Public Class frmGuaranteeOut
             chkPayback.Enabled = True : clcPBDate.Enabled = True
         End If
     End Sub
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
 
     End Sub
 
-    Private Sub GridEX3_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX3_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX3.FormattingRow
     End Sub
 
 End Class

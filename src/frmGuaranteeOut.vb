@@ -60,7 +60,7 @@ Partial Public Class frmGuaranteeOut
     Friend WithEvents clcOut As Janus.Windows.CalendarCombo.CalendarCombo
 #End Region
 
-    Private Sub frmGuaranteeOut_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmGuaranteeOut_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Top = 0
         Me.Left = 0
         SetLabel()
@@ -370,10 +370,10 @@ Partial Public Class frmGuaranteeOut
 #End Region
 
 #Region "Bind"
-    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPersonCode.LostFocus
         FindPersonCode(txtPersonCode.Text)
     End Sub
-    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPersonCode.KeyUp
         If e.KeyCode <> Keys.Enter Then Exit Sub
         If txtPersonCode.Text = "" Then Exit Sub
 

@@ -2,18 +2,22 @@ Option Compare Text
 
 Partial Public Class frmImportInDe
     Inherits System.Windows.Forms.Form
+    Dim ckSetFormat As Boolean
+    Dim daInt As New Mydata(adoConn)
+    Dim dsInt As New DataSet
+    Dim sqlPersonAddPeriod As String
 
     Private Sub ShowGrid()
         
     End Sub
-    Private Sub cmbGroup_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.DropDown
         cmbLimit1.Text = ""
         cmbLimit2.Text = ""
         cmbPerson1.Text = ""
         cmbPerson2.Text = ""
     End Sub
 
-    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.SelectedValueChanged
 
         If cmbPeriod.Text = "" Then
             Exit Sub
@@ -78,7 +82,7 @@ Partial Public Class frmImportInDe
 
     End Sub
 
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
 
         Dim sqlPerson As String
         If mccPaytypetana.Text = "" Then
@@ -251,30 +255,30 @@ Partial Public Class frmImportInDe
 
     End Sub
 
-    Private Sub GridEX1_EndCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.EndCustomEditEventArgs)
+    Private Sub GridEX1_EndCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.EndCustomEditEventArgs) Handles GridEX1.EndCustomEdit
 
     End Sub
 
-    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs)
+    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs) Handles GridEX1.InitCustomEdit
 
     End Sub
 
-    Private Sub rdiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiAll.Click
         CkValue = 1
     End Sub
 
-    Private Sub rdiPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPerson.Click
         CkValue = 2
     End Sub
 
-    Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiGroup.Click
         CkValue = 3
     End Sub
 
-    Private Sub frmTimeSheet_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmTimeSheet_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
-    Private Sub frmImportInDe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmImportInDe_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Dock = DockStyle.Fill
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & "[ Data from welfare ]"

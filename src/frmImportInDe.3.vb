@@ -7,7 +7,7 @@ Partial Public Class frmImportInDe
 
     Friend WithEvents mccReceiveType As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         Dim sqlwhere As String
         If mccPayType.Text = "" And mccReceiveType.Text = "" Then
@@ -121,7 +121,7 @@ Partial Public Class frmImportInDe
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim rpt As New FrmReportPayroll
         rpt.rpt_Name = Report_Name.รายงานตรวจสอบเงินกู้
         rpt.CkIncome = mccPayType.Value
@@ -133,26 +133,26 @@ Partial Public Class frmImportInDe
 
     End Sub
 
-    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox1.Enter
 
     End Sub
 
-    Private Sub mccReceiveType_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccReceiveType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccReceiveType.Click
 
     End Sub
-    Private Sub mccReceiveType_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccReceiveType_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccReceiveType.CloseUp
         mccPayType.Text = ""
     End Sub
-    Private Sub mccPayType_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccPayType_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccPayType.Click
 
     End Sub
-    Private Sub mccPayType_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccPayType_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccPayType.CloseUp
 
         mccReceiveType.Text = ""
 
     End Sub
 
-    Private Sub mccPaytypetana_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccPaytypetana_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccPaytypetana.Click
 
     End Sub
 

@@ -59,7 +59,7 @@ Partial Public Class frmImportInDe
     End Sub
 
  
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim tbl As String
         Dim fld As String
         If Lang = "E" Then
@@ -231,7 +231,7 @@ Partial Public Class frmImportInDe
         cmbLimit2.SetDataBinding(ds, "Limit")
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         Dim n As Integer = tlbMenubar.Buttons.IndexOf(e.Button) + 1
         Select Case (n)
             Case mDBType.Add
@@ -253,7 +253,7 @@ Partial Public Class frmImportInDe
         End Select
     End Sub
 
-    Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click
         If cmbMonth.Text = "" Then
             MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.เดือน & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub

@@ -10,7 +10,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class frmImportLoan
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         If mccPayType.Text = "" Then
             MsgBox("เลือกรายการหักที่ต้องการโอนข้อมูล ")

@@ -7,7 +7,7 @@ Partial Public Class frmImportLoan
     Friend WithEvents ccmYear1 As Janus.Windows.CalendarCombo.CalendarCombo
     Friend WithEvents mccPayType As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim FPayslip As New FrmReportPayroll
         FPayslip.rpt_Name = Report_Name.รายงานตรวจสอบเงินกู้
         FPayslip.CkIncome = mccPayType.Value

@@ -4,6 +4,17 @@ Imports System.Data.SqlClient
 Imports System.Data.OleDb
 Partial Public Class frmImportLoan
     Inherits System.Windows.Forms.Form
+    ' 1-based positions of the tlbMenubar buttons. Print and DeleteOther have no button of their
+    ' own (11 and 12 are separators).
+    Private Const mBtnAdd As Integer = 1
+    Private Const mBtnEdit As Integer = 2
+    Private Const mBtnDelete As Integer = 3
+    Private Const mBtnSave As Integer = 4
+    Private Const mBtnCancel As Integer = 5
+    Private Const mBtnFind As Integer = 10
+    Private Const mBtnPrint As Integer = 11
+    Private Const mBtnDeleteOther As Integer = 12
+    Private Const mBtnExit As Integer = 13
 
     Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar
     Friend WithEvents cmbPeriod As System.Windows.Forms.ComboBox
@@ -55,7 +66,7 @@ Partial Public Class frmImportLoan
     ''' rebound to that table, showing its CmbNCode and a name column (CmbNNameE in English,
     ''' CmbNNameT otherwise).
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim StrField As String
         Dim StrTable As String
         If Lang = "E" Then
@@ -228,7 +239,7 @@ Partial Public Class frmImportLoan
         End If
 
     End Sub
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based and the mBtn constants start at 1, so the order of the toolbar
         ' buttons must match those constants.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1

@@ -151,7 +151,7 @@ Partial Public Class frmPayback
 
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Report()
     End Sub
     Private Shared Function QuoteLiteral(ByVal value As String) As String

@@ -37,7 +37,7 @@ Partial Public Class frmPayback
         frm.ShowDialog()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Try
             Dim frmEx As New frmExportProcess
             ' Copy is needed because a DataTable can belong to only one DataSet; adding dsLoad's

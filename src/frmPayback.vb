@@ -141,7 +141,7 @@ Partial Public Class frmPayback
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The selection checks only run when nothing is loaded yet, but the rate check below
         ' always runs.
         If dsLoad.Tables("Load").Rows.Count = 0 Then
@@ -171,7 +171,7 @@ Partial Public Class frmPayback
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         ' ChkForm is set before the form opens. The form gets the period fields from the last
         ' Payback run, not the current combo values.
         ChkForm = "Payback_Salary"
@@ -308,4 +308,7 @@ Partial Public Class frmPayback
         Return value.Replace("'", "''")
     End Function
 
+    ' InsertData's code is not in this source.
+    Private Sub InsertData(ByVal drr As DataRow)
+    End Sub
 End Class

@@ -10,6 +10,7 @@ Imports System.Math
 
 Partial Public Class frmPersonBeforeProcess
     Inherits System.Windows.Forms.Form
+    Dim da2 As New Mydata(adoConn)
 
 #Region "Process"
     ''' <summary>

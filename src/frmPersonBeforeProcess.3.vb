@@ -25,11 +25,11 @@ Partial Public Class frmPersonBeforeProcess
 
     Dim GetMasterData As GetMasterData
     Dim i As Integer
-    Private Sub frmPersonBeforeProcess_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmPersonBeforeProcess_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Closing the form restores the main window title without the screen suffix.
         FMain.Text = ModuleNameCompany
     End Sub
-    Private Sub frmPersonBeforeProcess_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPersonBeforeProcess_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Checking after processing the data(By employee) ]"
         Else
@@ -183,7 +183,7 @@ Partial Public Class frmPersonBeforeProcess
             Me.BindingContext(ds, "Bonus").Position = cValue
         End If
     End Sub
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
 
         ' IndexOf is zero-based, so adding 1 makes the Case numbers match button positions.
         ' Buttons with no Case, or an empty Case, do nothing. Reordering the toolbar buttons
@@ -268,7 +268,7 @@ Partial Public Class frmPersonBeforeProcess
     End Sub
     Private Sub UpdateData()
     End Sub
-    Private Sub GridEX2_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX2_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
         If e.Row.RowType = CType(2, Janus.Windows.GridEX.RowType) Then
             If Lang = "E" Then
                 e.Row.GroupCaption &= " (" & e.Row.GetRecordCount(e.Row.Table) & " Person)"
@@ -309,49 +309,49 @@ Partial Public Class frmPersonBeforeProcess
 
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         ' This clears every grouping level, including the default Cmb1ID grouping set at load.
         GridEX2.RootTable.Groups.Clear()
 
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         GroupBy = "PositionID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
         GroupBy = "Cmb3ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
         GroupBy = "Cmb4ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
         GroupBy = "Cmb5ID"
         SetGroup()
 
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         GroupBy = "Cmb6ID"
         SetGroup()
 

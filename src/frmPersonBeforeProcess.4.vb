@@ -14,7 +14,7 @@ Partial Public Class frmPersonBeforeProcess
     Dim dr2 As DataRow
     Dim ds2 As DataSet
 
-    Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.SelectionChanged
         ' Proceed only when the selected grid row's PersonID matches the Person row already loaded
         ' in ds; otherwise the screen keeps its current contents.
         If da.DS_GetColum(Me, ds, "PersonID", "Person") <> GridEX2.GetValue("PersonID") Then
@@ -234,4 +234,7 @@ Partial Public Class frmPersonBeforeProcess
         End If
     End Function
 
+    ' GetPersonAllowExp's code is not in this source.
+    Private Sub GetPersonAllowExp()
+    End Sub
 End Class

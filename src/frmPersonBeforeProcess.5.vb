@@ -275,7 +275,7 @@ Partial Public Class frmPersonBeforeProcess
 
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked = True Then
             ' This is the form field i, not the local i in the export methods. The first change
             ' only counts, and later changes reload the grid.
@@ -286,7 +286,7 @@ Partial Public Class frmPersonBeforeProcess
         End If
     End Sub
 
-    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RadioButton2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton2.CheckedChanged
         If RadioButton2.Checked = True Then
 
             GridEX2_SelectionChanged(sender, e)
@@ -294,7 +294,7 @@ Partial Public Class frmPersonBeforeProcess
         End If
     End Sub
 
-    Private Sub cmbYear_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbYear_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbYear.SelectedValueChanged
         ' A year change reloads only in single-year mode. In all-years mode the year plays no
         ' part.
         If RadioButton2.Checked = True Then
@@ -309,7 +309,7 @@ Partial Public Class frmPersonBeforeProcess
 #End Region
 
 #Region "Button3"
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Try
             Dim fg As New frmGraph
             ' Charts the Export table of ds. Button4 charts the AllowExp table of ds2 instead.
@@ -331,7 +331,7 @@ Partial Public Class frmPersonBeforeProcess
 #End Region
 
 #Region "Button4"
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         Try
             Dim fg As New frmGraph

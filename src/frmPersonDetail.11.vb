@@ -10,6 +10,7 @@ Imports System.Data.OleDb
 
 Partial Public Class frmPersonDetail
     Inherits System.Windows.Forms.Form
+    Dim EditBank As Boolean
 
     Private Sub ShowBranchSSF()
         Dim tmpStr() As DataRow
@@ -75,7 +76,7 @@ Partial Public Class frmPersonDetail
 
     End Sub
 
-    Private Sub btnSSF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSSF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSSF.Click
         Dim f As New frmSSF
         f.ShowDialog()
 
@@ -84,7 +85,7 @@ Partial Public Class frmPersonDetail
         GetBranchSSF()
     End Sub
 
-    Private Sub btnPF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPF.Click
         Dim f As New frmBranchPF
         f.ShowDialog()
 
@@ -117,43 +118,43 @@ Partial Public Class frmPersonDetail
         SetGroup()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim f As New frmEmpType
         f.ShowDialog()
 
         GetEmpTypeID()
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         Dim f As New frmBranchBank
         f.ShowDialog()
 
         GetBranchBank()
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim f As New frmCostCenter
         f.ShowDialog()
 
         GetCostCenter()
     End Sub
 
-    Private Sub frmPersonDetail_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmPersonDetail_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Restores the main window caption when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub GridEX1_ExpandingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowActionCancelEventArgs)
+    Private Sub GridEX1_ExpandingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowActionCancelEventArgs) Handles GridEX1.ExpandingRow
 
     End Sub
 
-    Private Sub cmbBranchSSF_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbBranchSSF_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbBranchSSF.CloseUp
         ' The Thai name is shown here whatever the language, unlike ShowBranchSSF.
         txtBranchSSF.Text = cmbBranchSSF.DropDownList.GetValue("BranchSSFNameT") & ""
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim f As New frmConfigTaxCom
         f.Chkfrom = ""
         ' The person is passed through ModulClass.TmpPersonID before the dialog opens.
@@ -161,7 +162,7 @@ Partial Public Class frmPersonDetail
         f.ShowDialog()
     End Sub
 
-    Private Sub cmbSpouseWS_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbSpouseWS_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSpouseWS.CloseUp
         Dim chk As Boolean
 
         ' Spouse working status sets the spouse tax type: Y gives S, N gives C and "-" gives "-".
@@ -182,7 +183,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub mccMaritalID_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccMaritalID_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccMaritalID.CloseUp
         Try
             Dim chk As Boolean
 
@@ -229,7 +230,7 @@ Partial Public Class frmPersonDetail
         End Try
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Me.gbOvrPF.Visible = True
         GetDataPF()
 
@@ -333,13 +334,13 @@ Partial Public Class frmPersonDetail
 
     End Sub
 
-    Private Sub GridEX2_AddingRecord(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_AddingRecord(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.AddingRecord
         ' Column 3 receives PersonID so every new override row belongs to the person being edited.
         Me.GridEX2.SetValue(3, daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load"))
 
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' Columns 1 and 2 are summed across all override rows into the employee and company rates.
         ' The format keeps at least two integer digits, so 5.5 shows as "05.50" and 1234.5 shows
         ' as "1,234.50".
@@ -352,16 +353,16 @@ Partial Public Class frmPersonDetail
 
     End Sub
 
-    Private Sub GridEX2_UpdatingRecord(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_UpdatingRecord(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.UpdatingRecord
 
     End Sub
 
-    Private Sub GridEX2_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_RecordAdded(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEX2.RecordAdded
         UpdateDataPF()
 
     End Sub
 
-    Private Sub GridEX2_RecordUpdated(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_RecordUpdated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEX2.RecordUpdated
         ' Deletes and updates are sent first, then the adapter update runs and the grid is
         ' reloaded.
         UpdateDataPF1()
@@ -369,27 +370,27 @@ Partial Public Class frmPersonDetail
 
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         ' The row is removed from the grid first, so it is marked Deleted before the push runs.
         setGridEx.DeleteRow(Me.GridEX2)
         UpdateDataPF1()
     End Sub
 
-    Private Sub GridEX2_DeletingRecords(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_DeletingRecords(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.DeletingRecords
 
     End Sub
 
-    Private Sub GroupBox8_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
-    End Sub
-
-
-    Private Sub ButtonBarContainerControl1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub GroupBox8_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox8.Enter
 
     End Sub
 
 
-    Private Sub rbPF_ECalEach_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonBarContainerControl1_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles ButtonBarContainerControl1.Paint
+
+    End Sub
+
+
+    Private Sub rbPF_ECalEach_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbPF_ECalEach.CheckedChanged
         ' For valvinia the per-period rate box and TextBox1 are always in opposite enabled states.
         ' Other customers toggle only the rate box.
         If ChkCust = "valvinia" Then
@@ -410,7 +411,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub rbPF_ECalYr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbPF_ECalYr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbPF_ECalYr.CheckedChanged
         ' For valvinia both boxes end up disabled whether or not yearly is checked. Other customers
         ' get no change here.
         If ChkCust = "valvinia" Then
@@ -424,7 +425,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub rbPF_CCalYr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbPF_CCalYr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbPF_CCalYr.CheckedChanged
         ' This mirrors rbPF_ECalYr_CheckedChanged for the company side, using txtPF_CRateNew and
         ' TextBox2.
         If ChkCust = "valvinia" Then
@@ -440,7 +441,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub rbPF_CCalEach_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rbPF_CCalEach_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbPF_CCalEach.CheckedChanged
         ' This mirrors rbPF_ECalEach_CheckedChanged for the company side.
         If ChkCust = "valvinia" Then
 
@@ -463,7 +464,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub cmbTaxType_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbTaxType_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbTaxType.CloseUp
         Dim chk As Boolean
 
         ' V enables the fixed amount and P enables the percentage. Any other tax type disables
@@ -483,7 +484,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub chkTax_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkTax_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkTax.CheckedChanged
         If chkTax.Checked = True Then
             ' chkTax3 is only ever enabled here. Unchecking tax leaves its enabled state as it is.
             chkTax3.Enabled = True
@@ -506,7 +507,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub chkSSF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkSSF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSSF.CheckedChanged
         If chkSSF.Checked = True Then
 
             cmbBranchSSF.Enabled = True
@@ -523,7 +524,7 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub cmbPayType_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbPayType_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPayType.CloseUp
         SelectcmbPayType()
         '-- ใส่เพิ่มเติม 1/2/2554
         If ChkCust = "lanbedor" Then
@@ -568,7 +569,7 @@ Partial Public Class frmPersonDetail
 
     End Sub
 
-    Private Sub chkPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkPF_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkPF.CheckedChanged
         SelectchkPF()
 
     End Sub
@@ -594,27 +595,27 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
-    Private Sub btnTax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTax_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTax.Click
         Dim f As New frmTax
         f.ShowDialog()
 
         GetcmbBranchTax()
     End Sub
 
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         Dim f As New frmCompanyFunds
         f.Personid = daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load")
         f.ShowDialog()
     End Sub
 
-    Private Sub btnTaxAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTaxAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTaxAdd.Click
         Dim f As New frmTaxadd
         f.ShowDialog()
 
         GetBranchTaxadd()
     End Sub
 
-    Private Sub Btnpfdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Btnpfdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btnpfdate.Click
         ' These shared values are set before the dialog is shown.
         ModulClass.PersonID = Trim(txtPersonID.Text)
 
@@ -705,4 +706,149 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
+    Private Sub cmbBankName_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBankName.CloseUp
+        Chkbank()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the pre-paid card number (Label65, txtPrepaidNo) only for Krungthai. The customers
+    ''' that use Label65 for another field keep their own setting.
+    ''' </summary>
+    Private Sub Chkbank()
+        If ChkCust = "bfcoffee" Or ChkCust = "kobe" Or ChkCust = "nippon" Or ChkCust = "iclean" Then Exit Sub
+        If cmbBankName.Text = "กรุงไทย จำกัด (มหาชน)" Then
+            Label65.Visible = True
+            txtPrepaidNo.Visible = True
+        Else
+            Label65.Visible = False
+            txtPrepaidNo.Visible = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' RadioButton3 (amount) or RadioButton4 (rate): only the chosen pair of share boxes takes
+    ''' input. Unticking one ticks the other, so this one handler serves both.
+    ''' </summary>
+    Private Sub RadioButton4_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton4.CheckedChanged
+        txtShare_ERate.Enabled = RadioButton4.Checked
+        txtShare_CRate.Enabled = RadioButton4.Checked
+        txtShare_EBaht.Enabled = Not RadioButton4.Checked
+        txtShare_CBaht.Enabled = Not RadioButton4.Checked
+    End Sub
+
+    ''' <summary>
+    ''' The "!!" button beside each child ID box checks that box: the ID must have 13 digits.
+    ''' </summary>
+    Private Sub btnChild_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnChild1.Click, btnChild2.Click, btnChild3.Click, btnChildN1.Click, btnChildN2.Click, btnChildN3.Click
+        Dim buttons() As Button = {btnChild1, btnChild2, btnChild3, btnChildN1, btnChildN2, btnChildN3}
+        Dim boxes() As TextBox = {txtIdenStu1, txtIdenStu2, txtIdenStu3, txtIdenNStu1, txtIdenNStu2, txtIdenNStu3}
+        Dim box As TextBox = boxes(Array.IndexOf(buttons, sender))
+        If box.TextLength <> 13 Or Not IsNumeric(box.Text) Then
+            MessageBox.Show("เลขที่บัตรประชาชนบุตรไม่ครบ 13 หลัก")
+            box.Focus()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Runs on each key release so the ID boxes follow typing. A paste from the context menu raises
+    ''' no KeyUp and leaves them unchanged until the next key.
+    ''' </summary>
+    Private Sub txtChidstu_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtChidstu.KeyUp
+        LoadIdenchild()
+    End Sub
+
+    Private Sub txtChildNstu_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtChildNstu.KeyUp
+        LoadIdenchild()
+    End Sub
+    ''' <summary>
+    ''' Enables one ID box and button per child counted, up to three in each group. Boxes above the
+    ''' count are emptied, so no ID is left for a child no longer counted.
+    ''' </summary>
+    Sub LoadIdenchild()
+        ' Only the exact texts "1", "2" and "3" enable ID boxes. "4", "03", blank or any other
+        ' text falls to Case Else, which clears and disables all three.
+        Select Case txtChidstu.Text
+            Case "1"
+                txtIdenStu1.Enabled = True
+                btnChild1.Enabled = True
+                txtIdenStu2.Text = ""
+                txtIdenStu2.Enabled = False
+                btnChild2.Enabled = False
+                txtIdenStu3.Text = ""
+                txtIdenStu3.Enabled = False
+                btnChild3.Enabled = False
+
+            Case "2"
+                txtIdenStu1.Enabled = True
+                txtIdenStu2.Enabled = True
+                btnChild1.Enabled = True
+                btnChild2.Enabled = True
+                txtIdenStu3.Text = ""
+                txtIdenStu3.Enabled = False
+                btnChild3.Enabled = False
+
+            ' A count of three clears nothing, since every box is in use.
+            Case "3"
+                txtIdenStu1.Enabled = True
+                btnChild1.Enabled = True
+                btnChild2.Enabled = True
+                btnChild3.Enabled = True
+                txtIdenStu2.Enabled = True
+                txtIdenStu3.Enabled = True
+
+            Case Else
+                txtIdenStu1.Text = ""
+                txtIdenStu1.Enabled = False
+                btnChild1.Enabled = False
+                txtIdenStu2.Text = ""
+                txtIdenStu2.Enabled = False
+                btnChild2.Enabled = False
+                txtIdenStu3.Text = ""
+                txtIdenStu3.Enabled = False
+                btnChild3.Enabled = False
+        End Select
+        Select Case txtChildNstu.Text
+            Case "1"
+                txtIdenNStu1.Enabled = True
+                btnChildN1.Enabled = True
+                txtIdenNStu2.Text = ""
+                txtIdenNStu2.Enabled = False
+                btnChildN2.Enabled = False
+                txtIdenNStu3.Text = ""
+                txtIdenNStu3.Enabled = False
+                btnChildN3.Enabled = False
+
+            Case "2"
+                txtIdenNStu1.Enabled = True
+                txtIdenNStu2.Enabled = True
+                btnChildN1.Enabled = True
+                btnChildN2.Enabled = True
+                txtIdenNStu3.Text = ""
+                txtIdenNStu3.Enabled = False
+                btnChildN3.Enabled = False
+
+            Case "3"
+                txtIdenNStu1.Enabled = True
+                txtIdenNStu2.Enabled = True
+                txtIdenNStu3.Enabled = True
+                btnChildN1.Enabled = True
+                btnChildN2.Enabled = True
+                btnChildN3.Enabled = True
+
+            Case Else
+                txtIdenNStu1.Text = ""
+                txtIdenNStu1.Enabled = False
+                btnChildN1.Enabled = False
+                txtIdenNStu2.Text = ""
+                txtIdenNStu2.Enabled = False
+                btnChildN2.Enabled = False
+                txtIdenNStu3.Text = ""
+                txtIdenNStu3.Enabled = False
+                btnChildN3.Enabled = False
+        End Select
+    End Sub
+
+    ' chkPFDate's code is not in this source.
+    Private Sub chkPFDate(ByVal chkDate As Object)
+    End Sub
 End Class

@@ -9,9 +9,10 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
 Partial Public Class frmPersonDetail
     Inherits System.Windows.Forms.Form
+    Dim EACC As Boolean
 
 #Region "Private Method"
-    Private Sub frmPersonDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmPersonDetail_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         TabControl1.SelectedTab = TabPage3
         TabControl2.SelectedIndex = 1
         ' Option Compare Text makes every ChkCust comparison in this file case-insensitive, so

@@ -190,7 +190,7 @@ Partial Public Class frmPersonDetail
     '***********************   Toolbar menubar   **********************************************
     '*****************************************************************************************
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based, so 1 is added to match the case numbers to toolbar button order.
         ' Moving or inserting a button in the designer changes which case runs. Cases 1 and 3 do
         ' nothing here.
@@ -547,7 +547,7 @@ Partial Public Class frmPersonDetail
     '----------------------------------
     'holp picture
 
-    Private Sub btnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPic.Click
 
         Dim strmBLOBData As New MemoryStream
 
@@ -633,5 +633,41 @@ Partial Public Class frmPersonDetail
     Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         SetGroup()
+    End Sub
+
+    ' UpdateDataCyrirel's code is not in this source.
+    Private Sub UpdateDataCyrirel()
+    End Sub
+
+    ' UpdateDataPay's code is not in this source.
+    Private Sub UpdateDataPay()
+    End Sub
+
+    ' UpdateDataPayBRASAFEN's code is not in this source.
+    Private Sub UpdateDataPayBRASAFEN()
+    End Sub
+
+    ' UpdateDataPayTorderel's code is not in this source.
+    Private Sub UpdateDataPayTorderel()
+    End Sub
+
+    ' UpdateDataPaypwcIAS's code is not in this source.
+    Private Sub UpdateDataPaypwcIAS()
+    End Sub
+
+    ' UpdateDatatorvevio's code is not in this source.
+    Private Sub UpdateDatatorvevio()
+    End Sub
+
+    ' chk1year's code is not in this source.
+    Private Sub chk1year()
+    End Sub
+
+    ' chk6month's code is not in this source.
+    Private Sub chk6month()
+    End Sub
+
+    ' chkResingPF's code is not in this source.
+    Private Sub chkResingPF()
     End Sub
 End Class

@@ -29,7 +29,7 @@ Partial Public Class frmPersonDetail
     ''' Each selection first writes missing payroll defaults, then reloads the detail, then writes
     ''' the marital default. Customer-specific tweaks run last.
     ''' </summary>
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
         Call chk20A()
 
         If ChkCust = "pwcIAS" Then
@@ -248,7 +248,7 @@ Partial Public Class frmPersonDetail
         End If
 
     End Sub
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
 
         If e.Row.RowType = RowType.GroupHeader Then
             ' Adds the number of records in the group, for example "Sales" with 12 people becomes
@@ -300,7 +300,7 @@ Partial Public Class frmPersonDetail
         GetCmb3()
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim frm As New frmPosition
 
         frm.ShowDialog()
@@ -308,28 +308,28 @@ Partial Public Class frmPersonDetail
     End Sub
 
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim frm As New frmCmb4
 
         frm.ShowDialog()
         GetCmb4()
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim frm As New frmCmb5
 
         frm.ShowDialog()
         GetCmb5()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim frm As New frmCmb6
 
         frm.ShowDialog()
         GetCmb6()
     End Sub
 
-    Private Sub mccInitial_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccInitial_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccInitial.TextChanged
     End Sub
 
 End Class

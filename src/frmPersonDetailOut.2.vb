@@ -144,7 +144,7 @@ Partial Public Class frmPersonDetailOut
 
 
     End Sub
-    Private Sub frmPersonDetailOut_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmPersonDetailOut_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Resigned employees data record ]"
 

@@ -9,6 +9,21 @@ Imports CrystalDecisions.Windows.Forms
 Partial Public Class frmPersonDetailOut
     Inherits System.Windows.Forms.Form
 
+    ' 1-based positions of the tlbMenubar buttons (11 and 12 are separators).
+    Private Enum Res
+        รับข้อมูล = 1
+        แก้ไข = 2
+        ลบ = 3
+        บันทึก = 4
+        ไม่บันทึก = 5
+        หัว = 6
+        ก่อน = 7
+        ถัด = 8
+        ท้าย = 9
+        หา = 10
+        ออก = 13
+    End Enum
+
     ''' <summary>
     ''' Lang "E" selects English captions. Any other value selects Thai. Context menu item 0 keeps
     ''' its designer text.
@@ -119,7 +134,7 @@ Partial Public Class frmPersonDetailOut
         End If
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         Dim Rs As SqlDataReader
         Dim ObjForm As frmSearchPerson
         Dim i As Integer
@@ -206,7 +221,7 @@ Partial Public Class frmPersonDetailOut
         daLoad.FindNavigation(Me, ID, "PersonID", "Load", Me.dsLoad, False)
         LoadNavigationDetail()
     End Sub
-    Private Sub btnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPic.Click
         Dim FileName As String
         With OpenFileDialog1
             .InitialDirectory = "C:\"
@@ -289,6 +304,26 @@ Partial Public Class frmPersonDetailOut
         GroupBy = "Cmb2ID"
         SetGroup()
     End Sub
+
+    Private Sub MenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem5.Click
+        GroupBy = "Cmb3ID"
+        SetGroup()
+    End Sub
+
+    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+        GroupBy = "Cmb4ID"
+        SetGroup()
+    End Sub
+
+    Private Sub MenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem7.Click
+        GroupBy = "Cmb5ID"
+        SetGroup()
+    End Sub
+
+    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
+        GroupBy = "Cmb6ID"
+        SetGroup()
+    End Sub
     ''' <summary>
     ''' Adds another grouping level on the column named by GroupBy, which must exist in the root
     ''' table. Repeated calls nest groups. Only MenuItem1 clears them.
@@ -311,7 +346,7 @@ Partial Public Class frmPersonDetailOut
     ''' Runs on every selection change. The detail is reloaded before the bindings and display are
     ''' refreshed.
     ''' </summary>
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
         LoadNavigationDetail()
 
         SetDataBindingsDetail()
@@ -319,7 +354,7 @@ Partial Public Class frmPersonDetailOut
         LoadMarital()
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         If e.Row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then
             ' Appends the number of records in the group to the header, followed by the Thai word
             ' for persons.
@@ -366,32 +401,32 @@ Partial Public Class frmPersonDetailOut
         GetCmb3()
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim Frm As New frmPosition
         Frm.ShowDialog()
         GetPosition()
 
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim Frm As New frmCmb4
         Frm.ShowDialog()
         GetCmb4()
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim Frm As New frmCmb5
         Frm.ShowDialog()
         GetCmb5()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim Frm As New frmCmb6
         Frm.ShowDialog()
         GetCmb6()
     End Sub
 
-    Private Sub mccInitial_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccInitial_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccInitial.TextChanged
 
     End Sub
 
@@ -551,5 +586,9 @@ Partial Public Class frmPersonDetailOut
         ModulClass.sqlStr = " Insert into PRT_LogFile (PersonCode, EditType, OldValue, NewValue, UserName, LUP) " _
                                                               & "values ('" & Replace(dsLoad.Tables("Load").Rows(TmpPos).Item("PersonCode").ToString(), "'", "''") & "' , '" & Replace(TmpEditType, "'", "''") & "'   , '" & Replace(TmpOldValue, "'", "''") & "'  ,  '" & Replace(TmpNewValue, "'", "''") & "' , '" & Replace(ModulClass.UserName, "'", "''") & "'  , '" & Module1.ConvertDateTime(Now) & "'  )  "
         ModulClass.cmdExecute(ModulClass.sqlStr)
+    End Sub
+
+    ' UpdateDataPay's code is not in this source.
+    Private Sub UpdateDataPay()
     End Sub
 End Class

@@ -22,7 +22,7 @@ Partial Public Class frmPersonDetailOut
 
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         gbOvrPF.Visible = True
         GetDataPF()
         sqlStr = "Select BranchPFID, BranchPFNameT  from PRM_BranchPF "
@@ -82,7 +82,7 @@ Partial Public Class frmPersonDetailOut
         Next
     End Sub
 
-    Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.AddingRecord
         GridEX2.SetValue(3, daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load"))
 
     End Sub
@@ -97,7 +97,7 @@ Partial Public Class frmPersonDetailOut
         v.ShowDialog()
         GetBranchTaxadd()
     End Sub
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         txtPF_ERate.Text = Format(GridEX2.GetTotal(GridEX2.RootTable.Columns(1), AggregateFunction.Sum), "##,#00.00")
         txtPF_CRate.Text = Format(GridEX2.GetTotal(GridEX2.RootTable.Columns(2), AggregateFunction.Sum), "##,#00.00")
 
@@ -105,25 +105,25 @@ Partial Public Class frmPersonDetailOut
 
     End Sub
 
-    Private Sub GridEX2_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.UpdatingRecord
 
     End Sub
 
-    Private Sub GridEX2_RecordAdded(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_RecordAdded(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.RecordAdded
         UpdateDataPF()
     End Sub
 
-    Private Sub GridEX2_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.RecordUpdated
         UpdateDataPF1()
         UpdateDataPF()
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         App.setGridEx.DeleteRow(GridEX2)
         UpdateDataPF1()
     End Sub
 
-    Private Sub GridEX2_DeletingRecords(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_DeletingRecords(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.DeletingRecords
 
     End Sub
 
@@ -144,5 +144,10 @@ Partial Public Class frmPersonDetailOut
 
     End Sub
 
-
+    Private Sub CallShow()
+        ShowIntEng()
+        ShowCheck()
+        ShowOther()
+        Chkbank()
+    End Sub
 End Class

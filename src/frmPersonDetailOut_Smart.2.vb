@@ -162,7 +162,7 @@ Partial Public Class frmPersonDetailOut_Smart
     End Sub
 
 
-    Private Sub frmPersonDetailOut_Load(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub frmPersonDetailOut_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Resigned employees data record ]"
             mccCmb1.DisplayMember = "Cmb1NameE"

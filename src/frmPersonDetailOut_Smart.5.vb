@@ -6,7 +6,7 @@ Imports System.IO
 Partial Public Class frmPersonDetailOut_Smart
     Inherits System.Windows.Forms.Form
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based, so adding 1 makes the cases match button positions; moving or
         ' inserting a toolbar button shifts every case. Positions 6, 12 and 13 do nothing.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
@@ -87,7 +87,7 @@ Partial Public Class frmPersonDetailOut_Smart
         Call LoadNavigationDetail()
     End Sub
 
-    Private Sub btnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPic_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPic.Click
         With OpenFileDialog1
             .InitialDirectory = "C:\"
             .Filter = "All Files|*.*|Bitmap|*.bmp|GIF|*.gif|JPEG|*.jpg"
@@ -144,21 +144,21 @@ Partial Public Class frmPersonDetailOut_Smart
         End Try
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         GridEX1.RootTable.Groups.Clear()
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         GroupBy = "PositionID"
         Call SetGroup()
     End Sub
 
-    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
         Call SetGroup()
     End Sub
 
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
         GroupBy = "Cmb2ID"
         Call SetGroup()
     End Sub
@@ -183,14 +183,14 @@ Partial Public Class frmPersonDetailOut_Smart
     ''' The detail rows are loaded before the bindings are rebuilt and the form is redrawn, so the
     ''' detail controls follow the selected person.
     ''' </summary>
-    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
         Call LoadNavigationDetail()
         Call SetDataBindingsDetail()
         Call CallShow()
         Call LoadMarital()
     End Sub
 
-    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX1_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX1.FormattingRow
         If e.Row.RowType = RowType.GroupHeader Then
             With e.Row
                 ' Appends the record count of the group to its caption, followed by "คน".
@@ -208,57 +208,57 @@ Partial Public Class frmPersonDetailOut_Smart
         e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
-    Private Sub btnInitial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnInitial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInitial.Click
         Dim fr As New frmInitial
         fr.ShowDialog()
         ' ShowDialog blocks, so this reload runs only after the dialog has closed.
         Call GetInitialStatus()
     End Sub
 
-    Private Sub btnCmb1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCmb1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCmb1.Click
         Dim fr As New frmCmb1
         fr.ShowDialog()
         Call GetCmb1()
     End Sub
 
-    Private Sub btnCmb2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCmb2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCmb2.Click
 
         Dim fr As New frmCmb2
         fr.ShowDialog()
         Call GetCmb2()
     End Sub
 
-    Private Sub btnCmb3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCmb3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCmb3.Click
         Dim fr As New frmCmb3
         fr.ShowDialog()
         Call GetCmb3()
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         Dim fr As New frmPosition
         fr.ShowDialog()
         Call GetPosition()
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim fr As New frmCmb4
         fr.ShowDialog()
         Call GetCmb4()
     End Sub
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         Dim fr As New frmCmb5
         fr.ShowDialog()
         Call GetCmb5()
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Dim fr As New frmCmb6
         fr.ShowDialog()
         Call GetCmb6()
     End Sub
 
-    Private Sub mccInitial_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub mccInitial_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccInitial.TextChanged
 
     End Sub
 
@@ -398,4 +398,7 @@ Partial Public Class frmPersonDetailOut_Smart
         Call cmdExecute(sqlStr)
     End Sub
 
+    ' UpdateDataPay's code is not in this source.
+    Private Sub UpdateDataPay()
+    End Sub
 End Class

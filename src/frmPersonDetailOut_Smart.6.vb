@@ -4,7 +4,7 @@ Partial Public Class frmPersonDetailOut_Smart
     Inherits System.Windows.Forms.Form
 
 
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         Try
             If mccMaritalID.Value = "2" And cmbSpouseWS.Value = "-" Then
                 cmbSpouseWS.Value = "Y"
@@ -19,7 +19,7 @@ Partial Public Class frmPersonDetailOut_Smart
         End Try
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         gbOvrPF.Visible = True
         GetDataPF()
         sqlStr = "Select BranchPFID, BranchPFNameT  from PRM_BranchPF "
@@ -88,7 +88,7 @@ Partial Public Class frmPersonDetailOut_Smart
             End If
         Next
     End Sub
-    Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.AddingRecord
         GridEX2.SetValue(3, daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load"))
     End Sub
 
@@ -107,7 +107,7 @@ Partial Public Class frmPersonDetailOut_Smart
         GetBranchTaxadd()
     End Sub
 
-    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
 
         txtPF_ERate.Text = Format(GridEX2.GetTotal(GridEX2.RootTable.Columns(1), Janus.Windows.GridEX.AggregateFunction.Sum), "##,#00.00")
         txtPF_CRate.Text = Format(GridEX2.GetTotal(GridEX2.RootTable.Columns(2), Janus.Windows.GridEX.AggregateFunction.Sum), "##,#00.00")
@@ -115,29 +115,29 @@ Partial Public Class frmPersonDetailOut_Smart
     End Sub
 
 
-    Private Sub GridEX2_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.UpdatingRecord
 
     End Sub
 
-    Private Sub GridEX2_RecordAdded(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_RecordAdded(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.RecordAdded
         Call UpdateDataPF()
     End Sub
 
-    Private Sub GridEX2_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub GridEX2_RecordUpdated(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.RecordUpdated
         Call UpdateDataPF1()
         Call UpdateDataPF()
     End Sub
 
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         App.setGridEx.DeleteRow(GridEX2)
         Call UpdateDataPF1()
     End Sub
 
-    Private Sub GridEX2_DeletingRecords(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX2_DeletingRecords(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.DeletingRecords
 
     End Sub
 
-    Private Sub cmbBankName_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cmbBankName_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbBankName.CloseUp
         Call Chkbank()
     End Sub
     Private Sub Chkbank()
@@ -150,5 +150,23 @@ Partial Public Class frmPersonDetailOut_Smart
             txtPrepaidNo.Visible = False
         End If
 
+    End Sub
+
+    Private Sub cmbSpouseWS_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbSpouseWS.CloseUp
+        ' Spouse working status sets the spouse tax type: Y gives S, N gives C and "-" gives "-".
+        If cmbSpouseWS.Value = "Y" Then
+            cmbTaxTypeSP.Value = "S"
+        ElseIf cmbSpouseWS.Value = "N" Then
+            cmbTaxTypeSP.Value = "C"
+        ElseIf cmbSpouseWS.Value = "-" Then
+            cmbTaxTypeSP.Value = "-"
+        End If
+    End Sub
+
+    Private Sub CallShow()
+        ShowIntEng()
+        ShowCheck()
+        ShowOther()
+        Chkbank()
     End Sub
 End Class

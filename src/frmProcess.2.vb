@@ -17,7 +17,7 @@ Partial Public Class frmProcess
     ''' Runs whenever the grouping criterion changes. It loads the master table for that criterion
     ''' into the "Limit" table of ds and rebinds both range pickers to it.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         ' Picking a criterion switches the form to group mode. This happens before the empty-text
         ' check, so clearing the combo still selects the radio button.
         rdiGroup.Checked = True

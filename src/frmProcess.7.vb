@@ -56,7 +56,7 @@ Sub UpdateDBNullAmountFix()
     cmdExecute(sqlStr)
 
 End Sub
-Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
     ' Nulls are set to zero before ProcessCal so these columns read as 0 rather than null. Both
     ' updates run on every OK, whichever branch follows.
     updateDBNull()
@@ -77,33 +77,33 @@ Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventAr
 
 End Sub
 
-Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
     Me.Close()
 End Sub
 
 
-Private Sub rdiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub rdiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiAll.Click
     ' CkValue selects the scope: 1 all, 2 type, 3 group, 4 person range.
     CkValue = 1
 End Sub
 
-Private Sub rdiType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub rdiType_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiType.Click
     CkValue = 2
 End Sub
 
-Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiGroup.Click
     CkValue = 3
 End Sub
 
-Private Sub rdiPersonCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub rdiPersonCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPersonCode.Click
     CkValue = 4
 End Sub
 
-Private Sub cmbPerson1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub cmbPerson1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPerson1.ValueChanged
     rdiPersonCode.Checked = True
 End Sub
 
-Private Sub cmbPerson2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub cmbPerson2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPerson2.ValueChanged
     ' ChkCal is enabled only when both ends of the range name the same employee.
     rdiPersonCode.Checked = True
     If cmbPerson1.Text = cmbPerson2.Text Then
@@ -113,10 +113,10 @@ Private Sub cmbPerson2_ValueChanged(ByVal sender As System.Object, ByVal e As Sy
     End If
 End Sub
 
-Private Sub cmbType_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+Private Sub cmbType_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbType.ValueChanged
     rdiType.Checked = True
 End Sub
-Private Sub txtEmp_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+Private Sub txtEmp_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtEmp.KeyUp
     ' Empty or comma-free text gives one element and keeps ChkCal enabled. Any comma disables it.
     Dim aEmp() As String = txtEmp.Text.Split(CChar(","))
     If aEmp.Length > 1 Then

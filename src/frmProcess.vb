@@ -432,7 +432,7 @@ Partial Public Class frmProcess
 
     End Sub
 
-    Private Sub frmProcess_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmProcess_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         If ModulClass.Lang = "E" Then

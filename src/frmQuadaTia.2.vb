@@ -2,8 +2,10 @@ Option Compare Text
 
 Partial Public Class frmQuadaTia
     Inherits System.Windows.Forms.Form
+    Dim CmbE As String
+    Dim CmbT As String
 
-    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPersonCode.KeyUp
         If e.KeyCode = Keys.Enter Then
             ' An empty code does nothing on Enter, so no lookup or grid refresh runs for a blank
             ' field.
@@ -61,7 +63,7 @@ Partial Public Class frmQuadaTia
     ''' ShowDialog blocks until the project code form closes. The reload after it makes any codes
     ''' added there appear in the ten project combos.
     ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim ff As New frmProJectCode
         ff.ShowDialog()
         Call GetProJectCode()
@@ -99,7 +101,7 @@ Partial Public Class frmQuadaTia
     ''' Like Button2_Click, the cost-centre list is reloaded only after the dialog closes, so
     ''' changes made there reach every combo.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim ff As New frmCostCentre
         ff.ShowDialog()
         Call GetCostCenter()
@@ -175,7 +177,7 @@ Partial Public Class frmQuadaTia
 
 #Region "Button Control"
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Button positions are counted from 1 here, so inserting or reordering toolbar buttons
         ' shifts every case below. Positions 3, 10 and 12 have no case and do nothing.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
@@ -241,4 +243,15 @@ Partial Public Class frmQuadaTia
 
 #End Region
 
+    ' CmbDetail's code is not in this source.
+    Private Sub CmbDetail(ByVal PersonCode As String)
+    End Sub
+
+    ' FindPersonCode's code is not in this source.
+    Private Sub FindPersonCode(ByVal PersonCode As String)
+    End Sub
+
+    ' ShowGrid's code is not in this source.
+    Private Sub ShowGrid()
+    End Sub
 End Class

@@ -1936,5 +1936,7 @@ Partial Public Class frmQuadaTia
 
     End Sub
 
-
+    ' Update_Allocate_Report's code is not in this source.
+    Private Sub Update_Allocate_Report()
+    End Sub
 End Class

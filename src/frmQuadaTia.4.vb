@@ -25,7 +25,7 @@ Partial Public Class frmQuadaTia
         txt_OTotal.Text = Val(txt_O1.Text) + Val(txt_O2.Text) + Val(txt_O3.Text) + Val(txt_O4.Text) + Val(txt_O5.Text) + Val(txt_O6.Text) + +Val(txt_O7.Text) + Val(txt_O8.Text) + Val(txt_O9.Text) + Val(txt_O10.Text)
     End Sub
 
-    Private Sub txt_CPS1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_CPS1_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_CPS1.KeyUp
 
         If Val(txt_CPS1.Text) > 100 Then
             MessageBox.Show("ใส่ % ไม่ถูกต้อง", "ข้อความ")
@@ -58,7 +58,7 @@ Partial Public Class frmQuadaTia
         txt_CTotal.Text = Val(txt_C1.Text) + Val(txt_C2.Text) + Val(txt_C3.Text) + Val(txt_C4.Text) + Val(txt_C5.Text) + Val(txt_C6.Text) + +Val(txt_C7.Text) + Val(txt_C8.Text) + Val(txt_C9.Text) + Val(txt_C10.Text)
     End Sub
 
-    Private Sub txt_CPS4_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txt_CPS4_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_CPS4.KeyUp
 
         If Val(txt_CPS1.Text) + Val(txt_CPS2.Text) + Val(txt_CPS3.Text) + Val(txt_CPS4.Text) > 100 Then
             MessageBox.Show("ใส่ % ไม่ถูกต้อง", "ข้อความ")
@@ -139,7 +139,7 @@ Partial Public Class frmQuadaTia
         txt_CTotal.Text = Val(txt_C1.Text) + Val(txt_C2.Text) + Val(txt_C3.Text) + Val(txt_C4.Text) + Val(txt_C5.Text) + Val(txt_C6.Text) + +Val(txt_C7.Text) + Val(txt_C8.Text) + Val(txt_C9.Text) + Val(txt_C10.Text)
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button5.Click
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
             Exit Sub
         End If
@@ -169,7 +169,7 @@ Partial Public Class frmQuadaTia
         End Try
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button7.Click
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then
             Exit Sub
         End If

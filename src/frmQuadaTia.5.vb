@@ -7,7 +7,7 @@ Partial Public Class frmQuadaTia
     ''' mcc_P10, so the button number is always the slot number plus 5. The handlers differ only in
     ''' which slot they read.
     ''' </summary>
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             ' The dialog offers only Yes and No, so any answer other than No goes on to delete.
@@ -38,7 +38,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P4 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -60,7 +60,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P5 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -82,7 +82,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P6 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button11.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -104,7 +104,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P7 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button12.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -126,7 +126,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P8 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button13.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -148,7 +148,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P9 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button14.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -170,7 +170,7 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Clears slot mcc_P10 with the same filter as Button8.
     ''' </summary>
-    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
         'ลบ
         If MessageBox.Show("ต้องการลบข้อมูล Record นี้ใช่ หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
             Exit Sub
@@ -202,4 +202,11 @@ Partial Public Class frmQuadaTia
         Return Convert.ToInt64(value, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
+    ' ClearTxt's code is not in this source.
+    Private Sub ClearTxt()
+    End Sub
+
+    ' ShowAfterProcess's code is not in this source.
+    Private Sub ShowAfterProcess()
+    End Sub
 End Class

@@ -1,6 +1,7 @@
 Option Compare Text
 Option Explicit On
 Imports Tiger
+Imports Mydata = PayrollNet.DataClass.Mydata
 
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

@@ -2,6 +2,7 @@ Option Compare Text
 Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class frmSetLangSlip3
     Inherits System.Windows.Forms.Form
+    Dim Wh As String
 
     ''' <summary>
     ''' Filled by AddpersontoSliplang under the table name "Person". The Catch there lets the first
@@ -263,7 +264,7 @@ Partial Public Class frmSetLangSlip3
         cExecute.close()
 
     End Sub
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim _msb As DialogResult
         ' Only Cancel stops here. OK, and closing the box in any other way, goes on to delete.
         _msb = MessageBox.Show("คุณต้องการลบข้อมูลใช่หรือไม่ ?", "ยืนยัน", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1)
@@ -307,7 +308,7 @@ Partial Public Class frmSetLangSlip3
 
     End Sub
 
-    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button9.Click
         Me.Close()
 
     End Sub

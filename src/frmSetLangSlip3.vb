@@ -295,14 +295,14 @@ Partial Public Class frmSetLangSlip3
     ''' <summary>
     ''' Reloads the fields each time the language dropdown closes.
     ''' </summary>
-    Private Sub mccLang_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub mccLang_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles mccLang.CloseUp
         LoadLangID()
     End Sub
 
     ''' <summary>
     ''' Saves edits to the loaded set only. No new set is inserted here.
     ''' </summary>
-    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         If (MessageBox.Show("คุณต้องการบันทึกข้อมูลใช่หรือไม่ ?", "ยืนยัน", MessageBoxButtons.OKCancel, MessageBoxIcon.Information, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Cancel) Then
             Exit Sub
         End If

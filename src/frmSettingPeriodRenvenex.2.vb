@@ -8,12 +8,14 @@ Imports Tiger.Tax
 Imports Tiger.Provident
 Partial Public Class frmSettingPeriodRenvenex
     Inherits System.Windows.Forms.Form
+    Dim WhereYMP As String
+    Dim daMPF As New Mydata(adoConn)
 
     ''' <summary>
     ''' Checks that month, period and year are chosen, builds the filter strings from the form's
     ''' options, then reloads table PPFRenvenex in dsMPF and binds GridEX1 to it.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         ' WhGroup is a field that is only ever appended to below, so it must be emptied here or
         ' person filters from earlier clicks would pile up.

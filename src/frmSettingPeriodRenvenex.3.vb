@@ -8,6 +8,17 @@ Imports ClosedXML.Excel
 
 Partial Public Class frmSettingPeriodRenvenex
     Inherits System.Windows.Forms.Form
+    Dim Line As String
+    Dim SEQ As Integer
+    Dim TM As String
+    Dim TP As String
+    Dim TY As String
+    Dim TmpNoPay As String
+    Dim daComPF As New Mydata(adoConn)
+    Dim daEmpPF As New Mydata(adoConn)
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsComPF As New DataSet
+    Dim dsEmpPF As New DataSet
 
     ''' <summary>
     ''' Builds the provident fund export for the chosen month and year. It requires a month and a
@@ -17,7 +28,7 @@ Partial Public Class frmSettingPeriodRenvenex
     ''' month, year, period and branch values pass through SqlLiteralText because they sit inside
     ''' single-quoted literals.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim strsql As String
         Dim F As String = ""

@@ -432,7 +432,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' ChkForm is set before the report form opens. The selected fund, the employee-code choice
         ' and the company code are passed along with it.
         Dim objf As New FrmReportPayrollPF
@@ -446,7 +446,7 @@ Partial Public Class frmSettingPeriodRenvenex
         objf.ShowDialog()
     End Sub
 
-    Private Sub chkNewFormate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkNewFormate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkNewFormate.CheckedChanged
         ' Checking the box shows the extra group and sets the file name to PFMEM.TXT. Unchecking
         ' hides the group but leaves the file name as it is.
         If chkNewFormate.Checked = True Then
@@ -456,7 +456,7 @@ Partial Public Class frmSettingPeriodRenvenex
             GBNew.Visible = False
         End If
     End Sub
-    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
 
         ' A period already closed for payment is never deleted. The password and confirmation
         ' steps run only while it is still open.

@@ -57,7 +57,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
 
 
-    Private Sub Label13_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Label13_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Label13.DoubleClick
         btnDel.Visible = True
     End Sub
 End Class

@@ -19,7 +19,7 @@ Partial Public Class frmSettingPeriodRenvenex
     ''' Loads the master list for the chosen group into both range pickers. Each value from 1 to 11
     ''' selects one table. The table's key is shown in dropdown column 0 and its name in column 1.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         ' Picking any group, even an empty one, selects the group option.
         rdiGroup.Checked = True
         ' An empty selection leaves the previous list and bindings as they are.
@@ -187,7 +187,7 @@ Partial Public Class frmSettingPeriodRenvenex
     ''' <summary>
     ''' Closes the window without applying the selected range.
     ''' </summary>
-    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 

@@ -219,4 +219,7 @@ Partial Public Class frmSummery
         Return Convert.ToDecimal(value).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
+    ' LoadData's code is not in this source.
+    Private Sub LoadData()
+    End Sub
 End Class

@@ -7,7 +7,7 @@ Partial Public Class frmTimeSheet
     Dim dsDataPerson As DataSet
 
 
-    Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click
         If cmbMonth.Text = "" Then
             MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.เดือน & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
@@ -256,7 +256,7 @@ Partial Public Class frmTimeSheet
     ''' <summary>
     ''' Opening the group list clears the bounds so limits chosen for another group are not reused.
     ''' </summary>
-    Private Sub cmbGroup_DropDown(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.DropDown
 
 
         cmbLimit1.Text = ""
@@ -265,7 +265,7 @@ Partial Public Class frmTimeSheet
         cmbPerson2.Text = ""
     End Sub
 
-    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbPeriod_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.SelectedValueChanged
         If cmbPeriod.Text = "" Then Exit Sub
 
         Try

@@ -2,6 +2,7 @@ Option Compare Text
 
 Partial Public Class frmTimeSheet
     Inherits System.Windows.Forms.Form
+    Dim tmpStatus As String
 
     ''' <summary>
     ''' Writes one PRT_TimeSheet record per DataPerson row for the year, month and period chosen on

@@ -124,7 +124,7 @@ Partial Public Class frmTimeSheet
     ''' named by the edited key plus D, H or M. For example, "3-04:30" in S_WorkD sets S_WorkDD=3,
     ''' S_WorkDH=4, S_WorkDM=30.
     ''' </summary>
-    Private Sub GridEX1_EndCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.EndCustomEditEventArgs)
+    Private Sub GridEX1_EndCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.EndCustomEditEventArgs) Handles GridEX1.EndCustomEdit
         Dim strSplit() As String
         Select Case e.Column.Key
             Case "S_WorkD", "S_LeaveI", "S_LeaveD", "S_AbsentD"
@@ -156,7 +156,7 @@ Partial Public Class frmTimeSheet
     ''' These key lists must match the ones in GridEX1_EndCustomEdit. A key in only one of them gets
     ''' an editor whose value is never stored, or no editor at all.
     ''' </summary>
-    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs)
+    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs) Handles GridEX1.InitCustomEdit
         Select Case e.Column.Key
             Case "S_WorkD", "S_LeaveI", "S_LeaveD", "S_AbsentD"
                 mskDay.ReadOnly = False
@@ -169,26 +169,26 @@ Partial Public Class frmTimeSheet
         End Select
     End Sub
 
-    Private Sub rdiAll_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiAll.Click
         ' CkValue is 1 for all, 2 for person and 3 for group.
         CkValue = 1
     End Sub
 
-    Private Sub rdiPerson_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiPerson_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiPerson.Click
         CkValue = 2
     End Sub
 
-    Private Sub rdiGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rdiGroup_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdiGroup.Click
         CkValue = 3
     End Sub
 
-    Private Sub frmTimeSheet_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmTimeSheet_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
 
         FMain.Text = ModuleNameCompany
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' The log entry is written only after the delete and only when the user confirms.
         If MsgBox("ต้องการลบข้อมูลจากระบบเวลา", MsgBoxStyle.OkCancel, "") = MsgBoxResult.Ok Then
             DeleteTimeSheet()
@@ -229,7 +229,7 @@ Partial Public Class frmTimeSheet
     ''' <summary>
     ''' A DataTable can belong to only one DataSet, so the export form gets a copy.
     ''' </summary>
-    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
         Dim frmE As New frmExportProcess
         frmE.ds_.Tables.Add(dsLoad.Tables("Load").Copy())
         frmE.gdxExport = GridEX1

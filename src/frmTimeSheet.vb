@@ -3,6 +3,15 @@ Imports Janus.Windows.GridEX
 
 Partial Public Class frmTimeSheet
     Inherits System.Windows.Forms.Form
+    ' 1-based positions of the tlbMenubar buttons.
+    Private Const mBtnEdit As Integer = 2
+    Private Const mBtnSave As Integer = 4
+    Private Const mBtnCancle As Integer = 5
+    Private Const mBtnMoveFirst As Integer = 6
+    Private Const mBtnMovePrevious As Integer = 7
+    Private Const mBtnMoveNext As Integer = 8
+    Private Const mBtnMoveLast As Integer = 9
+    Private Const mBtnExit As Integer = 13
 
     Private daLoad As Mydata
     Private dsLoad As DataSet
@@ -30,7 +39,7 @@ Partial Public Class frmTimeSheet
     Friend WithEvents XpGradientPanel2 As mdobler.XPCommonControls.XPGradientPanel
     Friend WithEvents Button1 As System.Windows.Forms.Button
 
-    Private Sub frmAfterProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmAfterProcess_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Dock = DockStyle.Fill
         ' Lang "E" selects English captions. Any other value keeps the Thai captions.
         If Lang = "E" Then
@@ -161,7 +170,7 @@ Partial Public Class frmTimeSheet
     ''' then bound to that one list, so the start and end of the range are picked from the same
     ''' codes.
     ''' </summary>
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim TbName, ClName As String
         ' A blank group stops here before the existing limit list is cleared.
         If cmbGroup.Text = "" Then Exit Sub
@@ -415,7 +424,7 @@ Partial Public Class frmTimeSheet
         cmbLimit2.SetDataBinding(ds, "Limit")
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based but the mBtn constants are compared against a one-based position,
         ' so 1 is added before the Select Case.
         Dim btnIndex As Integer = tlbMenubar.Buttons.IndexOf(e.Button) + 1

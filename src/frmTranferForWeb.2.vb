@@ -2,13 +2,25 @@ Option Compare Text
 
 Partial Public Class frmTranferForWeb
     Inherits System.Windows.Forms.Form
+    Dim TmpWebEn_PersonID As New ClassC_Slip
+    Dim CIth As New System.Globalization.CultureInfo("th-TH")
+    Dim CntOrd As Integer
+    Dim Headcolumn As Integer
+    Dim Priviod As String
+    Dim Priviod_SP As String
+    Dim TMM As String
+    Dim TPP As String
+    Dim TYY As String
+    Dim TYY1 As String
+    Dim TmpNation As String
+    Dim Wh As String
 
     ''' <summary>
     ''' Click handler that publishes documents for the chosen company, year, month and period. It
     ''' builds the web connection string, runs the optional syncs, loads the employee list into
     ''' table "Load", then sends each employee the documents whose boxes are ticked.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         Dim I As Integer
         Dim PayData As Mydata

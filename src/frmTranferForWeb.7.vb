@@ -167,4 +167,8 @@ Partial Public Class frmTranferForWeb
         End Try
 
     End Sub
+
+    ' The parameterless Updatedata's code is not in this source.
+    Sub Updatedata()
+    End Sub
 End Class

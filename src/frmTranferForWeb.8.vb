@@ -311,7 +311,7 @@ L0:
 
     End Sub
 
-    Private Sub ccmPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ccmPeriod_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ccmPeriod.SelectedValueChanged
         setpaydate()
     End Sub
 
@@ -345,7 +345,7 @@ L0:
     ''' <summary>
     ''' The options in GroupBox1 can be edited only while the payslip transfer is checked.
     ''' </summary>
-    Private Sub ChkSlip_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkSlip_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkSlip.CheckedChanged
         If ChkSlip.Checked = True Then
             GroupBox1.Enabled = True
 
@@ -357,7 +357,7 @@ L0:
     ''' <summary>
     ''' The options in GroupBox2 can be edited only while Chk50Tawi is checked.
     ''' </summary>
-    Private Sub Chk50Tawi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Chk50Tawi_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk50Tawi.CheckedChanged
         If Chk50Tawi.Checked = True Then
             GroupBox2.Enabled = True
 
@@ -369,7 +369,7 @@ L0:
     ''' <summary>
     ''' CalendarCombo1 is usable only while ChkTax91 is checked.
     ''' </summary>
-    Private Sub ChkTax91_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChkTax91_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChkTax91.CheckedChanged
         If ChkTax91.Checked = True Then
             CalendarCombo1.Enabled = True
 
@@ -382,7 +382,7 @@ L0:
     ''' Clicking this label is the only shown way to make the Previod and Previod_PaySPBefore
     ''' options visible.
     ''' </summary>
-    Private Sub Label10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Label10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label10.Click
         Previod.Visible = True
         Previod_PaySPBefore.Visible = True
         Label12.Visible = True
@@ -393,7 +393,7 @@ L0:
     ''' <summary>
     ''' Double-clicking the group box is the only shown way to make chkAD visible.
     ''' </summary>
-    Private Sub GroupBox3_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GroupBox3_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox3.DoubleClick
         chkAD.Visible = True
     End Sub
 End Class

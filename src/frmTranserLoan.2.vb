@@ -114,40 +114,40 @@ Partial Public Class frmTranserLoan
 #Region "Grid Event"
 
 
-    Private Sub GridEX1_EndCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.EndCustomEditEventArgs)
+    Private Sub GridEX1_EndCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.EndCustomEditEventArgs) Handles GridEX1.EndCustomEdit
         Dim PayDay() As String
         Dim RefDay() As String
     End Sub
 
-    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs)
+    Private Sub GridEX1_InitCustomEdit(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.InitCustomEditEventArgs) Handles GridEX1.InitCustomEdit
 
     End Sub
 #End Region
 
-    Private Sub rdiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiAll.Click
         CkValue = 1
     End Sub
 
-    Private Sub rdiPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiPerson.Click
         CkValue = 2
     End Sub
 
-    Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub rdiGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdiGroup.Click
         CkValue = 3
     End Sub
 
     ''' <summary>
     ''' Both close handlers put back the main window title that Load extended.
     ''' </summary>
-    Private Sub frmTranferLoan_Closed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmTranferLoan_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub frmTranserLoan_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub frmTranserLoan_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         FMain.Text = ModuleNameCompany
     End Sub
 
-    Private Sub frmTranferLoan_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmTranferLoan_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Lang = "E" Then
             FMain.Text = ModuleNameCompany & " [ Tranfer data into deduction item ]"
         Else
@@ -235,7 +235,7 @@ Partial Public Class frmTranserLoan
         mccPayType.SetDataBinding(ds, "PayType")
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim frmconfig As New frmConfigLoan2
         frmconfig.Show()
     End Sub

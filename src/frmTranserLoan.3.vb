@@ -13,7 +13,7 @@ Partial Public Class frmTranserLoan
         Return True
     End Function
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim WhPerson As String
         If mccPayType.Text = "" Then
             MsgBox("เลือกรายการหักที่ต้องการโอนข้อมูล ")

@@ -53,7 +53,7 @@ Partial Public Class frmTranserLoan
         Next
     End Sub
 
-    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         Dim sqlTable As String
         Dim sqlField As String
         If Lang = "E" Then
@@ -227,7 +227,7 @@ Partial Public Class frmTranserLoan
         Me.cmbLimit2.SetDataBinding(ds, "Limit")
     End Sub
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' The zero-based button index plus one gives the case number, so reordering toolbar
         ' buttons changes which action runs. A button not in the collection gives 0 and matches no
         ' case.

@@ -6,6 +6,11 @@ Imports Janus.Windows.GridEX
 
 Partial Public Class frmWelfareCar
     Inherits System.Windows.Forms.Form
+    Dim InterestDay As Double
+    Dim LoanID As String
+    Dim SelectQuery_Cls As Cls_SelectQuery
+    Dim TaxDay As Double
+    Dim ckID As String
 
     Private Function ckEditData_FormTextBox() As Boolean
         'ตรวจการแก้ไขใน PERSON
@@ -96,7 +101,7 @@ Partial Public Class frmWelfareCar
         End If
 
     End Sub
-    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As TD.SandBar.ToolBarItemEventArgs)
+    Private Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As TD.SandBar.ToolBarItemEventArgs) Handles ToolBar1.ButtonClick
 
         Select Case e.Item.Tag
 
@@ -345,7 +350,7 @@ Partial Public Class frmWelfareCar
     End Sub
 
 
-    Private Sub GridEX1_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub GridEX1_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX1.AddingRecord
 
         If sender.GetRow.RowType = RowType.NewRecord Then
             ' A new period row is linked to the first PersonLoan row.

@@ -136,7 +136,7 @@ Partial Public Class frmWelfareCar
     ''' Order matters. The adapter and data are loaded before the bindings and CurrencyManagers,
     ''' which need the tables in ds to exist.
     ''' </summary>
-    Private Sub frmWelfareBank_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub frmWelfareBank_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
 
@@ -197,7 +197,7 @@ Partial Public Class frmWelfareCar
     End Sub
 
 
-    Private Sub btnCalculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnCalculate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCalculate.Click
 
         CalLoan()
 
@@ -207,7 +207,7 @@ Partial Public Class frmWelfareCar
     ''' <summary>
     ''' calCredit runs on every key release, not only after Enter looks up the person.
     ''' </summary>
-    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPersonCode.KeyUp
 
         If e.KeyCode = Keys.Enter Then
             If txtPersonCode.Text = "" Then
@@ -219,7 +219,7 @@ Partial Public Class frmWelfareCar
 
     End Sub
 
-    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPersonCode.LostFocus
         If txtPersonCode.Text = "" Then
         Else
             FindPerson()
@@ -227,23 +227,23 @@ Partial Public Class frmWelfareCar
         calCredit()
     End Sub
 
-    Private Sub OptPeriod_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OptPeriod_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles OptPeriod.CheckedChanged
         chkChange()
     End Sub
 
-    Private Sub NudLoanMoney_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub NudLoanMoney_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles NudLoanMoney.KeyUp
         If e.KeyCode = Keys.Enter Then
             CalChkChange()
         End If
     End Sub
 
-    Private Sub NudLoanPeriod_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub NudLoanPeriod_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles NudLoanPeriod.KeyUp
         If e.KeyCode = Keys.Enter Then
             CalChkChange()
         End If
     End Sub
 
-    Private Sub NudLoanRequest_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub NudLoanRequest_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles NudLoanRequest.KeyUp
 
         ' With both period and amount at zero there is nothing to calculate, so even Enter is
         ' ignored.
@@ -256,7 +256,7 @@ Partial Public Class frmWelfareCar
 
     End Sub
 
-    Private Sub btnSearchPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSearchPerson_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchPerson.Click
         ChkForm = "Find"
         Dim frm As New frmSearchPerson
         frm.ShowDialog()
@@ -267,7 +267,7 @@ Partial Public Class frmWelfareCar
         End If
     End Sub
 
-    Private Sub btnAddRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnAddRecord_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddRecord.Click
         ChkForm = "Car"
         Dim frm As New frmAddLoan
         frm.ShowDialog()
@@ -280,11 +280,11 @@ Partial Public Class frmWelfareCar
         tmpRemark_obj = ""
     End Sub
 
-    Private Sub GridEX_LoanHistory_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GridEX_LoanHistory_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GridEX_LoanHistory.DoubleClick
         TabControl1.SelectedIndex = 0
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
         ' The loan table dialog does not open while the form is in add mode.
         If Me.StatusText.Text = Module1.MsgSta.เพิ่ม Then
         Else
@@ -294,7 +294,7 @@ Partial Public Class frmWelfareCar
         End If
     End Sub
 
-    Private Sub cboLoan_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cboLoan_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLoan.CloseUp
         ' Copies the selected loan type's interest and tax into the charge fields. A DBNull value,
         ' or one outside the NumericUpDown range, throws here.
         Me.NudCharge.Value = CType(Me.cboLoan.DropDownList.GetValue("Loan_Interest"), Decimal)
@@ -302,7 +302,7 @@ Partial Public Class frmWelfareCar
     End Sub
 
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim frm As New frmCarType
         frm.ShowDialog()
@@ -311,7 +311,7 @@ Partial Public Class frmWelfareCar
 
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         Dim frm As New frmCarInsure
         frm.ShowDialog()
@@ -320,7 +320,7 @@ Partial Public Class frmWelfareCar
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim frm As New frmCarColor
         frm.ShowDialog()
         ' Refills the colour table after the dialog so changes show in mccCarColor.
@@ -328,11 +328,11 @@ Partial Public Class frmWelfareCar
 
     End Sub
 
-    Private Sub ButtonItem3_Activate(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ButtonItem3_Activate(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonItem3.Activate
 
     End Sub
 
-    Private Sub GridEX_LoanHistory_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs)
+    Private Sub GridEX_LoanHistory_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX_LoanHistory.FormattingRow
 
     End Sub
 End Class

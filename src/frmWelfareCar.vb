@@ -2,6 +2,7 @@ Option Compare Text
 
 Partial Public Class frmWelfareCar
     Inherits System.Windows.Forms.Form
+    Dim Wh As String
 
     Friend WithEvents NudCharge As System.Windows.Forms.NumericUpDown
     Friend WithEvents txtPersonCode As System.Windows.Forms.TextBox
@@ -121,7 +122,7 @@ Partial Public Class frmWelfareCar
         da("navigation_loan").IParameters.Add("@p1", DbType.Decimal, Nothing)
     End Sub
 
-    Private Sub frm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' Enter acts as Tab everywhere except txtRemark, where the key is passed through
         ' unchanged.
         Dim abc As String = Me.ActiveControl.Name

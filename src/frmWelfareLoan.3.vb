@@ -8,6 +8,8 @@ Imports Janus.Windows.ButtonBar
 
 Partial Public Class frmWelfareLoan
     Inherits System.Windows.Forms.Form
+    Dim ShiftExit As Boolean
+    Dim ds_ As New DataSet
 
 #Region " DATA "
     ''' <summary>

@@ -134,7 +134,7 @@ Partial Public Class frmWelfareLoanOut
 
 #Region "Users"
 
-    Private Sub frm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub frm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         Dim ctrName As String = Me.ActiveControl.Name
         ' Enter is left alone in txtRemark so the key reaches that box instead of moving focus.
         If ctrName = "txtRemark" Then

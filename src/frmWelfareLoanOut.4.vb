@@ -9,6 +9,9 @@ Imports Tiger.Mydata
 Imports Tiger.Constant
 Partial Public Class frmWelfareLoanOut
     Inherits System.Windows.Forms.Form
+    Dim PayDetailDate As Object
+    Dim PayID As String
+    Dim statuschange As Object
 
     Friend WithEvents ButtonBar1 As Janus.Windows.ButtonBar.ButtonBar
     Friend WithEvents ButtonBarContainerControl1 As Janus.Windows.ButtonBar.ButtonBarContainerControl
@@ -386,7 +389,7 @@ Partial Public Class frmWelfareLoanOut
 
 
     End Sub
-    Private Sub frmWelfareLoanOut_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub frmWelfareLoanOut_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Left = 0
         Me.Top = 0
 
@@ -568,7 +571,7 @@ Partial Public Class frmWelfareLoanOut
         Me.TabControl1.SelectedIndex = 0
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
 
         If StatusText.Text <> MsgSta.เพิ่ม Then
 
@@ -583,7 +586,7 @@ Partial Public Class frmWelfareLoanOut
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         GridEX_Laon.MoveFirst()
         For index As Integer = 0 To GridEX_Laon.RowCount - 1
@@ -618,7 +621,7 @@ Partial Public Class frmWelfareLoanOut
 
     End Sub
 
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
         ' The current row is handed over through shared fields. LoanDetail is refilled after the
         ' dialog to show its changes.
         PayDetailDate = GridEX_Laon.GetValue("PayDate")
@@ -633,5 +636,64 @@ Partial Public Class frmWelfareLoanOut
     Private Sub GridEX_Guarantor_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX_Guarantor.FormattingRow
 
 
+    End Sub
+
+    Private Sub MenuItem_Clear_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Clear.Click
+        GridEX_ShowPerson.RootTable.Groups.Clear()
+    End Sub
+
+    Private Sub MenuItem_Position_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Position.Click
+        SetGroup("PositionID")
+    End Sub
+
+    Private Sub MenuItem_Cmb1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Cmb1.Click
+        SetGroup("Cmb1ID")
+    End Sub
+
+    Private Sub MenuItem_Cmb2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Cmb2.Click
+        SetGroup("Cmb2ID")
+    End Sub
+
+    Private Sub MenuItem_Cmb3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Cmb3.Click
+        SetGroup("Cmb3ID")
+    End Sub
+
+    Private Sub MenuItem_Cmb4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Cmb4.Click
+        SetGroup("Cmb4ID")
+    End Sub
+
+    Private Sub MenuItem_Cmb5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Cmb5.Click
+        SetGroup("Cmb5ID")
+    End Sub
+
+    Private Sub MenuItem_Cmb6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem_Cmb6.Click
+        SetGroup("Cmb6ID")
+    End Sub
+
+    ''' <summary>
+    ''' Adds a grouping level of the person list on the given column, shown by its text.
+    ''' </summary>
+    Private Sub SetGroup(ByVal column As String)
+        Dim Tmp As New Janus.Windows.GridEX.GridEXGroup
+        Tmp.Column = GridEX_ShowPerson.RootTable.Columns.Item(column)
+        Tmp.GroupPrefix = ""
+        GridEX_ShowPerson.RootTable.Groups.Add(Tmp)
+        Tmp.GroupInterval = Janus.Windows.GridEX.GroupInterval.Text
+    End Sub
+
+    ''' <summary>
+    ''' Names the organisation-level items after the company's level labels; a level without a
+    ''' label is hidden.
+    ''' </summary>
+    Private Sub ContextMenu1_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles ContextMenu1.Popup
+        Dim items() As MenuItem = {MenuItem_Cmb1, MenuItem_Cmb2, MenuItem_Cmb3, MenuItem_Cmb4, MenuItem_Cmb5, MenuItem_Cmb6}
+        For i As Integer = 0 To 5
+            If Lang = "E" Then
+                items(i).Text = LabelE(i)
+            Else
+                items(i).Text = LabelT(i)
+            End If
+            items(i).Visible = (items(i).Text <> "")
+        Next
     End Sub
 End Class

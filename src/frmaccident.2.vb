@@ -188,42 +188,42 @@ Partial Public Class frmaccident
         Me.GridEX_ShowPerson.DropDowns(6).DataSource = ds.Tables("Cmb6_Code")
     End Sub
     ''''''''''''''' Sum Money '''''''''''''''''''''''''
-    Private Sub A_Click(ByVal sender As Object, ByVal args As System.EventArgs)
+    Private Sub A_Click(ByVal sender As Object, ByVal args As System.EventArgs) Handles A.Click
         ' E is always A + B + C + D, with F left out, and every amount handler repeats the same
         ' formula. If the sum falls outside E's Minimum or Maximum, setting Value throws.
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
-    Private Sub B_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+    Private Sub B_Click(ByVal sender As System.Object, ByVal args As System.EventArgs) Handles B.Click
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
-    Private Sub B_KeyPress(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub B_KeyPress(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyPressEventArgs) Handles B.KeyPress
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
-    Private Sub C_Click(ByVal sender As Object, ByVal args As System.EventArgs)
+    Private Sub C_Click(ByVal sender As Object, ByVal args As System.EventArgs) Handles C.Click
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
-    Private Sub C_KeyPress(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub C_KeyPress(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyPressEventArgs) Handles C.KeyPress
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
-    Private Sub D_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+    Private Sub D_Click(ByVal sender As System.Object, ByVal args As System.EventArgs) Handles D.Click
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
 
-    Private Sub D_KeyPress(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub D_KeyPress(ByVal sender As Object, ByVal args As System.Windows.Forms.KeyPressEventArgs) Handles D.KeyPress
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
 
-    Private Sub A_KeyUp(ByVal sender As System.Object, ByVal args As System.Windows.Forms.KeyEventArgs)
+    Private Sub A_KeyUp(ByVal sender As System.Object, ByVal args As System.Windows.Forms.KeyEventArgs) Handles A.KeyUp
         E.Value = CDec(A.Value) + CDec(B.Value) + CDec(C.Value) + CDec(D.Value)
     End Sub
     Private WithEvents pos_da As System.Windows.Forms.CurrencyManager
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal args As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal args As System.EventArgs) Handles Button3.Click
 
         ' The total is refreshed first, because a value typed into a field may not have raised
         ' Click or KeyPress before this button was pressed.

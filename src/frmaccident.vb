@@ -4,6 +4,17 @@ Imports Tiger.Mydata
 Imports PayrollNet.Module1
 Partial Public Class frmaccident
     Inherits System.Windows.Forms.Form
+    Dim GroupBy As String
+    Dim chkPos_noEvent As Boolean
+    Dim ckID As String
+    Dim dsu As New DataSet
+    Dim daU As New Mydata(dsu)
+    Dim dsP As New DataSet
+    Dim dsc As New DataSet
+    Dim dv As DataView
+    Dim pos_dald As CurrencyManager
+    Dim pos_na As CurrencyManager
+    Dim pos_nal As CurrencyManager
 
 #Region "Declare Value"
     ''' <summary>
@@ -198,7 +209,7 @@ Partial Public Class frmaccident
     End Sub
 #End Region
 
-    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs)
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Buttons are matched by their 1-based position in the toolbar, so reordering buttons
         ' changes which action runs.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
@@ -604,4 +615,35 @@ Partial Public Class frmaccident
         cmdExecute(sqlStr)
     End Sub
 
+    ''' <summary>
+    ''' Loads the accident list of the selected person, then the current accident's rows.
+    ''' </summary>
+    Private Sub CkloadData()
+        If chkPos_noEvent Then Exit Sub
+        Dim Value As String = String.Empty
+        Try
+            If ds.Tables("navigation_person").Rows.Count > 0 Then
+                Value = DS_GetColumn(Me, ds, "personid", "navigation_person")
+            Else
+                Value = 0
+            End If
+        Catch ex As Exception
+            Value = 0
+        End Try
+        da("navigation_Accident").IParameters("@p1").Value = Value
+        da("navigation_Accident").Fill()
+        CkloadData_Accident()
+    End Sub
+
+    ''' <summary>
+    ''' Pushes pending control edits into the rows. A pending edit does not stop the move.
+    ''' </summary>
+    Private Function ckEditData_FormTextBox() As Boolean
+        Try
+            BindingContext(ds, "PersonAccident").EndCurrentEdit()
+            BindingContext(ds, "Accidentdetail").EndCurrentEdit()
+        Catch ex As Exception
+        End Try
+        Return False
+    End Function
 End Class

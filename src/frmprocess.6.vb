@@ -4,6 +4,13 @@ Option Explicit On
 Imports System.IO
 Partial Public Class frmProcess
     Inherits System.Windows.Forms.Form
+    Dim BankError As String
+    Dim checkcal As Boolean
+    Dim chkStringP As String
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
+    Dim ndr() As DataRow
+    Dim ndr_tax() As DataRow
 #Region "Process Command"
     ''' <summary>
     ''' Runs payroll for the period in KePeriod, KeMonth and KeYear. The order is: check the filter
