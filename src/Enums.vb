@@ -41,6 +41,13 @@ Public Enum mDBType
     E_P = Edit_Exit
     ApproveVac1 = NoEdit
     Approve_Calendar = EditOnlynew
+    ' Toolbar button positions (1-based) that frmImportInDe's ButtonClick tests.
+    Delete = 3
+    Update = 4
+    Insert = 4
+    MovePrevious = 7
+    MoveNext = 8
+    Close = 13
 End Enum
 ''' <summary>
 ''' Values 0 to 5 match mDBType, but 6 and 7 mean AddOnly and AED here, not EditOnly_NoData and
@@ -71,6 +78,7 @@ Public Enum Enm_Db
     Sybase = 2
     Access = 3
     Oracle = 4 'ยังไม่ทำ
+    Asa = Sybase
 End Enum
 
 Public Enum EMPasswordGenBy

@@ -24,6 +24,12 @@ Module Module1
     Public CkForm As Boolean
     Public CkForm1 As Boolean
 
+    ''' <summary>Handed between the loan and accident screens and their dialogs: the loaded id, and the instalment whose status changes.</summary>
+    Public ckID As String = ""
+    Public PayID As Object
+    Public PayDetailDate As Object
+    Public statuschange As Object
+
     Public CalWorkOld As Boolean
     ''' <summary>Set by the password dialog that guards some fields.</summary>
     Public ChkPass As Boolean
@@ -67,6 +73,8 @@ Module Module1
     Public subJ As String
     Public Setpws_mailSlip As String
     Public chkPaydate_M As Integer
+    ''' <summary>Set by frmConfigEmail: mail sending is set up.</summary>
+    Public ckEnable As Boolean
 
     Private Const RegKey As String = "Software\Tiger\HR"
 

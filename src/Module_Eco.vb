@@ -9,6 +9,14 @@ Module Module_Eco
     ''' <summary>1 = Cyber HRM (frmMainCyber), 2 = Tiger e-HR (frmMainEco), 3 = e-TelbeLio (frmMainETelbeLio).</summary>
     Public Ck_TypeProgram_Eco As Integer = 1
 
+    ''' <summary>
+    ''' Edition values by name. AddandSubtract is the e-TelbeLio edition (3), whose bank disk screen
+    ''' takes the company's default bank layout (frmDiskBank.12.vb).
+    ''' </summary>
+    Public Enum ENM_TypeProgram_Eco
+        AddandSubtract = 3
+    End Enum
+
     Private dtMenu As DataTable
     Private dtMenuRight As DataTable
     Private dtReport As DataTable

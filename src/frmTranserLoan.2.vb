@@ -161,9 +161,9 @@ Partial Public Class frmTranserLoan
         ' Program types 2 and 3 get the toolbar without rights flags. Other types take the add,
         ' edit and delete rights of entry 224.
         If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
-            ToolsBarADEEco(tlbMenubar)
+            ToolsBarADEEco(tlbMenubar, mDBType.Edit_Exit)
         Else
-            ToolsBarADE(tlbMenubar, CkAdd(224), CkEdit(224), CkDel(224))
+            ToolsBarADE(tlbMenubar, mDBType.Edit_Exit, CkAdd(224), CkEdit(224), CkDel(224))
         End If
         rdiAll.Select()
         ccmYear1.Value = Now

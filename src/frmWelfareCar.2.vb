@@ -10,7 +10,6 @@ Partial Public Class frmWelfareCar
     Dim LoanID As String
     Dim SelectQuery_Cls As Cls_SelectQuery
     Dim TaxDay As Double
-    Dim ckID As String
 
     Private Function ckEditData_FormTextBox() As Boolean
         'ตรวจการแก้ไขใน PERSON

@@ -25,13 +25,9 @@ Partial Public Class frmWelfareLoan
     Dim PersonLoan_ID As String
     Private Shared _tmpPayDate_obj As Date
     Dim chkPos_noEvent As Boolean
-    Dim ckID As String
     Private numGuarantor As Integer 'จำนวนผู้ค้ำประกัน
     Private ckDupGua As Boolean 'เช็คถ้าเท่ากับจำนวนที่กำหนดไว้ไม่เพิ่ม
     Dim ckDuplicate As Boolean  'การค้ำซ้ำ
-    Dim PayDetailDate As Object
-    Dim PayID As String
-    Dim statuschange As Object
 
     Friend WithEvents GroupBox_LoanHead As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_Guarantor As System.Windows.Forms.GroupBox

@@ -7,7 +7,6 @@ Imports System.Data
 Imports System.Data.SqlClient
 Partial Public Class frmWelfareLoanOut
     Inherits System.Windows.Forms.Form
-    Dim ckID As String
 
     Friend WithEvents StatusBar1 As NETXP.Controls.Bars.StatusBar
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl

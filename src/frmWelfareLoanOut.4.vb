@@ -9,9 +9,6 @@ Imports Tiger.Mydata
 Imports Tiger.Constant
 Partial Public Class frmWelfareLoanOut
     Inherits System.Windows.Forms.Form
-    Dim PayDetailDate As Object
-    Dim PayID As String
-    Dim statuschange As Object
 
     Friend WithEvents ButtonBar1 As Janus.Windows.ButtonBar.ButtonBar
     Friend WithEvents ButtonBarContainerControl1 As Janus.Windows.ButtonBar.ButtonBarContainerControl

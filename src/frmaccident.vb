@@ -6,7 +6,6 @@ Partial Public Class frmaccident
     Inherits System.Windows.Forms.Form
     Dim GroupBy As String
     Dim chkPos_noEvent As Boolean
-    Dim ckID As String
     Dim dsu As New DataSet
     Dim daU As New Mydata(dsu)
     Dim dsP As New DataSet
