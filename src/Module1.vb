@@ -102,22 +102,10 @@ Module Module1
         Application.EnableVisualStyles()
         Application.SetCompatibleTextRenderingDefault(False)
 
-        ' Connection settings and edition, from HKLM\Software\Tiger\HR.
-        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(RegKey)
-        If key Is Nothing OrElse key.GetValue("TSVName") Is Nothing Then
+        If Not ReadSettings() Then
             MessageBox.Show("กรุณาตั้งค่าฐานข้อมูลก่อน (HKLM\" & RegKey & ": TSVName, TDBName, TUID, TPW)", "การติดตั้งค่า", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End
         End If
-        adoConn = 1
-        TSVName = key.GetValue("TSVName") & ""
-        TDBName = key.GetValue("TDBName") & ""
-        TUID = key.GetValue("TUID") & ""
-        TPW = key.GetValue("TPW") & ""
-        Ck_TypeProgram_Eco = Val(key.GetValue("TypeProgram", 1) & "")
-        If Ck_TypeProgram_Eco < 1 Or Ck_TypeProgram_Eco > 3 Then Ck_TypeProgram_Eco = 1
-        key.Close()
-        sqlcon = "Application Name=TigerPayroll;server=" & TSVName & ";database=" & TDBName & ";uid=" & TUID & ";pwd=" & TPW
-        sqlEn = "Application Name=TigerPayroll;server=" & TSVName & ";database=EncriptSalary;uid=" & TUID & ";pwd=" & TPW
 
         ' Login: sets the user, company, language and customer code.
         Dim login As New frmLogin_Cyber
@@ -139,6 +127,12 @@ Module Module1
             End
         End If
 
+        OpenMainWindow()
+        Application.Run(FMain)
+    End Sub
+
+    ''' <summary>Behind the login and the licence: the schema update, then the main window of the edition as FMain.</summary>
+    Public Sub OpenMainWindow()
         ' Schema update to this program's level.
         ckLase_UpdateinDataBase = ReadUpdateLevel()
         If ckLase_UpdateinDataBase < ckLaseUpdate Then
@@ -157,8 +151,24 @@ Module Module1
             Case Else
                 FMain = New frmMainCyber
         End Select
-        Application.Run(FMain)
     End Sub
+
+    ''' <summary>Connection settings and edition, from HKLM\Software\Tiger\HR; False when they are not set.</summary>
+    Public Function ReadSettings() As Boolean
+        Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(RegKey)
+        If key Is Nothing OrElse key.GetValue("TSVName") Is Nothing Then Return False
+        adoConn = 1
+        TSVName = key.GetValue("TSVName") & ""
+        TDBName = key.GetValue("TDBName") & ""
+        TUID = key.GetValue("TUID") & ""
+        TPW = key.GetValue("TPW") & ""
+        Ck_TypeProgram_Eco = Val(key.GetValue("TypeProgram", 1) & "")
+        If Ck_TypeProgram_Eco < 1 Or Ck_TypeProgram_Eco > 3 Then Ck_TypeProgram_Eco = 1
+        key.Close()
+        sqlcon = "Application Name=TigerPayroll;server=" & TSVName & ";database=" & TDBName & ";uid=" & TUID & ";pwd=" & TPW
+        sqlEn = "Application Name=TigerPayroll;server=" & TSVName & ";database=EncriptSalary;uid=" & TUID & ";pwd=" & TPW
+        Return True
+    End Function
 
     ''' <summary>The Eco menus read ADM_Menu_Eco, which CrateMenu makes and fills when it is missing.</summary>
     Private Sub CheckMenuEco()

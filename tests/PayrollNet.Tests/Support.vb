@@ -19,7 +19,7 @@ Public Module Ui
         Messages.Clear()
         Dim result As T, failure As Exception = Nothing
         Dim th As New Thread(Sub()
-                                 Dim timer As New Timer With {.Interval = 150}
+                                 Dim timer As New System.Windows.Forms.Timer With {.Interval = 150}
                                  AddHandler timer.Tick, AddressOf AnswerMessageBoxes
                                  timer.Start()
                                  Try
@@ -68,6 +68,32 @@ Public Module Ui
         End Using
         Module1.ReadSettings()
         Return name
+    End Function
+
+    ''' <summary>The login window as a user fills it in (call on the UI thread); its result.</summary>
+    Public Function Login(ByVal user As String, ByVal password As String) As DialogResult
+        Using f As New frmLogin_Cyber
+            f.Show()
+            f.txtUserName.Text = user
+            f.txtPassword.Text = password
+            f.btnOK.PerformClick()
+            Return f.DialogResult
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' The program's start on a new database behind the login and the licence check (which refuses a
+    ''' database without a licence key): the login as admin, then the schema update and the main window
+    ''' of the edition, shown. Call on the UI thread.
+    ''' </summary>
+    Public Function StartBehindLicence(Optional ByVal edition As Integer = 1) As Form
+        NewDatabase(edition)
+        If Login("admin", "admin") <> DialogResult.OK Then Throw New Exception("login refused: " & String.Join(" / ", Messages))
+        LoadLang()
+        OpenMainWindow()
+        FMain.Show()
+        Application.DoEvents()
+        Return FMain
     End Function
 
 End Module

@@ -1,0 +1,51 @@
+''' <summary>The start: settings, login, the schema update and the main window of each edition.</summary>
+Public Class StartTests
+
+    <Fact>
+    Public Sub Login_takes_the_user_and_company_and_refuses_a_wrong_password()
+        NewDatabase()
+        Assert.NotEqual(DialogResult.OK, Ui.Run(Function() Login("admin", "wrong")))
+        Assert.Equal(Tmsg.รหัสผ่านไม่ถูกต้อง, Messages.Single())
+        Assert.NotEqual(DialogResult.OK, Ui.Run(Function() Login("nobody", "admin")))
+        Assert.Equal(Tmsg.ผู้ใช้ไม่ถูกต้อง, Messages.Single())
+
+        Assert.Equal(DialogResult.OK, Ui.Run(Function() Login("admin", "admin")))
+        Assert.Empty(Messages)
+        Assert.Equal("admin", UserName)
+        Assert.Equal("001", CompanyCode)
+        Assert.Equal(1, CInt(CompanyID))
+    End Sub
+
+    <Fact>
+    Public Sub Schema_update_brings_a_new_database_to_the_last_level()
+        NewDatabase()
+        ckLase_UpdateinDataBase = ckLaseUpdate
+        Ui.Run(Sub() OpenMainWindow())
+        Assert.Contains("Update Database เรียบร้อย", Messages)
+        ' The level is kept, so the next start runs no step.
+        Ui.Run(Sub() OpenMainWindow())
+        Assert.Empty(Messages)
+        ' The first step's table and the last numbered step's table are there.
+        Dim da As New Mydata(adoConn), ds As New DataSet
+        da.GetDataset(ds, "SELECT * FROM PRT_ISOReport", "first")
+        da.GetDataset(ds, "SELECT * FROM PRT_Loyalty_Bonus", "last")
+        Assert.NotNull(ds.Tables("first"))
+        Assert.NotNull(ds.Tables("last"))
+    End Sub
+
+    <Theory>
+    <InlineData(1, GetType(frmMainCyber))>
+    <InlineData(2, GetType(frmMainEco))>
+    <InlineData(3, GetType(frmMainETelbeLio))>
+    Public Sub Each_edition_opens_its_main_window_with_its_menus(ByVal edition As Integer, ByVal window As Type)
+        Dim shown As Integer = Ui.Run(Function()
+                                          Dim f As Form = StartBehindLicence(edition)
+                                          Assert.IsType(window, f)
+                                          Dim n As Integer = f.Controls.OfType(Of MenuStrip)().Single().Items.Cast(Of ToolStripItem)().Count(Function(i) i.Available)
+                                          f.Close()
+                                          Return n
+                                      End Function)
+        Assert.True(shown >= 4, "top-level menus shown: " & shown)
+    End Sub
+
+End Class
