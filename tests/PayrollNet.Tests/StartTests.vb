@@ -33,6 +33,15 @@ Public Class StartTests
         Assert.NotNull(ds.Tables("last"))
     End Sub
 
+    <Fact>
+    Public Sub Seat_check_finds_no_licensed_seat_in_a_database_without_a_licence_key()
+        NewDatabase()
+        Dim seats As New CkCountUser
+        Dim used As Integer = seats.CkCount(TDBName)
+        Assert.Equal(0, seats.CkProgram)
+        Assert.True(used >= 1, "workstations counted: " & used)
+    End Sub
+
     <Theory>
     <InlineData(1, GetType(frmMainCyber))>
     <InlineData(2, GetType(frmMainEco))>
