@@ -165,6 +165,7 @@ CREATE TABLE [dbo].[ADM_Report_Eco] (
 GO
 
 CREATE TABLE [dbo].[ADM_tblLabel] (
+    [ID] int NULL,
     [tblLabelE] nvarchar(255) NULL,
     [tblLabelT] nvarchar(255) NULL,
     [tblName] nvarchar(255) NULL,
@@ -1182,6 +1183,8 @@ CREATE TABLE [dbo].[PNT_Person] (
     [CompanyID] numeric(18,0) NULL,
     [ContactNo] nvarchar(50) NULL,
     [ContractID] numeric(18,0) NULL,
+    [ContractBegin] datetime NULL,
+    [ContractExpire] datetime NULL,
     [CurrentAddress] nvarchar(255) NULL,
     [CurrentAmphur] nvarchar(255) NULL,
     [CurrentBuilding] nvarchar(255) NULL,
@@ -1308,6 +1311,7 @@ CREATE TABLE [dbo].[PR_Config_Loan] (
 GO
 
 CREATE TABLE [dbo].[PR_configcompany] (
+    [mccBankNameID] numeric(18,0) NULL,
     [AbsentD] int NULL,
     [AbsentM] int NULL,
     [AccountCom] varchar(20) NULL,
@@ -1364,16 +1368,16 @@ GO
 
 CREATE TABLE [dbo].[PR_ConfigPayroll] (
     [ID_Company] numeric(18,0) NULL,
-    [PFCal] float NULL,
-    [SalaryCal] float NULL,
+    [PFCal] varchar(1) NULL,
+    [SalaryCal] varchar(1) NULL,
     [SSF_SalaryMax] float NULL,
     [SSF_SalaryMin] float NULL,
     [SSF_SocialMax] float NULL,
     [SSF_SocialMin] float NULL,
-    [SSFCal] float NULL,
+    [SSFCal] varchar(1) NULL,
     [SSFComPay] float NULL,
     [SSFEmpPay] float NULL,
-    [TaxCal] float NULL,
+    [TaxCal] varchar(1) NULL,
     CONSTRAINT [PK_PR_ConfigPayroll] PRIMARY KEY ([ID_Company])
 )
 GO
@@ -1618,7 +1622,7 @@ CREATE TABLE [dbo].[PRM_PayType] (
 GO
 
 CREATE TABLE [dbo].[PRM_SpouseTaxType] (
-    [SpouseTaxTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [SpouseTaxTypeID] varchar(1) NOT NULL,
     CONSTRAINT [PK_PRM_SpouseTaxType] PRIMARY KEY ([SpouseTaxTypeID])
 )
 GO
@@ -1633,7 +1637,7 @@ CREATE TABLE [dbo].[PRM_TanaPayType] (
 GO
 
 CREATE TABLE [dbo].[PRM_TaxType] (
-    [TaxTypeID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [TaxTypeID] varchar(1) NOT NULL,
     [taxtypeNameE] nvarchar(255) NULL,
     CONSTRAINT [PK_PRM_TaxType] PRIMARY KEY ([TaxTypeID])
 )
@@ -1902,7 +1906,7 @@ CREATE TABLE [dbo].[PRT_DataPay] (
     [SPInterest] float NULL,
     [SPLTF] float NULL,
     [SPMatherID] numeric(18,0) NULL,
-    [SpouseTaxTypeID] numeric(18,0) NULL,
+    [SpouseTaxTypeID] varchar(1) NULL,
     [SPPF] float NULL,
     [SPRMF] float NULL,
     [SPSSF] float NULL,
@@ -1913,7 +1917,7 @@ CREATE TABLE [dbo].[PRT_DataPay] (
     [TaxFix] float NULL,
     [TaxMode] nvarchar(255) NULL,
     [TaxPer] float NULL,
-    [TaxTypeID] numeric(18,0) NULL,
+    [TaxTypeID] varchar(1) NULL,
     [TotalPeriod] varchar(4) NULL,
     [WorkSpouseID] numeric(18,0) NULL,
     CONSTRAINT [PK_PRT_DataPay] PRIMARY KEY ([PersonID])

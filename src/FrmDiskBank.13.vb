@@ -6,16 +6,16 @@ Imports System.IO
 Partial Public Class frmDiskBank
     Inherits System.Windows.Forms.Form
 
-    Private daGridEX As Mydata
-    Private dsGridEX As DataSet
-    Private daCmbGroup As Mydata
-    Private dsCmbGroup As DataSet
-    Private daPersonID As Mydata
-    Private dsPersonID As DataSet
+    Private daGridEX As New Mydata(adoConn)
+    Private dsGridEX As New DataSet
+    Private daCmbGroup As New Mydata(adoConn)
+    Private dsCmbGroup As New DataSet
+    Private daPersonID As New Mydata(adoConn)
+    Private dsPersonID As New DataSet
     Private BankID As Integer
     Private BankCode, BranchCode As String
-    Private dsName_P As DataSet
-    Private daName_P As Mydata
+    Private dsName_P As New DataSet
+    Private daName_P As New Mydata(adoConn)
     Private c As Func(Of String, Object)
 
     Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX

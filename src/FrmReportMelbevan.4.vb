@@ -16,8 +16,8 @@ Partial Public Class FrmReportMelbevan
     Dim TYY As String
     Dim TPP As String
     Dim TMM As String
-    Dim daConfigReportPR As Mydata
-    Dim dsConfigReportPR As DataSet
+    Dim daConfigReportPR As New Mydata(adoConn)
+    Dim dsConfigReportPR As New DataSet
     Dim drConfigReportPR As DataRow
     Dim dtPayment As DataTable
     Dim WhYMPPayment As String
@@ -350,7 +350,7 @@ Partial Public Class FrmReportMelbevan
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
-    Dim dsPayment As DataSet
+    Dim dsPayment As New DataSet
     Private NColumn As Integer
     Private PaperSize As String
     Private ReportNameE As String

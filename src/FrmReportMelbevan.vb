@@ -3,21 +3,21 @@ Option Compare Text
 Partial Public Class FrmReportMelbevan
     Inherits System.Windows.Forms.Form
 
-    Private daPP As Mydata
-    Private dsPP As DataSet
+    Private daPP As New Mydata(adoConn)
+    Private dsPP As New DataSet
 
-    Private da As Mydata
-    Private ds As DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
     Private LoadTableMaster As ConnLoadTableMaster
-    Private ds_Table As DataSet
-    Private da_Table As Mydata
+    Private ds_Table As New DataSet
+    Private da_Table As New Mydata(adoConn)
     Private dr As DataRow
     Public rpt_Name As String
-    Public ds_ As DataSet
+    Public ds_ As New DataSet
 
 
     Public ck() As Boolean
-    Dim S_W As Global.System.String(,)
+    Dim S_W(12, 4) As Global.System.String
     Dim CkGroup As String
 
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox

@@ -1,11 +1,12 @@
 Option Compare Text
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmAllowExp
     Inherits System.Windows.Forms.Form
 
-    Dim daLoad As Mydata
-    Dim dsLoad As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox

@@ -15,8 +15,8 @@ Partial Public Class frmAllowExpEVSAVIO
     Friend WithEvents MultiColumnCombo1 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents chkshowcontri As System.Windows.Forms.CheckBox
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim TYY, TMM, TPP As String
     Dim TYY2, TMM2, TPP2 As String
     Dim ColCompare As String

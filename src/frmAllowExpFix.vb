@@ -1,24 +1,25 @@
 Option Compare Text
 Option Strict Off
 Imports System.Data.SqlClient
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmAllowExpFix
     Inherits System.Windows.Forms.Form
 
-    Dim daLoad As Mydata
-    Dim dsLoad As DataSet
-    Dim daLoadAllow As Mydata
-    Dim dsLoadAllow As DataSet
-    Dim daLoadExp As Mydata
-    Dim dsLoadExp As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
+    Dim daLoadAllow As New Mydata(adoConn)
+    Dim dsLoadAllow As New DataSet
+    Dim daLoadExp As New Mydata(adoConn)
+    Dim dsLoadExp As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim GroupBy As String
     Dim TmpID As String
     Dim sqlstr2 As String
-    Dim daLoadLog As Mydata
-    Dim dsLoadLog As DataSet
-    Dim daLoadLogE As Mydata
-    Dim dsLoadLogE As DataSet
+    Dim daLoadLog As New Mydata(adoConn)
+    Dim dsLoadLog As New DataSet
+    Dim daLoadLogE As New Mydata(adoConn)
+    Dim dsLoadLogE As New DataSet
 
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmBeforeProcess
     Inherits System.Windows.Forms.Form
 
@@ -253,30 +254,13 @@ Partial Class frmBeforeProcess
         '
         Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList1.Images.SetKeyName(0, "")
-        Me.ImageList1.Images.SetKeyName(1, "")
-        Me.ImageList1.Images.SetKeyName(2, "")
-        Me.ImageList1.Images.SetKeyName(3, "")
-        Me.ImageList1.Images.SetKeyName(4, "")
-        Me.ImageList1.Images.SetKeyName(5, "")
-        Me.ImageList1.Images.SetKeyName(6, "")
-        Me.ImageList1.Images.SetKeyName(7, "")
-        Me.ImageList1.Images.SetKeyName(8, "")
-        Me.ImageList1.Images.SetKeyName(9, "")
-        Me.ImageList1.Images.SetKeyName(10, "")
-        Me.ImageList1.Images.SetKeyName(11, "")
-        Me.ImageList1.Images.SetKeyName(12, "")
+        ' (the key names of ImageList1's images stay unset: the images are not in this source)
         '
         'ImgView
         '
         Me.ImgView.ImageStream = CType(resources.GetObject("ImgView.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImgView.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImgView.Images.SetKeyName(0, "")
-        Me.ImgView.Images.SetKeyName(1, "")
-        Me.ImgView.Images.SetKeyName(2, "")
-        Me.ImgView.Images.SetKeyName(3, "")
-        Me.ImgView.Images.SetKeyName(4, "")
-        Me.ImgView.Images.SetKeyName(5, "")
+        ' (the key names of ImgView's images stay unset: the images are not in this source)
         '
         'StatusBar1
         '
@@ -322,7 +306,7 @@ Partial Class frmBeforeProcess
         '
         Me.ImageList2.ImageStream = CType(resources.GetObject("ImageList2.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList2.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList2.Images.SetKeyName(0, "")
+        ' (the key names of ImageList2's images stay unset: the images are not in this source)
         '
         'Panel2
         '
@@ -2119,77 +2103,19 @@ Partial Class frmBeforeProcess
         '
         Me.ImageList4.ImageStream = CType(resources.GetObject("ImageList4.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList4.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList4.Images.SetKeyName(0, "")
-        Me.ImageList4.Images.SetKeyName(1, "")
-        Me.ImageList4.Images.SetKeyName(2, "")
-        Me.ImageList4.Images.SetKeyName(3, "")
-        Me.ImageList4.Images.SetKeyName(4, "")
-        Me.ImageList4.Images.SetKeyName(5, "")
-        Me.ImageList4.Images.SetKeyName(6, "")
-        Me.ImageList4.Images.SetKeyName(7, "")
-        Me.ImageList4.Images.SetKeyName(8, "")
-        Me.ImageList4.Images.SetKeyName(9, "")
-        Me.ImageList4.Images.SetKeyName(10, "")
+        ' (the key names of ImageList4's images stay unset: the images are not in this source)
         '
         'smallIcons
         '
         Me.smallIcons.ImageStream = CType(resources.GetObject("smallIcons.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.smallIcons.TransparentColor = System.Drawing.Color.Transparent
-        Me.smallIcons.Images.SetKeyName(0, "")
-        Me.smallIcons.Images.SetKeyName(1, "")
-        Me.smallIcons.Images.SetKeyName(2, "")
-        Me.smallIcons.Images.SetKeyName(3, "")
-        Me.smallIcons.Images.SetKeyName(4, "")
-        Me.smallIcons.Images.SetKeyName(5, "")
-        Me.smallIcons.Images.SetKeyName(6, "")
-        Me.smallIcons.Images.SetKeyName(7, "")
-        Me.smallIcons.Images.SetKeyName(8, "")
-        Me.smallIcons.Images.SetKeyName(9, "")
-        Me.smallIcons.Images.SetKeyName(10, "")
-        Me.smallIcons.Images.SetKeyName(11, "")
-        Me.smallIcons.Images.SetKeyName(12, "")
-        Me.smallIcons.Images.SetKeyName(13, "")
-        Me.smallIcons.Images.SetKeyName(14, "")
-        Me.smallIcons.Images.SetKeyName(15, "")
-        Me.smallIcons.Images.SetKeyName(16, "")
-        Me.smallIcons.Images.SetKeyName(17, "")
-        Me.smallIcons.Images.SetKeyName(18, "")
-        Me.smallIcons.Images.SetKeyName(19, "")
-        Me.smallIcons.Images.SetKeyName(20, "")
-        Me.smallIcons.Images.SetKeyName(21, "")
-        Me.smallIcons.Images.SetKeyName(22, "")
-        Me.smallIcons.Images.SetKeyName(23, "")
-        Me.smallIcons.Images.SetKeyName(24, "")
+        ' (the key names of smallIcons's images stay unset: the images are not in this source)
         '
         'ImageList3
         '
         Me.ImageList3.ImageStream = CType(resources.GetObject("ImageList3.ImageStream"), System.Windows.Forms.ImageListStreamer)
         Me.ImageList3.TransparentColor = System.Drawing.Color.Transparent
-        Me.ImageList3.Images.SetKeyName(0, "")
-        Me.ImageList3.Images.SetKeyName(1, "")
-        Me.ImageList3.Images.SetKeyName(2, "")
-        Me.ImageList3.Images.SetKeyName(3, "")
-        Me.ImageList3.Images.SetKeyName(4, "")
-        Me.ImageList3.Images.SetKeyName(5, "")
-        Me.ImageList3.Images.SetKeyName(6, "")
-        Me.ImageList3.Images.SetKeyName(7, "")
-        Me.ImageList3.Images.SetKeyName(8, "")
-        Me.ImageList3.Images.SetKeyName(9, "")
-        Me.ImageList3.Images.SetKeyName(10, "")
-        Me.ImageList3.Images.SetKeyName(11, "")
-        Me.ImageList3.Images.SetKeyName(12, "")
-        Me.ImageList3.Images.SetKeyName(13, "")
-        Me.ImageList3.Images.SetKeyName(14, "")
-        Me.ImageList3.Images.SetKeyName(15, "")
-        Me.ImageList3.Images.SetKeyName(16, "")
-        Me.ImageList3.Images.SetKeyName(17, "")
-        Me.ImageList3.Images.SetKeyName(18, "")
-        Me.ImageList3.Images.SetKeyName(19, "")
-        Me.ImageList3.Images.SetKeyName(20, "")
-        Me.ImageList3.Images.SetKeyName(21, "")
-        Me.ImageList3.Images.SetKeyName(22, "")
-        Me.ImageList3.Images.SetKeyName(23, "")
-        Me.ImageList3.Images.SetKeyName(24, "")
+        ' (the key names of ImageList3's images stay unset: the images are not in this source)
         '
         'ContextMenu1
         '

@@ -193,36 +193,36 @@ Partial Public Class frmBeforeProcess
     ''' Each Mydata here is paired with a DataSet, and often a DataView, of the same suffix; all
     ''' start as Nothing, so using one before it is assigned throws a NullReferenceException.
     ''' </summary>
-    Dim daLoad As Mydata
-    Dim dsLoad As DataSet
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
 
-    Dim daCombo As Mydata
-    Dim dsCombo As DataSet
+    Dim daCombo As New Mydata(adoConn)
+    Dim dsCombo As New DataSet
 
-    Dim daDataPerson As Mydata
-    Dim dsDataPerson As DataSet
-    Dim dvDataPerson As DataView
+    Dim daDataPerson As New Mydata(adoConn)
+    Dim dsDataPerson As New DataSet
+    Dim dvDataPerson As New DataView
 
-    Dim daDataPersonBe As Mydata
-    Dim dsDataPersonBe As DataSet
-    Dim dvDataPersonBe As DataView
+    Dim daDataPersonBe As New Mydata(adoConn)
+    Dim dsDataPersonBe As New DataSet
+    Dim dvDataPersonBe As New DataView
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Private tmpID As String
     Private sqlStr2 As String
 
-    Dim daPro As Mydata
-    Dim dsPro As DataSet
+    Dim daPro As New Mydata(adoConn)
+    Dim dsPro As New DataSet
     Dim TmpPeriod As String
 
-    Dim daProAllow As Mydata
-    Dim dsProAllow As DataSet
-    Dim dvProAllow As DataView
+    Dim daProAllow As New Mydata(adoConn)
+    Dim dsProAllow As New DataSet
+    Dim dvProAllow As New DataView
 
-    Dim daProExp As Mydata
-    Dim dsProExp As DataSet
-    Dim dvProExp As DataView
+    Dim daProExp As New Mydata(adoConn)
+    Dim dsProExp As New DataSet
+    Dim dvProExp As New DataView
 
     ''' <summary>
     ''' In VB.NET, one As clause types every name in the list, so TYY, TMM and TPP are all String,
@@ -247,16 +247,16 @@ Partial Public Class frmBeforeProcess
     Dim dr_GpUser As DataRow
 
 
-    Dim daInDe As Mydata
-    Dim dsInDe As DataSet
-    Dim dvDataInDe As DataView
+    Dim daInDe As New Mydata(adoConn)
+    Dim dsInDe As New DataSet
+    Dim dvDataInDe As New DataView
 
-    Dim daDe As Mydata
-    Dim dsDe As DataSet
-    Dim dvDataDe As DataView
+    Dim daDe As New Mydata(adoConn)
+    Dim dsDe As New DataSet
+    Dim dvDataDe As New DataView
 
-    Dim dachkSSF As Mydata
-    Dim dschkSSF As DataSet
+    Dim dachkSSF As New Mydata(adoConn)
+    Dim dschkSSF As New DataSet
 
 
     ''' <summary>
@@ -276,15 +276,15 @@ Partial Public Class frmBeforeProcess
     ''' The _Temp data sets follow the same Mydata/DataSet/DataView pairing as dsProAllow and
     ''' dsProExp above, and also start as Nothing.
     ''' </summary>
-    Dim dsProAllow_Temp As DataSet
-    Dim daProAllow_Temp As Mydata
-    Dim dvProAllow_Temp As DataView
+    Dim dsProAllow_Temp As New DataSet
+    Dim daProAllow_Temp As New Mydata(adoConn)
+    Dim dvProAllow_Temp As New DataView
 
-    Dim dsProExp_Temp As DataSet
-    Dim daProExp_Temp As Mydata
-    Dim dvProExp_Temp As DataView
+    Dim dsProExp_Temp As New DataSet
+    Dim daProExp_Temp As New Mydata(adoConn)
+    Dim dvProExp_Temp As New DataView
 
-    Dim dsOTsetting As DataSet
-    Dim daOTsetting As Mydata
+    Dim dsOTsetting As New DataSet
+    Dim daOTsetting As New Mydata(adoConn)
 
 End Class

@@ -12,8 +12,8 @@ Partial Public Class frmChangeAllw
     Friend WithEvents txtEDOld As System.Windows.Forms.TextBox
 
     Dim GetMasterData As GetMasterData
-    Dim daAmountFix As Mydata
-    Dim dsAmountFix As DataSet
+    Dim daAmountFix As New Mydata(adoConn)
+    Dim dsAmountFix As New DataSet
     Dim FindFix As Boolean
     Private Sub FillterGroup()
         Dim filterCondition As Janus.Windows.GridEX.GridEXFilterCondition

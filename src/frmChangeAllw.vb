@@ -7,8 +7,8 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmChangeAllw
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim ndr() As DataRow
     Dim dv As DataView
     Dim GroupBy As String
@@ -28,8 +28,8 @@ Partial Public Class frmChangeAllw
     ''' History rows are kept in their own dataset. Clearing and refilling ShowGrid therefore never
     ''' touches the Person or PersonDetail tables in ds.
     ''' </summary>
-    Dim daGrid As Mydata
-    Dim dsGrid As DataSet
+    Dim daGrid As New Mydata(adoConn)
+    Dim dsGrid As New DataSet
 
     Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar
     Friend WithEvents ButtonBar1 As Janus.Windows.ButtonBar.ButtonBar

@@ -4,6 +4,7 @@ Imports Tiger.Zoom
 Imports Janus.Windows.UI
 Imports Janus.Data
 Imports Janus.Windows.GridEX
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmCompensate
     Inherits System.Windows.Forms.Form
 

@@ -25,8 +25,8 @@ Partial Public Class frmConfigCal
         mCal = 8
     End Enum
 
-    Private da_conFig As Mydata
-    Private ds_conFig As DataSet
+    Private da_conFig As New Mydata(adoConn)
+    Private ds_conFig As New DataSet
 
     Friend WithEvents gbCopy As System.Windows.Forms.GroupBox
     Friend WithEvents GridEX4 As Janus.Windows.GridEX.GridEX

@@ -7,8 +7,8 @@ Partial Public Class frmConfigCal
     ''' dsLoad's "Load" table holds the joined company and payroll settings row for CompanyID. Every
     ''' text box binding and ShowCheck read it.
     ''' </summary>
-    Dim daLoad As Mydata
-    Dim dsLoad As DataSet
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
 
     Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox

@@ -5,8 +5,8 @@ Option Explicit On
 Partial Public Class frmConfigPayrollReport
     Inherits System.Windows.Forms.Form
 
-    Dim daConfig As Mydata
-    Dim ds As DataSet
+    Dim daConfig As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim dr, ndr() As DataRow
     Dim ColName, ColumnName, IncomeAuto, IncomeAutoE As String
     Dim CountList As Integer

@@ -3,9 +3,9 @@ Imports System.Data.SqlClient
 Partial Public Class frmConfigPayrollReport
     Inherits System.Windows.Forms.Form
 
-    Private da As Mydata
-    Private da_conFig As Mydata
-    Private ds_conFig As DataSet
+    Private da As New Mydata(adoConn)
+    Private da_conFig As New Mydata(adoConn)
+    Private ds_conFig As New DataSet
     Private sql As String
 
 #Region " Config Datasource "

@@ -33,8 +33,8 @@ Partial Public Class frmConfigSLip
     Friend WithEvents txtReportNameO As System.Windows.Forms.TextBox
     Friend WithEvents chkDefault As System.Windows.Forms.CheckBox
 
-    Dim daConfig As Mydata
-    Dim ds As DataSet
+    Dim daConfig As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim dr As DataRow
     Dim ndr() As DataRow
     Dim ColName As String

@@ -12,8 +12,8 @@ Partial Public Class frmDBF_Word
     Inherits System.Windows.Forms.Form
 
 #Region "#Database#"
-    Dim ds_Table As DataSet
-    Dim da_Table As Mydata
+    Dim ds_Table As New DataSet
+    Dim da_Table As New Mydata(adoConn)
     Dim LoadTableMaster As ConnLoadTableMaster
 
     Dim SumSalaryAndWelfare As Double

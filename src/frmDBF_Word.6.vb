@@ -8,8 +8,8 @@ Imports CrystalDecisions.Shared
 Partial Public Class frmDBF_Word
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim _salary As String
     Dim _salaryText As String
     Dim OldSalary As String

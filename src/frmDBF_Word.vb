@@ -4,8 +4,8 @@ Imports System.IO
 Partial Public Class frmDBF_Word
     Inherits System.Windows.Forms.Form
 
-    Dim ds_Navigation As DataSet
-    Dim da_Navigation As Mydata
+    Dim ds_Navigation As New DataSet
+    Dim da_Navigation As New Mydata(adoConn)
     Dim S_ckMoney As Boolean
     Dim file1 As System.IO.FileStream
     Dim W1 As System.IO.StreamWriter

@@ -13,11 +13,11 @@ Partial Public Class frmDiskBank
 
     Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
 
-    Dim dsFormatBank As DataSet
+    Dim dsFormatBank As New DataSet
     Dim TmpAmount As Double
     Dim drRecord As DataRow
-    Dim daAcc As Mydata
-    Dim dsAcc As DataSet
+    Dim daAcc As New Mydata(adoConn)
+    Dim dsAcc As New DataSet
 #Region "ธนาคารออมสิน"
 
     Private Sub ExportExcel_ICBC_New()

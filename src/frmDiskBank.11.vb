@@ -26,18 +26,18 @@ Partial Public Class frmDiskBank
     Friend WithEvents banknameSouce As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents GridEX3 As Janus.Windows.GridEX.GridEX
 
-    Dim daEmpType As Mydata
-    Dim dsEmpType As DataSet
+    Dim daEmpType As New Mydata(adoConn)
+    Dim dsEmpType As New DataSet
     Dim EmpTypeID As String
-    Dim daPP As Mydata
-    Dim dsPP As DataSet
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
+    Dim daPP As New Mydata(adoConn)
+    Dim dsPP As New DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
     Private GetMasterData As GetMaster
-    Dim daL As Mydata
-    Dim dsL As DataSet
+    Dim daL As New Mydata(adoConn)
+    Dim dsL As New DataSet
     Public IsError As Boolean
 
     ' ====================

@@ -8,9 +8,9 @@ Partial Public Class frmDiskBank
     Friend WithEvents txtAccsouce As System.Windows.Forms.TextBox
     Friend WithEvents lblNum As System.Windows.Forms.Label
 
-    Dim daa As Mydata
+    Dim daa As New Mydata(adoConn)
 
-    Dim dsa As DataSet
+    Dim dsa As New DataSet
 
     Dim f As Func(Of String, Object)
     Dim f2 As Func(Of String, Object)
@@ -254,8 +254,8 @@ Partial Public Class frmDiskBank
     End Sub
 
 
-    Dim da1 As Mydata
-    Dim ds1 As DataSet
+    Dim da1 As New Mydata(adoConn)
+    Dim ds1 As New DataSet
     Dim sql1 As String
 
 
@@ -339,8 +339,8 @@ Partial Public Class frmDiskBank
 
     End Sub
 
-    Dim daName2 As Mydata
-    Dim dsName2 As DataSet
+    Dim daName2 As New Mydata(adoConn)
+    Dim dsName2 As New DataSet
     Dim txtRPT_PathAttach As String
     Dim txtRPT_Code As String
     Dim txtRPT_Spath As String

@@ -18,12 +18,12 @@ Partial Public Class frmDiskBank
 
 #Region "Varible"
     Dim TmpEmpType As String
-    Dim ds_wp As DataSet
-    Dim da_wp As Mydata
-    Dim daLb As Mydata
-    Dim dsLb As DataSet
-    Dim daLbN As Mydata
-    Dim dsLbN As DataSet
+    Dim ds_wp As New DataSet
+    Dim da_wp As New Mydata(adoConn)
+    Dim daLb As New Mydata(adoConn)
+    Dim dsLb As New DataSet
+    Dim daLbN As New Mydata(adoConn)
+    Dim dsLbN As New DataSet
 #End Region
 
     Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click

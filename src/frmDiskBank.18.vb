@@ -2,8 +2,8 @@ Partial Public Class frmDiskBank
     Inherits System.Windows.Forms.Form
 
     Dim dsRBank, dsRAmt As DataSet
-    Dim daPercent As Mydata
-    Dim dsPercent As DataSet
+    Dim daPercent As New Mydata(adoConn)
+    Dim dsPercent As New DataSet
 
     Dim drLog As DataRow, ndrLog() As DataRow, ndrLogA() As DataRow, ndrLogB() As DataRow
 

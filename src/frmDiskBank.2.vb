@@ -16,8 +16,8 @@ Partial Public Class frmDiskBank
     Friend WithEvents txtDrive As System.Windows.Forms.TextBox
 
     Dim dsRecordBank As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim dr As DataRow
     Dim AccountCom As String
     Dim PersonID As String

@@ -10,8 +10,8 @@ Partial Public Class frmDiskBank
 
     Private PeriodStr As String
 
-    Dim daConfigReportPR As Mydata
-    Dim dsConfigReportPR As DataSet
+    Dim daConfigReportPR As New Mydata(adoConn)
+    Dim dsConfigReportPR As New DataSet
 
     Private TM As String
     Private TP As String

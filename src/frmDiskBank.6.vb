@@ -1075,5 +1075,5 @@ Partial Public Class frmDiskBank
 #End Region
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskBankRet.
-    Dim daFormatBank As Mydata
+    Dim daFormatBank As New Mydata(adoConn)
 End Class

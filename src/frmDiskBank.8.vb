@@ -6,7 +6,7 @@ Partial Public Class frmDiskBank
     Friend WithEvents GridEX2 As Janus.Windows.GridEX.GridEX
     Private daRecordBank As DataClass.Mydata
     Private daRecordBankAmt As DataClass.Mydata
-    Private dsRecordBankAmt As DataSet
+    Private dsRecordBankAmt As New DataSet
     Private dvRecordBankAmt As DataView
     Private sqlRecord As String
     Dim TotalEmp As Integer

@@ -23,14 +23,14 @@ Partial Public Class frmDiskBankRet
     Dim ComAmount() As Double
     Dim ComBankcode() As String
     Dim ComBankNameType() As String
-    Dim daOthcom As Mydata
-    Dim dsOthcom As DataSet
-    Dim daFormatBank As Mydata
-    Dim dsFormatBank As DataSet
-    Dim daRecordBank As Mydata
-    Dim dsRecordBank As DataSet
-    Dim daConfigReportPR As Mydata
-    Dim dsConfigReportPR As DataSet
+    Dim daOthcom As New Mydata(adoConn)
+    Dim dsOthcom As New DataSet
+    Dim daFormatBank As New Mydata(adoConn)
+    Dim dsFormatBank As New DataSet
+    Dim daRecordBank As New Mydata(adoConn)
+    Dim dsRecordBank As New DataSet
+    Dim daConfigReportPR As New Mydata(adoConn)
+    Dim dsConfigReportPR As New DataSet
 
     Dim TmpAmount As Double
     Dim TM, TP, TY As String

@@ -1323,9 +1323,9 @@ Partial Public Class frmDiskBankRet
     Friend WithEvents chkobvetia As System.Windows.Forms.CheckBox
     Dim chkStringfuji As String
     Private daRecordBankAmt As DataClass.Mydata
-    Dim dsRAmt As DataSet
-    Dim dsRBank As DataSet
-    Private dsRecordBankAmt As DataSet
+    Dim dsRAmt As New DataSet
+    Dim dsRBank As New DataSet
+    Private dsRecordBankAmt As New DataSet
     Private dvRecordBankAmt As DataView
     Dim IncomeAuto As String
     Private PeriodStr As String

@@ -460,14 +460,14 @@ Partial Public Class frmDiskBankRet
     ' Members this part uses whose own copy is not in the source, taken from frmDiskBank.
     Private BankCode As String
     Private BankID As Integer
-    Dim daBankName As Mydata
-    Private daCmbGroup As Mydata
-    Private daGridEX As Mydata
-    Dim daLabel As Mydata
-    Private daPersonID As Mydata
-    Dim dsBankName As DataSet
-    Private dsCmbGroup As DataSet
-    Private dsGridEX As DataSet
-    Dim dsLabel As DataSet
-    Private dsPersonID As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Private daCmbGroup As New Mydata(adoConn)
+    Private daGridEX As New Mydata(adoConn)
+    Dim daLabel As New Mydata(adoConn)
+    Private daPersonID As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Private dsCmbGroup As New DataSet
+    Private dsGridEX As New DataSet
+    Dim dsLabel As New DataSet
+    Private dsPersonID As New DataSet
 End Class

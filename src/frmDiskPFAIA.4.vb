@@ -19,10 +19,10 @@ Partial Public Class frmDiskPFAIA
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
 
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
 
     Dim SexT As String
     Dim EmpStartDate As String

@@ -11,10 +11,10 @@ Partial Public Class frmDiskPFAIA
     Friend WithEvents chkpolicy As System.Windows.Forms.CheckBox
     Friend WithEvents btnOK As System.Windows.Forms.Button
 
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
     Private Sub cmbGroup_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGroup.ValueChanged
         ' No group chosen means no lookup is loaded and the limit lists keep their previous

@@ -3,8 +3,8 @@ Option Compare Text
 Partial Public Class frmDiskPFAIA
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     ''' <summary>
     ''' These fields are shared state. PrepareDetailData pads them in place, so the raw values for
     ''' each employee must be loaded into them before every call.

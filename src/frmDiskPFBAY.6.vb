@@ -25,16 +25,16 @@ Partial Public Class frmDiskPFBay
     Friend WithEvents cmbPerson1 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents mccBankName As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Dim daGridEX As Mydata
-    Dim dsGridEX As DataSet
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim daGridEX As New Mydata(adoConn)
+    Dim dsGridEX As New DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     ''' <summary>
     ''' TM, TP and TY are shared by several handlers, and each handler overwrites them. The
     ''' LostFocus handlers can also store a shifted year in TY, so read these only right after

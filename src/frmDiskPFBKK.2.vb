@@ -437,14 +437,14 @@ Partial Public Class frmDiskPFBKK
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFBay.
     Dim BranchCode As String
-    Private daComPF As Mydata
-    Private daEmpPF As Mydata
-    Private daPersonCode As Mydata
-    Private daTotalComPF As Mydata
-    Private daTotalEmp As Mydata
-    Private daTotalEmpPF As Mydata
-    Private dsComPF As DataSet
-    Private dsEmpPF As DataSet
+    Private daComPF As New Mydata(adoConn)
+    Private daEmpPF As New Mydata(adoConn)
+    Private daPersonCode As New Mydata(adoConn)
+    Private daTotalComPF As New Mydata(adoConn)
+    Private daTotalEmp As New Mydata(adoConn)
+    Private daTotalEmpPF As New Mydata(adoConn)
+    Private dsComPF As New DataSet
+    Private dsEmpPF As New DataSet
     Private Line As String
     Private SEQ As Integer
 End Class

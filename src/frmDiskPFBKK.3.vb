@@ -5,7 +5,7 @@ Imports System.Globalization
 Partial Public Class frmDiskPFBKK
     Inherits System.Windows.Forms.Form
 
-    Private dsPersonCode As DataSet
+    Private dsPersonCode As New DataSet
     Private EmpCode As String
     Private EmpPF As Double
     Private ComPF As Double

@@ -553,13 +553,13 @@ Partial Public Class frmDiskPFBKK
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBay.
     Dim BankCode As String
     Dim BankID As Integer
-    Dim daBankName As Mydata
-    Dim daCmbGroup As Mydata
-    Dim daGridEX As Mydata
-    Dim daLabel As Mydata
-    Dim dsBankName As DataSet
-    Dim dsCmbGroup As DataSet
-    Dim dsGridEX As DataSet
-    Dim dsLabel As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim daGridEX As New Mydata(adoConn)
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim dsCmbGroup As New DataSet
+    Dim dsGridEX As New DataSet
+    Dim dsLabel As New DataSet
     Dim nowformat As String
 End Class

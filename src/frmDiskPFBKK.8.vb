@@ -10,10 +10,10 @@ Partial Public Class frmDiskPFBKK
     Friend WithEvents chkOvrPF As System.Windows.Forms.CheckBox
     Public WithEvents cry1 As AxCrystal.AxCrystalReport
 
-    Private daPersonID As Mydata
-    Private dsPersonID As DataSet
-    Private da As Mydata
-    Private ds As DataSet
+    Private daPersonID As New Mydata(adoConn)
+    Private dsPersonID As New DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
 
     Private TP As String
     Private TY As String

@@ -12,12 +12,12 @@ Partial Public Class frmDiskPFBay
     Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
 
     Private TmpYMP As String
-    Private daPersonCode As Mydata
-    Private dsPersonCode As DataSet
-    Private daEmpPF As Mydata
-    Private dsEmpPF As DataSet
-    Private daComPF As Mydata
-    Private dsComPF As DataSet
+    Private daPersonCode As New Mydata(adoConn)
+    Private dsPersonCode As New DataSet
+    Private daEmpPF As New Mydata(adoConn)
+    Private dsEmpPF As New DataSet
+    Private daComPF As New Mydata(adoConn)
+    Private dsComPF As New DataSet
     Private Line As String
     Private SEQ As Integer
     Private CompanyCode As String
@@ -26,12 +26,12 @@ Partial Public Class frmDiskPFBay
     Private TmpNoPay As String
     Private PayYear As String
     Private PayMonth As String
-    Private daTotalEmpPF As Mydata
-    Private dsTotalEmpPF As DataSet
-    Private daTotalComPF As Mydata
-    Private dsTotalComPF As DataSet
-    Private daTotalEmp As Mydata
-    Private dsTotalEmp As DataSet
+    Private daTotalEmpPF As New Mydata(adoConn)
+    Private dsTotalEmpPF As New DataSet
+    Private daTotalComPF As New Mydata(adoConn)
+    Private dsTotalComPF As New DataSet
+    Private daTotalEmp As New Mydata(adoConn)
+    Private dsTotalEmp As New DataSet
     Private TotalEmpPF As Double
     Private TotalComPF As Double
     Private TotalEmp As Integer

@@ -366,8 +366,8 @@ Partial Public Class frmDiskPFBay
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBKK.
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
     Dim EffDate As String
     Dim EmpName As String
     Dim PayDate As String

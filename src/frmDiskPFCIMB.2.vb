@@ -29,15 +29,15 @@ Partial Public Class frmDiskPFCIMB
     Friend WithEvents chkOvrPF As System.Windows.Forms.CheckBox
     Friend WithEvents chkNew As System.Windows.Forms.CheckBox
 
-    Private daPersonCode As Mydata
-    Private dsPersonCode As DataSet
-    Private daEmpPF As Mydata
-    Private dsEmpPF As DataSet
-    Private daComPF As Mydata
+    Private daPersonCode As New Mydata(adoConn)
+    Private dsPersonCode As New DataSet
+    Private daEmpPF As New Mydata(adoConn)
+    Private dsEmpPF As New DataSet
+    Private daComPF As New Mydata(adoConn)
 
-    Private dsComPF As DataSet
-    Private da As Mydata
-    Private ds As DataSet
+    Private dsComPF As New DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
     Private TM As String
     Private TP As String
     Private TY As String

@@ -8,8 +8,8 @@ Imports Tiger.Report.DataUtils
 Partial Public Class frmDiskPFCIMB
     Inherits System.Windows.Forms.Form
 
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
 
     Friend WithEvents btnOK As System.Windows.Forms.Button

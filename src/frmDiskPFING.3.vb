@@ -11,20 +11,20 @@ Partial Public Class frmDiskPFING
     Friend WithEvents txtDrive As System.Windows.Forms.TextBox
     Friend WithEvents txtFileName As System.Windows.Forms.TextBox
 
-    Dim daGridEX As Mydata
-    Dim dsGridEX As DataSet
+    Dim daGridEX As New Mydata(adoConn)
+    Dim dsGridEX As New DataSet
 
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
 
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
 
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     ''' <summary>
     ''' BankID is written straight into the PRM_FormatBank and PRM_FormatBankDetail queries, so it

@@ -13,12 +13,12 @@ Partial Public Class frmDiskPFING
     ''' Query results and filter fragments are kept in fields between runs, so GetBay resets each
     ''' fragment before it rebuilds the queries.
     ''' </summary>
-    Dim daPersonCode As Mydata
-    Dim dsPersonCode As DataSet
-    Dim daEmpPF As Mydata
-    Dim dsEmpPF As DataSet
-    Dim daComPF As Mydata
-    Dim dsComPF As DataSet
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsPersonCode As New DataSet
+    Dim daEmpPF As New Mydata(adoConn)
+    Dim dsEmpPF As New DataSet
+    Dim daComPF As New Mydata(adoConn)
+    Dim dsComPF As New DataSet
     Dim TM, TP, TY, Line As String
     Dim SEQ As Integer
     Dim CompanyCode As String
@@ -26,12 +26,12 @@ Partial Public Class frmDiskPFING
     Dim EmpPF, ComPF As Double
     Dim TmpNoPay As String
     Dim PayYear, PayMonth As String
-    Dim daTotalEmpPF As Mydata
-    Dim dsTotalEmpPF As DataSet
-    Dim daTotalComPF As Mydata
-    Dim dsTotalComPF As DataSet
-    Dim daTotalEmp As Mydata
-    Dim dsTotalEmp As DataSet
+    Dim daTotalEmpPF As New Mydata(adoConn)
+    Dim dsTotalEmpPF As New DataSet
+    Dim daTotalComPF As New Mydata(adoConn)
+    Dim dsTotalComPF As New DataSet
+    Dim daTotalEmp As New Mydata(adoConn)
+    Dim dsTotalEmp As New DataSet
     Dim TotalEmpPF As Double
     Dim TotalComPF As Double
     Dim TotalEmp As Integer

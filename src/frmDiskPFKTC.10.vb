@@ -351,10 +351,10 @@ Partial Public Class frmDiskPFKTC
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBKK.
-    Dim daBankName As Mydata
-    Dim daLabel As Mydata
-    Dim dsBankName As DataSet
-    Dim dsLabel As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim dsLabel As New DataSet
     Dim PayDate As String
     Dim TmpCompanyName As String
     Dim TotalComStr As String

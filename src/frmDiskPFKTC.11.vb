@@ -13,14 +13,14 @@ Partial Public Class frmDiskPFKTC
     Friend WithEvents txtBranchCode As System.Windows.Forms.TextBox
     Friend WithEvents txtFileName As System.Windows.Forms.TextBox
 
-    Dim daGridEX As Mydata 
-    Dim dsGridEX As DataSet
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim daGridEX As New Mydata(adoConn)
+    Dim dsGridEX As New DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     Dim TM As String
     Dim TP As String

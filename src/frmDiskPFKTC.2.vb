@@ -390,10 +390,10 @@ Partial Public Class frmDiskPFKTC
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBay.
-    Dim daPersonCode As Mydata
-    Private daTotalComPF As Mydata
-    Private daTotalEmp As Mydata
-    Private daTotalEmpPF As Mydata
+    Dim daPersonCode As New Mydata(adoConn)
+    Private daTotalComPF As New Mydata(adoConn)
+    Private daTotalEmp As New Mydata(adoConn)
+    Private daTotalEmpPF As New Mydata(adoConn)
     Dim Line As String
     Dim SEQ As Integer
 End Class

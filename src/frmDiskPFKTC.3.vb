@@ -7,10 +7,10 @@ Partial Public Class frmDiskPFKTC
     Inherits System.Windows.Forms.Form
 
     Dim dsPersonCode As DataSet 'แฟ้มข้อมูลพนักงาน
-    Dim daEmpPF As Mydata
-    Dim dsEmpPF As DataSet
-    Private daComPF As Mydata
-    Private dsComPF As DataSet
+    Dim daEmpPF As New Mydata(adoConn)
+    Dim dsEmpPF As New DataSet
+    Private daComPF As New Mydata(adoConn)
+    Private dsComPF As New DataSet
     Dim EmpCode, DeptCode, EmpPFstr, ComPFstr, EffDate, TmpYMP As String
     Dim EmpPF As Double
     Dim ComPF As Double

@@ -412,8 +412,8 @@ Partial Public Class frmDiskPFNFS
 
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA, frmDiskPFBKK, frmDiskPFBay, frmDiskPFCIMB, frmDiskPFKTC.
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
     Dim EffDate As String
     Dim EmpBDate As String
     Dim EmpFName As String

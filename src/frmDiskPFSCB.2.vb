@@ -16,14 +16,14 @@ Partial Public Class frmDiskPFSCB
 #Region "เก็บค่า column ในการใส่ค่า"
    
 
-    Dim daPersonCode As Mydata
-    Dim dsPersonCode As DataSet
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsPersonCode As New DataSet
 
-    Dim daEmpPF As Mydata
-    Dim dsEmpPF As DataSet
+    Dim daEmpPF As New Mydata(adoConn)
+    Dim dsEmpPF As New DataSet
 
-    Dim daComPF As Mydata
-    Dim dsComPF As DataSet
+    Dim daComPF As New Mydata(adoConn)
+    Dim dsComPF As New DataSet
 
     Dim Line As String
     Dim SEQ As Integer
@@ -38,11 +38,11 @@ Partial Public Class frmDiskPFSCB
     Dim dvComPF As DataView
 
     '------------------Fund-------------
-    Dim daEmpFC As Mydata
-    Dim dsEmpFC As DataSet
+    Dim daEmpFC As New Mydata(adoConn)
+    Dim dsEmpFC As New DataSet
 
-    Dim daComFC As Mydata
-    Dim dsComFC As DataSet
+    Dim daComFC As New Mydata(adoConn)
+    Dim dsComFC As New DataSet
 
     Dim dvEmpFC As DataView
     Dim dvComFC As DataView

@@ -258,8 +258,8 @@ Partial Public Class frmDiskPFSCB
 #End Region
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskPFAIA.
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
 
     Dim TotalFC, EmpFCTotal, ComFCTotal, AmountTotal As Double
 End Class

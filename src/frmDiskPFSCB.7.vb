@@ -7,22 +7,22 @@ Partial Public Class frmDiskPFSCB
     Inherits System.Windows.Forms.Form
 
 #Region "  Deceleration  "
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
 
     ''' <summary>
     ''' This adapter and DataSet are shared by the period, year and employee type loads.
     ''' </summary>
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     Dim GetMasterData As GetMaster
 
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
 
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
     Friend WithEvents btnOK As System.Windows.Forms.Button
 #End Region

@@ -13,15 +13,15 @@ Partial Public Class frmDiskPFTFB
     Friend WithEvents txtCoCode As System.Windows.Forms.TextBox
     Friend WithEvents DTP1 As System.Windows.Forms.DateTimePicker
 
-    Dim dsPersonCode As DataSet
+    Dim dsPersonCode As New DataSet
 
-    Private daEmpPF As Mydata
-    Private dsEmpPF As DataSet
-    Private daComPF As Mydata
-    Private dsComPF As DataSet
+    Private daEmpPF As New Mydata(adoConn)
+    Private dsEmpPF As New DataSet
+    Private daComPF As New Mydata(adoConn)
+    Private dsComPF As New DataSet
 
-    Private da As Mydata
-    Private ds As DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
     Dim EmpCode As String
     Dim DeptCode As String
     Dim EmpPF As Double

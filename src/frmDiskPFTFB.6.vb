@@ -3,12 +3,12 @@ Imports System.Globalization
 Partial Public Class frmDiskPFTFB
     Inherits System.Windows.Forms.Form
 
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
-    Dim daPFCom As Mydata
-    Dim dsPFCom As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim daPFCom As New Mydata(adoConn)
+    Dim dsPFCom As New DataSet
     ''' <summary>
     ''' TM, TP and TY hold the month, period and year strings from the most recent button click or
     ''' employee reload.
@@ -18,10 +18,10 @@ Partial Public Class frmDiskPFTFB
     Dim TY As String
     Dim GetMasterData As GetMaster
     Dim EmpTypeID As String
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
     Friend WithEvents Button1 As System.Windows.Forms.Button
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl

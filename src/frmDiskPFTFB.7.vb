@@ -9,7 +9,7 @@ Partial Public Class frmDiskPFTFB
     Friend WithEvents txtBranchCode As System.Windows.Forms.TextBox
     Friend WithEvents chkMonth As System.Windows.Forms.CheckBox
 
-    Dim daPersonCode As Mydata
+    Dim daPersonCode As New Mydata(adoConn)
     Dim Line As String
     Dim SEQ As Integer
     Dim CompanyCode As String

@@ -10,12 +10,12 @@ Imports System.Math
 Partial Public Class frmDiskPFTMB
     Inherits System.Windows.Forms.Form
 
-    Dim daPersonCode As Mydata
-    Dim dsPersonCode As DataSet
-    Dim daEmpPF As Mydata
-    Dim dsEmpPF As DataSet
-    Dim daComPF As Mydata
-    Dim dsComPF As DataSet
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsPersonCode As New DataSet
+    Dim daEmpPF As New Mydata(adoConn)
+    Dim dsEmpPF As New DataSet
+    Dim daComPF As New Mydata(adoConn)
+    Dim dsComPF As New DataSet
     Dim Line As String
     Dim SEQ As Integer
     Dim TM, TP, TY As String

@@ -8,17 +8,17 @@ Imports System.Runtime.InteropServices
 Partial Public Class frmDiskPFTMB
     Inherits System.Windows.Forms.Form
 
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim GetMasterData As GetMaster
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
     Friend WithEvents Button5 As System.Windows.Forms.Button
     Friend WithEvents Button3 As System.Windows.Forms.Button

@@ -535,7 +535,7 @@ Partial Public Class frmDiskSSF
 
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskBankRet, frmDiskPFAIA.
-    Dim daPersonCode As Mydata
+    Dim daPersonCode As New Mydata(adoConn)
     Dim SEQ As Integer
 
     Dim TmpBranchSSF As String

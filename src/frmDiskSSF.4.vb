@@ -15,12 +15,12 @@ Partial Public Class frmDiskSSF
     Dim TTSSFCom As Double
     Dim TmpMoneyDV As Double
     Dim dsPersonCode, dsEmpSSF, dsComSSF, dsConfigCom As DataSet
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
-    Dim da As Mydata
-    Dim ds, dsIncomeSSF As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet, dsIncomeSSF As DataSet
 
 
     '''''''''''

@@ -5,14 +5,14 @@ Partial Public Class frmDiskTax3
     Inherits System.Windows.Forms.Form
 
     Dim GetMasterData As GetMasterData
-    Dim da As Mydata
-    Dim ds As DataSet
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
     Dim TM As String
     Dim TP As String
     Dim TY As String

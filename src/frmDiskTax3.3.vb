@@ -11,16 +11,16 @@ Partial Public Class frmDiskTax3
     Dim TotalIncShow, TotalTaxShow, TotalEmpShow As Double
     Dim TmpPerson As String
     Dim PgBar() As Long
-    Dim daPersonEmp As Mydata
-    Dim dsPersonEmp As DataSet
-    Dim daPersonCode As Mydata
-    Dim dsPersonCode As DataSet
-    Dim daEmpTaxCom As Mydata
-    Dim dsEmpTaxCom As DataSet
-    Dim daEmpTaxCPS As Mydata
-    Dim dsEmpTaxCPS As DataSet
-    Dim daEmpTax As Mydata
-    Dim dsEmpTax As DataSet
+    Dim daPersonEmp As New Mydata(adoConn)
+    Dim dsPersonEmp As New DataSet
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsPersonCode As New DataSet
+    Dim daEmpTaxCom As New Mydata(adoConn)
+    Dim dsEmpTaxCom As New DataSet
+    Dim daEmpTaxCPS As New Mydata(adoConn)
+    Dim dsEmpTaxCPS As New DataSet
+    Dim daEmpTax As New Mydata(adoConn)
+    Dim dsEmpTax As New DataSet
     Dim dr As DataRow
     Dim SEQ As String
     Dim Line As String

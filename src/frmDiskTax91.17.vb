@@ -4,24 +4,24 @@ Partial Public Class frmDiskTax91
 
     Private GetMasterData As GetMasterData
 
-    Dim daCmbGroup As Mydata
-    Dim dsCmbGroup As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
 
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
 
-    Dim daLabel As Mydata
-    Dim dsLabel As DataSet
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsLabel As New DataSet
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
 
     Dim BankID As Integer
     Dim BankCode As String
     Dim TYY As String
-    Dim daReduce_year As Mydata
-    Dim dsReduce_year As DataSet
+    Dim daReduce_year As New Mydata(adoConn)
+    Dim dsReduce_year As New DataSet
 
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox

@@ -3,30 +3,30 @@ Partial Public Class frmDiskTax91
 
     Private EmpSumCPS As Double
     Private TmpNation As String
-    Private daPersonTmp As Mydata
-    Private dsPersonTmp As DataSet
+    Private daPersonTmp As New Mydata(adoConn)
+    Private dsPersonTmp As New DataSet
 
     Private Wh As String
-    Private daSumIncTax As Mydata
-    Private dsSumIncTax As DataSet
+    Private daSumIncTax As New Mydata(adoConn)
+    Private dsSumIncTax As New DataSet
 
-    Private daSumTax As Mydata
-    Private dsSumTax As DataSet
+    Private daSumTax As New Mydata(adoConn)
+    Private dsSumTax As New DataSet
 
-    Private daSumSSF As Mydata
-    Private dsSumSSF As DataSet
+    Private daSumSSF As New Mydata(adoConn)
+    Private dsSumSSF As New DataSet
 
-    Private daSumPF As Mydata
-    Private dsSumPF As DataSet
+    Private daSumPF As New Mydata(adoConn)
+    Private dsSumPF As New DataSet
 
-    Private daConfigReduce As Mydata
-    Private dsConfigReduce As DataSet
+    Private daConfigReduce As New Mydata(adoConn)
+    Private dsConfigReduce As New DataSet
 
-    Private daConfigIncomeTax As Mydata
-    Private dsConfigIncomeTax As DataSet
+    Private daConfigIncomeTax As New Mydata(adoConn)
+    Private dsConfigIncomeTax As New DataSet
 
-    Private daSumIncComTax As Mydata
-    Private dsSumIncComTax As DataSet
+    Private daSumIncComTax As New Mydata(adoConn)
+    Private dsSumIncComTax As New DataSet
     Private PersonMoney As Double
     Private PayChildYStudy As Double
     Private PayChildNStudy As Double

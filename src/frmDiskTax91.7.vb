@@ -10,8 +10,8 @@ Partial Public Class frmDiskTax91
     Friend WithEvents txtTaxIDCom As System.Windows.Forms.TextBox
     Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
 
-    Dim daTax91 As Mydata
-    Dim dsTax91 As DataSet
+    Dim daTax91 As New Mydata(adoConn)
+    Dim dsTax91 As New DataSet
     Dim dvTax91 As DataView
     Dim dsEmpTaxCom, dsEmpTaxCPS, dsEmpTax As DataSet
     Dim drWrite As DataRow

@@ -264,8 +264,8 @@ Partial Public Class frmDiskTax91
     End Sub
 
     Dim Tax91E(), Tax91E_61() As String
-    Dim daPersonCode As Mydata
-    Dim dsPersonCode As DataSet
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsPersonCode As New DataSet
     Dim TM, TP, TY, SEQ, Line, TaxID, TmpNoPay As String
     Dim Tax91(), Tax91_61() As String
     Dim ckExcel As Boolean

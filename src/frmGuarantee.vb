@@ -8,19 +8,19 @@ Partial Public Class frmGuarantee
     Inherits System.Windows.Forms.Form
 
     Dim ChkClose As String
-    Dim daBankName As Mydata
-    Dim dsBankName As DataSet
+    Dim daBankName As New Mydata(adoConn)
+    Dim dsBankName As New DataSet
     Dim TmpName As String
 
-    Dim daGua As Mydata
-    Dim dsGua As DataSet
-    Dim daGuaDetail As Mydata
-    Dim dsGuaDetail As DataSet
+    Dim daGua As New Mydata(adoConn)
+    Dim dsGua As New DataSet
+    Dim daGuaDetail As New Mydata(adoConn)
+    Dim dsGuaDetail As New DataSet
 
-    Dim da As Mydata
-    Dim ds As DataSet
-    Dim daLG As Mydata
-    Dim dsLG As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Dim daLG As New Mydata(adoConn)
+    Dim dsLG As New DataSet
 
     Dim ndr() As DataRow
     Dim dv As DataView

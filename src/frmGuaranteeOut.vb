@@ -6,17 +6,17 @@ Partial Public Class frmGuaranteeOut
 #Region "Var."
 
 #Region "DTO"
-    Private daBankName As Mydata
-    Private dsBankName As DataSet
+    Private daBankName As New Mydata(adoConn)
+    Private dsBankName As New DataSet
     Private TmpName As String
-    Private daGua As Mydata
-    Private dsGua As DataSet
-    Private daGuaDetail As Mydata
-    Private dsGuaDetail As DataSet
-    Private da As Mydata
-    Private ds As DataSet
-    Private daLG As Mydata
-    Private dsLG As DataSet
+    Private daGua As New Mydata(adoConn)
+    Private dsGua As New DataSet
+    Private daGuaDetail As New Mydata(adoConn)
+    Private dsGuaDetail As New DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
+    Private daLG As New Mydata(adoConn)
+    Private dsLG As New DataSet
     Private ndr() As DataRow
     Private dv As DataView
 #End Region

@@ -7,10 +7,10 @@ Imports System.Globalization
 Partial Public Class frmImportInDe
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
-    Dim daGrid As Mydata
-    Dim dsGrid As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Dim daGrid As New Mydata(adoConn)
+    Dim dsGrid As New DataSet
 
     Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar
     Friend WithEvents cmbPeriod As System.Windows.Forms.ComboBox

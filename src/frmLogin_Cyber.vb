@@ -79,7 +79,7 @@ Public Class frmLogin_Cyber
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click
         Lang = If(cmbLang.SelectedIndex = 1, "E", "T")
-        Dim user As DataTable = QueryTable("SELECT ID_User, UserName, Pwd, Pwd2 FROM ADM_User WHERE UserName = @user", "@user", txtUserName.Text.Trim)
+        Dim user As DataTable = QueryTable("SELECT ID_User, UserName, Pwd, Pwd2, WH_Person FROM ADM_User WHERE UserName = @user", "@user", txtUserName.Text.Trim)
         If user Is Nothing OrElse user.Rows.Count = 0 Then
             MessageBox.Show(Tmsg.ผู้ใช้ไม่ถูกต้อง, Tmsg.เตือน, MessageBoxButtons.OK, MessageBoxIcon.Warning)
             txtUserName.Focus()
@@ -114,6 +114,13 @@ Public Class frmLogin_Cyber
         ChkCust = Trim(c("SetupPR") & "")
         LangG = Lang
         ModuleName = "Payroll"
+        ' The person filters the screens put after their WHERE: the user's own condition on PNT_Person
+        ' (ADM_User.WH_Person, none when empty), the company, active (ResignStatus 1) and not deleted.
+        WhereUser = If(Trim(u("WH_Person") & "") = "", " 1 = 1 ", " " & u("WH_Person") & " ")
+        WhereCompany = " and PNT_Person.CompanyID = " & CompanyID & " "
+        WherePersonStatus0 = " and PNT_Person.ResignStatus = 0 "
+        WherePersonStatus1 = " and PNT_Person.ResignStatus = 1 "
+        WhereChkDelete1 = " and PNT_Person.ChkDeletePerson = 1 "
 
         Dim prog As DataTable = QueryTable("SELECT ProCode FROM ADM_CkProgram WHERE UserID = @user", "@user", u("ID_User"))
         Dim codes As New List(Of String)

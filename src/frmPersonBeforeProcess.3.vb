@@ -14,9 +14,9 @@ Partial Public Class frmPersonBeforeProcess
     Friend WithEvents cmbYear As System.Windows.Forms.ComboBox
 
     Dim TmpName As String
-    Private da As Mydata
-    Private daBonus As Mydata
-    Private ds As DataSet
+    Private da As New Mydata(adoConn)
+    Private daBonus As New Mydata(adoConn)
+    Private ds As New DataSet
     Private ndr() As DataRow
     Private dv As DataView
 

@@ -12,7 +12,7 @@ Partial Public Class frmPersonBeforeProcess
     Friend WithEvents RadioButton1 As System.Windows.Forms.RadioButton
 
     Dim dr2 As DataRow
-    Dim ds2 As DataSet
+    Dim ds2 As New DataSet
 
     Private Sub GridEX2_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX2.SelectionChanged
         ' Proceed only when the selected grid row's PersonID matches the Person row already loaded

@@ -135,7 +135,7 @@ Partial Public Class frmPersonDetail
                 "where PersonID ='" & Replace(txtPersonID.Text, "'", "''") & "' "
             daInsertMarital.GetDataset(dsInsertMarital, sqlStr, "InsertMarital")
             ' Both null and 0 count as unset.
-            If IsDBNull(dsInsertMarital.Tables("InsertMarital").Rows(0).Item("MaritalID")) Or _
+            If IsDBNull(dsInsertMarital.Tables("InsertMarital").Rows(0).Item("MaritalID")) OrElse _
              dsInsertMarital.Tables("InsertMarital").Rows(0).Item("MaritalID") = 0 Then
                 cExecute = New connExecute("")
                 cExecute.BeginTransaction()

@@ -1,6 +1,7 @@
 Option Compare Text
 Imports PayrollNet.frmMaster
 Imports System.Data.SqlClient
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmPersonDetail
     Inherits System.Windows.Forms.Form
 
@@ -9,35 +10,35 @@ Partial Public Class frmPersonDetail
     ''' daLoad with dsLoad. All of them are Nothing until assigned, so using a member of one before
     ''' then throws NullReferenceException.
     ''' </summary>
-    Private daPF As Mydata
-    Private dsPF As DataSet
-    Private daOvrPF As Mydata
-    Private dsOvrPF As DataSet
-    Private da As Mydata
-    Private ds As DataSet
-    Private daLoad As Mydata
-    Private dsLoad As DataSet
-    Private daLoadDetail As Mydata
-    Private dsLoadDetail As DataSet
-    Private daMarital As Mydata
-    Private dsMarital As DataSet
+    Private daPF As New Mydata(adoConn)
+    Private dsPF As New DataSet
+    Private daOvrPF As New Mydata(adoConn)
+    Private dsOvrPF As New DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
+    Private daLoad As New Mydata(adoConn)
+    Private dsLoad As New DataSet
+    Private daLoadDetail As New Mydata(adoConn)
+    Private dsLoadDetail As New DataSet
+    Private daMarital As New Mydata(adoConn)
+    Private dsMarital As New DataSet
     ''' <summary>
     ''' This pair and dsInsert20/daInsert20 list the DataSet before its Mydata partner. Declaration
     ''' order has no effect on behaviour.
     ''' </summary>
-    Private dsInsertMarital As DataSet
-    Private daInsertMarital As Mydata
-    Private daLoadCasino As Mydata
-    Private dsLoadCasino As DataSet
-    Private dsInsert20 As DataSet
-    Private daInsert20 As Mydata
+    Private dsInsertMarital As New DataSet
+    Private daInsertMarital As New Mydata(adoConn)
+    Private daLoadCasino As New Mydata(adoConn)
+    Private dsLoadCasino As New DataSet
+    Private dsInsert20 As New DataSet
+    Private daInsert20 As New Mydata(adoConn)
 
     ''' <summary>
     ''' This is the same da/ds pairing by suffix. VB names are case-insensitive, so a spelling such
     ''' as dstaxpwcias still binds to these fields.
     ''' </summary>
-    Private dsTaxpwcIAS As DataSet
-    Private daTaxpwcIAS As Mydata
+    Private dsTaxpwcIAS As New DataSet
+    Private daTaxpwcIAS As New Mydata(adoConn)
 
     ''' <summary>
     ''' One As clause covers every name in the list, so all five are String and start as Nothing.

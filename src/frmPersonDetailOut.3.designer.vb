@@ -1,5 +1,6 @@
 Option Compare Text
 
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmPersonDetailOut
     Inherits System.Windows.Forms.Form
 

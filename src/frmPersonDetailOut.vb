@@ -8,24 +8,24 @@ Partial Public Class frmPersonDetailOut
 #Region " Windows Form Designer generated code "
 
     'ประกาศตัวแปรการทำงาน
-    Dim daPF As Mydata
+    Dim daPF As New Mydata(adoConn)
     ''' <summary>
     ''' Class-level Dim fields are Private, so only this class can reach them, including its other
     ''' partial files. Until assigned, these DataSet and Mydata fields are Nothing, so any code that
     ''' reads them before loading has to check for Nothing first.
     ''' </summary>
-    Dim dsPF As DataSet
-    Dim daOvrPF As Mydata
-    Dim dsOvrPF As DataSet
+    Dim dsPF As New DataSet
+    Dim daOvrPF As New Mydata(adoConn)
+    Dim dsOvrPF As New DataSet
 
-    Dim da As Mydata
-    Dim ds As DataSet
-    Dim daLoad As Mydata
-    Dim dsLoad As DataSet
-    Dim daLoadDetail As Mydata
-    Dim dsLoadDetail As DataSet
-    Dim daMarital As Mydata
-    Dim dsMarital As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
+    Dim daLoadDetail As New Mydata(adoConn)
+    Dim dsLoadDetail As New DataSet
+    Dim daMarital As New Mydata(adoConn)
+    Dim dsMarital As New DataSet
     ''' <summary>
     ''' These String fields start as Nothing, not as an empty string. Comparisons in this file
     ''' follow Option Compare Text, so string equality here ignores case.

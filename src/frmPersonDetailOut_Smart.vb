@@ -11,18 +11,18 @@ Partial Public Class frmPersonDetailOut_Smart
     ''' Dim at class level is Private. These pairs are reachable from every file of this partial
     ''' class but not from outside it. A DataSet field stays Nothing until something assigns it.
     ''' </summary>
-    Dim daPF As Mydata
-    Dim dsPF As DataSet
-    Dim daOvrPF As Mydata
-    Dim dsOvrPF As DataSet
-    Dim da As Mydata
-    Dim ds As DataSet
-    Dim daLoad As Mydata
-    Dim dsLoad As DataSet
-    Dim daLoadDetail As Mydata
-    Dim dsLoadDetail As DataSet
-    Dim daMarital As Mydata
-    Dim dsMarital As DataSet
+    Dim daPF As New Mydata(adoConn)
+    Dim dsPF As New DataSet
+    Dim daOvrPF As New Mydata(adoConn)
+    Dim dsOvrPF As New DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Dim daLoad As New Mydata(adoConn)
+    Dim dsLoad As New DataSet
+    Dim daLoadDetail As New Mydata(adoConn)
+    Dim dsLoadDetail As New DataSet
+    Dim daMarital As New Mydata(adoConn)
+    Dim dsMarital As New DataSet
 
 
     ''' <summary>

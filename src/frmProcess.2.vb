@@ -10,8 +10,8 @@ Partial Public Class frmProcess
     Friend WithEvents rdiGroup As System.Windows.Forms.RadioButton
     Friend WithEvents cmbGroup As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     ''' <summary>
     ''' Runs whenever the grouping criterion changes. It loads the master table for that criterion

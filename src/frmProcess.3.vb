@@ -645,6 +645,11 @@ Partial Public Class frmProcess
         Else
         End If
 
+        ' The settings are read into this form's Tmp fields; the run (C_ProcessSalary) reads its own
+        ' fields of the same names, so they are handed on to it here.
+        For Each f As Reflection.FieldInfo In GetType(frmProcess).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.DeclaredOnly)
+            If f.Name.StartsWith("Tmp") Then GetType(C_ProcessSalary).GetField(f.Name).SetValue(Process_PersonID, f.GetValue(Me))
+        Next
 
     End Sub
 

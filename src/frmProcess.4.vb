@@ -3,9 +3,9 @@ Imports System.Data.SqlClient
 Partial Public Class frmProcess
     Inherits System.Windows.Forms.Form
 
-    Private daPeriodDate As Mydata
-    Private dsPeriodDate As DataSet
-    Private Process_PersonID As C_ProcessSalary
+    Private daPeriodDate As New Mydata(adoConn)
+    Private dsPeriodDate As New DataSet
+    Private Process_PersonID As New C_ProcessSalary
     Private Sub GetPeriodPayroll_SP()
         ChkPeriodWork_SetSP = False
         sqlStr = LoadSQLPayroll.sqlPeriodDatePayroll & "where SetPeriodPeriod='" & KePeriod & "' and SetPeriodMonth='" _

@@ -15,8 +15,8 @@ Partial Public Class frmProcess
     Dim W1 As System.IO.StreamWriter
     Public IsError As Boolean
     Private CountPersonProcess As Integer
-    Private daTmpTime As Mydata
-    Private dsTmpTime As DataSet
+    Private daTmpTime As New Mydata(adoConn)
+    Private dsTmpTime As New DataSet
 
     Friend WithEvents cmbType As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents rdiType As System.Windows.Forms.RadioButton

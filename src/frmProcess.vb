@@ -5,6 +5,7 @@ Imports System.Math
 Imports Microsoft.Office.Interop
 Imports System.Drawing.Drawing2D
 #End Region
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmProcess
     Inherits System.Windows.Forms.Form
 

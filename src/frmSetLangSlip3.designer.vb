@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class frmSetLangSlip3
     Inherits System.Windows.Forms.Form
 

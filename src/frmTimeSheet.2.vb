@@ -3,8 +3,8 @@ Option Compare Text
 Partial Public Class frmTimeSheet
     Inherits System.Windows.Forms.Form
 
-    Dim daDataPerson As Mydata
-    Dim dsDataPerson As DataSet
+    Dim daDataPerson As New Mydata(adoConn)
+    Dim dsDataPerson As New DataSet
 
 
     Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click

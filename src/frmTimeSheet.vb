@@ -13,12 +13,12 @@ Partial Public Class frmTimeSheet
     Private Const mBtnMoveLast As Integer = 9
     Private Const mBtnExit As Integer = 13
 
-    Private daLoad As Mydata
-    Private dsLoad As DataSet
-    Private daPRConfigPayroll As Mydata
-    Private dsPRConfigPayroll As System.Data.DataSet
-    Private da As Mydata
-    Private ds As DataSet
+    Private daLoad As New Mydata(adoConn)
+    Private dsLoad As New DataSet
+    Private daPRConfigPayroll As New Mydata(adoConn)
+    Private dsPRConfigPayroll As New System.Data.DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
     Private ckSetFormat As Boolean
 
     Private CkCWork As String

@@ -13,8 +13,8 @@ Imports AxExcel
 Partial Public Class frmTranserLoan
     Inherits System.Windows.Forms.Form
 
-    Private daInt As Mydata
-    Private dsInt As DataSet
+    Private daInt As New Mydata(adoConn)
+    Private dsInt As New DataSet
 #Region "Preform"
 
     Private ckSetFormat As Boolean

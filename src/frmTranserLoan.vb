@@ -10,8 +10,8 @@ Imports System.Net.Mail
 Partial Public Class frmTranserLoan
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     Friend WithEvents tlbMenubar As System.Windows.Forms.ToolBar
     Friend WithEvents cmbPeriod As System.Windows.Forms.ComboBox

@@ -18,8 +18,8 @@ Partial Public Class frmWelfareLoan
     Dim WithEvents pos_dald As CurrencyManager
     Dim WithEvents pos_da As CurrencyManager
     Dim WithEvents pos_dagt As CurrencyManager
-    Dim ds As DataSet
-    Dim WithEvents da As Mydata
+    Dim ds As New DataSet
+    Dim WithEvents da As New Mydata(ds)
     Dim sql As String
     Dim PersonID As String
     Dim PersonLoan_ID As String

@@ -14,8 +14,8 @@ Partial Public Class frmWelfareLoanOut
     Private WithEvents pos_da As CurrencyManager
     Private WithEvents pos_dagt As CurrencyManager
 
-    Private ds As DataSet
-    Private WithEvents da As Mydata
+    Private ds As New DataSet
+    Private WithEvents da As New Mydata(ds)
     Dim sql As String
     Dim PersonID As String
     Dim PersonLoan_ID As String

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frmWelfareLoanOut
     Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "
