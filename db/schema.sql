@@ -1377,6 +1377,7 @@ CREATE TABLE [dbo].[PR_ConfigPayroll] (
     [SSFCal] varchar(1) NULL,
     [SSFComPay] float NULL,
     [SSFEmpPay] float NULL,
+    [SSFYKK] float NULL,
     [TaxCal] varchar(1) NULL,
     CONSTRAINT [PK_PR_ConfigPayroll] PRIMARY KEY ([ID_Company])
 )
@@ -1644,7 +1645,7 @@ CREATE TABLE [dbo].[PRM_TaxType] (
 GO
 
 CREATE TABLE [dbo].[PRM_WorkSpouse] (
-    [WorkSpouseID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [WorkSpouseID] varchar(1) NOT NULL,
     CONSTRAINT [PK_PRM_WorkSpouse] PRIMARY KEY ([WorkSpouseID])
 )
 GO
@@ -1919,7 +1920,7 @@ CREATE TABLE [dbo].[PRT_DataPay] (
     [TaxPer] float NULL,
     [TaxTypeID] varchar(1) NULL,
     [TotalPeriod] varchar(4) NULL,
-    [WorkSpouseID] numeric(18,0) NULL,
+    [WorkSpouseID] varchar(1) NULL,
     CONSTRAINT [PK_PRT_DataPay] PRIMARY KEY ([PersonID])
 )
 GO

@@ -18,7 +18,7 @@ Partial Public Class FrmConfigperBonus
 
     Dim chkbottom As Boolean
     Dim chkbottom1 As Boolean
-    Dim dagrid4 As Mydata
+    Dim dagrid4 As New Mydata(adoConn)
     Dim f As String
     Dim comname As String
     Private Function SqlLiteral(ByVal value As Object) As String

@@ -9,10 +9,10 @@ Partial Public Class FrmConfigperBonus
 
     Dim comp As Boolean
     Dim chkpatern As Boolean
-    Dim dac As Mydata
-    Dim datrainper As Mydata
-    Dim ds_conFig As DataSet
-    Dim da_conFig As Mydata
+    Dim dac As New Mydata(adoConn)
+    Dim datrainper As New Mydata(adoConn)
+    Dim ds_conFig As New DataSet
+    Dim da_conFig As New Mydata(adoConn)
     Dim ndr() As DataRow
     Dim sql2 As String
     Dim personidsert, persondel As Integer

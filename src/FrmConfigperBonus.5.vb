@@ -6,8 +6,8 @@ Imports CrystalDecisions.Shared
 Partial Public Class FrmConfigperBonus
     Inherits System.Windows.Forms.Form
 
-    Dim dadate As Mydata
-    Dim ds1 As DataSet
+    Dim dadate As New Mydata(adoConn)
+    Dim ds1 As New DataSet
     Dim sql33 As String
 
     Private Sub getemcm1_2()

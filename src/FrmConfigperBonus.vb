@@ -6,12 +6,12 @@ Partial Public Class FrmConfigperBonus
     ''' <summary>
     ''' da loads the group list and dacombo loads the code lists; both fill the one shared ds.
     ''' </summary>
-    Dim da, dacombo As Mydata
+    Dim da As New Mydata(adoConn), dacombo As Mydata
     ''' <summary>
     ''' Holds tblLabel plus one table per group, each under that group's own table name, so a reload
     ''' clears only the chosen group's table.
     ''' </summary>
-    Dim ds As DataSet
+    Dim ds As New DataSet
     ''' <summary>
     ''' datamem1 and datamemcol0 are scratch column names, overwritten at each use in getcmb.
     ''' </summary>

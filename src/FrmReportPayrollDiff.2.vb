@@ -5,18 +5,18 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class FrmReportPayrollDiff
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim LoadTableMaster As ConnLoadTableMaster
 
-    Private ds_Table As DataSet
-    Private da_Table As Mydata
+    Private ds_Table As New DataSet
+    Private da_Table As New Mydata(adoConn)
     Private dr As DataRow
     Public rpt_Name As String
-    Public ds_ As DataSet
+    Public ds_ As New DataSet
 
     Public ck() As Boolean
-    Dim S_W(,) As String
+    Dim S_W(11, 4) As String
     Dim GroupOrderby() As String
     Dim YMP As String
     Dim YMP2 As String

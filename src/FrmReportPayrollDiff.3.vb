@@ -8,8 +8,8 @@ Imports System.Windows.Forms
 
 Partial Public Class FrmReportPayrollDiff
     Inherits System.Windows.Forms.Form
-    Dim daConfigReportPR As Mydata
-    Dim dsConfigReportPR As DataSet
+    Dim daConfigReportPR As New Mydata(adoConn)
+    Dim dsConfigReportPR As New DataSet
     Dim drConfigReportPR As DataRow
     Friend WithEvents MccConfigReport As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 

@@ -7,8 +7,8 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class FrmReportPayrollPerInout
     Inherits Form
 
-    Dim daConfigReportPR As Mydata
-    Dim dsConfigReportPR As DataSet
+    Dim daConfigReportPR As New Mydata(adoConn)
+    Dim dsConfigReportPR As New DataSet
     Dim drConfigReportPR As DataRow
     Friend WithEvents MccConfigReport As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 

@@ -331,7 +331,7 @@ Partial Public Class FrmReportPayrollPerInout
     End Function
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
-    Dim dsPayment As DataSet
+    Dim dsPayment As New DataSet
 
     ' Sum of one PRT_TimeSheet column for the person in the report period (TYY, TMM, TPP).
     Function GetTimeSheet(ByVal TmpIncome As String, ByVal TmpIncomeE As String, ByVal TmpPersonID As Long, ByVal TmpField As String) As Double

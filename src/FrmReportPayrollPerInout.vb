@@ -30,21 +30,21 @@ Partial Public Class FrmReportPayrollPerInout
     Friend WithEvents GridEX3 As Janus.Windows.GridEX.GridEX
     Friend WithEvents MultiColumnCombo2 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
 
-    Dim daPP As Mydata
-    Dim dsPP As DataSet
+    Dim daPP As New Mydata(adoConn)
+    Dim dsPP As New DataSet
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     Dim LoadTableMaster As ConnLoadTableMaster
-    Dim ds_Table As DataSet
-    Dim da_Table As Mydata
+    Dim ds_Table As New DataSet
+    Dim da_Table As New Mydata(adoConn)
     Dim dr As DataRow
     Public rpt_Name As String
-    Public ds_ As DataSet
+    Public ds_ As New DataSet
 
     Public ck() As Boolean ' ว่า เคยอ่านแล้วหรือยัง
-    Dim S_W(,) As String
+    Dim S_W(12, 4) As String
     Dim CkGroup As String
     Public ckcombo As Boolean
 #Region " Report "

@@ -6,7 +6,7 @@ Imports System.Data.SqlClient
 Partial Public Class FrmReportTax
     Inherits Form
 
-    Dim dsConfigIncomeTax As DataSet
+    Dim dsConfigIncomeTax As New DataSet
     ''' <summary>
     ''' Holds the ConfigIncomeTax table. Only its first row is read, so it must be loaded with at
     ''' least one row before CalTax is called.

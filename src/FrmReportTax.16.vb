@@ -17,8 +17,8 @@ Partial Public Class FrmReportTax
     Public P As String
     Friend WithEvents cmbOrd As System.Windows.Forms.ComboBox
     Friend WithEvents mccTax As Janus.Windows.GridEX.EditControls.MultiColumnCombo
-    Dim daPersoncode As Mydata
-    Dim dsPersoncode As DataSet
+    Dim daPersoncode As New Mydata(adoConn)
+    Dim dsPersoncode As New DataSet
 
 #End Region
 

@@ -6,22 +6,22 @@ Imports CrystalDecisions.CrystalReports.Engine.ReportDocument
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form
 
-    Dim daSumIncTax As Mydata
-    Dim dsSumIncTax As DataSet
-    Dim daSumTax As Mydata
-    Dim dsSumTax As DataSet
+    Dim daSumIncTax As New Mydata(adoConn)
+    Dim dsSumIncTax As New DataSet
+    Dim daSumTax As New Mydata(adoConn)
+    Dim dsSumTax As New DataSet
 
-    Dim daSumSSF As Mydata
-    Dim dsSumSSF As DataSet
-    Dim daSumPF As Mydata
-    Dim dsSumPF As DataSet
-    Dim daConfigReduce As Mydata
-    Dim dsConfigReduce As DataSet
-    Dim daConfigIncomeTax As Mydata
-    Dim daReduce_year As Mydata
-    Dim dsReduce_year As DataSet
-    Dim daSumIncComTax As Mydata
-    Dim dsSumIncComTax As DataSet
+    Dim daSumSSF As New Mydata(adoConn)
+    Dim dsSumSSF As New DataSet
+    Dim daSumPF As New Mydata(adoConn)
+    Dim dsSumPF As New DataSet
+    Dim daConfigReduce As New Mydata(adoConn)
+    Dim dsConfigReduce As New DataSet
+    Dim daConfigIncomeTax As New Mydata(adoConn)
+    Dim daReduce_year As New Mydata(adoConn)
+    Dim dsReduce_year As New DataSet
+    Dim daSumIncComTax As New Mydata(adoConn)
+    Dim dsSumIncComTax As New DataSet
     Private Sub GetPersonPayment()
         Dim strPersonCode, strIncome As String
 

@@ -149,7 +149,7 @@ Partial Public Class FrmReportTax
         Return b
     End Function
 
-    Dim da1 As Mydata
+    Dim da1 As New Mydata(adoConn)
     Dim ds1 As DataSet
     Dim txtCompany As String
 
@@ -209,8 +209,8 @@ Partial Public Class FrmReportTax
         End Select
     End Sub
 
-    Dim daName2 As Mydata
-    Dim dsName2 As DataSet
+    Dim daName2 As New Mydata(adoConn)
+    Dim dsName2 As New DataSet
     Dim txtRPT_PathAttach, txtRPT_Code, txtRPT_Spath As String
     Public Sub GetTMP_RptPelteno()
         Try

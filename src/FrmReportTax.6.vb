@@ -19,8 +19,8 @@ Partial Public Class FrmReportTax
     ''' <summary>
     ''' This second pair is used only by getAddress, for the full list of social-security branches.
     ''' </summary>
-    Dim daAddress As Mydata
-    Dim dsAddress As DataSet
+    Dim daAddress As New Mydata(adoConn)
+    Dim dsAddress As New DataSet
    
     Private PRM_BranchSSF As Boolean
     Public Sub getAddressTax(ByVal BranchTaxID As String, ByRef BranchTaxaddName As String, ByRef BranchAdd As String, ByRef Branchsoi As String, ByRef BranchRoad As String, ByRef BranchDistric As String, ByRef BranchAmphur As String, _

@@ -4,16 +4,16 @@ Imports System.Security.Cryptography.X509Certificates
 
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form
-    Dim ds As DataSet
-    Dim da As Mydata
+    Dim ds As New DataSet
+    Dim da As New Mydata(adoConn)
     Dim LoadTableMaster As ConnLoadTableMaster
-    Dim ds_Table As DataSet
-    Dim da_Table As Mydata
+    Dim ds_Table As New DataSet
+    Dim da_Table As New Mydata(adoConn)
     Dim dr As DataRow
     Public rpt_Name As String
-    Public ds_ As DataSet
+    Public ds_ As New DataSet
     Public ck() As Boolean
-    Dim S_W(,) As String ' Where
+    Dim S_W(11, 4) As String ' Where
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents ccb2 As Janus.Windows.CalendarCombo.CalendarCombo
     Friend WithEvents ccb1 As Janus.Windows.CalendarCombo.CalendarCombo

@@ -329,27 +329,27 @@ Partial Public Class frmConfigProvidentF
     ''' These fields have no initializer, so each holds Nothing until code assigns it. Any member
     ''' access before assignment throws NullReferenceException.
     ''' </summary>
-    Private daLoad As Mydata
-    Private dsLoad As DataSet
+    Private daLoad As New Mydata(adoConn)
+    Private dsLoad As New DataSet
 
     ''' <summary>
     ''' Like daLoad and dsLoad, this pair starts as Nothing and must be assigned before use.
     ''' </summary>
-    Private da_conFig As Mydata
-    Private ds_conFig As DataSet
+    Private da_conFig As New Mydata(adoConn)
+    Private ds_conFig As New DataSet
 
     ''' <summary>
     ''' The level pair has no initializer either, so both fields start as Nothing.
     ''' </summary>
-    Private daLoadLevel As Mydata
-    Private dsLoadLevel As DataSet
+    Private daLoadLevel As New Mydata(adoConn)
+    Private dsLoadLevel As New DataSet
 
     ''' <summary>
     ''' Here the DataSet is declared before its partner, unlike the pairs above. Declaration order
     ''' has no effect on when either field is assigned.
     ''' </summary>
-    Private dsLoadSetPF As DataSet
-    Private daLoadSetPF As Mydata
+    Private dsLoadSetPF As New DataSet
+    Private daLoadSetPF As New Mydata(adoConn)
     ''' <summary>
     ''' A class-level Dim declares a Private field, the same as the Private declarations above.
     ''' </summary>

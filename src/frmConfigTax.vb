@@ -290,13 +290,13 @@ Partial Public Class frmConfigTax
     ''' Friend controls above. The DataSet fields start as Nothing and must be assigned before first
     ''' use, or any member access on them throws a NullReferenceException.
     ''' </summary>
-    Dim daTax As Mydata
-    Dim dsTax As DataSet
-    Dim daReduce As Mydata
-    Dim dsReduce As DataSet
-    Dim da_conFig As Mydata
-    Dim ds_conFig As DataSet
+    Dim daTax As New Mydata(adoConn)
+    Dim dsTax As New DataSet
+    Dim daReduce As New Mydata(adoConn)
+    Dim dsReduce As New DataSet
+    Dim da_conFig As New Mydata(adoConn)
+    Dim ds_conFig As New DataSet
     Dim da As Mydata
-    Dim ds As DataSet
+    Dim ds As New DataSet
 
 End Class

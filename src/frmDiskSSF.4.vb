@@ -14,13 +14,13 @@ Partial Public Class frmDiskSSF
     Dim TTSSF As Double
     Dim TTSSFCom As Double
     Dim TmpMoneyDV As Double
-    Dim dsPersonCode, dsEmpSSF, dsComSSF, dsConfigCom As DataSet
+    Dim dsPersonCode, dsEmpSSF, dsComSSF, dsConfigCom As New DataSet
     Dim daBankName As New Mydata(adoConn)
     Dim dsBankName As New DataSet
     Dim daLabel As New Mydata(adoConn)
     Dim dsLabel As New DataSet
     Dim da As New Mydata(adoConn)
-    Dim ds As New DataSet, dsIncomeSSF As DataSet
+    Dim ds As New DataSet, dsIncomeSSF As New DataSet
 
 
     '''''''''''

@@ -446,10 +446,10 @@ Partial Public Class frmDiskTax92
     Dim BankID As Integer
     Dim BranchCom As String
     Dim CardID As String
-    Dim daCmbGroup As Mydata
-    Dim daLabel As Mydata
-    Dim dsCmbGroup As DataSet
-    Dim dsLabel As DataSet
+    Dim daCmbGroup As New Mydata(adoConn)
+    Dim daLabel As New Mydata(adoConn)
+    Dim dsCmbGroup As New DataSet
+    Dim dsLabel As New DataSet
     Dim NT As String
     Dim PayDate As String
     Dim TaxIDCom As String

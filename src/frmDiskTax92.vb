@@ -21,16 +21,16 @@ Partial Public Class frmDiskTax92
     Friend WithEvents ChkNoPay As System.Windows.Forms.CheckBox
 
     '------------------------------------------------------------------------------------------
-    Private daTax91 As Mydata
-    Private dsTax91 As DataSet
+    Private daTax91 As New Mydata(adoConn)
+    Private dsTax91 As New DataSet
     Private dvTax91 As DataView
     '-----------------------------------------------------------------------------------------
-    Private daPersonCode As Mydata
-    Private dsPersonCode As DataSet
+    Private daPersonCode As New Mydata(adoConn)
+    Private dsPersonCode As New DataSet
     '-------------------------------------------------
-    Private dsEmpTaxCom As DataSet
-    Private dsEmpTaxCPS As DataSet
-    Private dsEmpTax As DataSet
+    Private dsEmpTaxCom As New DataSet
+    Private dsEmpTaxCPS As New DataSet
+    Private dsEmpTax As New DataSet
     '-----------------------------------------------------------------------------------------
     Private drWrite As DataRow
     Private TM As String

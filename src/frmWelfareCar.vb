@@ -17,8 +17,8 @@ Partial Public Class frmWelfareCar
     Friend WithEvents txtPersonID As System.Windows.Forms.TextBox
 
     Private WithEvents pos_na, pos_nal, pos_dapd, pos_dald, pos_da, pos_dagt As CurrencyManager
-    Private ds As DataSet
-    Private WithEvents da As Tiger.Mydata.Mydata
+    Private ds As New DataSet
+    Private WithEvents da As New Tiger.Mydata.Mydata(ds)
     Private dr As DataRow
     Private sql As String
     Private PersonID As String

@@ -570,7 +570,7 @@ Partial Public Class frmProcess
             cmdExecute(sqlStr)
 
             'fixed ระบบจะไม่ Update ภาษี 1 ถ้าพนักงานไม่มีฐานเลย  
-            sqlStr = "update prt_payment set ChkTax = 1,  From Prt_Payment , PR_ConfigIncome Where Prt_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto and Paymonth = '" & KeMonth & "' and PayPeriod = '" & KePeriod & "' and payyear = '" & KeYear & "' and id_company = " & CompanyID & " and prt_payment.personid = " & dsLoad.Tables("Load").Rows(i).Item("PersonId") & " " _
+            sqlStr = "update prt_payment set ChkTax = 1  From Prt_Payment , PR_ConfigIncome Where Prt_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto and Paymonth = '" & KeMonth & "' and PayPeriod = '" & KePeriod & "' and payyear = '" & KeYear & "' and id_company = " & CompanyID & " and prt_payment.personid = " & dsLoad.Tables("Load").Rows(i).Item("PersonId") & " " _
                                & " and  PRT_Payment.Incomeauto = 'A19'  "
 
             cmdExecute(sqlStr)

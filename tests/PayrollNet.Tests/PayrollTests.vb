@@ -1,0 +1,286 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' The rows the payroll run reads, entered the way other screens (not tested here) would leave
+''' them, with parameterised INSERTs; and the run itself as a user starts it.
+''' </summary>
+Public Module PayrollData
+
+    ''' <summary>Inserts one row; nameValue pairs of column and value.</summary>
+    Public Sub Insert(ByVal table As String, ByVal ParamArray nameValue() As Object)
+        Dim cols As New List(Of String)
+        Using cn As New SqlConnection(sqlcon), cmd As New SqlCommand()
+            For i As Integer = 0 To nameValue.Length - 2 Step 2
+                cols.Add(CStr(nameValue(i)))
+                cmd.Parameters.AddWithValue("@p" & i, If(nameValue(i + 1), DBNull.Value))
+            Next
+            cmd.CommandText = "INSERT INTO " & table & " (" & String.Join(",", cols) & ") VALUES (" & _
+                              String.Join(",", cols.Select(Function(c, k) "@p" & (k * 2))) & ")"
+            cmd.Connection = cn
+            cn.Open()
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ''' <summary>Inserts a settings row: the given values, 0 in every other number column (a setting screen saves them all).</summary>
+    Public Sub InsertSetting(ByVal table As String, ByVal ParamArray nameValue() As Object)
+        Dim given As New List(Of Object)(nameValue)
+        Dim names As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        For i As Integer = 0 To nameValue.Length - 2 Step 2
+            names.Add(CStr(nameValue(i)))
+        Next
+        For Each c As DataColumn In Query("SELECT * FROM " & table & " WHERE 1 = 0").Columns
+            If names.Contains(c.ColumnName) OrElse c.AutoIncrement Then Continue For
+            Select Case Type.GetTypeCode(c.DataType)
+                Case TypeCode.Double, TypeCode.Decimal, TypeCode.Int32, TypeCode.Int64, TypeCode.Int16, TypeCode.Byte, TypeCode.Single
+                    given.Add(c.ColumnName) : given.Add(0)
+                Case TypeCode.Boolean
+                    given.Add(c.ColumnName) : given.Add(False)
+            End Select
+        Next
+        Insert(table, given.ToArray())
+    End Sub
+
+    ''' <summary>Runs one statement with name/value parameter pairs.</summary>
+    Public Sub Execute(ByVal sql As String, ByVal ParamArray nameValue() As Object)
+        Query(sql, nameValue)
+    End Sub
+
+    Public Function Query(ByVal sql As String, ByVal ParamArray nameValue() As Object) As DataTable
+        Using cn As New SqlConnection(sqlcon), cmd As New SqlCommand(sql, cn)
+            For i As Integer = 0 To nameValue.Length - 2 Step 2
+                cmd.Parameters.AddWithValue(CStr(nameValue(i)), nameValue(i + 1))
+            Next
+            Dim t As New DataTable
+            Using da As New SqlDataAdapter(cmd)
+                da.FillSchema(t, SchemaType.Source)
+                da.Fill(t)
+            End Using
+            Return t
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Company settings of a plain Thai payroll: monthly salary by the period's days, social
+    ''' security 5 % of pay between 1,650 and 15,000, the 2017 tax brackets, personal allowance
+    ''' 60,000, expenses 50 % up to 100,000, no provident fund, amounts not rounded.
+    ''' </summary>
+    Public Sub SeedCompanySettings()
+        InsertSetting("PR_ConfigPayroll", "ID_Company", 1, "SalaryCal", "P", "CSalaryPeriod", "M", "TaxCal", "P", "SSFCal", "M",
+                      "SSFEmpPay", "5", "SSFComPay", "5", "SSF_SalaryMax", 15000, "SSF_SalaryMin", 1650,
+                      "SSF_SocialMax", 750, "SSF_SocialMin", 83, "SSF_SocialMax_C", 750, "SSF_SocialMin_C", 83,
+                      "BaseOTDay", 30, "BaseOTHour", 8, "PFCal", "P", "Chk30", False)
+        InsertSetting("PR_ConfigCompany", "ID_Company", 1, "SSFCom", "1000000001", "OT1", "1.5", "OT2", "1", "OT3", "2", "OT4", "3", "OT5", "0")
+        InsertSetting("PR_ConfigReduce", "ID_Company", 1, "PersonPercent", 50, "PersonMoney", 100000, "Person", 60000,
+                      "SocialMax", 9000, "SSFMax", 9000, "Spouse", "60000", "Child", "30000")
+        ' Brackets: upper bound T, rate Tax (%), Step the tax of the whole bracket.
+        InsertSetting("PR_ConfigTax", "ID_Company", 1,
+                      "TaxF1", 0, "TaxT1", 150000, "Tax1", 0, "TaxP1", 0, "TaxStep1", 0,
+                      "TaxF2", 150001, "TaxT2", 300000, "Tax2", 5, "TaxP2", 5, "TaxStep2", 7500,
+                      "TaxF3", 300001, "TaxT3", 500000, "Tax3", 10, "TaxP3", 10, "TaxStep3", 20000,
+                      "TaxF4", 500001, "TaxT4", 750000, "Tax4", 15, "TaxP4", 15, "TaxStep4", 37500,
+                      "TaxF5", 750001, "TaxT5", 1000000, "Tax5", 20, "TaxP5", 20, "TaxStep5", 50000,
+                      "TaxF6", 1000001, "TaxT6", 2000000, "Tax6", 25, "TaxP6", 25, "TaxStep6", 250000,
+                      "TaxF7", 2000001, "TaxT7", 5000000, "Tax7", 30, "TaxP7", 30, "TaxStep7", 900000,
+                      "TaxF8", 5000001, "TaxT8", 999999999, "Tax8", 35, "TaxP8", 35)
+        InsertSetting("PR_ConfigProvidentFund", "ID_Company", 1, "ProvidentFType", "E", "ProvidentFDate", "S",
+                      "BType1", "P", "BType2", "P", "BType3", "P", "BTypeC1", "P", "BTypeC2", "P", "BTypeC3", "P")
+        ' The program's own items of pay A0 to A22 and deductions E1 to E8 (A1 salary, A0 net pay, A20 company tax, A21 company
+        ' social security, E5 tax, E7 social security); only the salary counts for tax, social security and fund, and it recurs every month.
+        For Each code As String In Enumerable.Range(0, 23).Select(Function(n) "A" & n).Concat(Enumerable.Range(1, 8).Select(Function(n) "E" & n))
+            Dim inBase As Integer = If(code = "A1", 1, 0)
+            InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", code, "IncomeCode", code, "IncomeType", code.Substring(0, 1),
+                          "IncomeNameT", code, "IncomeNameE", code, "IncomeShow", 1, "IncomeTypeNum", If(code.StartsWith("A"), 1, -1), "IncomeTax", inBase, "IncomeSSF", inBase, "IncomePF", inBase,
+                          "IncomeFix", inBase)
+        Next
+        For Each kind As String In {"Sal", "OT", "PF", "SSF", "Tax", "Net", "N", "AB", "LE", "LA", "EA"}
+            InsertSetting("PR_ConfigRound", "ID_Company", 1, "RoundType", kind, "RoundChk", False)
+        Next
+        ' The year's twelve monthly periods, paid on the last day of the month.
+        For m As Integer = 1 To 12
+            Dim last As New Date(2026, m, Date.DaysInMonth(2026, m))
+            Insert("PR_ConfigSetPeriod", "ID_Company", 1, "SetPeriodYear", "2026", "SetPeriodMonth", m.ToString("00"), "SetPeriodPeriod", "01",
+                   "SetPeriodDateStart", New Date(2026, m, 1), "SetPeriodDateEnd", last, "setperioddatepay", last, "SetPeriodSpecial", 0)
+        Next
+        Insert("PRM_PayType", "PayTypeID", "B", "PayTypeNameT", "โอนเข้าธนาคาร", "PayTypeNameE", "Bank")
+        Insert("PNM_EmpType", "EmpTypeCode", "M", "EmpTypeNameT", "รายเดือน", "EmpTypeNameE", "Monthly")
+        For level As Integer = 1 To 6
+            Insert("PNM_Cmb" & level, "Cmb" & level & "Code", "01", "Cmb" & level & "NameT", "ส่วนกลาง", "Cmb" & level & "NameE", "Head office")
+        Next
+        Insert("PNM_Initial", "InitialCode", "003", "InitialT", "นาย", "InitialE", "Mr.")
+        Insert("PNM_Position", "PositionCode", "01", "PositionNameT", "พนักงาน", "PositionNameE", "Staff")
+    End Sub
+
+    ''' <summary>One employee (active unless resigned) on monthly salary, paid in period 01 by bank, with social security and tax.</summary>
+    Public Function SeedEmployee(ByVal code As String, ByVal salary As Double, Optional ByVal resigned As Boolean = False) As Integer
+        Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
+               "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1,
+               "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "cmb6ID", 1, "Salary", salary, "TypeProcessSalary", "M", "StartDate", New Date(2020, 1, 1),
+               "ResignStatus", If(resigned, 0, 1), "ChkDeletePerson", True, "ChkNation", False, "IdentityID", "1234567890123",
+               "SSFID", "1234567890123", "InitialID", 1)
+        Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))
+        Insert("PNT_PersonDetail", "PersonID", id, "MaritalID", 1)
+        InsertSetting("PRT_DataPay", "PersonID", id, "PayTypeID", "B", "Period1", True, "ChkSSF", True, "ChkTax", True,
+                      "TaxTypeID", "X", "TaxMode", "P", "WorkSpouseID", "N", "SpouseTaxTypeID", "S", "PFComCal", "P", "OT6", "0", "AccountNO", "1234567890", "BankNameID", 1,
+                      "MonthProcess", 30, "HourMProcess", 8, "TotalPeriod", "1", "MaxPeriod", "1")
+        Return id
+    End Function
+
+    ''' <summary>
+    ''' The payroll run as a user starts it (call on the UI thread): menu การประมวลผล, year, month
+    ''' and period, แสดง, ประมวลผล, then in frmProcess the OK button; the window closes afterwards.
+    ''' </summary>
+    Public Function RunPayroll(ByVal year As String, ByVal month As Integer, ByVal period As String) As frmBeforeProcess
+        Dim before As frmBeforeProcess = Nothing
+        Checked(Sub()
+                    DirectCast(FMain, frmMainCyber).MenuItem69.PerformClick()
+                    before = FMain.MdiChildren.OfType(Of frmBeforeProcess)().Last()
+                    before.cmbYear.Text = year
+                    before.cmbMonth.SelectedIndex = month - 1
+                    before.cmbPeriod.Text = period
+                    before.Button3.PerformClick()
+                    WhenShown(Of frmProcess)(Sub(f)
+                                                 f.btnOK.PerformClick()
+                                                 f.Close()
+                                             End Sub)
+                    before.btnProcess.PerformClick()
+                End Sub)
+        Return before
+    End Function
+
+    ''' <summary>Runs work (on the UI thread) and rethrows the first exception the screens' event handlers raised.</summary>
+    Public Sub Checked(ByVal work As Action)
+        Dim thrown As Exception = Nothing
+        Dim h As Threading.ThreadExceptionEventHandler = Sub(s, e) If thrown Is Nothing Then thrown = e.Exception
+        AddHandler Application.ThreadException, h
+        Try
+            work()
+        Finally
+            RemoveHandler Application.ThreadException, h
+        End Try
+        If thrown IsNot Nothing Then Throw New Exception("in an event handler: " & thrown.Message, thrown)
+    End Sub
+
+    ''' <summary>Does work on the first form of type T that opens (a modal window the code shows).</summary>
+    Public Sub WhenShown(Of T As Form)(ByVal work As Action(Of T))
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   If f Is Nothing OrElse Not f.Visible Then Return
+                                   timer.Stop()
+                                   work(f)
+                               End Sub
+        timer.Start()
+    End Sub
+
+    ''' <summary>The amounts PRT_Payment holds for a person and period, by IncomeAuto.</summary>
+    Public Function Payment(ByVal personId As Integer, ByVal year As String, ByVal month As String, ByVal period As String) As Dictionary(Of String, Double)
+        Dim d As New Dictionary(Of String, Double)(StringComparer.OrdinalIgnoreCase)
+        For Each r As DataRow In Query("SELECT IncomeAuto, Amount FROM PRT_Payment WHERE PersonID = @p AND PayYear = @y AND PayMonth = @m AND PayPeriod = @pp",
+                                       "@p", personId, "@y", year, "@m", month, "@pp", period).Rows
+            d(r("IncomeAuto") & "") = Val(r("Amount") & "")
+        Next
+        Return d
+    End Function
+
+End Module
+
+''' <summary>Job 38: the monthly payroll run (frmBeforeProcess → frmProcess → C_ProcessSalary).</summary>
+Public Class PayrollTests
+
+    <Fact>
+    Public Sub Processing_the_month_saves_salary_social_security_and_tax_of_a_monthly_employee()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Dim pay = Payment(id, "2026", "01", "01")
+        Assert.True(pay.Count > 0, "no PRT_Payment rows; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(30000, pay("A1"))
+        ' Social security: 5 % of the pay, the pay counted up to 15,000: 750, the company the same.
+        Assert.Equal(750, pay("E7"))
+        Assert.Equal(750, pay("A21"))
+        ' Tax: 360,000 a year less expenses (50 %, at most 100,000), the personal allowance 60,000 and
+        ' the year's social security 9,000 leaves 191,000; 5 % of the part above 150,000 is 2,050 a
+        ' year, 170.83 in each of the twelve months.
+        Assert.Equal(170.83, pay("E5"))
+        Assert.Equal(30000 - 750 - 170.83, pay("A0"), 2)
+    End Sub
+
+    ' Social security is 5 % of the month's pay; pay under the 1,650 minimum still pays the minimum 83.
+    <Theory>
+    <InlineData(10000, 500)>
+    <InlineData(1000, 83)>
+    Public Sub Social_security_is_five_percent_of_pay_with_the_minimum(ByVal salary As Double, ByVal contribution As Double)
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", salary)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Dim pay = Payment(id, "2026", "01", "01")
+        Assert.Equal(contribution, pay("E7"))
+        Assert.Equal(contribution, pay("A21"))
+    End Sub
+
+    ' Processing a processed period again asks first: No keeps the earlier result, Yes replaces it
+    ' (one row per item, not two).
+    <Fact>
+    Public Sub Processing_again_asks_and_replaces_the_result_only_on_yes()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Execute("UPDATE PNT_Person SET Salary = @s WHERE PersonID = @p", "@s", 40000, "@p", id)
+        Try
+            Ui.Answer = DialogResult.No
+            Ui.Run(Sub() RunPayroll("2026", 1, "01"))
+            Assert.Contains(Tmsg.มีการประมวลผลแล้วคุณต้องการประมวลผลซ้ำใช่ไม่, Messages)
+            Assert.Equal(30000, Payment(id, "2026", "01", "01")("A1"))
+            Ui.Answer = DialogResult.Yes
+            Ui.Run(Sub() RunPayroll("2026", 1, "01"))
+        Finally
+            Ui.Answer = DialogResult.OK
+        End Try
+        Assert.Equal(40000, Payment(id, "2026", "01", "01")("A1"))
+        Assert.Equal(1, Query("SELECT * FROM PRT_Payment WHERE PersonID = @p AND IncomeAuto = 'A1'", "@p", id).Rows.Count)
+    End Sub
+
+    ' A company without payroll settings (PR_ConfigPayroll) is told so, and nothing is paid.
+    <Fact>
+    Public Sub Processing_without_payroll_settings_says_so_and_saves_nothing()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Execute("DELETE FROM PR_ConfigPayroll WHERE ID_Company = @c", "@c", 1)
+                   id = SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Assert.Contains("กรุณาตั้งค่าการคิดเงินเดือนให้ถูกต้อง", Messages)
+        Assert.Empty(Payment(id, "2026", "01", "01"))
+    End Sub
+
+    ' The run takes the company's active employees only (ResignStatus 1): a resigned one gets no pay.
+    <Fact>
+    Public Sub Processing_leaves_out_resigned_employees()
+        Dim active, resigned As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   active = SeedEmployee("E001", 30000)
+                   resigned = SeedEmployee("E002", 20000, resigned:=True)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Assert.Equal(30000, Payment(active, "2026", "01", "01")("A1"))
+        Assert.Empty(Payment(resigned, "2026", "01", "01"))
+    End Sub
+
+End Class
