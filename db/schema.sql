@@ -10,6 +10,8 @@
 --   ADM_User       ID_User 1, UserName 'admin', Pwd 'admin' (the login compares Pwd; Pwd2 stays empty)
 --   COM_Company    ID_Company 1, Company_Code '001', SetupPR '' (no customer variant)
 --   ADM_ckCompany  user 1 linked to company 1
+--   ADM_tblLabel   the labels of the six organisation levels PNM_Cmb1 to PNM_Cmb6, which the start
+--                  reads (App.GetLabelName needs all six)
 --
 -- dbo.date1 and dbo.date2 below are the program's database functions. The stand-in skips the
 -- CREATE FUNCTION batches and has both as built-in SQLite functions of the same behaviour
@@ -1412,7 +1414,7 @@ CREATE TABLE [dbo].[PR_ConfigProvidentFund] (
     [PFT7] float NULL,
     [PFT8] float NULL,
     [PFT9] float NULL,
-    [ProvidentFDate] datetime NULL,
+    [ProvidentFDate] varchar(1) NULL,
     [ProvidentFType] nvarchar(255) NULL,
     CONSTRAINT [PK_PR_ConfigProvidentFund] PRIMARY KEY ([ID_Company])
 )
@@ -2810,8 +2812,14 @@ END
 GO
 
 
--- Rows that logging in needs.
+-- Rows that logging in and the start need.
 INSERT INTO [dbo].[ADM_User] ([UserName], [Pwd]) VALUES ('admin', 'admin')
 INSERT INTO [dbo].[COM_Company] ([Company_Code], [Company_NameT], [Company_NameE], [SetupPR]) VALUES ('001', N'บริษัท', N'Company', '')
 INSERT INTO [dbo].[ADM_ckCompany] ([ID_User], [ID_Company]) VALUES (1, 1)
+INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (1, 'PNM_Cmb1', N'ระดับ 1', N'Level 1')
+INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (2, 'PNM_Cmb2', N'ระดับ 2', N'Level 2')
+INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (3, 'PNM_Cmb3', N'ระดับ 3', N'Level 3')
+INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (4, 'PNM_Cmb4', N'ระดับ 4', N'Level 4')
+INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (5, 'PNM_Cmb5', N'ระดับ 5', N'Level 5')
+INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (6, 'PNM_Cmb6', N'ระดับ 6', N'Level 6')
 GO

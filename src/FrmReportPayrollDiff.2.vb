@@ -17,7 +17,7 @@ Partial Public Class FrmReportPayrollDiff
 
     Public ck() As Boolean
     Dim S_W(11, 4) As String
-    Dim GroupOrderby() As String
+    Dim GroupOrderby(3) As String
     Dim YMP As String
     Dim YMP2 As String
 

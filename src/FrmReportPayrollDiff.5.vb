@@ -7,9 +7,9 @@ Imports System.Globalization
 Partial Public Class FrmReportPayrollDiff
     Inherits System.Windows.Forms.Form
 
-    Private _Group() As String
-    Private _NGroup() As Integer
-    Private _SGroup() As Integer
+    Private _Group(3) As String
+    Private _NGroup(3) As Integer
+    Private _SGroup(3) As Integer
     Private _TorE As String
 
     Private TYY As String
@@ -28,7 +28,7 @@ Partial Public Class FrmReportPayrollDiff
 
     Private WhYMPPayment As String
     Private WhYMPTimeSheet As String
-    Private fr1 As FrmReportView
+    Private fr1 As New FrmReportView
 
     Private Wh As String
 

@@ -140,6 +140,9 @@ Module Module1
             SaveUpdateLevel(ckLase_UpdateinDataBase)
         End If
 
+        ' The labels of the six organisation levels, which the screens show.
+        GetLabelName()
+
         ' Main window of the edition.
         Select Case Ck_TypeProgram_Eco
             Case 2

@@ -2,15 +2,11 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 
 ''' <summary>
-''' Job 1 (employee record, frmPersonDetail) and job 7 (recurring income/deductions, frmAllowExpFix)
-''' through their screens. Job 8 (frmAllowExp) gets none: its ShowData is not in this source.
+''' Job 1 (employee record, frmPersonDetail) through its screen. Jobs 7 and 8 get none: frmAllowExpFix
+''' takes the employee from column 1 of its grid's layout, lost with the .resx, and frmAllowExp's
+''' ShowData is not in this source.
 ''' </summary>
 Public Class EmployeeTests
-
-    ' frmAllowExpFix takes the chosen employee from column 1 of its employee grid (GridEX1.GetValue(1)),
-    ' a column of the grid's layout, which is lost with the .resx; the GridEX stand-in numbers the
-    ' columns by the bound table instead (P_ID, PositionID, ...), so the screen gets no employee.
-    Private Const NoGridLayout As String = "frmAllowExpFix: the layout of its employee grid (GetValue(1) = PersonID) is lost"
 
     ''' <summary>Runs one statement with parameters (@p0, @p1 ...) on the program's database; the first value of its result.</summary>
     Friend Shared Function Sql(ByVal text As String, ByVal ParamArray values() As Object) As Object
@@ -116,83 +112,6 @@ Public Class EmployeeTests
         End Try
         Assert.Equal({message}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
         Assert.Equal(15000, CDbl(shownSalary))
-    End Sub
-
-    ''' <summary>Recurring income A20 and deduction E30 of company 1, offered by the recurring-entry screen.</summary>
-    Private Shared Sub AddIncomeItems()
-        Sql("INSERT INTO PR_ConfigIncome (ID_Company, IncomeID, IncomeAuto, IncomeType, IncomeCodeFix, IncomeShow, IncomeFix, IncomeNameT) VALUES (1, 20, 'A20', 'A', '1', 1, 1, @p0)", "ค่าตำแหน่ง")
-        Sql("INSERT INTO PR_ConfigIncome (ID_Company, IncomeID, IncomeAuto, IncomeType, IncomeCodeFix, IncomeShow, IncomeFix, IncomeNameT) VALUES (1, 30, 'E30', 'E', '1', 1, 1, @p0)", "หักเงินกู้")
-    End Sub
-
-    ''' <summary>The recurring income/deduction screen as the menu opens it (frmMainCyber.MenuItem15), on the first employee.</summary>
-    Private Shared Function OpenAllowExpFix(ByVal m As frmMainCyber) As frmAllowExpFix
-        m.MenuItem15.PerformClick()
-        Application.DoEvents()
-        Return m.MdiChildren.OfType(Of frmAllowExpFix)().Single()
-    End Function
-
-    ' Job 7: Edit, an amount on an income item, Save: the item is in PRT_AmountFix and its log.
-    <Fact(Skip:=NoGridLayout)>
-    Public Sub Recurring_income_entered_for_the_employee_is_saved_with_its_log()
-        Dim id As Integer
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   id = AddEmployee("E001", "สมชาย")
-                   AddIncomeItems()
-                   Dim f As frmAllowExpFix = OpenAllowExpFix(m)
-                   ClickToolbar(f.tlbMenubar, 1)
-                   f.grpAllow.MoveFirst()
-                   f.grpAllow.SetValue("AmountMoney", 2000)
-                   f.grpAllow.SetValue("Period1", True)
-                   ClickToolbar(f.tlbMenubar, 3)
-                   f.Close()
-               End Sub)
-        Assert.Contains(CStr(Tmsg.บันทึกข้อมูลเรียบร้อย), Messages)
-        Assert.Equal(2000.0, CDbl(Sql("SELECT AmountMoney FROM PRT_AmountFix WHERE PersonID = @p0 AND IncomeAuto = 'A20'", id)))
-        Assert.Equal("I", Sql("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0 AND IncomeAuto = 'A20'", id))
-    End Sub
-
-    ' Job 7, saving the item again (without leaving the employee): a changed amount updates it, an
-    ' amount of 0 removes it; each save is logged with its status.
-    <Theory(Skip:=NoGridLayout)>
-    <InlineData(2500, "2500", "I,U")>
-    <InlineData(0, "", "I,D")>
-    Public Sub Recurring_item_saved_again_is_updated_or_removed_and_logged(ByVal amount As Double, ByVal stored As String, ByVal statuses As String)
-        Dim id As Integer
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   id = AddEmployee("E001", "สมชาย")
-                   AddIncomeItems()
-                   Dim f As frmAllowExpFix = OpenAllowExpFix(m)
-                   ClickToolbar(f.tlbMenubar, 1)
-                   For Each value As Double In {2000, amount}
-                       f.grpAllow.MoveFirst()
-                       f.grpAllow.SetValue("AmountMoney", value)
-                       ClickToolbar(f.tlbMenubar, 3)
-                   Next
-                   f.Close()
-               End Sub)
-        Assert.Equal(stored, Values("SELECT AmountMoney FROM PRT_AmountFix WHERE PersonID = @p0", id))
-        Assert.Equal(statuses, Values("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0 ORDER BY AmountFig_log_id", id))
-    End Sub
-
-    ' Issue 4 through a screen: when a statement of the save fails (here the log table is gone), the
-    ' statements before it in the same transaction are undone and the program says it could not save.
-    <Fact(Skip:=NoGridLayout)>
-    Public Sub Recurring_entry_save_failing_part_way_leaves_nothing_written()
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   AddEmployee("E001", "สมชาย")
-                   AddIncomeItems()
-                   Dim f As frmAllowExpFix = OpenAllowExpFix(m)
-                   ClickToolbar(f.tlbMenubar, 1)
-                   f.grpAllow.MoveFirst()
-                   f.grpAllow.SetValue("AmountMoney", 2000)
-                   Sql("DROP TABLE PRT_AmountFix_Log")
-                   ClickToolbar(f.tlbMenubar, 3)
-               End Sub)
-        Assert.Contains(CStr(Tmsg.ไม่สามารถทำการบันทึกข้อมูลได้_กรุณาตรวจสอบข้อมูล), Messages)
-        Assert.Equal(0, CInt(Sql("SELECT COUNT(*) FROM PRT_AmountFix")))
     End Sub
 
 End Class
