@@ -1,0 +1,119 @@
+Imports System.IO
+
+''' <summary>
+''' Asks to be shown through the program's own screens after a payroll run of one employee on
+''' 30,000 a month (PayrollTests' set-up): a report screen's preview and an export to Excel.
+''' </summary>
+Public Class ReportViewTests
+
+    ''' <summary>A new database with the company settings and one employee processed for the given months of 2026 (call on the UI thread).</summary>
+    Private Shared Function Processed(ByVal ParamArray months() As Integer) As Integer
+        Return Processed(False, months)
+    End Function
+
+    ''' <summary>The same, the employee a provident fund member (3 % and the company 3 %) when pf.</summary>
+    Private Shared Function Processed(ByVal pf As Boolean, ByVal ParamArray months() As Integer) As Integer
+        StartBehindLicence(1)
+        SeedCompanySettings()
+        Dim id As Integer = SeedEmployee("E001", 30000)
+        If pf Then Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+        For Each m As Integer In months
+            RunPayroll("2026", m, "01")
+        Next
+        Return id
+    End Function
+
+    ' Job 48: the payroll comparison report (menu รายงานการจ่ายเงินเดือนเปรียบเทียบ): the user picks the two periods and a
+    ' grouping, ภาพก่อนพิมพ์ runs PayrollDiff.rpt with the periods as formulas YMP1/YMP2 and a query
+    ' that selects the employee's pay from the earlier period up to the later one.
+    <Fact>
+    Public Sub Comparison_report_is_run_with_both_periods_and_the_employees_pay()
+        Dim formulas As New List(Of String), reportSql As String = Nothing, file As String = Nothing, shown As Boolean
+        Ui.Run(Sub()
+                   Processed(1, 2)
+                   ' The employee's bank (PRT_DataPay.BankNameID 1) and a grouping by company, as the set-up screens leave them.
+                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportPayrollDiff)(
+                                   Sub(f)
+                                       f.ccmYear.Value = New Date(2026, 2, 1)
+                                       f.mccMonth.Value = 2
+                                       f.ccmPeriod.Text = "01"
+                                       f.ccmYear1.Value = New Date(2026, 1, 1)
+                                       f.mccMonth1.Value = 1
+                                       f.ccmPeriod1.Text = "01"
+                                       f.calenPayDate.Value = New Date(2026, 2, 28)
+                                       Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                       f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                       Dim before As Integer = Application.OpenForms.Count
+                                       f.Button1.PerformClick()
+                                       For i As Integer = 0 To 30
+                                           formulas.Add(f.cry1.Formulas(i))
+                                       Next
+                                       reportSql = f.cry1.SQLQuery
+                                       file = f.cry1.ReportFileName
+                                       ' The report window the run opens (the report control's own window).
+                                       Dim report As Form = Application.OpenForms.Cast(Of Form)().Skip(before).FirstOrDefault(
+                                           Function(w) w.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)().Any())
+                                       shown = report IsNot Nothing
+                                       If shown Then report.Close()
+                                       f.Close()
+                                   End Sub)
+                               ' The user's rights (not set up on a new database) would enable the item.
+                               DirectCast(FMain, frmMainCyber).MenuItem81.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem81.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(shown, "no report window; messages: " & String.Join(" / ", Messages))
+        Assert.EndsWith("PayrollDiff.rpt", file.Trim())
+        Assert.Equal("TXT_ReportName = 'Period of 28 Feb 2026' ", formulas(0))
+        Assert.Equal("YMP1 = '20260201'", formulas(19))
+        Assert.Equal("YMP2 = '20260101'", formulas(20))
+        Assert.Equal("_Group1 ='' & " & _getGroupFomulareport("8"), formulas(3))
+        ' The query the report runs holds the employee's salary of both months.
+        Dim rows As DataTable = Query("SELECT PNT_Person.PersonCode, PRT_Payment.PayMonth, PRT_Payment.IncomeAuto, PRT_Payment.Amount " & reportSql)
+        Dim salary = rows.Rows.Cast(Of DataRow)().Where(Function(r) r("IncomeAuto") & "" = "A1").Select(Function(r) r("PersonCode") & "/" & r("PayMonth") & "/" & Val(r("Amount") & "")).OrderBy(Function(x) x).ToList()
+        Assert.Equal({"E001/01/30000", "E001/02/30000"}, salary)
+    End Sub
+
+    ' Job 66: the provident fund file for TMB (menu รายงานนำส่งกองทุนสำรองเลี้ยงชีพ → ธนาคารทหารไทย): month, year and period, OK; Excel
+    ' opens a sheet with a line per member: company code, employee code, name, the employee's
+    ' contribution (E8) and the company's (A22) of the month.
+    <Fact>
+    Public Sub Provident_fund_file_lists_the_members_contributions()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Try
+            Ui.Run(Sub()
+                       Dim id As Integer = Processed(True, 1)
+                       pay = Payment(id, "2026", "01", "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem139.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem139.PerformClick()
+                                   Dim f As frmDiskPFTMB = FMain.MdiChildren.OfType(Of frmDiskPFTMB)().Last()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.txtCoCode.Text = "C01"
+                                   f.btnOK.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Assert.True(pay.ContainsKey("E8") AndAlso pay("E8") > 0, "no fund contribution paid: " & String.Join(", ", pay.Select(Function(kv) kv.Key & "=" & kv.Value)))
+        Dim files As String() = If(Directory.Exists(dir), Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using book As New ClosedXML.Excel.XLWorkbook(files(0))
+            Dim sheet = book.Worksheet(1)
+            Dim row = sheet.RowsUsed().First(Function(r) r.Cell(3).GetString().TrimStart("'"c) = "E001")
+            Assert.Equal("C01", row.Cell(2).GetString())
+            Assert.Equal("นาย สมชาย ใจดี", row.Cell(4).GetString())
+            Assert.Equal(pay("E8"), row.Cell(5).GetDouble())
+            Assert.Equal(pay("A22"), row.Cell(6).GetDouble())
+        End Using
+    End Sub
+
+End Class
