@@ -72,10 +72,9 @@ Public Class MenuTests
 
     ''' <summary>
     ''' Screens that can't open here: frmAllowExpFix takes its employee from column 1 of its grid's
-    ''' layout, which is lost with the .resx; frmDBF_Word's Load writes below C:\, and Mono maps no
-    ''' drive letters.
+    ''' layout, which is lost with the .resx.
     ''' </summary>
-    Private Shared ReadOnly NotRunnableHere As Type() = {GetType(frmAllowExpFix), GetType(frmDBF_Word)}
+    Private Shared ReadOnly NotRunnableHere As Type() = {GetType(frmAllowExpFix)}
 
     ''' <summary>The menu items under items, depth first.</summary>
     Private Shared Function AllItems(ByVal items As ToolStripItemCollection) As List(Of ToolStripMenuItem)
