@@ -4,12 +4,12 @@ Partial Public Class frmBeforeProcessEVSAVIO
     Inherits System.Windows.Forms.Form
 
     Private TmpName As String
-    Private da As Mydata
-    Private ds As DataSet
+    Private da As New Mydata(adoConn)
+    Private ds As New DataSet
     Private ndr As DataRow()
     Private dv As DataView
     Private sql As String
-    Public cmb(), cmbCode() As String
+    Public cmb(6), cmbCode(6) As String
     Public PositionN As String
     Public PositionCode As String
 
@@ -40,7 +40,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
             NewFC.FormatStyle.BackColor = Color.PapayaWhip
             Me.gexBeforeProcess.RootTable.FormatConditions.Add(NewFC)
             '-------02
-            NewFC = New Janus.Windows.GridEX.GridEXFormatCondition(gexBeforeProcess.RootTable.Columns("Resign status"), Janus.Windows.GridEX.ConditionOperator.Equal, "Resign status")
+            NewFC = New Janus.Windows.GridEX.GridEXFormatCondition(gexBeforeProcess.RootTable.Columns("Resign status"), Janus.Windows.GridEX.ConditionOperator.Equal, "Resign")
             NewFC.FormatStyle.BackColor = Color.YellowGreen
             Me.gexBeforeProcess.RootTable.FormatConditions.Add(NewFC)
         Else

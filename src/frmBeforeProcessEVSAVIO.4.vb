@@ -25,7 +25,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
     ''' Single-period mode needs one year, month and period; compare mode also needs a second period
     ''' and the item to compare.
     ''' </summary>
-    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
 
         If RadioButton1.Checked = True Then
 
