@@ -1,7 +1,7 @@
 Partial Public Class frmDiskBank
     Inherits System.Windows.Forms.Form
 
-    Dim dsRBank, dsRAmt As DataSet
+    Dim dsRBank, dsRAmt As New DataSet
     Dim daPercent As New Mydata(adoConn)
     Dim dsPercent As New DataSet
 

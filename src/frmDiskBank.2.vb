@@ -15,7 +15,7 @@ Partial Public Class frmDiskBank
 
     Friend WithEvents txtDrive As System.Windows.Forms.TextBox
 
-    Dim dsRecordBank As DataSet
+    Dim dsRecordBank As New DataSet
     Dim da As New Mydata(adoConn)
     Dim ds As New DataSet
     Dim dr As DataRow

@@ -4,7 +4,7 @@ Partial Public Class frmDiskBank
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents MccConfigReport As Janus.Windows.GridEX.EditControls.MultiColumnCombo
-    Friend WithEvents chkobvetia As System.Windows.Forms.CheckBox
+    Friend WithEvents chkobvetia As New System.Windows.Forms.CheckBox
 
 #Region "  Declare Variable  "
 

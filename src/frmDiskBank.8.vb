@@ -4,8 +4,8 @@ Partial Public Class frmDiskBank
     Inherits Form
 
     Friend WithEvents GridEX2 As Janus.Windows.GridEX.GridEX
-    Private daRecordBank As DataClass.Mydata
-    Private daRecordBankAmt As DataClass.Mydata
+    Private daRecordBank As New DataClass.Mydata(adoConn)
+    Private daRecordBankAmt As New DataClass.Mydata(adoConn)
     Private dsRecordBankAmt As New DataSet
     Private dvRecordBankAmt As DataView
     Private sqlRecord As String

@@ -1749,11 +1749,6 @@ Partial Public Class frmDiskBank
         If rdiPersonCode.Checked = True Then
             ModulClass.WhGroup = ModulClass.WhGroup & "and PNT_Person.PersonCode >= '" & SqlText(cmbPerson1.Value) & "' and PNT_Person.PersonCode <= '" & SqlText(cmbPerson2.Value) & "'  "
         End If
-        ' The bank branch filter applies only when the combo shows text, but it matches on the
-        ' selected Value.
-        If Trim(mccBankName.Text) <> "" Then
-            ModulClass.WhGroup = ModulClass.WhGroup & " and PRT_Datapay.branchPFid = '" & SqlText(mccBankName.Value) & "' "
-        End If
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskSSF.
@@ -1765,11 +1760,23 @@ Partial Public Class frmDiskBank
     Dim Hexagon, Hsbcnet, Authorization As String
     Dim dsIncomeauto As New DataSet
     Dim daIncomeauto As New Mydata(adoConn)
-    ' The code of this member is not in this source.
+    ' The record types of the chosen format (BankID), A header, B batch, D detail, T trailer, in that order.
     Private Sub GetPosRecord()
+        sqlStr = "select distinct PosRecord from PRM_FormatBankDetail where FormatBankID = @FormatBankID order by PosRecord"
+        Dim t As DataTable = QueryTable(sqlStr, "@FormatBankID", BankID)
+        t.TableName = "TPosRecord"
+        dsPosRecord.Merge(t)
     End Sub
-    ' The code of this member is not in this source.
+    ' The field rows of record type F2 of the chosen format, in their order on the line.
     Private Sub GetFormatBank(ByVal F2 As String)
+        sqlStr = "select PRM_FormatBankDetail.* from PRM_FormatBankDetail where FormatBankID = @FormatBankID and PosRecord = @PosRecord order by Ord"
+        Try
+            dsFormatBank.Tables("TFormatBank").Clear()
+        Catch
+        End Try
+        Dim t As DataTable = QueryTable(sqlStr, "@FormatBankID", BankID, "@PosRecord", F2)
+        t.TableName = "TFormatBank"
+        dsFormatBank.Merge(t)
     End Sub
     ' The code of this member is not in this source.
     Private Sub GetTMP_RptPelteno_O()

@@ -463,11 +463,6 @@ Partial Public Class frmDiskBankRet
         If rdiPersonCode.Checked = True Then
             ModulClass.WhGroup = ModulClass.WhGroup & "and PNT_Person.PersonCode >= '" & SqlText(cmbPerson1.Value) & "' and PNT_Person.PersonCode <= '" & SqlText(cmbPerson2.Value) & "'  "
         End If
-        ' The bank branch filter applies only when the combo shows text, but it matches on the
-        ' selected Value.
-        If Trim(mccBankName.Text) <> "" Then
-            ModulClass.WhGroup = ModulClass.WhGroup & " and PRT_Datapay.branchPFid = '" & SqlText(mccBankName.Value) & "' "
-        End If
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskBank.
@@ -1318,20 +1313,20 @@ Partial Public Class frmDiskBankRet
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskBank.
-    Friend WithEvents CheckBox2 As System.Windows.Forms.CheckBox
-    Friend WithEvents chkNT As System.Windows.Forms.CheckBox
-    Friend WithEvents chkobvetia As System.Windows.Forms.CheckBox
+    Friend WithEvents CheckBox2 As New System.Windows.Forms.CheckBox
+    Friend WithEvents chkNT As New System.Windows.Forms.CheckBox
+    Friend WithEvents chkobvetia As New System.Windows.Forms.CheckBox
     Dim chkStringfuji As String
-    Private daRecordBankAmt As DataClass.Mydata
+    Private daRecordBankAmt As New DataClass.Mydata(adoConn)
     Dim dsRAmt As New DataSet
     Dim dsRBank As New DataSet
     Private dsRecordBankAmt As New DataSet
     Private dvRecordBankAmt As DataView
     Dim IncomeAuto As String
     Private PeriodStr As String
-    Friend WithEvents rbA As System.Windows.Forms.RadioButton
-    Friend WithEvents rbN As System.Windows.Forms.RadioButton
-    Friend WithEvents rbS As System.Windows.Forms.RadioButton
+    Friend WithEvents rbA As New System.Windows.Forms.RadioButton
+    Friend WithEvents rbN As New System.Windows.Forms.RadioButton With {.Checked = True}
+    Friend WithEvents rbS As New System.Windows.Forms.RadioButton
     Private sqlRecord As String
     Private TM2 As String
     Private TP2 As String
@@ -1388,11 +1383,23 @@ Partial Public Class frmDiskBankRet
     Dim dsPosRecord As New DataSet
     Dim daPosRecord As New Mydata(adoConn)
     Dim daRBank, daRAmt As New Mydata(adoConn)
-    ' The code of this member is not in this source.
+    ' The record types of the chosen format (BankID), A header, B batch, D detail, T trailer, in that order.
     Private Sub GetPosRecord()
+        sqlStr = "select distinct PosRecord from PRM_FormatBankDetail where FormatBankID = @FormatBankID order by PosRecord"
+        Dim t As DataTable = QueryTable(sqlStr, "@FormatBankID", BankID)
+        t.TableName = "TPosRecord"
+        dsPosRecord.Merge(t)
     End Sub
-    ' The code of this member is not in this source.
+    ' The field rows of record type F2 of the chosen format, in their order on the line.
     Private Sub GetFormatBank(ByVal F2 As String)
+        sqlStr = "select PRM_FormatBankDetail.* from PRM_FormatBankDetail where FormatBankID = @FormatBankID and PosRecord = @PosRecord order by Ord"
+        Try
+            dsFormatBank.Tables("TFormatBank").Clear()
+        Catch
+        End Try
+        Dim t As DataTable = QueryTable(sqlStr, "@FormatBankID", BankID, "@PosRecord", F2)
+        t.TableName = "TFormatBank"
+        dsFormatBank.Merge(t)
     End Sub
     ' The code of this member is not in this source.
     Private Sub GetWhGroupNoCom()

@@ -1,0 +1,64 @@
+Imports System.IO
+
+''' <summary>Job: the bank transfer file (menu MenuItem33, frmDiskBank) written from a bank's format.</summary>
+Public Class BankDiskTests
+
+    ''' <summary>One format field row as the format screen stores it (PRM_FormatBankDetail, every column set).</summary>
+    Private Shared Sub Field(ByVal formatId As Integer, ByVal pos As String, ByVal ord As Integer, ByVal name As String, ByVal dataField As String,
+                             ByVal dataVar As String, ByVal dataFix As String, ByVal len As Integer, ByVal pad As String, ByVal near As String,
+                             Optional ByVal dataType As String = "C", Optional ByVal hundredths As String = "F")
+        Insert("PRM_FormatBankDetail", "FormatBankID", formatId, "PosRecord", pos, "Ord", ord, "OrdDetail", ord, "DataName", name,
+               "DataField", dataField, "DataVar", dataVar, "DataFix", dataFix, "DataType", dataType, "FStart", 0, "FLenght", len,
+               "FDecimal", hundredths, "FDot", "N", "FFormat", pad, "FDelimitd", "", "TypeYear", "C", "Near", near)
+    End Sub
+
+    <Fact>
+    Public Sub Writing_the_bank_file_gives_header_detail_and_trailer_lines_of_the_format()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "bankdisk" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(folder)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Insert("PRM_BankName", "BankNameT", "ธนาคารทดสอบ", "BankNameE", "Test Bank", "BankName", "TB", "BankNameCode", "006", "BankNameType", "F")
+                   SeedEmployee("E001", 10000)
+                   Execute("UPDATE PR_ConfigCompany SET AccountCom = @a, EntityID = @e", "@a", "9876543210", "@e", "0105500000001")
+                   Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKTEST", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",
+                          "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
+                   Dim formatId As Integer = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
+                   Field(formatId, "A", 1, "Record Type", "-", "-", "H", 1, "", "L")
+                   Field(formatId, "A", 2, "Company Account", "AccountCom", "-", "-", 10, "0", "R")
+                   Field(formatId, "A", 3, "Pay Date", "-", "PayDate", "-", 8, "ddMMyyyy", "L", dataType:="D")
+                   Field(formatId, "D", 4, "Record Type", "-", "-", "D", 1, "", "L")
+                   Field(formatId, "D", 5, "Account", "AccountNo", "-", "-", 10, "0", "R")
+                   Field(formatId, "D", 6, "Amount", "Amount", "-", "-", 12, "0", "R", hundredths:="T")
+                   Field(formatId, "D", 7, "Name", "NameEmpE", "-", "-", 20, "", "L")
+                   Field(formatId, "T", 8, "Record Type", "-", "-", "T", 1, "", "L")
+                   Field(formatId, "T", 9, "Staff", "-", "TotalEmp", "-", 6, "0", "R")
+                   Field(formatId, "T", 10, "Total", "-", "TotalAmount", "-", 12, "0", "R", hundredths:="T")
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
+                               Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
+                               f.mccBankName.Value = formatId
+                               f.txtDrive.Text = folder
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.Cal.Value = New Date(2026, 1, 31)
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Try
+            ' The format's lines: header (H, company account, pay date), one detail (D, account, net pay
+            ' 9,500.00 in satang, name) and trailer (T, staff count, total in satang).
+            Dim file As String = Path.Combine(folder, "BANKTEST.txt")
+            Assert.True(IO.File.Exists(file), "no bank file; messages: " & String.Join(" / ", Messages))
+            Assert.Equal({"H987654321031012026",
+                          "D1234567890000000950000Somchai  Jaidee     ",
+                          "T000001000000950000"}, IO.File.ReadAllLines(file))
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+End Class
