@@ -1226,7 +1226,7 @@ CREATE TABLE [dbo].[PNT_Person] (
     [Remarktmp_Month] varchar(2) NULL,
     [Remarktmp_Period] varchar(2) NULL,
     [Remarktmp_Year] varchar(4) NULL,
-    [ResignStatus] int NULL,
+    [ResignStatus] bit NULL,
     [Salary] float NULL,
     [SexID] numeric(18,0) NULL,
     [SSFID] numeric(18,0) NULL,

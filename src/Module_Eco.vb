@@ -1,8 +1,8 @@
 ''' <summary>
 ''' The edition of the program and the menu rights of the Eco main windows.
 ''' Menus: ADM_Menu_Eco (Menu_Code = control name) and ADM_ckMenu_Eco (ID_User, ID_Menu, ckView).
-''' Reports: ADM_Report_Eco (Report_Code = control name) and ADM_ckReport_Eco (ID_User, ID_Report,
-''' View_Report). A user with no rights rows sees every entry, as in the Cyber window.
+''' Reports: ADM_Report_Eco (Report_Code = control name). A user with no rights rows sees every
+''' entry, as in the Cyber window.
 ''' </summary>
 Module Module_Eco
 
@@ -41,8 +41,7 @@ Module Module_Eco
     ''' <summary>Loads the reports of program Prog with the rights of user ID_User.</summary>
     Public Sub Report_ByUser(ByVal Prog As String, ByVal ID_User As String)
         dtReport = QueryTable("SELECT Report_Code, Report_NameT, Report_NameE FROM ADM_Report_Eco WHERE Report_Prog = @prog", "@prog", Prog)
-        dtReportRight = QueryTable("SELECT ADM_Report_Eco.Report_Code, ADM_ckReport_Eco.View_Report FROM ADM_ckReport_Eco INNER JOIN ADM_Report_Eco ON ADM_ckReport_Eco.ID_Report = ADM_Report_Eco.ID_Report " & _
-                                   "WHERE ADM_ckReport_Eco.ID_User = @user AND ADM_Report_Eco.Report_Prog = @prog", "@user", Val(ID_User), "@prog", Prog)
+        ' Nothing in this source stores report rights of the Eco editions: every report shows.
     End Sub
 
     Public Function Report_View(ByVal Report_Code As String) As Boolean

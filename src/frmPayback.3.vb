@@ -27,6 +27,7 @@ Partial Public Class frmPayback
         sqlStr = "SELECT PRT_TmpPayback.*, PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_Person.FnameE, PNT_Person.LnameE,PNT_Person.TypeProcessSalary as EmpType "
         sqlStr += " FROM         PNT_Person LEFT OUTER JOIN   PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID LEFT OUTER JOIN     PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN       PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN     PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN      PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN     PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT OUTER JOIN      PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID RIGHT OUTER JOIN      PRT_TmpPayback ON PNT_Person.PersonID = PRT_TmpPayback.PersonID "
         sqlStr += " Where PaybackYear = '" & TYY & "' and PaybackMonth ='" & TMM & "' and PaybackPeriod ='" & TPP & "'and PRT_TmpPayback.CompanyID =" & CompanyID
+        CLS.GetDataset(ds, sqlStr, "PRT_TmpPayback")
         Rpt.Database.Tables("PRT_TmpPayback").SetDataSource(ds.Tables("PRT_TmpPayback"))
 
         ' Rows print only if year, month, period and company match and UserSave is the current

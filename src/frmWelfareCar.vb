@@ -2,7 +2,7 @@ Option Compare Text
 
 Partial Public Class frmWelfareCar
     Inherits System.Windows.Forms.Form
-    Dim Wh As String
+    Dim Wh As String = WhereUser & WhereCompany & WherePersonStatus1
 
     Friend WithEvents NudCharge As System.Windows.Forms.NumericUpDown
     Friend WithEvents txtPersonCode As System.Windows.Forms.TextBox
