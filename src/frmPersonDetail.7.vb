@@ -639,8 +639,102 @@ Partial Public Class frmPersonDetail
     Private Sub UpdateDataCyrirel()
     End Sub
 
-    ' UpdateDataPay's code is not in this source.
+    ''' <summary>
+    ''' Saves what the screen edits for the person on screen: the edited columns of the Load row to
+    ''' PNT_Person (salary, IDs, spouse and parents, a picture chosen with btnPic) and of the
+    ''' LoadDetail row to PRT_DataPay (payment type, bank and account, periods, tax, SSF, PF and
+    ''' the allowances), with the salary type and the tax mode, which ShowCheck shows unbound.
+    ''' Both are written in one transaction; on failure nothing is saved and the user is told.
+    ''' </summary>
     Private Sub UpdateDataPay()
+        Dim PersonID As Object = daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load")
+        Dim drLoad As DataRow = dsLoad.Tables("Load").Rows(Me.BindingContext(dsLoad, "Load").Position)
+        Dim drDetail As DataRow = Nothing
+
+        ' EndCurrentEdit does not read the boxes under Mono, so every bound box writes its value.
+        WriteBoundValues(Me.BindingContext(dsLoad, "Load"))
+        WriteBoundValues(Me.BindingContext(dsLoadDetail, "LoadDetail"))
+        Select Case cmbSalary.SelectedIndex
+            Case 0
+                drLoad("TypeProcessSalary") = "D"
+            Case 1
+                drLoad("TypeProcessSalary") = "M"
+        End Select
+        If dsLoadDetail.Tables("LoadDetail").Rows.Count <> 0 Then
+            drDetail = dsLoadDetail.Tables("LoadDetail").Rows(Me.BindingContext(dsLoadDetail, "LoadDetail").Position)
+            If rdiTaxModeC.Checked Or rdiTaxModeP.Checked Then drDetail("TaxMode") = IIf(rdiTaxModeC.Checked, "C", "P")
+        End If
+
+        cExecute = New connExecute("")
+        cExecute.BeginTransaction()
+        Try
+            UpdateEditedColumns("PNT_Person", drLoad, PersonID)
+            UpdateEditedColumns("PRT_DataPay", drDetail, PersonID)
+            cExecute.Commit()
+            drLoad.AcceptChanges()
+            If drDetail IsNot Nothing Then drDetail.AcceptChanges()
+        Catch ex As Exception
+            cExecute.Rollback()
+
+            MsgBox("ไม่สามารถบันทึกได้ " + Err.Description)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Writes what each box bound through this manager shows into the current row, as leaving the
+    ''' box does; a box whose text its column can't take, such as an empty number, keeps the
+    ''' loaded value. The Out screens use it as well.
+    ''' </summary>
+    Friend Shared Sub WriteBoundValues(ByVal bm As BindingManagerBase)
+        If bm.Position < 0 Then Exit Sub
+        For Each b As Binding In bm.Bindings
+            Try
+                b.WriteValue()
+            Catch ex As Exception
+            End Try
+        Next
+        bm.EndCurrentEdit()
+    End Sub
+
+    ''' <summary>
+    ''' Writes the columns of a loaded row whose value differs from the loaded one to the person's
+    ''' row of TableName, within cExecute's open transaction. Nothing is sent when no column
+    ''' changed. P_ID is the row number GetDataset adds. The Out screens save through it as well.
+    ''' </summary>
+    Friend Shared Sub UpdateEditedColumns(ByVal TableName As String, ByVal dr As DataRow, ByVal PersonID As Object)
+        Dim cols As New List(Of DataColumn)
+        Dim i As Integer
+        If dr Is Nothing OrElse Not dr.HasVersion(DataRowVersion.Original) Then Exit Sub
+        For Each col As DataColumn In dr.Table.Columns
+            If col.ColumnName <> "P_ID" And col.ColumnName <> "PersonID" AndAlso Not dr(col, DataRowVersion.Original).Equals(dr(col)) Then cols.Add(col)
+        Next
+        If cols.Count = 0 Then Exit Sub
+
+        cmdsqlStr = "Update " & TableName & " Set "
+        For i = 0 To cols.Count - 1
+            cmdsqlStr = cmdsqlStr & IIf(i = 0, "", " , ") & "[" & cols(i).ColumnName & "] = ?"
+        Next
+        cExecute.sqlStr = cmdsqlStr & " where PersonID=?"
+        cExecute.cmdConnection()
+        For i = 0 To cols.Count - 1
+            Select Case Type.GetTypeCode(cols(i).DataType)
+                Case TypeCode.String
+                    cExecute.sqlParameter_Value("@p" & i + 1, "NV", dr(cols(i)))
+                Case TypeCode.Boolean
+                    cExecute.sqlParameter_Value("@p" & i + 1, "B", dr(cols(i)))
+                Case TypeCode.DateTime
+                    cExecute.sqlParameter_Value("@p" & i + 1, "D", dr(cols(i)))
+                Case TypeCode.Double, TypeCode.Single
+                    cExecute.sqlParameter_Value("@p" & i + 1, "DO", dr(cols(i)))
+                Case TypeCode.Object
+                    cExecute.sqlParameter_Value("@p" & i + 1, "IM", dr(cols(i)))
+                Case Else
+                    cExecute.sqlParameter_Value("@p" & i + 1, "NM", dr(cols(i)))
+            End Select
+        Next
+        cExecute.sqlParameter_Value("@p" & cols.Count + 1, "NM", PersonID)
+        cExecute.Transaction()
+        cExecute.ExecuteNonQuery("")
     End Sub
 
     ' UpdateDataPayBRASAFEN's code is not in this source.

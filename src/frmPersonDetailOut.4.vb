@@ -588,7 +588,49 @@ Partial Public Class frmPersonDetailOut
         ModulClass.cmdExecute(ModulClass.sqlStr)
     End Sub
 
-    ' UpdateDataPay's code is not in this source.
+    ''' <summary>
+    ''' Logs the changed pay fields (CheckLog), then saves the salary and its type to PNT_Person and
+    ''' the edited columns of the LoadDetail row, with the tax mode ShowCheck shows unbound, to
+    ''' PRT_DataPay, in one transaction. The caller has accepted the Load row, so the salary and
+    ''' its type are taken from their boxes.
+    ''' </summary>
     Private Sub UpdateDataPay()
+        Dim PersonID As Object = daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load")
+        Dim drDetail As DataRow = Nothing
+        Dim TypeSalary As String = Nothing
+
+        CheckLog()
+        Select Case cmbSalary.SelectedIndex
+            Case 0
+                TypeSalary = "D"
+            Case 1
+                TypeSalary = "M"
+        End Select
+        frmPersonDetail.WriteBoundValues(Me.BindingContext(dsLoadDetail, "LoadDetail"))
+        If dsLoadDetail.Tables("LoadDetail").Rows.Count <> 0 Then
+            drDetail = dsLoadDetail.Tables("LoadDetail").Rows(Me.BindingContext(dsLoadDetail, "LoadDetail").Position)
+            If rdiTaxModeC.Checked Or rdiTaxModeP.Checked Then drDetail("TaxMode") = IIf(rdiTaxModeC.Checked, "C", "P")
+        End If
+
+        cExecute = New connExecute("")
+        cExecute.BeginTransaction()
+        Try
+            cmdsqlStr = "Update PNT_Person Set Salary = ? , TypeProcessSalary = ISNULL(?, TypeProcessSalary) where PersonID=?"
+            cExecute.sqlStr = cmdsqlStr
+            cExecute.cmdConnection()
+            cExecute.sqlParameter_Value("@p1", "NM", Val(txtSalary.Text))
+            cExecute.sqlParameter_Value("@p2", "NV", TypeSalary)
+            cExecute.sqlParameter_Value("@p3", "NM", PersonID)
+            cExecute.Transaction()
+            cExecute.ExecuteNonQuery("")
+
+            frmPersonDetail.UpdateEditedColumns("PRT_DataPay", drDetail, PersonID)
+            cExecute.Commit()
+            If drDetail IsNot Nothing Then drDetail.AcceptChanges()
+        Catch ex As Exception
+            cExecute.Rollback()
+
+            MsgBox("ไม่สามารถบันทึกได้ " + Err.Description)
+        End Try
     End Sub
 End Class

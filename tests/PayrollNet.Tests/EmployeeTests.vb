@@ -55,9 +55,8 @@ Public Class EmployeeTests
     End Function
 
     ' Job 1. A new employee can't be entered: the toolbar's Add does nothing in this source (its
-    ' button stays off) and the standard save (UpdateDataPay) is not in this source either. What
-    ' works: the screen opens on the employees of PNT_Person, Edit, and the part of Save whose code
-    ' is here, e.g. the savings rate a customer setting (garrivex) writes to PRT_DataPay.
+    ' button stays off). The screen opens on the employees of PNT_Person; Edit and Save run the
+    ' customer's own step, e.g. the savings rate a customer setting (garrivex) writes to PRT_DataPay.
     <Fact>
     Public Sub Employee_record_shows_the_employee_and_saves_the_edit_its_code_holds()
         Dim id As Integer
