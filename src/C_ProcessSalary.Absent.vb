@@ -34,11 +34,4 @@ Partial Public Class C_ProcessSalary
     ' zenvavio: saving its added social security income is not in this source.
     Public Sub Save_SSFIncomeZENVAVIO()
     End Sub
-
-    ' Provident fund by years of service or age (modes other than E and M), employee and company
-    ' side: not in this source (only the "nine" customer's company side is, LoadAgePovidentCom_Nine).
-    Public Sub LoadAgePovident()
-    End Sub
-    Public Sub LoadAgePovidentCom()
-    End Sub
 End Class

@@ -124,7 +124,7 @@ Partial Public Class frmConfigProvidentF
 
             cExecute.parameter("@p38", Val(Trim(txtM3.Text & "")))
             cExecute.parameter("@p39", Val(Trim(txtM32.Text & "")))
-            If cmbTypeC3.SelectedIndex = 0 Then
+            If cmbType3.SelectedIndex = 0 Then
                 cExecute.parameter("@p40", Trim("P"))
             Else
                 cExecute.parameter("@p40", Trim("C"))
