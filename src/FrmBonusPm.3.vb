@@ -120,9 +120,9 @@ Partial Public Class FrmBonusPm
 
 
     Private Sub mccRecDate_CloseUp(ByVal sender As Object, ByVal e As EventArgs) Handles mccRecDate.CloseUp
-        mccRecDate.Value = Format(mccRecDate.Value, "dd/MMM/yyyy")
-
         If Trim(mccRecDate.Value) & "" = "" Then Exit Sub
+
+        mccRecDate.Value = CDate(Format(mccRecDate.Value, "dd/MMM/yyyy"))
 
         mccOrd.Text = ""
 

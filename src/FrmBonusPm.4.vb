@@ -122,8 +122,8 @@ Partial Public Class FrmBonusPm
         End If
     End Sub
 
-    Dim daPlan As Mydata
-    Dim dsPlan As DataSet
+    Dim daPlan As New Mydata(adoConn)
+    Dim dsPlan As New DataSet
 
 
     Private Sub Button3_Click(ByVal sender As Object, ByVal e As System.EventArgs)

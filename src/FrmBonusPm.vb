@@ -24,12 +24,12 @@ Partial Public Class FrmBonusPm
     ''' ds holds the "Period" and "PlanA" tables, and dsConfigBonus holds the "BOnus" table bound to
     ''' the grid.
     ''' </summary>
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
     Dim chksav As String
 
-    Dim daConfigBonus As Mydata
-    Dim dsConfigBonus As DataSet
+    Dim daConfigBonus As New Mydata(adoConn)
+    Dim dsConfigBonus As New DataSet
     ''' <summary>
     ''' The month number, from 1 to 12, built from cmbMonth.
     ''' </summary>

@@ -244,6 +244,14 @@ Public Module Translator
                 st.Command = &HC3
                 Dim body = toks.Skip(1).ToList()
                 If body.Count > 0 AndAlso body(0).U = "INTO" Then body.RemoveAt(0)
+                ' INSERT INTO t (t.col, ...): SQL Server takes table-qualified names in the column list.
+                Dim lp = body.FindIndex(Function(x) x.T = "(")
+                If lp > 0 AndAlso body.Take(lp).All(Function(x) (x.IsIdent AndAlso x.U <> "VALUES" AndAlso x.U <> "SELECT") OrElse x.T = ".") Then
+                    Dim rp = MatchParen(body, lp)
+                    For k = rp - 2 To lp + 1 Step -1
+                        If body(k + 1).T = "." AndAlso body(k).IsIdent Then body.RemoveRange(k, 2) : rp -= 2
+                    Next
+                End If
                 st.Sql = "INSERT INTO " & Join(Expr(body))
             Case "UPDATE"
                 st.Command = &HC5
