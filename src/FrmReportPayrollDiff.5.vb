@@ -131,7 +131,8 @@ Partial Public Class FrmReportPayrollDiff
             End If
 
             ' GroupOrderby(1) is overwritten with the combined clause, so it no longer holds only
-            ' level 1. If the lookups return A, empty and C, the result is " Order by  A,C".
+            ' level 1. If the lookups return A, empty and C, the result is " Order by  A,C", and
+            ' with all three empty there is no Order by.
             GroupOrderby(1) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group1"))
             GroupOrderby(2) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group2"))
             GroupOrderby(3) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group3"))
@@ -141,7 +142,7 @@ Partial Public Class FrmReportPayrollDiff
             If GroupOrderby(3) <> "" Then
                 GroupOrderby(1) = GroupOrderby(1) & "," & GroupOrderby(3)
             End If
-            GroupOrderby(1) = " Order by  " & GroupOrderby(1)
+            If GroupOrderby(1) <> "" Then GroupOrderby(1) = " Order by  " & GroupOrderby(1).TrimStart(","c)
 
             cry1.Connect = "dsn=SyrilioSybase;uid=" & TUID & ";pwd=" & TPW
 

@@ -14,6 +14,13 @@ Partial Public Class Frmprtpayroll
         Public Person As String
     End Class
 
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
+        ds = New DataSet
+        ds.ReadXml(OpenFileDialog1.FileName)
+        DataGridView1.DataSource = ds.Tables("Pnt_person")
+    End Sub
+
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Me.Close()
     End Sub

@@ -8,11 +8,11 @@ Partial Public Class Frmprtpayroll
     Friend WithEvents XtraProgressBar1 As GotXtraCC.XtraProgressBar
     Friend WithEvents xgp2 As mdobler.XPCommonControls.XPGradientPanel
 
-    Dim dsC, dsF As DataSet
+    Dim dsC As New DataSet, dsF As New DataSet
 
     Dim cExecute
-    Dim daC As Mydata
-    Dim da As Mydata
+    Dim daC As New Mydata(adoConn)
+    Dim da As New Mydata(adoConn)
     Dim ds As DataSet
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal ev As System.EventArgs) Handles Button2.Click
@@ -30,7 +30,7 @@ Partial Public Class Frmprtpayroll
         amount(2) = 0
 
         XtraProgressBar1.BarValue = 0
-        amount(0) = ds.Tables(1).Rows.Count
+        amount(0) = ds.Tables("Pnt_person").Rows.Count
 
         xgp1.Visible = True
         xgp2.Visible = True
@@ -115,7 +115,7 @@ Partial Public Class Frmprtpayroll
                             E1 = E1 + 1
                         Else
                             Dim E As New ListError
-                            E.Person = item(PersonCode) & "" & "    ***"
+                            E.Person = item("PersonCode") & "" & "    ***"
                             err.Add(E)
                             E2 = E2 + 1
                         End If
@@ -133,7 +133,7 @@ Partial Public Class Frmprtpayroll
                             E1 = E1 + 1
                         Else
                             Dim E As New ListError
-                            E.Person = item(PersonCode) & "" & "    ***"
+                            E.Person = item("PersonCode") & "" & "    ***"
                             err.Add(E)
                             E2 = E2 + 1
                         End If
@@ -151,7 +151,7 @@ Partial Public Class Frmprtpayroll
                             E1 = E1 + 1
                         Else
                             Dim E As New ListError
-                            E.Person = item(PersonCode) & "" & "    ***"
+                            E.Person = item("PersonCode") & "" & "    ***"
                             err.Add(E)
                             E2 = E2 + 1
                         End If
@@ -169,7 +169,7 @@ Partial Public Class Frmprtpayroll
                             E1 = E1 + 1
                         Else
                             Dim E As New ListError
-                            E.Person = item(PersonCode) & "" & "    ***"
+                            E.Person = item("PersonCode") & "" & "    ***"
                             err.Add(E)
                             E2 = E2 + 1
                         End If
@@ -179,7 +179,7 @@ Partial Public Class Frmprtpayroll
 
                 ' Once the bar reaches BarMax, it stops updating for the rest of the run.
                 If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                    ' The percentage is rows done over the row count of table index 1. For
+                    ' The percentage is rows done over the row count of Pnt_person. For
                     ' example, 3 of 8 gives Int(37.5) = 37.
                     XtraProgressBar1.BarValue = Int(amount(1) / amount(0) * 100)
                     ' y stays 0, so the label shows the row's first column.

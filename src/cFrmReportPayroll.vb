@@ -10,13 +10,13 @@ Partial Public Class cFrmReportPayroll
     Inherits System.Windows.Forms.Form
 
     Dim LoadTableMaster As ConnLoadTableMaster
-    Dim ds_Table As DataSet
-    Dim da_Table As Mydata
+    Dim ds_Table As New DataSet
+    Dim da_Table As New Mydata(adoConn)
     Dim dr As DataRow
     Public rpt_Name As String
-    Public ds_ As DataSet
+    Public ds_ As New DataSet
     Public ck() As Boolean
-    Dim S_W As String(,)
+    Dim S_W(11, 4) As String
 
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents ccb2 As Janus.Windows.CalendarCombo.CalendarCombo

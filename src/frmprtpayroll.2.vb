@@ -566,7 +566,7 @@ Partial Public Class Frmprtpayroll
                     cExecute.sqlParameter_Value("@p115", "D", ds.Tables("Pnt_person").Rows(x)("SDateEOT"))
                 End If
                 If IsDBNull(ds.Tables("Pnt_person").Rows(x)("EDateEOT")) Then
-                    cExecute.sqlParameter_Value("@p116", "D", ds.Tables("Pnt_person").Rows(x)("EDate"))
+                    cExecute.sqlParameter_Value("@p116", "D", ds.Tables("Pnt_person").Rows(x)("TDate"))
                 Else
                     cExecute.sqlParameter_Value("@p116", "D", ds.Tables("Pnt_person").Rows(x)("EDateEOT"))
                 End If

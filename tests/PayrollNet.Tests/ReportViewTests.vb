@@ -26,14 +26,17 @@ Public Class ReportViewTests
     ' Job 48: the payroll comparison report (menu รายงานการจ่ายเงินเดือนเปรียบเทียบ): the user picks the two periods and a
     ' grouping, ภาพก่อนพิมพ์ runs PayrollDiff.rpt with the periods as formulas YMP1/YMP2 and a query
     ' that selects the employee's pay from the earlier period up to the later one.
-    <Fact>
-    Public Sub Comparison_report_is_run_with_both_periods_and_the_employees_pay()
+    ' Grouped by company (8), or by employee code alone (7), whose grouping gives no ORDER BY column.
+    <Theory>
+    <InlineData("8")>
+    <InlineData("7")>
+    Public Sub Comparison_report_is_run_with_both_periods_and_the_employees_pay(ByVal group As String)
         Dim formulas As New List(Of String), reportSql As String = Nothing, file As String = Nothing, shown As Boolean
         Ui.Run(Sub()
                    Processed(1, 2)
-                   ' The employee's bank (PRT_DataPay.BankNameID 1) and a grouping by company, as the set-up screens leave them.
+                   ' The employee's bank (PRT_DataPay.BankNameID 1) and the grouping, as the set-up screens leave them.
                    Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
-                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   Insert("PRM_GroupReport", "Group1", group, "Group2", "", "Group3", "", "ID_Company", 1)
                    Checked(Sub()
                                WhenShown(Of FrmReportPayrollDiff)(
                                    Sub(f)
@@ -70,7 +73,7 @@ Public Class ReportViewTests
         Assert.Equal("TXT_ReportName = 'Period of 28 Feb 2026' ", formulas(0))
         Assert.Equal("YMP1 = '20260201'", formulas(19))
         Assert.Equal("YMP2 = '20260101'", formulas(20))
-        Assert.Equal("_Group1 ='' & " & _getGroupFomulareport("8"), formulas(3))
+        Assert.Equal("_Group1 ='' & " & _getGroupFomulareport(group), formulas(3))
         ' The query the report runs holds the employee's salary of both months.
         Dim rows As DataTable = Query("SELECT PNT_Person.PersonCode, PRT_Payment.PayMonth, PRT_Payment.IncomeAuto, PRT_Payment.Amount " & reportSql)
         Dim salary = rows.Rows.Cast(Of DataRow)().Where(Function(r) r("IncomeAuto") & "" = "A1").Select(Function(r) r("PersonCode") & "/" & r("PayMonth") & "/" & Val(r("Amount") & "")).OrderBy(Function(x) x).ToList()

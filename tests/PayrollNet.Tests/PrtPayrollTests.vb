@@ -1,0 +1,119 @@
+Imports PayrollNet.Tests.PayrollData
+
+''' <summary>
+''' Import of pre-processing data (XML), menu MenuItem310 (Frmprtpayroll): the file is chosen with
+''' นำเข้าข้อมูล, โอนข้อมูล writes each timesheet of a person paid in its period to PRT_TimeSheet and
+''' lists the others in Error.txt, which it opens in Notepad.
+''' </summary>
+Public Class PrtPayrollTests
+
+    <Fact>
+    Public Sub Import_writes_the_timesheets_of_persons_paid_in_their_period_and_logs_the_others()
+        Dim shown As Integer
+        Ui.Run(Sub()
+                   Dim main = StartBehindLicence(1)
+                   Dim paid = NewPerson("E001", True), notPaid = NewPerson("E002", False)
+                   Dim file = TimesheetFile(Timesheet(paid, "E001", "1"), Timesheet(notPaid, "E002", "2"))
+                   Drive(main, Sub(f)
+                                   f.Button1.PerformClick()
+                                   shown = f.DataGridView1.RowCount - 1
+                                   f.Button2.PerformClick()
+                                   f.Button3.PerformClick()
+                               End Sub, file)
+               End Sub)
+        Assert.Equal(2, shown)
+        ' Only E001's timesheet. OT1: 2 h 40 min normal + 1 h 30 min on a work holiday = 4 h 10 min;
+        ' month and period padded.
+        Assert.Equal({"E001,20,4,10,01,01"},
+                     Query("SELECT p.PersonCode, t.WorkD, t.OT1H, t.OT1M, t.TSMonth, t.TSPeriod FROM PRT_TimeSheet t JOIN PNT_Person p ON p.PersonID = t.PersonID ORDER BY p.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
+        Assert.Contains("E002", IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "Error.txt")))
+    End Sub
+
+    ''' <summary>A person whose pay data marks period 1 as paid or not, and period 2 as not paid; the PersonID.</summary>
+    Private Shared Function NewPerson(ByVal code As String, ByVal paidInPeriod1 As Boolean) As Integer
+        Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี")
+        Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))
+        Insert("PRT_DataPay", "PersonID", id, "Period1", paidInPeriod1, "Period2", False)
+        Return id
+    End Function
+
+    Private Shared Function Timesheet(ByVal id As Integer, ByVal code As String, ByVal period As String) As Object()
+        Return {"PersonID", id, "PersonCode", code, "FNameT", "สมชาย", "LNameT", "ใจดี", "TSYear", "2026", "TSMonth", "1", "TSPeriod", period,
+                "StatusType", "N", "WorkD", 20, "OT1N_H", 2, "OT1N_M", 40, "OT1WH_H", 1, "OT1WH_M", 30,
+                "SDate", New Date(2026, 1, 1), "TDate", New Date(2026, 1, 31)}
+    End Function
+
+    ''' <summary>
+    ''' The XML file a time-attendance program hands over: a table Pnt_person with the columns of
+    ''' PRT_TimeSheet and the person's code, names and OT dates, one row per timesheet.
+    ''' </summary>
+    Private Shared Function TimesheetFile(ByVal ParamArray rows()() As Object) As String
+        Dim t As New DataTable("Pnt_person")
+        For Each c As DataColumn In Query("SELECT * FROM PRT_TimeSheet WHERE 1 = 0").Columns
+            t.Columns.Add(c.ColumnName, c.DataType)
+        Next
+        For Each name In {"PersonCode", "FNameT", "LNameT", "SDateEOT", "EDateEOT"}
+            If Not t.Columns.Contains(name) Then t.Columns.Add(name, If(name.Contains("Date"), GetType(Date), GetType(String)))
+        Next
+        For Each values In rows
+            Dim r = t.NewRow()
+            For i As Integer = 0 To values.Length - 2 Step 2
+                r(CStr(values(i))) = values(i + 1)
+            Next
+            t.Rows.Add(r)
+        Next
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        ds.WriteXml(file, XmlWriteMode.WriteSchema)
+        Return file
+    End Function
+
+    ''' <summary>
+    ''' Opens the screen from its menu (a modal window) and runs work on it; the file dialog gets the
+    ''' file typed in and Open. Notepad, which opens the log, is a script that does nothing.
+    ''' </summary>
+    Private Shared Sub Drive(ByVal main As Form, ByVal work As Action(Of Frmprtpayroll), ByVal file As String)
+        Dim bin = IO.Path.Combine(IO.Path.GetTempPath(), "notepad-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(bin)
+        IO.File.WriteAllText(IO.Path.Combine(bin, "notepad.exe"), "#!/bin/sh" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & IO.Path.Combine(bin, "notepad.exe")).WaitForExit()
+        Dim path = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", bin & IO.Path.PathSeparator & path)
+        Dim failure As Exception = Nothing
+        Dim driver As New Timer With {.Interval = 100}, dialogs As New Timer With {.Interval = 100}
+        AddHandler driver.Tick, Sub()
+                                    Dim f = Application.OpenForms.OfType(Of Frmprtpayroll)().FirstOrDefault()
+                                    If f Is Nothing Then Return
+                                    driver.Stop()
+                                    Try
+                                        work(f)
+                                    Catch ex As Exception
+                                        failure = ex
+                                        f.Close()
+                                    End Try
+                                End Sub
+        AddHandler dialogs.Tick, Sub()
+                                     For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                         AllControls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                         AllControls(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                     Next
+                                 End Sub
+        driver.Start()
+        dialogs.Start()
+        Try
+            DirectCast(main, frmMainCyber).MenuItem310.PerformClick()
+        Finally
+            driver.Stop()
+            dialogs.Stop()
+            Environment.SetEnvironmentVariable("PATH", path)
+            main.Close()
+        End Try
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+End Class
