@@ -454,7 +454,7 @@ Partial Public Class frmAllowExpFix
                                 If IsDBNull(dvAllow(i).Item("Period11")) Then
                                     cExecute.sqlParameter_Value("@p13", "B", DBNull.Value)
                                 Else
-                                    cExecute.sqlParameter_Value("@p11", "B", Trim(dvAllow(i).Item("Period11")))
+                                    cExecute.sqlParameter_Value("@p13", "B", Trim(dvAllow(i).Item("Period11")))
                                 End If
                             Else
                                 cExecute.sqlParameter_Value("@p13", "B", 0)
@@ -609,7 +609,7 @@ Partial Public Class frmAllowExpFix
                                     If IsDBNull(dvAllow(i).Item("Period11")) Then
                                         cExecute.sqlParameter_Value("@p13", "B", DBNull.Value)
                                     Else
-                                        cExecute.sqlParameter_Value("@p11", "B", Trim(dvAllow(i).Item("Period11")))
+                                        cExecute.sqlParameter_Value("@p13", "B", Trim(dvAllow(i).Item("Period11")))
                                     End If
                                 Else
                                     cExecute.sqlParameter_Value("@p13", "B", 0)

@@ -2,9 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 
 ''' <summary>
-''' Job 1 (employee record, frmPersonDetail) through its screen. Jobs 7 and 8 get none: frmAllowExpFix
-''' takes the employee from column 1 of its grid's layout, lost with the .resx, and frmAllowExp's
-''' ShowData is not in this source.
+''' Job 1 (employee record, frmPersonDetail) through its screen.
 ''' </summary>
 Public Class EmployeeTests
 

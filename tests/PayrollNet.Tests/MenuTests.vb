@@ -58,7 +58,6 @@ Public Class MenuTests
                 Dim inner = If(thrown Is Nothing, Nothing, thrown.GetBaseException())
                 If inner Is Nothing OrElse (TypeOf inner Is IndexOutOfRangeException AndAlso inner.Message.StartsWith("There is no row at position")) Then Continue For
                 Dim frame = New StackTrace(inner, True).GetFrames().FirstOrDefault(Function(x) x.GetMethod() IsNot Nothing AndAlso x.GetMethod().DeclaringType IsNot Nothing AndAlso x.GetMethod().DeclaringType.Assembly Is GetType(frmMainCyber).Assembly)
-                If frame IsNot Nothing AndAlso NotRunnableHere.Contains(frame.GetMethod().DeclaringType) Then Continue For
                 failures.Add(item.Name & " (" & item.Text & "): " & inner.GetType().Name & ": " & inner.Message.Replace(vbLf, " ") & " @ " &
                              If(frame Is Nothing, "?", frame.GetMethod().DeclaringType.Name & "." & frame.GetMethod().Name & If(frame.GetFileLineNumber() > 0, " " & IO.Path.GetFileName(frame.GetFileName()) & ":" & frame.GetFileLineNumber(), "")))
             Next
@@ -69,12 +68,6 @@ Public Class MenuTests
         End Try
         Return failures
     End Function
-
-    ''' <summary>
-    ''' Screens that can't open here: frmAllowExpFix takes its employee from column 1 of its grid's
-    ''' layout, which is lost with the .resx.
-    ''' </summary>
-    Private Shared ReadOnly NotRunnableHere As Type() = {GetType(frmAllowExpFix)}
 
     ''' <summary>The menu items under items, depth first.</summary>
     Private Shared Function AllItems(ByVal items As ToolStripItemCollection) As List(Of ToolStripMenuItem)

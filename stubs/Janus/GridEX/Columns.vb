@@ -1,7 +1,8 @@
 ' Stand-in for Janus.Windows.GridEX (Janus GridEX control library): GridEXColumn and its
-' collection. Without the lost layouts a column comes from the bound table (RetrieveStructure or
-' automatically on binding) or is made when the code first names it: by index (key "ColumnN")
-' or by key. A key "ColumnN" that names no column and no field means the table's field N.
+' collection. A grid with a layout string (Styles.vb) has the layout's columns, which binding
+' keeps. Without one a column comes from the bound table (RetrieveStructure or automatically on
+' binding) or is made when the code first names it: by index (key "ColumnN") or by key. A key
+' "ColumnN" that names no column and no field means the table's field N.
 Imports System.Text.RegularExpressions
 
 Namespace Janus.Windows.GridEX
@@ -17,6 +18,8 @@ Namespace Janus.Windows.GridEX
         Friend ViewColumn As DataGridViewColumn
         ' Made because the code named it, not from the table or the layout.
         Friend Implicit As Boolean
+        ' From the layout: the drop-down whose display text the column shows.
+        Friend DropDown As GridEXDropDown
         Private _dataMember As String = ""
         Private _caption As String = ""
         Private _visible As Boolean = True
@@ -120,6 +123,8 @@ Namespace Janus.Windows.GridEX
         Implements IEnumerable
 
         Friend Owner As IColumnOwner
+        ' The columns come from a layout: binding adds none for the table's other fields.
+        Friend FromLayout As Boolean
         Private ReadOnly _list As New List(Of GridEXColumn)
         Private Shared ReadOnly ColumnN As New Regex("^Column(\d+)$", RegexOptions.IgnoreCase)
 
@@ -211,13 +216,14 @@ Namespace Janus.Windows.GridEX
         End Function
 
         Friend Sub Clear()
+            FromLayout = False
             _list.Clear()
             If Owner IsNot Nothing Then Owner.ColumnsChanged()
         End Sub
 
         ' On binding: columns the code named by index take the table's fields in order where they
-        ' have none; fields no column shows are added after them. With no columns at all the
-        ' structure comes from the table.
+        ' have none; fields no column shows are added after them (not on a layout's columns). With
+        ' no columns at all the structure comes from the table.
         Friend Sub Fill(table As DataTable)
             If table Is Nothing Then Return
             Dim i = 0
@@ -229,7 +235,8 @@ Namespace Janus.Windows.GridEX
             For Each c In _list
                 c.Implicit = False
             Next
-            If _list.Count > 0 Then
+            If FromLayout Then
+            ElseIf _list.Count > 0 Then
                 For Each dc As DataColumn In table.Columns
                     If Find(dc.ColumnName) Is Nothing AndAlso Not Shown(dc.ColumnName) Then
                         Dim n = New GridEXColumn(dc.ColumnName, dc.ColumnName, dc.ColumnName)

@@ -50,6 +50,16 @@ Namespace Janus.Windows.GridEX
             End Set
         End Property
 
+        ' The DisplayMember field of the row whose ValueMember field holds value (Nothing when none).
+        Friend Function DisplayText(value As Object) As String
+            Dim t = BoundTable()
+            If t Is Nothing OrElse value Is Nothing OrElse TypeOf value Is DBNull OrElse Not t.Columns.Contains(_valueMember) OrElse Not t.Columns.Contains(_displayMember) Then Return Nothing
+            For Each r As DataRow In t.Rows
+                If r.RowState <> DataRowState.Deleted AndAlso DataHelp.SameValue(r(_valueMember), value) Then Return r(_displayMember) & ""
+            Next
+            Return Nothing
+        End Function
+
         Friend Overrides Sub Rebound()
             If ListChanged IsNot Nothing Then ListChanged()
         End Sub

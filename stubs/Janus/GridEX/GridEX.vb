@@ -4,7 +4,8 @@
 ' API the program uses (GetValue/SetValue, Move*, RowCount, Delete, UpdateData, GetTotal, Find).
 ' Row formatting comes from the FormattingRow event and the RootTable's format conditions.
 ' With TotalRow on, a bar under the grid shows the sums of the columns whose AggregateFunction is
-' Sum. Groups, card view and the lost design-time layouts are accepted and not shown.
+' Sum. Groups and card view are accepted and not shown. Columns and drop-downs come from the
+' DesignTimeLayout's string where the form has one (this stand-in's own format, Styles.vb).
 Imports System.ComponentModel
 
 Namespace Janus.Windows.GridEX
@@ -125,7 +126,8 @@ Namespace Janus.Windows.GridEX
         Private Sub Rebind()
             _grid.DataSource = Nothing
             _root.Columns.Fill(BoundTable())
-            If _dataSource IsNot Nothing Then
+            ' A DataSet table that isn't there (yet) shows no rows instead of failing.
+            If Manager() IsNot Nothing Then
                 _grid.DataMember = _dataMember
                 _grid.DataSource = _dataSource
                 ApplySort()
@@ -426,6 +428,15 @@ Namespace Janus.Windows.GridEX
                     If Not fc.FormatStyle.ForeColor.IsEmpty Then e.CellStyle.ForeColor = fc.FormatStyle.ForeColor
                 End If
             Next
+            For Each c In _root.Columns.List
+                If c.DropDown IsNot Nothing AndAlso c.ViewColumn IsNot Nothing AndAlso c.ViewColumn.Index = e.ColumnIndex Then
+                    Dim text = c.DropDown.DisplayText(e.Value)
+                    If text IsNot Nothing Then
+                        e.Value = text
+                        e.FormattingApplied = True
+                    End If
+                End If
+            Next
             For Each cell In r.Cells.Cells.Values
                 If cell.TextSet AndAlso cell.Column.ViewColumn IsNot Nothing AndAlso cell.Column.ViewColumn.Index = e.ColumnIndex Then
                     e.Value = cell.Text
@@ -659,7 +670,17 @@ Namespace Janus.Windows.GridEX
         Public ReadOnly Property ControlStyle As New GridEXControlStyle
         Public ReadOnly Property EditorsControlStyle As New EditorsControlStyle
 
+        Private _layout As GridEXLayout
+        ' A layout string of this stand-in's own (Styles.vb) gives the columns and drop-downs.
         Public Property DesignTimeLayout As GridEXLayout
+            Get
+                Return _layout
+            End Get
+            Set(value As GridEXLayout)
+                _layout = value
+                If value IsNot Nothing Then value.Apply(_root.Columns, DropDowns)
+            End Set
+        End Property
         Public Property TotalRow As InheritableBoolean
             Get
                 Return _totalRow

@@ -1,6 +1,16 @@
 ' Stand-in for the style and layout objects of Janus.Windows.GridEX (Janus GridEX control library):
 ' GridEXFormatStyle, GridEXControlStyle, EditorsControlStyle, GridEXLayout.
-' Layout strings (kept in the forms' lost .resx files) are accepted and not read.
+' The vendor's layout strings were lost with the forms' .resx files. A layout string of this
+' stand-in is its own plain XML (written for a form from what its code needs), for example:
+'   <Layout>
+'     <DropDown Index="0" ValueMember="CurrencyID" DisplayMember="CurrencyNameE" />
+'     <Column Key="IncomeNameT" DataMember="IncomeNameT" Caption="Name" Width="150" />
+'     <Column Key="Typecur" DataMember="Typecur" Visible="False" DropDown="0" />
+'   </Layout>
+' Columns are the grid's RootTable columns in order (binding keeps them, as on a designed grid);
+' a DropDown gives the value and display fields of the grid's DropDowns(Index), and a column's
+' DropDown shows that drop-down's display text for its value. No layout string: nothing changes.
+Imports System.Xml
 Namespace Janus.Windows.GridEX
 
     Public Class GridEXFormatStyle
@@ -48,6 +58,27 @@ Namespace Janus.Windows.GridEX
     Public Class GridEXLayout
         Public Property LayoutString As String
         Public ReadOnly Property LayoutReferences As New Janus.Windows.Common.Layouts.JanusLayoutReferenceCollection
+
+        ' Puts the layout's columns and drop-down fields on a grid (nothing without a layout string).
+        Friend Sub Apply(columns As GridEXColumnCollection, dropDowns As GridEXDropDownCollection)
+            If String.IsNullOrEmpty(LayoutString) Then Return
+            Dim doc As New XmlDocument
+            doc.LoadXml(LayoutString)
+            For Each d As XmlElement In doc.DocumentElement.SelectNodes("DropDown")
+                Dim dd = dropDowns(CInt(d.GetAttribute("Index")))
+                dd.ValueMember = d.GetAttribute("ValueMember")
+                dd.DisplayMember = d.GetAttribute("DisplayMember")
+            Next
+            columns.Clear()
+            For Each c As XmlElement In doc.DocumentElement.SelectNodes("Column")
+                Dim col As New GridEXColumn(c.GetAttribute("Key"), c.GetAttribute("DataMember"), c.GetAttribute("Caption"))
+                col.Visible = c.GetAttribute("Visible") <> "False"
+                If c.HasAttribute("Width") Then col.Width = CInt(c.GetAttribute("Width"))
+                If c.HasAttribute("DropDown") Then col.DropDown = dropDowns(CInt(c.GetAttribute("DropDown")))
+                columns.AddColumn(col)
+            Next
+            columns.FromLayout = True
+        End Sub
     End Class
 
 End Namespace

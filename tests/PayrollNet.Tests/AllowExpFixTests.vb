@@ -1,0 +1,36 @@
+''' <summary>
+''' Job 7 (recurring income/deductions per employee, frmAllowExpFix) through its screen.
+''' </summary>
+Public Class AllowExpFixTests
+
+    ' The screen opened from its menu, the second employee chosen in its list, Edit, an amount for
+    ' the recurring allowance, Save: the allowance is stored in PRT_AmountFix (with its log row).
+    <Fact>
+    Public Sub Recurring_allowance_is_assigned_to_the_chosen_employee_and_saved()
+        Dim id As Integer
+        Dim shownName As String = ""
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   EmployeeTests.AddEmployee("E001", "สมชาย")
+                   id = EmployeeTests.AddEmployee("E002", "สมหญิง")
+                   PayrollData.Insert("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A01", "IncomeID", 1, "IncomeNameT", "ค่าตำแหน่ง",
+                                      "IncomeType", "A", "IncomeCodeFix", "1", "IncomeShow", 1, "IncomeFix", 1)
+                   m.MenuItem15.PerformClick()
+                   Application.DoEvents()
+                   Dim f As frmAllowExpFix = m.MdiChildren.OfType(Of frmAllowExpFix)().Single()
+                   f.GridEX1.MoveNext()
+                   Application.DoEvents()
+                   shownName = f.txtName.Text
+                   EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                   Assert.Equal("ค่าตำแหน่ง", f.grpAllow.GetValue("IncomeNameT"))
+                   f.grpAllow.SetValue("AmountMoney", 1500)
+                   EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                   f.Close()
+               End Sub)
+        Assert.Equal("E002 สมหญิง   ทดสอบ", shownName)
+        Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
+        Assert.Equal("A01:1500", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_AmountFix WHERE PersonID = @p0", id))
+        Assert.Equal("I", EmployeeTests.Values("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0", id))
+    End Sub
+
+End Class
