@@ -231,8 +231,13 @@ Partial Public Class frmAllowExp
         End If
     End Sub
 
-    ' GetNameIncome's code is not in this source.
+    ''' <summary>
+    ''' drIncome: the settings row of the item chosen in cmbDetail, whose name the log lines of
+    ''' SaveData carry. Rows(0) throws when the company has no such item.
+    ''' </summary>
     Private Sub GetNameIncome()
+        drIncome = QueryTable(" Select IncomeNameT,IncomeAuto,ID_Company from PR_ConfigIncome Where IncomeAuto = @income and ID_Company = @company", _
+                              "@income", Trim(cmbDetail.Value & ""), "@company", CompanyID).Rows(0)
     End Sub
 
     ' OverCapmax's code is not in this source.

@@ -217,10 +217,10 @@ Partial Public Class frmAllowExp
 
     Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Buttons are matched by their 1-based position in the toolbar, so adding, removing or
-        ' reordering a button shifts every case below: 3 Edit, 5 Save, 6 Cancel, 7 to 10
-        ' navigation, 14 Close.
+        ' reordering a button shifts every case below: 2 Edit, 4 Save, 5 Cancel, 6 to 9
+        ' navigation, 13 Close.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
-            Case 3   ' Edit   
+            Case 2   ' Edit   
                 If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
                     ToolsBarADEEco(tlbMenubar, mDBType.Save_Cancel)
                 Else
@@ -230,7 +230,7 @@ Partial Public Class frmAllowExp
                 GridEX2.Enabled = True
                 ChkSave = "Edit"
 
-            Case 5 ' save
+            Case 4 ' save
                 ' Save acts on the selected tab only, and each tab has its own save and reload.
                 ' Any other tab index saves nothing.
                 If TabControl1.SelectedIndex() = 0 Then
@@ -241,7 +241,7 @@ Partial Public Class frmAllowExp
                     Showdata2new()
                 End If
 
-            Case 6  ' Cancel
+            Case 5  ' Cancel
 
                 If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
                     ToolsBarADEEco(tlbMenubar, mDBType.EditOnly_NoData)
@@ -252,19 +252,19 @@ Partial Public Class frmAllowExp
                 GridEX1.Enabled = False
                 GridEX1.Enabled = False
                 ChkSave = ""
-            Case 7  ' First
+            Case 6  ' First
                 dsLoad = daLoad.DS_MoveFirst(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
-            Case 8  ' Perviou
+            Case 7  ' Perviou
                 dsLoad = daLoad.DS_MovePervious(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
-            Case 9  ' Next
+            Case 8  ' Next
                 dsLoad = daLoad.DS_MoveNext(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
-            Case 10  ' Last
+            Case 9  ' Last
                 dsLoad = daLoad.DS_MoveLast(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
-            Case 14  ' Close
+            Case 13  ' Close
                 Me.Close()
         End Select
     End Sub
@@ -274,15 +274,105 @@ Partial Public Class frmAllowExp
         ChkClosePeriod()
     End Sub
 
-    ' ChkClosePeriod's code is not in this source.
+    ''' <summary>
+    ''' A row in PRT_ClosePeriod for the company and the chosen year, month and period means the
+    ''' period is closed: its amounts are shown but Edit stays off. An open period gets the toolbar
+    ''' the screen opens with (Edit only), and the grid waits for Edit again.
+    ''' </summary>
     Private Sub ChkClosePeriod()
+        Dim t As DataTable = QueryTable("select Yr from PRT_ClosePeriod where CompanyID = @company and Yr = @year and MM = @month and PP = @period", _
+                                        "@company", CompanyID, "@year", Trim(cmbYear.Text), "@month", Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"), "@period", Trim(cmbPeriod.Text).PadLeft(2, "0"))
+        Dim stCase As mDBType = mDBType.EditOnly_NoData
+        If t IsNot Nothing AndAlso t.Rows.Count > 0 Then stCase = mDBType.NoEdit
+        If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+            ToolsBarADEEco(tlbMenubar, stCase)
+        Else
+            ToolsBarADE(tlbMenubar, stCase, CkAdd(16), CkEdit(16), CkDel(16))
+        End If
+        GridEX1.Enabled = False
+        ChkSave = ""
     End Sub
 
-    ' ShowData's code is not in this source.
+    ''' <summary>
+    ''' Loads "Load": every active employee of the company paid in the chosen period (the period
+    ''' flag of PRT_DataPay, as WhGroup gives it), with the amount PRT_Amount holds for the chosen
+    ''' item, year, month and period. ckh is 1 where such a row exists (SaveData updates or deletes
+    ''' it) and 0 where none does (SaveData inserts one when an amount is entered). The first six
+    ''' columns follow the grid's layout: code, first and last name at 1 to 3, currency at 5.
+    ''' </summary>
     Private Sub ShowData()
+        Dim WhPerson As String = ""
+        If cmbMonth.Text = "" Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.เดือน & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        If cmbPeriod.Text = "" Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.งวด & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        If cmbYear.Text = "" Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.ปี & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        If cmbDetail.Text = "" Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.รายการ & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+
+        If cmbPeriod.Text = "01" Then
+            WhGroup = " and PRT_DataPay.Period1 = 1 "
+        ElseIf cmbPeriod.Text = "02" Then
+            WhGroup = " and PRT_DataPay.Period2 = 1 "
+        ElseIf cmbPeriod.Text = "03" Then
+            WhGroup = " and PRT_DataPay.Period3 = 1 "
+        ElseIf cmbPeriod.Text = "04" Then
+            WhGroup = " and PRT_DataPay.Period4 = 1 "
+        ElseIf cmbPeriod.Text = "05" Then
+            WhGroup = " and PRT_DataPay.Period5 = 1 "
+        Else : WhGroup = " and PRT_DataPay.PeriodSP = 1 "
+        End If
+        ' The employee code range applies only when both boxes are filled.
+        If cmbPerson1.Text <> "" And cmbPerson2.Text <> "" Then
+            WhPerson = " and PNT_Person.PersonCode >= @code1 and PNT_Person.PersonCode <= @code2 "
+        End If
+
+        sqlStr = "SELECT CASE WHEN PRT_Amount.PersonID IS NULL THEN 0 ELSE 1 END as ckh, PNT_Person.Personcode,PNT_Person.FNameT,PNT_Person.LNameT,PRT_Amount.AmountMoney,PRT_Amount.CurrencyID,PNT_Person.PersonID,PNT_Person.FNameE,PNT_Person.LNameE " & _
+                 "FROM PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID " & _
+                 "LEFT OUTER JOIN PRT_Amount ON PNT_Person.PersonID = PRT_Amount.PersonID and PRT_Amount.AmountPeriod = @period and PRT_Amount.AmountMonth = @month and PRT_Amount.AmountYear = @year and PRT_Amount.IncomeAuto = @income " & _
+                 "WHERE " & WhereUser & WhereCompany & WherePersonStatus1 & WhGroup & WhPerson & " order by PNT_Person.PersonCode"
+        Dim t As DataTable = QueryTable(sqlStr, "@period", Trim(cmbPeriod.Text).PadLeft(2, "0"), "@month", Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"), _
+                                        "@year", Trim(cmbYear.Text), "@income", Trim(cmbDetail.Value & ""), "@code1", Trim(cmbPerson1.Text), "@code2", Trim(cmbPerson2.Text))
+        If t Is Nothing Then Exit Sub
+        t.TableName = "Load"
+        dsLoad = New DataSet
+        dsLoad.Tables.Add(t)
+        GridEX1.SetDataBinding(dsLoad, "Load")
+        txtInDeName.Text = cmbDetail.Text
+        txtSum.Text = Format(GridEX1.GetTotal(GridEX1.RootTable.Columns("AmountMoney"), Janus.Windows.GridEX.AggregateFunction.Sum), "##,#00.00")
     End Sub
 
-    ' Showdata2new's code is not in this source.
+    ''' <summary>
+    ''' Loads "Person" for tab 2: the items of the employee whose PersonID cmbPerson31 holds, with
+    ''' the amount each has in the year, month and period of tab 2; ckh 1 where PRT_Amount has a
+    ''' row (SaveData2 updates or deletes it), 0 where not (SaveData2 inserts one).
+    ''' </summary>
     Private Sub Showdata2new()
+        Dim strBlock As String
+        If chkshowcontri1.Checked = True Then
+            strBlock = " and (PR_ConfigIncome.IncomeCodeFix='1' or PR_ConfigIncome.IncomeCodeFix = 'Contri1' or PR_ConfigIncome.IncomeCodeFix = 'TaxContri') "
+        Else
+            strBlock = " and PR_ConfigIncome.IncomeCodeFix='1' "
+        End If
+        sqlStr = "SELECT CASE WHEN PRT_Amount.PersonID IS NULL THEN 0 ELSE 1 END as ckh, PR_ConfigIncome.IncomeAuto,PR_ConfigIncome.IncomeNameT,PR_ConfigIncome.IncomeNameE,PRT_Amount.AmountMoney,PRT_Amount.CurrencyID,PNT_Person.PersonID " & _
+                 "FROM PR_ConfigIncome INNER JOIN PNT_Person ON PNT_Person.PersonID = @person " & _
+                 "LEFT OUTER JOIN PRT_Amount ON PRT_Amount.PersonID = PNT_Person.PersonID and PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto and PRT_Amount.AmountPeriod = @period and PRT_Amount.AmountMonth = @month and PRT_Amount.AmountYear = @year " & _
+                 "WHERE PR_ConfigIncome.InComeShow=1 and PR_ConfigIncome.ID_Company = @company and PR_ConfigIncome.IncomeFix = 0 " & strBlock & " order by PR_ConfigIncome.IncomeType, PR_ConfigIncome.IncomeAuto"
+        Dim t As DataTable = QueryTable(sqlStr, "@person", Val(cmbPerson31.Text), "@period", Trim(cmbPeriod2.Text).PadLeft(2, "0"), "@month", Trim(df.SelectedIndex + 1).PadLeft(2, "0"), _
+                                        "@year", Trim(cmbYear2.Text), "@company", CompanyID)
+        If t Is Nothing Then Exit Sub
+        t.TableName = "Person"
+        dsPerson = New DataSet
+        dsPerson.Tables.Add(t)
+        GridEX2.SetDataBinding(dsPerson, "Person")
     End Sub
 End Class
