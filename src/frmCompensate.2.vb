@@ -27,7 +27,7 @@ Partial Public Class frmCompensate
 #End Region
 
 #Region "ConfigCPS"
-    Dim daConfigCPS As Mydata
+    Dim daConfigCPS As New Mydata(adoConn)
 #End Region
 
     Private Sub Del_()
@@ -381,17 +381,83 @@ Partial Public Class frmCompensate
 
 #End Region
 
-    ' FindCompensate's code is not in this source.
-    Private Function FindCompensate() As Boolean
-        Return False
-    End Function
-
-    ' FindPersonCode's code is not in this source.
-    Private Sub FindPersonCode(ByVal PersonCode As String, ByVal TmpFind As Boolean)
+    ''' <summary>
+    ''' The people who have a compensation row fill the list on the left; the toolbar starts on the
+    ''' first of them, or in its no-data state when there is none.
+    ''' </summary>
+    Private Sub frmCompensate_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+        Me.Top = 0
+        Me.Left = 0
+        Me.Dock = DockStyle.Fill
+        GetPerson()
+        BindingPerson()
+        FindPersonID(txtPersonID.Text)
+        ShowDetail()
+        If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+            ToolsBarADEEco(tlbMenubar, If(dsPerson.Tables("Person").Rows.Count = 0, mDBType.NODATA, mDBType.NORMAL))
+        Else
+            ToolsBarADE(tlbMenubar, If(dsPerson.Tables("Person").Rows.Count = 0, mDBType.NODATA, mDBType.NORMAL), CkAdd(21), CkEdit(21), CkDel(21))
+        End If
     End Sub
 
-    ' GetPerson's code is not in this source.
+    ''' <summary>
+    ''' Whether PRT_Compensate holds a row for the person in txtPersonID. The lookup is da's last
+    ''' select, so the da.Update of SaveData that follows writes the Compensate table to
+    ''' PRT_Compensate (Mydata builds its commands from the last select).
+    ''' </summary>
+    Private Function FindCompensate() As Boolean
+        sqlStr = "SELECT  *  FROM  PRT_Compensate  where PersonID=" & Val(txtPersonID.Text) & " "
+        Try
+            ds.Tables("FindCompensate").Clear()
+        Catch ex As Exception
+        End Try
+        da.GetDataset(ds, sqlStr, "FindCompensate")
+        Return ds.Tables("FindCompensate").Rows.Count > 0
+    End Function
+
+    ''' <summary>
+    ''' Looks the person up by code among the company's people and fills ID, name, salary and the
+    ''' years of service up to the chosen end date ("years/months/days"); ndr keeps the row, whose
+    ''' TypeProcessSalary the calculation reads. An unknown code empties the fields.
+    ''' </summary>
+    Private Sub FindPersonCode(ByVal PersonCode As String, ByRef TmpFind As Boolean)
+        Dim t As System.Data.DataTable = QueryTable("SELECT PNT_Person.PersonID,PNT_Person.PersonCode,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.FnameE,PNT_Person.LnameE," & _
+            "PNT_Person.Salary,PNT_Person.TypeProcessSalary, " & UserFunction & "date1(PNT_Person.StartDate, @EDate) AS YrService FROM PNT_Person " & _
+            "where (CompanyID IN(" & CompanyID & ")) and PersonCode = @PersonCode and " & WhereUser & " And ChkDeletePerson = 1 ", "@EDate", dtpEndDate.Value.Date, "@PersonCode", PersonCode)
+        TmpFind = t IsNot Nothing AndAlso t.Rows.Count > 0
+        If TmpFind = False Then
+            txtPersonID.Text = ""
+            txtName.Text = ""
+            txtSalary.Text = ""
+            txtYrservice.Text = ""
+            Exit Sub
+        End If
+        ndr = t.Select()
+        txtPersonID.Text = CStr(ndr(0)("PersonID"))
+        If Lang = "E" Then
+            txtName.Text = ndr(0)("FnameE") & "   " & ndr(0)("LnameE")
+        Else
+            txtName.Text = ndr(0)("FnameT") & "   " & ndr(0)("LnameT")
+        End If
+        txtSalary.Text = Val(ndr(0)("Salary") & "")
+        txtYrservice.Text = ndr(0)("YrService") & ""
+    End Sub
+
+    ''' <summary>
+    ''' The people who have a PRT_Compensate row, by code, into dsPerson's Person table and the list
+    ''' GridEX1 (grouping columns, SexID for the icon).
+    ''' </summary>
     Private Sub GetPerson()
+        sqlStr = "SELECT PNT_Person.PersonID, PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_Person.FnameE, PNT_Person.LnameE, " & _
+            "PNT_Person.PositionID, PNT_Person.Cmb1ID, PNT_Person.Cmb2ID, PNT_Person.Cmb3ID, PNT_Person.Cmb4ID, PNT_Person.Cmb5ID, PNT_Person.cmb6ID, PNT_Person.SexID " & _
+            "FROM PNT_Person INNER JOIN PRT_Compensate ON PNT_Person.PersonID = PRT_Compensate.PersonID where " & WhereUser & " and ChkDeletePerson=1 and (CompanyID IN(" & CompanyID & ")) " & _
+            "Order by PNT_Person.PersonCode"
+        Try
+            dsPerson.Tables("Person").Clear()
+        Catch ex As Exception
+        End Try
+        daPerson.GetDataset(dsPerson, sqlStr, "Person")
+        GridEX1.SetDataBinding(dsPerson, "Person")
     End Sub
 
     ''' <summary>
@@ -405,7 +471,11 @@ Partial Public Class frmCompensate
         Tmp.GroupInterval = Janus.Windows.GridEX.GroupInterval.Text
     End Sub
 
-    ' ShowDetailAdd's code is not in this source.
+    ''' <summary>
+    ''' After คำนวณ in add mode: the row InsertEMP has just made is loaded into the three grids and
+    ''' worked out as in edit mode.
+    ''' </summary>
     Private Sub ShowDetailAdd()
+        ShowDetailEdit()
     End Sub
 End Class

@@ -20,14 +20,14 @@ Partial Public Class frmCompensate
     Friend WithEvents gbDate As System.Windows.Forms.GroupBox
     Friend WithEvents Button2 As System.Windows.Forms.Button
 
-    Dim da As Mydata
-    Dim ds As DataSet
-    Dim daPerson As Mydata
-    Dim dsPerson As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+    Dim daPerson As New Mydata(adoConn)
+    Dim dsPerson As New DataSet
     Dim ndr() As DataRow
     Dim ChkCommand As String
     Dim TmpFind As Boolean
-    Dim dsConfigCPS As DataSet ' ตัวแทน config CPS 
+    Dim dsConfigCPS As New DataSet ' ตัวแทน config CPS 
     Dim drConfigCPS As DataRow ' ตัวแทน config CPS ของแถวที่เลือก
     Dim ClickSave As Boolean
     ' แสดงข้อมูล B3 G7 G8 G9 K1  
@@ -503,12 +503,22 @@ Partial Public Class frmCompensate
         txtPersonCode.DataBindings.Clear()
         txtPersonID.DataBindings.Clear()
 
-        txtPersonCode.DataBindings.Add("text", ds, "Person.PersonCode")
-        txtPersonID.DataBindings.Add("text", ds, "Person.PersonID")
+        txtPersonCode.DataBindings.Add("text", dsPerson, "Person.PersonCode")
+        txtPersonID.DataBindings.Add("text", dsPerson, "Person.PersonID")
 
     End Sub
 
-    ' chkIncomeFix_compensate's code is not in this source.
-    Private Sub chkIncomeFix_compensate(ByVal PersonID As String, ByVal IncomeFix_Compensate As Double)
+    ''' <summary>
+    ''' The person's fixed income (PRT_AmountFix) summed over the income items that the company's
+    ''' income settings mark as part of the compensation base (PR_ConfigIncome.Base_compensate);
+    ''' 0 when there is none.
+    ''' </summary>
+    Private Sub chkIncomeFix_compensate(ByVal PersonID As String, ByRef IncomeFix_Compensate As Double)
+        Dim t As System.Data.DataTable = QueryTable("SELECT SUM(PRT_AmountFix.AmountMoney) AS IncomeFix FROM PRT_AmountFix " & _
+            "INNER JOIN PNT_Person ON PRT_AmountFix.PersonID = PNT_Person.PersonID " & _
+            "INNER JOIN PR_ConfigIncome ON PRT_AmountFix.IncomeAuto = PR_ConfigIncome.IncomeAuto AND PR_ConfigIncome.ID_Company = PNT_Person.CompanyID " & _
+            "WHERE PRT_AmountFix.PersonID = @PersonID AND PR_ConfigIncome.Base_compensate = 1", "@PersonID", Val(PersonID))
+        IncomeFix_Compensate = 0
+        If t IsNot Nothing AndAlso t.Rows.Count > 0 Then IncomeFix_Compensate = Val(t.Rows(0)("IncomeFix") & "")
     End Sub
 End Class

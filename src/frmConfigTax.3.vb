@@ -193,7 +193,41 @@ Partial Public Class frmConfigTax
         End Try
     End Sub
 
-    ' UpdateConfigtax's code is not in this source.
+    ''' <summary>
+    ''' Copies the current company's first PR_ConfigTax row (brackets 1 to 10: from, to, percent,
+    ''' rate, step) onto the ticked company's brackets inside a transaction, as UpdateConfigReduce
+    ''' does for the deductions.
+    ''' </summary>
     Private Sub UpdateConfigtax()
+        Dim PayConfigTax As Integer
+        Dim Cols As New List(Of String)
+        For n As Integer = 1 To 10
+            Cols.AddRange(New String() {"TaxF" & n, "TaxT" & n, "TaxP" & n, "Tax" & n, "TaxStep" & n})
+        Next
+        Dim Origin As DataTable = QueryTable(" SELECT * From  PR_ConfigTax  Where id_company = @id_company ", "@id_company", CompanyID)
+        Try
+            PayConfigTax = GridEX4.GetValue("ID_Company")
+        Catch ex As Exception
+            PayConfigTax = CompanyID
+        End Try
+        If PayConfigTax = 0 Then PayConfigTax = CompanyID
+        Try
+            cExecute = New connExecute("")
+            cExecute.BeginTransaction()
+            cmdsqlStr = " Update PR_ConfigTax set " & String.Join(", ", Cols.Select(Function(c) c & " = ?")) & " where id_company = ?"
+            cExecute.sqlStr = cmdsqlStr
+            cExecute.cmdConnection()
+            cExecute.Transaction()
+            ' Null amounts are written as 0, as UpdateConfigReduce does. Without a source row,
+            ' Rows(0) throws and the catch rolls back.
+            For i As Integer = 0 To Cols.Count - 1
+                cExecute.sqlParameter_Value("@p" & (i + 1), "FL", Val(Origin.Rows(0)(Cols(i)) & ""))
+            Next
+            cExecute.sqlParameter_Value("@p" & (Cols.Count + 1), "NM", PayConfigTax)
+            cExecute.ExecuteNonQuery("")
+            cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+        End Try
     End Sub
 End Class
