@@ -12,14 +12,17 @@ Public Class BankDiskTests
                "FDecimal", hundredths, "FDot", "N", "FFormat", pad, "FDelimitd", "", "TypeYear", "C", "Near", near)
     End Sub
 
-    <Fact>
-    Public Sub Writing_the_bank_file_gives_header_detail_and_trailer_lines_of_the_format()
+    ''' <summary>The file takes the format's name, but for bank 067 (its code from the bank combo) BSDCR, company code, send date ddMMyy and _1.txt.</summary>
+    <Theory>
+    <InlineData("006", "BANKTEST.txt")>
+    <InlineData("067", "BSDCR_030226_1.txt")>
+    Public Sub Writing_the_bank_file_gives_header_detail_and_trailer_lines_of_the_format(ByVal bankCode As String, ByVal fileName As String)
         Dim folder As String = Path.Combine(Path.GetTempPath(), "bankdisk" & Guid.NewGuid().ToString("N").Substring(0, 8))
         Directory.CreateDirectory(folder)
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    SeedCompanySettings()
-                   Insert("PRM_BankName", "BankNameT", "ธนาคารทดสอบ", "BankNameE", "Test Bank", "BankName", "TB", "BankNameCode", "006", "BankNameType", "F")
+                   Insert("PRM_BankName", "BankNameT", "ธนาคารทดสอบ", "BankNameE", "Test Bank", "BankName", "TB", "BankNameCode", bankCode, "BankNameType", "F")
                    SeedEmployee("E001", 10000)
                    Execute("UPDATE PR_ConfigCompany SET AccountCom = @a, EntityID = @e", "@a", "9876543210", "@e", "0105500000001")
                    Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKTEST", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",
@@ -45,13 +48,14 @@ Public Class BankDiskTests
                                f.cmbMonth.SelectedIndex = 0
                                f.cmbPeriod.Text = "01"
                                f.Cal.Value = New Date(2026, 1, 31)
+                               f.cldSent.Value = New Date(2026, 2, 3)
                                f.btnOK.PerformClick()
                            End Sub)
                End Sub)
         Try
             ' The format's lines: header (H, company account, pay date), one detail (D, account, net pay
             ' 9,500.00 in satang, name) and trailer (T, staff count, total in satang).
-            Dim file As String = Path.Combine(folder, "BANKTEST.txt")
+            Dim file As String = Path.Combine(folder, fileName)
             Assert.True(IO.File.Exists(file), "no bank file; messages: " & String.Join(" / ", Messages))
             Assert.Equal({"H987654321031012026",
                           "D1234567890000000950000Somchai  Jaidee     ",

@@ -1,7 +1,8 @@
 ' Stand-in for Janus.Windows.GridEX.EditControls.MultiColumnCombo (Janus GridEX edit controls),
 ' built on a ComboBox. The list comes from DropDownList (a GridEXDropDown: DataSource/DataMember
 ' or SetDataBinding, DisplayMember, ValueMember); Value is the ValueMember field of the selected
-' row, bindable through DataBindings with ValueChanged. DropDownList.GetValue reads the selected row.
+' row, bindable through DataBindings with ValueChanged. DropDownList.GetValue reads the selected row;
+' DesignTimeLayout goes to DropDownList (GridEX.DesignTimeLayout).
 Namespace Janus.Windows.GridEX.EditControls
 
     Public Class MultiColumnCombo
@@ -114,7 +115,15 @@ Namespace Janus.Windows.GridEX.EditControls
             End Set
         End Property
 
+        ' The layout gives the DropDownList's columns (the "ColumnN" keys GetValue reads).
         Public Property DesignTimeLayout As GridEXLayout
+            Get
+                Return _list.DesignTimeLayout
+            End Get
+            Set(value As GridEXLayout)
+                _list.DesignTimeLayout = value
+            End Set
+        End Property
         Public ReadOnly Property ControlStyle As New EditorsControlStyle
         Public Property ImageVerticalAlignment As ImageVerticalAlignment
 
