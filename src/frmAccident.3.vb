@@ -198,6 +198,35 @@ Partial Public Class frmaccident
 
 #End Region
 #Region "Control Events"
+    ''' <summary>
+    ''' Makes the data objects, loads the person list with the selected person's accidents, and
+    ''' binds the controls. The relation lets a header's new AccidentID reach its instalments.
+    ''' </summary>
+    Private Sub frmaccident_Load(ByVal sender As Object, ByVal args As System.EventArgs) Handles MyBase.Load
+        Me.Left = 0
+        Me.Top = 0
+        ds = New DataSet
+        da = New Tiger.Mydata.Mydata(ds)
+        daPerson = New PayrollNet.DataClass.Mydata(adoConn)
+        daAccident = New PayrollNet.DataClass.Mydata(adoConn)
+        S_SetcutM = New Double(9) {}
+        S_SetcutR = New Double(9) {}
+        _CreateAdapter()
+        LoadNavigation()
+        _SetGrdNavigation()
+        CkloadData()
+        ds.Relations.Add("AccidentDetail", ds.Tables("PersonAccident").Columns("AccidentID"), ds.Tables("Accidentdetail").Columns("AccidentID"))
+        pos_na = CType(Me.BindingContext(ds, TableEnumeration.NA), CurrencyManager)
+        pos_nal = CType(Me.BindingContext(ds, TableEnumeration.NA_L), CurrencyManager)
+        pos_da = CType(Me.BindingContext(ds, TableEnumeration.DA), CurrencyManager)
+        pos_dald = CType(Me.BindingContext(ds, TableEnumeration.DA_LD), CurrencyManager)
+        AddHandler pos_na.PositionChanged, Sub(s As Object, ev As EventArgs) CkloadData()
+        AddHandler pos_nal.PositionChanged, Sub(s As Object, ev As EventArgs) CkloadData_Accident()
+        GridEX2.SetDataBinding(ds, TableEnumeration.NA_L)
+        SetDataBindings()
+        GroupBox1.Enabled = False
+        ModuleToolBar.ToolsBarADE(tlbMenubar, mDBType.NORMAL, CkAdd(128), CkEdit(128), CkDel(128))
+    End Sub
     Private Sub da_DataLoad_m_OnRowUpdated(ByVal sender As Object, ByVal args As Tiger.Mydata.OrmEventArgs) Handles da.m_OnRowUpdated
         ' sender carries the table name. After an insert, the database-assigned ID replaces the
         ' temporary key held in the local row.
@@ -284,15 +313,74 @@ Partial Public Class frmaccident
     End Sub
 #End Region
 
-    ' CmbDetail's code is not in this source.
+    ''' <summary>
+    ''' Builds CmbT and CmbE, the unit names after their labels and then the position, for the
+    ''' person with this code. With no such person both become empty.
+    ''' </summary>
     Private Sub CmbDetail(ByVal PersonCode As String)
+        sql = "SELECT PNM_Cmb1.Cmb1NameT, PNM_Cmb1.Cmb1NameE, PNM_Cmb2.Cmb2NameT, PNM_Cmb2.Cmb2NameE, " & _
+              "PNM_Cmb3.Cmb3NameT, PNM_Cmb3.Cmb3NameE, PNM_Cmb4.Cmb4NameT, PNM_Cmb4.Cmb4NameE, " & _
+              "PNM_Cmb5.Cmb5NameT, PNM_Cmb5.Cmb5NameE, PNM_Cmb6.Cmb6NameT, PNM_Cmb6.Cmb6NameE, " & _
+              "PNM_Position.PositionNameT, PNM_Position.PositionNameE " & _
+              "FROM PNT_Person LEFT OUTER JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN " & _
+              "PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN " & _
+              "PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN " & _
+              "PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN " & _
+              "PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN " & _
+              "PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN " & _
+              "PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID " & _
+              "where (CompanyID IN(" & CompanyID & ")) and PNT_Person.PersonCode=@PersonCode"
+        Dim dt As DataTable = PayrollNet.Module1.QueryTable(sql, "@PersonCode", PersonCode)
+        If dt Is Nothing OrElse dt.Rows.Count = 0 Then
+            CmbT = ""
+            CmbE = ""
+            Exit Sub
+        End If
+        With dt.Rows(0)
+            CmbT = LabelT(0) & " " & .Item("Cmb1NameT") & "," & LabelT(1) & " " & .Item("Cmb2NameT") _
+                    & "," & LabelT(2) & " " & .Item("Cmb3NameT") & "," & LabelT(3) & " " & .Item("Cmb4NameT") _
+                    & "," & LabelT(4) & " " & .Item("Cmb5NameT") _
+                    & "," & LabelT(5) & " " & .Item("Cmb6NameT") & ", ตำแหน่ง " & .Item("PositionNameT")
+            CmbE = LabelE(0) & " " & .Item("Cmb1NameE") & "," & LabelE(1) & " " & .Item("Cmb2NameE") _
+                    & "," & LabelE(2) & " " & .Item("Cmb3NameE") & "," & LabelE(3) & " " & .Item("Cmb4NameE") _
+                    & "," & LabelE(4) & " " & .Item("Cmb5NameE") _
+                    & "," & LabelE(5) & " " & .Item("Cmb6NameE") & ",Position  " & .Item("PositionNameE")
+        End With
     End Sub
 
-    ' SetDataBindings's code is not in this source.
+    ''' <summary>
+    ''' Binds the entry controls to the current PersonAccident row, in the columns Data_SaveEdit
+    ''' writes, and the instalment grid to Accidentdetail.
+    ''' </summary>
     Private Sub SetDataBindings()
+        For Each ctrl As Control In New Control() {ccbAccident, ccbSavedate, txtOrbor, txtCarcode, lblRemark, A, B, C, D, E, F, L}
+            ctrl.DataBindings.Clear()
+        Next
+        ccbAccident.DataBindings.Add("bindablevalue", ds, "PersonAccident.AccidentDate")
+        ccbSavedate.DataBindings.Add("bindablevalue", ds, "PersonAccident.SaveDate")
+        txtOrbor.DataBindings.Add("text", ds, "PersonAccident.OrborCode")
+        txtCarcode.DataBindings.Add("text", ds, "PersonAccident.CarCode")
+        lblRemark.DataBindings.Add("text", ds, "PersonAccident.Remark")
+        A.DataBindings.Add("text", ds, "PersonAccident.Repair")
+        B.DataBindings.Add("text", ds, "PersonAccident.glass")
+        C.DataBindings.Add("text", ds, "PersonAccident.spares")
+        D.DataBindings.Add("text", ds, "PersonAccident.Other")
+        E.DataBindings.Add("text", ds, "PersonAccident.TotalCostAccident")
+        F.DataBindings.Add("text", ds, "PersonAccident.Employer")
+        L.DataBindings.Add("text", ds, "PersonAccident.debtpaycash")
+        GridEX1.SetDataBinding(ds, "Accidentdetail")
     End Sub
 
-    ' getmaxno's code is not in this source.
+    ''' <summary>
+    ''' Loads the person's highest stored NO into the maxno table; no row when there is none.
+    ''' </summary>
     Private Sub getmaxno()
+        Try
+            ds.Tables("maxno").Clear()
+        Catch ex As Exception
+        End Try
+        Dim dt As DataTable = PayrollNet.Module1.QueryTable("select top 1 NO from PRT_Accident_SG where PersonID = @PersonID and NO is not null order by NO desc", "@PersonID", Val(txtPersonID.Text))
+        dt.TableName = "maxno"
+        ds.Merge(dt)
     End Sub
 End Class

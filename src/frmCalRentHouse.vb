@@ -502,11 +502,40 @@ Partial Public Class frmCalRentHouse
 
 #End Region
 
-    ' GetData's code is not in this source.
+    ''' <summary>
+    ''' Loads into GetPerson the people in scope whose salary changed between StartRec and
+    ''' EndRec, with the Cmb3ID and ChangeDate the processing reads and the amount already
+    ''' worked out for them.
+    ''' </summary>
     Private Sub GetData()
+        getwhere()
+        sqlStr = "select distinct PNT_Person.PersonID,PersonCode,FnameT,LnameT,InitialT+' '+FnameT+'   '+LnameT as nname,PNT_Person.Cmb3ID,PNT_ChangeSalary.ChangeDate,PNT_ChangeSalary.NewSalary,AmountMoney,StatusS"
+        sqlStr &= " from PNT_Person"
+        sqlStr &= " Left JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID"
+        sqlStr &= " INNER JOIN PNT_ChangeSalary ON PNT_Person.PersonID = PNT_ChangeSalary.PersonID"
+        sqlStr &= " Left Join PRT_TmpRentHouse on PNT_Person.PersonID = PRT_TmpRentHouse.PersonID"
+        sqlStr = sqlStr & sqlwhere & Wh & WhGroup
+        sqlStr &= " and ( ChangeDate  Between '" & ConvertDate(StartRec.Value) & "' And  '" & ConvertDate(EndRec.Value) & "' )"
+        sqlStr = sqlStr & " order by PNT_Person.PersonCode"
+        Try
+            ds.Tables("GetPerson").Clear()
+        Catch ex As Exception
+        End Try
+        daPerson.GetDataset(ds, sqlStr, "GetPerson")
     End Sub
 
-    ' getwhere's code is not in this source.
+    ''' <summary>
+    ''' Builds the shared filter: sqlwhere holds the user, company and active-person conditions,
+    ''' Wh the scope chosen in GroupBox3 (all, a unit range or a code range).
+    ''' </summary>
     Private Sub getwhere()
+        sqlwhere = " Where " & WhereUser & " and PNT_Person.Resignstatus=1 and PNT_Person.ChkDeletePerson=1 and (PNT_Person.CompanyID IN(" & CompanyID & "))"
+        Wh = " "
+        If rdb_Cm1.Checked = True AndAlso Val(mcc_SelectGroup.Value & "") > 0 Then
+            Wh = " and (PNT_Person.Cmb" & mcc_SelectGroup.Value & "ID between " & Val(mccS_Cm1.Value & "") & " and " & Val(mccE_Cm1.Value & "") & ") "
+        End If
+        If rdb_IDEmp.Checked = True Then
+            Wh = " and (PNT_Person.PersonCode between '" & Trim(mccS_Emp.Text & "").Replace("'", "''") & "' and '" & Trim(mccE_Emp.Text & "").Replace("'", "''") & "')  "
+        End If
     End Sub
 End Class

@@ -138,7 +138,27 @@ Partial Public Class frmEvp_Tscore
 
     End Sub
 
-    ' Load_DataOption's code is not in this source.
+    ''' <summary>
+    ''' Loads the evaluations still to choose from (not saved, ckSave not 1) under the same filter
+    ''' GetGrid2 built, into Navigation for grd_Detail. Its columns are those the move buttons copy
+    ''' into Getscore.
+    ''' </summary>
     Private Sub Load_DataOption()
+        If rdbScore.Checked = True Then
+            sqlStr = "SELECT  Finalpoint,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT, PNT_Person.LnameT,PNT_Person.PersonID,EVP_MainEvolution.mev_id,EVP_MainEvolution.Grade_Name,Memo_ " & _
+            "   FROM  PNM_Cmb1 INNER JOIN PNT_Person ON PNM_Cmb1.Cmb1ID = PNT_Person.Cmb1ID INNER JOIN PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID INNER JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID INNER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID INNER JOIN PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID INNER JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN EVP_MainEvolution ON PNT_Person.PersonID = EVP_MainEvolution.PersonID "
+            sqlStr = sqlStr & sqlwhere & wh & " and (ckSave = 0 or ckSave is null)  order by PNT_Person.PersonCode "
+        ElseIf rdbAverage.Checked = True Then
+            sqlStr = "SELECT  distinct  EVP_MainEvolution.Finalpoint,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT, PNT_Person.LnameT,PNT_Person.PersonID,EVP_MainEvolutionNutrix.Grade_Name,EVP_MainEvolutionNutrix.UseGrade,EVP_MainEvolutionNutrix.Memo_Grade" & _
+                           " FROM  PNM_Cmb1 INNER JOIN PNT_Person ON PNM_Cmb1.Cmb1ID = PNT_Person.Cmb1ID INNER JOIN PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID INNER JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID INNER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID INNER JOIN PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID INNER JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN EVP_MainEvolutionNutrix ON PNT_Person.PersonID = EVP_MainEvolutionNutrix.PersonID " & _
+                           "inner join EVP_MainEvolution on EVP_MainEvolutionNutrix.PersonID = EVP_MainEvolution.PersonID "
+            sqlStr = sqlStr & sqlwhere & wh & " and (EVP_MainEvolutionNutrix.cksave = 0 or EVP_MainEvolutionNutrix.cksave is null)     order by PNT_Person.PersonCode"
+        End If
+        Try
+            ds_Navigation.Tables("Navigation").Clear()
+        Catch ex As Exception
+        End Try
+        da.GetDataset(ds_Navigation, sqlStr, "Navigation")
+        grd_Detail.SetDataBinding(ds_Navigation, "Navigation")
     End Sub
 End Class

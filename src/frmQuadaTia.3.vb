@@ -1936,7 +1936,8 @@ Partial Public Class frmQuadaTia
 
     End Sub
 
-    ' Update_Allocate_Report's code is not in this source.
+    ' Update_Allocate_Report's code is not in this source. It writes PRT_Allocate_Report (one row
+    ' per cost and RType), and no code here says which RType each kind of cost takes.
     Private Sub Update_Allocate_Report()
     End Sub
 End Class

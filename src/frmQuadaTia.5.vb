@@ -202,11 +202,22 @@ Partial Public Class frmQuadaTia
         Return Convert.ToInt64(value, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    ' ClearTxt's code is not in this source.
+    ''' <summary>
+    ''' Empties every txt_ box of the allocation lines and their totals.
+    ''' </summary>
     Private Sub ClearTxt()
+        Dim boxes As New Stack(Of Control)(New Control() {Me})
+        While boxes.Count > 0
+            For Each c As Control In boxes.Pop().Controls
+                If TypeOf c Is TextBox AndAlso c.Name.StartsWith("txt_") Then c.Text = ""
+                boxes.Push(c)
+            Next
+        End While
     End Sub
 
-    ' ShowAfterProcess's code is not in this source.
+    ' ShowAfterProcess's code is not in this source. Its callers (the toolbar moves over dsLoad's
+    ' "Load" table and the slot deletes) imply it redisplays the current record, but that table is
+    ' filled nowhere here, so what it reads is not known.
     Private Sub ShowAfterProcess()
     End Sub
 End Class

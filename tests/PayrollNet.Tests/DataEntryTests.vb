@@ -1,0 +1,99 @@
+Imports System.Reflection
+
+''' <summary>
+''' Data-entry screens driven as a user does: the regular income adjustment (frmChangeAllw) and the
+''' accident record (frmaccident).
+''' </summary>
+Public Class DataEntryTests
+
+    ''' <summary>Types a person code and presses Enter in the code box.</summary>
+    Private Shared Sub EnterCode(ByVal box As TextBox, ByVal code As String)
+        box.Text = code
+        GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, New Object() {New KeyEventArgs(Keys.Enter)})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Picks a row of a multi-column combo and closes its list.</summary>
+    Private Shared Sub Pick(ByVal mcc As Janus.Windows.GridEX.EditControls.MultiColumnCombo, ByVal index As Integer)
+        Dim combo As ComboBox = mcc.Controls.OfType(Of ComboBox)().Single()
+        combo.SelectedIndex = index
+        GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(combo, New Object() {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
+    ' Regular income adjustment: a new monthly amount of a fixed income for period 1 is kept in the
+    ' history with the unit names of the person, and becomes the person's fixed amount.
+    <Fact>
+    Public Sub Income_adjustment_saves_the_history_and_the_fixed_amount()
+        Dim id As Integer, unitLine As String = ""
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 20000)
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A30", "IncomeCode", "A30", "IncomeType", "A",
+                                 "IncomeNameT", "ค่าตำแหน่ง", "IncomeNameE", "Position pay", "IncomeShow", 1, "IncomeTypeNum", 1,
+                                 "IncomeFix", 1, "IncomeCodeFix", "1")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem120.PerformClick()
+                               Dim f As frmChangeAllw = FMain.MdiChildren.OfType(Of frmChangeAllw)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EnterCode(f.txtPersonCode, "E001")
+                               unitLine = f.lblPersonData.Text
+                               Pick(f.cmbDetailName, 0)
+                               f.txtAllwNew.Text = "1500"
+                               f.chkP1.Checked = True
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.StartsWith(LabelT(0) & " ส่วนกลาง,", unitLine)
+        Assert.EndsWith(", ตำแหน่ง พนักงาน", unitLine)
+        Dim h As DataRow = Query("SELECT * FROM PRT_HistoryAllwance WHERE PersonID = @id", "@id", id).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("A30", h("IncomeAuto"))
+        Assert.Equal(1500.0, CDbl(h("AmountAllw")))
+        Assert.Equal("ส่วนกลาง", h("BCmb1NameT"))
+        Dim fix As DataRow = Query("SELECT * FROM PRT_AmountFix WHERE PersonID = @id", "@id", id).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal("A30", fix("IncomeAuto"))
+        Assert.Equal(1500.0, CDbl(fix("AmountMoney")))
+        Assert.True(CBool(fix("Period1")))
+    End Sub
+
+    ' Accident record: an accident of 3,000 baht repair, cut 1,000 a month by the cut table, is
+    ' saved with its number 1 for the person and three monthly instalments down to nothing.
+    <Fact>
+    Public Sub Accident_is_saved_with_its_instalments()
+        Dim id As Integer, unitLine As String = ""
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 20000)
+                   Execute("UPDATE PNT_Person SET BirthDate = @d WHERE PersonID = @id", "@d", New Date(1990, 1, 1), "@id", id)
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 5000, "CutMoney_Money", 1000)
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 2000)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem407.PerformClick()
+                               Dim f As frmaccident = FMain.MdiChildren.OfType(Of frmaccident)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EnterCode(f.txtPersonCode, "E001")
+                               unitLine = f.lblPersonData.Text
+                               f.ccbAccident.Value = New Date(2026, 3, 10)
+                               f.ccbSavedate.Value = New Date(2026, 3, 15)
+                               f.txtOrbor.Text = "OB1"
+                               f.txtCarcode.Text = "1กข 1234"
+                               f.A.Value = 3000
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.StartsWith(LabelT(0) & " ส่วนกลาง,", unitLine)
+        Dim h As DataRow = Query("SELECT * FROM PRT_Accident_SG WHERE Personid = @id", "@id", id).Rows.Cast(Of DataRow)().Single()
+        Assert.Equal(1, CInt(h("NO")))
+        Assert.Equal("1กข 1234", h("CarCode"))
+        Assert.Equal(3000.0, CDbl(h("TotalCostAccident")))
+        Dim d = Query("SELECT * FROM PRT_Accident_detail_SG WHERE AccidentID = @a ORDER BY Datepayment", "@a", h("AccidentID")).Rows.Cast(Of DataRow)().ToList()
+        Assert.Equal({2000.0, 1000.0, 0.0}, d.Select(Function(r) CDbl(r("DebtNet"))).ToArray())
+        Assert.Equal(New Date(2026, 4, 1), CDate(d(0)("Datepayment")))
+    End Sub
+
+End Class
