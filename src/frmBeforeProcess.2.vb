@@ -486,7 +486,36 @@ Partial Public Class frmBeforeProcess
 
     End Sub
 
-    ' ShowInDe's code is not in this source.
+    ''' <summary>
+    ''' Loads tab 2's per-period items of the shown employee for TYY, TMM and TPP: incomes (type A)
+    ''' into dsInDe and deductions (type E) into dsDe, both as table "Inde" with the amount each
+    ''' has in PRT_Amount; ckh 1 where a PRT_Amount row exists (UpdateData updates or deletes it),
+    ''' 0 where not (UpdateData inserts one).
+    ''' </summary>
     Private Sub ShowInDe()
+        GridEX3.DataSource = Nothing
+        GridEX5.DataSource = Nothing
+        If Val(tmpID & "") = 0 Then Exit Sub
+        sqlStr = "SELECT CASE WHEN PRT_Amount.PersonID IS NULL THEN 0 ELSE 1 END as ckh, PR_ConfigIncome.IncomeAuto, PR_ConfigIncome.IncomeCode, " & _
+                 IIf(Lang = "E", "PR_ConfigIncome.IncomeNameE", "PR_ConfigIncome.IncomeNameT") & " as IncomeName, PRT_Amount.AmountMoney " & _
+                 "FROM PR_ConfigIncome LEFT OUTER JOIN PRT_Amount ON PRT_Amount.IncomeAuto = PR_ConfigIncome.IncomeAuto and PRT_Amount.PersonID = @person " & _
+                 "and PRT_Amount.AmountPeriod = @period and PRT_Amount.AmountMonth = @month and PRT_Amount.AmountYear = @year " & _
+                 "WHERE PR_ConfigIncome.InComeShow=1 and PR_ConfigIncome.ID_Company = @company and PR_ConfigIncome.IncomeFix = 0 and PR_ConfigIncome.IncomeCodeFix='1' " & _
+                 "and PR_ConfigIncome.IncomeType = @type order by PR_ConfigIncome.IncomeCode"
+        Dim t As DataTable = QueryTable(sqlStr, "@person", Val(tmpID), "@period", TPP, "@month", TMM, "@year", TYY, "@company", CompanyID, "@type", "A")
+        If t Is Nothing Then Exit Sub
+        t.TableName = "Inde"
+        dsInDe = New DataSet
+        dsInDe.Tables.Add(t)
+        dvDataInDe.Table = t
+        GridEX3.SetDataBinding(dsInDe, "Inde")
+
+        t = QueryTable(sqlStr, "@person", Val(tmpID), "@period", TPP, "@month", TMM, "@year", TYY, "@company", CompanyID, "@type", "E")
+        If t Is Nothing Then Exit Sub
+        t.TableName = "Inde"
+        dsDe = New DataSet
+        dsDe.Tables.Add(t)
+        dvDataDe.Table = t
+        GridEX5.SetDataBinding(dsDe, "Inde")
     End Sub
 End Class

@@ -11,7 +11,7 @@ Partial Public Class frmBeforeProcess
 
     Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' Case numbers are the button's position plus one, so reordering toolbar buttons changes
-        ' which action runs. Positions 10 and 11 do nothing.
+        ' which action runs. Delete (3) and the separators (11, 12) do nothing.
         Select Case (tlbMenubar.Buttons.IndexOf(e.Button) + 1)
             Case 1 ' เริ่มรายการ
 
@@ -56,7 +56,7 @@ Partial Public Class frmBeforeProcess
                     End If
                 End If
 
-            Case 3 ' บันทึก/P10080913
+            Case 4 ' บันทึก/P10080913
                 ' Tabs 0 and 2 save through UpdateData. Any other tab saves through UpdateAfter
                 ' and then reloads with ShowAfterProcess.
                 If (TabControl1.SelectedIndex = 0 Or TabControl1.SelectedIndex = 2) Then
@@ -67,7 +67,7 @@ Partial Public Class frmBeforeProcess
                     Call ShowAfterProcess()
                 End If
 
-            Case 4 ' ยกเลิกรายการ
+            Case 5 ' ยกเลิกรายการ
                 If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
                     ModuleToolBar.ToolsBarADEEco(Me.tlbMenubar, mDBType.EditOnly)
                 Else
@@ -86,31 +86,31 @@ Partial Public Class frmBeforeProcess
                 GridEX5.Enabled = False
                 Call ShowAfterProcess()
 
-            Case 5 ' เรกคอร์ดแรก
+            Case 6 ' เรกคอร์ดแรก
                 ' Moving to another record clears the person filter, so the next Show is not
                 ' narrowed to one person.
                 dsLoad = daLoad.DS_MoveFirst(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
                 Call LoadData()
 
-            Case 6 ' เรกคอร์ดก่อน
+            Case 7 ' เรกคอร์ดก่อน
                 dsLoad = daLoad.DS_MovePervious(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
                 Call LoadData()
 
 
-            Case 7 ' เรกคอร์ดถัดไป
+            Case 8 ' เรกคอร์ดถัดไป
                 dsLoad = daLoad.DS_MoveNext(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
                 Call LoadData()
 
 
-            Case 8 ' เรกคอร์ดสุดท้าย
+            Case 9 ' เรกคอร์ดสุดท้าย
                 dsLoad = daLoad.DS_MoveLast(Me, dsLoad, "Load")
                 txtPersonCode.Text = ""
                 Call LoadData()
 
-            Case 9 ' ค้นหา
+            Case 10 ' ค้นหา
                 Dim frmSearchPerson As New frmSearchPerson
                 ' The search form reads ChkSearch and SearchValue, so both must be set before
                 ' ShowDialog.
@@ -121,7 +121,7 @@ Partial Public Class frmBeforeProcess
                 frmSearchPerson.ShowDialog()
 
 
-            Case 12 ' ปิด
+            Case 13 ' ปิด
                 Me.Close()
 
         End Select
@@ -315,7 +315,57 @@ Partial Public Class frmBeforeProcess
     End Sub
 #End Region
 
-    ' UpdateAfter's code is not in this source.
+    ''' <summary>
+    ''' Saves the amounts edited in the processed rows (GridAllow and GridExp) of the shown employee
+    ''' as PRT_Payment_Temp rows, which the next run of the period takes instead of its own amounts
+    ''' and which tab 3 lists: the new amount, the amount before the edit, who and when. One
+    ''' transaction covers both grids; a failure rolls it back and shows the error.
+    ''' </summary>
     Private Sub UpdateAfter()
+        GridAllow.UpdateData()
+        GridExp.UpdateData()
+        Dim rows As New List(Of DataRow)
+        For Each tb As DataTable In New DataTable() {dsProAllow.Tables("ProAllow"), dsProExp.Tables("ProExp")}
+            If tb Is Nothing Then Continue For
+            For Each r As DataRow In tb.Rows
+                If r.RowState = DataRowState.Modified Then rows.Add(r)
+            Next
+        Next
+        If rows.Count = 0 Then Exit Sub
+        cExecute = New connExecute("")
+        cExecute.BeginTransaction()
+        Try
+            For Each r As DataRow In rows
+                cExecute.sqlStr = "Delete PRT_Payment_Temp where PersonID=? and PayPeriod=? and PayMonth=? and PayYear=? and IncomeAuto=?"
+                cExecute.cmdConnection()
+                cExecute.sqlParameter_Value("@p1", "NM", r("PersonID"))
+                cExecute.sqlParameter_Value("@p2", "NV", r("PayPeriod"))
+                cExecute.sqlParameter_Value("@p3", "NV", r("PayMonth"))
+                cExecute.sqlParameter_Value("@p4", "NV", r("PayYear"))
+                cExecute.sqlParameter_Value("@p5", "NV", Trim(r("IncomeAuto")))
+                cExecute.Transaction()
+                cExecute.ExecuteNonQuery("")
+                cExecute.sqlStr = "Insert Into PRT_Payment_Temp (PersonID,PayPeriod,PayMonth,PayYear,IncomeAuto,Amount,Amountbefore,PersonEdit,ComName,EditDate) values (?,?,?,?,?,?,?,?,?,?)"
+                cExecute.cmdConnection()
+                cExecute.sqlParameter_Value("@p1", "NM", r("PersonID"))
+                cExecute.sqlParameter_Value("@p2", "NV", r("PayPeriod"))
+                cExecute.sqlParameter_Value("@p3", "NV", r("PayMonth"))
+                cExecute.sqlParameter_Value("@p4", "NV", r("PayYear"))
+                cExecute.sqlParameter_Value("@p5", "NV", Trim(r("IncomeAuto")))
+                cExecute.sqlParameter_Value("@p6", "DO", Val(r("Amount") & ""))
+                cExecute.sqlParameter_Value("@p7", "DO", Val(r("Amount", DataRowVersion.Original) & ""))
+                cExecute.sqlParameter_Value("@p8", "NV", UserName)
+                cExecute.sqlParameter_Value("@p9", "NV", ComName)
+                cExecute.sqlParameter_Value("@p10", "D", Now)
+                cExecute.Transaction()
+                cExecute.ExecuteNonQuery("")
+            Next
+            cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+            MsgBox(Err.Description)
+            Exit Sub
+        End Try
+        MessageBox.Show(Tmsg.บันทึกข้อมูลเรียบร้อย, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
     End Sub
 End Class

@@ -350,11 +350,54 @@ Partial Public Class frmBeforeProcess
     Private Sub cmbGroup_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
     End Sub
 
-    ' ShowAfterProcess_Temp's code is not in this source.
+    ''' <summary>
+    ''' Tab 3: the amounts of the shown employee and period edited after the run (PRT_Payment_Temp),
+    ''' incomes (types A and Z) in GridEX7 and deductions (type E) in GridEX6, with the same totals
+    ''' as tab 1 takes from PRT_Payment: A21, A22 and A0 apart, the other incomes and the
+    ''' deductions summed.
+    ''' </summary>
     Private Sub ShowAfterProcess_Temp()
+        Me.GridEX7.DataSource = Nothing
+        Me.GridEX6.DataSource = Nothing
+        sqlStr = "SELECT PRT_Payment_Temp.PersonID, PRT_Payment_Temp.PayPeriod, PRT_Payment_Temp.PayMonth, PRT_Payment_Temp.PayYear, PRT_Payment_Temp.IncomeAuto, " & _
+                 "PRT_Payment_Temp.Amount, PRT_Payment_Temp.Amountbefore, PRT_Payment_Temp.PersonEdit, PRT_Payment_Temp.ComName, PRT_Payment_Temp.EditDate, " & _
+                 "PR_ConfigIncome.IncomeCode, " & IIf(Lang = "E", "PR_ConfigIncome.IncomeNameE", "PR_ConfigIncome.IncomeNameT") & " as IncomeName, PR_ConfigIncome.IncomeType " & _
+                 "FROM PRT_Payment_Temp INNER JOIN PR_ConfigIncome ON PRT_Payment_Temp.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _
+                 "WHERE PR_ConfigIncome.ID_Company = @company and PRT_Payment_Temp.PersonID = @person " & _
+                 "and PRT_Payment_Temp.PayYear + PRT_Payment_Temp.PayMonth + PRT_Payment_Temp.PayPeriod = @period order by PR_ConfigIncome.IncomeCode"
+        Dim t As DataTable = QueryTable(sqlStr, "@company", CompanyID, "@person", Val(tmpID & ""), "@period", TmpPeriod)
+        If t Is Nothing Then Exit Sub
+        dvProAllow_Temp = New DataView(t, "IncomeType='A' or IncomeType='Z'", "", DataViewRowState.CurrentRows)
+        dsProAllow_Temp = New DataSet
+        dsProAllow_Temp.Tables.Add(dvProAllow_Temp.ToTable("ProAllow_Temp"))
+        Me.GridEX7.SetDataBinding(dsProAllow_Temp, "ProAllow_Temp")
+        dvProExp_Temp = New DataView(t, "IncomeType='E'", "", DataViewRowState.CurrentRows)
+        dsProExp_Temp = New DataSet
+        dsProExp_Temp.Tables.Add(dvProExp_Temp.ToTable("ProExp_Temp"))
+        Me.GridEX6.SetDataBinding(dsProExp_Temp, "ProExp_Temp")
+
+        Dim tb As DataTable = dsProAllow_Temp.Tables("ProAllow_Temp")
+        Me.txtSSFCom_Temp.Text = Val(tb.Compute("Sum(Amount)", "IncomeAuto='A21'") & "")
+        Me.txtPFCom_Temp.Text = Val(tb.Compute("Sum(Amount)", "IncomeAuto='A22'") & "")
+        Me.txtTotal_Temp.Text = Val(tb.Compute("Sum(Amount)", "IncomeAuto='A0'") & "")
+        Me.txtSumAllow_Temp.Text = Format(Val(tb.Compute("Sum(Amount)", "IncomeAuto<>'A21' and IncomeAuto<>'A22' and IncomeAuto<>'A0'") & ""), "#0.00")
+        Me.txtSumExp_Temp.Text = Format(Val(dsProExp_Temp.Tables("ProExp_Temp").Compute("Sum(Amount)", "") & ""), "#0.00")
     End Sub
 
-    ' ShowSettingOT's code is not in this source.
+    ''' <summary>
+    ''' The OT rates the run takes for the shown employee, in the "from the settings" box: OT1 to
+    ''' OT5 of the company settings (PR_ConfigCompany), OT6 of the employee's pay data (PRT_DataPay).
+    ''' </summary>
     Private Sub ShowSettingOT()
+        Dim t As DataTable = QueryTable("select OT1, OT2, OT3, OT4, OT5 from PR_ConfigCompany where ID_Company = @company", "@company", CompanyID)
+        If t IsNot Nothing AndAlso t.Rows.Count > 0 Then
+            Me.txtOT1.Text = t.Rows(0)("OT1") & ""
+            Me.TxtOT2.Text = t.Rows(0)("OT2") & ""
+            Me.TxtOT3.Text = t.Rows(0)("OT3") & ""
+            Me.TxtOT4.Text = t.Rows(0)("OT4") & ""
+            Me.TxtOT5.Text = t.Rows(0)("OT5") & ""
+        End If
+        t = QueryTable("select OT6 from PRT_DataPay where PersonID = @person", "@person", Val(tmpID & ""))
+        If t IsNot Nothing AndAlso t.Rows.Count > 0 Then Me.TxtOT6.Text = t.Rows(0)("OT6") & ""
     End Sub
 End Class

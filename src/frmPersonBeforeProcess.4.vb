@@ -234,7 +234,28 @@ Partial Public Class frmPersonBeforeProcess
         End If
     End Function
 
-    ' GetPersonAllowExp's code is not in this source.
+    ''' <summary>
+    ''' Fills ds2 "PaymentAllow" with the per-period amounts (PRT_Amount) of the selected employee,
+    ''' with the same item types, year choice and sort as GetPersonBeforeProcess.
+    ''' </summary>
     Private Sub GetPersonAllowExp()
+        sqlStr = "select PRT_Amount.PersonID, AmountYear, AmountMonth, AmountPeriod, PRT_Amount.incomeAuto, PR_ConfigIncome.incomeNameT, PR_ConfigIncome.incomeNameE, AmountMoney, incometype" & _
+                 " from PRT_Amount inner join PR_ConfigIncome on PR_ConfigIncome.incomeAuto = PRT_Amount.incomeAuto" & _
+                 " where PRT_Amount.PersonID = @person and AmountMoney <> 0 and PR_ConfigIncome.ID_Company = @company"
+        If ChkCust = "outsource" Then
+            sqlStr &= " and incometype in('A','E','Z') and PR_ConfigIncome.incomeauto<>'A0'"
+        Else
+            sqlStr &= " and incometype in('A','E')"
+        End If
+        If RadioButton1.Checked = False Then sqlStr &= " and AmountYear = @year"
+        sqlStr &= " order by AmountYear, AmountMonth, AmountPeriod"
+        Dim t As DataTable = QueryTable(sqlStr, "@person", Val(da.DS_GetColum(Me, ds, "PersonID", "Person") & ""), "@company", CompanyID, "@year", cmbYear.Text)
+        If t Is Nothing Then Exit Sub
+        Try
+            ds2.Tables.Remove("PaymentAllow")
+        Catch ex As Exception
+        End Try
+        t.TableName = "PaymentAllow"
+        ds2.Tables.Add(t)
     End Sub
 End Class
