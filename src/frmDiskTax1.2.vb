@@ -18,25 +18,23 @@ Partial Public Class frmDiskTax1
     Dim TmpPerson As String
 
     ''' <summary>
-    ''' Index 0 holds the person count and index 1 the persons done so far. The array must hold at
-    ''' least three elements before this form runs.
+    ''' Index 0 holds the person count and index 1 the persons done so far.
     ''' </summary>
-    Dim PgBar() As Long
+    Dim PgBar(2) As Long
 
     ''' <summary>
-    ''' These adapters and datasets are used here without New, so they must exist before btnOK_Click
-    ''' runs.
+    ''' Created with the form (as in frmDiskTax3): this form has no Load of its own to create them.
     ''' </summary>
-    Dim daPersonEmp As Mydata
-    Dim dsPersonEmp As DataSet
-    Dim daPersonCode As Mydata
-    Dim dsPersonCode As DataSet
-    Dim daEmpTaxCom As Mydata
-    Dim dsEmpTaxCom As DataSet
-    Dim daEmpTaxCPS As Mydata
-    Dim dsEmpTaxCPS As DataSet
-    Dim daEmpTax As Mydata
-    Dim dsEmpTax As DataSet
+    Dim daPersonEmp As New Mydata(adoConn)
+    Dim dsPersonEmp As New DataSet
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim dsPersonCode As New DataSet
+    Dim daEmpTaxCom As New Mydata(adoConn)
+    Dim dsEmpTaxCom As New DataSet
+    Dim daEmpTaxCPS As New Mydata(adoConn)
+    Dim dsEmpTaxCPS As New DataSet
+    Dim daEmpTax As New Mydata(adoConn)
+    Dim dsEmpTax As New DataSet
 
     Dim dr As DataRow
     Dim TM As String

@@ -201,7 +201,7 @@ Partial Public Class frmDiskTax1
             If Not IsDBNull(ds.Tables("Entity").Rows(0)("EntityID")) Then
                 txtTaxIDCom.Text = ds.Tables("Entity").Rows(0)("EntityID")
             Else
-                If Val(ds.Tables("Entity").Rows(0)("EntityID")) = 0 Then
+                If Val(ds.Tables("Entity").Rows(0)("EntityID") & "") = 0 Then
                     MsgBox("กรุณาใส่เลขทะเบียนนิติบุคคล13หลักที่หน้าตั้งค่าบริษัท")
                 Else
 

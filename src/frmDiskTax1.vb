@@ -6,8 +6,8 @@ Partial Public Class frmDiskTax1
     Inherits System.Windows.Forms.Form
 
     Dim TmpNation As String
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
 
     Friend WithEvents cmbLimit2 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents cmbLimit1 As Janus.Windows.GridEX.EditControls.MultiColumnCombo

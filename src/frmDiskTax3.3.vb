@@ -10,7 +10,7 @@ Partial Public Class frmDiskTax3
     Dim TmpNation As String
     Dim TotalIncShow, TotalTaxShow, TotalEmpShow As Double
     Dim TmpPerson As String
-    Dim PgBar() As Long
+    Dim PgBar(2) As Long
     Dim daPersonEmp As New Mydata(adoConn)
     Dim dsPersonEmp As New DataSet
     Dim daPersonCode As New Mydata(adoConn)

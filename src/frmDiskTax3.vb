@@ -649,13 +649,26 @@ Partial Public Class frmDiskTax3
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
-    Friend WithEvents chk4020 As System.Windows.Forms.CheckBox
-    Friend WithEvents chkSumTaxEmp As System.Windows.Forms.CheckBox
+    ' This form has neither box, so both stand unticked: WritetoText reads them on every run.
+    Friend WithEvents chk4020 As New System.Windows.Forms.CheckBox
+    Friend WithEvents chkSumTaxEmp As New System.Windows.Forms.CheckBox
 
     Dim myText As String
     Dim Addr3, Addr4, Addr5 As String
     Dim dvPersonCode_D As DataView
-    ' The code of this member is not in this source.
+    ''' <summary>
+    ''' PrepareDetailData for a PersonCode row summed by IdentityID. That row holds only the sums,
+    ''' section, names and TaxID; nationality, address and TaxMode come from dvPersonCode_D(0), the
+    ''' highest PersonID with this IdentityID (PersonCode_D is filled ordered by PersonID Desc).
+    ''' </summary>
     Private Sub PrepareDetailData_NewALL()
+        Dim drSum As DataRow = drWrite
+        drWrite = dvPersonCode_D.Table.NewRow()
+        drWrite.ItemArray = dvPersonCode_D(0).Row.ItemArray
+        For Each TmpCol As String In New String() {"IncTax", "IDAllwSect", "IdentityID", "InitialT", "FnameT", "LnameT", "InitialE", "FnameE", "LnameE", "TaxID"}
+            drWrite(TmpCol) = drSum(TmpCol)
+        Next
+        PrepareDetailData()
+        drWrite = drSum
     End Sub
 End Class

@@ -176,7 +176,34 @@ Partial Public Class frmKTB_Check
     End Sub
 
 
-    ' The code of this member is not in this source.
+    ''' <summary>
+    ''' WhGroup limits the chosen group (cmbGroup2) to the code range cmbLimit21 to cmbLimit22, and
+    ''' WhGroup2 limits PersonCode to cmbPerson11 (alone: exact) or cmbPerson11 to cmbPerson22.
+    ''' Both start with "and", as PRT_Payment and PRT_PaymentM append them after their WHERE.
+    ''' </summary>
     Private Sub whereG(ByRef WhGroup As String, ByRef WhGroup2 As String)
+        WhGroup = ""
+        WhGroup2 = ""
+        If Trim(cmbGroup2.Text) <> "" And Trim(cmbLimit21.Text) <> "" And Trim(cmbLimit22.Text) <> "" Then
+            Dim L1 As String = Replace(cmbLimit21.Value & "", "'", "''")
+            Dim L2 As String = Replace(cmbLimit22.Value & "", "'", "''")
+            Select Case cmbGroup2.Value
+                Case 1 : WhGroup = " and PNM_cmb1.cmb1Code >= '" & L1 & "' and PNM_cmb1.cmb1Code <= '" & L2 & "' "
+                Case 2 : WhGroup = " and PNM_cmb2.cmb2Code >= '" & L1 & "' and PNM_cmb2.cmb2Code <= '" & L2 & "' "
+                Case 3 : WhGroup = " and PNM_cmb3.cmb3Code >= '" & L1 & "' and PNM_cmb3.cmb3Code <= '" & L2 & "' "
+                Case 4 : WhGroup = " and PNM_cmb4.cmb4Code >= '" & L1 & "' and PNM_cmb4.cmb4Code <= '" & L2 & "' "
+                Case 5 : WhGroup = " and PNM_cmb5.cmb5Code >= '" & L1 & "' and PNM_cmb5.cmb5Code <= '" & L2 & "' "
+                Case 6 : WhGroup = " and PNM_cmb6.cmb6Code >= '" & L1 & "' and PNM_cmb6.cmb6Code <= '" & L2 & "' "
+                Case 7 : WhGroup = " and PNM_Position.PositionCode >= '" & L1 & "' and PNM_Position.PositionCode <= '" & L2 & "' "
+                Case 8 : WhGroup = " and PNM_Level.LevelCode >= '" & L1 & "' and PNM_Level.LevelCode <= '" & L2 & "' "
+                Case 9 : WhGroup = " and PNM_Contract.ContractID >= '" & L1 & "' and PNM_Contract.ContractID <= '" & L2 & "' "
+                Case 10 : WhGroup = " and PNM_EmpType.EmpTypeCode >= '" & L1 & "' and PNM_EmpType.EmpTypeCode <= '" & L2 & "' "
+            End Select
+        End If
+        If Trim(cmbPerson11.Text) <> "" And Trim(cmbPerson22.Text) = "" Then
+            WhGroup2 = " and PNT_Person.PersonCode = '" & Replace(cmbPerson11.Text, "'", "''") & "' "
+        ElseIf Trim(cmbPerson11.Text) <> "" And Trim(cmbPerson22.Text) <> "" Then
+            WhGroup2 = " and PNT_Person.PersonCode >= '" & Replace(cmbPerson11.Text, "'", "''") & "' and PNT_Person.PersonCode <= '" & Replace(cmbPerson22.Text, "'", "''") & "' "
+        End If
     End Sub
 End Class

@@ -308,7 +308,27 @@ Partial Public Class frmPayback
         Return value.Replace("'", "''")
     End Function
 
-    ' InsertData's code is not in this source.
+    ''' <summary>
+    ''' Adds the PRT_TmpPayback row of a person who has none for this year, month, period and
+    ''' company, then lets UpdateData work out and write its figures.
+    ''' </summary>
     Private Sub InsertData(ByVal drr As DataRow)
+        cExecute = New connExecute("")
+        cExecute.sqlStr = " insert into PRT_TmpPayback (Personid, Paybackyear, PaybackMonth, PaybackPeriod, CompanyID, UserSave, DateSave) values (?,?,?,?,?,?,?) "
+        cExecute.cmdConnection()
+        cExecute.sqlParameter_Value("@p1", "NM", drr("PersonId"))
+        cExecute.sqlParameter_Value("@p2", "C", TYY)
+        cExecute.sqlParameter_Value("@p3", "C", TMM)
+        cExecute.sqlParameter_Value("@p4", "C", TPP)
+        cExecute.sqlParameter_Value("@p5", "NM", CompanyID)
+        cExecute.sqlParameter_Value("@p6", "C", UserName)
+        cExecute.sqlParameter_Value("@p7", "D", Now())
+        Try
+            cExecute.ExecuteNonQuery("")
+        Catch ex As Exception
+            MsgBox(" error at personcode " & drr("PersonCode") & vbNewLine & ex.Message)
+            Exit Sub
+        End Try
+        UpdateData(drr)
     End Sub
 End Class

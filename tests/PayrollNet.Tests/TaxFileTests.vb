@@ -1,0 +1,49 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The PND.1A e-filing file of frmDiskTax1 (menu MenuItem38, ChkForm "tax1a"), after a January 2026
+''' run of two employee records that share one national ID (SeedEmployee gives both the same).
+''' </summary>
+Public Class TaxFileTests
+
+    ' Internet layout with "รวม" ticked (shown by double-clicking Label14) and zero lines left out:
+    ' the records of one national ID add up to a single line of 23 fields: SEQ, company IDs, card
+    ' ID, names and address of the newest record, month 00, Buddhist year, income code 1 (section
+    ' 4010), pay date, the summed salary and tax, tax mode P = 1.
+    <Fact>
+    Public Sub Annual_file_sums_the_records_of_one_national_id_into_one_line()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Dim tax As Double
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+                   Execute("UPDATE PR_ConfigCompany SET EntityID = '0105555555555'")
+                   Dim first As Integer = SeedEmployee("E001", 30000)
+                   Dim second As Integer = SeedEmployee("E002", 20000)
+                   Execute("UPDATE PNT_Person SET CurrentAddress = '9 ถนนหลวง', CurrentPostID = '10200' WHERE PersonID = @p", "@p", second)
+                   RunPayroll("2026", 1, "01")
+                   tax = Payment(first, "2026", "01", "01")("E5") + Payment(second, "2026", "01", "01")("E5")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem38.PerformClick()
+                               Dim f As frmDiskTax1 = FMain.MdiChildren.OfType(Of frmDiskTax1)().Last()
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.dtpPayDate.Value = New Date(2026, 1, 31)
+                               f.rbNet.Checked = True
+                               GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Label14, {EventArgs.Empty})
+                               f.chkSumTaxEmp.Checked = True
+                               f.chkNoZero.Checked = True
+                               f.txtDrive.Text = dir
+                               f.txtFileName.Text = "PND1A.txt"
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim lines As String() = File.ReadAllLines(dir & "PND1A.txt", Text.Encoding.Default)
+        Assert.Equal(1, lines.Length)
+        Assert.True(tax > 0)
+        Assert.Equal("00|00001|0000000000000|0105555555555||1234567890123|0000000000|นาย|สมชาย|ใจดี|9 ถนนหลวง||||10200|00|2569|1|31012569|0.00|50000.00|" & Format(tax, "#0.00") & "|1", lines(0))
+    End Sub
+
+End Class
