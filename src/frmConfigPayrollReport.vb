@@ -672,7 +672,78 @@ Partial Public Class frmConfigPayrollReport
         Call ShowData(CountList)
     End Sub
 
-    ' ShowData's code is not in this source.
+    ''' <summary>
+    ''' Fills the screen from the saved layout whose ReportCode matches txtReportCode: names, combos,
+    ''' the forty column captions, and in Write the items of the column chosen by ColName. GridEX1
+    ''' keeps the items not chosen for that column.
+    ''' </summary>
     Private Sub ShowData(ByVal CountList As Integer)
+        If txtReportCode.Text = "" Then Exit Sub
+        Try
+            ds.Tables("Write").Clear()
+        Catch ex As Exception
+        End Try
+        ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+        If ndr.Length = 0 Then Exit Sub
+        ' Field and FieldE are joined into one IN list, or FieldE is used alone when Field is empty.
+        ColumnName = ndr(0)("Column" & ColName & "Field") & ""
+        If ColumnName <> "" Then
+            If (ndr(0)("Column" & ColName & "FieldE") & "").Trim() <> "" Then ColumnName = ColumnName & "," & ndr(0)("Column" & ColName & "FieldE")
+        Else
+            ColumnName = ndr(0)("Column" & ColName & "FieldE") & ""
+        End If
+        txtReportNameT.Text = ndr(0)("ReportNameT") & ""
+        txtReportNameE.Text = ndr(0)("ReportNameE") & ""
+        txtColumnNameT.Text = ndr(0)("Column" & ColName & "NameT") & ""
+        txtColumnNameE.Text = ndr(0)("Column" & ColName & "NameE") & ""
+        If ChkCust = "soldato" Then
+            txtReportNameO.Text = ndr(0)("ReportNameO") & ""
+            txtColumnNameO.Text = ndr(0)("Column" & ColName & "NameO") & ""
+        End If
+        ComboBox1.SelectedIndex = ndr(0)("ReportType")
+        ComboBox2.SelectedIndex = ndr(0)("PeperType")
+        ComboBox3.SelectedIndex = ndr(0)("nLine")
+        If Ck_TypeProgram_Eco = 3 Then
+            Try
+                chkDefault.Checked = (ndr(0)("chkDefault") & "").Trim()
+            Catch ex As Exception
+                chkDefault.Checked = False
+            End Try
+        End If
+        ' Column11 to Column120 label RadioButton1 to RadioButton20; Column21 to Column220 label
+        ' RadioButton40 down to RadioButton21. A null name keeps the default caption.
+        Dim Group1() As RadioButton = {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5, RadioButton6, RadioButton7, RadioButton8, RadioButton9, RadioButton10,
+                                       RadioButton11, RadioButton12, RadioButton13, RadioButton14, RadioButton15, RadioButton16, RadioButton17, RadioButton18, RadioButton19, RadioButton20}
+        Dim Group2() As RadioButton = {RadioButton40, RadioButton39, RadioButton38, RadioButton37, RadioButton36, RadioButton35, RadioButton34, RadioButton33, RadioButton32, RadioButton31,
+                                       RadioButton30, RadioButton29, RadioButton28, RadioButton27, RadioButton26, RadioButton25, RadioButton24, RadioButton23, RadioButton22, RadioButton21}
+        Dim NameLang As String = If(Lang = "E", "NameE", "NameT")
+        SetDefault()
+        For i As Integer = 1 To 20
+            If Not IsDBNull(ndr(0)("Column1" & i & NameLang)) Then Group1(i - 1).Text = ndr(0)("Column1" & i & NameLang)
+            If Not IsDBNull(ndr(0)("Column2" & i & NameLang)) Then Group2(i - 1).Text = ndr(0)("Column2" & i & NameLang)
+        Next
+        ' With no items in the column, the whole list is offered again.
+        If ColumnName = "" Then
+            GetIncome()
+            Exit Sub
+        End If
+        ' The IN list is the saved Field text, already a quoted SQL list, so it stays in the text.
+        Dim dtShow As DataTable = Module1.QueryTable("select * from PR_ConfigIncome where IncomeAuto IN(" & ColumnName & ") and ID_Company = @CompanyID order by IncomeType,IncomeID", "@CompanyID", CompanyID)
+        GetDesGrid()
+        If dtShow Is Nothing Then Exit Sub
+        For Each r As DataRow In dtShow.Rows
+            dr = ds.Tables("Write").NewRow
+            dr("IncomeAuto") = r("IncomeAuto")
+            dr("IncomeType") = r("IncomeType")
+            If ChkCust = "soldato" Then
+                dr("IncomeNameT") = r("IncomeNameT")
+                dr("IncomeNameO") = r("IncomeNameO")
+            ElseIf Lang = "E" Then
+                dr("IncomeNameE") = r("IncomeNameE")
+            Else
+                dr("IncomeNameT") = r("IncomeNameT")
+            End If
+            ds.Tables("Write").Rows.Add(dr)
+        Next
     End Sub
 End Class

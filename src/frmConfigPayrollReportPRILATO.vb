@@ -185,11 +185,36 @@ Partial Public Class frmConfigPayrollReportPRILATO
         End If
     End Sub
 
-    ' GetDesGrid's code is not in this source.
+    ''' <summary>
+    ''' Lists in GridEX1 this company's shown items that are not in ColumnName, the chosen column's
+    ''' items. With an empty list there is no NOT IN() to build, so nothing is reloaded.
+    ''' </summary>
     Private Sub GetDesGrid()
+        If ColumnName = "" Then Exit Sub
+        ' ColumnName is the saved, already quoted IN list; the company goes in as a parameter.
+        LoadIncome("select * from PR_ConfigIncome where IncomeAuto Not IN(" & ColumnName & ") and IncomeShow= 1 and ID_Company = @CompanyID Order by IncomeType,IncomeID")
     End Sub
 
-    ' GetIncome's code is not in this source.
+    ''' <summary>
+    ''' Lists in GridEX1 every item of this company flagged IncomeShow=1, by IncomeType and IncomeID.
+    ''' </summary>
     Private Sub GetIncome()
+        LoadIncome("select * from PR_ConfigIncome where IncomeShow=1 and ID_Company = @CompanyID order by IncomeType,IncomeID ")
+    End Sub
+
+    ''' <summary>
+    ''' Refills the Income table from sqlIncome (its one parameter is @CompanyID) and binds GridEX1.
+    ''' </summary>
+    Private Sub LoadIncome(ByVal sqlIncome As String)
+        Try
+            ds.Tables("Income").Clear()
+        Catch ex As Exception
+        End Try
+        Dim dtIncome As DataTable = Module1.QueryTable(sqlIncome, "@CompanyID", CompanyID)
+        If dtIncome IsNot Nothing Then
+            dtIncome.TableName = "Income"
+            ds.Merge(dtIncome)
+        End If
+        GridEX1.SetDataBinding(ds, "Income")
     End Sub
 End Class

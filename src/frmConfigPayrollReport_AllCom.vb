@@ -395,19 +395,61 @@ Partial Public Class frmConfigPayrollReport_AllCom
         End If
     End Sub
 
-    ' GetConfig's code is not in this source.
+    ''' <summary>
+    ''' Reloads the saved layouts into Config through daConfig, whose Update later saves or deletes
+    ''' them: every company's layouts when chkAllcom, else the current company's.
+    ''' </summary>
     Private Sub GetConfig()
+        Try
+            ds.Tables("Config").Clear()
+        Catch ex As Exception
+
+        End Try
+        ' daConfig.Update rebuilds its commands from this text, so it stays a plain select, with the
+        ' numeric CompanyID in the text as in the other report setting screens.
+        sql = "select * from PRT_ConfigPayrollReport"
+        If Not chkAllcom Then sql = sql & " where CompanyID = " & ModulClass.CompanyID
+        daConfig.GetDataset(ds, sql, "Config")
     End Sub
 
-    ' GetIncome's code is not in this source.
+    ''' <summary>
+    ''' Lists in GridEX1 the shared items (IncomeCodeFix = '1') of every company with the company's
+    ''' name, as GetDesGrid does without a chosen list.
+    ''' </summary>
     Private Sub GetIncome()
+        Try
+            ds.Tables("Income").Clear()
+        Catch ex As Exception
+
+        End Try
+        sql = "select * from PR_ConfigIncome LEFT OUTER JOIN " & _
+        " COM_Company ON PR_ConfigIncome.ID_Company = COM_Company.ID_Company" & _
+        " where IncomeShow= 1  and IncomeCodeFix='1' Order by IncomeType,IncomeID"
+        da.GetDataset(ds, sql, "Income")
+        GridEX1.SetDataBinding(ds, "Income")
     End Sub
 
-    ' GetIncomeDefault's code is not in this source.
+    ''' <summary>
+    ''' Lists in GridEX1 the current company's shown items, as GetDesGridDefault does without a
+    ''' chosen list.
+    ''' </summary>
     Private Sub GetIncomeDefault()
+        Try
+            ds.Tables("Income").Clear()
+        Catch ex As Exception
+
+        End Try
+        Dim dtIncome As DataTable = Module1.QueryTable("select * from PR_ConfigIncome where IncomeShow= 1 and ID_Company = @CompanyID Order by IncomeType,IncomeID", "@CompanyID", ModulClass.CompanyID)
+        If dtIncome IsNot Nothing Then
+            dtIncome.TableName = "Income"
+            ds.Merge(dtIncome)
+        End If
+        GridEX1.SetDataBinding(ds, "Income")
     End Sub
 
-    ' ShowData's code is not in this source.
+    ' ShowData's code is not in this source, nor is this screen's set-up (a Load that makes ds, da and
+    ' daConfig, the Write table, and a ColName set by the column buttons), so which column it shows
+    ' and where its items go cannot be told.
     Private Sub ShowData(ByVal CountList As Integer)
     End Sub
 End Class

@@ -1060,7 +1060,23 @@ Partial Public Class frmConfigSLip
 
     End Sub
 
-    ' GetDesGrid's code is not in this source.
+    ''' <summary>
+    ''' Lists in GridEX1 this company's shown items that are not in ColumnName, the chosen column's
+    ''' items. With an empty list there is no NOT IN() to build, so nothing is reloaded.
+    ''' </summary>
     Private Sub GetDesGrid()
+        If ColumnName = "" Then Exit Sub
+        Try
+            ds.Tables("Income").Clear()
+        Catch ex As Exception
+
+        End Try
+        ' ColumnName is the saved, already quoted IN list; the company goes in as a parameter.
+        Dim dtIncome As DataTable = Module1.QueryTable("select * from PR_ConfigIncome where IncomeAuto Not IN(" & ColumnName & ") and IncomeShow= 1 and ID_Company = @CompanyID Order by IncomeType,IncomeID", "@CompanyID", CompanyID)
+        If dtIncome IsNot Nothing Then
+            dtIncome.TableName = "Income"
+            ds.Merge(dtIncome)
+        End If
+        GridEX1.SetDataBinding(ds, "Income")
     End Sub
 End Class

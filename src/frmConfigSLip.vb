@@ -10,6 +10,8 @@ Partial Public Class frmConfigSLip
 
     Private Sub frmConfigSlip_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ComboBox1.SelectedIndex = 1
+        ' Layouts are read by the global ReportType, which the menu does not set: slips are type 1.
+        ReportType = "1"
         ComboBox2.SelectedIndex = 0
         ComboBox3.SelectedIndex = 0
         TmpReportID = 0

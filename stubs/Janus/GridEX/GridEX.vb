@@ -206,7 +206,9 @@ Namespace Janus.Windows.GridEX
         Private Function FieldOf(column As Object) As String
             If TypeOf column Is GridEXColumn Then Return DirectCast(column, GridEXColumn).DataMember
             If TypeOf column Is String Then Return _root.Columns.Lookup(CStr(column)).DataMember
-            Return _root.Columns.Lookup("Column" & CInt(column)).DataMember
+            Dim n = CInt(column)
+            If n >= 0 AndAlso n < _root.Columns.List.Count AndAlso _root.Columns.List(n).DataMember <> "" Then Return _root.Columns.List(n).DataMember
+            Return _root.Columns.Lookup("Column" & n).DataMember
         End Function
 
         Public Sub SetValue(column As Object, value As Object)
