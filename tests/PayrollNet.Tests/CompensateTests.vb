@@ -49,11 +49,9 @@ Public Class CompensateTests
         Assert.Equal("R", r("TypeCompensate") & "")
         Assert.Equal(New Date(2026, 1, 1), CDate(r("EDate")).Date)
         Assert.Equal({1000.0, 240, 240000, 0, 240000, 240000}, {"G31", "G32", "G33", "G34", "G35", "G9"}.Select(Function(c) CDbl(r(c))).ToArray())
-        ' KH6 = 42,000 + 5 % of (KH2 − 42,000); K3 = 240,000 − KH6; K4 = 10 % of K3 above 150,000.
-        Dim kh6 As Double = 42000 + 0.05 * (CDbl(r("KH2")) - 42000)
-        Assert.Equal(Math.Round(kh6), CDbl(r("KH6")))
-        Assert.Equal(Math.Round(240000 - kh6), CDbl(r("K3")))
-        Assert.Equal(Math.Round(Math.Max(0, 240000 - kh6 - 150000) * 0.1), CDbl(r("K4")))
+        ' With G6 left empty the code takes KH2 from G5 (240,000), read by position in the G card's
+        ' columns; KH6 = 42,000 + 5 % of (240,000 − 42,000); K3 = 240,000 − KH6; K4 = 10 % of K3 above 150,000.
+        Assert.Equal({240000.0, 51900, 188100, 3810}, {"KH2", "KH6", "K3", "K4"}.Select(Function(c) CDbl(r(c))).ToArray())
     End Sub
 
 End Class

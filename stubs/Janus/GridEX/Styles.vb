@@ -59,9 +59,10 @@ Namespace Janus.Windows.GridEX
         Public Property LayoutString As String
         Public ReadOnly Property LayoutReferences As New Janus.Windows.Common.Layouts.JanusLayoutReferenceCollection
 
-        ' Puts the layout's columns and drop-down fields on a grid (nothing without a layout string).
+        ' Puts the layout's columns and drop-down fields on a grid (nothing without a layout string
+        ' of the format above: the grid then takes its columns from the bound table).
         Friend Sub Apply(columns As GridEXColumnCollection, dropDowns As GridEXDropDownCollection)
-            If String.IsNullOrEmpty(LayoutString) Then Return
+            If String.IsNullOrEmpty(LayoutString) OrElse Not LayoutString.StartsWith("<Layout>") Then Return
             Dim doc As New XmlDocument
             doc.LoadXml(LayoutString)
             For Each d As XmlElement In doc.DocumentElement.SelectNodes("DropDown")
