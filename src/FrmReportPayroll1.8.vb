@@ -118,7 +118,7 @@ Partial Public Class FrmReportPayroll1
         Me.XtraProgressBar1.Visible = False
     End Sub
 
-    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollPerInout.
+    ' The per-report query of this screen: its code is not in this source.
     Public Function GetQuery(ByVal TmpRptName As String, ByVal TmpWh As String) As String
     End Function
 End Class
