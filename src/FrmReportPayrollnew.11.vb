@@ -157,7 +157,7 @@ Partial Public Class FrmReportPayrollnew
 
     End Sub
 
-    ' Members this part uses whose own copy is not in the source, taken from FrmReportPayrollPerInout.
+    ' The per-report query of this screen: its code is not in this source.
     Public Function GetQuery(ByVal TmpRptName As String, ByVal TmpWh As String) As String
     End Function
 End Class
