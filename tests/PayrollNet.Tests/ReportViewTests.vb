@@ -119,4 +119,46 @@ Public Class ReportViewTests
         End Using
     End Sub
 
+    ' Job 66 with the employee-type list (a tick box per type): E001 is monthly (รายเดือน), E002
+    ' daily (รายวัน), both fund members; with only รายวัน ticked the file has E002 alone.
+    <Fact>
+    Public Sub Provident_fund_file_lists_only_the_ticked_employee_type()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       Processed(True)
+                       Insert("PNM_EmpType", "EmpTypeCode", "D", "EmpTypeNameT", "รายวัน", "EmpTypeNameE", "Daily")
+                       Dim daily As Object = Query("SELECT EmpTypeID FROM PNM_EmpType WHERE EmpTypeCode = 'D'").Rows(0)(0)
+                       Dim id As Integer = SeedEmployee("E002", 20000)
+                       Execute("UPDATE PNT_Person SET EmpTypeID = @t WHERE PersonID = @p", "@t", daily, "@p", id)
+                       Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+                       RunPayroll("2026", 1, "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem139.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem139.PerformClick()
+                                   Dim f As frmDiskPFTMB = FMain.MdiChildren.OfType(Of frmDiskPFTMB)().Last()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.txtCoCode.Text = "C01"
+                                   ' The user clicks the tick box of the รายวัน row.
+                                   Dim grid As DataGridView = f.GridEX1.Controls.OfType(Of DataGridView)().First()
+                                   Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "รายวัน")
+                                   grid.CurrentCell = row.Cells(0)
+                                   GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, row.Index)})
+                                   f.btnOK.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Dim files As String() = If(Directory.Exists(dir), Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using book As New ClosedXML.Excel.XLWorkbook(files(0))
+            Dim codes As String() = book.Worksheet(1).RowsUsed().Select(Function(r) r.Cell(3).GetString().TrimStart("'"c)).Where(Function(c) c.StartsWith("E0")).ToArray()
+            Assert.Equal({"E002"}, codes)
+        End Using
+    End Sub
+
 End Class

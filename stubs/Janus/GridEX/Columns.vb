@@ -2,7 +2,8 @@
 ' collection. A grid with a layout string (Styles.vb) has the layout's columns, which binding
 ' keeps. Without one a column comes from the bound table (RetrieveStructure or automatically on
 ' binding) or is made when the code first names it: by index (key "ColumnN") or by key. A key
-' "ColumnN" that names no column and no field means the table's field N.
+' "ColumnN" that names no column and no field means the table's field N. A layout column with no
+' DataMember is unbound: it keeps one value per data row (a tick box when its ColumnType is CheckBox).
 Imports System.Text.RegularExpressions
 
 Namespace Janus.Windows.GridEX
@@ -20,6 +21,9 @@ Namespace Janus.Windows.GridEX
         Friend Implicit As Boolean
         ' From the layout: the drop-down whose display text the column shows.
         Friend DropDown As GridEXDropDown
+        ' From the layout. A layout column with no field is unbound: it keeps a value per data row.
+        Friend InLayout As Boolean
+        Friend ReadOnly Values As New Dictionary(Of DataRow, Object)
         Private _dataMember As String = ""
         Private _caption As String = ""
         Private _visible As Boolean = True
@@ -114,6 +118,19 @@ Namespace Janus.Windows.GridEX
             End Get
         End Property
 
+        Friend ReadOnly Property Unbound As Boolean
+            Get
+                Return InLayout AndAlso _dataMember = ""
+            End Get
+        End Property
+
+        ' The unbound value of a data row (Nothing when none was set).
+        Friend Function ValueOf(row As DataRowView) As Object
+            Dim v As Object = Nothing
+            If row IsNot Nothing Then Values.TryGetValue(row.Row, v)
+            Return v
+        End Function
+
         Public Property Selectable As Boolean = True
         Public Property AggregateFunction As AggregateFunction
         Public Property ColumnType As ColumnType
@@ -183,7 +200,7 @@ Namespace Janus.Windows.GridEX
         ' for "ColumnN", its field N.
         Friend Function Lookup(key As String) As GridEXColumn
             Dim c = Find(key)
-            If c IsNot Nothing AndAlso c.DataMember <> "" Then Return c
+            If c IsNot Nothing AndAlso (c.DataMember <> "" OrElse c.Unbound) Then Return c
             Dim m = ColumnN.Match(If(key, ""))
             If m.Success AndAlso CInt(m.Groups(1).Value) < _list.Count AndAlso _list(CInt(m.Groups(1).Value)).DataMember <> "" Then Return _list(CInt(m.Groups(1).Value))
             Dim table = If(Owner Is Nothing, Nothing, Owner.BoundTable())

@@ -44,6 +44,7 @@ Namespace Janus.Windows.GridEX
 
     Public Enum ColumnType
         Text = 0
+        CheckBox = 1
     End Enum
 
     Public Enum ButtonAppearance

@@ -5,7 +5,8 @@
 ' Row formatting comes from the FormattingRow event and the RootTable's format conditions.
 ' With TotalRow on, a bar under the grid shows the sums of the columns whose AggregateFunction is
 ' Sum. Groups and card view are accepted and not shown. Columns and drop-downs come from the
-' DesignTimeLayout's string where the form has one (this stand-in's own format, Styles.vb).
+' DesignTimeLayout's string where the form has one (this stand-in's own format, Styles.vb); its
+' unbound columns keep their values here per data row (GetValue/SetValue, a tick box the user sets).
 Imports System.ComponentModel
 
 Namespace Janus.Windows.GridEX
@@ -34,6 +35,7 @@ Namespace Janus.Windows.GridEX
         Private _alternatingColors As Boolean
         Private _gridLineColor As Color = Color.Empty
         Private _totalRow As InheritableBoolean = InheritableBoolean.Default
+        Private _pushing As Boolean
         Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
 
         ' The DataGridView underneath; clears the per-paint row formatting before each paint.
@@ -125,6 +127,9 @@ Namespace Janus.Windows.GridEX
 
         Private Sub Rebind()
             _grid.DataSource = Nothing
+            For Each c In _root.Columns.List
+                c.Values.Clear()
+            Next
             _root.Columns.Fill(BoundTable())
             ' A DataSet table that isn't there (yet) shows no rows instead of failing.
             If Manager() IsNot Nothing Then
@@ -199,7 +204,31 @@ Namespace Janus.Windows.GridEX
         End Function
 
         Public Function GetValue(column As Object) As Object
-            Return DataHelp.ValueOf(CurrentRowView(), FieldOf(column))
+            Dim u = UnboundColumn(column)
+            If u Is Nothing Then Return DataHelp.ValueOf(CurrentRowView(), FieldOf(column))
+            ' A tick the user is still making in the current cell counts.
+            If _grid.IsCurrentCellInEditMode Then _grid.EndEdit()
+            Return u.ValueOf(CurrentRowView())
+        End Function
+
+        ' The unbound column (Columns.vb) a column given as GridEXColumn, index or key means, else Nothing.
+        Private Function UnboundColumn(column As Object) As GridEXColumn
+            Dim c = TryCast(column, GridEXColumn)
+            If TypeOf column Is String Then
+                c = _root.Columns.Find(CStr(column))
+            ElseIf c Is Nothing Then
+                Dim n = CInt(column)
+                If n >= 0 AndAlso n < _root.Columns.List.Count Then c = _root.Columns.List(n)
+            End If
+            Return If(c IsNot Nothing AndAlso c.Unbound, c, Nothing)
+        End Function
+
+        ' The unbound column shown in the DataGridView's column of that index, else Nothing.
+        Private Function UnboundAt(viewIndex As Integer) As GridEXColumn
+            For Each c In _root.Columns.List
+                If c.Unbound AndAlso c.ViewColumn IsNot Nothing AndAlso c.ViewColumn.Index = viewIndex Then Return c
+            Next
+            Return Nothing
         End Function
 
         ' The field behind a column given as GridEXColumn, index, key, field name or "ColumnN".
@@ -213,6 +242,23 @@ Namespace Janus.Windows.GridEX
 
         Public Sub SetValue(column As Object, value As Object)
             Dim row = CurrentRowView()
+            Dim u = UnboundColumn(column)
+            If u IsNot Nothing Then
+                If row Is Nothing Then Return
+                u.Values(row.Row) = value
+                ' The shown cell keeps a copy of what was last put in it: put the new value there too.
+                For Each r As DataGridViewRow In _grid.Rows
+                    Dim v = TryCast(r.DataBoundItem, DataRowView)
+                    If v Is Nothing OrElse v.Row IsNot row.Row OrElse u.ViewColumn Is Nothing Then Continue For
+                    _pushing = True
+                    Try
+                        r.Cells(u.ViewColumn.Index).Value = value
+                    Finally
+                        _pushing = False
+                    End Try
+                Next
+                Return
+            End If
             Dim field = FieldOf(column)
             If row Is Nothing OrElse field = "" OrElse Not row.DataView.Table.Columns.Contains(field) Then Return
             row(field) = If(value, DBNull.Value)
@@ -358,7 +404,7 @@ Namespace Janus.Windows.GridEX
         Private Sub ColumnChanged(c As GridEXColumn) Implements IColumnOwner.ColumnChanged
             If c.Owner IsNot _root.Columns Then Return
             If c.ViewColumn Is Nothing Then
-                c.ViewColumn = New DataGridViewTextBoxColumn()
+                c.ViewColumn = If(c.ColumnType = ColumnType.CheckBox, New DataGridViewCheckBoxColumn(), DirectCast(New DataGridViewTextBoxColumn(), DataGridViewColumn))
                 c.ViewColumn.Name = c.Key
                 c.ViewColumn.SortMode = If(AutomaticSort, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
                 _grid.Columns.Add(c.ViewColumn)
@@ -480,9 +526,20 @@ Namespace Janus.Windows.GridEX
 
         Private Sub Grid_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles _grid.CellValueChanged
             If e.RowIndex < 0 OrElse e.ColumnIndex < 0 Then Return
+            Dim u = UnboundAt(e.ColumnIndex)
+            Dim row = If(u Is Nothing, Nothing, TryCast(_grid.Rows(e.RowIndex).DataBoundItem, DataRowView))
+            If row IsNot Nothing Then u.Values(row.Row) = _grid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
+            If _pushing Then Return
             For Each c In _root.Columns.List
                 If c.ViewColumn IsNot Nothing AndAlso c.ViewColumn.Index = e.ColumnIndex Then RaiseEvent CellUpdated(Me, New ColumnActionEventArgs(c))
             Next
+        End Sub
+
+        ' An unbound cell the DataGridView holds no value for shows the kept one.
+        Private Sub Grid_CellValueNeeded(sender As Object, e As DataGridViewCellValueEventArgs) Handles _grid.CellValueNeeded
+            Dim u = UnboundAt(e.ColumnIndex)
+            If u Is Nothing OrElse e.RowIndex < 0 OrElse e.RowIndex >= _grid.Rows.Count Then Return
+            e.Value = u.ValueOf(TryCast(_grid.Rows(e.RowIndex).DataBoundItem, DataRowView))
         End Sub
 
         Private Sub Grid_DoubleClick(sender As Object, e As EventArgs) Handles _grid.DoubleClick

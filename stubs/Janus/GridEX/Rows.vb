@@ -73,7 +73,7 @@ Namespace Janus.Windows.GridEX
                 Dim cell As GridEXCell = Nothing
                 If Not Cells.TryGetValue(key, cell) Then
                     Dim col = _row.Table.Columns.Lookup(key)
-                    cell = New GridEXCell(col, DataHelp.ValueOf(_row.DataRow, col.DataMember))
+                    cell = New GridEXCell(col, If(col.Unbound, col.ValueOf(_row.DataRow), DataHelp.ValueOf(_row.DataRow, col.DataMember)))
                     Cells(key) = cell
                 End If
                 Return cell

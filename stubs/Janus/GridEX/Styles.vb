@@ -6,10 +6,13 @@
 '     <DropDown Index="0" ValueMember="CurrencyID" DisplayMember="CurrencyNameE" />
 '     <Column Key="IncomeNameT" DataMember="IncomeNameT" Caption="Name" Width="150" />
 '     <Column Key="Typecur" DataMember="Typecur" Visible="False" DropDown="0" />
+'     <Column Key="Pick" ColumnType="CheckBox" />
 '   </Layout>
 ' Columns are the grid's RootTable columns in order (binding keeps them, as on a designed grid);
 ' a DropDown gives the value and display fields of the grid's DropDowns(Index), and a column's
-' DropDown shows that drop-down's display text for its value. No layout string: nothing changes.
+' DropDown shows that drop-down's display text for its value. A column without DataMember is
+' unbound (a value per data row, kept until the grid is rebound); ColumnType="CheckBox" shows it
+' as a tick box. No layout string: nothing changes.
 Imports System.Xml
 Namespace Janus.Windows.GridEX
 
@@ -76,6 +79,8 @@ Namespace Janus.Windows.GridEX
                 col.Visible = c.GetAttribute("Visible") <> "False"
                 If c.HasAttribute("Width") Then col.Width = CInt(c.GetAttribute("Width"))
                 If c.HasAttribute("DropDown") Then col.DropDown = dropDowns(CInt(c.GetAttribute("DropDown")))
+                If c.HasAttribute("ColumnType") Then col.ColumnType = CType([Enum].Parse(GetType(ColumnType), c.GetAttribute("ColumnType")), ColumnType)
+                col.InLayout = True
                 columns.AddColumn(col)
             Next
             columns.FromLayout = True
