@@ -646,7 +646,14 @@ Partial Public Class frmChangeAllw
     ''' person with this code. With no such person both become empty.
     ''' </summary>
     Private Sub CmbDetail(ByVal PersonCode As String)
-        sql = "SELECT PNM_Cmb1.Cmb1NameT, PNM_Cmb1.Cmb1NameE, PNM_Cmb2.Cmb2NameT, PNM_Cmb2.Cmb2NameE, " & _
+        UnitLine(PersonCode, CmbT, CmbE)
+    End Sub
+
+    ''' <summary>
+    ''' CmbDetail's unit line for any screen (the accident and allocation screens use it too).
+    ''' </summary>
+    Friend Shared Sub UnitLine(ByVal PersonCode As String, ByRef CmbT As String, ByRef CmbE As String)
+        Dim sql As String = "SELECT PNM_Cmb1.Cmb1NameT, PNM_Cmb1.Cmb1NameE, PNM_Cmb2.Cmb2NameT, PNM_Cmb2.Cmb2NameE, " & _
               "PNM_Cmb3.Cmb3NameT, PNM_Cmb3.Cmb3NameE, PNM_Cmb4.Cmb4NameT, PNM_Cmb4.Cmb4NameE, " & _
               "PNM_Cmb5.Cmb5NameT, PNM_Cmb5.Cmb5NameE, PNM_Cmb6.Cmb6NameT, PNM_Cmb6.Cmb6NameE, " & _
               "PNM_Position.PositionNameT, PNM_Position.PositionNameE " & _

@@ -248,34 +248,7 @@ Partial Public Class frmQuadaTia
     ''' person with this code. With no such person both become empty.
     ''' </summary>
     Private Sub CmbDetail(ByVal PersonCode As String)
-        sql = "SELECT PNM_Cmb1.Cmb1NameT, PNM_Cmb1.Cmb1NameE, PNM_Cmb2.Cmb2NameT, PNM_Cmb2.Cmb2NameE, " & _
-              "PNM_Cmb3.Cmb3NameT, PNM_Cmb3.Cmb3NameE, PNM_Cmb4.Cmb4NameT, PNM_Cmb4.Cmb4NameE, " & _
-              "PNM_Cmb5.Cmb5NameT, PNM_Cmb5.Cmb5NameE, PNM_Cmb6.Cmb6NameT, PNM_Cmb6.Cmb6NameE, " & _
-              "PNM_Position.PositionNameT, PNM_Position.PositionNameE " & _
-              "FROM PNT_Person LEFT OUTER JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN " & _
-              "PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN " & _
-              "PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN " & _
-              "PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN " & _
-              "PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN " & _
-              "PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN " & _
-              "PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID " & _
-              "where (CompanyID IN(" & CompanyID & ")) and PNT_Person.PersonCode=@PersonCode"
-        Dim dt As DataTable = Module1.QueryTable(sql, "@PersonCode", PersonCode)
-        If dt Is Nothing OrElse dt.Rows.Count = 0 Then
-            CmbT = ""
-            CmbE = ""
-            Exit Sub
-        End If
-        With dt.Rows(0)
-            CmbT = LabelT(0) & " " & .Item("Cmb1NameT") & "," & LabelT(1) & " " & .Item("Cmb2NameT") _
-                    & "," & LabelT(2) & " " & .Item("Cmb3NameT") & "," & LabelT(3) & " " & .Item("Cmb4NameT") _
-                    & "," & LabelT(4) & " " & .Item("Cmb5NameT") _
-                    & "," & LabelT(5) & " " & .Item("Cmb6NameT") & ", ตำแหน่ง " & .Item("PositionNameT")
-            CmbE = LabelE(0) & " " & .Item("Cmb1NameE") & "," & LabelE(1) & " " & .Item("Cmb2NameE") _
-                    & "," & LabelE(2) & " " & .Item("Cmb3NameE") & "," & LabelE(3) & " " & .Item("Cmb4NameE") _
-                    & "," & LabelE(4) & " " & .Item("Cmb5NameE") _
-                    & "," & LabelE(5) & " " & .Item("Cmb6NameE") & ",Position  " & .Item("PositionNameE")
-        End With
+        frmChangeAllw.UnitLine(PersonCode, CmbT, CmbE)
     End Sub
 
     ''' <summary>
