@@ -109,6 +109,10 @@ Partial Public Class frmDiskTax1
         ' TmpNation is appended as is, so it must be empty or begin with " and".
         WhGroup = WhGroup & TmpNation
     End Sub
+    Private Sub frmDiskTax1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        GetMaster.GetEmpType(ds, da)
+        GridEX1.DataSource = ds.Tables("EmpType")
+    End Sub
     ''' <summary>
     ''' Tmpsql must end in a WHERE clause, because " and PersonID=..." is appended to it for each
     ''' person.

@@ -46,4 +46,43 @@ Public Class TaxFileTests
         Assert.Equal("00|00001|0000000000000|0105555555555||1234567890123|0000000000|นาย|สมชาย|ใจดี|9 ถนนหลวง||||10200|00|2569|1|31012569|0.00|50000.00|" & Format(tax, "#0.00") & "|1", lines(0))
     End Sub
 
+    ' The employee-type list (a tick box per type): E001 is monthly, E002 daily (รายวัน) with its own
+    ' national ID; with only รายวัน ticked the file has E002's line alone (its 20,000 salary).
+    <Fact>
+    Public Sub Annual_file_lists_only_the_ticked_employee_type()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+                   Insert("PNM_EmpType", "EmpTypeCode", "D", "EmpTypeNameT", "รายวัน", "EmpTypeNameE", "Daily")
+                   SeedEmployee("E001", 30000)
+                   Dim second As Integer = SeedEmployee("E002", 20000)
+                   Execute("UPDATE PNT_Person SET IdentityID = '3210987654321', EmpTypeID = (SELECT EmpTypeID FROM PNM_EmpType WHERE EmpTypeCode = 'D') WHERE PersonID = @p", "@p", second)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem38.PerformClick()
+                               Dim f As frmDiskTax1 = FMain.MdiChildren.OfType(Of frmDiskTax1)().Last()
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.dtpPayDate.Value = New Date(2026, 1, 31)
+                               f.rbNet.Checked = True
+                               GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.Label14, {EventArgs.Empty})
+                               f.chkSumTaxEmp.Checked = True
+                               f.chkNoZero.Checked = True
+                               ' The user clicks the tick box of the รายวัน row.
+                               Dim grid As DataGridView = f.GridEX1.Controls.OfType(Of DataGridView)().First()
+                               Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(1).Value) = "รายวัน")
+                               grid.CurrentCell = row.Cells(0)
+                               GetType(DataGridView).GetMethod("OnCellContentClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(0, row.Index)})
+                               f.txtDrive.Text = dir
+                               f.txtFileName.Text = "PND1A.txt"
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim fields As String() = File.ReadAllLines(dir & "PND1A.txt", Text.Encoding.Default).Single().Split("|"c)
+        Assert.Equal("3210987654321", fields(5))
+        Assert.Equal("20000.00", fields(20))
+    End Sub
+
 End Class
