@@ -23,6 +23,36 @@ Partial Public Class frmExportAllowExpEmp
 #End Region
 
     ''' <summary>
+    ''' Creates what the handlers read: the export's adapters and data sets (filled by Button8),
+    ''' the employees to pick from (Person, GridEX1), the empty list of the chosen ones (Write,
+    ''' GridEX2, with the AmountMoney that Button1 writes) and the periods of cbbPeriod.
+    ''' </summary>
+    Private Sub frmExportAllowExpEmp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        daAllwFix = New Mydata(adoConn) : dsAllwFix = New DataSet
+        daPersoncode = New Mydata(adoConn) : dsPersoncode = New DataSet
+        daAllwName = New Mydata(adoConn) : dsAllwName = New DataSet
+        daSPName = New Mydata(adoConn) : dsSPName = New DataSet
+        ds = New DataSet
+        Dim person As DataTable = Module1.QueryTable(" SELECT DISTINCT PNT_Person.PersonID, PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_Person.FnameE, PNT_Person.LnameE " & _
+            " FROM PRT_DataPay INNER JOIN PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID LEFT OUTER JOIN PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID " & _
+            " LEFT OUTER JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID " & _
+            " LEFT OUTER JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID " & _
+            " LEFT OUTER JOIN PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID where " & WhereUser & WherePersonStatus1 & WhereCompany & " order by PersonCode")
+        person.TableName = "Person"
+        ds.Tables.Add(person)
+        Dim write As DataTable = person.Clone()
+        write.TableName = "Write"
+        write.Columns.Add("AmountMoney", GetType(Double))
+        ds.Tables.Add(write)
+        GridEX1.SetDataBinding(ds, "Person")
+        GridEX2.SetDataBinding(ds, "Write")
+        Module1.ComboPayroll.GetPeriod(ds, daSPName)
+        For Each row As DataRow In ds.Tables("Period").Rows
+            cbbPeriod.Items.Add(row("SetPeriodPeriod") & "")
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Copies the current GridEX1 employee into the Write table and removes it from GridEX1. If
     ''' that PersonID is already in Write, a message is shown and both grids stay unchanged.
     ''' </summary>

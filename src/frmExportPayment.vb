@@ -22,6 +22,41 @@ Partial Public Class frmExportPayment
     Private dr, ndr() As DataRow
     Private wh As String
 
+    ''' <summary>
+    ''' Creates what the handlers read: da/ds (Person filled by Button3), the empty list of the
+    ''' chosen employees (Write, GridEX2), the export's adapters and data sets (filled by Button8),
+    ''' the months of mccMonth/MccMonth2 (ID 1 to 12) and the criteria of mcctblLabel in the order
+    ''' of Button3's cases: 0 all, 1 to 6 the grouping levels, 7 position, 8 employee type, 9 ChkNation.
+    ''' </summary>
+    Private Sub frmExportPayment_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn) : ds = New DataSet
+        daAllwFix = New Mydata(adoConn) : dsAllwFix = New DataSet
+        daPersoncode = New Mydata(adoConn) : dsPersoncode = New DataSet
+        daAllwName = New Mydata(adoConn) : dsAllwName = New DataSet
+        daSPName = New Mydata(adoConn) : dsSPName = New DataSet
+        daPersonExcel = New Mydata(adoConn) : dsPersonExcel = New DataSet
+        daIncomeConfig = New Mydata(adoConn) : dsIncomeConfig = New DataSet
+        Dim write As New DataTable("Write")
+        For Each c As String In New String() {"PersonID", "PersonCode", "FnameT", "LnameT", "AmountMoney"}
+            write.Columns.Add(c)
+        Next
+        ds.Tables.Add(write)
+        GridEX2.SetDataBinding(ds, "Write")
+        ConnLoadTableMaster.PRM_Month(ds)
+        mccMonth.SetDataBinding(ds, "PRM_Month")
+        MccMonth2.SetDataBinding(ds, "PRM_Month")
+        mcctblLabel.Items.Add(If(Lang = "E", "All", "ทั้งหมด"))
+        For i As Integer = 0 To 5
+            mcctblLabel.Items.Add(If(Lang = "E", LabelE(i), LabelT(i)) & "")
+        Next
+        If Lang = "E" Then
+            mcctblLabel.Items.AddRange(New Object() {"Position", "Employee type", "Foreign employees"})
+        Else
+            mcctblLabel.Items.AddRange(New Object() {"ตำแหน่ง", "ประเภทพนักงาน", "พนักงานต่างด้าว"})
+        End If
+        mcctblLabel.SelectedIndex = 0
+    End Sub
+
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
         ' A range filter needs at least one of the From/To boxes filled. Only index 0 may search

@@ -1,0 +1,99 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' The exports of income/deductions to Excel through their screens (frmExportAllowExpEmp).
+''' </summary>
+Public Class ExportTests
+
+    ' Menu ส่งออกรายได้/รายหัก (MenuItem117): the user double-clicks the employee in the list to
+    ' choose him, picks month, period and year and clicks Excel: the workbook has a column per
+    ' item of the employees' amounts and a row for him with his amount of that period.
+    <Fact>
+    Public Sub Income_of_the_chosen_employee_and_period_is_exported_to_Excel()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Dim chosen As Integer
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       SeedCompanySettings()
+                       Dim id As Integer = SeedEmployee("E001", 30000)
+                       SeedEmployee("E002", 20000)
+                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
+                       For Each p As Integer In {id, id + 1}
+                           Insert("TAP_DataTime", "PersonID", p)
+                       Next
+                       Insert("PRT_Amount", "PersonID", id, "AmountPeriod", "01", "AmountMonth", "01", "AmountYear", "2026", "IncomeAuto", "A5", "AmountMoney", 1200)
+                       Insert("PRT_Amount", "PersonID", id, "AmountPeriod", "01", "AmountMonth", "02", "AmountYear", "2026", "IncomeAuto", "A5", "AmountMoney", 999)
+                       Checked(Sub()
+                                   m.MenuItem117.Enabled = True
+                                   m.MenuItem117.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f As frmExportAllowExpEmp = m.MdiChildren.OfType(Of frmExportAllowExpEmp)().Single()
+                                   GetType(Control).GetMethod("OnDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.GridEX1, {EventArgs.Empty})
+                                   chosen = f.GridEX2.RowCount
+                                   f.cbbMonth.SelectedIndex = 0
+                                   f.cbbPeriod.SelectedIndex = 0
+                                   f.CalendarCombo1.Value = New Date(2026, 1, 1)
+                                   f.Button8.PerformClick()
+                                   f.Close()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Assert.Equal(1, chosen)
+        Dim files As String() = If(Directory.Exists(dir), Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using book As New ClosedXML.Excel.XLWorkbook(files(0))
+            Dim sheet = book.Worksheet(1)
+            Assert.Equal("A5", sheet.Cell(1, 17).GetString())
+            Dim rows = sheet.RowsUsed().Skip(1).ToList()
+            Assert.Equal({"E001"}, rows.Select(Function(r) r.Cell(1).GetString().TrimStart("'"c)).ToArray())
+            Assert.Equal(1200.0, rows(0).Cell(17).GetDouble())
+        End Using
+    End Sub
+
+    ' Menu MenuItem176 (frmExportPayment): search all employees, choose them all (>>), pick month,
+    ' period and year and click Excel: a row per chosen employee with his salary and recurring pay.
+    <Fact>
+    Public Sub Payment_of_the_chosen_employees_is_exported_to_Excel()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       SeedCompanySettings()
+                       Dim id As Integer = SeedEmployee("E001", 30000)
+                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
+                       Insert("TAP_DataTime", "PersonID", id)
+                       Insert("PRT_AmountFix", "PersonID", id, "IncomeAuto", "A1", "AmountMoney", 30000)
+                       Checked(Sub()
+                                   WhenShown(Of frmExportPayment)(
+                                       Sub(f)
+                                           f.chkFix.Checked = False
+                                           f.Button3.PerformClick()
+                                           f.Button5.PerformClick()
+                                           f.mccMonth.Value = 1
+                                           f.ccmPeriod.Text = "01"
+                                           f.ccmYear.Value = New Date(2026, 1, 1)
+                                           f.Button8.PerformClick()
+                                           f.Close()
+                                       End Sub)
+                                   m.MenuItem176.Enabled = True
+                                   m.MenuItem176.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Dim files As String() = If(Directory.Exists(dir), Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using book As New ClosedXML.Excel.XLWorkbook(files(0))
+            Dim row = book.Worksheet(1).RowsUsed().First(Function(r) r.Cell(1).GetString().TrimStart("'"c) = "E001")
+            Assert.Equal(30000.0, row.Cell(13).GetDouble())
+        End Using
+    End Sub
+
+End Class
