@@ -162,6 +162,9 @@ Public Class Engine
         For Each toks In stmts
             Dim before = results.Count
             Try
+                Translator.ColumnType = AddressOf DeclaredType
+                Translator.Params = pars
+                catalogRead = False
                 Dim st = Translator.Translate(toks)
                 Run(st, pars, results)
             Catch ex As Exception
@@ -431,6 +434,17 @@ Public Class Engine
         End Using
         catalogVersion = v
     End Sub
+
+    ' The declared type of table.column (Nothing when unknown) for the translator; read once a statement.
+    Private catalogRead As Boolean
+    Private Function DeclaredType(table As String, col As String) As String
+        If conn Is Nothing Then Return Nothing
+        If Not catalogRead Then LoadCatalog() : catalogRead = True
+        Dim cols As Dictionary(Of String, ColDef) = Nothing
+        Dim cd As ColDef = Nothing
+        If catalog.TryGetValue(table, cols) AndAlso cols.TryGetValue(col, cd) Then Return cd.Type
+        Return Nothing
+    End Function
 
     Private Function Describe(rd As SqliteDataReader) As List(Of Column)
         LoadCatalog()

@@ -72,6 +72,12 @@ Public Module Translator
         "LIMIT", "ISNULL", "NOTNULL", "NOTHING", "RAISE", "RETURNING", "DEFERRABLE", "CAST",
         "USING", "GLOB", "REGEXP", "MATCH", "INDEXED", "NATURAL"}
 
+    ' Set by the engine for the statement it translates on this thread: the declared T-SQL type of
+    ' a table's column (Nothing when unknown) and the statement's parameter values.
+    <ThreadStatic> Public ColumnType As Func(Of String, String, String)
+    <ThreadStatic> Public Params As Dictionary(Of String, Object)
+    <ThreadStatic> Private statement As List(Of Tok)
+
     ' ---------------------------------------------------------------- tokens
     Public Function Tokenize(s As String) As List(Of Tok)
         Dim r As New List(Of Tok)
@@ -220,6 +226,7 @@ Public Module Translator
     End Function
 
     Public Function Translate(toks As List(Of Tok)) As Stmt
+        statement = toks
         Dim st As New Stmt With {.Kind = "sql"}
         Dim first = toks(0).U
         Dim second = If(toks.Count > 1, toks(1).U, "")
@@ -353,6 +360,7 @@ Public Module Translator
         toks = TopToLimit(toks)
         toks = Joins(toks)
         toks = Plus(toks)
+        toks = TextNumbers(toks)
         NumericLiterals(toks)
         Return BitLiterals(toks)
     End Function
@@ -384,6 +392,112 @@ Public Module Translator
             End If
         Next
         Return r
+    End Function
+
+    ' textcol = 5 (also <>, <, IN (5, 6), BETWEEN 1 AND 5, a numeric parameter, and a string + of text
+    ' columns): T-SQL converts the text to the number, SQLite compares the number as text. The text
+    ' side becomes CAST(x AS NUMERIC).
+    Private Function TextNumbers(toks As List(Of Tok)) As List(Of Tok)
+        If ColumnType Is Nothing OrElse statement Is Nothing Then Return toks
+        Dim r As New List(Of Tok)
+        Dim i = 0
+        While i < toks.Count
+            Dim e = OperandEnd(toks, i)
+            If e > i AndAlso NumberFollows(toks, e) AndAlso IsText(toks, i, e) Then
+                r.Add(W("CAST")) : r.Add(O("(")) : r.AddRange(toks.GetRange(i, e - i)) : r.Add(W("AS")) : r.Add(W("NUMERIC")) : r.Add(O(")"))
+                i = e
+            Else
+                r.Add(toks(i)) : i += 1
+            End If
+        End While
+        Return r
+    End Function
+
+    ' The end of a column (name or qualifier.name) or of a tsql_add(...) at i; i if none.
+    Private Function OperandEnd(toks As List(Of Tok), i As Integer) As Integer
+        If Not toks(i).IsIdent OrElse (i > 0 AndAlso toks(i - 1).T = ".") Then Return i
+        If toks(i).T = "tsql_add" AndAlso i + 1 < toks.Count AndAlso toks(i + 1).T = "(" Then Return MatchParen(toks, i + 1) + 1
+        Dim n = 1
+        While i + n + 1 < toks.Count AndAlso toks(i + n).T = "." AndAlso toks(i + n + 1).IsIdent : n += 2 : End While
+        If n > 3 OrElse (i + n < toks.Count AndAlso toks(i + n).T = "(") Then Return i
+        Return i + n
+    End Function
+
+    ' Whether toks i to e - 1 is a text column, or a tsql_add of text columns.
+    Private Function IsText(toks As List(Of Tok), i As Integer, e As Integer) As Boolean
+        If toks(i).T = "tsql_add" Then
+            Dim k = i + 2
+            While k < e - 1
+                Dim x = OperandEnd(toks, k)
+                If x = k OrElse Not IsText(toks, k, x) OrElse (toks(x).T <> "," AndAlso x <> e - 1) Then Return False
+                k = x + 1
+            End While
+            Return True
+        End If
+        Dim col = toks(e - 1).Name
+        Dim tables As New List(Of String)
+        If e - i = 1 Then
+            tables.AddRange(statement.Where(Function(x) x.IsIdent).Select(Function(x) x.Name))
+        Else
+            ' the qualifier is a table, or the alias of the table written before it (with or without AS)
+            Dim q = toks(i).Name
+            tables.Add(q)
+            For k = 1 To statement.Count - 1
+                If Not String.Equals(statement(k).Name, q, StringComparison.OrdinalIgnoreCase) OrElse (k + 1 < statement.Count AndAlso statement(k + 1).T = ".") Then Continue For
+                Dim p = If(statement(k - 1).U = "AS" AndAlso k > 1, k - 2, k - 1)
+                If statement(p).IsIdent Then tables.Add(statement(p).Name)
+            Next
+        End If
+        ' text in every table of the statement that has such a column
+        Dim types = tables.Distinct(StringComparer.OrdinalIgnoreCase).Select(Function(t) ColumnType(t, col)).Where(Function(t) t IsNot Nothing).ToList()
+        Return types.Count > 0 AndAlso types.All(Function(t) IsTextType(t))
+    End Function
+
+    ' A comparison with a number at k: op number, [NOT] IN (numbers), [NOT] BETWEEN number AND number.
+    Private Function NumberFollows(toks As List(Of Tok), k As Integer) As Boolean
+        If k >= toks.Count Then Return False
+        If Comparisons.Contains(toks(k).T) Then
+            Dim e = NumberAt(toks, k + 1)
+            Return e > k + 1 AndAlso Not IsArithmetic(toks, e)
+        End If
+        If toks(k).U = "NOT" Then k += 1
+        If k >= toks.Count Then Return False
+        If toks(k).U = "BETWEEN" Then
+            Dim a = NumberAt(toks, k + 1)
+            If a = k + 1 OrElse a >= toks.Count OrElse toks(a).U <> "AND" Then Return False
+            Dim b = NumberAt(toks, a + 1)
+            Return b > a + 1 AndAlso Not IsArithmetic(toks, b)
+        End If
+        If toks(k).U = "IN" AndAlso k + 1 < toks.Count AndAlso toks(k + 1).T = "(" Then
+            Dim j = k + 2
+            Do
+                Dim e = NumberAt(toks, j)
+                If e = j OrElse e >= toks.Count Then Return False
+                If toks(e).T = ")" Then Return True
+                If toks(e).T <> "," Then Return False
+                j = e + 1
+            Loop
+        End If
+        Return False
+    End Function
+
+    ' The end of a number at j ([-]literal, or a parameter holding a number); j if none.
+    Private Function NumberAt(toks As List(Of Tok), j As Integer) As Integer
+        Dim k = j
+        If k < toks.Count AndAlso (toks(k).T = "-" OrElse toks(k).T = "+") Then k += 1
+        If k >= toks.Count Then Return j
+        If toks(k).Kind = TokKind.Num Then Return k + 1
+        If k = j AndAlso toks(k).Kind = TokKind.Param AndAlso Params IsNot Nothing Then
+            Dim n = toks(k).T.TrimStart("@"c)
+            For Each kv In Params
+                If String.Equals(kv.Key.TrimStart("@"c), n, StringComparison.OrdinalIgnoreCase) Then Return If(TypeOf kv.Value Is Long OrElse TypeOf kv.Value Is Double, k + 1, j)
+            Next
+        End If
+        Return j
+    End Function
+
+    Private Function IsArithmetic(toks As List(Of Tok), k As Integer) As Boolean
+        Return k < toks.Count AndAlso toks(k).Kind = TokKind.Op AndAlso "+-*/%||".Contains(toks(k).T)
     End Function
 
     ' f(...) >= '5' where f gives a number: T-SQL converts the text to the number, SQLite would not.

@@ -29,6 +29,28 @@ Public Class PrtPayrollTests
         Assert.Contains("E002", IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "Error.txt")))
     End Sub
 
+    <Fact>
+    Public Sub Importing_a_period_again_updates_its_timesheet()
+        Ui.Run(Sub()
+                   Dim main = StartBehindLicence(1)
+                   Dim id = NewPerson("E001", True)
+                   Dim file = TimesheetFile(Timesheet(id, "E001", "1"))
+                   Dim again = TimesheetFile(Timesheet(id, "E001", "1").Concat({"WorkD", 18}).ToArray())
+                   Drive(main, Sub(f)
+                                   f.Button1.PerformClick()
+                                   f.Button2.PerformClick()
+                                   ' the next hand-over of the same period, in the same file
+                                   IO.File.Copy(again, file, True)
+                                   f.Button1.PerformClick()
+                                   f.Button2.PerformClick()
+                                   f.Button3.PerformClick()
+                               End Sub, file)
+               End Sub)
+        ' The stored month "01" is found by the number 1 that the file gives.
+        Assert.Equal({"18,01,01"},
+                     Query("SELECT WorkD, TSMonth, TSPeriod FROM PRT_TimeSheet").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
+    End Sub
+
     ''' <summary>A person whose pay data marks period 1 as paid or not, and period 2 as not paid; the PersonID.</summary>
     Private Shared Function NewPerson(ByVal code As String, ByVal paidInPeriod1 As Boolean) As Integer
         Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี")
@@ -64,7 +86,9 @@ Public Class PrtPayrollTests
         Next
         Dim ds As New DataSet
         ds.Tables.Add(t)
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".xml")
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "timesheet-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim file = IO.Path.Combine(folder, "timesheet.xml")
         ds.WriteXml(file, XmlWriteMode.WriteSchema)
         Return file
     End Function
@@ -82,10 +106,15 @@ Public Class PrtPayrollTests
         Environment.SetEnvironmentVariable("PATH", bin & IO.Path.PathSeparator & path)
         Dim failure As Exception = Nothing
         Dim driver As New Timer With {.Interval = 100}, dialogs As New Timer With {.Interval = 100}
+        Dim seen As New List(Of Form)
         AddHandler driver.Tick, Sub()
                                     Dim f = Application.OpenForms.OfType(Of Frmprtpayroll)().FirstOrDefault()
                                     If f Is Nothing Then Return
                                     driver.Stop()
+                                    ' the dialog opens in the file's own small folder and is answered a tick
+                                    ' after it shows: Mono's dialog lists its folder on a thread that fails
+                                    ' if the dialog closes first
+                                    f.OpenFileDialog1.InitialDirectory = IO.Path.GetDirectoryName(file)
                                     Try
                                         work(f)
                                     Catch ex As Exception
@@ -95,6 +124,7 @@ Public Class PrtPayrollTests
                                 End Sub
         AddHandler dialogs.Tick, Sub()
                                      For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                         If Not seen.Contains(d) Then seen.Add(d) : Continue For
                                          AllControls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
                                          AllControls(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
                                      Next
