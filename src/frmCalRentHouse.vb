@@ -503,6 +503,17 @@ Partial Public Class frmCalRentHouse
 #End Region
 
     ''' <summary>
+    ''' Makes the DataSet and the adapters the list, the check and the calculation fill.
+    ''' </summary>
+    Private Sub frmCalRentHouse_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Left = 0
+        Me.Top = 0
+        ds = New DataSet
+        da = New Mydata(adoConn)
+        daPerson = New Mydata(adoConn)
+    End Sub
+
+    ''' <summary>
     ''' Loads into GetPerson the people in scope whose salary changed between StartRec and
     ''' EndRec, with the Cmb3ID and ChangeDate the processing reads and the amount already
     ''' worked out for them.

@@ -134,6 +134,52 @@ Partial Public Class frmEvp_Tscore
         End If
     End Sub
 
+    ''' <summary>
+    ''' Makes the data objects the handlers read: the company's setup code (COM_Company.SetupPR),
+    ''' the ShowDetail table the T-score grading fills,
+    ''' the year, month, evaluation set (with DateF and DateE) and evaluation number lists, and the
+    ''' person and group range pickers under the same filter GetGrid2 uses.
+    ''' </summary>
+    Private Sub frmEvp_Tscore_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Left = 0
+        Me.Top = 0
+        setupPR = ChkCust
+        ds = New DataSet
+        da = New Mydata(adoConn)
+        ds_Navigation = New DataSet
+        ds_table = New DataSet
+        dsShow = New DataSet
+        Dim dt As New DataTable("ShowDetail")
+        dt.Columns.Add(New DataColumn("ID", GetType(System.Int32)))
+        dt.Columns.Add(New DataColumn("Grade", GetType(System.String)))
+        dt.Columns.Add(New DataColumn("S_Score", GetType(System.Double)))
+        dt.Columns.Add(New DataColumn("E_Score", GetType(System.Double)))
+        dt.Columns.Add(New DataColumn("Amount", GetType(System.Int32)))
+        dsShow.Tables.Add(dt)
+
+        da.GetDataset(ds, "select * from Evm_Year", "Evm_Year")
+        mccYear.SetDataBinding(ds, "Evm_Year")
+        da.GetDataset(ds, "select * from Evm_Month", "Evm_Month")
+        mccMonth.SetDataBinding(ds, "Evm_Month")
+        da.GetDataset(ds, "select set_id,set_name,DateF,DateE from Evm_setevolution", "Evm_setevolution")
+        mccEvolution.SetDataBinding(ds, "Evm_setevolution")
+        da.GetDataset(ds, "select distinct mev_no from EVP_MainEvolution", "Getmev_no")
+        mccMev_No.SetDataBinding(ds, "Getmev_no")
+
+        Dim L_Wh As String = " Where " & WhereUser & " and PNT_Person.Resignstatus=1 and PNT_Person.ChkDeletePerson=1 and (PNT_Person.CompanyID IN(" & CompanyID & "))"
+        da.GetDataset(ds_table, "SELECT PNT_Person.PersonID ,PNT_Person.PersonCode " & LoadSQLPayroll.sqlForm & L_Wh & " Order by PNT_Person.PersonCode", "Rdb_IDEmp")
+        mccS_Emp.SetDataBinding(ds_table, "Rdb_IDEmp")
+        mccE_Emp.SetDataBinding(ds_table, "Rdb_IDEmp")
+        da.GetDataset(ds_table, LoadSQLPayroll.sqlDistinctCm1 & L_Wh, "CM1")
+        da.GetDataset(ds_table, LoadSQLPayroll.sqlDistinctCm2 & L_Wh, "CM2")
+        da.GetDataset(ds_table, LoadSQLPayroll.sqlDistinctCm3 & L_Wh, "CM3")
+        da.GetDataset(ds_table, LoadSQLPayroll.sqlDistinctCm4 & L_Wh, "CM4")
+        da.GetDataset(ds_table, LoadSQLPayroll.sqlDistinctCm5 & L_Wh, "CM5")
+        da.GetDataset(ds_table, LoadSQLPayroll.sqlDistinctCm6 & L_Wh, "CM6")
+        ConnLoadTableMaster.TAM_SelectGroup(ds_table)
+        mcc_SelectGroup.SetDataBinding(ds_table, "TAM_SelectGroup")
+    End Sub
+
     Private Sub mccMev_No_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mccMev_No.Click
 
     End Sub

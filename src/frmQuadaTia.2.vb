@@ -5,6 +5,28 @@ Partial Public Class frmQuadaTia
     Dim CmbE As String
     Dim CmbT As String
 
+    ''' <summary>
+    ''' Makes the data objects the handlers read, fills the year, period, project and cost-centre
+    ''' lists, and starts in the browse state that toolbar button 11 returns to.
+    ''' </summary>
+    Private Sub frmQuadaTia_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.Left = 0
+        Me.Top = 0
+        ds = New DataSet
+        da = New PayrollNet.DataClass.Mydata(adoConn)
+        dsPro = New DataSet
+        daPro = New PayrollNet.DataClass.Mydata(adoConn)
+        dsCost = New DataSet
+        daCost = New PayrollNet.DataClass.Mydata(adoConn)
+        dsAlloUp = New DataSet
+        daAlloUp = New PayrollNet.DataClass.Mydata(adoConn)
+        GetPeriod()
+        GetProJectCode()
+        GetCostCenter()
+        Call ToolsBarADE(tlbMenubar, mDBType.EditOnly, ModulClass.CkAdd(69), True, ModulClass.CkDel(69))
+        GroupBox2.Enabled = False
+    End Sub
+
     Private Sub txtPersonCode_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtPersonCode.KeyUp
         If e.KeyCode = Keys.Enter Then
             ' An empty code does nothing on Enter, so no lookup or grid refresh runs for a blank
