@@ -451,7 +451,14 @@ Partial Public Class FrmReportMelbevan
         Close()
     End Sub
 
-    ' The code of this member is not in this source.
+    ''' <summary>The shops of the loss reports in mccShop (value ShopID, shown ShopName), as LoadLoanType fills it.</summary>
     Private Sub GetComboShop()
+        sqlStr = "Select * from WFM_Shop Order by ShopCode"
+        Try
+            ds.Tables("Shop").Clear()
+        Catch ex As Exception
+        End Try
+        da.GetDataset(ds, sqlStr, "Shop")
+        mccShop.SetDataBinding(ds, "Shop")
     End Sub
 End Class

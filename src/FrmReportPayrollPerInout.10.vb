@@ -534,7 +534,14 @@ Partial Public Class FrmReportPayrollPerInout
     Dim NameOT4 As String
     Dim NameOT5 As String
 
-    ' The code of this member is not in this source.
+    ''' <summary>The OT headings NameOT1 to NameOT5: "OT" and the company's rate of each kind (PR_ConfigCompany OT1 to OT5), as the slips head them.</summary>
     Private Sub GetName()
+        Dim t As DataTable = QueryTable("SELECT OT1, OT2, OT3, OT4, OT5 FROM PR_ConfigCompany WHERE ID_Company = @c", "@c", CompanyID)
+        If t Is Nothing OrElse t.Rows.Count = 0 Then Exit Sub
+        NameOT1 = "OT" & t.Rows(0)("OT1")
+        NameOT2 = "OT" & t.Rows(0)("OT2")
+        NAmeOT3 = "OT" & t.Rows(0)("OT3")
+        NameOT4 = "OT" & t.Rows(0)("OT4")
+        NameOT5 = "OT" & t.Rows(0)("OT5")
     End Sub
 End Class

@@ -444,11 +444,72 @@ Partial Public Class FrmReportPayrollPerInout
 
     Dim WhereResign As String
     Dim WhYMPPayment2 As String
-    ' The code of this member is not in this source.
+    ''' <summary>
+    ''' The grouping formula of a report bound to the view TmpView (its columns: see vPaymentCompare):
+    ''' as _getGroupFomulareport, with the fields of the view. The view has no cost centre, so 9 gives nothing.
+    ''' </summary>
     Private Function _getGroupFomulareportVPaymentCompare(ByVal TmpGroup As Object, ByVal TmpView As String) As String
+        Dim Line() As String
+        Line = Split(TmpGroup & "", ",")
+        Dim Str As String = ""
+        Dim TmpStr As String
+        Dim V As String = "{" & TmpView & "."
+        For I As Integer = 0 To Line.Length - 1
+            If _TorE = "E" Then
+                Select Case Line(I)
+                    Case "1", "2", "3", "4", "5", "6"
+                        TmpStr = " " & V & "Cmb" & Line(I) & "Code} & ' : " & LabelE(CInt(Line(I)) - 1) & " : ' & " & V & "Cmb" & Line(I) & "NameE}"
+                    Case "7"
+                        TmpStr = " 'Emp. Code : ' &  " & V & "PersonCode}  & '  ' & " & V & "FnameE} & ' ' & " & V & "LnameE} "
+                    Case "8"
+                        TmpStr = " " & V & "Company_NameE} "
+                    Case "10"
+                        TmpStr = " " & V & "PositionCode} & ' : ' & " & V & "PositionNameE}"
+                    Case Else
+                        TmpStr = ""
+                End Select
+            Else
+                Select Case Line(I)
+                    Case "1", "2", "3", "4", "5", "6"
+                        TmpStr = " " & V & "Cmb" & Line(I) & "Code} & ' : " & LabelT(CInt(Line(I)) - 1) & " : ' & " & V & "Cmb" & Line(I) & "NameT}"
+                    Case "7"
+                        TmpStr = " 'รหัสพนักงาน : ' &  " & V & "PersonCode}  & '  ' & " & V & "FnameT} & ' ' & " & V & "LnameT} "
+                    Case "8"
+                        TmpStr = " " & V & "Company_NameT} "
+                    Case "10"
+                        TmpStr = " " & V & "PositionCode} & ' : ตำแหน่ง  : ' & " & V & "PositionNameT}"
+                    Case Else
+                        TmpStr = ""
+                End Select
+            End If
+            If Str = "" Then
+                Str = TmpStr
+            ElseIf TmpStr <> "" Then
+                Str = Str & " & '   |   ' &   " & TmpStr
+            End If
+        Next
+        Return Str
     End Function
-    ' The code of this member is not in this source.
+
+    ''' <summary>The grouping formulas of rptDocument, as _GGroup_Mail sets them on rpt.</summary>
     Private Sub _GGroupView()
+        rptDocument.DataDefinition.FormulaFields("_Group1").Text = "''" & " & " & _Group(1)
+        If _Group(2) = "" Then
+            rptDocument.DataDefinition.FormulaFields("_Group2").Text = "''" & " & " & _Group(1)
+            rptDocument.DataDefinition.FormulaFields("_Group3").Text = "''" & " & " & _Group(1)
+        Else
+            rptDocument.DataDefinition.FormulaFields("_Group2").Text = "''" & " & " & _Group(2)
+            If _Group(3) = "" Then
+                rptDocument.DataDefinition.FormulaFields("_Group3").Text = "''" & " & " & _Group(2)
+            Else
+                rptDocument.DataDefinition.FormulaFields("_Group3").Text = "''" & " & " & _Group(3)
+            End If
+        End If
+        rptDocument.DataDefinition.FormulaFields("_SGroup2").Text = _SGroup(2)
+        rptDocument.DataDefinition.FormulaFields("_SGroup3").Text = _SGroup(3)
+        rptDocument.DataDefinition.FormulaFields("_NGroup1").Text = _NGroup(1)
+        rptDocument.DataDefinition.FormulaFields("_NGroup2").Text = _NGroup(2)
+        rptDocument.DataDefinition.FormulaFields("_NGroup3").Text = _NGroup(3)
     End Sub
 
     Private rptDocument As New rptDocument

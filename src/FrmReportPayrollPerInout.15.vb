@@ -408,7 +408,16 @@ Partial Public Class FrmReportPayrollPerInout
     Function ChangeMonthName(ByVal TmpMonth As Object) As String
         Return New System.Globalization.CultureInfo("en-US").DateTimeFormat.GetMonthName(CInt(Val(TmpMonth & "")))
     End Function
-    ' The code of this member is not in this source.
+    ''' <summary>
+    ''' The column headings HCol101-HCol120 and HCol201-HCol220 of rpt from the layout row drConfigReportPR
+    ''' (Column11NameT ... Column120NameT, Column21NameT ... Column220NameT; the E names in English).
+    ''' </summary>
     Private Sub GetHCol_Mail()
+        Dim TE As String = If(Lang = "E" Or _TorE = "E", "E", "T")
+        For g As Integer = 1 To 2
+            For i As Integer = 1 To 20
+                rpt.DataDefinition.FormulaFields("HCol" & g & i.ToString("00")).Text = "'" & drConfigReportPR("Column" & g & i & "Name" & TE) & "'"
+            Next
+        Next
     End Sub
 End Class

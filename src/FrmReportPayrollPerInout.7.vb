@@ -6,12 +6,12 @@ Imports System.Text
 Imports Microsoft.Office.Interop
 Partial Public Class FrmReportPayrollPerInout
     Inherits System.Windows.Forms.Form
-    Dim _Group() As String
-    Dim _NGroup() As Integer
-    Dim _SGroup() As Integer
+    Dim _Group(3) As String
+    Dim _NGroup(3) As Integer
+    Dim _SGroup(3) As Integer
 
     Dim _TorE As String
-    Dim fr1 As FrmReportView
+    Dim fr1 As New FrmReportView
 
     Public Sub Exec(ByVal TmpSql As String)
         Try

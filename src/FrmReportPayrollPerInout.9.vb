@@ -8,7 +8,7 @@ Partial Public Class FrmReportPayrollPerInout
 
     Friend WithEvents rdoTorE As System.Windows.Forms.RadioButton
 
-    Private GroupOrderby() As String
+    Private GroupOrderby(3) As String
 
 #Region " DataAdapter And DataSet "
 

@@ -55,6 +55,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
             ElseIf TypeOf dataSet Is DataTable Then
                 Dim t = CType(dataSet, DataTable)
                 _database.Tables(If(t.TableName = "", "Table", t.TableName)).SetDataSource(t)
+            ElseIf TypeOf dataSet Is DataView Then
+                Dim t = CType(dataSet, DataView).Table
+                _database.Tables(If(t.TableName = "", "Table", t.TableName)).SetDataSource(dataSet)
             End If
         End Sub
 

@@ -80,6 +80,63 @@ Public Class ReportViewTests
         Assert.Equal({"E001/01/30000", "E001/02/30000"}, salary)
     End Sub
 
+    ' The period comparison report (menu รายงานเปรียบเทียบรายได้-รายหัก): the employee's salary rises from 30,000
+    ' in January to 36,000 in February; the user picks February against January, a grouping by company
+    ' and the item A1, ภาพก่อนพิมพ์ hands ReportPaymentCompare.rpt the grouping formulas and a row per
+    ' employee with the amount of each period and the difference.
+    <Fact>
+    Public Sub Period_comparison_report_shows_the_items_amount_of_both_periods_and_the_difference()
+        Dim fields As New Dictionary(Of String, String), lines As String() = Nothing
+        Ui.Run(Sub()
+                   Dim id As Integer = Processed(1)
+                   Execute("UPDATE PNT_Person SET Salary = 36000 WHERE PersonID = @p", "@p", id)
+                   RunPayroll("2026", 2, "01")
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportPayrollPerInout)(
+                                   Sub(f)
+                                       f.ccmYear.Value = New Date(2026, 2, 1)
+                                       f.mccMonth.Value = 2
+                                       f.ccmPeriod.Text = "01"
+                                       f.ccmYear2.Value = New Date(2026, 1, 1)
+                                       f.MccMonth2.Value = 1
+                                       f.cmbPeriod2.Text = "01"
+                                       Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                       f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                       f.MultiColumnCombo2.Value = "A1"
+                                       ' All employees, not only those whose amount changed (a DataView, which the Crystal stand-in does not bind).
+                                       f.ChkResing.Checked = False
+                                       ' The report window (frmPrint) the preview opens: what its report was handed.
+                                       WhenShown(Of frmPrint)(
+                                           Sub(w)
+                                               Try
+                                                   Dim doc = CType(w.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                                                   For Each ff As CrystalDecisions.CrystalReports.Engine.FormulaFieldDefinition In doc.DataDefinition.FormulaFields
+                                                       fields(ff.Name) = ff.Text
+                                                   Next
+                                                   lines = New IO.StreamReader(doc.ExportToStream(CrystalDecisions.Shared.ExportFormatType.Excel)).ReadToEnd().Split({vbCrLf}, StringSplitOptions.None)
+                                               Finally
+                                                   w.Close()
+                                               End Try
+                                           End Sub)
+                                       f.Button1.PerformClick()
+                                       f.Close()
+                                   End Sub)
+                               DirectCast(FMain, frmMainCyber).MenuItem319.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem319.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(lines IsNot Nothing, "no report window; messages: " & String.Join(" / ", Messages))
+        Assert.Contains("ReportPaymentCompare.rpt", lines(0))
+        Assert.Equal("'' &  {vPaymentCompare.Company_NameT} ", fields("_Group1"))
+        Assert.Equal("'' &  {vPaymentCompare.Company_NameT} ", fields("_Group3"))
+        Assert.Equal("2", fields("_SGroup2"))
+        ' The report's table: its column names, then a line per employee.
+        Dim head As String() = lines(Array.IndexOf(lines, "[GetData]") + 1).Split(vbTab)
+        Dim row As String() = lines.Select(Function(l) l.Split(vbTab)).Single(Function(c) c.Length = head.Length AndAlso c(Array.IndexOf(head, "PersonCode")) = "E001")
+        Assert.Equal({36000.0, 30000.0, 6000.0}, {"present", "Before", "Diff"}.Select(Function(n) Val(row(Array.IndexOf(head, n)))).ToArray())
+    End Sub
+
     ' Job 66: the provident fund file for TMB (menu รายงานนำส่งกองทุนสำรองเลี้ยงชีพ → ธนาคารทหารไทย): month, year and period, OK; Excel
     ' opens a sheet with a line per member: company code, employee code, name, the employee's
     ' contribution (E8) and the company's (A22) of the month.
