@@ -11,8 +11,17 @@ Public Class Engine
     Public ReadOnly Host As String, App As String, Address As String, Spid As Integer
     Public Database As String
     Private conn As SqliteConnection
-    Private inTran As Boolean
+    Private inTran As Boolean, wrote As Boolean
     Private tranId As Long
+    ' SQL Server locks rows, SQLite the whole file: a write of a session whose own transaction (if any) has not
+    ' written yet, while another session of the database holds a transaction that has, would wait for its end
+    ' (the program logs on a second connection inside its transactions). Such a write runs on the holder's
+    ' connection instead, so unlike SQL Server it becomes part of that transaction: it commits or rolls back
+    ' with the holder's, not with its own session's, and the holder sees it at once.
+    ' gate: one statement at a time on conn; runner: the session running on it now.
+    Private ReadOnly gate As New Object()
+    Private runner As Engine
+    Private ident As Long        ' @@IDENTITY of this session (SQLite keeps it per connection)
     Private fmtOnly As Boolean, noBrowse As Boolean
     Private catalogVersion As Long = -1
     Private ReadOnly catalog As New Dictionary(Of String, Dictionary(Of String, ColDef))(StringComparer.OrdinalIgnoreCase)
@@ -33,7 +42,9 @@ Public Class Engine
         SyncLock Sessions
             Sessions.Remove(Me)
         End SyncLock
-        If conn IsNot Nothing Then conn.Dispose()
+        SyncLock gate
+            If conn IsNot Nothing Then conn.Dispose()
+        End SyncLock
     End Sub
 
     Public ReadOnly Property TranDescriptor As Byte()
@@ -65,11 +76,15 @@ Public Class Engine
             If Not File.Exists(f) Then CreateDatabase(name)
         End SyncLock
         RegisterDb(name)
-        If conn IsNot Nothing Then conn.Dispose()
-        inTran = False
-        conn = Open(f)
-        Database = name
-        catalogVersion = -1
+        SyncLock gate
+            If conn IsNot Nothing Then conn.Dispose()
+            inTran = False
+            conn = Open(f)
+            runner = Me
+            conn.CreateFunction("last_insert_rowid", Function() runner.ident)
+            Database = name
+            catalogVersion = -1
+        End SyncLock
     End Sub
 
     ' A new database: the base schema (db/schema.sql) for any name but master.
@@ -126,21 +141,54 @@ Public Class Engine
 
     ' ------------------------------------------------------------ transactions
     Public Sub BeginTran()
-        If inTran Then Return
-        Exec(conn, "BEGIN")
-        inTran = True
-        tranId += 1
+        SyncLock gate
+            If inTran Then Return
+            Exec(conn, "BEGIN")
+            inTran = True
+            wrote = False
+            tranId += 1
+        End SyncLock
     End Sub
     Public Sub CommitTran()
-        If Not inTran Then Return
-        inTran = False
-        Exec(conn, "COMMIT")
+        SyncLock gate
+            If Not inTran Then Return
+            inTran = False
+            Exec(conn, "COMMIT")
+        End SyncLock
     End Sub
     Public Sub RollbackTran()
-        If Not inTran Then Return
-        inTran = False
-        Exec(conn, "ROLLBACK")
+        SyncLock gate
+            If Not inTran Then Return
+            inTran = False
+            Exec(conn, "ROLLBACK")
+        End SyncLock
     End Sub
+
+    ' Runs a write on the connection of the session that holds a written transaction of this database, if any.
+    Private Function Borrowed(st As Stmt, pars As Dictionary(Of String, Object), results As List(Of Result)) As Boolean
+        Dim h As Engine
+        SyncLock Sessions
+            h = Sessions.FirstOrDefault(Function(s) s IsNot Me AndAlso s.wrote AndAlso s.inTran AndAlso String.Equals(s.Database, Database, StringComparison.OrdinalIgnoreCase))
+        End SyncLock
+        If h Is Nothing Then Return False
+        SyncLock h.gate
+            If Not h.inTran OrElse Not h.wrote OrElse Not String.Equals(h.Database, Database, StringComparison.OrdinalIgnoreCase) Then Return False
+            Dim own = conn
+            conn = h.conn
+            h.runner = Me
+            Try
+                Run(st, pars, results)
+            Finally
+                conn = own
+                h.runner = h
+            End Try
+        End SyncLock
+        Return True
+    End Function
+
+    Private Shared Function Writes(st As Stmt) As Boolean
+        Return If(st.Kind = "sql", Not st.IsSelect, {"createtable", "alteradd", "altercol", "dropcol", "ignoreerrors", "ddl"}.Contains(st.Kind))
+    End Function
 
     ' ------------------------------------------------------------ batches
     Public Function ExecuteBatch(text As String, pars As Dictionary(Of String, Object)) As List(Of Result)
@@ -162,11 +210,16 @@ Public Class Engine
         For Each toks In stmts
             Dim before = results.Count
             Try
-                Translator.ColumnType = AddressOf DeclaredType
-                Translator.Params = pars
-                catalogRead = False
-                Dim st = Translator.Translate(toks)
-                Run(st, pars, results)
+                SyncLock gate
+                    Translator.ColumnType = AddressOf DeclaredType
+                    Translator.Params = pars
+                    catalogRead = False
+                    Dim st = Translator.Translate(toks)
+                    If Not Writes(st) OrElse (inTran AndAlso wrote) OrElse Not Borrowed(st, pars, results) Then
+                        If Writes(st) AndAlso inTran Then wrote = True
+                        Run(st, pars, results)
+                    End If
+                End SyncLock
             Catch ex As Exception
                 Console.Error.WriteLine("error: " & ex.Message & " | " & Translator.Join(toks))
                 results.Add(SqlError(ex))
@@ -396,6 +449,7 @@ Public Class Engine
         Using cmd = MakeCommand(st.Sql, pars)
             If Not st.IsSelect Then
                 res.RowCount = cmd.ExecuteNonQuery()
+                If st.Command = &HC3 AndAlso res.RowCount > 0 Then ident = SQLitePCL.raw.sqlite3_last_insert_rowid(conn.Handle)
                 Return res
             End If
             Using rd = cmd.ExecuteReader()

@@ -53,6 +53,29 @@ Public Class BeforeProcessTests
     End Sub
 
     <Fact>
+    Public Sub A_per_period_amount_saved_on_its_tab_is_stored_with_its_log_line()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   SeedPeriodItem("101", "A")
+                   id = SeedEmployee("E001", 30000)
+                   Dim f = RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               f.TabControl1.SelectedIndex = 2
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.GridEX3.SetValue("AmountMoney", 1500)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                           End Sub)
+               End Sub)
+        Dim amount = Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND AmountPeriod = '01' AND IncomeAuto = '101'", "@p", id)
+        Assert.True(amount.Rows.Count = 1, "not stored; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(1500.0, CDbl(amount.Rows(0)(0)))
+        Dim log = Query("SELECT EditType, OldValue, NewValue FROM PRT_LogFile WHERE PersonCode = 'E001'")
+        Assert.Equal({"ประมวลผล>>เพิ่มรายได้ต่องวด>>I101", "-", "1500"}, log.Rows(0).ItemArray.Select(Function(v) v & "").ToArray())
+    End Sub
+
+    <Fact>
     Public Sub The_check_of_an_employee_lists_the_per_period_amounts_of_the_year_with_their_totals()
         Dim rows As New List(Of String)
         Ui.Run(Sub()
