@@ -537,11 +537,13 @@ Partial Public Class frmCalRentHouse
 
     ''' <summary>
     ''' Builds the shared filter: sqlwhere holds the user, company and active-person conditions,
-    ''' Wh the scope chosen in GroupBox3 (all, a unit range or a code range).
+    ''' Wh the scope chosen in GroupBox3 (all, a unit range or a code range). WhGroup, which the
+    ''' queries append after Wh, is the program-wide group filter other screens set: it is emptied.
     ''' </summary>
     Private Sub getwhere()
         sqlwhere = " Where " & WhereUser & " and PNT_Person.Resignstatus=1 and PNT_Person.ChkDeletePerson=1 and (PNT_Person.CompanyID IN(" & CompanyID & "))"
         Wh = " "
+        WhGroup = ""
         If rdb_Cm1.Checked = True AndAlso Val(mcc_SelectGroup.Value & "") > 0 Then
             Wh = " and (PNT_Person.Cmb" & mcc_SelectGroup.Value & "ID between " & Val(mccS_Cm1.Value & "") & " and " & Val(mccE_Cm1.Value & "") & ") "
         End If
