@@ -246,7 +246,7 @@ Partial Class FrmBonusPm
         '
         Me.Button2.Location = New System.Drawing.Point(370, 13)
         Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(120, 25)
+        Me.Button2.Size = New System.Drawing.Size(120, 28)
         Me.Button2.TabIndex = 6
         Me.Button2.Text = "นำเข้าอัตราโบนัส"
         '
@@ -304,7 +304,7 @@ Partial Class FrmBonusPm
         Me.Button5.Enabled = False
         Me.Button5.Location = New System.Drawing.Point(285, 13)
         Me.Button5.Name = "Button5"
-        Me.Button5.Size = New System.Drawing.Size(80, 25)
+        Me.Button5.Size = New System.Drawing.Size(80, 28)
         Me.Button5.TabIndex = 4
         Me.Button5.Text = "คำนวณ"
         '
@@ -313,7 +313,7 @@ Partial Class FrmBonusPm
         Me.btnToPayroll.Enabled = False
         Me.btnToPayroll.Location = New System.Drawing.Point(370, 13)
         Me.btnToPayroll.Name = "btnToPayroll"
-        Me.btnToPayroll.Size = New System.Drawing.Size(120, 25)
+        Me.btnToPayroll.Size = New System.Drawing.Size(120, 28)
         Me.btnToPayroll.TabIndex = 5
         Me.btnToPayroll.Text = "ส่งเข้าระบบเงินเดือน"
         '
