@@ -697,6 +697,34 @@ Partial Public Class frmPersonDetail
     End Sub
 
     ''' <summary>
+    ''' The Out screens' save: the salary and its type (kept when TypeSalary is Nothing) to PNT_Person
+    ''' and the edited columns of the pay row to PRT_DataPay, in one transaction; on failure nothing
+    ''' is saved and the user is told.
+    ''' </summary>
+    Friend Shared Sub SaveSalaryAndPay(ByVal PersonID As Object, ByVal Salary As Double, ByVal TypeSalary As String, ByVal drDetail As DataRow)
+        cExecute = New connExecute("")
+        cExecute.BeginTransaction()
+        Try
+            cmdsqlStr = "Update PNT_Person Set Salary = ? , TypeProcessSalary = ISNULL(?, TypeProcessSalary) where PersonID=?"
+            cExecute.sqlStr = cmdsqlStr
+            cExecute.cmdConnection()
+            cExecute.sqlParameter_Value("@p1", "NM", Salary)
+            cExecute.sqlParameter_Value("@p2", "NV", TypeSalary)
+            cExecute.sqlParameter_Value("@p3", "NM", PersonID)
+            cExecute.Transaction()
+            cExecute.ExecuteNonQuery("")
+
+            UpdateEditedColumns("PRT_DataPay", drDetail, PersonID)
+            cExecute.Commit()
+            If drDetail IsNot Nothing Then drDetail.AcceptChanges()
+        Catch ex As Exception
+            cExecute.Rollback()
+
+            MsgBox("ไม่สามารถบันทึกได้ " + Err.Description)
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Writes the columns of a loaded row whose value differs from the loaded one to the person's
     ''' row of TableName, within cExecute's open transaction. Nothing is sent when no column
     ''' changed. P_ID is the row number GetDataset adds. The Out screens save through it as well.

@@ -422,25 +422,6 @@ Partial Public Class frmPersonDetailOut_Smart
             If rdiTaxModeC.Checked Or rdiTaxModeP.Checked Then drDetail("TaxMode") = IIf(rdiTaxModeC.Checked, "C", "P")
         End If
 
-        cExecute = New connExecute("")
-        cExecute.BeginTransaction()
-        Try
-            cmdsqlStr = "Update PNT_Person Set Salary = ? , TypeProcessSalary = ISNULL(?, TypeProcessSalary) where PersonID=?"
-            cExecute.sqlStr = cmdsqlStr
-            cExecute.cmdConnection()
-            cExecute.sqlParameter_Value("@p1", "NM", Val(txtSalary.Text))
-            cExecute.sqlParameter_Value("@p2", "NV", TypeSalary)
-            cExecute.sqlParameter_Value("@p3", "NM", PersonID)
-            cExecute.Transaction()
-            cExecute.ExecuteNonQuery("")
-
-            frmPersonDetail.UpdateEditedColumns("PRT_DataPay", drDetail, PersonID)
-            cExecute.Commit()
-            If drDetail IsNot Nothing Then drDetail.AcceptChanges()
-        Catch ex As Exception
-            cExecute.Rollback()
-
-            MsgBox("ไม่สามารถบันทึกได้ " + Err.Description)
-        End Try
+        frmPersonDetail.SaveSalaryAndPay(PersonID, Val(txtSalary.Text), TypeSalary, drDetail)
     End Sub
 End Class
