@@ -656,19 +656,8 @@ Partial Public Class frmDiskTax3
     Dim myText As String
     Dim Addr3, Addr4, Addr5 As String
     Dim dvPersonCode_D As DataView
-    ''' <summary>
-    ''' PrepareDetailData for a PersonCode row summed by IdentityID. That row holds only the sums,
-    ''' section, names and TaxID; nationality, address and TaxMode come from dvPersonCode_D(0), the
-    ''' highest PersonID with this IdentityID (PersonCode_D is filled ordered by PersonID Desc).
-    ''' </summary>
+    ' The code of this member is not in this source (this form never runs the summed mode of the
+    ' PND.1 writer it shares with frmDiskTax1).
     Private Sub PrepareDetailData_NewALL()
-        Dim drSum As DataRow = drWrite
-        drWrite = dvPersonCode_D.Table.NewRow()
-        drWrite.ItemArray = dvPersonCode_D(0).Row.ItemArray
-        For Each TmpCol As String In New String() {"IncTax", "IDAllwSect", "IdentityID", "InitialT", "FnameT", "LnameT", "InitialE", "FnameE", "LnameE", "TaxID"}
-            drWrite(TmpCol) = drSum(TmpCol)
-        Next
-        PrepareDetailData()
-        drWrite = drSum
     End Sub
 End Class
