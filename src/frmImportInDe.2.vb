@@ -5,7 +5,6 @@ Partial Public Class frmImportInDe
     Dim ckSetFormat As Boolean
     Dim daInt As New Mydata(adoConn)
     Dim dsInt As New DataSet
-    Dim sqlPersonAddPeriod As String
 
     Private Sub ShowGrid()
         
@@ -46,7 +45,7 @@ Partial Public Class frmImportInDe
         End If
 
 
-        sqlStr = sqlPersonAddPeriod & "Where " & WhGroup
+        sqlStr = LoadSQLPayroll.sqlPersonAddPeriod & "Where " & WhGroup
 
         da.GetDataset(ds, sqlStr, "PersonAll")
 

@@ -97,7 +97,7 @@ Partial Public Class frmImportInDe
         End If
 
         sqlStr = "Insert into PRT_Amount ( PersonID, AmountPeriod, AmountMonth, AmountYear, IncomeAuto, AmountMoney ) " & _
-        "SELECT     PersonID,  PP as AmountPeriod , MM as AmountMonth ,   YY as AmountYear , " & PayID & " as  IncomeAuto, " & _
+        "SELECT     PersonID,  PP as AmountPeriod , MM as AmountMonth ,   YY as AmountYear , '" & PayID & "' as  IncomeAuto, " & _
         "InDeAmount  as AmountMoney FROM  PRT_TmpTranferInDeWeb  where  YY = '" & ccmYear1.Value.Year & "' and MM = '" & Trim(Str(Me.cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & _
         "' and PP =  '" & PeriodText & "'  and PRT_TmpTranferInDeWeb.PersonId " & sqlwhere
 

@@ -234,12 +234,12 @@ Partial Public Class frmImportInDe
     Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         Dim n As Integer = tlbMenubar.Buttons.IndexOf(e.Button) + 1
         Select Case (n)
-            Case mDBType.Add
+            Case 2  ' position of แก้ไข (Edit): the pull and the transfer on
                 btnInsert.Enabled = True
                 Button2.Enabled = True
                 ToolsBarADE(tlbMenubar, mDBType.Cancel, CkAdd(98), CkEdit(98), CkDel(98))
             Case mDBType.Insert
-            Case mDBType.Edit
+            Case 5  ' position of ยกเลิก (Cancel)
                 btnInsert.Enabled = False
                 Button2.Enabled = False
                 ToolsBarADE(tlbMenubar, mDBType.Edit_Exit, CkAdd(98), CkEdit(98), CkDel(98))
@@ -355,7 +355,7 @@ Partial Public Class frmImportInDe
             "'-' AS InDePayName,    MAX(PR_TanaInvoice.Companyid) AS Companyid, PR_TanaInvoice.Personid " & _
             " FROM         PR_TanaInvoice INNER JOIN " & _
             "    PRM_TanaPayType ON PR_TanaInvoice.PayTypeID = PRM_TanaPayType.PayTypeID Where StatusDel = 0 and InvoiceDate >=  '" & ConvertDate(ccb1.Value) & "' " & _
-            " and InvoiceDate <=  '" & ConvertDate(ccb2.Value) & "' and  PRM_TanaPayType.PayTypeID = " & mccPaytypetana.Value & "    and Personid in " & _
+            " and InvoiceDate <=  '" & ConvertDate(ccb2.Value) & "' and  PRM_TanaPayType.PayTypeID = '" & mccPaytypetana.Value & "'    and Personid in " & _
             "(Select Personid from PNT_Person Where CompanyID =  " & CompanyID & " )" & _
             " Group by PersonID  "
 

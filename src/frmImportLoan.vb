@@ -243,24 +243,25 @@ Partial Public Class frmImportLoan
         ' IndexOf is zero-based and the mBtn constants start at 1, so the order of the toolbar
         ' buttons must match those constants.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
-            ' Cancel turns the three buttons back on and resets the toolbar through ToolsBarADE.
-            Case mBtnCancel
+            ' Edit (the only button the Load leaves on besides Exit) turns the three buttons on and
+            ' leaves only Cancel on the toolbar.
+            Case mBtnEdit
                 btnInsert.Enabled = True
                 Button1.Enabled = True
                 Button2.Enabled = True
-                ' The same argument 125 goes to CkAdd, CkEdit and CkDel here and under mBtnDelete.
+                ' The same argument 125 goes to CkAdd, CkEdit and CkDel here and under mBtnCancel.
                 ' Change it in both places together.
                 ToolsBarADE(tlbMenubar, mDBType.Cancel, CkAdd(125), CkEdit(125), CkDel(125))
             Case mBtnSave
 
-            ' Turns the three buttons off and switches the toolbar to the Edit_Exit state.
-            Case mBtnDelete
+            ' Cancel turns the three buttons off and switches the toolbar back to the Edit_Exit state.
+            Case mBtnCancel
                 btnInsert.Enabled = False
                 Button1.Enabled = False
                 Button2.Enabled = False
                 ToolsBarADE(tlbMenubar, mDBType.Edit_Exit, CkAdd(125), CkEdit(125), CkDel(125))
 
-            Case mBtnEdit
+            Case mBtnDelete
 
             Case mBtnAdd
 
