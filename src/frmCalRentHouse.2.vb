@@ -23,6 +23,7 @@ Partial Public Class frmCalRentHouse
             cmd = New connExecute("")
 
             GetamountFix()
+            GetPersonData()
             cmd.sqlStr = "SELECT * FROM PRT_AmountFix Where PersonID =?  and IncomeAuto ='" & Replace(TmpRentH, "'", "''") & "'"
             cmd.cmdConnection()
             'Gen TranferName
@@ -236,6 +237,24 @@ Partial Public Class frmCalRentHouse
     Sub Updatestatus(ByVal PersonIDup As Integer, ByVal DateSave As Date)
         sql = " Update PRT_TmpRentHouse  Set StatusS = 'True' where Personid = " & PersonIDup & "  and DateSave =  '" & Module1.ConvertDate(DateSave) & "' "
         cmdExecute(sql)
+    End Sub
+    ''' <summary>
+    ''' PersonData: per person of the list, the salary-change date in the range and the unit, position,
+    ''' type and start data that the transfer and the allowance history write.
+    ''' </summary>
+    Sub GetPersonData()
+        getwhere()
+        sqlStr = "select distinct PNT_Person.PersonID,PNT_Person.PersonCode,PNT_Person.Salary,PNT_Person.StartDate,PNT_ChangeSalary.ChangeDate," & _
+            "Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT,EmpTypeNameT,TypeProcessSalaryName as TypeprocesssalaryNameT" & _
+            " from PNT_Person INNER JOIN PNT_ChangeSalary ON PNT_Person.PersonID = PNT_ChangeSalary.PersonID" & _
+            " Left JOIN PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID Left JOIN PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID" & _
+            " Left JOIN PNM_TypeProcessSalary ON PNT_Person.TypeProcessSalary = PNM_TypeProcessSalary.TypeProcessSalaryCode" & _
+            " Left JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID Left JOIN PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID" & _
+            " Left JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID Left JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID" & _
+            " Left JOIN PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID Left JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID" & _
+            sqlwhere & Wh & WhGroup & " and ( ChangeDate  Between '" & ConvertDate(StartRec.Value) & "' And  '" & ConvertDate(EndRec.Value) & "' )"
+        dsdata = New DataSet
+        da.GetDataset(dsdata, sqlStr, "PersonData")
     End Sub
     Sub GetamountFix()
         ' Quotes are doubled so the income code can sit inside the SQL literal.

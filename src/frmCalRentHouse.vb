@@ -511,6 +511,15 @@ Partial Public Class frmCalRentHouse
         ds = New DataSet
         da = New Mydata(adoConn)
         daPerson = New Mydata(adoConn)
+        ' The house-rent item is the income item of the company's rent rates (PRT_FixRentHouse).
+        Dim t As DataTable = QueryTable("SELECT IncomeAuto FROM PRT_FixRentHouse WHERE ID_Company = @c", "@c", CompanyID)
+        If t IsNot Nothing AndAlso t.Rows.Count > 0 Then TmpRentH = t.Rows(0)("IncomeAuto") & ""
+    End Sub
+
+    ' ประมวลผล: the list of the people whose salary changed in the range, then their rent.
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        GetData()
+        GetDataRentHouse()
     End Sub
 
     ''' <summary>
