@@ -288,7 +288,9 @@ loop1:
            " order by PersonCode "
         daPersoncode.GetDataset(dsPersoncode, sqlStr, "PersonCode")
         ' Income names are listed once per IncomeAuto in IncomeAuto order. The column read is
-        ' IncomeNameE or IncomeNameT depending on Lang.
+        ' IncomeNameE or IncomeNameT depending on Lang. The names of an earlier export are cleared
+        ' first, so a second export from this window has each item column once.
+        dsAllwName.Clear()
         If Lang = "E" Then
             sqlStr = " SELECT    distinct  IncomeNameE, PR_ConfigIncome.IncomeAuto FROM         PNT_Person INNER JOIN " & _
        "     PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN " & _

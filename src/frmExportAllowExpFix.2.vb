@@ -49,7 +49,9 @@ Partial Public Class frmExportAllowExpFix
         End If
 
         ' Only "E" selects English person and income names. Any other Lang value falls through to
-        ' the Thai queries.
+        ' the Thai queries. The item names of an earlier export are cleared first, so a second
+        ' export from this window has each item column once.
+        dsAllwName.Clear()
         If Lang = "E" Then
 #Region "En"
             SqlStr = ""
