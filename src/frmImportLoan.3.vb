@@ -38,12 +38,11 @@ Partial Public Class frmImportLoan
         ccmYear1.Value = Now
         ccb1.IsNullDate = True
         ccb2.IsNullDate = True
-        ds.Tables.Add(QueryTable("select * from PR_ConfigInCome where IncomeType='E' and IncomeShow=1 and IncomeCodeFix='1' and ID_Company=@c Order by IncomeID", "@c", CompanyID))
-        ds.Tables(ds.Tables.Count - 1).TableName = "PayType"
-        mccPayType.SetDataBinding(ds, "PayType")
-        ds.Tables.Add(QueryTable(" select PR_ConfigInCome.* from PR_ConfigInCome , PR_ConfigLoan where PR_ConfigInCome.IncomeAuto =  PR_ConfigLoan.IncomeAutoInt  "))
-        ds.Tables(ds.Tables.Count - 1).TableName = "IntType"
-        mccInt.SetDataBinding(ds, "IntType")
+        ' The deduction items, and the interest items the loan settings name (PR_ConfigLoan).
+        Dim t As DataTable = QueryTable("select * from PR_ConfigInCome where IncomeType='E' and IncomeShow=1 and IncomeCodeFix='1' and ID_Company=@c Order by IncomeID", "@c", CompanyID)
+        If t IsNot Nothing Then t.TableName = "PayType" : ds.Tables.Add(t) : mccPayType.SetDataBinding(ds, "PayType")
+        t = QueryTable(" select PR_ConfigInCome.* from PR_ConfigInCome , PR_ConfigLoan where PR_ConfigInCome.IncomeAuto =  PR_ConfigLoan.IncomeAutoInt  ")
+        If t IsNot Nothing Then t.TableName = "IntType" : ds.Tables.Add(t) : mccInt.SetDataBinding(ds, "IntType")
     End Sub
 
     Private Sub frmImportLoan_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
