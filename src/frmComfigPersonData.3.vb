@@ -19,6 +19,46 @@ Partial Public Class frmComfigPersonData
     Dim TmpWhereNotIN As String
 
     ''' <summary>
+    ''' Creates what the handlers read: ds with every PRT_DataPay row (DataPay, which Button1
+    ''' changes and saves through daDataPay), the empty list of the chosen employees (Write,
+    ''' GridEX2), the look-ups of the setting inputs (bank, company, cost centre, PF branch) and of
+    ''' the From/To range, the levels of mcctblLabel in the order of ShowData's cases (0 all, 1 to 6
+    ''' the organisation levels, 7 position, 8 employee type), and the employees to pick from.
+    ''' </summary>
+    Private Sub frmComfigPersonData_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn) : daDataPay = New Mydata(adoConn) : ds = New DataSet
+        daDataPay.GetDataset(ds, "SELECT * FROM PRT_DataPay", "DataPay")
+        Dim write As New DataTable("Write")
+        For Each c As String In New String() {"PersonID", "PersonCode", "FnameT", "LnameT"}
+            write.Columns.Add(c)
+        Next
+        ds.Tables.Add(write)
+        GridEX2.SetDataBinding(ds, "Write")
+        GetPersonMaster.GetCmb1(ds, da) : GetPersonMaster.GetCmb2(ds, da) : GetPersonMaster.GetCmb3(ds, da)
+        GetPersonMaster.GetCmb4(ds, da) : GetPersonMaster.GetCmb5(ds, da) : GetPersonMaster.GetCmb6(ds, da)
+        GetPersonMaster.GetPosition(ds, da) : GetPersonMaster.GetEmpType(ds, da)
+        GetPersonMaster.GetBankName(ds, da) : GetPersonMaster.GetCostCenter(ds, da)
+        da.GetDataset(ds, "SELECT ID_Company, Company_Code, Company_NameT, Company_NameE FROM COM_Company", "Company")
+        mccBank.DataSource = ds.Tables("BankName")
+        mccCostcenter.DataSource = ds.Tables("CostCenter")
+        mccCompany.DataSource = ds.Tables("Company")
+        GetBranchPF()
+        mccBranchPF1.DataSource = ds.Tables("BranchPF")
+        mccBranchPF2.DataSource = ds.Tables("BranchPF")
+        mcctblLabel.Items.Add(If(Lang = "E", "All", "ทั้งหมด"))
+        For i As Integer = 0 To 5
+            mcctblLabel.Items.Add(If(Lang = "E", LabelE(i), LabelT(i)) & "")
+        Next
+        If Lang = "E" Then
+            mcctblLabel.Items.AddRange(New Object() {"Position", "Employee type"})
+        Else
+            mcctblLabel.Items.AddRange(New Object() {"ตำแหน่ง", "ประเภทพนักงาน"})
+        End If
+        mcctblLabel.SelectedIndex = 0
+        ShowData()
+    End Sub
+
+    ''' <summary>
     ''' Doubles each single quote so the value can sit inside a quoted SQL literal, e.g. O'Neil
     ''' becomes O''Neil. Nothing and DBNull both give an empty string.
     ''' </summary>

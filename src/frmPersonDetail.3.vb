@@ -316,7 +316,7 @@ Partial Public Class frmPersonDetail
         End If
         ' Appending "" turns a DBNull BankNameID into "", which Val reads as 0, so no bank ID
         ' means no match.
-        If ChkCust = "laemthongoil" And Val(dsLoadDetail.Tables("LoadDetail").Rows(0).Item("BankNameID") & "") = 33 Then '' กสิกรไทย
+        If ChkCust = "laemthongoil" AndAlso Val(dsLoadDetail.Tables("LoadDetail").Rows(0).Item("BankNameID") & "") = 33 Then '' กสิกรไทย
             Button14.Visible = True
             chkDup.Visible = True
         End If

@@ -8,7 +8,7 @@ Partial Public Class frmPersonDetailOut_Smart
 
     Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
         ' IndexOf is zero-based, so adding 1 makes the cases match button positions; moving or
-        ' inserting a toolbar button shifts every case. Positions 6, 12 and 13 do nothing.
+        ' inserting a toolbar button shifts every case. Positions 11 and 12 do nothing.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
             Case 1   ''เพิ่มและลบ
 
@@ -45,24 +45,24 @@ Partial Public Class frmPersonDetailOut_Smart
                 TabPage3.Enabled = False
                 XpGradientPanel1.Enabled = False
                 XpGradientPanel2.Enabled = False
-            Case 7  ''  หน้าแรก
+            Case 6  ''  หน้าแรก
                 ' Each navigation helper returns the dataset, which is assigned back to dsLoad
                 ' before CallShow redraws at the new position.
                 dsLoad = Me.daLoad.DS_MoveFirst(Me, Me.dsLoad, "Load")
                 Call CallShow()
 
-            Case 8  ''   หน้าที่แล้ว
+            Case 7  ''   หน้าที่แล้ว
                 dsLoad = Me.daLoad.DS_MovePervious(Me, Me.dsLoad, "Load")
                 Call CallShow()
 
-            Case 9  ''    หน้าถัดไป
+            Case 8  ''    หน้าถัดไป
                 dsLoad = Me.daLoad.DS_MoveNext(Me, Me.dsLoad, "Load")
                 Call CallShow()
-            Case 10  ''   หน้าสุดท้าย
+            Case 9  ''   หน้าสุดท้าย
                 dsLoad = Me.daLoad.DS_MoveLast(Me, Me.dsLoad, "Load")
                 Call CallShow()
 
-            Case 11 ''ค้นหา 
+            Case 10 ''ค้นหา 
                 Dim Bn1 As New frmSearchPerson
                 ' ChkSearch and the dialog's fields are set before ShowDialog, so the search form
                 ' sees them when it opens.
@@ -71,7 +71,7 @@ Partial Public Class frmPersonDetailOut_Smart
                 Bn1.fMe = Me
                 Bn1.ShowDialog()
 
-            Case 14
+            Case 13
                 Me.Close()
 
         End Select

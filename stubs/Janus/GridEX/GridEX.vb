@@ -494,6 +494,10 @@ Namespace Janus.Windows.GridEX
         End Sub
 
         Private Sub Grid_SelectionChanged(sender As Object, e As EventArgs) Handles _grid.SelectionChanged
+            ' Raised only when a row becomes current: a grid with no rows (an empty table bound, the
+            ' grid closing) has no selection to change.
+            Dim cm = Manager()
+            If _grid.CurrentRow Is Nothing OrElse cm Is Nothing OrElse cm.Count = 0 Then Return
             RaiseEvent SelectionChanged(Me, e)
         End Sub
 

@@ -1,0 +1,100 @@
+''' <summary>
+''' Jobs 1, 2 and 4 through their screens: the employee record opening, the resigned-staff
+''' records' toolbar, the per-employee settings (frmComfigPersonData).
+''' </summary>
+Public Class EmployeeScreenTests
+
+    ' Job 1: the employee record opens and closes without an error on a database with no
+    ' employees, and opens on the first employee once there is one.
+    <Fact>
+    Public Sub Employee_record_opens_and_closes_without_an_error_with_no_employee_and_with_one()
+        Dim shown As New List(Of String)
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   PayrollData.Checked(Sub()
+                                           For Each code As String In {"", "E001"}
+                                               If code <> "" Then EmployeeTests.AddEmployee(code, "สมชาย")
+                                               m.MenuItem2.PerformClick()
+                                               Application.DoEvents()
+                                               Dim f As frmPersonDetail = m.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                                               shown.Add(f.txtPersonCode.Text)
+                                               f.Close()
+                                               Application.DoEvents()
+                                           Next
+                                       End Sub)
+               End Sub)
+        Assert.Equal({"", "E001"}, shown.ToArray())
+    End Sub
+
+    ' Job 2: the resigned-staff record (Cyber MenuItem132: frmPersonDetailOut_Smart; Eco PR1_2:
+    ' frmPersonDetailOut) opens on the first resigned employee; Last, Previous, First and Next
+    ' show the rows they name, and Exit closes the screen.
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub Resigned_staff_record_toolbar_moves_to_the_rows_it_names_and_exits(ByVal edition As Integer)
+        Dim shown As New List(Of String)
+        Dim left As Integer = -1
+        Ui.Run(Sub()
+                   Dim m As Form = StartBehindLicence(edition)
+                   SeedCompanySettings()
+                   For Each code As String In {"E001", "E002", "E003"}
+                       EmployeeTests.Sql("UPDATE PNT_Person SET ResignStatus = 0 WHERE PersonID = @p0", EmployeeTests.AddEmployee(code, "สมชาย"))
+                   Next
+                   PayrollData.Checked(Sub()
+                                           If edition = 1 Then CType(m, frmMainCyber).MenuItem132.PerformClick() Else CType(m, frmMainEco).PR1_2.PerformClick()
+                                           Application.DoEvents()
+                                           Dim code As TextBox, bar As ToolBar
+                                           If edition = 1 Then
+                                               Dim f As frmPersonDetailOut_Smart = m.MdiChildren.OfType(Of frmPersonDetailOut_Smart)().Single()
+                                               code = f.txtPersonCode : bar = f.tlbMenubar
+                                           Else
+                                               Dim f As frmPersonDetailOut = m.MdiChildren.OfType(Of frmPersonDetailOut)().Single()
+                                               code = f.txtPersonCode : bar = f.tlbMenubar
+                                           End If
+                                           shown.Add(code.Text)
+                                           ' Last, Previous, First, Next (buttons 9, 7, 6, 8), then Exit (13).
+                                           For Each i As Integer In {8, 6, 5, 7}
+                                               EmployeeTests.ClickToolbar(bar, i)
+                                               shown.Add(code.Text)
+                                           Next
+                                           EmployeeTests.ClickToolbar(bar, 12)
+                                           left = m.MdiChildren.Length
+                                       End Sub)
+               End Sub)
+        Assert.Equal({"E001", "E003", "E002", "E001", "E002"}, shown.ToArray())
+        Assert.Equal(0, left)
+    End Sub
+
+    ' Job 4: the setting "คิดภาษี" (tax) set to "ไม่คิดภาษี" (no tax): แสดง lists the employees
+    ' taxed now, > moves two of them into the chosen list, บันทึก saves: only those two are no
+    ' longer taxed in PRT_DataPay.
+    <Fact>
+    Public Sub Per_employee_setting_is_saved_for_the_employees_moved_into_it()
+        Dim ids As New List(Of Integer)
+        Dim offered As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each code As String In {"E001", "E002", "E003"}
+                       ids.Add(EmployeeTests.AddEmployee(code, "สมชาย"))
+                   Next
+                   PayrollData.Checked(Sub()
+                                           WhenShown(Of frmComfigPersonData)(Sub(f)
+                                                                                 f.ComboBox1.SelectedIndex = 0
+                                                                                 f.cbbTypeSelect.SelectedIndex = 0
+                                                                                 f.Button3.PerformClick()
+                                                                                 offered = f.GridEX1.RowCount
+                                                                                 f.Button4.PerformClick()
+                                                                                 f.Button4.PerformClick()
+                                                                                 f.Button1.PerformClick()
+                                                                                 f.Close()
+                                                                             End Sub)
+                                           m.MenuItem10.PerformClick()
+                                       End Sub)
+               End Sub)
+        Assert.Equal(3, offered)
+        Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.ToArray())
+        Assert.Equal("0,0,1", EmployeeTests.Values("SELECT ChkTax FROM PRT_DataPay WHERE PersonID IN (@p0, @p1, @p2) ORDER BY PersonID", ids(0), ids(1), ids(2)))
+    End Sub
+
+End Class
