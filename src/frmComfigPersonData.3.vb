@@ -23,7 +23,8 @@ Partial Public Class frmComfigPersonData
     ''' changes and saves through daDataPay), the empty list of the chosen employees (Write,
     ''' GridEX2), the look-ups of the setting inputs (bank, company, cost centre, PF branch) and of
     ''' the From/To range, the levels of mcctblLabel in the order of ShowData's cases (0 all, 1 to 6
-    ''' the organisation levels, 7 position, 8 employee type), and the employees to pick from.
+    ''' the organisation levels, 7 position, 8 employee type), empty date ranges, and the employees
+    ''' to pick from.
     ''' </summary>
     Private Sub frmComfigPersonData_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         da = New Mydata(adoConn) : daDataPay = New Mydata(adoConn) : ds = New DataSet
@@ -55,6 +56,10 @@ Partial Public Class frmComfigPersonData
             mcctblLabel.Items.AddRange(New Object() {"ตำแหน่ง", "ประเภทพนักงาน"})
         End If
         mcctblLabel.SelectedIndex = 0
+        ' The start/probation and resignation date ranges start empty: ShowData filters by a range
+        ' only once both of its dates are set.
+        CalendarCombo1.IsNullDate = True : CalendarCombo2.IsNullDate = True
+        CalendarCombo3.IsNullDate = True : CalendarCombo4.IsNullDate = True
         ShowData()
     End Sub
 
