@@ -524,6 +524,24 @@ Partial Public Class frmPersonDetail
         End If
     End Sub
 
+    ''' <summary>
+    ''' A double-click on the payment details (bank, branch, account number) asks for the user's
+    ''' password, as the bank screens do before bank data (ChkForm "addbank"); given, EditBank is
+    ''' set, which the customers that lock these fields (henglising, lanbedor) read, and the fields
+    ''' open. The box takes the click only while the user's rights and edit mode enable it.
+    ''' </summary>
+    Private Sub GroupBox4_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBox4.DoubleClick
+        ChkForm = "addbank"
+        Dim pwsForm As New frmInputPWS
+        pwsForm.ShowDialog()
+        If ChkPass = False Then Exit Sub
+        EditBank = True
+        cmbBankName.Enabled = True
+        txtAccountNO.Enabled = True
+        cmbBranchBank.Enabled = True
+        Button4.Enabled = True
+    End Sub
+
     Private Sub cmbPayType_CloseUp(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbPayType.CloseUp
         SelectcmbPayType()
         '-- ใส่เพิ่มเติม 1/2/2554

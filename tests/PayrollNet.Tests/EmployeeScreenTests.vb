@@ -26,6 +26,38 @@ Public Class EmployeeScreenTests
         Assert.Equal({"", "E001"}, shown.ToArray())
     End Sub
 
+    ' Job 1, the bank fields a customer locks (lanbedor): in edit mode the bank, branch and account
+    ' number stay closed; a double-click on their box and the user's password open them.
+    <Fact>
+    Public Sub Employee_bank_fields_open_after_a_double_click_on_them_and_the_password()
+        Dim before, after As Boolean
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       ChkCust = "lanbedor"
+                       EmployeeTests.AddEmployee("E001", "สมชาย")
+                       PayrollData.Checked(Sub()
+                                               m.MenuItem2.PerformClick()
+                                               Application.DoEvents()
+                                               Dim f As frmPersonDetail = m.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                                               before = f.txtAccountNO.Enabled
+                                               WhenShown(Of frmInputPWS)(Sub(p)
+                                                                             p.txtPassword.Text = "admin"
+                                                                             p.btnOK.PerformClick()
+                                                                         End Sub)
+                                               GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.GroupBox4, New Object() {EventArgs.Empty})
+                                               after = f.txtAccountNO.Enabled AndAlso f.cmbBankName.Enabled AndAlso f.cmbBranchBank.Enabled
+                                               f.Close()
+                                           End Sub)
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.False(before)
+        Assert.True(after)
+    End Sub
+
     ' Job 2: the resigned-staff record (Cyber MenuItem132: frmPersonDetailOut_Smart; Eco PR1_2:
     ' frmPersonDetailOut) opens on the first resigned employee; Last, Previous, First and Next
     ' show the rows they name, and Exit closes the screen. (Under Mono the close is then cancelled:
