@@ -1330,8 +1330,8 @@ CREATE TABLE [dbo].[PR_configcompany] (
     [OT4] nvarchar(10) NULL,
     [OT5] nvarchar(10) NULL,
     [PFCom] float NULL,
-    [SSFCom] float NULL,
-    [TaxCom] float NULL,
+    [SSFCom] varchar(20) NULL,
+    [TaxCom] varchar(20) NULL,
     CONSTRAINT [PK_PR_configcompany] PRIMARY KEY ([ID_Company])
 )
 GO

@@ -9,13 +9,13 @@ Imports Janus.Windows.GridEX
 Partial Public Class FrmReportMelbevan
     Inherits System.Windows.Forms.Form
 
-    Dim _Group() As String
-    Dim _NGroup() As Integer
-    Dim _SGroup() As Integer
+    Dim _Group(3) As String
+    Dim _NGroup(3) As Integer
+    Dim _SGroup(3) As Integer
     Dim _TorE As String
 
-    Dim GroupOrderby() As String
-    Dim fr1 As FrmReportView
+    Dim GroupOrderby(3) As String
+    Dim fr1 As New FrmReportView
     Dim TmpCompanyName As String
 
     Friend WithEvents chkWork As System.Windows.Forms.CheckBox

@@ -396,7 +396,7 @@ Partial Public Class frmDiskSSF
                 PrepareHeadData()
                 ' Record type "1" is the branch header and is written before the detail lines of
                 ' the same branch.
-                TextLine = "1" & ComSSFID & TmpBranchSSFID & PayDate & PayPeriod & ComName & Rate & TotalEmp & _
+                TextLine = "1" & ComSSFID & ChkSpace(TmpBranchSSFID, 6, "0") & PayDate & PayPeriod & ComName & Rate & TotalEmp & _
                        TotalWage & TotalSSF & TotalEmpSSF & TotalComSSF
 
                 '  Write the data.

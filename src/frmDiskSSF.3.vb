@@ -372,7 +372,7 @@ Partial Public Class frmDiskSSF
                     ' The fields are joined with no separators, so each value must already have
                     ' its exact width for the layout.
                     TextLine = "1" & ComSSFID & _
-                             TmpBranch & _
+                             ChkSpace(TmpBranch, 6, "0") & _
                              PayDate & _
                              PayPeriod & _
                              ComName & _

@@ -354,7 +354,7 @@ Partial Public Class frmDiskSSF
                 If TotalEmp = "000000" Then
                 Else
                     PrepareHeadData()
-                    tmpLin = "1" & ComSSFID & strBranchID & PayDate & PayPeriod & ComName & Rate & TotalEmp & TotalWage & TotalSSF & TotalEmpSSF & TotalComSSF
+                    tmpLin = "1" & ComSSFID & ChkSpace(strBranchID, 6, "0") & PayDate & PayPeriod & ComName & Rate & TotalEmp & TotalWage & TotalSSF & TotalEmpSSF & TotalComSSF
                     If chkMaxMin.Checked = True Then
                         arDet.Add(tmpLin)
                     Else
@@ -481,7 +481,7 @@ Partial Public Class frmDiskSSF
 
         If chkMaxMin.Checked = True Then
             If chkBranchAll.Checked = False AndAlso arDet.Count > 0 Then
-                tmpLin = "1" & ComSSFID & strBranchID & PayDate & PayPeriod & ComName & Rate & TotalEmp & TotalWage & TotalSSF & TotalEmpSSF & TotalComSSF
+                tmpLin = "1" & ComSSFID & ChkSpace(strBranchID, 6, "0") & PayDate & PayPeriod & ComName & Rate & TotalEmp & TotalWage & TotalSSF & TotalEmpSSF & TotalComSSF
                 arDet(0) = tmpLin
             End If
             For itmRec = 0 To arDet.Count - 1

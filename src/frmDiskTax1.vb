@@ -112,6 +112,19 @@ Partial Public Class frmDiskTax1
     Private Sub frmDiskTax1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         GetMaster.GetEmpType(ds, da)
         GridEX1.DataSource = ds.Tables("EmpType")
+
+        ccmYear.Value = Now
+
+        ' The company's tax ID (as frmDiskTax3 loads it): chkType puts it in txtTaxIDCom for the
+        ' disk layout, where the e-filing layout takes the EntityID instead.
+        sqlStr = " SELECT     TaxCom FROM         PR_ConfigCompany where id_company = " & CompanyID & " "
+        Try
+            ds.Tables("CompanyDetail").Clear()
+        Catch ex As Exception
+        End Try
+        da.GetDataset(ds, sqlStr, "CompanyDetail")
+        CompanyTaxID = ds.Tables("CompanyDetail").Rows(0).Item("TaxCom") & ""
+        txtTaxIDCom.Text = CompanyTaxID
     End Sub
     ''' <summary>
     ''' Tmpsql must end in a WHERE clause, because " and PersonID=..." is appended to it for each

@@ -3,8 +3,27 @@ Imports Microsoft.Office.Interop
 Partial Public Class frmDiskTax1_TELRELOR
     Inherits System.Windows.Forms.Form
 
-    Dim da As Mydata
-    Dim ds As DataSet
+    Dim da As New Mydata(adoConn)
+    Dim ds As New DataSet
+
+    ''' <summary>
+    ''' Fills what the file buttons read: the employee-type list, the year, the tax branches and the
+    ''' company's 13-digit EntityID, which this e-filing layout writes as the payer's tax ID (as
+    ''' frmDiskTax1 does in its Internet layout).
+    ''' </summary>
+    Private Sub frmDiskTax1_TELRELOR_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        GetMaster.GetEmpType(ds, da)
+        GridEX1.DataSource = ds.Tables("EmpType")
+
+        ccmYear.Value = Now
+
+        GetPersonMaster.GetBranchTaxadd(ds, da)
+        MultiColumnCombo1.DataSource = ds.Tables("BranchTaxadd")
+
+        sqlStr = " Select ID_Company , EntityID   FROM   PR_ConfigCompany   where  ID_Company = " & CompanyID
+        da.GetDataset(ds, sqlStr, "Entity")
+        txtTaxIDCom.Text = ds.Tables("Entity").Rows(0)("EntityID") & ""
+    End Sub
 
 #Region "InsertTmpPayment"
     ''' <summary>

@@ -154,11 +154,11 @@ Partial Public Class frmDiskTax3
         Dim Tmplen As Integer
         Dim TmpLeng As Integer
         Tmplen = Len(TaxIDCom)
-        BranchCom = Trim(MultiColumnCombo1.Text)
+        BranchCom = Trim(txtBranchCom.Text)
         Tmplen = Len(BranchCom)
         ' A five-character branch drops its first character, e.g. "00001" becomes "0001".
         If Tmplen = 5 Then
-            BranchCom = Trim(MultiColumnCombo1.Text).Substring(1)
+            BranchCom = Trim(txtBranchCom.Text).Substring(1)
         End If
 
         TaxID = Trim(drWrite("TaxID") & "")
@@ -365,7 +365,6 @@ Partial Public Class frmDiskTax3
     ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1, frmDiskTax1_TELRELOR.
     Private Amphur As String
     Private District As String
-    Friend WithEvents MultiColumnCombo1 As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Private province As String
     Private Road As String
     Private Soi As String

@@ -13,7 +13,7 @@ Partial Public Class frmDiskTax91
     Dim daTax91 As New Mydata(adoConn)
     Dim dsTax91 As New DataSet
     Dim dvTax91 As DataView
-    Dim dsEmpTaxCom, dsEmpTaxCPS, dsEmpTax As DataSet
+    Dim dsEmpTaxCom As New DataSet, dsEmpTaxCPS As New DataSet, dsEmpTax As New DataSet
     Dim drWrite As DataRow
     Dim TranNo As Integer
     Dim EmpCode As String

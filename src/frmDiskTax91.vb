@@ -176,6 +176,20 @@ Partial Public Class frmDiskTax91
         End Try
         daPersonCode.GetDataset(dsPersonCode, ModulClass.sqlStr, "PersonCode")
 
+        ' The year's tax (E5), special-pay tax (E6) and company-paid tax (A20) of each person,
+        ' which the writers below read by PersonID (as frmDiskTax3 sums them for its annual form).
+        Dim TaxItem() As String = {"E5", "E6", "A20"}
+        Dim TaxSet() As DataSet = {dsEmpTax, dsEmpTaxCPS, dsEmpTaxCom}
+        Dim TaxTable() As String = {"EmpTax", "EmpTaxCPS", "EmpTaxCom"}
+        For i As Integer = 0 To 2
+            Try
+                TaxSet(i).Tables(TaxTable(i)).Clear()
+            Catch ex As Exception
+            End Try
+            ModulClass.sqlStr = " Select PRT_Payment.Personid , Sum(Amount) as SumTax    FROM         PNT_Person INNER JOIN    PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID   where   IncomeAuto = '" & TaxItem(i) & "' and (NoTawi50 = 0 or NoTawi50 is null )  and PayYear = '" & TY & "'  and  " & ModulClass.WhereUser & ModulClass.WhGroup & ModulClass.WhereCompany & TmpNoPay & " Group by PRT_Payment.PersonID "
+            daPersonCode.GetDataset(TaxSet(i), ModulClass.sqlStr, TaxTable(i))
+        Next
+
         ModulClass.sqlStr = ""
 
         ' The checkboxes are tested in a fixed order: 2553, 2561, 2563, 2564. If several are
