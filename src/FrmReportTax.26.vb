@@ -3,9 +3,9 @@ Option Compare Text
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form
 
-    Private _Group As String()
-    Private _NGroup As Integer()
-    Private _SGroup As Integer()
+    Private _Group(3) As String
+    Private _NGroup(3) As Integer
+    Private _SGroup(3) As Integer
     Private _TorE As String
 
     Public WithEvents cry1 As AxCrystal.AxCrystalReport
