@@ -7,6 +7,7 @@ Imports System.IO
 Public Class TaxReportTests
 
     Private Shared Ids As Integer()
+    Private Shared LastSql As String
 
     ''' <summary>A new database, the two employees processed for January 2026 (call on the UI thread).</summary>
     Private Shared Sub Processed()
@@ -15,6 +16,8 @@ Public Class TaxReportTests
         Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
         Ids = {SeedEmployee("E001", 30000), SeedEmployee("E002", 20000)}
         Execute("UPDATE PNT_Person SET IdentityID = '3210987654321' WHERE PersonID = @p", "@p", Ids(1))
+        ' The employees filed under the head office (0000), which the program's update step records.
+        Execute("UPDATE PRT_DataPay SET BranchTaxID = '0000'")
         RunPayroll("2026", 1, "01")
     End Sub
 
@@ -42,6 +45,7 @@ Public Class TaxReportTests
                     item.PerformClick()
                 End Sub)
         file = f1
+        LastSql = sql
         Assert.True(sql IsNot Nothing AndAlso sql.Trim() <> "", "no query; messages: " & String.Join(" / ", Messages))
         Return Query("SELECT " & selectList & " " & sql)
     End Function
@@ -65,6 +69,104 @@ Public Class TaxReportTests
         Dim got = rows.Rows.Cast(Of DataRow)().Select(Function(r) r("PersonCode") & "/" & Val(r("AllwType1A") & "") & "/" & Val(r("IncTax") & "")).ToList()
         Assert.True(tax(0) > 0)
         Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, got)
+    End Sub
+
+    ''' <summary>Rows as "Code/field/field" text for the comparisons.</summary>
+    Private Shared Function Lines(ByVal rows As DataTable, ByVal ParamArray fields() As String) As String()
+        Return rows.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", fields.Select(Function(n) If(TypeOf r(n) Is String, CStr(r(n)), CStr(Val(r(n) & "")))))).ToArray()
+    End Function
+
+    ' PND.1A (MenuItem56): the year's salary and tax of each employee.
+    <Fact>
+    Public Sub PND1A_print_lists_the_years_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As New List(Of Double)
+        Ui.Run(Sub()
+                   Processed()
+                   tax.AddRange(Ids.Select(Function(id) Payment(id, "2026", "01", "01")("E5")))
+                   rows = Preview(Main.MenuItem56, Sub(f)
+                                                    End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
+    ' PND.3 (MenuItem105): E002 is paid as a PND.3 payee (TaxEmp3); only E002 is listed.
+    <Fact>
+    Public Sub PND3_print_lists_the_payee_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   Execute("UPDATE PR_ConfigIncome SET ReportCode1 = 1 WHERE IncomeAuto = 'A1'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem105, Sub(f) f.mccMonth.Value = 1, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.True(tax > 0)
+        Assert.Equal({"E001/30000/" & tax}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
+    ' 50 Tawi (MenuItem110): the certificate's query holds each employee's paid salary and tax of the year.
+    <Fact>
+    Public Sub Tawi50_print_holds_the_years_salary_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem110, Sub(f)
+                                                     End Sub, "Pnt_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
+               End Sub)
+        Assert.EndsWith("Tawi50.rpt", file.Trim())
+        Dim got = Lines(rows, "PersonCode", "IncomeAuto", "Amount")
+        Assert.Contains("E001/A1/30000", got)
+        Assert.Contains("E001/E5/" & tax, got)
+        Assert.Contains("E002/A1/20000", got)
+    End Sub
+
+    ' PND.91 (MenuItem59): the year's income and tax worked out into PRT_TmpTax91.
+    <Fact>
+    Public Sub PND91_print_lists_the_years_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem59, Sub(f)
+                                                    End Sub, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
+               End Sub)
+        ' The year's income; the tax due on it is nil, so the whole withheld tax comes back (TaxAll).
+        Assert.True(tax > 0)
+        Assert.Equal({"E001/30000/" & -tax, "E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
+    End Sub
+
+    ' SSO 1-10 (MenuItem43), attachment layout: each employee's wage and 5 % contribution.
+    <Fact>
+    Public Sub SSO_print_lists_each_employees_wage_and_contribution()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   ' The company's social-security branch, the employees registered under it.
+                   Insert("PRM_BranchSSF", "BranchSSFNameT", "สำนักงานใหญ่", "CompanyID", 1)
+                   Execute("UPDATE PRT_DataPay SET BranchSSFID = '1'")
+                   rows = Preview(Main.MenuItem43, Sub(f)
+                                                    f.mccMonth.Value = 1
+                                                    f.rb2.Checked = True
+                                                End Sub, "PNT_Person.PersonCode, PRT_TmpReportSSF.*", file)
+               End Sub)
+        ' Wage and the 5 % the employee and the company pay (750, the ceiling), as processed (E7).
+        Assert.Equal({"E001/30000/750/750", "E002/20000/750/750"}, Lines(rows, "PersonCode", "IncomeSSF", "IncSSF", "IncSSFCom"))
+    End Sub
+
+    ' KT.20A (MenuItem159): the year's wages of each employee.
+    <Fact>
+    Public Sub KT20A_print_holds_the_years_wages()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
+                   rows = Preview(Main.MenuItem159, Sub(f)
+                                                     End Sub, "PNT_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
+               End Sub)
+        Dim got = Lines(rows, "PersonCode", "IncomeAuto", "Amount")
+        Assert.Contains("E001/A1/30000", got)
+        Assert.Contains("E002/A1/20000", got)
     End Sub
 
 End Class
