@@ -277,11 +277,11 @@ Partial Public Class frmDiskTax91
         Next
     End Sub
 
-    Dim Tax91E(), Tax91E_61() As String
+    Dim Tax91E(73), Tax91E_61(73) As String
     Dim daPersonCode As New Mydata(adoConn)
     Dim dsPersonCode As New DataSet
     Dim TM, TP, TY, SEQ, Line, TaxID, TmpNoPay As String
-    Dim Tax91(), Tax91_61() As String
+    Dim Tax91(73), Tax91_61(73) As String
     Dim ckExcel As Boolean
 
 End Class

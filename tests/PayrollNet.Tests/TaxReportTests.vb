@@ -169,4 +169,113 @@ Public Class TaxReportTests
         Assert.Contains("E002/A1/20000", got)
     End Sub
 
+    ''' <summary>Opens the file screen of T from its menu item, lets fill set it and press its button, and returns the file's lines.</summary>
+    Private Shared Function FileLines(Of T As Form)(ByVal item As ToolStripMenuItem, ByVal fill As Action(Of T, String)) As String()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Checked(Sub()
+                    item.Enabled = True
+                    item.PerformClick()
+                    fill(FMain.MdiChildren.OfType(Of T)().Last(), dir)
+                End Sub)
+        Dim files As String() = Directory.GetFiles(dir)
+        Assert.True(files.Length = 1, "no file; messages: " & String.Join(" / ", Messages))
+        Return File.ReadAllLines(files(0), Text.Encoding.Default)
+    End Function
+
+    ' PND.1 disk layout (MenuItem37): the company's 13-digit tax ID, kept with its leading 0, and
+    ' each employee's January salary and tax.
+    <Fact>
+    Public Sub PND1_disk_file_has_the_company_tax_id_and_each_employees_income_and_tax()
+        Dim lines As String() = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PR_ConfigCompany SET TaxCom = '0105555555555'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   lines = FileLines(Of frmDiskTax1)(Main.MenuItem37, Sub(f, dir)
+                                                                        f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.dtpPayDate.Value = New Date(2026, 1, 31)
+                                                                        f.rbDisk.Checked = True
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "PND1.txt"
+                                                                        f.Button1.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        ' The salary lines (income code 1); the 20-field disk layout, no branch chosen.
+        Assert.Contains("00|0000000000000|0105555555555||1234567890123|0000000000|นาย|สมชาย|ใจดี||||01|2569|1|31012569|0.00|30000.00|" & Format(tax, "#0.00") & "|1", lines)
+        Assert.Contains("00|0000000000000|0105555555555||3210987654321|0000000000|นาย|สมชาย|ใจดี||||01|2569|1|31012569|0.00|20000.00|0.00|1", lines)
+        Assert.True(tax > 0)
+    End Sub
+
+    ' PND.3 file (MenuItem41): E001 paid as a PND.3 payee.
+    <Fact>
+    Public Sub PND3_file_has_the_payees_income_and_tax()
+        Dim lines As String() = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   Execute("UPDATE PR_ConfigCompany SET TaxCom = '0105555555555'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   lines = FileLines(Of frmDiskTax3)(Main.MenuItem41, Sub(f, dir)
+                                                                        f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.dtpPayDate.Value = New Date(2026, 1, 31)
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "PND3.txt"
+                                                                        f.btnOK.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        Assert.True(tax > 0)
+        Assert.Contains("00|0000000000000|0105555555555|0000|1234567890123|0000000000|นาย|สมชาย|ใจดี||||00|2569|1|31012569|0.00|30000.00|" & Format(tax, "#0.00") & "|1", lines)
+    End Sub
+
+    ' PND.91 file (MenuItem175): ประมวลผล works the year out, then the file has a line per employee.
+    <Fact>
+    Public Sub PND91_file_has_each_employees_year()
+        Dim lines As String() = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PR_ConfigCompany SET TaxCom = '0105555555555'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   lines = FileLines(Of frmDiskTax91)(Main.MenuItem175, Sub(f, dir)
+                                                                          f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                          f.Button1.PerformClick()
+                                                                          f.txtDrive.Text = dir
+                                                                          f.txtFileName.Text = "PND91.txt"
+                                                                          f.btnOK.PerformClick()
+                                                                      End Sub)
+               End Sub)
+        ' Fields 1, 11 and 14: the national ID, the year's income and the tax withheld.
+        Dim fields = lines.Select(Function(l) l.Split("|"c)).Select(Function(c) c(1) & "/" & c(11) & "/" & c(14)).ToArray()
+        Assert.True(tax > 0)
+        Assert.Equal({"1234567890123/30000/" & tax, "3210987654321/20000/0"}, fields)
+    End Sub
+
+    ' SSO file (MenuItem44): header and detail lines of one width, the branch field 000000 when
+    ' no branch is chosen, the header's totals the processed contributions.
+    <Fact>
+    Public Sub SSO_file_header_and_details_are_one_width_with_the_processed_totals()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   lines = FileLines(Of frmDiskSSF)(Main.MenuItem44, Sub(f, dir)
+                                                                        f.cmbYear.Text = "2026"
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.ccmPeriod.Text = "01"
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "SSO.txt"
+                                                                        f.btnOK.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        Assert.Equal(3, lines.Length)
+        Assert.All(lines, Sub(l) Assert.Equal(126, l.Length))
+        ' After the record type and the 10-digit account, the 6-digit branch (head office 000000).
+        Assert.Equal("1" & "1000000001" & "000000", lines(0).Substring(0, 17))
+        ' Two employees, wages 50,000.00, contributions 3,000.00 of which 1,500.00 each side.
+        Assert.EndsWith("000002" & "000005000000" & "000000300000" & "0000150000" & "0000150000", lines(0))
+        Assert.Contains("3000000", lines(1))
+        Assert.Contains("2000000", lines(2))
+    End Sub
+
 End Class
