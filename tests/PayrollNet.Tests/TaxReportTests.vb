@@ -8,6 +8,7 @@ Public Class TaxReportTests
 
     Private Shared Ids As Integer()
     Private Shared LastSql As String
+    Private Shared ExportEnabled As Boolean
 
     ''' <summary>A new database, the two employees processed for January 2026 (call on the UI thread).</summary>
     Private Shared Sub Processed()
@@ -36,6 +37,7 @@ Public Class TaxReportTests
                                                    f.Button1.PerformClick()
                                                    sql = f.cry1.SQLQuery
                                                    f1 = f.cry1.ReportFileName
+                                                   ExportEnabled = f.Button5.Enabled
                                                    For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
                                                        w.Close()
                                                    Next
@@ -69,6 +71,8 @@ Public Class TaxReportTests
         Dim got = rows.Rows.Cast(Of DataRow)().Select(Function(r) r("PersonCode") & "/" & Val(r("AllwType1A") & "") & "/" & Val(r("IncTax") & "")).ToList()
         Assert.True(tax(0) > 0)
         Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, got)
+        ' Export Excel reads the table the preview filled, so it is enabled now.
+        Assert.True(ExportEnabled)
     End Sub
 
     ''' <summary>Rows as "Code/field/field" text for the comparisons.</summary>
@@ -276,6 +280,42 @@ Public Class TaxReportTests
         Assert.EndsWith("000002" & "000005000000" & "000000300000" & "0000150000" & "0000150000", lines(0))
         Assert.Contains("3000000", lines(1))
         Assert.Contains("2000000", lines(2))
+    End Sub
+
+    ' Guarantee deductions (MenuItem263, FrmReportMelbevan): a 5,000 guarantee taken 1,000 a month,
+    ' the January instalment due; the report's query holds it for the chosen dates.
+    <Fact>
+    Public Sub Guarantee_report_lists_the_instalment_due_in_the_dates()
+        Dim sql As String = Nothing, shown As Boolean
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   ' The guarantee as the guarantee screen (บันทึกเงินค้ำประกัน) records it.
+                   Insert("WFP_GuaranteeEmp", "PersonID", Ids(0), "GAmount", 5000, "PayType", "M", "PayPeriod", 5, "PayAmount", 1000, "DeductDate", New Date(2026, 1, 1), "ToBank", False)
+                   Insert("WFP_GuaranteeEmpDetail", "GuaranteeID", 1, "PayDate", New Date(2026, 1, 31), "PayAmountDetail", 1000, "PayStatus", "N", "Ord", 1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportMelbevan)(Sub(f)
+                                                                   f.clcSLDate.Value = New Date(2026, 1, 1)
+                                                                   f.clcELDate.Value = New Date(2026, 1, 31)
+                                                                   Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                                                   f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                                                   Dim before As Integer = Application.OpenForms.Count
+                                                                   f.Button1.PerformClick()
+                                                                   sql = f.cry1.SQLQuery
+                                                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
+                                                                       shown = True
+                                                                       w.Close()
+                                                                   Next
+                                                                   f.Close()
+                                                               End Sub)
+                               Main.MenuItem263.Enabled = True
+                               Main.MenuItem263.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(shown, "no report window; messages: " & String.Join(" / ", Messages))
+        Dim rows As DataTable = Query("SELECT PNT_Person.PersonCode, WFP_GuaranteeEmp.GAmount, WFP_GuaranteeEmpDetail.PayAmountDetail " & sql)
+        Assert.Equal({"E001/5000/1000"}, Lines(rows, "PersonCode", "GAmount", "PayAmountDetail"))
     End Sub
 
 End Class
