@@ -1,0 +1,321 @@
+Imports System.IO
+
+''' <summary>
+''' The tax and social-security prints (FrmReportTax's ภาพก่อนพิมพ์) and files after January 2026
+''' is processed for two employees on 30,000 and 20,000 a month, salary taxed under section 4010.
+''' </summary>
+Public Class TaxReportTests
+
+    Private Shared Ids As Integer()
+    Private Shared LastSql As String
+    Private Shared ExportEnabled As Boolean
+
+    ''' <summary>A new database, the two employees processed for January 2026 (call on the UI thread).</summary>
+    Private Shared Sub Processed()
+        StartBehindLicence(1)
+        SeedCompanySettings()
+        Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+        Ids = {SeedEmployee("E001", 30000), SeedEmployee("E002", 20000)}
+        Execute("UPDATE PNT_Person SET IdentityID = '3210987654321' WHERE PersonID = @p", "@p", Ids(1))
+        ' The employees filed under the head office (0000), which the program's update step records.
+        Execute("UPDATE PRT_DataPay SET BranchTaxID = '0000'")
+        RunPayroll("2026", 1, "01")
+    End Sub
+
+    ''' <summary>
+    ''' Opens the report from its menu item, lets fill set the screen as the user would, presses
+    ''' ภาพก่อนพิมพ์ and returns the report file and the rows of the query it was handed (with select).
+    ''' </summary>
+    Private Shared Function Preview(ByVal item As ToolStripMenuItem, ByVal fill As Action(Of FrmReportTax), ByVal selectList As String, ByRef file As String) As DataTable
+        Dim sql As String = Nothing, f1 As String = Nothing
+        Checked(Sub()
+                    WhenShown(Of FrmReportTax)(Sub(f)
+                                                   f.ccmYear.Value = New Date(2026, 1, 1)
+                                                   f.cmbOrd.SelectedIndex = 0
+                                                   fill(f)
+                                                   Dim before As Integer = Application.OpenForms.Count
+                                                   f.Button1.PerformClick()
+                                                   sql = f.cry1.SQLQuery
+                                                   f1 = f.cry1.ReportFileName
+                                                   ExportEnabled = f.Button5.Enabled
+                                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
+                                                       w.Close()
+                                                   Next
+                                                   f.Close()
+                                               End Sub)
+                    item.Enabled = True
+                    item.PerformClick()
+                End Sub)
+        file = f1
+        LastSql = sql
+        Assert.True(sql IsNot Nothing AndAlso sql.Trim() <> "", "no query; messages: " & String.Join(" / ", Messages))
+        Return Query("SELECT " & selectList & " " & sql)
+    End Function
+
+    Private Shared ReadOnly Property Main As frmMainCyber
+        Get
+            Return DirectCast(FMain, frmMainCyber)
+        End Get
+    End Property
+
+    ' PND.1 (MenuItem36): January's salary and withheld tax of each employee reach the report
+    ' through PRT_TmpReportTax.
+    <Fact>
+    Public Sub PND1_print_lists_each_employees_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As New List(Of Double)
+        Ui.Run(Sub()
+                   Processed()
+                   tax.AddRange(Ids.Select(Function(id) Payment(id, "2026", "01", "01")("E5")))
+                   rows = Preview(Main.MenuItem36, Sub(f) f.mccMonth.Value = 1, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Dim got = rows.Rows.Cast(Of DataRow)().Select(Function(r) r("PersonCode") & "/" & Val(r("AllwType1A") & "") & "/" & Val(r("IncTax") & "")).ToList()
+        Assert.True(tax(0) > 0)
+        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, got)
+        ' Export Excel reads the table the preview filled, so it is enabled now.
+        Assert.True(ExportEnabled)
+    End Sub
+
+    ''' <summary>Rows as "Code/field/field" text for the comparisons.</summary>
+    Private Shared Function Lines(ByVal rows As DataTable, ByVal ParamArray fields() As String) As String()
+        Return rows.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("/", fields.Select(Function(n) If(TypeOf r(n) Is String, CStr(r(n)), CStr(Val(r(n) & "")))))).ToArray()
+    End Function
+
+    ' PND.1A (MenuItem56): the year's salary and tax of each employee.
+    <Fact>
+    Public Sub PND1A_print_lists_the_years_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As New List(Of Double)
+        Ui.Run(Sub()
+                   Processed()
+                   tax.AddRange(Ids.Select(Function(id) Payment(id, "2026", "01", "01")("E5")))
+                   rows = Preview(Main.MenuItem56, Sub(f)
+                                                    End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
+    ' PND.3 (MenuItem105): E002 is paid as a PND.3 payee (TaxEmp3); only E002 is listed.
+    <Fact>
+    Public Sub PND3_print_lists_the_payee_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   Execute("UPDATE PR_ConfigIncome SET ReportCode1 = 1 WHERE IncomeAuto = 'A1'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem105, Sub(f) f.mccMonth.Value = 1, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.True(tax > 0)
+        Assert.Equal({"E001/30000/" & tax}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
+    ' 50 Tawi (MenuItem110): the certificate's query holds each employee's paid salary and tax of the year.
+    <Fact>
+    Public Sub Tawi50_print_holds_the_years_salary_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem110, Sub(f)
+                                                     End Sub, "Pnt_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
+               End Sub)
+        Assert.EndsWith("Tawi50.rpt", file.Trim())
+        Dim got = Lines(rows, "PersonCode", "IncomeAuto", "Amount")
+        Assert.Contains("E001/A1/30000", got)
+        Assert.Contains("E001/E5/" & tax, got)
+        Assert.Contains("E002/A1/20000", got)
+    End Sub
+
+    ' PND.91 (MenuItem59): the year's income and tax worked out into PRT_TmpTax91.
+    <Fact>
+    Public Sub PND91_print_lists_the_years_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem59, Sub(f)
+                                                    End Sub, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
+               End Sub)
+        ' The year's income; the tax due on it is nil, so the whole withheld tax comes back (TaxAll).
+        Assert.True(tax > 0)
+        Assert.Equal({"E001/30000/" & -tax, "E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
+    End Sub
+
+    ' SSO 1-10 (MenuItem43), attachment layout: each employee's wage and 5 % contribution.
+    <Fact>
+    Public Sub SSO_print_lists_each_employees_wage_and_contribution()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   ' The company's social-security branch, the employees registered under it.
+                   Insert("PRM_BranchSSF", "BranchSSFNameT", "สำนักงานใหญ่", "CompanyID", 1)
+                   Execute("UPDATE PRT_DataPay SET BranchSSFID = '1'")
+                   rows = Preview(Main.MenuItem43, Sub(f)
+                                                    f.mccMonth.Value = 1
+                                                    f.rb2.Checked = True
+                                                End Sub, "PNT_Person.PersonCode, PRT_TmpReportSSF.*", file)
+               End Sub)
+        ' Wage and the 5 % the employee and the company pay (750, the ceiling), as processed (E7).
+        Assert.Equal({"E001/30000/750/750", "E002/20000/750/750"}, Lines(rows, "PersonCode", "IncomeSSF", "IncSSF", "IncSSFCom"))
+    End Sub
+
+    ' KT.20A (MenuItem159): the year's wages of each employee.
+    <Fact>
+    Public Sub KT20A_print_holds_the_years_wages()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
+                   rows = Preview(Main.MenuItem159, Sub(f)
+                                                     End Sub, "PNT_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
+               End Sub)
+        Dim got = Lines(rows, "PersonCode", "IncomeAuto", "Amount")
+        Assert.Contains("E001/A1/30000", got)
+        Assert.Contains("E002/A1/20000", got)
+    End Sub
+
+    ''' <summary>Opens the file screen of T from its menu item, lets fill set it and press its button, and returns the file's lines.</summary>
+    Private Shared Function FileLines(Of T As Form)(ByVal item As ToolStripMenuItem, ByVal fill As Action(Of T, String)) As String()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Checked(Sub()
+                    item.Enabled = True
+                    item.PerformClick()
+                    fill(FMain.MdiChildren.OfType(Of T)().Last(), dir)
+                End Sub)
+        Dim files As String() = Directory.GetFiles(dir)
+        Assert.True(files.Length = 1, "no file; messages: " & String.Join(" / ", Messages))
+        Return File.ReadAllLines(files(0), Text.Encoding.Default)
+    End Function
+
+    ' PND.1 disk layout (MenuItem37): the company's 13-digit tax ID, kept with its leading 0, and
+    ' each employee's January salary and tax.
+    <Fact>
+    Public Sub PND1_disk_file_has_the_company_tax_id_and_each_employees_income_and_tax()
+        Dim lines As String() = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PR_ConfigCompany SET TaxCom = '0105555555555'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   lines = FileLines(Of frmDiskTax1)(Main.MenuItem37, Sub(f, dir)
+                                                                        f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.dtpPayDate.Value = New Date(2026, 1, 31)
+                                                                        f.rbDisk.Checked = True
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "PND1.txt"
+                                                                        f.Button1.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        ' The salary lines (income code 1); the 20-field disk layout, no branch chosen.
+        Assert.Contains("00|0000000000000|0105555555555||1234567890123|0000000000|นาย|สมชาย|ใจดี||||01|2569|1|31012569|0.00|30000.00|" & Format(tax, "#0.00") & "|1", lines)
+        Assert.Contains("00|0000000000000|0105555555555||3210987654321|0000000000|นาย|สมชาย|ใจดี||||01|2569|1|31012569|0.00|20000.00|0.00|1", lines)
+        Assert.True(tax > 0)
+    End Sub
+
+    ' PND.3 file (MenuItem41): E001 paid as a PND.3 payee.
+    <Fact>
+    Public Sub PND3_file_has_the_payees_income_and_tax()
+        Dim lines As String() = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   Execute("UPDATE PR_ConfigCompany SET TaxCom = '0105555555555'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   lines = FileLines(Of frmDiskTax3)(Main.MenuItem41, Sub(f, dir)
+                                                                        f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.dtpPayDate.Value = New Date(2026, 1, 31)
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "PND3.txt"
+                                                                        f.btnOK.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        Assert.True(tax > 0)
+        Assert.Contains("00|0000000000000|0105555555555|0000|1234567890123|0000000000|นาย|สมชาย|ใจดี||||00|2569|1|31012569|0.00|30000.00|" & Format(tax, "#0.00") & "|1", lines)
+    End Sub
+
+    ' PND.91 file (MenuItem175): ประมวลผล works the year out, then the file has a line per employee.
+    <Fact>
+    Public Sub PND91_file_has_each_employees_year()
+        Dim lines As String() = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PR_ConfigCompany SET TaxCom = '0105555555555'")
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   lines = FileLines(Of frmDiskTax91)(Main.MenuItem175, Sub(f, dir)
+                                                                          f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                          f.Button1.PerformClick()
+                                                                          f.txtDrive.Text = dir
+                                                                          f.txtFileName.Text = "PND91.txt"
+                                                                          f.btnOK.PerformClick()
+                                                                      End Sub)
+               End Sub)
+        ' Fields 1, 11 and 14: the national ID, the year's income and the tax withheld.
+        Dim fields = lines.Select(Function(l) l.Split("|"c)).Select(Function(c) c(1) & "/" & c(11) & "/" & c(14)).ToArray()
+        Assert.True(tax > 0)
+        Assert.Equal({"1234567890123/30000/" & tax, "3210987654321/20000/0"}, fields)
+    End Sub
+
+    ' SSO file (MenuItem44): header and detail lines of one width, the branch field 000000 when
+    ' no branch is chosen, the header's totals the processed contributions.
+    <Fact>
+    Public Sub SSO_file_header_and_details_are_one_width_with_the_processed_totals()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   lines = FileLines(Of frmDiskSSF)(Main.MenuItem44, Sub(f, dir)
+                                                                        f.cmbYear.Text = "2026"
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.ccmPeriod.Text = "01"
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "SSO.txt"
+                                                                        f.btnOK.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        Assert.Equal(3, lines.Length)
+        Assert.All(lines, Sub(l) Assert.Equal(126, l.Length))
+        ' After the record type and the 10-digit account, the 6-digit branch (head office 000000).
+        Assert.Equal("1" & "1000000001" & "000000", lines(0).Substring(0, 17))
+        ' Two employees, wages 50,000.00, contributions 3,000.00 of which 1,500.00 each side.
+        Assert.EndsWith("000002" & "000005000000" & "000000300000" & "0000150000" & "0000150000", lines(0))
+        Assert.Contains("3000000", lines(1))
+        Assert.Contains("2000000", lines(2))
+    End Sub
+
+    ' Guarantee deductions (MenuItem263, FrmReportMelbevan): a 5,000 guarantee taken 1,000 a month,
+    ' the January instalment due; the report's query holds it for the chosen dates.
+    <Fact>
+    Public Sub Guarantee_report_lists_the_instalment_due_in_the_dates()
+        Dim sql As String = Nothing, shown As Boolean
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   ' The guarantee as the guarantee screen (บันทึกเงินค้ำประกัน) records it.
+                   Insert("WFP_GuaranteeEmp", "PersonID", Ids(0), "GAmount", 5000, "PayType", "M", "PayPeriod", 5, "PayAmount", 1000, "DeductDate", New Date(2026, 1, 1), "ToBank", False)
+                   Insert("WFP_GuaranteeEmpDetail", "GuaranteeID", 1, "PayDate", New Date(2026, 1, 31), "PayAmountDetail", 1000, "PayStatus", "N", "Ord", 1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportMelbevan)(Sub(f)
+                                                                   f.clcSLDate.Value = New Date(2026, 1, 1)
+                                                                   f.clcELDate.Value = New Date(2026, 1, 31)
+                                                                   Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                                                   f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                                                   Dim before As Integer = Application.OpenForms.Count
+                                                                   f.Button1.PerformClick()
+                                                                   sql = f.cry1.SQLQuery
+                                                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
+                                                                       shown = True
+                                                                       w.Close()
+                                                                   Next
+                                                                   f.Close()
+                                                               End Sub)
+                               Main.MenuItem263.Enabled = True
+                               Main.MenuItem263.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(shown, "no report window; messages: " & String.Join(" / ", Messages))
+        Dim rows As DataTable = Query("SELECT PNT_Person.PersonCode, WFP_GuaranteeEmp.GAmount, WFP_GuaranteeEmpDetail.PayAmountDetail " & sql)
+        Assert.Equal({"E001/5000/1000"}, Lines(rows, "PersonCode", "GAmount", "PayAmountDetail"))
+    End Sub
+
+End Class
