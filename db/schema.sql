@@ -6,12 +6,18 @@
 -- SqlCommandBuilder can write it back.
 -- The SQL Server stand-in (stubs/SqlServer) creates every new database from this script.
 --
--- Seeded rows (only what logging in needs):
+-- Seeded rows (what logging in needs, and what company 001's payroll reads that no screen of this
+-- source makes; the columns of these rows that an update step would add are in the CREATE TABLEs):
 --   ADM_User       ID_User 1, UserName 'admin', Pwd 'admin' (the login compares Pwd; Pwd2 stays empty)
 --   COM_Company    ID_Company 1, Company_Code '001', SetupPR '' (no customer variant)
 --   ADM_ckCompany  user 1 linked to company 1
 --   ADM_tblLabel   the labels of the six organisation levels PNM_Cmb1 to PNM_Cmb6, which the start
 --                  reads (App.GetLabelName needs all six)
+--   PR_ConfigPayroll, PR_configcompany, PR_ConfigReduce, PR_ConfigTax, PR_ConfigProvidentFund,
+--   PR_ConfigRound, PR_ConfigIncome (items A0-A22, E1-E8), PR_ConfigSetPeriod (2026, 2027)
+--                  company 001's payroll settings (see the comments at the rows)
+--   PRM_PayType, PNM_EmpType, PNM_Cmb1-6, PNM_Initial, PNM_Position, PRM_BankName  one entry of each list
+--   ADM_CkProgram  the admin's salary right ZVSA
 --
 -- dbo.date1 and dbo.date2 below are the program's database functions. The stand-in skips the
 -- CREATE FUNCTION batches and has both as built-in SQLite functions of the same behaviour
@@ -1332,6 +1338,12 @@ CREATE TABLE [dbo].[PR_configcompany] (
     [PFCom] float NULL,
     [SSFCom] float NULL,
     [TaxCom] float NULL,
+    [AccountCom2quaranex] varchar(20) NULL,
+    [AccountCom3quaranex] varchar(20) NULL,
+    [AlertApproveReduceWeb] bit NULL,
+    [ComcodeBank] varchar(20) NULL,
+    [Encrypt] varchar(2) NULL,
+    [ProductcodeBank] varchar(20) NULL,
     CONSTRAINT [PK_PR_configcompany] PRIMARY KEY ([ID_Company])
 )
 GO
@@ -1406,6 +1418,25 @@ CREATE TABLE [dbo].[PR_ConfigIncome] (
     [ReportCode1] nvarchar(255) NULL,
     [ReportCode3] nvarchar(255) NULL,
     [StatusFix] float NULL,
+    [IncomeAB] bit NULL,
+    [IncomeER] bit NULL,
+    [IncomeLA] bit NULL,
+    [IncomeLE] bit NULL,
+    [ABProrate] bit NULL,
+    [AccountName] varchar(50) NULL,
+    [Base_compensate] bit NULL,
+    [charge] float(53) NULL,
+    [chargeB] float(53) NULL,
+    [ChkIncCommission] bit NULL,
+    [Cost_sal] bit NULL,
+    [DrCr] varchar(50) NULL,
+    [Income20] bit NULL,
+    [IncomeCode2] varchar(20) NULL,
+    [IncomeCodeGL] varchar(20) NULL,
+    [IncomeNameO] nvarchar(400) NULL,
+    [Per5] bit NULL,
+    [Prorate] bit NULL,
+    [ReportCodeCom] varchar(20) NULL,
     CONSTRAINT [PK_PR_ConfigIncome] PRIMARY KEY ([ConfigIncomeID])
 )
 GO
@@ -1423,6 +1454,30 @@ CREATE TABLE [dbo].[PR_ConfigPayroll] (
     [SSFEmpPay] float NULL,
     [SSFYKK] float NULL,
     [TaxCal] varchar(1) NULL,
+    [BaseOTDay] float NULL,
+    [BaseOTHour] float NULL,
+    [Chk30] bit NULL,
+    [CSalaryPeriod] varchar(1) NULL,
+    [ProAmountFix] varchar(2) NULL,
+    [SSF_SocialMax_C] real NULL,
+    [SSF_SocialMin_C] real NULL,
+    [ChkChayoloan] varchar(2) NULL,
+    [ChkIncomeReg] varchar(2) NULL,
+    [ChkOTFixProrate] varchar(2) NULL,
+    [ChkOTR] varchar(2) NULL,
+    [ChkOTSpacial] varchar(2) NULL,
+    [ChkPeramountfix] varchar(2) NULL,
+    [ChkPRAB_L] varchar(2) NULL,
+    [ChkRealWD] varchar(2) NULL,
+    [ChkTaxRD_New] varchar(2) NULL,
+    [ChkTaxResign] varchar(2) NULL,
+    [CWork] varchar(2) NULL,
+    [CWorkPeriod] varchar(2) NULL,
+    [Dormitory] varchar(5) NULL,
+    [DormitoryDec] varchar(5) NULL,
+    [DormitoryRate] float NULL,
+    [MonthAmountFix] varchar(2) NULL,
+    [RateSalary] float NULL,
     CONSTRAINT [PK_PR_ConfigPayroll] PRIMARY KEY ([ID_Company])
 )
 GO
@@ -1458,6 +1513,41 @@ CREATE TABLE [dbo].[PR_ConfigProvidentFund] (
     [PFT9] float NULL,
     [ProvidentFDate] varchar(1) NULL,
     [ProvidentFType] nvarchar(255) NULL,
+    [BType1] varchar(1) NULL,
+    [BType2] varchar(1) NULL,
+    [BType3] varchar(1) NULL,
+    [BTypeC1] varchar(1) NULL,
+    [BTypeC2] varchar(1) NULL,
+    [BTypeC3] varchar(1) NULL,
+    [ChkcutPeriod] bit NULL,
+    [Cond1] float NULL,
+    [Cond2] float NULL,
+    [Cond3] float NULL,
+    [CondC1] float NULL,
+    [CondC2] float NULL,
+    [CondC3] float NULL,
+    [DatecutPeriod] datetime NULL,
+    [M1] float NULL,
+    [M12] float NULL,
+    [M2] float NULL,
+    [M22] float NULL,
+    [M3] float NULL,
+    [M32] float NULL,
+    [MC1] float NULL,
+    [MC12] float NULL,
+    [MC2] float NULL,
+    [MC22] float NULL,
+    [MC3] float NULL,
+    [MC32] float NULL,
+    [PFF_M1] float NULL,
+    [PFF_M2] float NULL,
+    [PFF_M3] float NULL,
+    [PFF_M4] float NULL,
+    [PFF_M5] float NULL,
+    [PFF_M6] float NULL,
+    [PFF_M7] float NULL,
+    [PFF_M8] float NULL,
+    [PFF_M9] float NULL,
     CONSTRAINT [PK_PR_ConfigProvidentFund] PRIMARY KEY ([ID_Company])
 )
 GO
@@ -1491,6 +1581,22 @@ CREATE TABLE [dbo].[PR_ConfigReduce] (
     [Spouse] nvarchar(255) NULL,
     [StudyMax] float NULL,
     [StudyPay] float NULL,
+    [SSFMax] float NULL,
+    [SSFPay] float NULL,
+    [ChkMarried] bit NULL,
+    [CPSOver] float NULL,
+    [Disabled] float(53) NULL,
+    [handicap] float(53) NULL,
+    [HealthMax] float(53) NULL,
+    [Home] float NULL,
+    [InsParent] float NULL,
+    [OvrAge] float NULL,
+    [PensionInsNotOver] float(53) NULL,
+    [PensionInsRate] float(53) NULL,
+    [PFSavingnation] float(53) NULL,
+    [SportMax] float NULL,
+    [SportPay] float NULL,
+    [Tour] float(53) NULL,
     CONSTRAINT [PK_PR_ConfigReduce] PRIMARY KEY ([ID_Company])
 )
 GO
@@ -1570,6 +1676,21 @@ CREATE TABLE [dbo].[PR_ConfigTax] (
     [TaxT5] float NULL,
     [TaxT6] float NULL,
     [TaxT7] float NULL,
+    [Tax8] float NULL,
+    [TaxF8] float NULL,
+    [TaxP8] float NULL,
+    [TaxStep8] float NULL,
+    [TaxT8] float NULL,
+    [Tax9] float NULL,
+    [TaxF9] float NULL,
+    [TaxP9] float NULL,
+    [TaxStep9] float NULL,
+    [TaxT9] float NULL,
+    [Tax10] float NULL,
+    [TaxF10] float NULL,
+    [TaxP10] float NULL,
+    [TaxStep10] float NULL,
+    [TaxT10] float NULL,
     CONSTRAINT [PK_PR_ConfigTax] PRIMARY KEY ([ID_Company])
 )
 GO
@@ -2864,4 +2985,103 @@ INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VAL
 INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (4, 'PNM_Cmb4', N'ระดับ 4', N'Level 4')
 INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (5, 'PNM_Cmb5', N'ระดับ 5', N'Level 5')
 INSERT INTO [dbo].[ADM_tblLabel] ([ID], [tblName], [tblLabelT], [tblLabelE]) VALUES (6, 'PNM_Cmb6', N'ระดับ 6', N'Level 6')
+-- The settings company 001 pays its staff by, which no screen of this source makes (the company-settings
+-- hub, the item-code and period screens are not in it): a plain Thai monthly payroll. Salary by the
+-- period's days; social security 5 % of pay counted from 1,650 to 15,000 (83 to 750 a month); the 2017
+-- tax brackets; allowances: personal 60,000, expenses 50 % up to 100,000, social security up to 9,000;
+-- no provident fund; amounts not rounded. frmConfigCal, frmConfigTax, frmConfigProvidentF change them.
+INSERT INTO [dbo].[PR_ConfigPayroll] ([ID_Company], [SalaryCal], [CSalaryPeriod], [TaxCal], [SSFCal], [SSFEmpPay], [SSFComPay], [SSFYKK], [SSF_SalaryMax], [SSF_SalaryMin], [SSF_SocialMax], [SSF_SocialMin], [SSF_SocialMax_C], [SSF_SocialMin_C], [BaseOTDay], [BaseOTHour], [PFCal], [Chk30], [ProAmountFix], [DormitoryRate], [RateSalary]) VALUES (1, 'P', 'M', 'P', 'M', 5, 5, 0, 15000, 1650, 750, 83, 750, 83, 30, 8, 'P', 0, 'N', 0, 0)
+INSERT INTO [dbo].[PR_configcompany] ([ID_Company], [SSFCom], [TaxCom], [PFCom], [docpf], [AbsentD], [AbsentM], [LeaveD], [LeaveM], [ChkPrint], [OT1], [OT2], [OT3], [OT4], [OT5], [AlertApproveReduceWeb], [mccBankNameID]) VALUES (1, 1000000001, 0, 0, 0, 0, 0, 0, 0, 0, '1.5', '1', '2', '3', '0', 0, 0)
+INSERT INTO [dbo].[PR_ConfigReduce] ([ID_Company], [Person], [PersonPercent], [PersonMoney], [Spouse], [Child], [ChildNStudy], [ChildYStudy], [Collect], [Comfort], [Donate], [Family], [SPFamily], [InsurePerson], [InsureSpouse], [Interest], [LTFMax], [LTFPay], [PF], [ProvidentMax], [ProvidentMaxPay], [ProvidentPay], [RMFMax], [RMFPay], [SocialMax], [SocialPay], [SSFMax], [SSFPay], [StudyMax], [StudyPay], [ChkMarried], [CPSOver], [Disabled], [handicap], [HealthMax], [Home], [InsParent], [OvrAge], [PensionInsNotOver], [PensionInsRate], [PFSavingnation], [SportMax], [SportPay], [Tour]) VALUES (1, 60000, 50, 100000, N'60000', N'30000', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 9000, 0, 9000, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+-- Brackets: from TaxF to TaxT the rate Tax (= TaxP, %), TaxStep the tax of the whole bracket.
+INSERT INTO [dbo].[PR_ConfigTax] ([ID_Company], [TaxF1], [TaxT1], [Tax1], [TaxP1], [TaxStep1], [TaxF2], [TaxT2], [Tax2], [TaxP2], [TaxStep2], [TaxF3], [TaxT3], [Tax3], [TaxP3], [TaxStep3], [TaxF4], [TaxT4], [Tax4], [TaxP4], [TaxStep4], [TaxF5], [TaxT5], [Tax5], [TaxP5], [TaxStep5], [TaxF6], [TaxT6], [Tax6], [TaxP6], [TaxStep6], [TaxF7], [TaxT7], [Tax7], [TaxP7], [TaxStep7], [TaxF8], [TaxT8], [Tax8], [TaxP8], [TaxStep8], [TaxF9], [TaxT9], [Tax9], [TaxP9], [TaxStep9], [TaxF10], [TaxT10], [Tax10], [TaxP10], [TaxStep10]) VALUES (1, 0, 150000, 0, 0, 0, 150001, 300000, 5, 5, 7500, 300001, 500000, 10, 10, 20000, 500001, 750000, 15, 15, 37500, 750001, 1000000, 20, 20, 50000, 1000001, 2000000, 25, 25, 250000, 2000001, 5000000, 30, 30, 900000, 5000001, 999999999, 35, 35, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigProvidentFund] ([ID_Company], [ProvidentFType], [ProvidentFDate], [BType1], [BType2], [BType3], [BTypeC1], [BTypeC2], [BTypeC3], [ChkcutPeriod], [Cond1], [Cond2], [Cond3], [CondC1], [CondC2], [CondC3], [M1], [M12], [M2], [M22], [M3], [M32], [MC1], [MC12], [MC2], [MC22], [MC3], [MC32], [PAge1], [PAge2], [PAge3], [PAge4], [PAge5], [PAge6], [PAge7], [PAge8], [PAge9], [PFF1], [PFF2], [PFF3], [PFF4], [PFF5], [PFF6], [PFF7], [PFF8], [PFF9], [PFF_M1], [PFF_M2], [PFF_M3], [PFF_M4], [PFF_M5], [PFF_M6], [PFF_M7], [PFF_M8], [PFF_M9], [PFT1], [PFT2], [PFT3], [PFT4], [PFT5], [PFT6], [PFT7], [PFT8], [PFT9]) VALUES (1, N'E', 'S', 'P', 'P', 'P', 'P', 'P', 'P', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+-- Rounding: one row for each amount the run rounds, none ticked.
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'Sal', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'OT', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'PF', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'SSF', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'Tax', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'Net', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'N', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'AB', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'LE', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'LA', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigRound] ([ID_Company], [RoundType], [RoundChk], [F1], [F2], [F3], [F4], [F5], [P1], [P2], [P3], [P4], [P5], [T1], [T2], [T3], [T4], [T5]) VALUES (1, 'EA', 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+-- The program's own items, which its code names by code: A0 net pay, A1 salary, A2-A7 overtime 1-6,
+-- A8 shift, A18/A19 compensation, A20 tax and A21 social security the company pays, E1 absence,
+-- E2 leaving early, E3 late, E4 leave over, E5 tax, E6 tax on compensation, E7 social security,
+-- E8 provident fund. Only the salary counts for tax, social security and fund, recurs every month
+-- and is the base of overtime (IncomeOT) and of absence, late and leaving early (IncomeAB, LA, LE, ER).
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A0', 'A0', 'A', N'เงินได้สุทธิ', N'Net pay', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A1', 'A1', 'A', N'เงินเดือน', N'Salary', 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A2', 'A2', 'A', N'ค่าล่วงเวลา 1', N'Overtime 1', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A3', 'A3', 'A', N'ค่าล่วงเวลา 2', N'Overtime 2', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A4', 'A4', 'A', N'ค่าล่วงเวลา 3', N'Overtime 3', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A5', 'A5', 'A', N'ค่าล่วงเวลา 4', N'Overtime 4', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A6', 'A6', 'A', N'ค่าล่วงเวลา 5', N'Overtime 5', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A7', 'A7', 'A', N'ค่าล่วงเวลา 6', N'Overtime 6', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A8', 'A8', 'A', N'ค่ากะ', N'Shift', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A9', 'A9', 'A', N'A9', N'A9', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A10', 'A10', 'A', N'A10', N'A10', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A11', 'A11', 'A', N'A11', N'A11', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A12', 'A12', 'A', N'A12', N'A12', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A13', 'A13', 'A', N'A13', N'A13', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A14', 'A14', 'A', N'A14', N'A14', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A15', 'A15', 'A', N'A15', N'A15', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A16', 'A16', 'A', N'A16', N'A16', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A17', 'A17', 'A', N'A17', N'A17', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A18', 'A18', 'A', N'เงินชดเชย', N'Compensation', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A19', 'A19', 'A', N'เงินชดเชยที่ต้องเสียภาษี', N'Taxable severance', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A20', 'A20', 'A', N'ภาษีบริษัทออกให้', N'Tax paid by company', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A21', 'A21', 'A', N'ประกันสังคมบริษัทออกให้', N'Social security paid by company', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'A22', 'A22', 'A', N'A22', N'A22', 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E1', 'E1', 'E', N'ขาดงาน', N'Absence', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E2', 'E2', 'E', N'กลับก่อน', N'Leaving early', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E3', 'E3', 'E', N'มาสาย', N'Late', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E4', 'E4', 'E', N'ลาเกิน', N'Leave over', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E5', 'E5', 'E', N'ภาษี', N'Tax', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E6', 'E6', 'E', N'ภาษีเงินชดเชย', N'Tax on compensation', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E7', 'E7', 'E', N'ประกันสังคม', N'Social security', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+INSERT INTO [dbo].[PR_ConfigIncome] ([ID_Company], [IncomeAuto], [IncomeCode], [IncomeType], [IncomeNameT], [IncomeNameE], [IncomeShow], [IncomeTypeNum], [IncomeTax], [IncomeSSF], [IncomePF], [IncomeFix], [IncomeOT], [IncomeAB], [IncomeLA], [IncomeLE], [IncomeER], [StatusFix], [ABProrate], [Base_compensate], [charge], [chargeB], [ChkIncCommission], [Cost_sal], [IDAllwSect], [Income20], [Per5], [Prorate], [IncomeID]) VALUES (1, 'E8', 'E8', 'E', N'กองทุนสำรองเลี้ยงชีพ', N'Provident fund', 1, -1, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0, 0)
+-- The monthly periods of 2026 and 2027 (period 01), paid on the month's last day.
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '01', '01', '2026-01-01', '2026-01-31', '2026-01-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '02', '01', '2026-02-01', '2026-02-28', '2026-02-28', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '03', '01', '2026-03-01', '2026-03-31', '2026-03-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '04', '01', '2026-04-01', '2026-04-30', '2026-04-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '05', '01', '2026-05-01', '2026-05-31', '2026-05-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '06', '01', '2026-06-01', '2026-06-30', '2026-06-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '07', '01', '2026-07-01', '2026-07-31', '2026-07-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '08', '01', '2026-08-01', '2026-08-31', '2026-08-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '09', '01', '2026-09-01', '2026-09-30', '2026-09-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '10', '01', '2026-10-01', '2026-10-31', '2026-10-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '11', '01', '2026-11-01', '2026-11-30', '2026-11-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2026', '12', '01', '2026-12-01', '2026-12-31', '2026-12-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '01', '01', '2027-01-01', '2027-01-31', '2027-01-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '02', '01', '2027-02-01', '2027-02-28', '2027-02-28', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '03', '01', '2027-03-01', '2027-03-31', '2027-03-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '04', '01', '2027-04-01', '2027-04-30', '2027-04-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '05', '01', '2027-05-01', '2027-05-31', '2027-05-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '06', '01', '2027-06-01', '2027-06-30', '2027-06-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '07', '01', '2027-07-01', '2027-07-31', '2027-07-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '08', '01', '2027-08-01', '2027-08-31', '2027-08-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '09', '01', '2027-09-01', '2027-09-30', '2027-09-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '10', '01', '2027-10-01', '2027-10-31', '2027-10-31', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '11', '01', '2027-11-01', '2027-11-30', '2027-11-30', 0)
+INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '12', '01', '2027-12-01', '2027-12-31', '2027-12-31', 0)
+-- Master lists the screens pick from.
+INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('B', N'โอนเข้าธนาคาร', N'Bank')
+INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('C', N'เงินสด', N'Cash')
+INSERT INTO [dbo].[PNM_EmpType] ([EmpTypeCode], [EmpTypeNameT], [EmpTypeNameE]) VALUES (N'M', N'รายเดือน', N'Monthly')
+INSERT INTO [dbo].[PNM_Cmb1] ([Cmb1Code], [Cmb1NameT], [Cmb1NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
+INSERT INTO [dbo].[PNM_Cmb2] ([Cmb2Code], [Cmb2NameT], [Cmb2NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
+INSERT INTO [dbo].[PNM_Cmb3] ([Cmb3Code], [Cmb3NameT], [Cmb3NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
+INSERT INTO [dbo].[PNM_Cmb4] ([Cmb4Code], [Cmb4NameT], [Cmb4NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
+INSERT INTO [dbo].[PNM_Cmb5] ([Cmb5Code], [Cmb5NameT], [Cmb5NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
+INSERT INTO [dbo].[PNM_Cmb6] ([Cmb6Code], [Cmb6NameT], [Cmb6NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
+INSERT INTO [dbo].[PNM_Initial] ([InitialCode], [InitialT], [InitialE]) VALUES (N'003', N'นาย', N'Mr.')
+INSERT INTO [dbo].[PNM_Position] ([PositionCode], [PositionNameT], [PositionNameE]) VALUES ('01', N'พนักงาน', N'Staff')
+INSERT INTO [dbo].[PRM_BankName] ([BankNameT], [BankNameE], [BankName], [BankNameCode]) VALUES (N'กรุงไทย', N'Krung Thai', 'KTB', '006')
+-- The admin's program rights: ZVSA, the salary right (without it the screens hide salaries).
+INSERT INTO [dbo].[ADM_CkProgram] ([UserID], [ProCode]) VALUES (1, N'ZVSA')
 GO

@@ -15,8 +15,6 @@ Public Class AllowExpTests
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    EmployeeTests.AddEmployee("E001", "สมชาย")
                    id = EmployeeTests.AddEmployee("E002", "สมหญิง")
-                   PayrollData.Insert("PR_ConfigSetPeriod", "ID_Company", 1, "SetPeriodYear", "2026", "SetPeriodMonth", "03", "SetPeriodPeriod", "01",
-                                      "SetPeriodDateStart", New Date(2026, 3, 1), "SetPeriodDateEnd", New Date(2026, 3, 31), "setperioddatepay", New Date(2026, 3, 31), "SetPeriodSpecial", 0)
                    PayrollData.Insert("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A30", "IncomeID", 1, "IncomeNameT", "ค่าล่วงเวลาพิเศษ",
                                       "IncomeType", "A", "IncomeCodeFix", "1", "IncomeShow", 1, "IncomeFix", 0)
                    PayrollData.Checked(Sub()

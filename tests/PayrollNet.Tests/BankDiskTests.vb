@@ -21,8 +21,7 @@ Public Class BankDiskTests
         Directory.CreateDirectory(folder)
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
-                   Insert("PRM_BankName", "BankNameT", "ธนาคารทดสอบ", "BankNameE", "Test Bank", "BankName", "TB", "BankNameCode", bankCode, "BankNameType", "F")
+                   Execute("UPDATE PRM_BankName SET BankNameT = 'ธนาคารทดสอบ', BankNameE = 'Test Bank', BankName = 'TB', BankNameCode = @c, BankNameType = 'F' WHERE BankNameID = 1", "@c", bankCode)
                    SeedEmployee("E001", 10000)
                    Execute("UPDATE PR_ConfigCompany SET AccountCom = @a, EntityID = @e", "@a", "9876543210", "@e", "0105500000001")
                    Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKTEST", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",

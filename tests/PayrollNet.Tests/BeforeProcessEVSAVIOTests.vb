@@ -12,7 +12,6 @@ Public Class BeforeProcessEVSAVIOTests
         Dim rows As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    RunPayroll("2026", 1, "01")
                    Checked(Sub()

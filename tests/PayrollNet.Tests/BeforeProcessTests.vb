@@ -23,7 +23,6 @@ Public Class BeforeProcessTests
         Dim editedRows, editedTotal, otRates As String
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    SeedPeriodItem("101", "A")
                    SeedPeriodItem("102", "E")
                    id = SeedEmployee("E001", 30000)
@@ -57,7 +56,6 @@ Public Class BeforeProcessTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    SeedPeriodItem("101", "A")
                    id = SeedEmployee("E001", 30000)
                    Dim f = RunPayroll("2026", 1, "01")
@@ -80,7 +78,6 @@ Public Class BeforeProcessTests
         Dim rows As New List(Of String)
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    SeedPeriodItem("101", "A")
                    SeedPeriodItem("102", "E")
                    Dim id = SeedEmployee("E001", 30000)

@@ -36,14 +36,8 @@ Public Class BonusTests
         Dim id As Integer
         Dim total As String = Nothing
         Ui.Run(Sub()
+                   ' The seed gives the admin the salary right (ZVSA) that the bonus menu needs.
                    StartBehindLicence(1)
-                   ' The admin gives itself the salary right (ZVSA) that the bonus menu needs, and signs in again.
-                   Insert("ADM_CkProgram", "UserID", Query("SELECT ID_User FROM ADM_User").Rows(0)(0), "ProCode", "ZVSA")
-                   FMain.Close()
-                   Login("admin", "admin")
-                   OpenMainWindow()
-                   FMain.Show()
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    Insert("PRT_Pbonus", "PersonID", id, "yBonus", "2026", "Mbonus", 12, "SetPeriodPeriod", "01",
                           "Bonusrate", 150, "Unit", "(%)", "Grade", "A", "Score_", 0)

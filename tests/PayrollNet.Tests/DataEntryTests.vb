@@ -28,7 +28,6 @@ Public Class DataEntryTests
         Dim id As Integer, unitLine As String = ""
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A30", "IncomeCode", "A30", "IncomeType", "A",
                                  "IncomeNameT", "ค่าตำแหน่ง", "IncomeNameE", "Position pay", "IncomeShow", 1, "IncomeTypeNum", 1,
@@ -65,7 +64,6 @@ Public Class DataEntryTests
         Dim id As Integer, unitLine As String = ""
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    Execute("UPDATE PNT_Person SET BirthDate = @d WHERE PersonID = @id", "@d", New Date(1990, 1, 1), "@id", id)
                    Insert("PRM_CutMoneySG", "CutMoney_Rang", 5000, "CutMoney_Money", 1000)

@@ -17,7 +17,6 @@ Public Class ExportTests
         Try
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
-                       SeedCompanySettings()
                        Dim id As Integer = SeedEmployee("E001", 30000)
                        SeedEmployee("E002", 20000)
                        Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
@@ -64,7 +63,6 @@ Public Class ExportTests
         Try
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
-                       SeedCompanySettings()
                        Dim id As Integer = SeedEmployee("E001", 30000)
                        Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
                        Insert("TAP_DataTime", "PersonID", id)

@@ -23,8 +23,6 @@ Public Class LoadedScreensTests
         Ui.Run(Sub()
                    Dim m As frmMainEco = StartBehindLicence(2)
                    id = EmployeeTests.AddEmployee("E001", "สมชาย")
-                   PayrollData.Insert("PR_ConfigSetPeriod", "ID_Company", 1, "SetPeriodYear", "2026", "SetPeriodMonth", "03", "SetPeriodPeriod", "01",
-                                      "SetPeriodDateStart", New Date(2026, 3, 1), "SetPeriodDateEnd", New Date(2026, 3, 31), "setperioddatepay", New Date(2026, 3, 31), "SetPeriodSpecial", 0)
                    PayrollData.Insert("PRM_ProJect", "ProJectCode", "PJ1", "ProJectNameT", "โครงการหนึ่ง")
                    PayrollData.Insert("PRM_CostCenter_Percent", "CostCenterCode", "CC1", "CostCenterNameT", "ฝ่ายผลิต")
                    PayrollData.Checked(Sub()
@@ -63,7 +61,6 @@ Public Class LoadedScreensTests
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   PayrollData.SeedCompanySettings()
                    id = PayrollData.SeedEmployee("E001", 20000)
                    PayrollData.Insert("Evm_Year", "yea_id", 2026)
                    PayrollData.Insert("Evm_Month", "mon_id", 3)

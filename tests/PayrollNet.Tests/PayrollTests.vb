@@ -60,57 +60,6 @@ Public Module PayrollData
         End Using
     End Function
 
-    ''' <summary>
-    ''' Company settings of a plain Thai payroll: monthly salary by the period's days, social
-    ''' security 5 % of pay between 1,650 and 15,000, the 2017 tax brackets, personal allowance
-    ''' 60,000, expenses 50 % up to 100,000, no provident fund, amounts not rounded.
-    ''' </summary>
-    Public Sub SeedCompanySettings()
-        InsertSetting("PR_ConfigPayroll", "ID_Company", 1, "SalaryCal", "P", "CSalaryPeriod", "M", "TaxCal", "P", "SSFCal", "M",
-                      "SSFEmpPay", "5", "SSFComPay", "5", "SSF_SalaryMax", 15000, "SSF_SalaryMin", 1650,
-                      "SSF_SocialMax", 750, "SSF_SocialMin", 83, "SSF_SocialMax_C", 750, "SSF_SocialMin_C", 83,
-                      "BaseOTDay", 30, "BaseOTHour", 8, "PFCal", "P", "Chk30", False)
-        InsertSetting("PR_ConfigCompany", "ID_Company", 1, "SSFCom", "1000000001", "OT1", "1.5", "OT2", "1", "OT3", "2", "OT4", "3", "OT5", "0")
-        InsertSetting("PR_ConfigReduce", "ID_Company", 1, "PersonPercent", 50, "PersonMoney", 100000, "Person", 60000,
-                      "SocialMax", 9000, "SSFMax", 9000, "Spouse", "60000", "Child", "30000")
-        ' Brackets: upper bound T, rate Tax (%), Step the tax of the whole bracket.
-        InsertSetting("PR_ConfigTax", "ID_Company", 1,
-                      "TaxF1", 0, "TaxT1", 150000, "Tax1", 0, "TaxP1", 0, "TaxStep1", 0,
-                      "TaxF2", 150001, "TaxT2", 300000, "Tax2", 5, "TaxP2", 5, "TaxStep2", 7500,
-                      "TaxF3", 300001, "TaxT3", 500000, "Tax3", 10, "TaxP3", 10, "TaxStep3", 20000,
-                      "TaxF4", 500001, "TaxT4", 750000, "Tax4", 15, "TaxP4", 15, "TaxStep4", 37500,
-                      "TaxF5", 750001, "TaxT5", 1000000, "Tax5", 20, "TaxP5", 20, "TaxStep5", 50000,
-                      "TaxF6", 1000001, "TaxT6", 2000000, "Tax6", 25, "TaxP6", 25, "TaxStep6", 250000,
-                      "TaxF7", 2000001, "TaxT7", 5000000, "Tax7", 30, "TaxP7", 30, "TaxStep7", 900000,
-                      "TaxF8", 5000001, "TaxT8", 999999999, "Tax8", 35, "TaxP8", 35)
-        InsertSetting("PR_ConfigProvidentFund", "ID_Company", 1, "ProvidentFType", "E", "ProvidentFDate", "S",
-                      "BType1", "P", "BType2", "P", "BType3", "P", "BTypeC1", "P", "BTypeC2", "P", "BTypeC3", "P")
-        ' The program's own items of pay A0 to A22 and deductions E1 to E8 (A1 salary, A0 net pay, A20 company tax, A21 company
-        ' social security, E5 tax, E7 social security); only the salary counts for tax, social security and fund, and it recurs every month.
-        For Each code As String In Enumerable.Range(0, 23).Select(Function(n) "A" & n).Concat(Enumerable.Range(1, 8).Select(Function(n) "E" & n))
-            Dim inBase As Integer = If(code = "A1", 1, 0)
-            InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", code, "IncomeCode", code, "IncomeType", code.Substring(0, 1),
-                          "IncomeNameT", code, "IncomeNameE", code, "IncomeShow", 1, "IncomeTypeNum", If(code.StartsWith("A"), 1, -1), "IncomeTax", inBase, "IncomeSSF", inBase, "IncomePF", inBase,
-                          "IncomeFix", inBase)
-        Next
-        For Each kind As String In {"Sal", "OT", "PF", "SSF", "Tax", "Net", "N", "AB", "LE", "LA", "EA"}
-            InsertSetting("PR_ConfigRound", "ID_Company", 1, "RoundType", kind, "RoundChk", False)
-        Next
-        ' The year's twelve monthly periods, paid on the last day of the month.
-        For m As Integer = 1 To 12
-            Dim last As New Date(2026, m, Date.DaysInMonth(2026, m))
-            Insert("PR_ConfigSetPeriod", "ID_Company", 1, "SetPeriodYear", "2026", "SetPeriodMonth", m.ToString("00"), "SetPeriodPeriod", "01",
-                   "SetPeriodDateStart", New Date(2026, m, 1), "SetPeriodDateEnd", last, "setperioddatepay", last, "SetPeriodSpecial", 0)
-        Next
-        Insert("PRM_PayType", "PayTypeID", "B", "PayTypeNameT", "โอนเข้าธนาคาร", "PayTypeNameE", "Bank")
-        Insert("PNM_EmpType", "EmpTypeCode", "M", "EmpTypeNameT", "รายเดือน", "EmpTypeNameE", "Monthly")
-        For level As Integer = 1 To 6
-            Insert("PNM_Cmb" & level, "Cmb" & level & "Code", "01", "Cmb" & level & "NameT", "ส่วนกลาง", "Cmb" & level & "NameE", "Head office")
-        Next
-        Insert("PNM_Initial", "InitialCode", "003", "InitialT", "นาย", "InitialE", "Mr.")
-        Insert("PNM_Position", "PositionCode", "01", "PositionNameT", "พนักงาน", "PositionNameE", "Staff")
-    End Sub
-
     ''' <summary>One employee (active unless resigned) on monthly salary, paid in period 01 by bank, with social security and tax.</summary>
     Public Function SeedEmployee(ByVal code As String, ByVal salary As Double, Optional ByVal resigned As Boolean = False) As Integer
         Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
@@ -193,7 +142,6 @@ Public Class PayrollTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    RunPayroll("2026", 1, "01")
                End Sub)
@@ -218,7 +166,6 @@ Public Class PayrollTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", salary)
                    RunPayroll("2026", 1, "01")
                End Sub)
@@ -234,7 +181,6 @@ Public Class PayrollTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    RunPayroll("2026", 1, "01")
                End Sub)
@@ -259,7 +205,6 @@ Public Class PayrollTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    Execute("DELETE FROM PR_ConfigPayroll WHERE ID_Company = @c", "@c", 1)
                    id = SeedEmployee("E001", 30000)
                    RunPayroll("2026", 1, "01")
@@ -274,7 +219,6 @@ Public Class PayrollTests
         Dim active, resigned As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    active = SeedEmployee("E001", 30000)
                    resigned = SeedEmployee("E002", 20000, resigned:=True)
                    RunPayroll("2026", 1, "01")

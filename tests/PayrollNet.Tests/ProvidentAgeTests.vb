@@ -9,7 +9,6 @@ Public Class ProvidentAgeTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    Execute("UPDATE PR_ConfigProvidentFund SET ProvidentFType = 'S', ProvidentFDate = 'S', PAge1 = 5, PFF1 = 3, PFT1 = 2, " &
                            "PAge2 = 10, PFF2 = 7, PFT2 = 5 WHERE ID_Company = @c", "@c", 1)
                    id = SeedEmployee("E001", 30000)

@@ -9,7 +9,6 @@ Public Class ReportTests
     ''' <summary>A new database with the company settings and one employee processed for January 2026 (call on the UI thread).</summary>
     Private Shared Function ProcessedMonth() As Integer
         StartBehindLicence(1)
-        SeedCompanySettings()
         Dim id As Integer = SeedEmployee("E001", 30000)
         RunPayroll("2026", 1, "01")
         Return id

@@ -14,7 +14,6 @@ Public Class ReportViewTests
     ''' <summary>The same, the employee a provident fund member (3 % and the company 3 %) when pf.</summary>
     Private Shared Function Processed(ByVal pf As Boolean, ByVal ParamArray months() As Integer) As Integer
         StartBehindLicence(1)
-        SeedCompanySettings()
         Dim id As Integer = SeedEmployee("E001", 30000)
         If pf Then Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
         For Each m As Integer In months
@@ -34,8 +33,7 @@ Public Class ReportViewTests
         Dim formulas As New List(Of String), reportSql As String = Nothing, file As String = Nothing, shown As Boolean
         Ui.Run(Sub()
                    Processed(1, 2)
-                   ' The employee's bank (PRT_DataPay.BankNameID 1) and the grouping, as the set-up screens leave them.
-                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
+                   ' The employee's bank (PRT_DataPay.BankNameID 1, the seed's) and the grouping, as the set-up screens leave them.
                    Insert("PRM_GroupReport", "Group1", group, "Group2", "", "Group3", "", "ID_Company", 1)
                    Checked(Sub()
                                WhenShown(Of FrmReportPayrollDiff)(

@@ -18,7 +18,6 @@ Public Class TaxFileTests
         Dim tax As Double
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
                    Execute("UPDATE PR_ConfigCompany SET EntityID = '0105555555555'")
                    Dim first As Integer = SeedEmployee("E001", 30000)
@@ -54,7 +53,6 @@ Public Class TaxFileTests
         Directory.CreateDirectory(dir)
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
                    Insert("PNM_EmpType", "EmpTypeCode", "D", "EmpTypeNameT", "รายวัน", "EmpTypeNameE", "Daily")
                    SeedEmployee("E001", 30000)
