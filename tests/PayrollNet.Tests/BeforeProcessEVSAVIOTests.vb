@@ -23,7 +23,7 @@ Public Class BeforeProcessEVSAVIOTests
                                f.cmbPeriod.Text = "01"
                                f.btnShow.PerformClick()
                                rows = f.gexBeforeProcess.RowCount
-                               For Each c As String In {"รหัสพนักงาน", "A1", "E7", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"}
+                               For Each c As String In {"รหัสพนักงาน", "เงินเดือน", "ประกันสังคม", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"}
                                    cells(c) = f.gexBeforeProcess.GetRows()(0).Cells(c).Value
                                Next
                            End Sub)
@@ -33,8 +33,9 @@ Public Class BeforeProcessEVSAVIOTests
         Dim deduct = pay.Where(Function(p) p.Key.StartsWith("E") AndAlso p.Value <> 0).Sum(Function(p) p.Value)
         Assert.Equal(1, rows)
         Assert.Equal("E001", cells("รหัสพนักงาน"))
-        Assert.Equal(30000.0, CDbl(cells("A1")))
-        Assert.Equal(750.0, CDbl(cells("E7")))
+        ' The items' columns are headed by their names (A1 salary, E7 social security).
+        Assert.Equal(30000.0, CDbl(cells("เงินเดือน")))
+        Assert.Equal(750.0, CDbl(cells("ประกันสังคม")))
         Assert.Equal(income, CDbl(cells("รวมรายได้")), 2)
         Assert.Equal(deduct, CDbl(cells("รวมรายจ่าย")), 2)
         Assert.Equal(income - deduct, CDbl(cells("สุทธิ")), 2)

@@ -89,6 +89,7 @@ Public Class BeforeProcessTests
                                DirectCast(FMain, frmMainCyber).MenuItem290.PerformClick()
                                Application.DoEvents()
                                Dim f = FMain.MdiChildren.OfType(Of frmPersonBeforeProcess)().Single()
+                               f.cmbYear.Text = "2026" ' the screen opens on the last year with periods
                                f.RadioButton2.Checked = True
                                For Each r In f.gexAllowExp.GetRows()
                                    rows.Add(String.Join(" ", {"ปี/เดือน/งวด", "I101", "I102", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"}.Select(Function(c) r.Cells(c).Value & "")))

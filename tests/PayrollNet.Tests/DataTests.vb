@@ -16,6 +16,7 @@ Public Class DataTests
     <InlineData(True)>
     Public Sub Master_lookup_lists_code_and_name_in_code_order_afresh_on_each_call(ByVal orm As Boolean)
         NewDatabase()
+        EmployeeTests.Sql("DELETE FROM PNM_Position") ' the seed's position out of the list
         EmployeeTests.Sql("INSERT INTO PNM_Position (PositionCode, PositionNameT, PositionNameE) VALUES ('P2', N'ผู้จัดการ', 'Manager'), ('P1', N'พนักงาน', 'Staff')")
         Dim ds As New DataSet
         Dim da As Object = If(orm, CObj(New Global.Tiger.Mydata.Mydata(ds)), New Mydata(adoConn))
@@ -79,6 +80,7 @@ Public Class DataTests
     <InlineData("PNM_NoSuchTable", 0)>
     Public Sub Statements_with_parameters_commit_together_or_a_failing_one_leaves_nothing(ByVal secondTable As String, ByVal written As Integer)
         NewDatabase()
+        EmployeeTests.Sql("DELETE FROM PNM_Position") ' the seed's position out of the count
         Dim cExecute As New connExecute("")
         cExecute.BeginTransaction()
         Try
@@ -103,6 +105,7 @@ Public Class DataTests
     <Fact>
     Public Sub cmdExecute_records_a_failure_and_clears_it_on_the_next_statement()
         NewDatabase()
+        EmployeeTests.Sql("DELETE FROM PNM_Position") ' the seed's position out of the count
         cmdExecute("INSERT INTO PNM_NoSuchTable (X) VALUES (1)")
         Assert.True(CkCmdError)
         Assert.NotEqual("", ErrDes)

@@ -47,7 +47,7 @@ Public Class ExportTests
         Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
         Using book As New ClosedXML.Excel.XLWorkbook(files(0))
             Dim sheet = book.Worksheet(1)
-            Assert.Equal("A5", sheet.Cell(1, 17).GetString())
+            Assert.Equal("ค่าล่วงเวลา 4", sheet.Cell(1, 17).GetString()) ' the heading is the item's name (A5 overtime 4)
             Dim rows = sheet.RowsUsed().Skip(1).ToList()
             Assert.Equal({"E001"}, rows.Select(Function(r) r.Cell(1).GetString().TrimStart("'"c)).ToArray())
             Assert.Equal(1200.0, rows(0).Cell(17).GetDouble())

@@ -36,6 +36,8 @@ Public Class ReportSettingsTests
     Private Shared Function MakeLayout(Of T As Form)(ByVal open As Action(Of Form)) As String()
         Dim result As String() = Nothing
         Dim main As Form = StartBehindLicence(2)
+        ' The company's items are only these two (the seed's own items out).
+        PayrollData.Execute("DELETE FROM PR_ConfigIncome WHERE ID_Company = @c", "@c", CompanyID)
         For Each item In {New Object() {"A01", 1, "ค่าตำแหน่ง", "A"}, New Object() {"E01", 2, "ค่าประกัน", "E"}}
             PayrollData.Insert("PR_ConfigIncome", "ID_Company", CompanyID, "IncomeAuto", item(0), "IncomeID", item(1), "IncomeNameT", item(2),
                                "IncomeNameE", item(2), "IncomeType", item(3), "IncomeCodeFix", "1", "IncomeShow", 1, "IncomeFix", 0)

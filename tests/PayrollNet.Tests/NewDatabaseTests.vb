@@ -1,0 +1,119 @@
+''' <summary>
+''' A new database (db/schema.sql with its seed) plus the employee rows the HR program writes: the
+''' company settings screens from the menu, the payroll run, the resigned-staff screens and the pull of
+''' the time-attendance system's data.
+''' </summary>
+Public Class NewDatabaseTests
+
+    ''' <summary>
+    ''' An employee as the HR program writes one (README): PNT_Person, PNT_PersonDetail and PRT_DataPay with
+    ''' the values it sets (0 in PRT_DataPay's other number columns); the other code columns and the flags of
+    ''' PNT_Person take the schema's defaults. The new PersonID.
+    ''' </summary>
+    Private Shared Function HrEmployee(ByVal code As String, ByVal salary As Double, ByVal resignStatus As Integer) As Integer
+        Insert("PNT_Person", "PersonCode", code, "InitialID", 1, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
+               "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1, "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "Cmb6ID", 1,
+               "Salary", salary, "TypeProcessSalary", "M", "StartDate", New Date(2020, 1, 1), "ResignStatus", resignStatus,
+               "IdentityID", "1234567890123", "SSFID", "1234567890123")
+        Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))
+        Insert("PNT_PersonDetail", "PersonID", id)
+        InsertSetting("PRT_DataPay", "PersonID", id, "Period1", True, "ChkTax", True, "ChkSSF", True, "AccountNO", "1234567890",
+               "TotalPeriod", "1", "MaxPeriod", "1", "MonthProcess", 30, "HourMProcess", 8)
+        Return id
+    End Function
+
+    ' Job 73: the menu's company settings open the calculation settings with the tax, fund and rounding
+    ' screens beside them; the tax screen saves a changed personal allowance (Edit, Save).
+    <Fact>
+    Public Sub Company_settings_open_the_settings_screens_and_the_tax_screen_saves()
+        Dim open As New List(Of String)
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Checked(Sub()
+                               m.MenuItem8.PerformClick()
+                               Application.DoEvents()
+                               open.AddRange(m.MdiChildren.Select(Function(f) f.GetType().Name))
+                               Dim tax = m.MdiChildren.OfType(Of frmConfigTax)().Single()
+                               EmployeeTests.ClickToolbar(tax.tlbMenubar, 1)
+                               tax.txtPerson.Text = "70000"
+                               tax.txtPerson.DataBindings("Text").WriteValue() ' leaving the box
+                               EmployeeTests.ClickToolbar(tax.tlbMenubar, 3)
+                           End Sub)
+               End Sub)
+        Assert.Equal({"frmConfigProvidentF", "frmConfigRound", "frmConfigTax", "frmtoolsconfig"}, open.OrderBy(Function(n) n).ToArray())
+        Assert.Equal({CStr(Msg(3))}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
+        Assert.Equal(70000.0, CDbl(Query("SELECT Person FROM PR_ConfigReduce WHERE ID_Company = 1").Rows(0)(0)))
+    End Sub
+
+    ' Job 38 on the seed alone: 30,000 a month pays 750 social security and 170.83 tax a month.
+    <Fact>
+    Public Sub A_period_is_processed_on_the_seed_with_tax_and_social_security()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   id = HrEmployee("E001", 30000, 1)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Dim pay = Payment(id, "2026", "01", "01")
+        Assert.True(pay.ContainsKey("E7"), "no social security; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(750, pay("E7"))
+        Assert.Equal(170.83, pay("E5"))
+    End Sub
+
+    ' Job 2: the resigned-staff screen of each window (Cyber MenuItem132, Eco PR1_2) opens on the
+    ' resigned employee, with the salary shown (the seed's ZVSA right).
+    <Theory>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub Resigned_staff_screen_opens_on_the_resigned_employee(ByVal edition As Integer)
+        Dim code As String = Nothing, salaryShown As Boolean
+        Ui.Run(Sub()
+                   Dim m As Form = StartBehindLicence(edition)
+                   HrEmployee("E009", 30000, 0)
+                   Checked(Sub()
+                               If edition = 1 Then
+                                   DirectCast(m, frmMainCyber).MenuItem132.PerformClick()
+                               Else
+                                   DirectCast(m, frmMainEco).PR1_2.PerformClick()
+                               End If
+                               Application.DoEvents()
+                               Dim f As Form = m.MdiChildren.Single(Function(c) TypeOf c Is frmPersonDetailOut OrElse TypeOf c Is frmPersonDetailOut_Smart)
+                               code = f.Controls.Find("txtPersonCode", True)(0).Text
+                               salaryShown = f.Controls.Find("gbSalary", True)(0).Visible
+                           End Sub)
+               End Sub)
+        Assert.Equal("E009", code)
+        Assert.True(salaryShown)
+    End Sub
+
+    ' Job 36: ดึงข้อมูล copies the time system's rows of the period (TAP_TimeSheet) into the payroll's.
+    <Fact>
+    Public Sub Time_data_is_pulled_from_the_time_attendance_rows()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = HrEmployee("E001", 30000, 1)
+                   Insert("TAP_TimeSheet", "PersonID", id, "TSYear", "2026", "TSMonth", "1", "TSPeriod", "1", "StatusType", "N",
+                          "WorkD", 20, "AbsentD", 1, "OT1N_H", 2, "OT1N_M", 30, "SDate", New Date(2026, 1, 1), "TDate", New Date(2026, 1, 31))
+                   Ui.Answer = DialogResult.Yes
+                   Try
+                       Checked(Sub()
+                                   m.MenuItem68.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f = m.MdiChildren.OfType(Of frmTimeSheet)().Single()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.rdiAll.PerformClick()
+                                   f.btnInsert.PerformClick()
+                               End Sub)
+                   Finally
+                       Ui.Answer = DialogResult.OK
+                   End Try
+               End Sub)
+        Dim t = Query("SELECT WorkD, AbsentD, OT1H, OT1M FROM PRT_TimeSheet WHERE PersonID = @p AND TSYear = '2026' AND TSMonth = '01' AND TSPeriod = '01'", "@p", id)
+        Assert.True(t.Rows.Count = 1, "no time row; messages: " & String.Join(" / ", Messages))
+        Assert.Equal({20.0, 1.0, 2.0, 30.0}, t.Rows(0).ItemArray.Select(Function(v) CDbl(v)).ToArray())
+    End Sub
+
+End Class
