@@ -35,6 +35,12 @@ Public Class NewDatabaseTests
                                open.AddRange(m.MdiChildren.Select(Function(f) f.GetType().Name))
                                Dim tax = m.MdiChildren.OfType(Of frmConfigTax)().Single()
                                EmployeeTests.ClickToolbar(tax.tlbMenubar, 1)
+                               Dim page As Control = tax.txtPerson
+                               Do Until TypeOf page Is TabPage
+                                   page = page.Parent
+                               Loop
+                               tax.TabControl1.SelectedTab = page ' the allowances' tab
+                               Application.DoEvents()
                                tax.txtPerson.Text = "70000"
                                tax.txtPerson.DataBindings("Text").WriteValue() ' leaving the box
                                EmployeeTests.ClickToolbar(tax.tlbMenubar, 3)
