@@ -19,7 +19,6 @@ Public Class ExportTests
                        Dim m As frmMainCyber = StartBehindLicence(1)
                        Dim id As Integer = SeedEmployee("E001", 30000)
                        SeedEmployee("E002", 20000)
-                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
                        For Each p As Integer In {id, id + 1}
                            Insert("TAP_DataTime", "PersonID", p)
                        Next
@@ -64,7 +63,6 @@ Public Class ExportTests
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
                        Dim id As Integer = SeedEmployee("E001", 30000)
-                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
                        Insert("TAP_DataTime", "PersonID", id)
                        Insert("PRT_AmountFix", "PersonID", id, "IncomeAuto", "A1", "AmountMoney", 30000)
                        Checked(Sub()
