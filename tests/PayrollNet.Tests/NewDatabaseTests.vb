@@ -8,15 +8,19 @@ Public Class NewDatabaseTests
     ''' <summary>
     ''' An employee as the HR program writes one (README): PNT_Person, PNT_PersonDetail and PRT_DataPay with
     ''' the values it sets (0 in PRT_DataPay's other number columns); the other code columns and the flags of
-    ''' PNT_Person take the schema's defaults. The new PersonID.
+    ''' PNT_Person take the schema's defaults; without numbers, only PersonID and Period1 in PRT_DataPay. The new PersonID.
     ''' </summary>
-    Private Shared Function HrEmployee(ByVal code As String, ByVal salary As Double, ByVal resignStatus As Integer) As Integer
+    Private Shared Function HrEmployee(ByVal code As String, ByVal salary As Double, ByVal resignStatus As Integer, Optional ByVal numbers As Boolean = True) As Integer
         Insert("PNT_Person", "PersonCode", code, "InitialID", 1, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
                "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1, "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "Cmb6ID", 1,
                "Salary", salary, "TypeProcessSalary", "M", "StartDate", New Date(2020, 1, 1), "ResignStatus", resignStatus,
                "IdentityID", "1234567890123", "SSFID", "1234567890123")
         Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))
         Insert("PNT_PersonDetail", "PersonID", id)
+        If Not numbers Then
+            Insert("PRT_DataPay", "PersonID", id, "Period1", True)
+            Return id
+        End If
         InsertSetting("PRT_DataPay", "PersonID", id, "Period1", True, "ChkTax", True, "ChkSSF", True, "AccountNO", "1234567890",
                "TotalPeriod", "1", "MaxPeriod", "1", "MonthProcess", 30, "HourMProcess", 8)
         Return id
@@ -49,6 +53,27 @@ Public Class NewDatabaseTests
         Assert.Equal({"frmConfigProvidentF", "frmConfigRound", "frmConfigTax", "frmtoolsconfig"}, open.OrderBy(Function(n) n).ToArray())
         Assert.Equal({CStr(Msg(3))}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
         Assert.Equal(70000.0, CDbl(Query("SELECT Person FROM PR_ConfigReduce WHERE ID_Company = 1").Rows(0)(0)))
+    End Sub
+
+    ' Job 1 on rows that leave every flag and code column to the schema's defaults: the employee screen
+    ' opens on the employee and saves (with NULL there its Load stopped half done and Save failed).
+    <Fact>
+    Public Sub Employee_screen_opens_and_saves_an_employee_with_the_schema_defaults()
+        Dim code As String = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   HrEmployee("E001", 30000, 1, numbers:=False)
+                   Checked(Sub()
+                               m.MenuItem2.PerformClick()
+                               Application.DoEvents()
+                               Dim f = m.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                               code = f.txtPersonCode.Text
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                           End Sub)
+               End Sub)
+        Assert.Equal("E001", code)
+        Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
     End Sub
 
     ' Job 38 on the seed alone: 30,000 a month pays 750 social security and 170.83 tax a month.
