@@ -1,7 +1,7 @@
 ' The menu's company settings (frmtoolsconfig, "ตั้งค่าบริษัท") are the screen frmConfigCal:
 ' the calculation settings of each company (PR_ConfigPayroll, PR_ConfigCompany). The company's other
-' settings screens, which check the same right (menu 8), open beside it in the main window: tax
-' brackets and allowances (frmConfigTax), provident fund (frmConfigProvidentF) and rounding (frmConfigRound).
+' settings screens open beside it in the main window: tax brackets and allowances (frmConfigTax) and
+' provident fund (frmConfigProvidentF), which check the same right (menu 8), and rounding (frmConfigRound).
 Public Class frmtoolsconfig
     Inherits frmConfigCal
 
