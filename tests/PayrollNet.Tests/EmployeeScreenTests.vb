@@ -71,7 +71,6 @@ Public Class EmployeeScreenTests
         Dim closing As Boolean
         Ui.Run(Sub()
                    Dim m As Form = StartBehindLicence(edition)
-                   SeedCompanySettings()
                    For Each code As String In {"E001", "E002", "E003"}
                        Dim id As Integer = EmployeeTests.AddEmployee(code, "สมชาย")
                        EmployeeTests.Sql("UPDATE PNT_Person SET ResignStatus = 0 WHERE PersonID = @p0; UPDATE PRT_DataPay SET TaxMode = 'P' WHERE PersonID = @p0", id)

@@ -17,10 +17,8 @@ Public Class ExportTests
         Try
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
-                       SeedCompanySettings()
                        Dim id As Integer = SeedEmployee("E001", 30000)
                        SeedEmployee("E002", 20000)
-                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
                        For Each p As Integer In {id, id + 1}
                            Insert("TAP_DataTime", "PersonID", p)
                        Next
@@ -48,7 +46,7 @@ Public Class ExportTests
         Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
         Using book As New ClosedXML.Excel.XLWorkbook(files(0))
             Dim sheet = book.Worksheet(1)
-            Assert.Equal("A5", sheet.Cell(1, 17).GetString())
+            Assert.Equal("ค่าล่วงเวลา 4", sheet.Cell(1, 17).GetString()) ' the heading is the item's name (A5 overtime 4)
             Dim rows = sheet.RowsUsed().Skip(1).ToList()
             Assert.Equal({"E001"}, rows.Select(Function(r) r.Cell(1).GetString().TrimStart("'"c)).ToArray())
             Assert.Equal(1200.0, rows(0).Cell(17).GetDouble())
@@ -64,9 +62,7 @@ Public Class ExportTests
         Try
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
-                       SeedCompanySettings()
                        Dim id As Integer = SeedEmployee("E001", 30000)
-                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
                        Insert("TAP_DataTime", "PersonID", id)
                        Insert("PRT_AmountFix", "PersonID", id, "IncomeAuto", "A1", "AmountMoney", 30000)
                        Checked(Sub()

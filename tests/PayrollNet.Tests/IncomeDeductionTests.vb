@@ -29,7 +29,6 @@ Public Class IncomeDeductionTests
         Dim id As Integer, items As String = ""
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    SeedEmployee("E001", 20000)
                    id = SeedEmployee("E002", 30000)
                    Item("A30", "ค่าพาหนะ")
@@ -67,7 +66,6 @@ Public Class IncomeDeductionTests
         Dim id As Integer, shown As String = ""
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    Item("E30", "หักเงินกู้")
                    Insert("WFP_PersonLoan", "Person_ID", id, "Loan_Code", "L01", "LoanPay_Period", 2, "LoanPay_Money", 2000, "Loan_Request", 2000, "CompanyID", 1)
@@ -103,7 +101,6 @@ Public Class IncomeDeductionTests
         Dim id As Integer, shown As String = ""
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    Item("E30", "หักสวัสดิการ")
                    Insert("PRM_TanaPayType", "PayTypeID", "W", "PayTypeNameT", "เบิกค่ารักษา", "PayTypeNameE", "Medical")
@@ -142,7 +139,6 @@ Public Class IncomeDeductionTests
         Dim id As Integer, computed As String = ""
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    Item("A40", "ค่าเช่าบ้าน", 1)
                    Insert("PRT_FixRentHouse", "ID_Company", 1, "CMB3ID", 1, "IncomeAuto", "A40", "PercentCal", 10, "MinimumAmount", 500, "MaximumAmount", 3000)
@@ -180,9 +176,8 @@ Public Class IncomeDeductionTests
         Try
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
-                       SeedCompanySettings()
                        Dim id As Integer = SeedEmployee("E001", 30000)
-                       Insert("TAM_SETUPCompany", "ID_Company", 1, "Name_Special1", "S1", "Name_Special2", "S2", "Name_Special3", "S3")
+                       Execute("UPDATE TAM_SETUPCompany SET Name_Special1 = 'S1', Name_Special2 = 'S2', Name_Special3 = 'S3' WHERE ID_Company = 1")
                        Insert("TAP_DataTime", "PersonID", id)
                        Insert("PRT_AmountFix", "PersonID", id, "IncomeAuto", "A5", "AmountMoney", 700)
                        Insert("PRT_Amount", "PersonID", id, "AmountPeriod", "01", "AmountMonth", "01", "AmountYear", "2026", "IncomeAuto", "A5", "AmountMoney", 1200)

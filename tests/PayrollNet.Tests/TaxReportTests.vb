@@ -13,7 +13,6 @@ Public Class TaxReportTests
     ''' <summary>A new database, the two employees processed for January 2026 (call on the UI thread).</summary>
     Private Shared Sub Processed()
         StartBehindLicence(1)
-        SeedCompanySettings()
         Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
         Ids = {SeedEmployee("E001", 30000), SeedEmployee("E002", 20000)}
         Execute("UPDATE PNT_Person SET IdentityID = '3210987654321' WHERE PersonID = @p", "@p", Ids(1))
@@ -164,7 +163,6 @@ Public Class TaxReportTests
         Dim rows As DataTable = Nothing, file As String = Nothing
         Ui.Run(Sub()
                    Processed()
-                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
                    rows = Preview(Main.MenuItem159, Sub(f)
                                                      End Sub, "PNT_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
                End Sub)
@@ -289,7 +287,6 @@ Public Class TaxReportTests
         Dim sql As String = Nothing, shown As Boolean
         Ui.Run(Sub()
                    Processed()
-                   Insert("PRM_BankName", "BankNameT", "กรุงไทย", "BankNameE", "Krung Thai", "BankNameCode", "006")
                    Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
                    ' The guarantee as the guarantee screen (บันทึกเงินค้ำประกัน) records it.
                    Insert("WFP_GuaranteeEmp", "PersonID", Ids(0), "GAmount", 5000, "PayType", "M", "PayPeriod", 5, "PayAmount", 1000, "DeductDate", New Date(2026, 1, 1), "ToBank", False)
