@@ -23,7 +23,7 @@ Partial Public Class frmDiskPFBKK
     Dim TotalPF As Double
     Dim TmpNoPay, EmpNT As String
     Dim EffDate, PFCode As String
-    Dim dsTotalEmpPF, dsTotalComPF, dsTotalEmp As DataSet
+    Dim dsTotalEmpPF As New DataSet, dsTotalComPF As New DataSet, dsTotalEmp As New DataSet
     Dim TotalEmpPF, TotalComPF As Double
     Dim TotalEmp As Integer
     Dim TotalEmpCount As Double

@@ -11,7 +11,7 @@ Partial Public Class frmDiskPFKTC
     Dim TotalPF As Double
     Dim TmpNoPay As String
     Dim EmpNT As String
-    Dim dsTotalEmpPF, dsTotalComPF, dsTotalEmp As DataSet
+    Dim dsTotalEmpPF As New DataSet, dsTotalComPF As New DataSet, dsTotalEmp As New DataSet
     Dim TotalEmpPF, TotalComPF As Double, TotalEmp As Integer, TotalEmpCount As Double
     Dim dvEmpPF As DataView
     Dim dvComPF As DataView

@@ -1,0 +1,55 @@
+Imports System.IO
+
+''' <summary>
+''' Fund files, web payslips, Word documents, allocation, year-to-date income and report layouts, each
+''' run from its menu item on January 2026 processed for one employee on 30,000 a month (tax ID
+''' 1234567890), a fund member (3 % and the company 3 %).
+''' </summary>
+Public Class FundWebWordTests
+
+    ''' <summary>A new database, the company settings and the fund member E001 processed for January 2026 (call on the UI thread).</summary>
+    Private Shared Function Processed() As Integer
+        StartBehindLicence(1)
+        SeedCompanySettings()
+        Dim id As Integer = SeedEmployee("E001", 30000)
+        Execute("UPDATE PNT_Person SET TaxID = @t WHERE PersonID = @p", "@t", "1234567890", "@p", id)
+        Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+        RunPayroll("2026", 1, "01")
+        Return id
+    End Function
+
+    ' Job 66: the Bangkok Bank fund file (MenuItem138): month, year, period, fund and company codes,
+    ' OK writes a fixed-width line per member with the employee's (E8) and company's (A22) amounts in satang.
+    <Fact>
+    Public Sub Bangkok_bank_fund_file_has_a_line_per_member_with_both_contributions()
+        Dim folder As String = Path.GetTempPath()
+        Dim name As String = "pfbkk" & Guid.NewGuid().ToString("N").Substring(0, 8) & ".txt"
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Ui.Run(Sub()
+                   Dim id As Integer = Processed()
+                   pay = Payment(id, "2026", "01", "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem138.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem138.PerformClick()
+                               Dim f As frmDiskPFBKK = FMain.MdiChildren.OfType(Of frmDiskPFBKK)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.txtPFCode.Text = "PF01"
+                               f.txtComCode.Text = "C01"
+                               f.txtDrive.Text = folder
+                               f.txtFileName.Text = name
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim file As String = Path.Combine(folder, name)
+        Assert.True(IO.File.Exists(file), "no fund file; messages: " & String.Join(" / ", Messages))
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.Default)
+        IO.File.Delete(file)
+        Assert.True(1 = lines.Length, String.Join(", ", pay.Select(Function(kv) kv.Key & "=" & kv.Value)) & " / " & String.Join(" / ", Messages))
+        Assert.StartsWith("PF01    C01E001", lines(0))
+        Dim cents As Func(Of Double, String) = Function(v) CLng(v * 100).ToString("00000000000")
+        Assert.Contains(cents(pay("E8")) & " 00000000000 " & cents(pay("A22")), lines(0))
+    End Sub
+
+End Class
