@@ -1902,6 +1902,8 @@ GO
 CREATE TABLE [dbo].[PRT_DataPay] (
     [AccountCode] nvarchar(250) NULL,
     [AccountNO] varchar(20) NULL,
+    [AccumulatePF] float NULL,
+    [AccumulatePFC] float NULL,
     [BankNameID] numeric(30,0) NULL,
     [BranchBankID] numeric(5,0) NULL,
     [BranchPFID] varchar(20) NULL,

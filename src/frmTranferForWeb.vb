@@ -22,6 +22,40 @@ Partial Public Class frmTranferForWeb
     Friend WithEvents MccConfigReport As Janus.Windows.GridEX.EditControls.MultiColumnCombo
     Friend WithEvents ccmPeriod As System.Windows.Forms.ComboBox
 
+    ''' <summary>
+    ''' Makes the data sets the handlers read, sets the years and dates to today, fills the periods,
+    ''' months and slip layouts, reads the signer and layout saved last time, and checks that the web
+    ''' database is set.
+    ''' </summary>
+    Private Sub frmTranferForWeb_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn)
+        ds = New DataSet
+        daMccReport = New Mydata(adoConn)
+        dsMccReport = New DataSet
+        ds_Table = New DataSet
+        ds_trWeb = New DataSet
+        da_PR = New Mydata(adoConn)
+        ds_PR = New DataSet
+        da_tr = New Mydata(adoConn)
+        ds_tr = New DataSet
+        ccmYear.Value = Now
+        ccmYear1.Value = Now
+        calen1.Value = Now
+        Period()
+        LoadComboReport()
+        LoadTxt2()
+        ConDatabase()
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Dim frm As New frmConfigEn
+        frm.ShowDialog()
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        Me.Close()
+    End Sub
+
     Public Sub UpdatePassword()
         Dim da As New Mydata(adoConn, sqlweb)
         sqlStr = "  select Personid , pws , PwsTmp from EN_SlipUser "

@@ -1,4 +1,5 @@
 Imports System.IO
+Imports Microsoft.Win32
 
 ''' <summary>
 ''' Fund files, web payslips, Word documents, allocation, year-to-date income and report layouts, each
@@ -50,6 +51,48 @@ Public Class FundWebWordTests
         Assert.StartsWith("PF01    C01E001", lines(0))
         Dim cents As Func(Of Double, String) = Function(v) CLng(v * 100).ToString("00000000000")
         Assert.Contains(cents(pay("E8")) & " 00000000000 " & cents(pay("A22")), lines(0))
+    End Sub
+
+    ' Job 69: the web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
+    ' program's own) and the slip layout SlipWebTiger holding the salary in column 1, year, month,
+    ' period and layout, โอนข้อมูล writes the employee's slip row of the period, its amounts encrypted.
+    <Fact>
+    Public Sub Web_payslip_transfer_writes_the_slip_row_of_the_period()
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       id = Processed()
+                       Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+                           key.SetValue("ServerNameweb", key.GetValue("TSVName"))
+                           key.SetValue("DatabaseNameweb", key.GetValue("TDBName"))
+                           key.SetValue("UserIDweb", "sa")
+                           key.SetValue("Passwordweb", "sa")
+                       End Using
+                       Insert("PRT_ConfigPayrollReport", "ReportCode", "SlipWebTiger", "ReportNameT", "สลิปเว็บ", "ReportType", "1", "CompanyID", 1,
+                              "Column11Field", "'A1'", "Column11NameT", "เงินเดือน")
+                       Dim report As Object = Query("SELECT ReportID FROM PRT_ConfigPayrollReport").Rows(0)(0)
+                       Checked(Sub()
+                                   WhenShown(Of frmTranferForWeb)(Sub(f)
+                                                                      f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                      f.mccMonth.Value = 1
+                                                                      f.ccmPeriod.Text = "01"
+                                                                      f.MccConfigReport.Value = report
+                                                                      f.Button3.PerformClick()
+                                                                      f.Button1.PerformClick()
+                                                                  End Sub)
+                                   DirectCast(FMain, frmMainCyber).MenuItem368.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem368.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+                key.DeleteValue("ServerNameweb", False)
+            End Using
+        End Try
+        Dim slip As DataTable = Query("SELECT CONVERT(varchar(100), DECRYPTBYPASSPHRASE('YOUR_PASSPHRASE', Column1)) FROM EN_TmpPayrollSlip " &
+                                      "WHERE Personid = @p AND CompanyYear = '2026' AND CompanyMonth = '01' AND CompanyPeriod = '01'", "@p", id)
+        Assert.True(slip.Rows.Count = 1, "no slip row; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(30000, Val(slip.Rows(0)(0) & ""))
     End Sub
 
 End Class
