@@ -169,11 +169,14 @@ Partial Public Class frmDBF_Word
         ' while it is open.
         file1 = New FileStream("C:\Lanvavia\Emp.CSV", FileMode.Create, FileAccess.Write, FileShare.Read)
         W1 = New StreamWriter(file1)
-        ' Option Compare Text makes this check ignore case. Other customers get an empty file.
+        ' Option Compare Text makes this check ignore case. Other customers get the heading the Load
+        ' writes, without the allowance, total and resign columns.
         If ChkCust = "obnedor" Then
             W1.WriteLine("InitialT,PositionNameT,Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PersonCardID,FnameT,LnameT,ID_Emp,salary,salaryText" & _
                          ",CurrentAddress,CurrentBuilding,CurrentSoi,CurrentRoad,District,Amphur,ProveName,CardAddress,CardBuilding,CardSoi,CardRoad,CardDistrict,CardAmphur,CardProveName,StartDate,PassDate,InitialE,FNameE,LNameE," & _
                          "Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE,DateEnd,IdentityID,BirthDate,PFDatestart,Work_Age,Age,TypeProcessSalary,SumSalaryAndWelfare,OtherWelfare,Total,TotalText,ResignDate,Company_NameT,Company_NameE")
+        Else
+            W1.WriteLine("InitialT,PositionNameT,Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PersonCardID,FnameT,LnameT,ID_Emp,salary,salaryText,CurrentAddress,CurrentBuilding,CurrentSoi,CurrentRoad,District,Amphur,ProveName,CardAddress,CardBuilding,CardSoi,CardRoad,CardDistrict,CardAmphur,CardProveName,StartDate,PassDate,InitialE,FNameE,LNameE,Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE,DateEnd,IdentityID,BirthDate,PFDatestart,Work_Age,Age,TypeProcessSalary,Company_NameT,Company_NameE")
         End If
         ' Closing the writer writes its buffered text to the file.
         W1.Close()

@@ -30,14 +30,14 @@ Partial Public Class frmDBF_Word
             ' Concatenating with "" turns a DBNull salary into an empty string instead of
             ' throwing.
             _salary = "" & ds_Navigation.Tables("Navigation").Rows(i).Item("salary") & ""
-            _salaryText = c_money.ReadBaht(Microsoft.VisualBasic.Val(ds_Navigation.Tables("Navigation").Rows(i).Item("salary") & "")) & ""
+            _salaryText = ReadBaht(Microsoft.VisualBasic.Val(ds_Navigation.Tables("Navigation").Rows(i).Item("salary") & "")) & ""
         End If
         If T2.Checked = True Then
             ' When T2 is checked, every date is converted with False regardless of T1. Otherwise
             ' T1 decides. The same choice is repeated for every date in this record.
-            str = ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("DistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("AmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("ProveNameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardDistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardProveNameT") & "," & ConvertDateToText(CDate(ds_Navigation.Tables("Navigation").Rows(i).Item("StartDate")), TextBox1.Text, False) & "," & ConvertDateToText(CDate(ds_Navigation.Tables("Navigation").Rows(i).Item("PassDate")), TextBox1.Text, False)
+            str = ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("DistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("AmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("ProveNameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardDistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardProveNameT") & "," & ConvertDateToText(CDate(ds_Navigation.Tables("Navigation").Rows(i).Item("StartDate")), TextBox1.Text, False) & "," & ConvertDateToText(If(IsDBNull(ds_Navigation.Tables("Navigation").Rows(i).Item("PassDate")), Date.MinValue, ds_Navigation.Tables("Navigation").Rows(i).Item("PassDate")), TextBox1.Text, False)
         Else
-            str = ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("DistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("AmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("ProveNameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardDistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardProveNameT") & "," & ConvertDateToText(CDate(ds_Navigation.Tables("Navigation").Rows(i).Item("StartDate")), TextBox1.Text, T1.Checked) & "," & ConvertDateToText(CDate(ds_Navigation.Tables("Navigation").Rows(i).Item("PassDate")), TextBox1.Text, T1.Checked)
+            str = ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CurrentRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("DistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("AmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("ProveNameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAddress") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardBuilding") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardSoi") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardRoad") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardDistrictT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardAmphurT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("CardProveNameT") & "," & ConvertDateToText(CDate(ds_Navigation.Tables("Navigation").Rows(i).Item("StartDate")), TextBox1.Text, T1.Checked) & "," & ConvertDateToText(If(IsDBNull(ds_Navigation.Tables("Navigation").Rows(i).Item("PassDate")), Date.MinValue, ds_Navigation.Tables("Navigation").Rows(i).Item("PassDate")), TextBox1.Text, T1.Checked)
         End If
 
         Dim InitialE As String = ""
@@ -167,9 +167,9 @@ Skip1:
             Select Case ComboBox1.SelectedIndex
                 ' Index 4 reads out the salary plus fixed allowances only, without OtherWelfare.
                 Case 4
-                    TotalText = c_money.ReadBaht(Microsoft.VisualBasic.Val(CStr(SumSalaryAndWelfare) & ""))
+                    TotalText = ReadBaht(Microsoft.VisualBasic.Val(CStr(SumSalaryAndWelfare) & ""))
                 Case Else
-                    TotalText = c_money.ReadBaht(Microsoft.VisualBasic.Val(CStr(Total) & ""))
+                    TotalText = ReadBaht(Microsoft.VisualBasic.Val(CStr(Total) & ""))
             End Select
 
             FindResignDate(CInt(ds_Navigation.Tables("Navigation").Rows(i).Item("PersonID")))
@@ -201,8 +201,12 @@ Skip1:
     End Sub
 
     Dim AllowFix As Double
-    ' The class behind c_money (ReadBaht: an amount as Thai text) is not in this source.
-    Dim c_money As Object
+    ''' <summary>The amount in Thai words, e.g. 30000 gives สามหมื่นบาทถ้วน (the slip's spelling, ClassC_Slip.Namestr).</summary>
+    Private Function ReadBaht(ByVal amount As Double) As String
+        Dim text As String = ""
+        ClassC_Slip.Namestr(amount, text)
+        Return text
+    End Function
 
     Dim str As String
 End Class

@@ -31,7 +31,7 @@ Partial Public Class frmDBF_Word
             Else
                 _salary = "" & dr("salary") & ""
 
-                _salaryText = "" & c_money.ReadBaht(Val(dr("salary") & "")) & ""
+                _salaryText = "" & ReadBaht(Val(dr("salary") & "")) & ""
             End If
 
 
@@ -64,7 +64,7 @@ Partial Public Class frmDBF_Word
 
 
                 Try
-                    str = Trim("" & dr("CurrentAddress") & "") & "," & Trim("" & dr("CurrentBuilding") & "") & "," & Trim("" & dr("CurrentSoi") & "") & "," & Trim("" & dr("CurrentRoad") & "") & "," & Trim("" & dr("DistrictT") & "") & "," & Trim("" & dr("AmphurT") & "") & "," & Trim("" & dr("ProveNameT") & "") & "," & Trim("" & dr("CardAddress") & "") & "," & Trim("" & dr("CardBuilding") & "") & "," & Trim("" & dr("CardSoi") & "") & "," & Trim("" & dr("CardRoad") & "") & "," & Trim("" & dr("CardDistrictT") & "") & "," & Trim("" & dr("CardAmphurT") & "") & "," & Trim("" & dr("CardProveNameT") & "") & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, False) & "," & ConvertDateToText(dr("PassDate"), TextBox1.Text, False) & ""
+                    str = Trim("" & dr("CurrentAddress") & "") & "," & Trim("" & dr("CurrentBuilding") & "") & "," & Trim("" & dr("CurrentSoi") & "") & "," & Trim("" & dr("CurrentRoad") & "") & "," & Trim("" & dr("DistrictT") & "") & "," & Trim("" & dr("AmphurT") & "") & "," & Trim("" & dr("ProveNameT") & "") & "," & Trim("" & dr("CardAddress") & "") & "," & Trim("" & dr("CardBuilding") & "") & "," & Trim("" & dr("CardSoi") & "") & "," & Trim("" & dr("CardRoad") & "") & "," & Trim("" & dr("CardDistrictT") & "") & "," & Trim("" & dr("CardAmphurT") & "") & "," & Trim("" & dr("CardProveNameT") & "") & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, False) & "," & ConvertDateToText(If(IsDBNull(dr("PassDate")), Date.MinValue, dr("PassDate")), TextBox1.Text, False) & ""
                 Catch ex As Exception
 
                 End Try
@@ -72,7 +72,7 @@ Partial Public Class frmDBF_Word
 
                 Try
 
-                    str = Trim("" & dr("CurrentAddress") & "") & "," & Trim("" & dr("CurrentBuilding") & "") & "," & Trim("" & dr("CurrentSoi") & "") & "," & Trim("" & dr("CurrentRoad") & "") & "," & Trim("" & dr("DistrictT") & "") & "," & Trim("" & dr("AmphurT") & "") & "," & Trim("" & dr("ProveNameT") & "") & "," & Trim("" & dr("CardAddress") & "") & "," & Trim("" & dr("CardBuilding") & "") & "," & Trim("" & dr("CardSoi") & "") & "," & Trim("" & dr("CardRoad") & "") & "," & Trim("" & dr("CardDistrictT") & "") & "," & Trim("" & dr("CardAmphurT") & "") & "," & Trim("" & dr("CardProveNameT") & "") & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, T1.Checked) & "," & ConvertDateToText(dr("PassDate"), TextBox1.Text, T1.Checked) & ""
+                    str = Trim("" & dr("CurrentAddress") & "") & "," & Trim("" & dr("CurrentBuilding") & "") & "," & Trim("" & dr("CurrentSoi") & "") & "," & Trim("" & dr("CurrentRoad") & "") & "," & Trim("" & dr("DistrictT") & "") & "," & Trim("" & dr("AmphurT") & "") & "," & Trim("" & dr("ProveNameT") & "") & "," & Trim("" & dr("CardAddress") & "") & "," & Trim("" & dr("CardBuilding") & "") & "," & Trim("" & dr("CardSoi") & "") & "," & Trim("" & dr("CardRoad") & "") & "," & Trim("" & dr("CardDistrictT") & "") & "," & Trim("" & dr("CardAmphurT") & "") & "," & Trim("" & dr("CardProveNameT") & "") & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, T1.Checked) & "," & ConvertDateToText(If(IsDBNull(dr("PassDate")), Date.MinValue, dr("PassDate")), TextBox1.Text, T1.Checked) & ""
                 Catch ex As Exception
 
                 End Try
@@ -194,9 +194,9 @@ Partial Public Class frmDBF_Word
                 ' Choice 4 writes the amount in words without the averaged other welfare.
                 Select Case ComboBox1.SelectedIndex
                     Case 4
-                        TotalText = c_money.ReadBaht(Val(SumSalaryAndWelfare & ""))
+                        TotalText = ReadBaht(Val(SumSalaryAndWelfare & ""))
                     Case Else
-                        TotalText = c_money.ReadBaht(Val(Total & ""))
+                        TotalText = ReadBaht(Val(Total & ""))
                 End Select
 
                 FindResignDate(ds_Navigation.Tables("Navigation").Rows(i)("PersonID"))

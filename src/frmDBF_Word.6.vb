@@ -117,13 +117,13 @@ Partial Public Class frmDBF_Word
 
 
 
-    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
 
         XpGradientPanel2.Visible = False
         mcc_GroupReport.Text = ""
     End Sub
 
-    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
         If ds_Navigation.Tables("ADM_WordReport").Rows.Count > 0 Then
 
             If Lang = "T" Then
@@ -167,7 +167,7 @@ Partial Public Class frmDBF_Word
 
     End Sub
 
-    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         Dim PicData() As Byte
 
         Try

@@ -95,4 +95,34 @@ Public Class FundWebWordTests
         Assert.Equal(30000, Val(slip.Rows(0)(0) & ""))
     End Sub
 
+    ' Job 70: the Word documents' data file (MenuItem401, frmDBF_Word): >> adds every employee; the
+    ' file C:\Lanvavia\Emp.CSV that the template merges has the heading and a line per employee, with
+    ' the salary and its Thai words for a user allowed to see pay, and an empty probation date when
+    ' the employee has none.
+    <Fact>
+    Public Sub Word_data_file_has_the_heading_and_the_employees_salary_in_words()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("ADM_CkProgram", "ProCode", "ZVSA", "UserID", ModulClass.UserID)
+                   Checked(Sub()
+                               WhenShown(Of frmDBF_Word)(Sub(f)
+                                                             f.Button6.PerformClick()
+                                                             lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                             f.Close()
+                                                         End Sub)
+                               DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem401.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(lines IsNot Nothing AndAlso lines.Length = 2, "no data file; messages: " & String.Join(" / ", Messages))
+        Dim names As String() = lines(0).Split(","c), values As String() = lines(1).Split(","c)
+        Assert.Equal(names.Length, values.Length)
+        Dim field As Func(Of String, String) = Function(n) values(Array.IndexOf(names, n))
+        Assert.Equal("E001", field("ID_Emp"))
+        Assert.Equal("30000", field("salary"))
+        Assert.Equal("สามหมื่นบาทถ้วน", field("salaryText"))
+        Assert.Equal("", field("PassDate"))
+    End Sub
+
 End Class
