@@ -219,7 +219,4 @@ Partial Public Class frmSummery
         Return Convert.ToDecimal(value).ToString(System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
-    ' LoadData's code is not in this source.
-    Private Sub LoadData()
-    End Sub
 End Class

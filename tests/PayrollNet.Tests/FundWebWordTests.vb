@@ -125,4 +125,43 @@ Public Class FundWebWordTests
         Assert.Equal("", field("PassDate"))
     End Sub
 
+    ' Job 74: previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
+    ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount and saves:
+    ' PRT_Payment holds it for that period, where the year's run reads it.
+    <Fact>
+    Public Sub Previous_income_typed_for_a_period_is_saved_to_the_payments()
+        Dim id As Integer, shown As String = Nothing
+        Ui.Run(Sub()
+                   id = Processed()
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem74.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem74.PerformClick()
+                               Dim f As frmSummery = FMain.MdiChildren.OfType(Of frmSummery)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.Button3.PerformClick()
+                               shown = f.txtPersonCode.Text & "|" & f.txtSumAllow.Text
+                               f.cmbMonth.SelectedIndex = 1
+                               f.Button3.PerformClick()
+                               Dim click As Action(Of Integer) = Sub(n) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.tlbMenubar, {New ToolBarButtonClickEventArgs(f.tlbMenubar.Buttons(n))})
+                               click(1)
+                               f.btnAdd.PerformClick()
+                               f.GridAllow.MoveFirst()
+                               For k As Integer = 1 To f.GridAllow.RowCount
+                                   If Trim(f.GridAllow.GetValue("IncomeAuto") & "") = "A5" Then Exit For
+                                   f.GridAllow.MoveNext()
+                               Next
+                               f.GridAllow.SetValue("Amount", 5000)
+                               click(3)
+                           End Sub)
+               End Sub)
+        ' January as processed: E001 and his allowances (salary 30,000; the company's shares left out).
+        Assert.Equal("E001|30000.00", shown)
+        Dim saved As DataTable = Query("SELECT IncomeAuto, Amount FROM PRT_Payment WHERE PersonID = @p AND PayYear = '2026' AND PayMonth = '02' AND PayPeriod = '01'", "@p", id)
+        Assert.True(saved.Rows.Count = 1, "rows: " & saved.Rows.Count & "; messages: " & String.Join(" / ", Messages))
+        Assert.Equal("A5", Trim(saved.Rows(0)("IncomeAuto")))
+        Assert.Equal(5000.0, CDbl(saved.Rows(0)("Amount")))
+    End Sub
+
 End Class
