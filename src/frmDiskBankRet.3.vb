@@ -1401,8 +1401,16 @@ Partial Public Class frmDiskBankRet
         t.TableName = "TFormatBank"
         dsFormatBank.Merge(t)
     End Sub
-    ' The code of this member is not in this source.
+    ''' <summary>
+    ''' The filter for the other companies' employees paid through this company (PRT_PaymentSite): their
+    ''' query joins none of this company's group tables, so of GetWhGroup only the employee-code range
+    ''' applies.
+    ''' </summary>
     Private Sub GetWhGroupNoCom()
+        WhGroupNoCom = ""
+        If rdiPersonCode.Checked = True Then
+            WhGroupNoCom = " and PNT_Person.PersonCode >= '" & SqlText(cmbPerson1.Value) & "' and PNT_Person.PersonCode <= '" & SqlText(cmbPerson2.Value) & "'  "
+        End If
     End Sub
 
     Dim da As New Mydata(adoConn)

@@ -20,23 +20,23 @@ Partial Public Class frmQuadaTia
         sqlStr = "select * from  PRT_Allocate_Cost  where PRT_Allocate_Cost.PersonID= '" & TmpPerID & "' and PRT_Allocate_Cost.PayYear='" & Replace(Trim(cmbYear.Text), "'", "''") & "' and PRT_Allocate_Cost.PayMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and PRT_Allocate_Cost.PayPeriod='" & Replace(Trim(cmbPeriod.Text).PadLeft(2, "0"), "'", "''") & "' and ProJectID = " & mcc_P1.Value & " Order by Allocate_Cost_ID "
 
         daAlloUp.GetDataset(dsAlloUp, sqlStr, "AllocateUpdateP1")
-        FindRowS1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S1.Value)
+        FindRowS1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S1.Value & ""))
         If FindRowS1.Length <> 0 Then
             CostSalaryNameTP1 = FindRowS1(0).Item("CostCenterNameT")
         End If
-        FindRowO1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT1.Value)
+        FindRowO1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT1.Value & ""))
         If FindRowO1.Length <> 0 Then
             CostOTNameTP1 = FindRowO1(0).Item("CostCenterNameT")
         End If
-        FindRowC1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS1.Value)
+        FindRowC1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS1.Value & ""))
         If FindRowC1.Length <> 0 Then
             CostCPSNameTP1 = FindRowC1(0).Item("CostCenterNameT")
         End If
-        FindRowSSF1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF1.Value)
+        FindRowSSF1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF1.Value & ""))
         If FindRowSSF1.Length <> 0 Then
             CostSSFNameTP1 = FindRowSSF1(0).Item("CostCenterNameT")
         End If
-        FindRowPF1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF1.Value)
+        FindRowPF1 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF1.Value & ""))
         If FindRowPF1.Length <> 0 Then
             CostPFNameTP1 = FindRowPF1(0).Item("CostCenterNameT")
         End If
@@ -207,27 +207,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP2 = ""
 
 
-            FindRowS2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S2.Value)
+            FindRowS2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S2.Value & ""))
             If FindRowS2.Length <> 0 Then
                 CostSalaryNameTP2 = FindRowS2(0).Item("CostCenterNameT")
             End If
 
-            FindRowO2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT2.Value)
+            FindRowO2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT2.Value & ""))
             If FindRowO2.Length <> 0 Then
                 CostOTNameTP2 = FindRowO2(0).Item("CostCenterNameT")
             End If
 
-            FindRowC2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS2.Value)
+            FindRowC2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS2.Value & ""))
             If FindRowC2.Length <> 0 Then
                 CostCPSNameTP2 = FindRowC2(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF2.Value)
+            FindRowSSF2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF2.Value & ""))
             If FindRowSSF2.Length <> 0 Then
                 CostSSFNameTP2 = FindRowSSF2(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF2.Value)
+            FindRowPF2 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF2.Value & ""))
             If FindRowPF2.Length <> 0 Then
                 CostPFNameTP2 = FindRowPF2(0).Item("CostCenterNameT")
             End If
@@ -395,27 +395,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP3 = ""
 
 
-            FindRowS3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S3.Value)
+            FindRowS3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S3.Value & ""))
             If FindRowS3.Length <> 0 Then
                 CostSalaryNameTP3 = FindRowS3(0).Item("CostCenterNameT")
             End If
 
-            FindRowO3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT3.Value)
+            FindRowO3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT3.Value & ""))
             If FindRowO3.Length <> 0 Then
                 CostOTNameTP3 = FindRowO3(0).Item("CostCenterNameT")
             End If
 
-            FindRowC3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS3.Value)
+            FindRowC3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS3.Value & ""))
             If FindRowC3.Length <> 0 Then
                 CostCPSNameTP3 = FindRowC3(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF3.Value)
+            FindRowSSF3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF3.Value & ""))
             If FindRowSSF3.Length <> 0 Then
                 CostSSFNameTP3 = FindRowSSF3(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF3.Value)
+            FindRowPF3 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF3.Value & ""))
             If FindRowPF3.Length <> 0 Then
                 CostPFNameTP3 = FindRowPF3(0).Item("CostCenterNameT")
             End If
@@ -589,27 +589,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP4 = ""
 
 
-            FindRowS4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S4.Value)
+            FindRowS4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S4.Value & ""))
             If FindRowS4.Length <> 0 Then
                 CostSalaryNameTP4 = FindRowS4(0).Item("CostCenterNameT")
             End If
 
-            FindRowO4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT4.Value)
+            FindRowO4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT4.Value & ""))
             If FindRowO4.Length <> 0 Then
                 CostOTNameTP4 = FindRowO4(0).Item("CostCenterNameT")
             End If
 
-            FindRowC4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS4.Value)
+            FindRowC4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS4.Value & ""))
             If FindRowC4.Length <> 0 Then
                 CostCPSNameTP4 = FindRowC4(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF4.Value)
+            FindRowSSF4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF4.Value & ""))
             If FindRowSSF4.Length <> 0 Then
                 CostSSFNameTP4 = FindRowSSF4(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF4.Value)
+            FindRowPF4 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF4.Value & ""))
             If FindRowPF4.Length <> 0 Then
                 CostPFNameTP4 = FindRowPF4(0).Item("CostCenterNameT")
             End If
@@ -782,27 +782,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP5 = ""
 
 
-            FindRowS5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S5.Value)
+            FindRowS5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S5.Value & ""))
             If FindRowS5.Length <> 0 Then
                 CostSalaryNameTP5 = FindRowS5(0).Item("CostCenterNameT")
             End If
 
-            FindRowO5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT5.Value)
+            FindRowO5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT5.Value & ""))
             If FindRowO5.Length <> 0 Then
                 CostOTNameTP5 = FindRowO5(0).Item("CostCenterNameT")
             End If
 
-            FindRowC5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS5.Value)
+            FindRowC5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS5.Value & ""))
             If FindRowC5.Length <> 0 Then
                 CostCPSNameTP5 = FindRowC5(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF5.Value)
+            FindRowSSF5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF5.Value & ""))
             If FindRowSSF5.Length <> 0 Then
                 CostSSFNameTP5 = FindRowSSF5(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF5.Value)
+            FindRowPF5 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF5.Value & ""))
             If FindRowPF5.Length <> 0 Then
                 CostPFNameTP5 = FindRowPF5(0).Item("CostCenterNameT")
             End If
@@ -973,27 +973,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP6 = ""
 
 
-            FindRowS6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S6.Value)
+            FindRowS6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S6.Value & ""))
             If FindRowS6.Length <> 0 Then
                 CostSalaryNameTP6 = FindRowS6(0).Item("CostCenterNameT")
             End If
 
-            FindRowO6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT6.Value)
+            FindRowO6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT6.Value & ""))
             If FindRowO6.Length <> 0 Then
                 CostOTNameTP6 = FindRowO6(0).Item("CostCenterNameT")
             End If
 
-            FindRowC6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS6.Value)
+            FindRowC6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS6.Value & ""))
             If FindRowC6.Length <> 0 Then
                 CostCPSNameTP6 = FindRowC6(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF6.Value)
+            FindRowSSF6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF6.Value & ""))
             If FindRowSSF6.Length <> 0 Then
                 CostSSFNameTP6 = FindRowSSF6(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF6.Value)
+            FindRowPF6 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF6.Value & ""))
             If FindRowPF6.Length <> 0 Then
                 CostPFNameTP6 = FindRowPF6(0).Item("CostCenterNameT")
             End If
@@ -1166,27 +1166,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP7 = ""
 
 
-            FindRowS7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S7.Value)
+            FindRowS7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S7.Value & ""))
             If FindRowS7.Length <> 0 Then
                 CostSalaryNameTP7 = FindRowS7(0).Item("CostCenterNameT")
             End If
 
-            FindRowO7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT7.Value)
+            FindRowO7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT7.Value & ""))
             If FindRowO7.Length <> 0 Then
                 CostOTNameTP7 = FindRowO7(0).Item("CostCenterNameT")
             End If
 
-            FindRowC7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS7.Value)
+            FindRowC7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS7.Value & ""))
             If FindRowC7.Length <> 0 Then
                 CostCPSNameTP7 = FindRowC7(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF7.Value)
+            FindRowSSF7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF7.Value & ""))
             If FindRowSSF7.Length <> 0 Then
                 CostSSFNameTP7 = FindRowSSF7(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF7.Value)
+            FindRowPF7 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF7.Value & ""))
             If FindRowPF7.Length <> 0 Then
                 CostPFNameTP7 = FindRowPF7(0).Item("CostCenterNameT")
             End If
@@ -1358,27 +1358,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP8 = ""
 
 
-            FindRowS8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S8.Value)
+            FindRowS8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S8.Value & ""))
             If FindRowS8.Length <> 0 Then
                 CostSalaryNameTP8 = FindRowS8(0).Item("CostCenterNameT")
             End If
 
-            FindRowO8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT8.Value)
+            FindRowO8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT8.Value & ""))
             If FindRowO8.Length <> 0 Then
                 CostOTNameTP8 = FindRowO8(0).Item("CostCenterNameT")
             End If
 
-            FindRowC8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS8.Value)
+            FindRowC8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS8.Value & ""))
             If FindRowC8.Length <> 0 Then
                 CostCPSNameTP8 = FindRowC8(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF8.Value)
+            FindRowSSF8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF8.Value & ""))
             If FindRowSSF8.Length <> 0 Then
                 CostSSFNameTP8 = FindRowSSF8(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF8.Value)
+            FindRowPF8 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF8.Value & ""))
             If FindRowPF8.Length <> 0 Then
                 CostPFNameTP8 = FindRowPF8(0).Item("CostCenterNameT")
             End If
@@ -1550,27 +1550,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP9 = ""
 
 
-            FindRowS9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S9.Value)
+            FindRowS9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S9.Value & ""))
             If FindRowS9.Length <> 0 Then
                 CostSalaryNameTP9 = FindRowS9(0).Item("CostCenterNameT")
             End If
 
-            FindRowO9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT9.Value)
+            FindRowO9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT9.Value & ""))
             If FindRowO9.Length <> 0 Then
                 CostOTNameTP9 = FindRowO9(0).Item("CostCenterNameT")
             End If
 
-            FindRowC9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS9.Value)
+            FindRowC9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS9.Value & ""))
             If FindRowC9.Length <> 0 Then
                 CostCPSNameTP9 = FindRowC9(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF9.Value)
+            FindRowSSF9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF9.Value & ""))
             If FindRowSSF9.Length <> 0 Then
                 CostSSFNameTP9 = FindRowSSF9(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF9.Value)
+            FindRowPF9 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF9.Value & ""))
             If FindRowPF9.Length <> 0 Then
                 CostPFNameTP9 = FindRowPF9(0).Item("CostCenterNameT")
             End If
@@ -1742,27 +1742,27 @@ Partial Public Class frmQuadaTia
             CostPFNameTP10 = ""
 
 
-            FindRowS10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_S10.Value)
+            FindRowS10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_S10.Value & ""))
             If FindRowS10.Length <> 0 Then
                 CostSalaryNameTP10 = FindRowS10(0).Item("CostCenterNameT")
             End If
 
-            FindRowO10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_OT10.Value)
+            FindRowO10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_OT10.Value & ""))
             If FindRowO10.Length <> 0 Then
                 CostOTNameTP10 = FindRowO10(0).Item("CostCenterNameT")
             End If
 
-            FindRowC10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_CPS10.Value)
+            FindRowC10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_CPS10.Value & ""))
             If FindRowC10.Length <> 0 Then
                 CostCPSNameTP10 = FindRowC10(0).Item("CostCenterNameT")
             End If
 
-            FindRowSSF10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_SSF10.Value)
+            FindRowSSF10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_SSF10.Value & ""))
             If FindRowSSF10.Length <> 0 Then
                 CostSSFNameTP10 = FindRowSSF10(0).Item("CostCenterNameT")
             End If
 
-            FindRowPF10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & mcc_PF10.Value)
+            FindRowPF10 = dsCost.Tables("CostCenterCode").Select("CostCenterID=" & Val(mcc_PF10.Value & ""))
             If FindRowPF10.Length <> 0 Then
                 CostPFNameTP10 = FindRowPF10(0).Item("CostCenterNameT")
             End If
