@@ -13,6 +13,35 @@ Partial Public Class frmConfigPayrollReportPRILATO
     Dim da As New Mydata(adoConn)
 
     ''' <summary>
+    ''' As frmConfigPayrollReport's Load: the first report type, paper and line count, the chosen
+    ''' list (Write) bound to GridEX2, the company's shown items in GridEX1, column 1 current, and the
+    ''' company's saved layouts (Config) that ShowData looks a code up in.
+    ''' </summary>
+    Private Sub frmConfigPayrollReportPRILATO_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.ComboBox1.SelectedIndex = 0
+        Me.ComboBox2.SelectedIndex = 0
+        Me.ComboBox3.SelectedIndex = 0
+        If Lang = "E" Then App.SetCtrl(Me, Panel1, GroupBox1, GroupBox3)
+        Try
+            Dim tb As New DataTable
+            tb.TableName = "Write"
+            tb.Columns.Add(New DataColumn("IncomeAuto", GetType(String)))
+            tb.Columns.Add(New DataColumn(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"), GetType(String)))
+            tb.Columns.Add(New DataColumn("IncomeType", GetType(String)))
+            ds.Tables.Add(tb)
+        Catch ex As Exception
+        End Try
+        GridEX2.SetDataBinding(ds, "Write")
+        ColName = "11"
+        GetIncome()
+        Dim dtConfig As DataTable = Module1.QueryTable("select * from PRT_ConfigPayrollReport where CompanyID = @CompanyID", "@CompanyID", CompanyID)
+        If dtConfig IsNot Nothing Then
+            dtConfig.TableName = "Config"
+            ds.Merge(dtConfig)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Loads the saved layout for txtReportCode into the form. It does nothing if the code is
     ''' empty. If no layout row matches, it stops after clearing the Write list, so the list is left
     ''' empty.

@@ -65,6 +65,29 @@ Partial Public Class frmConfigPayrollReport_AllCom
     Friend WithEvents txtReportCode As System.Windows.Forms.TextBox
     Friend WithEvents rdAdd As System.Windows.Forms.RadioButton
 
+    ''' <summary>
+    ''' As frmConfigPayrollReport's Load: the data objects, the first report type, paper and line
+    ''' count, the chosen list (Write) bound to GridEX2, the saved layouts (every company's when
+    ''' chkAllcom) and the company's shown items in GridEX1.
+    ''' </summary>
+    Private Sub frmConfigPayrollReport_AllCom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn)
+        daConfig = New Mydata(adoConn)
+        ds = New DataSet
+        Me.ComboBox1.SelectedIndex = 0
+        Me.ComboBox2.SelectedIndex = 0
+        Me.ComboBox3.SelectedIndex = 0
+        Dim tb As New DataTable
+        tb.TableName = "Write"
+        tb.Columns.Add(New DataColumn("IncomeAuto", GetType(String)))
+        tb.Columns.Add(New DataColumn(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"), GetType(String)))
+        tb.Columns.Add(New DataColumn("IncomeType", GetType(String)))
+        ds.Tables.Add(tb)
+        GridEX2.SetDataBinding(ds, "Write")
+        GetConfig()
+        GetIncomeDefault()
+    End Sub
+
     Private Sub GetDesGridDefault()
         ' An empty list would produce "NOT IN()", which is not valid SQL, so nothing is loaded and
         ' the grid keeps its old binding.

@@ -113,6 +113,27 @@ Partial Public Class frmSetLangSlip3
         ' This runs after both success and rollback, because the Catch swallows the exception.
         cExecute.close()
     End Sub
+    ''' <summary>Makes the data objects the handlers read and lists the company's label sets.</summary>
+    Private Sub frmSetLangSlip3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ds_Table = New DataSet
+        da_Table = New Mydata(adoConn)
+        LoadLang()
+    End Sub
+
+    ''' <summary>
+    ''' Lists the company's label sets (PRM_SlipLangtype3) in mccLang; the delete button reloads the
+    ''' list through it.
+    ''' </summary>
+    Private Sub LoadLang()
+        Try
+            ds_Table.Tables("Lang").Clear()
+        Catch ex As Exception
+        End Try
+        sqlStr = " Select * from PRM_SlipLangtype3 Where ID_Company =" & CompanyID & " Order by ID_SlipLang "
+        da_Table.GetDataset(ds_Table, sqlStr, "Lang")
+        mccLang.SetDataBinding(ds_Table, "Lang")
+    End Sub
+
     ''' <summary>
     ''' Fills every field from the label set picked in mccLang. If nothing is picked, the fields and
     ''' Tmpid keep their previous values.

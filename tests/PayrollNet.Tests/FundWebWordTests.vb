@@ -164,4 +164,32 @@ Public Class FundWebWordTests
         Assert.Equal(5000.0, CDbl(saved.Rows(0)("Amount")))
     End Sub
 
+    ' Job 78, the payslip language sets (frmSetLangSlip3, opened by the slip report's button): the
+    ' company's set is listed; choosing it shows its captions, and an edited caption is saved.
+    <Fact>
+    Public Sub Slip_language_set_is_listed_and_an_edited_caption_saved()
+        Dim id As Object = Nothing, shown As String = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Insert("PRM_SlipLangtype3", "ID_Company", 1, "LangType", "English", "FontType", "Tahoma", "Fontsize", "9", "HCol101", "Salary")
+                   id = Query("SELECT ID_SlipLang FROM PRM_SlipLangtype3").Rows(0)(0)
+                   Checked(Sub()
+                               WhenShown(Of frmSetLangSlip3)(Sub(f)
+                                                                 f.mccLang.Value = id
+                                                                 Dim combo As Object = GetType(Janus.Windows.GridEX.EditControls.MultiColumnCombo).GetProperty("_combo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.mccLang)
+                                                                 GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {EventArgs.Empty})
+                                                                 shown = f.THCol101.Text
+                                                                 f.THCol101.Text = "เงินเดือน"
+                                                                 f.Button10.PerformClick()
+                                                                 f.Button9.PerformClick()
+                                                             End Sub)
+                               Dim frm As New frmSetLangSlip3
+                               frm.ShowDialog()
+                           End Sub)
+               End Sub)
+        Assert.Equal("Salary", shown)
+        Assert.Equal("เงินเดือน", Query("SELECT HCol101 FROM PRM_SlipLangtype3 WHERE ID_SlipLang = @i", "@i", id).Rows(0)(0))
+    End Sub
+
 End Class
