@@ -23,6 +23,46 @@ Partial Public Class frmKTB_Check
     Friend WithEvents cmbPeriod As System.Windows.Forms.ComboBox
 
 
+    ''' <summary>
+    ''' Makes the data objects the handlers read, fills the years, periods, group labels and
+    ''' employees, and finds the two student-loan deductions (codes KTB1 and KTB2) the check compares.
+    ''' </summary>
+    Private Sub frmKTB_Check_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ds = New DataSet
+        da = New Mydata(adoConn)
+        dsName = New DataSet
+        daName = New Mydata(adoConn)
+        dsName2 = New DataSet
+        daName2 = New Mydata(adoConn)
+        dscom = New DataSet
+        ReDim xIncome(2)
+        GetPeriod()
+        GetLabelGroup()
+        GetPersonList()
+        calenPayDate.Value = Now
+        PR_ConfigIncome()
+    End Sub
+
+    ''' <summary>
+    ''' แสดง: per employee the deduction entered before the run (PRT_Amount) beside the one the run
+    ''' took (PRT_Payment) and his net pay, for the period, or for every period of the month when
+    ''' ข้อมูลทั้งเดือน is ticked.
+    ''' </summary>
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
+        If cmbMonth.Text = "" Or cmbYear.Text = "" Or (cmbPeriod.Text = "" And chkmonth.Checked = False) Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            Exit Sub
+        End If
+        W_Y = Trim(cmbYear.Text)
+        W_M = Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0")
+        W_P = Trim(cmbPeriod.Text).PadLeft(2, "0")
+        If chkmonth.Checked = True Then
+            getDataM()
+        Else
+            getData()
+        End If
+    End Sub
+
     Sub PRT_Payment()
         whereG(WhGroup, WhGroup2)
         Try

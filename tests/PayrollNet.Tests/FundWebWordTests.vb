@@ -192,4 +192,37 @@ Public Class FundWebWordTests
         Assert.Equal("เงินเดือน", Query("SELECT HCol101 FROM PRM_SlipLangtype3 WHERE ID_SlipLang = @i", "@i", id).Rows(0)(0))
     End Sub
 
+    ' Job 67: the student-loan check (MenuItem427, frmKTB_Check): with the deductions KTB1 and KTB2
+    ' set up and 500 of KTB1 entered for January before the run, แสดง with แสดงยอดทั้งหมด lists the
+    ' employee with the amount entered, the amount the run deducted and his net pay.
+    <Fact>
+    Public Sub Student_loan_check_lists_the_entered_and_deducted_amounts()
+        Dim shown As String = Nothing, net As Double
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Dim id As Integer = SeedEmployee("E001", 30000)
+                   For Each item In {New String() {"101", "KTB1"}, New String() {"102", "KTB2"}}
+                       InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", item(0), "IncomeCode", item(1), "IncomeType", "E", "IncomeNameT", item(1),
+                                     "IncomeNameE", item(1), "IncomeShow", 1, "IncomeTypeNum", -1, "IncomeCodeFix", "1")
+                   Next
+                   Insert("PRT_Amount", "PersonID", id, "AmountPeriod", "01", "AmountMonth", "01", "AmountYear", "2026", "IncomeAuto", "101", "AmountMoney", 500)
+                   RunPayroll("2026", 1, "01")
+                   net = Payment(id, "2026", "01", "01")("A0")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem427.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem427.PerformClick()
+                               Dim f As frmKTB_Check = FMain.MdiChildren.OfType(Of frmKTB_Check)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.CheckBox2.Checked = True
+                               f.btnShow.PerformClick()
+                               f.GridEX1.MoveFirst()
+                               shown = f.GridEX1.RowCount & "|" & f.GridEX1.GetValue("Personcode") & "|" & f.GridEX1.GetValue("AmountB1") & "|" & f.GridEX1.GetValue("AmountA1") & "|" & f.GridEX1.GetValue("A0")
+                           End Sub)
+               End Sub)
+        Assert.Equal("1|E001|500|500|" & net, shown)
+    End Sub
+
 End Class
