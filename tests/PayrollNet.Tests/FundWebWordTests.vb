@@ -47,7 +47,7 @@ Public Class FundWebWordTests
         Assert.True(IO.File.Exists(file), "no fund file; messages: " & String.Join(" / ", Messages))
         Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.Default)
         IO.File.Delete(file)
-        Assert.True(1 = lines.Length, String.Join(", ", pay.Select(Function(kv) kv.Key & "=" & kv.Value)) & " / " & String.Join(" / ", Messages))
+        Assert.Equal(1, lines.Length)
         Assert.StartsWith("PF01    C01E001", lines(0))
         Dim cents As Func(Of Double, String) = Function(v) CLng(v * 100).ToString("00000000000")
         Assert.Contains(cents(pay("E8")) & " 00000000000 " & cents(pay("A22")), lines(0))
