@@ -1,0 +1,225 @@
+Imports System.IO
+Imports Microsoft.Win32
+
+''' <summary>
+''' Fund files, web payslips, Word documents, allocation, year-to-date income and report layouts, each
+''' run from its menu item on January 2026 processed for one employee on 30,000 a month (tax ID
+''' 1234567890), a fund member (3 % and the company 3 %).
+''' </summary>
+Public Class FundWebWordTests
+
+    ''' <summary>A new database, the company settings and the fund member E001 processed for January 2026 (call on the UI thread).</summary>
+    Private Shared Function Processed() As Integer
+        StartBehindLicence(1)
+        Dim id As Integer = SeedEmployee("E001", 30000)
+        Execute("UPDATE PNT_Person SET TaxID = @t WHERE PersonID = @p", "@t", "1234567890", "@p", id)
+        Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+        RunPayroll("2026", 1, "01")
+        Return id
+    End Function
+
+    ' Job 66: the Bangkok Bank fund file (MenuItem138): month, year, period, fund and company codes,
+    ' OK writes a fixed-width line per member with the employee's (E8) and company's (A22) amounts in satang.
+    <Fact>
+    Public Sub Bangkok_bank_fund_file_has_a_line_per_member_with_both_contributions()
+        Dim folder As String = Path.GetTempPath()
+        Dim name As String = "pfbkk" & Guid.NewGuid().ToString("N").Substring(0, 8) & ".txt"
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Ui.Run(Sub()
+                   Dim id As Integer = Processed()
+                   pay = Payment(id, "2026", "01", "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem138.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem138.PerformClick()
+                               Dim f As frmDiskPFBKK = FMain.MdiChildren.OfType(Of frmDiskPFBKK)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.txtPFCode.Text = "PF01"
+                               f.txtComCode.Text = "C01"
+                               f.txtDrive.Text = folder
+                               f.txtFileName.Text = name
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim file As String = Path.Combine(folder, name)
+        Assert.True(IO.File.Exists(file), "no fund file; messages: " & String.Join(" / ", Messages))
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.Default)
+        IO.File.Delete(file)
+        Assert.Equal(1, lines.Length)
+        Assert.StartsWith("PF01    C01E001", lines(0))
+        Dim cents As Func(Of Double, String) = Function(v) CLng(v * 100).ToString("00000000000")
+        Assert.Contains(cents(pay("E8")) & " 00000000000 " & cents(pay("A22")), lines(0))
+    End Sub
+
+    ' Job 69: the web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
+    ' program's own) and the slip layout SlipWebTiger holding the salary in column 1, year, month,
+    ' period and layout, โอนข้อมูล writes the employee's slip row of the period, its amounts encrypted.
+    <Fact>
+    Public Sub Web_payslip_transfer_writes_the_slip_row_of_the_period()
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       id = Processed()
+                       Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+                           key.SetValue("ServerNameweb", key.GetValue("TSVName"))
+                           key.SetValue("DatabaseNameweb", key.GetValue("TDBName"))
+                           key.SetValue("UserIDweb", "sa")
+                           key.SetValue("Passwordweb", "sa")
+                       End Using
+                       Insert("PRT_ConfigPayrollReport", "ReportCode", "SlipWebTiger", "ReportNameT", "สลิปเว็บ", "ReportType", "1", "CompanyID", 1,
+                              "Column11Field", "'A1'", "Column11NameT", "เงินเดือน")
+                       Dim report As Object = Query("SELECT ReportID FROM PRT_ConfigPayrollReport").Rows(0)(0)
+                       Checked(Sub()
+                                   WhenShown(Of frmTranferForWeb)(Sub(f)
+                                                                      f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                      f.mccMonth.Value = 1
+                                                                      f.ccmPeriod.Text = "01"
+                                                                      f.MccConfigReport.Value = report
+                                                                      f.Button3.PerformClick()
+                                                                      f.Button1.PerformClick()
+                                                                  End Sub)
+                                   DirectCast(FMain, frmMainCyber).MenuItem368.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem368.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+                key.DeleteValue("ServerNameweb", False)
+            End Using
+        End Try
+        Dim slip As DataTable = Query("SELECT CONVERT(varchar(100), DECRYPTBYPASSPHRASE('YOUR_PASSPHRASE', Column1)) FROM EN_TmpPayrollSlip " &
+                                      "WHERE Personid = @p AND CompanyYear = '2026' AND CompanyMonth = '01' AND CompanyPeriod = '01'", "@p", id)
+        Assert.True(slip.Rows.Count = 1, "no slip row; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(30000, Val(slip.Rows(0)(0) & ""))
+    End Sub
+
+    ' Job 70: the Word documents' data file (MenuItem401, frmDBF_Word): >> adds every employee; the
+    ' file C:\Lanvavia\Emp.CSV that the template merges has the heading and a line per employee, with
+    ' the salary and its Thai words for a user allowed to see pay, and an empty probation date when
+    ' the employee has none.
+    <Fact>
+    Public Sub Word_data_file_has_the_heading_and_the_employees_salary_in_words()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("ADM_CkProgram", "ProCode", "ZVSA", "UserID", ModulClass.UserID)
+                   Checked(Sub()
+                               WhenShown(Of frmDBF_Word)(Sub(f)
+                                                             f.Button6.PerformClick()
+                                                             lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                             f.Close()
+                                                         End Sub)
+                               DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem401.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(lines IsNot Nothing AndAlso lines.Length = 2, "no data file; messages: " & String.Join(" / ", Messages))
+        Dim names As String() = lines(0).Split(","c), values As String() = lines(1).Split(","c)
+        Assert.Equal(names.Length, values.Length)
+        Dim field As Func(Of String, String) = Function(n) values(Array.IndexOf(names, n))
+        Assert.Equal("E001", field("ID_Emp"))
+        Assert.Equal("30000", field("salary"))
+        Assert.Equal("สามหมื่นบาทถ้วน", field("salaryText"))
+        Assert.Equal("", field("PassDate"))
+    End Sub
+
+    ' Job 74: previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
+    ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount and saves:
+    ' PRT_Payment holds it for that period, where the year's run reads it.
+    <Fact>
+    Public Sub Previous_income_typed_for_a_period_is_saved_to_the_payments()
+        Dim id As Integer, shown As String = Nothing
+        Ui.Run(Sub()
+                   id = Processed()
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem74.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem74.PerformClick()
+                               Dim f As frmSummery = FMain.MdiChildren.OfType(Of frmSummery)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.Button3.PerformClick()
+                               shown = f.txtPersonCode.Text & "|" & f.txtSumAllow.Text
+                               f.cmbMonth.SelectedIndex = 1
+                               f.Button3.PerformClick()
+                               Dim click As Action(Of Integer) = Sub(n) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.tlbMenubar, {New ToolBarButtonClickEventArgs(f.tlbMenubar.Buttons(n))})
+                               click(1)
+                               f.btnAdd.PerformClick()
+                               f.GridAllow.MoveFirst()
+                               For k As Integer = 1 To f.GridAllow.RowCount
+                                   If Trim(f.GridAllow.GetValue("IncomeAuto") & "") = "A5" Then Exit For
+                                   f.GridAllow.MoveNext()
+                               Next
+                               f.GridAllow.SetValue("Amount", 5000)
+                               click(3)
+                           End Sub)
+               End Sub)
+        ' January as processed: E001 and his allowances (salary 30,000; the company's shares left out).
+        Assert.Equal("E001|30000.00", shown)
+        Dim saved As DataTable = Query("SELECT IncomeAuto, Amount FROM PRT_Payment WHERE PersonID = @p AND PayYear = '2026' AND PayMonth = '02' AND PayPeriod = '01'", "@p", id)
+        Assert.True(saved.Rows.Count = 1, "rows: " & saved.Rows.Count & "; messages: " & String.Join(" / ", Messages))
+        Assert.Equal("A5", Trim(saved.Rows(0)("IncomeAuto")))
+        Assert.Equal(5000.0, CDbl(saved.Rows(0)("Amount")))
+    End Sub
+
+    ' Job 78, the payslip language sets (frmSetLangSlip3, opened by the slip report's button): the
+    ' company's set is listed; choosing it shows its captions, and an edited caption is saved.
+    <Fact>
+    Public Sub Slip_language_set_is_listed_and_an_edited_caption_saved()
+        Dim id As Object = Nothing, shown As String = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Insert("PRM_SlipLangtype3", "ID_Company", 1, "LangType", "English", "FontType", "Tahoma", "Fontsize", "9", "HCol101", "Salary")
+                   id = Query("SELECT ID_SlipLang FROM PRM_SlipLangtype3").Rows(0)(0)
+                   Checked(Sub()
+                               WhenShown(Of frmSetLangSlip3)(Sub(f)
+                                                                 f.mccLang.Value = id
+                                                                 Dim combo As Object = GetType(Janus.Windows.GridEX.EditControls.MultiColumnCombo).GetProperty("_combo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f.mccLang)
+                                                                 GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(combo, {EventArgs.Empty})
+                                                                 shown = f.THCol101.Text
+                                                                 f.THCol101.Text = "เงินเดือน"
+                                                                 f.Button10.PerformClick()
+                                                                 f.Button9.PerformClick()
+                                                             End Sub)
+                               Dim frm As New frmSetLangSlip3
+                               frm.ShowDialog()
+                           End Sub)
+               End Sub)
+        Assert.Equal("Salary", shown)
+        Assert.Equal("เงินเดือน", Query("SELECT HCol101 FROM PRM_SlipLangtype3 WHERE ID_SlipLang = @i", "@i", id).Rows(0)(0))
+    End Sub
+
+    ' Job 67: the student-loan check (MenuItem427, frmKTB_Check): with the deductions KTB1 and KTB2
+    ' set up and 500 of KTB1 entered for January before the run, แสดง with แสดงยอดทั้งหมด lists the
+    ' employee with the amount entered, the amount the run deducted and his net pay.
+    <Fact>
+    Public Sub Student_loan_check_lists_the_entered_and_deducted_amounts()
+        Dim shown As String = Nothing, net As Double
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Dim id As Integer = SeedEmployee("E001", 30000)
+                   For Each item In {New String() {"101", "KTB1"}, New String() {"102", "KTB2"}}
+                       InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", item(0), "IncomeCode", item(1), "IncomeType", "E", "IncomeNameT", item(1),
+                                     "IncomeNameE", item(1), "IncomeShow", 1, "IncomeTypeNum", -1, "IncomeCodeFix", "1")
+                   Next
+                   Insert("PRT_Amount", "PersonID", id, "AmountPeriod", "01", "AmountMonth", "01", "AmountYear", "2026", "IncomeAuto", "101", "AmountMoney", 500)
+                   RunPayroll("2026", 1, "01")
+                   net = Payment(id, "2026", "01", "01")("A0")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem427.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem427.PerformClick()
+                               Dim f As frmKTB_Check = FMain.MdiChildren.OfType(Of frmKTB_Check)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.CheckBox2.Checked = True
+                               f.btnShow.PerformClick()
+                               f.GridEX1.MoveFirst()
+                               shown = f.GridEX1.RowCount & "|" & f.GridEX1.GetValue("Personcode") & "|" & f.GridEX1.GetValue("AmountB1") & "|" & f.GridEX1.GetValue("AmountA1") & "|" & f.GridEX1.GetValue("A0")
+                           End Sub)
+               End Sub)
+        Assert.Equal("1|E001|500|500|" & net, shown)
+    End Sub
+
+End Class
