@@ -406,7 +406,4 @@ Partial Public Class FrmReportPayroll
 
     End Sub
 
-    ' The per-report query of this screen: its code is not in this source.
-    Public Function GetQuery(ByVal TmpRptName As String, ByVal TmpWh As String) As String
-    End Function
 End Class

@@ -137,6 +137,9 @@ Partial Class FrmReportPayroll
         Me.TextBox1 = New System.Windows.Forms.TextBox()
         Me.Label22 = New System.Windows.Forms.Label()
         Me.chkNoTawi50 = New System.Windows.Forms.CheckBox()
+        Me.ChkPFID = New System.Windows.Forms.CheckBox()
+        Me.rbPFCode = New System.Windows.Forms.RadioButton()
+        Me.rbEmpCode = New System.Windows.Forms.RadioButton()
         Me.chkPersonOut = New System.Windows.Forms.CheckBox()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.gbSlip = New System.Windows.Forms.GroupBox()
@@ -332,6 +335,9 @@ Partial Class FrmReportPayroll
         Me.XpGradientPanel1.Controls.Add(Me.gbOT)
         Me.XpGradientPanel1.Controls.Add(Me.gbPageNum)
         Me.XpGradientPanel1.Controls.Add(Me.chkNoTawi50)
+        Me.XpGradientPanel1.Controls.Add(Me.rbPFCode)
+        Me.XpGradientPanel1.Controls.Add(Me.rbEmpCode)
+        Me.XpGradientPanel1.Controls.Add(Me.ChkPFID)
         Me.XpGradientPanel1.Controls.Add(Me.chkPersonOut)
         Me.XpGradientPanel1.Controls.Add(Me.Button1)
         Me.XpGradientPanel1.Controls.Add(Me.gbSlip)
@@ -1579,6 +1585,41 @@ Partial Class FrmReportPayroll
         Me.chkNoTawi50.Text = "ไม่รวมยอดเงินที่ไม่คิด50ทวิ"
         Me.chkNoTawi50.UseVisualStyleBackColor = False
         Me.chkNoTawi50.Visible = False
+        '
+        'ChkPFID
+        '
+        Me.ChkPFID.BackColor = System.Drawing.Color.Transparent
+        Me.ChkPFID.Location = New System.Drawing.Point(416, 425)
+        Me.ChkPFID.Name = "ChkPFID"
+        Me.ChkPFID.Size = New System.Drawing.Size(144, 16)
+        Me.ChkPFID.TabIndex = 459
+        Me.ChkPFID.Text = "แสดงรหัสสมาชิกกองทุน"
+        Me.ChkPFID.UseVisualStyleBackColor = False
+        Me.ChkPFID.Visible = False
+        '
+        'rbPFCode
+        '
+        Me.rbPFCode.AutoSize = True
+        Me.rbPFCode.BackColor = System.Drawing.Color.Transparent
+        Me.rbPFCode.Checked = True
+        Me.rbPFCode.Location = New System.Drawing.Point(434, 455)
+        Me.rbPFCode.Name = "rbPFCode"
+        Me.rbPFCode.Size = New System.Drawing.Size(122, 17)
+        Me.rbPFCode.TabIndex = 79
+        Me.rbPFCode.TabStop = True
+        Me.rbPFCode.Text = "ใช้รหัสสมาชิกกองทุน"
+        Me.rbPFCode.UseVisualStyleBackColor = False
+        '
+        'rbEmpCode
+        '
+        Me.rbEmpCode.AutoSize = True
+        Me.rbEmpCode.BackColor = System.Drawing.Color.Transparent
+        Me.rbEmpCode.Location = New System.Drawing.Point(328, 455)
+        Me.rbEmpCode.Name = "rbEmpCode"
+        Me.rbEmpCode.Size = New System.Drawing.Size(98, 17)
+        Me.rbEmpCode.TabIndex = 78
+        Me.rbEmpCode.Text = "ใช้รหัสพนักงาน"
+        Me.rbEmpCode.UseVisualStyleBackColor = False
         '
         'chkPersonOut
         '

@@ -133,6 +133,9 @@ Partial Public Class FrmReportPayroll
     Friend WithEvents txtAge As System.Windows.Forms.TextBox
     Friend WithEvents chkPersonOut As System.Windows.Forms.CheckBox
     Friend WithEvents chkNoTawi50 As System.Windows.Forms.CheckBox
+    Friend WithEvents ChkPFID As System.Windows.Forms.CheckBox
+    Friend WithEvents rbPFCode As System.Windows.Forms.RadioButton
+    Friend WithEvents rbEmpCode As System.Windows.Forms.RadioButton
     Friend WithEvents chkAll As System.Windows.Forms.CheckBox
     Friend WithEvents chkSection As System.Windows.Forms.CheckBox
     Friend WithEvents Label22 As System.Windows.Forms.Label

@@ -482,7 +482,7 @@ Partial Public Class frmDiskPFAIA
     ''' </summary>
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
 
-        Dim vPFReport As New FrmReportPayrollPF
+        Dim vPFReport As New FrmReportPayroll
         ' ChkForm is set before the report form is shown so that the form sees "AIA".
         ChkForm = "AIA"
         ' The fund name is placed inside single quotes in the formula text.

@@ -127,7 +127,7 @@ Partial Public Class frmDiskPFBKK
 
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim frmReportPayrollPF As New FrmReportPayrollPF
+        Dim frmReportPayrollPF As New FrmReportPayroll
         ChkForm = "ธนาคารเอเชีย"
 
         frmReportPayrollPF.cry1.ParameterFieldName = "TXT_ReportName"

@@ -126,7 +126,7 @@ Partial Public Class frmDiskPFBay
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        Dim FrmReportPayrollPF As New FrmReportPayrollPF
+        Dim FrmReportPayrollPF As New FrmReportPayroll
         ChkForm = "ธนาคารกรุงศรีอยุธยา"
         ' The report title takes the fund's display text, while TmpPFNameRpt below takes its
         ' value.

@@ -124,7 +124,7 @@ Partial Public Class frmDiskPFCIMB
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim frm As New FrmReportPayrollPF
+        Dim frm As New FrmReportPayroll
 
         ChkForm = "renvenex"
 

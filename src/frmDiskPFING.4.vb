@@ -86,7 +86,7 @@ Partial Public Class frmDiskPFING
     End Sub
 
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
-        Dim cry As New FrmReportPayrollPF
+        Dim cry As New FrmReportPayroll
         ChkForm = "บลจ. ING"
         cry.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
         cry.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"

@@ -104,7 +104,7 @@ Partial Public Class frmDiskPFKTC
     End Sub
 
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        Dim FrmRpt1 As New FrmReportPayrollPF
+        Dim FrmRpt1 As New FrmReportPayroll
         ChkForm = "ศูนย์รับฝากหลักทรัพย์"
         FrmRpt1.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
         FrmRpt1.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"

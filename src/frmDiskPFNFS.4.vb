@@ -84,7 +84,7 @@ Partial Public Class frmDiskPFNFS
         End If
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        Dim fNew As New FrmReportPayrollPF
+        Dim fNew As New FrmReportPayroll
 
         ChkForm = "บลจ.ธนชาต"
 

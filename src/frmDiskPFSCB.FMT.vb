@@ -8,7 +8,7 @@ Partial Public Class frmDiskPFSCB
 
 #Region "    Save ComputerName_FileName"
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim frm As New FrmReportPayrollPF
+        Dim frm As New FrmReportPayroll
         ChkForm = "ธนาคารไทยพาณิชย์"
 
         ' Formula slots 1 and 40 must match the positions the report expects.

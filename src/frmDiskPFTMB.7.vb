@@ -88,7 +88,7 @@ Partial Public Class frmDiskPFTMB
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim frmRPT As New FrmReportPayrollPF()
+        Dim frmRPT As New FrmReportPayroll()
         ' ChkForm is set just above, so the branch below always runs.
         ChkForm = "ธนาคารทหารไทย"
 

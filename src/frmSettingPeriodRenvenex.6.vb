@@ -435,7 +435,7 @@ Partial Public Class frmSettingPeriodRenvenex
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' ChkForm is set before the report form opens. The selected fund, the employee-code choice
         ' and the company code are passed along with it.
-        Dim objf As New FrmReportPayrollPF
+        Dim objf As New FrmReportPayroll
         ChkForm = "renvenexNew"
         objf.cry1.Formulas(1) = "TXT_ReportName = 'Contribution Report'"
         objf.cry1.Formulas(40) = "FundName = 'RENVENEX MASTER POOLED REGISTERED PROVIDENT FUND'"
