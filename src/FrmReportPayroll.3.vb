@@ -94,6 +94,77 @@ Partial Public Class FrmReportPayroll
     End Sub
 
 
+    ''' <summary>What the screen's pieces read before the user presses a button: the data sets and the group arrays,
+    ''' the report viewer, the year/month/period and grouping lists, and the parts each rpt_Name shows (as its sibling screens load).</summary>
+    Private Sub FrmReportPayroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn) : ds = New DataSet
+        daPP = New Mydata(adoConn) : dsPP = New DataSet
+        da_Table = New Mydata(adoConn) : ds_Table = New DataSet
+        da_Table2 = New Mydata(adoConn) : ds_Table2 = New DataSet
+        daConfigReportPR = New Mydata(adoConn) : dsConfigReportPR = New DataSet
+        daConfigReportPR_M = New Mydata(adoConn) : dsConfigReportPR_M = New DataSet
+        daBranchPF = New Mydata(adoConn) : dsBranchPF = New DataSet
+        daPayment = New Mydata(adoConn) : dsPayment = New DataSet
+        ds_ = New DataSet
+        ReDim _Group(3), _NGroup(3), _SGroup(3), GroupOrderby(3)
+        ReDim S_W(12, 4), ck(12)
+        fr1 = New FrmReportView
+
+        ccmYear.Value = Now
+        ccmYear1.Value = Now
+        ccmYear2.Value = Now
+        calenPayDate.Value = Now
+        NewTable()
+        Load_DataSelect()
+        Period()
+        Me.Text = rpt_Name
+
+        Select Case rpt_Name
+            Case Report_Name.รายงานการจ่ายเงินเดือน
+                gbCaltax.Enabled = True
+                rdbTaxX.Text = "ใบสรุป"
+                rdbTaxA.Text = "รายละเอียด"
+                GroupBox7.Enabled = True
+            Case Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง, Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแบบใหม่, Report_Name.รายงานการจ่ายเงินเดือนสร้างเองสะสม, _
+                 Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี, Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ, Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ, _
+                 Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite, Report_Name.รายงานการจ่ายเงินเดือนสร้างเองคำนวณเงินตามSite_เงินคืน, _
+                 Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล, Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท
+                GetComboReport()
+                gbCaltax.Enabled = True
+                rdbTaxX.Text = "ใบสรุป"
+                rdbTaxA.Text = "รายละเอียด"
+                GroupBox7.Enabled = True
+                Button4.Enabled = True
+                Button5.Enabled = True
+                chkWork.Visible = True
+            Case Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง
+                GetComboReport()
+                gbCaltax.Enabled = False
+                GroupBox7.Enabled = True
+                Button4.Enabled = True
+            Case Report_Name.รายงานใบแสดงวิธีคำนวณภาษี
+                gbCaltax.Enabled = True
+                GroupBox1.Enabled = False
+            Case Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
+                chkmonth.Visible = True
+                ChkPFID.Visible = True
+            Case Report_Name.รายงานกองทุนสำรองเลี้ยงชีพTiscoNew
+                ChkPFID.Visible = True
+            Case Report_Name.รายงานกท20
+                chkmonth.Visible = True
+                gbCaltax.Visible = True
+        End Select
+        ' Employee code or fund member code: only the fund report of the disk screens asks.
+        rbEmpCode.Visible = ChkForm <> "" And rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
+        rbPFCode.Visible = rbEmpCode.Visible
+
+        LoadTableMaster.PRM_Month(ds_Table)
+        mccMonth.SetDataBinding(ds_Table, "PRM_Month")
+        mccMonth1.SetDataBinding(ds_Table, "PRM_Month")
+        MccMonth2.SetDataBinding(ds_Table, "PRM_Month")
+    End Sub
+
+
     Private Sub FrmReportPayroll_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         ' Put back the main window's title when this report closes.
         FMain.Text = ModuleNameCompany
