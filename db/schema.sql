@@ -1649,12 +1649,12 @@ CREATE TABLE [dbo].[PRM_DetailPaymentSeltalix] (
 GO
 
 CREATE TABLE [dbo].[PRM_GroupReport] (
-    [GroupReportID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [ID_GroupReport] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [Group1] nvarchar(255) NULL,
     [Group2] nvarchar(255) NULL,
     [Group3] nvarchar(255) NULL,
     [ID_Company] numeric(18,0) NULL,
-    CONSTRAINT [PK_PRM_GroupReport] PRIMARY KEY ([GroupReportID])
+    CONSTRAINT [PK_PRM_GroupReport] PRIMARY KEY ([ID_GroupReport])
 )
 GO
 

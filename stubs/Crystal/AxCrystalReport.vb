@@ -1,6 +1,6 @@
 ' Stand-in for AxCrystal.AxCrystalReport (the ActiveX wrapper of the Crystal Reports 8.5 OCX, not
-' available). No report is run: it keeps the report file name, formulas and SQL
-' query, and Action = 1 opens a plain window that lists them.
+' available). No report is laid out: it keeps the report file name, formulas and SQL
+' query, and Action = 1 opens a plain window that lists them with the rows the query reads.
 Imports System.ComponentModel
 Imports CrystalDecisions.Windows.Forms
 
@@ -67,6 +67,8 @@ Namespace AxCrystal
             c.Info.Add("Report file: " & ReportFileName.Trim())
             c.Info.Add("SQL query: " & SQLQuery)
             If ParameterFieldName <> "" Then c.Info.Add("Parameter field: " & ParameterFieldName)
+            Dim t As DataTable = QueryData(c)
+            If t IsNot Nothing Then c.Tables.Add(t)
             For Each kv In FormulaList
                 c.Info.Add("Formulas(" & kv.Key & "): " & kv.Value)
             Next
@@ -76,6 +78,40 @@ Namespace AxCrystal
             f.Controls.Add(v)
             f.Show()
         End Sub
+
+        ''' <summary>The rows the report reads: SQLQuery on the ODBC data source that Connect names ("dsn=...;uid=...;pwd=...",
+        ''' its server and database under HKLM\Software\ODBC\ODBC.INI\dsn). The program writes the query from FROM on, as the
+        ''' report keeps its own column list; here that list is every column (SELECT *).</summary>
+        Private Function QueryData(ByVal c As CrystalDecisions.ReportContent) As DataTable
+            Dim q As String = SQLQuery.Trim()
+            If q = "" Then Return Nothing
+            If q.StartsWith("FROM", StringComparison.OrdinalIgnoreCase) Then q = "SELECT * " & q
+            Dim parts As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+            For Each p In Connect.Split(";"c)
+                Dim kv = p.Split({"="c}, 2)
+                If kv.Length = 2 Then parts(kv(0).Trim()) = kv(1).Trim()
+            Next
+            If Not parts.ContainsKey("dsn") Then Return Nothing
+            Try
+                Using key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\ODBC\ODBC.INI\" & parts("dsn"))
+                    If key Is Nothing Then
+                        c.Info.Add("Data source " & parts("dsn") & " is not set up (HKLM\Software\ODBC\ODBC.INI)")
+                        Return Nothing
+                    End If
+                    Dim cs As String = "server=" & key.GetValue("Server") & ";database=" & key.GetValue("Database") &
+                        ";uid=" & If(parts.ContainsKey("uid"), parts("uid"), "") & ";pwd=" & If(parts.ContainsKey("pwd"), parts("pwd"), "")
+                    Dim t As New DataTable("SQLQuery")
+                    Using cn As New SqlClient.SqlConnection(cs), da As New SqlClient.SqlDataAdapter(q, cn)
+                        da.Fill(t)
+                    End Using
+                    c.Info.Add("Rows: " & t.Rows.Count)
+                    Return t
+                End Using
+            Catch ex As Exception
+                c.Info.Add("SQL query failed: " & ex.Message)
+                Return Nothing
+            End Try
+        End Function
 
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub

@@ -1,0 +1,142 @@
+Imports Microsoft.Win32
+
+''' <summary>
+''' The payroll reports of FrmReportPayroll after a run of January 2026 (one employee on 30,000, PayrollTests'
+''' set-up): the period picked on the screen, ภาพก่อนพิมพ์ (Button1), and the rows the report viewer is handed.
+''' </summary>
+Public Class PayrollReportTests
+
+    ''' <summary>A new database, the employee processed for January 2026 (a fund member when pf), and the report's
+    ''' data source (the ODBC DSN the program's Connect names) pointing at it (call on the UI thread).</summary>
+    Private Shared Function Processed(ByVal pf As Boolean) As Integer
+        StartBehindLicence(1)
+        SeedCompanySettings()
+        Dim id As Integer = SeedEmployee("E001", 30000)
+        If pf Then Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+        RunPayroll("2026", 1, "01")
+        Using hr As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Tiger\HR"), key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\SyrilioSybase")
+            key.SetValue("Server", hr.GetValue("TSVName"))
+            key.SetValue("Database", hr.GetValue("TDBName"))
+        End Using
+        Return id
+    End Function
+
+    ''' <summary>Picks January 2026 period 01 and the first grouping, presses ภาพก่อนพิมพ์; the rows of the report window it opens.</summary>
+    Private Shared Function Preview(ByVal f As FrmReportPayroll) As DataTable
+        f.ccmYear.Value = New Date(2026, 1, 1)
+        f.mccMonth.Value = 1
+        f.ccmPeriod.Text = "01"
+        Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+        f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+        Dim before As Integer = Application.OpenForms.Count
+        f.Button1.PerformClick()
+        Dim report As Form = Application.OpenForms.Cast(Of Form)().Skip(before).FirstOrDefault(
+            Function(w) w.Controls.OfType(Of CrystalDecisions.Windows.Forms.CrystalReportViewer)().Any())
+        If report Is Nothing Then Return Nothing
+        Dim grid As DataGridView = AllControls(report).OfType(Of DataGridView)().FirstOrDefault()
+        report.Close()
+        Return If(grid Is Nothing, Nothing, CType(grid.DataSource, DataTable))
+    End Function
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    ''' <summary>Runs a report menu item of the Cyber menu (a grouping by company set up) and previews.</summary>
+    Private Shared Function FromMenu(ByVal item As ToolStripItem) As DataTable
+        Dim rows As DataTable = Nothing
+        Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+        Checked(Sub()
+                    WhenShown(Of FrmReportPayroll)(
+                        Sub(f)
+                            rows = Preview(f)
+                            f.Close()
+                        End Sub)
+                    item.Enabled = True
+                    item.PerformClick()
+                End Sub)
+        Return rows
+    End Function
+
+    ''' <summary>The pay lines of January 2026 that reached the report (item code, amount): the query's PaymentID and Amount
+    ''' (the report's join repeats a line once per item of pay the company has), named by PRT_Payment's item code.</summary>
+    Private Shared Function Lines(ByVal rows As DataTable, ByVal period As DataTable) As Dictionary(Of String, Double)
+        Assert.True(rows IsNot Nothing, "no rows reached the report; messages: " & String.Join(" / ", Messages))
+        Dim seen As New Dictionary(Of String, Double)
+        For Each r As DataRow In rows.Rows
+            If r("PersonCode") & "" = "E001" Then
+                Dim line As DataRow = period.Rows.Cast(Of DataRow)().First(Function(x) Val(x("PaymentID") & "") = Val(r("PaymentID") & ""))
+                seen(line("IncomeAuto") & "") = Val(r("Amount") & "")
+            End If
+        Next
+        Return seen
+    End Function
+
+    Private Shared Function PeriodLines() As DataTable
+        Return Query("SELECT PaymentID, IncomeAuto, Amount FROM PRT_Payment WHERE PayYear = '2026' AND PayMonth = '01' AND PayPeriod = '01' AND Amount <> 0")
+    End Function
+
+    ''' <summary>The items of pay carry their key in IncomeCodeFix, as UpdateDatabase writes the program's own items ('0' marks one
+    ''' the register leaves out); the company settings seeded here leave it empty.</summary>
+    Private Shared Sub ItemKeys()
+        Execute("UPDATE PR_ConfigIncome SET IncomeCodeFix = IncomeAuto WHERE IncomeCodeFix IS NULL")
+    End Sub
+
+    ' Job: the payslip (MenuItem27, รายงานใบแจ้งเงินเดือน): Slip.rpt reads the employee's net pay line (A0) of the period.
+    <Fact>
+    Public Sub Payslip_hands_the_report_the_employees_net_pay_of_the_period()
+        Dim rows As DataTable = Nothing, period As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False)
+                   period = PeriodLines()
+                   rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem27)
+               End Sub)
+        Dim seen = Lines(rows, period)
+        Assert.Equal({"A0"}, seen.Keys.ToArray())
+        Assert.Equal(Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & ""), seen("A0"))
+    End Sub
+
+    ' Job: the payroll register (MenuItem26, รายงานการจ่ายเงินเดือน): PayrollReport.rpt reads every pay line of the period.
+    <Fact>
+    Public Sub Payroll_register_hands_the_report_the_employees_pay_lines_of_the_period()
+        Dim rows As DataTable = Nothing, period As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False)
+                   ItemKeys()
+                   period = PeriodLines()
+                   rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem26)
+               End Sub)
+        Dim seen = Lines(rows, period)
+        Assert.Equal(30000, seen("A1"))
+        Assert.Equal(period.Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("IncomeAuto") & "=" & Val(r("Amount") & ""))).OrderBy(Function(x) x).ToArray(),
+                     seen.Select(Function(kv) kv.Key & "=" & kv.Value).OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ' Job: the fund report of a fund disk screen (TMB, MenuItem139, its report button): the employee's and the
+    ' company's contributions (E8, A22) of the period.
+    <Fact>
+    Public Sub Fund_report_of_the_disk_screen_hands_the_report_the_contributions()
+        Dim rows As DataTable = Nothing, period As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(True)
+                   period = PeriodLines()
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem139.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem139.PerformClick()
+                               Dim d As frmDiskPFTMB = FMain.MdiChildren.OfType(Of frmDiskPFTMB)().Last()
+                               WhenShown(Of FrmReportPayroll)(
+                                   Sub(f)
+                                       rows = Preview(f)
+                                       f.Close()
+                                   End Sub)
+                               d.Button3.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim seen = Lines(rows, period)
+        Assert.Equal({"A22", "E8"}, seen.Keys.OrderBy(Function(k) k).ToArray())
+        Assert.True(seen("E8") > 0)
+        Assert.Equal(Val(period.Select("IncomeAuto = 'E8'")(0)("Amount") & ""), seen("E8"))
+    End Sub
+
+End Class
