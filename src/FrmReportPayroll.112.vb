@@ -1544,6 +1544,21 @@ Partial Public Class FrmReportPayroll
                     cry1.Formulas(214) = "CoPerson = '" & CoPerson & "' "
                     cry1.Action = 1
                     System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(TMPTHCulDateTime)
+                ' The reports this screen's own routines serve, each named in its routine's code.
+                Case "SlipNewVersion"
+                    SlipNewVersion(Wh)
+                Case "PayrollReportNew"
+                    PayrollReport(Wh)
+                Case "SlipAllLang"
+                    SlipAll_Lang(Wh)
+                Case Report_Name.รายงานนำส่งภาษีลาว, Report_Name.รายงานนำส่งประกันสังคมลาว
+                    GetReportLoaos_CrNewversion(TmpPeriod1)
+                Case Report_Name.Resignation_LeaveDetail_NoSSIncome
+                    Export_POS_NoSSIncome(Wh)
+                Case Report_Name.Zero_Negative_Net_Pay_Reconcilliation
+                    Export_POS_ZeroNegativenetpay(Wh)
+                Case Report_Name.รายงานSalaryAllocationแบบรายละเอียด, Report_Name.รายงานSalaryAllocationแยกตามJOB
+                    Button12_Click(sender, e)
             End Select
 
             Lang = OldLang
