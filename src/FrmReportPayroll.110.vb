@@ -255,7 +255,7 @@ Partial Public Class FrmReportPayroll
 
             End If
 
-            If ds.Tables("Zero_Negative_Net_Pay").Rows.Count = 0 Then
+            If MyData.Tables("PersonCode").Rows.Count = 0 Then
 
                 worksheet.Cell(1, 1).SetValue(Of String)(W_Exist_Amount)
                 worksheet.Cell(2, 1).SetValue(Of String)(Format(Now.Date, "dd/MMM/yyyy"))
