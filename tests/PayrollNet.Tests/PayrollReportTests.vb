@@ -42,13 +42,20 @@ Public Class PayrollReportTests
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
-    ''' <summary>Runs a report menu item of the Cyber menu (a grouping by company set up) and previews.</summary>
+    ''' <summary>Runs a report menu item of the Cyber menu: the user makes a grouping by company in the screen's grouping
+    ''' dialog (Button3, FrmGroupReport), then previews.</summary>
     Private Shared Function FromMenu(ByVal item As ToolStripItem) As DataTable
         Dim rows As DataTable = Nothing
-        Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
         Checked(Sub()
                     WhenShown(Of FrmReportPayroll)(
                         Sub(f)
+                            WhenShown(Of FrmGroupReport)(
+                                Sub(g)
+                                    CType(g.GridGroup.DataSource, DataTable).Rows.Add(Nothing, "8", "", "")
+                                    g.btnSave.PerformClick()
+                                    g.Close()
+                                End Sub)
+                            f.Button3.PerformClick()
                             rows = Preview(f)
                             f.Close()
                         End Sub)

@@ -101,6 +101,12 @@ Namespace Janus.Windows.GridEX.EditControls
                 value = If(value, "")
                 Dim i = If(_view Is Nothing OrElse value = "", -1, _combo.FindStringExact(value))
                 If i >= 0 Then
+                    ' A row that came into the bound table after binding can stand selected with no text shown: it is selected afresh.
+                    If _combo.SelectedIndex = i AndAlso _combo.Text <> value Then
+                        _syncing = True
+                        _combo.SelectedIndex = -1
+                        _syncing = False
+                    End If
                     _combo.SelectedIndex = i
                 Else
                     _syncing = True
