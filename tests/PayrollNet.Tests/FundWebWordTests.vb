@@ -103,7 +103,6 @@ Public Class FundWebWordTests
         Dim lines As String() = Nothing
         Ui.Run(Sub()
                    Processed()
-                   Insert("ADM_CkProgram", "ProCode", "ZVSA", "UserID", ModulClass.UserID)
                    Checked(Sub()
                                WhenShown(Of frmDBF_Word)(Sub(f)
                                                              f.Button6.PerformClick()

@@ -10,7 +10,6 @@ Public Class PayrollReportTests
     ''' data source (the ODBC DSN the program's Connect names) pointing at it (call on the UI thread).</summary>
     Private Shared Function Processed(ByVal pf As Boolean) As Integer
         StartBehindLicence(1)
-        SeedCompanySettings()
         Dim id As Integer = SeedEmployee("E001", 30000)
         If pf Then Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
         RunPayroll("2026", 1, "01")
@@ -83,12 +82,6 @@ Public Class PayrollReportTests
         Return Query("SELECT PaymentID, IncomeAuto, Amount FROM PRT_Payment WHERE PayYear = '2026' AND PayMonth = '01' AND PayPeriod = '01' AND Amount <> 0")
     End Function
 
-    ''' <summary>The items of pay carry their key in IncomeCodeFix, as UpdateDatabase writes the program's own items ('0' marks one
-    ''' the register leaves out); the company settings seeded here leave it empty.</summary>
-    Private Shared Sub ItemKeys()
-        Execute("UPDATE PR_ConfigIncome SET IncomeCodeFix = IncomeAuto WHERE IncomeCodeFix IS NULL")
-    End Sub
-
     ' Job: the payslip (MenuItem27, รายงานใบแจ้งเงินเดือน): Slip.rpt reads the employee's net pay line (A0) of the period.
     <Fact>
     Public Sub Payslip_hands_the_report_the_employees_net_pay_of_the_period()
@@ -109,7 +102,6 @@ Public Class PayrollReportTests
         Dim rows As DataTable = Nothing, period As DataTable = Nothing
         Ui.Run(Sub()
                    Processed(False)
-                   ItemKeys()
                    period = PeriodLines()
                    rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem26)
                End Sub)
