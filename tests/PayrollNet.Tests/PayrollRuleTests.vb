@@ -1,0 +1,59 @@
+''' <summary>
+''' Rules of the payroll run (job 38, from frmBeforeProcess): overtime in the withholding tax, a day
+''' of absence deducted.
+''' </summary>
+Public Class PayrollRuleTests
+
+    ''' <summary>Hours of OT1 or days of absence in the person's January 2026 timesheet.</summary>
+    Private Shared Sub SeedTimeSheet(ByVal id As Integer, ByVal code As String, ByVal column As String, ByVal value As Integer)
+        Insert("PRT_TimeSheet", "PersonID", id, "PersonCode", code, "TSYear", "2026", "TSMonth", "01", "TSPeriod", "01", "StatusType", "N",
+               "WorkD", 30, column, value)
+    End Sub
+
+    ' OT1 (A2) counts for tax: the year's tax is on twelve months of salary, allowance and OT.
+    ' E001: (32,000 + 1,875) x 12 less 100,000, 60,000 and 9,000 = 237,500, 5 % above 150,000 = 4,375 a year.
+    ' E003: (80,000 + 1,750) x 12 less the same = 812,000: 7,500 + 20,000 + 37,500 + 20 % of 62,000 = 77,400.
+    <Fact>
+    Public Sub Overtime_is_taxed_with_the_regular_pay()
+        Dim e1, e3 As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Execute("UPDATE PR_ConfigIncome SET IncomeOT = 1 WHERE IncomeAuto = 'A1'")
+                   Execute("UPDATE PR_ConfigIncome SET IncomeTax = 1 WHERE IncomeAuto = 'A2'")
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "101", "IncomeCode", "X101", "IncomeType", "A",
+                                 "IncomeNameT", "I101", "IncomeNameE", "I101", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeTypeNum", 1, "IncomeTax", 1, "IncomeFix", 1)
+                   e1 = SeedEmployee("E001", 30000)
+                   InsertSetting("PRT_AmountFix", "PersonID", e1, "IncomeAuto", "101", "AmountMoney", 2000, "Period1", True, "PeriodMax", 1, "PeriodTotal", 1)
+                   SeedTimeSheet(e1, "E001", "OT1H", 10)
+                   e3 = SeedEmployee("E003", 80000)
+                   SeedTimeSheet(e3, "E003", "OT1H", 3)
+                   Execute("UPDATE PRT_TimeSheet SET OT1M = 30 WHERE PersonID = @p", "@p", e3)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Dim p1 = Payment(e1, "2026", "01", "01"), p3 = Payment(e3, "2026", "01", "01")
+        Console.WriteLine("DBG " & String.Join(" ", p1.Select(Function(k) k.Key & "=" & k.Value)) & " / " & String.Join(" ", p3.Select(Function(k) k.Key & "=" & k.Value)))
+        Assert.Equal({1875.0, 364.58}, {p1("A2"), p1("E5")})
+        Assert.Equal({1750.0, 6450.0}, {p3("A2"), p3("E5")})
+    End Sub
+
+    ' A day absent costs a day's pay (12,000 / 30 = 400, the company's absence rate 1) and social
+    ' security is 5 % of the pay left: 11,600 x 5 % = 580.
+    <Fact>
+    Public Sub A_day_of_absence_is_deducted_before_social_security()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Execute("UPDATE PR_ConfigCompany SET AbsentM = 1")
+                   Execute("UPDATE PR_ConfigIncome SET IncomeAB = 1 WHERE IncomeAuto = 'A1'")
+                   Execute("UPDATE PR_ConfigIncome SET IncomeSSF = 1 WHERE IncomeAuto = 'E1'")
+                   id = SeedEmployee("E002", 12000)
+                   SeedTimeSheet(id, "E002", "AbsentD", 1)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Dim pay = Payment(id, "2026", "01", "01")
+        Assert.Equal({12000.0, 400.0, 580.0}, {pay("A1"), pay("E1"), pay("E7")})
+    End Sub
+
+End Class
