@@ -20,7 +20,6 @@ Partial Public Class C_ProcessSalary
         End If
         'Load TaxSc Begin Cal Tax Company
         If (Not C_Salary.V_TaxType = "P") Or (Not C_Salary.V_TaxType = "V") Then LoadTax()
-        Console.WriteLine("TRC TAX A_SumTax=" & C_Salary.A_SumTax & " TotalTax=" & C_Salary.A_SumTotalTax & " S0=" & C_Salary.V_TaxSum(0) & " S1=" & C_Salary.V_TaxSum(1) & " beyond=" & C_Salary.V_TaxSumbeyond & " fix=" & C_Salary.V_TaxSumFix)
 
         ' Both flags are reset on every call so that a value from an earlier call does not carry
         ' over.

@@ -335,7 +335,6 @@ P:
                 End If
             End If
             drr = dsAdd.Tables("Add").Select("IncomeAuto='" & IncomeAuto & "'")
-            Console.WriteLine("TRC OT " & IncomeAuto & " vX1=" & vX1 & " tax=" & drr(0).Item("IncomeTax") & " fix=" & drr(0).Item("IncomeFix") & " A_SumTax=" & C_Salary.A_SumTax)
             If drr(0).Item("IncomeTax") = True Then
                 If drr(0).Item("IncomeFix") = True Then
                     ' Fixed incomes go through Cal_SumAllow. Others are added to A_SumTax

@@ -10,9 +10,9 @@ Public Class PayrollRuleTests
                "WorkD", 30, column, value)
     End Sub
 
-    ' OT1 (A2) counts for tax: the year's tax is on twelve months of salary, allowance and OT.
-    ' E001: (32,000 + 1,875) x 12 less 100,000, 60,000 and 9,000 = 237,500, 5 % above 150,000 = 4,375 a year.
-    ' E003: (80,000 + 1,750) x 12 less the same = 812,000: 7,500 + 20,000 + 37,500 + 20 % of 62,000 = 77,400.
+    ' OT1 (A2) counts for tax: a twelfth of the year's tax on the regular pay, plus all the tax the
+    ' month's OT adds. E001: 32,000 x 12 less 100,000, 60,000 and 9,000 = 215,000 gives 3,250 a year
+    ' (270.83); the OT of 1,875 adds 5 %, 93.75. E003: 80,000 x 12 gives 73,200 (6,100); 1,750 at 20 % adds 350.
     <Fact>
     Public Sub Overtime_is_taxed_with_the_regular_pay()
         Dim e1, e3 As Integer
@@ -32,7 +32,6 @@ Public Class PayrollRuleTests
                    RunPayroll("2026", 1, "01")
                End Sub)
         Dim p1 = Payment(e1, "2026", "01", "01"), p3 = Payment(e3, "2026", "01", "01")
-        Console.WriteLine("DBG " & String.Join(" ", p1.Select(Function(k) k.Key & "=" & k.Value)) & " / " & String.Join(" ", p3.Select(Function(k) k.Key & "=" & k.Value)))
         Assert.Equal({1875.0, 364.58}, {p1("A2"), p1("E5")})
         Assert.Equal({1750.0, 6450.0}, {p3("A2"), p3("E5")})
     End Sub
