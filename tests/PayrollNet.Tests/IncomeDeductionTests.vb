@@ -211,7 +211,7 @@ Public Class IncomeDeductionTests
             Using book As New ClosedXML.Excel.XLWorkbook(files(i))
                 Dim sheet = book.Worksheet(1)
                 Dim first As Integer = If(i < 2, 45, 17)
-                Assert.Equal("A5", sheet.Cell(1, first).GetString())
+                Assert.Equal("ค่าล่วงเวลา 4", sheet.Cell(1, first).GetString())
                 Assert.True(sheet.Cell(1, first + 1).IsEmpty(), "item header repeated in workbook " & (i + 1))
                 Assert.Equal(If(i < 2, 700.0, 1200.0), sheet.Cell(2, first).GetDouble())
             End Using

@@ -18,9 +18,6 @@ Public Class PayrollRuleTests
         Dim e1, e3 As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
-                   Execute("UPDATE PR_ConfigIncome SET IncomeOT = 1 WHERE IncomeAuto = 'A1'")
-                   Execute("UPDATE PR_ConfigIncome SET IncomeTax = 1 WHERE IncomeAuto = 'A2'")
                    InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "101", "IncomeCode", "X101", "IncomeType", "A",
                                  "IncomeNameT", "I101", "IncomeNameE", "I101", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeTypeNum", 1, "IncomeTax", 1, "IncomeFix", 1)
                    e1 = SeedEmployee("E001", 30000)
@@ -43,10 +40,7 @@ Public Class PayrollRuleTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedCompanySettings()
                    Execute("UPDATE PR_ConfigCompany SET AbsentM = 1")
-                   Execute("UPDATE PR_ConfigIncome SET IncomeAB = 1 WHERE IncomeAuto = 'A1'")
-                   Execute("UPDATE PR_ConfigIncome SET IncomeSSF = 1 WHERE IncomeAuto = 'E1'")
                    id = SeedEmployee("E002", 12000)
                    SeedTimeSheet(id, "E002", "AbsentD", 1)
                    RunPayroll("2026", 1, "01")
