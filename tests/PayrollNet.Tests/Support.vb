@@ -28,6 +28,11 @@ Public Module Ui
                                      failure = ex
                                  Finally
                                      timer.Stop()
+                                     ' What the work left for the finalizer is finalized now, while no other thread
+                                     ' draws: libgdiplus frees GDI+ objects unsafely on the finalizer thread while a
+                                     ' later test draws (heap corruption, "malloc_consolidate(): invalid chunk size").
+                                     GC.Collect()
+                                     GC.WaitForPendingFinalizers()
                                  End Try
                              End Sub)
         th.SetApartmentState(ApartmentState.STA)
