@@ -117,13 +117,7 @@ Partial Public Class frmDiskTax1
 
         ' The company's tax ID (as frmDiskTax3 loads it): chkType puts it in txtTaxIDCom for the
         ' disk layout, where the e-filing layout takes the EntityID instead.
-        sqlStr = " SELECT     TaxCom FROM         PR_ConfigCompany where id_company = " & CompanyID & " "
-        Try
-            ds.Tables("CompanyDetail").Clear()
-        Catch ex As Exception
-        End Try
-        da.GetDataset(ds, sqlStr, "CompanyDetail")
-        CompanyTaxID = ds.Tables("CompanyDetail").Rows(0).Item("TaxCom") & ""
+        CompanyTaxID = QueryTable("SELECT TaxCom FROM PR_ConfigCompany where id_company = @c", "@c", CompanyID).Rows(0).Item("TaxCom") & ""
         txtTaxIDCom.Text = CompanyTaxID
     End Sub
     ''' <summary>

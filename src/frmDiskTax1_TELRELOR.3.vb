@@ -20,9 +20,7 @@ Partial Public Class frmDiskTax1_TELRELOR
         GetPersonMaster.GetBranchTaxadd(ds, da)
         MultiColumnCombo1.DataSource = ds.Tables("BranchTaxadd")
 
-        sqlStr = " Select ID_Company , EntityID   FROM   PR_ConfigCompany   where  ID_Company = " & CompanyID
-        da.GetDataset(ds, sqlStr, "Entity")
-        txtTaxIDCom.Text = ds.Tables("Entity").Rows(0)("EntityID") & ""
+        txtTaxIDCom.Text = QueryTable("Select EntityID FROM PR_ConfigCompany where ID_Company = @c", "@c", CompanyID).Rows(0)("EntityID") & ""
     End Sub
 
 #Region "InsertTmpPayment"

@@ -182,12 +182,10 @@ Partial Public Class frmDiskTax91
         Dim TaxSet() As DataSet = {dsEmpTax, dsEmpTaxCPS, dsEmpTaxCom}
         Dim TaxTable() As String = {"EmpTax", "EmpTaxCPS", "EmpTaxCom"}
         For i As Integer = 0 To 2
-            Try
-                TaxSet(i).Tables(TaxTable(i)).Clear()
-            Catch ex As Exception
-            End Try
-            ModulClass.sqlStr = " Select PRT_Payment.Personid , Sum(Amount) as SumTax    FROM         PNT_Person INNER JOIN    PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID   where   IncomeAuto = '" & TaxItem(i) & "' and (NoTawi50 = 0 or NoTawi50 is null )  and PayYear = '" & TY & "'  and  " & ModulClass.WhereUser & ModulClass.WhGroup & ModulClass.WhereCompany & TmpNoPay & " Group by PRT_Payment.PersonID "
-            daPersonCode.GetDataset(TaxSet(i), ModulClass.sqlStr, TaxTable(i))
+            Dim t As DataTable = QueryTable(" Select PRT_Payment.Personid , Sum(Amount) as SumTax    FROM         PNT_Person INNER JOIN    PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID   where   IncomeAuto = @item and (NoTawi50 = 0 or NoTawi50 is null )  and PayYear = @y  and  " & ModulClass.WhereUser & ModulClass.WhGroup & ModulClass.WhereCompany & TmpNoPay & " Group by PRT_Payment.PersonID ", "@item", TaxItem(i), "@y", TY)
+            t.TableName = TaxTable(i)
+            If TaxSet(i).Tables.Contains(TaxTable(i)) Then TaxSet(i).Tables.Remove(TaxTable(i))
+            TaxSet(i).Tables.Add(t)
         Next
 
         ModulClass.sqlStr = ""
