@@ -457,6 +457,12 @@ Partial Public Class frmMainCyber
         frm.Show()
     End Sub
 
+    Private Sub MenuItem216_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem216.Click
+        Dim frm As New frmWelfareCar
+        frm.MdiParent = FMain
+        frm.Show()
+    End Sub
+
     Private Sub MenuItem218_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem218.Click
         Dim frm As New frmCheckStatusPerson
         frm.ShowDialog()

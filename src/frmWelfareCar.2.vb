@@ -8,7 +8,7 @@ Partial Public Class frmWelfareCar
     Inherits System.Windows.Forms.Form
     Dim InterestDay As Double
     Dim LoanID As String
-    Dim SelectQuery_Cls As Cls_SelectQuery
+    Dim SelectQuery_Cls As New Cls_SelectQuery
     Dim TaxDay As Double
 
     Private Function ckEditData_FormTextBox() As Boolean

@@ -12,7 +12,7 @@ Partial Class frmWelfareLoan
     Friend WithEvents chkInFix As System.Windows.Forms.CheckBox
 
     Dim InterestDay As Double
-    Dim SelectQuery_Cls As Cls_SelectQuery
+    Dim SelectQuery_Cls As New Cls_SelectQuery
     Dim LoanID As String
     Private Sub FindPerson()
         Try

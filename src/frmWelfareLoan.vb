@@ -1295,12 +1295,21 @@ Partial Public Class frmWelfareLoan
 
     End Sub
 
+    Private Sub GridEX_Laon_UpdatingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX_Laon.UpdatingRecord
+        ' Paid instalments cannot change. Refetch restores the row's stored values after the cancel.
+        If GridEX_Laon.GetValue("StatusPayComplete") = True Then
+            MsgBox("ไม่สามารถแก้ไขได้ เนื่องจาก มีการชำระเงินแล้ว")
+            e.Cancel = True
+            GridEX_Laon.Refetch()
+        End If
+    End Sub
+
     Private Sub GridEX_Laon_FormattingRow(ByVal sender As Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX_Laon.FormattingRow
 
     End Sub
 
     Private Sub NudLoanPeriod_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NudLoanPeriod.ValueChanged
-
+        CalChkChange()
     End Sub
 
     Private Sub cboLoan_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboLoan.Click

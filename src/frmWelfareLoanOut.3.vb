@@ -14,7 +14,7 @@ Partial Public Class frmWelfareLoanOut
 
     Dim dr As DataRow
     Private InterestDay As Double
-    Dim SelectQuery_Cls As Cls_SelectQuery
+    Dim SelectQuery_Cls As New Cls_SelectQuery
     Private LoanID As String
     Private numGuarantor As Integer 'จำนวนผู้ค้ำประกัน
     Private ckDupGua As Boolean 'เช็คถ้าเท่ากับจำนวนที่กำหนดไว้ไม่เพิ่ม

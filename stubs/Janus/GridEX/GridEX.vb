@@ -133,8 +133,9 @@ Namespace Janus.Windows.GridEX
             _root.Columns.Fill(BoundTable())
             ' A DataSet table that isn't there (yet) shows no rows instead of failing.
             If Manager() IsNot Nothing Then
-                _grid.DataMember = _dataMember
+                ' (Mono's DataGridView empties its DataMember when a shown grid gets a DataSource: set it after.)
                 _grid.DataSource = _dataSource
+                _grid.DataMember = _dataMember
                 ApplySort()
             End If
             Rebound()
@@ -162,6 +163,14 @@ Namespace Janus.Windows.GridEX
             Try
                 _grid.EndEdit()
                 Dim cm = Manager()
+                ' As in Janus, a record still being added or edited raises AddingRecord or UpdatingRecord
+                ' before it is committed; a cancel keeps it uncommitted.
+                Dim row = If(cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0, Nothing, TryCast(cm.Current, DataRowView))
+                If row IsNot Nothing AndAlso (row.IsNew OrElse row.IsEdit) Then
+                    Dim c As New CancelEventArgs
+                    If row.IsNew Then RaiseEvent AddingRecord(Me, c) Else RaiseEvent UpdatingRecord(Me, c)
+                    If c.Cancel Then Return False
+                End If
                 If cm IsNot Nothing Then cm.EndCurrentEdit()
                 Return True
             Catch ex As Exception

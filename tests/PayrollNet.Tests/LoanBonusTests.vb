@@ -1,0 +1,79 @@
+Imports System.Reflection
+
+''' <summary>
+''' Jobs 19, 23, 24, 25, 28, 29, 31, 32, 33, 34: bonus, welfare loans (with their schedule and guarantors),
+''' their deduction in the period, promotion, payback, guarantees and accidents, each from its menu item.
+''' </summary>
+Public Class LoanBonusTests
+
+    ''' <summary>Raises a control's protected On… method as the user's key or focus does.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        Dim t As Type = c.GetType()
+        Dim mi As MethodInfo = Nothing
+        While mi Is Nothing
+            mi = t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        mi.Invoke(c, {e})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types a new row into a grid (column key, value pairs) and leaves it, as a user does.</summary>
+    Friend Shared Sub TypeRow(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal ParamArray keyValue() As Object)
+        grid.MoveToNewRecord()
+        For i As Integer = 0 To keyValue.Length - 2 Step 2
+            grid.SetValue(keyValue(i), keyValue(i + 1))
+        Next
+        grid.UpdateData()
+        Application.DoEvents()
+    End Sub
+
+    ' Job 28. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
+    ' guaranteed by a second employee: the loan, its 3 instalments of 300 and the guarantor are saved.
+    ' (Amounts under 1,000: Mono's binding can't read back "1,000.00" from a number box with thousands separators.)
+    <Fact>
+    Public Sub Welfare_loan_is_saved_with_its_schedule_and_guarantor()
+        Dim borrower, guarantor As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   borrower = SeedEmployee("E001", 30000)
+                   guarantor = SeedEmployee("E002", 20000)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoan = m.MdiChildren.OfType(Of frmWelfareLoan)().Single()
+                               f.ButtonItem1.PerformClick()
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtDocumentNo.Text = "L-1"
+                               f.DateTimePicker1.Value = New Date(2026, 1, 1)
+                               f.NudLoanRequest.Value = 900
+                               f.OptPeriod.Checked = True
+                               f.NudLoanPeriod.Value = 3
+                               ' (On Windows the second box of the period, NudPM, follows through their shared binding; Mono re-reads
+                               ' a binding only when the row changes, so the user's number is typed there too.)
+                               f.NudPM.Value = 3
+                               For Each c As Control In {f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
+                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               Next
+                               TypeRow(f.GridEX1, "PeriodDate", 25)
+                               f.btnCalculate.PerformClick()
+                               TypeRow(f.GridEX_Guarantor, "Guarantor_ID", guarantor)
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", borrower).Rows(0)
+        Assert.Equal({900.0, 3, 300}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
+        Dim id As Object = loan("PersonLoan_ID")
+        Dim schedule As DataTable = Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", id)
+        Assert.Equal(3, schedule.Rows.Count)
+        Assert.Equal(New Date(2026, 1, 25), CDate(schedule.Rows(0)("PayDate")))
+        Assert.Equal(0.0, CDbl(schedule.Rows(2)("PayRemain")))
+        Assert.Equal(guarantor, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", id).Rows(0)(0)))
+    End Sub
+
+End Class
