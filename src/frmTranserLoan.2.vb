@@ -235,6 +235,33 @@ Partial Public Class frmTranserLoan
         mccPayType.SetDataBinding(ds, "PayType")
     End Sub
 
+    ''' <summary>
+    ''' แสดง: the unpaid instalments due between the two dates become the chosen period's rows of
+    ''' PRT_TmpLoan under the chosen deduction item (and interest item), one row a person, which
+    ''' โอนข้อมูล (Button2) writes to PRT_Amount and marks paid; the rows are shown in the grid.
+    ''' </summary>
+    Private Sub btnInsert_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsert.Click
+        If mccPayType.Text = "" Then
+            MsgBox("เลือกรายการหักที่ต้องการโอนข้อมูล ")
+            Exit Sub
+        End If
+        Dim y As String = ccmYear1.Value.Year
+        Dim m As String = Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
+        ExecuteSql("DELETE FROM PRT_TmpLoan WHERE LYear = @y AND LMonth = @m AND LPeriod = @p AND IncomeAuto = @i", _
+                   "@y", y, "@m", m, "@p", cmbPeriod.Text, "@i", mccPayType.Value)
+        ExecuteSql("INSERT INTO PRT_TmpLoan (PersonID, LYear, LMonth, LPeriod, IncomeAuto, IncomeAutoInt, PayLoan, PayCharge, PayAmount) " & _
+                   "SELECT WFP_PersonLoan.Person_ID, @y, @m, @p, @i, @int, SUM(PayLoan), SUM(PayCharge), SUM(PayAmount) " & _
+                   "FROM WFP_PersonLoanDetail INNER JOIN WFP_PersonLoan ON WFP_PersonLoanDetail.PersonLoan_ID = WFP_PersonLoan.PersonLoan_ID " & _
+                   "WHERE StatusPayComplete = 0 AND StatusPayPeriod = 0 AND PayDate >= @d1 AND PayDate <= @d2 AND WFP_PersonLoan.CompanyID = @c " & _
+                   "GROUP BY WFP_PersonLoan.Person_ID", _
+                   "@y", y, "@m", m, "@p", cmbPeriod.Text, "@i", mccPayType.Value, "@int", If(Trim(mccInt.Text) = "", "", mccInt.Value), _
+                   "@d1", ccb1.Value.Date, "@d2", ccb2.Value.Date, "@c", CompanyID)
+        GridEX1.SetDataBinding(QueryTable("SELECT PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PRT_TmpLoan.* FROM PRT_TmpLoan " & _
+                   "INNER JOIN PNT_Person ON PRT_TmpLoan.PersonID = PNT_Person.PersonID " & _
+                   "WHERE LYear = @y AND LMonth = @m AND LPeriod = @p AND IncomeAuto = @i ORDER BY PNT_Person.PersonCode", _
+                   "@y", y, "@m", m, "@p", cmbPeriod.Text, "@i", mccPayType.Value), "")
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim frmconfig As New frmConfigLoan2
         frmconfig.Show()

@@ -232,7 +232,7 @@ Partial Public Class frmTranserLoan
         ' buttons changes which action runs. A button not in the collection gives 0 and matches no
         ' case.
         Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
-            Case 1
+            Case 2
                 ' Starting an edit enables the three action buttons, and the toolbar is then put
                 ' in its Cancel state.
                 Me.btnInsert.Enabled = True
@@ -246,8 +246,8 @@ Partial Public Class frmTranserLoan
                 Else
                     Call ToolsBarADE(tlbMenubar, mDBType.Cancel, CkAdd(125), CkEdit(125), CkDel(125))
                 End If
-            Case 2
-            Case 3
+            Case 1
+            Case 5
                 ' Leaving edit mode disables the three action buttons again, so they only work
                 ' between the start and end toolbar actions.
                 Me.btnInsert.Enabled = False
@@ -260,7 +260,7 @@ Partial Public Class frmTranserLoan
                     Call ToolsBarADE(tlbMenubar, mDBType.Edit_Exit, CkAdd(125), CkEdit(125), CkDel(125))
                 End If
             Case 4
-            Case 5
+            Case 3
             Case 6
             Case 7
             Case 8

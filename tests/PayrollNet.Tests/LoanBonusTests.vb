@@ -76,4 +76,46 @@ Public Class LoanBonusTests
         Assert.Equal(guarantor, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", id).Rows(0)(0)))
     End Sub
 
+    ' Job 31. A loan of 900 in three instalments of 300 (the first due 25 January 2026): แสดง takes the January
+    ' instalment under deduction item 201, โอนข้อมูล writes it to January's deductions and marks it paid, and the
+    ' payroll run deducts it.
+    <Fact>
+    Public Sub Loan_instalment_of_the_month_is_transferred_to_the_deductions_and_deducted()
+        Dim id As Integer
+        Dim loanId As Object = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   ' The company's own deduction item 201 for loans (the income settings screen makes it).
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "201", "IncomeCode", "L1", "IncomeType", "E", "IncomeCodeFix", "1",
+                                 "IncomeNameT", "เงินกู้", "IncomeNameE", "Loan", "IncomeShow", 1, "IncomeTypeNum", -1)
+                   Insert("WFP_PersonLoan", "Person_ID", id, "Loan_Code", "L01", "LoanPay_Period", 3, "LoanPay_Money", 300, "Loan_Request", 900, "CompanyID", 1, "StatusLoan_Pay", False)
+                   loanId = Query("SELECT PersonLoan_ID FROM WFP_PersonLoan").Rows(0)(0)
+                   For i As Integer = 1 To 3
+                       Insert("WFP_PersonLoanDetail", "PersonLoan_ID", loanId, "PayDate", New Date(2026, i, 25), "PayLoan", 300, "PayCharge", 0, "PayAmount", 300,
+                              "PayRemain", 900 - 300 * i, "StatusPayComplete", False, "StatusPayPeriod", False)
+                   Next
+                   Checked(Sub()
+                               m.MenuItem224.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmTranserLoan = m.MdiChildren.OfType(Of frmTranserLoan)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.ccmYear1.Value = New Date(2026, 1, 1)
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.mccPayType.Value = "201"
+                               f.ccb1.Value = New Date(2026, 1, 1)
+                               f.ccb2.Value = New Date(2026, 1, 31)
+                               f.btnInsert.PerformClick()
+                               f.Button2.PerformClick()
+                               f.Close()
+                           End Sub)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Assert.Equal(300.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND IncomeAuto = '201'", "@p", id).Rows(0)(0)))
+        Assert.Equal({True, False, False}, Query("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate").Rows.Cast(Of DataRow)().Select(Function(r) CBool(r(0))).ToArray())
+        Assert.Equal(300.0, Payment(id, "2026", "01", "01")("201"))
+    End Sub
+
 End Class
