@@ -56,7 +56,7 @@ Public Class LoanBonusTests
                                ' (On Windows the second box of the period, NudPM, follows through their shared binding; Mono re-reads
                                ' a binding only when the row changes, so the user's number is typed there too.)
                                f.NudPM.Value = 3
-                               For Each c As Control In {f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
+                               For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
                                    Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
                                Next
                                TypeRow(f.GridEX1, "PeriodDate", 25)
@@ -68,6 +68,7 @@ Public Class LoanBonusTests
                End Sub)
         Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", borrower).Rows(0)
         Assert.Equal({900.0, 3, 300}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
+        Assert.Equal("L01", loan("Loan_Code") & "")
         Dim id As Object = loan("PersonLoan_ID")
         Dim schedule As DataTable = Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", id)
         Assert.Equal(3, schedule.Rows.Count)
@@ -116,6 +117,46 @@ Public Class LoanBonusTests
         Assert.Equal(300.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND IncomeAuto = '201'", "@p", id).Rows(0)(0)))
         Assert.Equal({True, False, False}, Query("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate").Rows.Cast(Of DataRow)().Select(Function(r) CBool(r(0))).ToArray())
         Assert.Equal(300.0, Payment(id, "2026", "01", "01")("201"))
+    End Sub
+
+    ' Job 32. A car loan (type Loan002) of 600 in two instalments cut on the 10th, entered from the car-loan
+    ' menu item: the loan and its two instalments are saved.
+    <Fact>
+    Public Sub Car_loan_is_entered_from_its_menu_item_with_its_schedule()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem216.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareCar = m.MdiChildren.OfType(Of frmWelfareCar)().Single()
+                               f.ButtonItem1.PerformClick()
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtDocumentNo.Text = "CAR-1"
+                               f.DateTimePicker1.Value = New Date(2026, 1, 1)
+                               f.NudLoanRequest.Value = 600
+                               f.OptPeriod.Checked = True
+                               f.NudLoanPeriod.Value = 2
+                               Raise(f.NudLoanPeriod, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
+                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               Next
+                               TypeRow(f.GridEX1, "PeriodDate", 10)
+                               f.btnCalculate.PerformClick()
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
+        Assert.Equal({"Loan002", "600", "2", "300"}, {loan("Loan_Code") & "", loan("Loan_Request") & "", loan("LoanPay_Period") & "", loan("LoanPay_Money") & ""})
+        Dim schedule As DataTable = Query("SELECT PayDate, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID"))
+        Assert.Equal({New Date(2026, 1, 10), New Date(2026, 2, 10)}, schedule.Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0))).ToArray())
+        Assert.Equal(0.0, CDbl(schedule.Rows(1)("PayRemain")))
     End Sub
 
 End Class
