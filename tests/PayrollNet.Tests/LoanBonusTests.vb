@@ -83,7 +83,6 @@ Public Class LoanBonusTests
     <Fact>
     Public Sub Loan_instalment_of_the_month_is_transferred_to_the_deductions_and_deducted()
         Dim id As Integer
-        Dim loanId As Object = Nothing
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    SeedCompanySettings()
@@ -91,12 +90,7 @@ Public Class LoanBonusTests
                    ' The company's own deduction item 201 for loans (the income settings screen makes it).
                    InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "201", "IncomeCode", "L1", "IncomeType", "E", "IncomeCodeFix", "1",
                                  "IncomeNameT", "เงินกู้", "IncomeNameE", "Loan", "IncomeShow", 1, "IncomeTypeNum", -1)
-                   Insert("WFP_PersonLoan", "Person_ID", id, "Loan_Code", "L01", "LoanPay_Period", 3, "LoanPay_Money", 300, "Loan_Request", 900, "CompanyID", 1, "StatusLoan_Pay", False)
-                   loanId = Query("SELECT PersonLoan_ID FROM WFP_PersonLoan").Rows(0)(0)
-                   For i As Integer = 1 To 3
-                       Insert("WFP_PersonLoanDetail", "PersonLoan_ID", loanId, "PayDate", New Date(2026, i, 25), "PayLoan", 300, "PayCharge", 0, "PayAmount", 300,
-                              "PayRemain", 900 - 300 * i, "StatusPayComplete", False, "StatusPayPeriod", False)
-                   Next
+                   SeedLoan(id, "L01")
                    Checked(Sub()
                                m.MenuItem224.PerformClick()
                                Application.DoEvents()
@@ -157,6 +151,48 @@ Public Class LoanBonusTests
         Dim schedule As DataTable = Query("SELECT PayDate, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID"))
         Assert.Equal({New Date(2026, 1, 10), New Date(2026, 2, 10)}, schedule.Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0))).ToArray())
         Assert.Equal(0.0, CDbl(schedule.Rows(1)("PayRemain")))
+    End Sub
+
+    ''' <summary>A loan of 900 in three instalments of 300 from 25 January 2026, as the loan screen saves it; its PersonLoan_ID.</summary>
+    Private Shared Function SeedLoan(ByVal personId As Integer, ByVal loanCode As String) As Object
+        Insert("WFP_PersonLoan", "Person_ID", personId, "Loan_Code", loanCode, "DocumentNo", "L-1", "LoanPay_Period", 3, "LoanPay_Money", 300,
+               "Loan_Request", 900, "CompanyID", 1, "StatusLoan_Pay", False)
+        Dim loanId As Object = Query("SELECT MAX(PersonLoan_ID) FROM WFP_PersonLoan").Rows(0)(0)
+        For i As Integer = 1 To 3
+            Insert("WFP_PersonLoanDetail", "PersonLoan_ID", loanId, "PayDate", New Date(2026, i, 25), "PayLoan", 300, "PayCharge", 0, "PayAmount", 300,
+                   "PayRemain", 900 - 300 * i, "StatusPayComplete", False, "StatusPayPeriod", False)
+        Next
+        Return loanId
+    End Function
+
+    ' Job 29. The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
+    ' loan and its three instalments; Edit, a new document number and Save write it.
+    <Fact>
+    Public Sub Loan_of_a_resigned_employee_is_shown_and_its_edit_saved()
+        Dim shown As String = Nothing
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Dim id As Integer = SeedEmployee("E001", 30000, resigned:=True)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Status", True)
+                   SeedLoan(id, "L01")
+                   Checked(Sub()
+                               m.MenuItem209.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoanOut = m.MdiChildren.OfType(Of frmWelfareLoanOut)().Single()
+                               shown = f.txtPersonCode.Text
+                               rows = f.GridEX_Laon.RowCount
+                               f.ButtonItem12.PerformClick()
+                               f.txtDocumentNo.Text = "L-9"
+                               Raise(f.txtDocumentNo, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("E001", shown)
+        Assert.Equal(3, rows)
+        Assert.Equal("L-9", Query("SELECT DocumentNo FROM WFP_PersonLoan").Rows(0)(0) & "")
     End Sub
 
 End Class
