@@ -8,7 +8,7 @@ Imports System.Reflection
 Public Class BonusTests
 
     ''' <summary>Answers the first shown form titled title (an InputBox) with text, as a user types it.</summary>
-    Private Shared Sub TypeIntoInputBox(ByVal title As String, ByVal text As String)
+    Friend Shared Sub TypeIntoInputBox(ByVal title As String, ByVal text As String)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Text = title AndAlso x.Visible)

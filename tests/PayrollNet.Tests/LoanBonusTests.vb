@@ -195,4 +195,35 @@ Public Class LoanBonusTests
         Assert.Equal("L-9", Query("SELECT DocumentNo FROM WFP_PersonLoan").Rows(0)(0) & "")
     End Sub
 
+    ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
+    ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1.
+    <Fact>
+    Public Sub Bonus_without_an_evaluation_score_is_saved()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Insert("ADM_CkProgram", "UserID", Query("SELECT ID_User FROM ADM_User").Rows(0)(0), "ProCode", "ZVSA")
+                   FMain.Close()
+                   Login("admin", "admin")
+                   OpenMainWindow()
+                   FMain.Show()
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 20000)
+                   Insert("PRT_Pbonus", "PersonID", id, "yBonus", "2026", "Mbonus", 12, "SetPeriodPeriod", "01", "Bonusrate", 150, "Unit", "(%)", "Grade", "A")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem103.PerformClick()
+                               Dim f As FrmBonusPm = FMain.MdiChildren.OfType(Of FrmBonusPm)().Last()
+                               f.cmbYear.SelectedItem = "2026"
+                               f.cmbMonth.SelectedIndex = 11
+                               f.cmbPeriod.SelectedItem = "01"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.Button5.PerformClick()
+                               BonusTests.TypeIntoInputBox("ครั้งที่", "1")
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(30000.0, CDbl(Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", id).Rows(0)(0)))
+    End Sub
+
 End Class
