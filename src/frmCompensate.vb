@@ -418,9 +418,10 @@ Partial Public Class frmCompensate
                 ChkCommand = ""
 
                 ClickSave = False
-                ' The toolbar state follows whether the Compensate table still holds rows. With
-                ' rows, the form moves to the next person and redisplays it.
-                If ds.Tables("Compensate").Rows.Count = 0 Then
+                ' The toolbar state follows whether the Compensate table holds rows (it is not there
+                ' before any person was shown). With rows, the form moves to the next person and
+                ' redisplays it.
+                If ds.Tables("Compensate") Is Nothing OrElse ds.Tables("Compensate").Rows.Count = 0 Then
                     If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
                         ToolsBarADEEco(tlbMenubar, mDBType.NODATA)
                     Else

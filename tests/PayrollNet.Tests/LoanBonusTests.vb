@@ -226,4 +226,24 @@ Public Class LoanBonusTests
         Assert.Equal(30000.0, CDbl(Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", id).Rows(0)(0)))
     End Sub
 
+    ' Job 21. Cancel after an Add on the compensation screen of a company with no compensation yet puts the
+    ' toolbar back with Add available.
+    <Fact>
+    Public Sub Compensation_cancel_after_an_empty_add_gives_add_back()
+        Dim addBack As Boolean
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Checked(Sub()
+                               m.MenuItem21.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmCompensate = m.MdiChildren.OfType(Of frmCompensate)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 4)
+                               addBack = f.tlbMenubar.Buttons(0).Enabled
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.True(addBack)
+    End Sub
+
 End Class
