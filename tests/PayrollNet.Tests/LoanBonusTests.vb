@@ -246,4 +246,35 @@ Public Class LoanBonusTests
         Assert.True(addBack)
     End Sub
 
+    ' Job 33. A guarantee deposit of 3,000 withheld in three periods from 31 January 2026: คำนวณ and Save write
+    ' the deposit and its three instalments of 1,000.
+    <Fact>
+    Public Sub Guarantee_deposit_is_saved_with_its_instalments()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   Checked(Sub()
+                               m.MenuItem246.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmGuarantee = m.MdiChildren.OfType(Of frmGuarantee)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtGAmount.Text = "3000"
+                               f.OptPeriod.Checked = True
+                               f.NudPayPeriod.Value = 3
+                               f.clcDDate.Value = New Date(2026, 1, 31)
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim g As DataRow = Query("SELECT * FROM WFP_GuaranteeEmp WHERE PersonID = @p", "@p", id).Rows(0)
+        Assert.Equal(3000.0, CDbl(g("GAmount")))
+        Dim d As DataTable = Query("SELECT PayAmountDetail FROM WFP_GuaranteeEmpDetail WHERE GuaranteeID = @g", "@g", g("GuaranteeID"))
+        Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
+    End Sub
+
 End Class
