@@ -277,4 +277,42 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
+    ' Job 34. An accident of employee E001 with 3,000 of repairs, recorded on 5 January 2026, with deductions of
+    ' 1,000 a period for debts up to 100,000 (the cut-money setting): คำนวณ and Save write the accident and its
+    ' three deductions.
+    <Fact>
+    Public Sub Accident_is_recorded_with_its_deductions()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   Execute("UPDATE PNT_Person SET BirthDate = @b", "@b", New Date(1990, 1, 1))
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                   Checked(Sub()
+                               m.MenuItem407.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtCarcode.Text = "1กข-1234"
+                               f.txtOrbor.Text = "OB1"
+                               f.ccbAccident.Value = New Date(2026, 1, 2)
+                               f.ccbSavedate.Value = New Date(2026, 1, 5)
+                               f.A.Value = 3000
+                               f.Button3.PerformClick()
+                               For Each c As Control In {f.txtCarcode, f.txtOrbor, f.A, f.E, f.ccbAccident, f.ccbSavedate}
+                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               Next
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim a As DataRow = Query("SELECT * FROM PRT_Accident_SG WHERE Personid = @p", "@p", id).Rows(0)
+        Assert.Equal({"1กข-1234", "3000"}, {a("CarCode") & "", a("Repair") & ""})
+        Dim d As DataTable = Query("SELECT debtpayment FROM PRT_Accident_detail_SG WHERE AccidentID = @a ORDER BY Datepayment", "@a", a("AccidentID"))
+        Assert.Equal(3, d.Rows.Count)
+    End Sub
+
 End Class
