@@ -127,6 +127,7 @@ Namespace Janus.Windows.GridEX
 
         Private Sub Rebind()
             _grid.DataSource = Nothing
+            _grid.DataMember = ""
             For Each c In _root.Columns.List
                 c.Values.Clear()
             Next
