@@ -1,8 +1,8 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Jobs 19, 23, 24, 25, 28, 29, 31, 32, 33, 34: bonus, welfare loans (with their schedule and guarantors),
-''' their deduction in the period, promotion, payback, guarantees and accidents, each from its menu item.
+''' Jobs 19, 21, 28, 29, 31, 32, 33, 34: bonus, compensation, welfare loans (with their schedule and
+''' guarantors) and their deduction in the period, car loans, guarantees and accidents, each from its menu item.
 ''' </summary>
 Public Class LoanBonusTests
 
@@ -19,7 +19,7 @@ Public Class LoanBonusTests
     End Sub
 
     ''' <summary>Types a new row into a grid (column key, value pairs) and leaves it, as a user does.</summary>
-    Friend Shared Sub TypeRow(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal ParamArray keyValue() As Object)
+    Private Shared Sub TypeRow(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal ParamArray keyValue() As Object)
         grid.MoveToNewRecord()
         For i As Integer = 0 To keyValue.Length - 2 Step 2
             grid.SetValue(keyValue(i), keyValue(i + 1))
