@@ -1,0 +1,318 @@
+Imports System.Reflection
+
+''' <summary>
+''' Jobs 19, 21, 28, 29, 31, 32, 33, 34: bonus, compensation, welfare loans (with their schedule and
+''' guarantors) and their deduction in the period, car loans, guarantees and accidents, each from its menu item.
+''' </summary>
+Public Class LoanBonusTests
+
+    ''' <summary>Raises a control's protected On… method as the user's key or focus does.</summary>
+    Private Shared Sub Raise(ByVal c As Control, ByVal method As String, ByVal e As EventArgs)
+        Dim t As Type = c.GetType()
+        Dim mi As MethodInfo = Nothing
+        While mi Is Nothing
+            mi = t.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.DeclaredOnly)
+            t = t.BaseType
+        End While
+        mi.Invoke(c, {e})
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Types a new row into a grid (column key, value pairs) and leaves it, as a user does.</summary>
+    Private Shared Sub TypeRow(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal ParamArray keyValue() As Object)
+        grid.MoveToNewRecord()
+        For i As Integer = 0 To keyValue.Length - 2 Step 2
+            grid.SetValue(keyValue(i), keyValue(i + 1))
+        Next
+        grid.UpdateData()
+        Application.DoEvents()
+    End Sub
+
+    ' Job 28. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
+    ' guaranteed by a second employee: the loan, its 3 instalments of 300 and the guarantor are saved.
+    ' (Amounts under 1,000: Mono's binding can't read back "1,000.00" from a number box with thousands separators.)
+    <Fact>
+    Public Sub Welfare_loan_is_saved_with_its_schedule_and_guarantor()
+        Dim borrower, guarantor As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   borrower = SeedEmployee("E001", 30000)
+                   guarantor = SeedEmployee("E002", 20000)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoan = m.MdiChildren.OfType(Of frmWelfareLoan)().Single()
+                               f.ButtonItem1.PerformClick()
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtDocumentNo.Text = "L-1"
+                               f.DateTimePicker1.Value = New Date(2026, 1, 1)
+                               f.NudLoanRequest.Value = 900
+                               f.OptPeriod.Checked = True
+                               f.NudLoanPeriod.Value = 3
+                               ' (On Windows the second box of the period, NudPM, follows through their shared binding; Mono re-reads
+                               ' a binding only when the row changes, so the user's number is typed there too.)
+                               f.NudPM.Value = 3
+                               For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
+                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               Next
+                               TypeRow(f.GridEX1, "PeriodDate", 25)
+                               f.btnCalculate.PerformClick()
+                               TypeRow(f.GridEX_Guarantor, "Guarantor_ID", guarantor)
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", borrower).Rows(0)
+        Assert.Equal({900.0, 3, 300}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
+        Assert.Equal("L01", loan("Loan_Code") & "")
+        Dim id As Object = loan("PersonLoan_ID")
+        Dim schedule As DataTable = Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", id)
+        Assert.Equal(3, schedule.Rows.Count)
+        Assert.Equal(New Date(2026, 1, 25), CDate(schedule.Rows(0)("PayDate")))
+        Assert.Equal(0.0, CDbl(schedule.Rows(2)("PayRemain")))
+        Assert.Equal(guarantor, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", id).Rows(0)(0)))
+    End Sub
+
+    ' Job 31. A loan of 900 in three instalments of 300 (the first due 25 January 2026): แสดง takes the January
+    ' instalment under deduction item 201, โอนข้อมูล writes it to January's deductions and marks it paid, and the
+    ' payroll run deducts it.
+    <Fact>
+    Public Sub Loan_instalment_of_the_month_is_transferred_to_the_deductions_and_deducted()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   ' The company's own deduction item 201 for loans (the income settings screen makes it).
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "201", "IncomeCode", "L1", "IncomeType", "E", "IncomeCodeFix", "1",
+                                 "IncomeNameT", "เงินกู้", "IncomeNameE", "Loan", "IncomeShow", 1, "IncomeTypeNum", -1)
+                   SeedLoan(id, "L01")
+                   Checked(Sub()
+                               m.MenuItem224.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmTranserLoan = m.MdiChildren.OfType(Of frmTranserLoan)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.ccmYear1.Value = New Date(2026, 1, 1)
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.mccPayType.Value = "201"
+                               f.ccb1.Value = New Date(2026, 1, 1)
+                               f.ccb2.Value = New Date(2026, 1, 31)
+                               f.btnInsert.PerformClick()
+                               f.Button2.PerformClick()
+                               f.Close()
+                           End Sub)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Assert.Equal(300.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND IncomeAuto = '201'", "@p", id).Rows(0)(0)))
+        Assert.Equal({True, False, False}, Query("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate").Rows.Cast(Of DataRow)().Select(Function(r) CBool(r(0))).ToArray())
+        Assert.Equal(300.0, Payment(id, "2026", "01", "01")("201"))
+    End Sub
+
+    ' Job 32. A car loan (type Loan002) of 600 in two instalments cut on the 10th, entered from the car-loan
+    ' menu item: the loan and its two instalments are saved.
+    <Fact>
+    Public Sub Car_loan_is_entered_from_its_menu_item_with_its_schedule()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem216.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareCar = m.MdiChildren.OfType(Of frmWelfareCar)().Single()
+                               f.ButtonItem1.PerformClick()
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtDocumentNo.Text = "CAR-1"
+                               f.DateTimePicker1.Value = New Date(2026, 1, 1)
+                               f.NudLoanRequest.Value = 600
+                               f.OptPeriod.Checked = True
+                               f.NudLoanPeriod.Value = 2
+                               Raise(f.NudLoanPeriod, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
+                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               Next
+                               TypeRow(f.GridEX1, "PeriodDate", 10)
+                               f.btnCalculate.PerformClick()
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
+        Assert.Equal({"Loan002", "600", "2", "300"}, {loan("Loan_Code") & "", loan("Loan_Request") & "", loan("LoanPay_Period") & "", loan("LoanPay_Money") & ""})
+        Dim schedule As DataTable = Query("SELECT PayDate, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID"))
+        Assert.Equal({New Date(2026, 1, 10), New Date(2026, 2, 10)}, schedule.Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0))).ToArray())
+        Assert.Equal(0.0, CDbl(schedule.Rows(1)("PayRemain")))
+    End Sub
+
+    ''' <summary>A loan of 900 in three instalments of 300 from 25 January 2026, as the loan screen saves it; its PersonLoan_ID.</summary>
+    Private Shared Function SeedLoan(ByVal personId As Integer, ByVal loanCode As String) As Object
+        Insert("WFP_PersonLoan", "Person_ID", personId, "Loan_Code", loanCode, "DocumentNo", "L-1", "LoanPay_Period", 3, "LoanPay_Money", 300,
+               "Loan_Request", 900, "CompanyID", 1, "StatusLoan_Pay", False)
+        Dim loanId As Object = Query("SELECT MAX(PersonLoan_ID) FROM WFP_PersonLoan").Rows(0)(0)
+        For i As Integer = 1 To 3
+            Insert("WFP_PersonLoanDetail", "PersonLoan_ID", loanId, "PayDate", New Date(2026, i, 25), "PayLoan", 300, "PayCharge", 0, "PayAmount", 300,
+                   "PayRemain", 900 - 300 * i, "StatusPayComplete", False, "StatusPayPeriod", False)
+        Next
+        Return loanId
+    End Function
+
+    ' Job 29. The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
+    ' loan and its three instalments; Edit, a new document number and Save write it.
+    <Fact>
+    Public Sub Loan_of_a_resigned_employee_is_shown_and_its_edit_saved()
+        Dim shown As String = Nothing
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   Dim id As Integer = SeedEmployee("E001", 30000, resigned:=True)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Status", True)
+                   SeedLoan(id, "L01")
+                   Checked(Sub()
+                               m.MenuItem209.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoanOut = m.MdiChildren.OfType(Of frmWelfareLoanOut)().Single()
+                               shown = f.txtPersonCode.Text
+                               rows = f.GridEX_Laon.RowCount
+                               f.ButtonItem12.PerformClick()
+                               f.txtDocumentNo.Text = "L-9"
+                               Raise(f.txtDocumentNo, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("E001", shown)
+        Assert.Equal(3, rows)
+        Assert.Equal("L-9", Query("SELECT DocumentNo FROM WFP_PersonLoan").Rows(0)(0) & "")
+    End Sub
+
+    ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
+    ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1.
+    <Fact>
+    Public Sub Bonus_without_an_evaluation_score_is_saved()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Insert("ADM_CkProgram", "UserID", Query("SELECT ID_User FROM ADM_User").Rows(0)(0), "ProCode", "ZVSA")
+                   FMain.Close()
+                   Login("admin", "admin")
+                   OpenMainWindow()
+                   FMain.Show()
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 20000)
+                   Insert("PRT_Pbonus", "PersonID", id, "yBonus", "2026", "Mbonus", 12, "SetPeriodPeriod", "01", "Bonusrate", 150, "Unit", "(%)", "Grade", "A")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem103.PerformClick()
+                               Dim f As FrmBonusPm = FMain.MdiChildren.OfType(Of FrmBonusPm)().Last()
+                               f.cmbYear.SelectedItem = "2026"
+                               f.cmbMonth.SelectedIndex = 11
+                               f.cmbPeriod.SelectedItem = "01"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.Button5.PerformClick()
+                               BonusTests.TypeIntoInputBox("ครั้งที่", "1")
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(30000.0, CDbl(Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", id).Rows(0)(0)))
+    End Sub
+
+    ' Job 21. Cancel after an Add on the compensation screen of a company with no compensation yet puts the
+    ' toolbar back with Add available.
+    <Fact>
+    Public Sub Compensation_cancel_after_an_empty_add_gives_add_back()
+        Dim addBack As Boolean
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Checked(Sub()
+                               m.MenuItem21.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmCompensate = m.MdiChildren.OfType(Of frmCompensate)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 4)
+                               addBack = f.tlbMenubar.Buttons(0).Enabled
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.True(addBack)
+    End Sub
+
+    ' Job 33. A guarantee deposit of 3,000 withheld in three periods from 31 January 2026: คำนวณ and Save write
+    ' the deposit and its three instalments of 1,000.
+    <Fact>
+    Public Sub Guarantee_deposit_is_saved_with_its_instalments()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   Checked(Sub()
+                               m.MenuItem246.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmGuarantee = m.MdiChildren.OfType(Of frmGuarantee)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtGAmount.Text = "3000"
+                               f.OptPeriod.Checked = True
+                               f.NudPayPeriod.Value = 3
+                               f.clcDDate.Value = New Date(2026, 1, 31)
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim g As DataRow = Query("SELECT * FROM WFP_GuaranteeEmp WHERE PersonID = @p", "@p", id).Rows(0)
+        Assert.Equal(3000.0, CDbl(g("GAmount")))
+        Dim d As DataTable = Query("SELECT PayAmountDetail FROM WFP_GuaranteeEmpDetail WHERE GuaranteeID = @g", "@g", g("GuaranteeID"))
+        Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
+    End Sub
+
+    ' Job 34. An accident of employee E001 with 3,000 of repairs, recorded on 5 January 2026, with deductions of
+    ' 1,000 a period for debts up to 100,000 (the cut-money setting): คำนวณ and Save write the accident and its
+    ' three deductions.
+    <Fact>
+    Public Sub Accident_is_recorded_with_its_deductions()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedCompanySettings()
+                   id = SeedEmployee("E001", 30000)
+                   Execute("UPDATE PNT_Person SET BirthDate = @b", "@b", New Date(1990, 1, 1))
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                   Checked(Sub()
+                               m.MenuItem407.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtCarcode.Text = "1กข-1234"
+                               f.txtOrbor.Text = "OB1"
+                               f.ccbAccident.Value = New Date(2026, 1, 2)
+                               f.ccbSavedate.Value = New Date(2026, 1, 5)
+                               f.A.Value = 3000
+                               f.Button3.PerformClick()
+                               For Each c As Control In {f.txtCarcode, f.txtOrbor, f.A, f.E, f.ccbAccident, f.ccbSavedate}
+                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               Next
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim a As DataRow = Query("SELECT * FROM PRT_Accident_SG WHERE Personid = @p", "@p", id).Rows(0)
+        Assert.Equal({"1กข-1234", "3000"}, {a("CarCode") & "", a("Repair") & ""})
+        Dim d As DataTable = Query("SELECT debtpayment FROM PRT_Accident_detail_SG WHERE AccidentID = @a ORDER BY Datepayment", "@a", a("AccidentID"))
+        Assert.Equal(3, d.Rows.Count)
+    End Sub
+
+End Class
