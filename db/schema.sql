@@ -2335,19 +2335,6 @@ CREATE TABLE [dbo].[PRT_TimeSheet] (
 )
 GO
 
-CREATE TABLE [dbo].[PRT_TmpLoan] (
-    [PersonID] numeric(18,0) NULL,
-    [LYear] varchar(4) NULL,
-    [LMonth] varchar(2) NULL,
-    [LPeriod] varchar(2) NULL,
-    [IncomeAuto] varchar(50) NULL,
-    [IncomeAutoInt] varchar(50) NULL,
-    [PayLoan] float NULL,
-    [PayCharge] float NULL,
-    [PayAmount] float NULL
-)
-GO
-
 CREATE TABLE [dbo].[PRT_TmpPayrollReport] (
     [AB] nvarchar(20) NULL,
     [CM1] nvarchar(200) NULL,

@@ -36,7 +36,6 @@ Public Class LoanBonusTests
         Dim borrower, guarantor As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    borrower = SeedEmployee("E001", 30000)
                    guarantor = SeedEmployee("E002", 20000)
                    Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
@@ -85,7 +84,6 @@ Public Class LoanBonusTests
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    ' The company's own deduction item 201 for loans (the income settings screen makes it).
                    InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "201", "IncomeCode", "L1", "IncomeType", "E", "IncomeCodeFix", "1",
@@ -120,7 +118,6 @@ Public Class LoanBonusTests
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
                           "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
@@ -173,7 +170,6 @@ Public Class LoanBonusTests
         Dim rows As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    Dim id As Integer = SeedEmployee("E001", 30000, resigned:=True)
                    Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Status", True)
                    SeedLoan(id, "L01")
@@ -202,12 +198,6 @@ Public Class LoanBonusTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   Insert("ADM_CkProgram", "UserID", Query("SELECT ID_User FROM ADM_User").Rows(0)(0), "ProCode", "ZVSA")
-                   FMain.Close()
-                   Login("admin", "admin")
-                   OpenMainWindow()
-                   FMain.Show()
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 20000)
                    Insert("PRT_Pbonus", "PersonID", id, "yBonus", "2026", "Mbonus", 12, "SetPeriodPeriod", "01", "Bonusrate", 150, "Unit", "(%)", "Grade", "A")
                    Checked(Sub()
@@ -253,7 +243,6 @@ Public Class LoanBonusTests
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    Checked(Sub()
                                m.MenuItem246.PerformClick()
@@ -285,7 +274,6 @@ Public Class LoanBonusTests
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   SeedCompanySettings()
                    id = SeedEmployee("E001", 30000)
                    Execute("UPDATE PNT_Person SET BirthDate = @b", "@b", New Date(1990, 1, 1))
                    Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
