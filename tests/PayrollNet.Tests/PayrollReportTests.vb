@@ -6,12 +6,13 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class PayrollReportTests
 
-    ''' <summary>A new database, the employee processed for January 2026 (a fund member when pf), and the report's
+    ''' <summary>A new database, the employee processed for January 2026 (a fund member when pf, with what enter enters), and the report's
     ''' data source (the ODBC DSN the program's Connect names) pointing at it (call on the UI thread).</summary>
-    Private Shared Function Processed(ByVal pf As Boolean) As Integer
+    Private Shared Function Processed(ByVal pf As Boolean, Optional ByVal enter As Action(Of Integer) = Nothing) As Integer
         StartBehindLicence(1)
         Dim id As Integer = SeedEmployee("E001", 30000)
         If pf Then Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+        If enter IsNot Nothing Then enter(id)
         RunPayroll("2026", 1, "01")
         Using hr As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Tiger\HR"), key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\ODBC\ODBC.INI\SyrilioSybase")
             key.SetValue("Server", hr.GetValue("TSVName"))
@@ -43,7 +44,7 @@ Public Class PayrollReportTests
 
     ''' <summary>Runs a report menu item of the Cyber menu: the user makes a grouping by company in the screen's grouping
     ''' dialog (Button3, FrmGroupReport), then previews.</summary>
-    Private Shared Function FromMenu(ByVal item As ToolStripItem) As DataTable
+    Private Shared Function FromMenu(ByVal item As ToolStripItem, Optional ByVal before As Action(Of FrmReportPayroll) = Nothing) As DataTable
         Dim rows As DataTable = Nothing
         Checked(Sub()
                     WhenShown(Of FrmReportPayroll)(
@@ -55,6 +56,7 @@ Public Class PayrollReportTests
                                     g.Close()
                                 End Sub)
                             f.Button3.PerformClick()
+                            If before IsNot Nothing Then before(f)
                             rows = Preview(f)
                             f.Close()
                         End Sub)
@@ -65,14 +67,14 @@ Public Class PayrollReportTests
     End Function
 
     ''' <summary>The pay lines of January 2026 that reached the report (item code, amount): the query's PaymentID and Amount
-    ''' (the report's join repeats a line once per item of pay the company has), named by PRT_Payment's item code.</summary>
+    ''' (the report's join repeats a line once per item of pay the company has), named by PRT_Payment's item code; lines of 0 left out.</summary>
     Private Shared Function Lines(ByVal rows As DataTable, ByVal period As DataTable) As Dictionary(Of String, Double)
         Assert.True(rows IsNot Nothing, "no rows reached the report; messages: " & String.Join(" / ", Messages))
         Dim seen As New Dictionary(Of String, Double)
         For Each r As DataRow In rows.Rows
             If r("PersonCode") & "" = "E001" Then
-                Dim line As DataRow = period.Rows.Cast(Of DataRow)().First(Function(x) Val(x("PaymentID") & "") = Val(r("PaymentID") & ""))
-                seen(line("IncomeAuto") & "") = Val(r("Amount") & "")
+                Dim line As DataRow = period.Rows.Cast(Of DataRow)().FirstOrDefault(Function(x) Val(x("PaymentID") & "") = Val(r("PaymentID") & ""))
+                If line IsNot Nothing Then seen(line("IncomeAuto") & "") = Val(r("Amount") & "")
             End If
         Next
         Return seen
@@ -137,5 +139,83 @@ Public Class PayrollReportTests
         Assert.True(seen("E8") > 0)
         Assert.Equal(Val(period.Select("IncomeAuto = 'E8'")(0)("Amount") & ""), seen("E8"))
     End Sub
+
+    ' Job: the custom payroll register (MenuItem51, รายงานการจ่ายเงินเดือนสร้างเอง): the user makes a layout in the screen's
+    ' ตั้งค่ารายงาน (Button4, frmConfigPayrollReport: code, name, every item in column 1, Save), picks it, previews: the
+    ' report reads the employee's pay lines of the period.
+    <Fact>
+    Public Sub Custom_register_reads_the_pay_lines_through_a_layout_made_on_the_screen()
+        Dim rows As DataTable = Nothing, period As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False)
+                   period = PeriodLines()
+                   rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem51,
+                                   Sub(f)
+                                       WhenShown(Of frmConfigPayrollReport)(
+                                           Sub(c)
+                                               c.txtReportCode.Text = "R01"
+                                               c.txtReportNameT.Text = "ทะเบียนเงินเดือน"
+                                               c.RadioButton1.Checked = True
+                                               c.Button2.PerformClick()
+                                               c.Button5.PerformClick()
+                                               c.Close()
+                                           End Sub)
+                                       f.Button4.PerformClick()
+                                       f.MccConfigReport.Text = "ทะเบียนเงินเดือน"
+                                   End Sub)
+               End Sub)
+        Dim seen = Lines(rows, period)
+        Assert.Equal(30000, seen("A1"))
+        Assert.Equal(Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & ""), seen("A0"))
+    End Sub
+
+    ' Jobs: the reports of a processed period, each from its Cyber menu item with the data it is about entered first
+    ' (a per-period allowance in PRT_Amount, the timesheet with 10 hours of OT1, fund membership and the KT.20 flag):
+    ' income/deduction entries (24), the pre-processing check (25), the tax computation sheet (30), the fund report (46),
+    ' KT.20 (73), the employee list (147); and the zero/negative net pay reconciliation (433), a workbook.
+    <Fact>
+    Public Sub Reports_of_the_period_hand_on_what_the_period_holds()
+        Dim got As New Dictionary(Of String, DataTable), period As DataTable = Nothing, book As String = Nothing
+        Ui.Run(Sub()
+                   Processed(True, Sub(id)
+                                       Execute("UPDATE PRT_DataPay SET Chk20 = 1 WHERE PersonID = @p", "@p", id)
+                                       Insert("PRT_Amount", "PersonID", id, "AmountYear", "2026", "AmountMonth", "01", "AmountPeriod", "01", "IncomeAuto", "A10", "AmountMoney", 1500)
+                                       Insert("PRT_TimeSheet", "PersonID", id, "PersonCode", "E001", "TSYear", "2026", "TSMonth", "01", "TSPeriod", "01", "StatusType", "N", "WorkD", 30, "OT1H", 10)
+                                   End Sub)
+                   period = PeriodLines()
+                   Dim m = DirectCast(FMain, frmMainCyber)
+                   For Each item As ToolStripItem In {m.MenuItem24, m.MenuItem25, m.MenuItem30, m.MenuItem46, m.MenuItem73, m.MenuItem147}
+                       got(item.Name) = FromMenu(item)
+                   Next
+                   Dim folder As String = IO.Path.Combine(Application.StartupPath, "tmpExcel")
+                   FromMenu(m.MenuItem433)
+                   book = IO.Directory.GetFiles(folder, "TmpData*.xlsx").OrderBy(Function(x) IO.File.GetLastWriteTime(x)).LastOrDefault()
+               End Sub)
+        Dim pay As Func(Of String, Double) = Function(auto) Val(period.Select("IncomeAuto = '" & auto & "'")(0)("Amount") & "")
+        Dim row As Func(Of String, DataRow) = Function(name)
+                                                  Assert.True(got(name) IsNot Nothing, name & ": no rows reached the report")
+                                                  Return got(name).Rows.Cast(Of DataRow)().First(Function(r) r("PersonCode") & "" = "E001")
+                                              End Function
+        Assert.Equal({"A10=1500"}, got("MenuItem24").Rows.Cast(Of DataRow)().Select(Function(r) r("IncomeAuto") & "=" & Val(r("AmountMoney") & "")).Distinct().ToArray())
+        Assert.Equal("30|10", row("MenuItem25")("WorkD") & "|" & row("MenuItem25")("OT1H"))
+        Assert.Equal(1875, pay("A2"))
+        ' The tax sheet: the year's tax on the regular pay (TaxAll), with the period's OT (TaxPay), and this period's twelfth of
+        ' TaxAll (TaxPeriod); the period's tax (E5) is the twelfth and all the tax the OT adds.
+        Dim tax As DataRow = row("MenuItem30")
+        Assert.Equal("01|01|" & pay("E5"), tax("PayMonth") & "|" & tax("PayPeriod") & "|" & Math.Round(Val(tax("TaxPeriod") & "") + Val(tax("TaxPay") & "") - Val(tax("TaxAll") & ""), 2))
+        Assert.Equal({"A22", "E8"}, Lines(got("MenuItem46"), period).Keys.OrderBy(Function(k) k).ToArray())
+        Dim kt20 = Lines(got("MenuItem73"), period)
+        Assert.Equal(pay("A1") & "|" & pay("A2") & "|" & pay("A0"), seenOf(kt20, "A1") & "|" & seenOf(kt20, "A2") & "|" & seenOf(kt20, "A0"))
+        Assert.Equal(30000, Val(row("MenuItem147")("Salary") & ""))
+        Assert.True(book IsNot Nothing, "no workbook")
+        Using wb As New ClosedXML.Excel.XLWorkbook(book)
+            Dim line = wb.Worksheet(1).RowsUsed().First(Function(r) r.Cell(1).GetString().Contains("E001") OrElse r.Cell(2).GetString().Contains("E001") OrElse r.Cell(3).GetString().Contains("E001"))
+            Assert.Contains(pay("A0"), line.CellsUsed().Select(Function(c) Val(c.GetString())))
+        End Using
+    End Sub
+
+    Private Shared Function seenOf(ByVal seen As Dictionary(Of String, Double), ByVal auto As String) As Double
+        Return If(seen.ContainsKey(auto), seen(auto), Double.NaN)
+    End Function
 
 End Class
