@@ -179,7 +179,9 @@ Public Class PayrollReportTests
         Ui.Run(Sub()
                    Processed(True, Sub(id)
                                        Execute("UPDATE PRT_DataPay SET Chk20 = 1 WHERE PersonID = @p", "@p", id)
-                                       Insert("PRT_Amount", "PersonID", id, "AmountYear", "2026", "AmountMonth", "01", "AmountPeriod", "01", "IncomeAuto", "A10", "AmountMoney", 1500)
+                                       InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "101", "IncomeCode", "X101", "IncomeType", "A",
+                                                     "IncomeNameT", "I101", "IncomeNameE", "I101", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeTypeNum", 1, "IncomeTax", 1)
+                                       Insert("PRT_Amount", "PersonID", id, "AmountYear", "2026", "AmountMonth", "01", "AmountPeriod", "01", "IncomeAuto", "101", "AmountMoney", 1500)
                                        Insert("PRT_TimeSheet", "PersonID", id, "PersonCode", "E001", "TSYear", "2026", "TSMonth", "01", "TSPeriod", "01", "StatusType", "N", "WorkD", 30, "OT1H", 10)
                                    End Sub)
                    period = PeriodLines()
@@ -196,7 +198,8 @@ Public Class PayrollReportTests
                                                   Assert.True(got(name) IsNot Nothing, name & ": no rows reached the report")
                                                   Return got(name).Rows.Cast(Of DataRow)().First(Function(r) r("PersonCode") & "" = "E001")
                                               End Function
-        Assert.Equal({"A10=1500"}, got("MenuItem24").Rows.Cast(Of DataRow)().Select(Function(r) r("IncomeAuto") & "=" & Val(r("AmountMoney") & "")).Distinct().ToArray())
+        Assert.Equal(1500, pay("101"))
+        Assert.Equal({"101=1500"}, got("MenuItem24").Rows.Cast(Of DataRow)().Select(Function(r) r("IncomeAuto") & "=" & Val(r("AmountMoney") & "")).Distinct().ToArray())
         Assert.Equal("30|10", row("MenuItem25")("WorkD") & "|" & row("MenuItem25")("OT1H"))
         Assert.Equal(1875, pay("A2"))
         ' The tax sheet: the year's tax on the regular pay (TaxAll), with the period's OT (TaxPay), and this period's twelfth of
@@ -205,17 +208,13 @@ Public Class PayrollReportTests
         Assert.Equal("01|01|" & pay("E5"), tax("PayMonth") & "|" & tax("PayPeriod") & "|" & Math.Round(Val(tax("TaxPeriod") & "") + Val(tax("TaxPay") & "") - Val(tax("TaxAll") & ""), 2))
         Assert.Equal({"A22", "E8"}, Lines(got("MenuItem46"), period).Keys.OrderBy(Function(k) k).ToArray())
         Dim kt20 = Lines(got("MenuItem73"), period)
-        Assert.Equal(pay("A1") & "|" & pay("A2") & "|" & pay("A0"), seenOf(kt20, "A1") & "|" & seenOf(kt20, "A2") & "|" & seenOf(kt20, "A0"))
+        Assert.Equal(pay("A1") & "|" & pay("A2") & "|" & pay("A0"), kt20("A1") & "|" & kt20("A2") & "|" & kt20("A0"))
         Assert.Equal(30000, Val(row("MenuItem147")("Salary") & ""))
         Assert.True(book IsNot Nothing, "no workbook")
         Using wb As New ClosedXML.Excel.XLWorkbook(book)
-            Dim line = wb.Worksheet(1).RowsUsed().First(Function(r) r.Cell(1).GetString().Contains("E001") OrElse r.Cell(2).GetString().Contains("E001") OrElse r.Cell(3).GetString().Contains("E001"))
+            Dim line = wb.Worksheet(1).RowsUsed().First(Function(r) r.CellsUsed().Any(Function(c) c.GetString().TrimStart("'"c) = "E001"))
             Assert.Contains(pay("A0"), line.CellsUsed().Select(Function(c) Val(c.GetString())))
         End Using
     End Sub
-
-    Private Shared Function seenOf(ByVal seen As Dictionary(Of String, Double), ByVal auto As String) As Double
-        Return If(seen.ContainsKey(auto), seen(auto), Double.NaN)
-    End Function
 
 End Class
