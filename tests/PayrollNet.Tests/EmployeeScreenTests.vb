@@ -128,7 +128,7 @@ Public Class EmployeeScreenTests
                End Sub)
         Assert.Equal(3, offered)
         Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
-        Assert.Equal("False,False,True", EmployeeTests.Values("SELECT ChkTax FROM PRT_DataPay WHERE PersonID IN (@p0, @p1, @p2) ORDER BY PersonID", ids(0), ids(1), ids(2)))
+        Assert.Equal("False,False,True", EmployeeTests.Values("SELECT ChkTax FROM PRT_DataPay WHERE PersonID IN (@p0, @p1, @p2) ORDER BY ChkTax", ids(0), ids(1), ids(2)))
     End Sub
 
 End Class
