@@ -10,6 +10,76 @@ Partial Public Class frmPayback
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
+    ''' Makes the data objects ShowHead and Payback fill (with an empty "Load" list, which CAL reads
+    ''' before anything is shown), lists the company's periods and years and puts the toolbar in its
+    ''' browsing state: CAL, Print and the transfer wait for แก้ไข, as on the transfer screens.
+    ''' </summary>
+    Private Sub frmPayback_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        daLoad = New Mydata(adoConn)
+        dsLoad = New DataSet
+        daPeriod = New Mydata(adoConn)
+        dsPeriod = New DataSet
+        dsLoad.Tables.Add("Load")
+        Me.Dock = DockStyle.Fill
+        ComboPayroll.GetPeriod(dsPeriod, daPeriod)
+        For i As Integer = 0 To dsPeriod.Tables("Period").Rows.Count - 1
+            cmbPeriod.Items.Insert(i, dsPeriod.Tables("Period").Rows(i).Item("SetPeriodPeriod"))
+        Next
+        sqlStr = "select distinct SetPeriodYear from PR_ConfigSetPeriod order by SetPeriodYear "
+        daPeriod.GetDataset(dsPeriod, sqlStr, "Year")
+        For i As Integer = 0 To dsPeriod.Tables("Year").Rows.Count - 1
+            cmbYear.Items.Insert(i, dsPeriod.Tables("Year").Rows(i).Item("SetPeriodYear"))
+        Next
+        ccbSaveDate.Value = Now
+        ccbChangeDate.Value = Now
+        If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+            ToolsBarADEEco(tlbMenubar, mDBType.Edit_Exit)
+        Else
+            ToolsBarADE(tlbMenubar, mDBType.Edit_Exit, CkAdd(425), CkEdit(425), CkDel(425))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' แสดง: takes year, month and period as Payback does and the salary changes saved between
+    ''' วันที่ปรับ and ถึงวันที่, and lists their staff (ShowHead).
+    ''' </summary>
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
+        TYY = Trim(cmbYear.Text)
+        TMM = Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c)
+        TPP = Trim(cmbPeriod.Text).PadLeft(2, "0"c)
+        PeriodDateStart = ccbSaveDate.Value
+        PeriodDateEnd = ccbChangeDate.Value
+        ShowHead()
+    End Sub
+
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
+        Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
+            Case 2
+                Button1.Enabled = True
+                Button2.Enabled = True
+                Button3.Enabled = True
+                Button4.Enabled = True
+                If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+                    ToolsBarADEEco(tlbMenubar, mDBType.Cancel)
+                Else
+                    ToolsBarADE(tlbMenubar, mDBType.Cancel, CkAdd(425), CkEdit(425), CkDel(425))
+                End If
+            Case 5
+                Button1.Enabled = False
+                Button2.Enabled = False
+                Button3.Enabled = False
+                Button4.Enabled = False
+                If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+                    ToolsBarADEEco(tlbMenubar, mDBType.Edit_Exit)
+                Else
+                    ToolsBarADE(tlbMenubar, mDBType.Edit_Exit, CkAdd(425), CkEdit(425), CkDel(425))
+                End If
+            Case 13
+                Me.Close()
+        End Select
+    End Sub
+
+    ''' <summary>
     ''' Shows the payback audit list modally for TYY, TMM and TPP.
     ''' </summary>
     Sub Report()

@@ -303,4 +303,42 @@ Public Class LoanBonusTests
         Assert.Equal(3, d.Rows.Count)
     End Sub
 
+    ' Job 25. Two monthly employees (one pay period a month, 30 days for salary and overtime) whose salaries were raised, saved on 5 March 2026
+    ' (20,000 to 22,000 and 30,000 to 31,500), with time sheets for January and February: payback for March
+    ' period 01 from its menu item pays back the two earlier periods' difference, 4,000 and 3,000.
+    <Fact>
+    Public Sub Payback_of_two_raises_covers_the_earlier_periods()
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each p In {({"E001", 20000, 22000}), ({"E002", 30000, 31500})}
+                       Dim id As Integer = SeedEmployee(p(0), p(1))
+                       Insert("PNT_ChangeSalary", "PersonID", id, "OldSalary", p(1), "NewSalary", p(2), "Savedate", New Date(2026, 3, 5))
+                       For month As Integer = 1 To 2
+                           InsertSetting("PRT_TimeSheet", "PersonID", id, "TSYear", "2026", "TSMonth", "0" & month, "TSPeriod", "01")
+                       Next
+                   Next
+                   Execute("UPDATE PRT_DataPay SET MonthProcessOT = 30")
+                   Checked(Sub()
+                               m.MenuItem425.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmPayback = m.MdiChildren.OfType(Of frmPayback)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 2
+                               f.cmbPeriod.Text = "01"
+                               f.ccbSaveDate.Value = New Date(2026, 3, 1)
+                               f.ccbChangeDate.Value = New Date(2026, 3, 31)
+                               f.btnShow.PerformClick()
+                               rows = f.GridEX2.RowCount
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.txtRate.Text = "0"
+                               f.Button1.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(2, rows)
+        Dim t As DataTable = Query("SELECT Payback_Period, Payback_Basic_Income, Payback_Total FROM PRT_TmpPayback ORDER BY Personid")
+        Assert.Equal({2.0, 4000.0, 4000.0, 2.0, 3000.0, 3000.0}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) CDbl(v))).ToArray())
+    End Sub
+
 End Class
