@@ -156,13 +156,8 @@ Partial Public Class frmEvp_Tscore
                     dr("FnameT") = grd_Detail.GetValue("FnameT") & ""
                     dr("LnameT") = grd_Detail.GetValue("LnameT") & ""
                     dr("Finalpoint") = grd_Detail.GetValue("Finalpoint") & ""
-
+                    dr("FinalpointEVP") = Format(grd_Detail.GetValue("Finalpoint"), "#.00")
                     dr("mev_id") = grd_Detail.GetValue("mev_id") & ""
-                    If setupPR = "mission" Or setupPR = "sus" Then
-                        dr("Memo_Grade") = grd_Detail.GetValue("Memo_") & ""
-                    Else
-                        dr("Memo_Grade") = grd_Detail.GetValue("Memo_Grade") & ""
-                    End If
                     dr("Memo_") = grd_Detail.GetValue("Memo_") & ""
 
                     ds.Tables("Getscore").Rows.Add(dr)

@@ -71,7 +71,7 @@ Partial Public Class frmEvp_Tscore
             End If
         End If
         If rdbScore.Checked = True Then
-            sqlStr = "SELECT  Finalpoint as ck1,Finalpoint as ck2,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT, PNT_Person.LnameT,PNT_Person.PersonID,EVP_MainEvolution.FinalpointEVP,EVP_MainEvolution.mev_id,EVP_MainEvolution.Grade_Name,0.00 as T_Score,Memo_ " & _
+            sqlStr = "SELECT  Finalpoint,Finalpoint as ck2,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT, PNT_Person.LnameT,PNT_Person.PersonID,EVP_MainEvolution.FinalpointEVP,EVP_MainEvolution.mev_id,EVP_MainEvolution.Grade_Name,0.00 as T_Score,'' as UseGrade,Memo_ " & _
             "   FROM  PNM_Cmb1 INNER JOIN PNT_Person ON PNM_Cmb1.Cmb1ID = PNT_Person.Cmb1ID INNER JOIN PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID INNER JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID INNER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID INNER JOIN PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID INNER JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN EVP_MainEvolution ON PNT_Person.PersonID = EVP_MainEvolution.PersonID "
             sqlStr = sqlStr & sqlwhere & wh & " and (ckSave  = 1 and  cksave is not null)  order by PNT_Person.PersonCode "
 
