@@ -3,6 +3,69 @@ Option Compare Text
 Partial Public Class frmCheckPromotion
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' Makes the data objects the handlers read and fills the years (the company's pay years, this
+    ''' year first chosen), the group labels and the employees of the range pickers. Only ออก works
+    ''' until แสดง has listed the check.
+    ''' </summary>
+    Private Sub frmCheckPromotion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn)
+        ds = New DataSet
+        Me.Dock = DockStyle.Fill
+        da.GetDataset(ds, "select distinct SetPeriodYear from PR_ConfigSetPeriod order by SetPeriodYear ", "Year")
+        For i As Integer = 0 To ds.Tables("Year").Rows.Count - 1
+            cmbYear.Items.Insert(i, ds.Tables("Year").Rows(i).Item("SetPeriodYear"))
+        Next
+        cmbYear.Text = Now.Year.ToString
+        ComboPayroll.GetLabelGroup(ds, da)
+        cmbGroup2.SetDataBinding(ds, "LabelGroup")
+        da.GetDataset(ds, "select PersonID,PersonCode,FnameT,LnameT from PNT_Person where " & WhereUser & WhereCompany & WherePersonStatus1 & WhereChkDelete1 & " order by Pnt_Person.Personcode", "Person")
+        cmbPerson11.SetDataBinding(ds, "Person")
+        cmbPerson22.SetDataBinding(ds, "Person")
+        ToolsBarADE(tlbMenubar, mDBType.United, CkAdd(190), CkEdit(190), CkDel(190))
+    End Sub
+
+    ''' <summary>
+    ''' แสดง: lists the check for the year with the company's two evaluation rounds (PRM_SetPeriodEva,
+    ''' July to December and January to June when none is saved), as the approval screen reads them,
+    ''' and opens the list and the save.
+    ''' </summary>
+    Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
+        If Trim(cmbYear.Text) = "" Or Not IsNumeric(cmbYear.Text) Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + "  " + Tmsg.ปี + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        TYY = Trim(cmbYear.Text)
+        Try
+            ds.Tables("SetPeriodEva").Clear()
+        Catch ex As Exception
+        End Try
+        da.GetDataset(ds, "select * from PRM_SetPeriodEva where CompanyID =" & CompanyID, "SetPeriodEva")
+        If ds.Tables("SetPeriodEva").Rows.Count <> 0 Then
+            With ds.Tables("SetPeriodEva").Rows(0)
+                C_CalmainPromotion(.Item("StartMonthP1") & "", .Item("EndMonthP1") & "", .Item("StartMonthP2") & "", .Item("EndMonthP2") & "")
+            End With
+        Else
+            C_CalmainPromotion("07", "12", "01", "06")
+        End If
+        GroupBox2.Enabled = True
+        ToolsBarADE(tlbMenubar, mDBType.Add, CkAdd(190), CkEdit(190), CkDel(190))
+    End Sub
+
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
+        Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
+            Case 4
+                SaveData()
+                ToolsBarADE(tlbMenubar, mDBType.United, CkAdd(190), CkEdit(190), CkDel(190))
+            Case 5
+                ds.Tables("EvaData").Clear()
+                GroupBox2.Enabled = False
+                ToolsBarADE(tlbMenubar, mDBType.United, CkAdd(190), CkEdit(190), CkDel(190))
+            Case 13
+                Me.Close()
+        End Select
+    End Sub
+
     Public Sub SaveData()
         Dim cnt As Long() = New Long(2) {}
         Dim Timy As String

@@ -306,6 +306,7 @@ ifx1:
         sqlStr &= " FROM  PNT_Person LEFT OUTER JOIN  PNT_PersonDetail ON  PNT_Person.PersonID =  PNT_PersonDetail.PersonID  LEFT OUTER JOIN   PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID LEFT OUTER JOIN     PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN       PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN     PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN      PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN     PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT OUTER JOIN      PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID RIGHT OUTER JOIN      PRT_EvaCheck ON PNT_Person.PersonID = PRT_EvaCheck.PersonID "
         sqlStr &= " Where EvaYear = '" & Replace(cmbYear.Text, "'", "''") & "' and PRT_EvaCheck.CompanyID =" & CompanyID
 
+        objData.GetDataset(dsData, sqlStr, "PRT_EvaCheck")
         oReport.Database.Tables("PRT_EvaCheck").SetDataSource(dsData.Tables("PRT_EvaCheck"))
 
 

@@ -374,4 +374,34 @@ Public Class LoanBonusTests
         Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
+    ' Job 24. The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง lists
+    ' both with those grades under the last two years, บันทึก stores the check of 2026. (The promotion rule itself,
+    ' CalForPromotion, is not in this source: the note stays empty.)
+    <Fact>
+    Public Sub Promotion_check_lists_the_grades_of_the_last_years_and_is_saved()
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each p In {({"E001", "A", "B"}), ({"E002", "BA", "C"})}
+                       Dim id As Integer = SeedEmployee(p(0), 20000)
+                       Insert("PRT_Gradekubota", "PersonID", id, "Grade", p(1), "GradeYear", "2024", "CompanyID", 1)
+                       Insert("PRT_Gradekubota", "PersonID", id, "Grade", p(2), "GradeYear", "2025", "CompanyID", 1)
+                   Next
+                   Checked(Sub()
+                               m.MenuItem415.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmCheckPromotion = m.MdiChildren.OfType(Of frmCheckPromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.chkAll.Checked = True
+                               f.btnShow.PerformClick()
+                               rows = f.GridEX1.RowCount
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(2, rows)
+        Dim t As DataTable = Query("SELECT EvaYear, y4, y5 FROM PRT_EvaCheck ORDER BY PersonID")
+        Assert.Equal({"2026", "A", "B", "2026", "BA", "C"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
+    End Sub
+
 End Class
