@@ -247,6 +247,46 @@ Partial Public Class frmApprovePromotion
 
 #End Region
 
+    ''' <summary>
+    ''' Makes the data objects the handlers read and fills the years (the company's pay years, this
+    ''' year first chosen), round 1, today's dates for the transfer and salary history, the group
+    ''' labels and the employees of the range pickers, as the promotion check beside it does. Only ออก
+    ''' works until แสดง has listed the approval.
+    ''' </summary>
+    Private Sub frmApprovePromotion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        da = New Mydata(adoConn)
+        ds = New DataSet
+        Me.Dock = DockStyle.Fill
+        da.GetDataset(ds, "select distinct SetPeriodYear from PR_ConfigSetPeriod order by SetPeriodYear ", "Year")
+        For i As Integer = 0 To ds.Tables("Year").Rows.Count - 1
+            cmbYear.Items.Insert(i, ds.Tables("Year").Rows(i).Item("SetPeriodYear"))
+        Next
+        cmbYear.Text = Now.Year.ToString
+        ComboBox1.SelectedIndex = 0
+        ccbChangeDate.Value = Now
+        ccbSaveDate.Value = Now
+        ComboPayroll.GetLabelGroup(ds, da)
+        cmbGroup2.SetDataBinding(ds, "LabelGroup")
+        da.GetDataset(ds, "select PersonID,PersonCode,FnameT,LnameT from PNT_Person where " & WhereUser & WhereCompany & WherePersonStatus1 & WhereChkDelete1 & " order by Pnt_Person.Personcode", "Person")
+        cmbPerson11.SetDataBinding(ds, "Person")
+        cmbPerson22.SetDataBinding(ds, "Person")
+        ModuleToolBar.ToolsBarADE(tlbMenubar, mDBType.United, CkAdd(190), CkEdit(190), CkDel(190))
+    End Sub
+
+    Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
+        Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
+            Case 4
+                SaveData()
+                ModuleToolBar.ToolsBarADE(tlbMenubar, mDBType.United, CkAdd(190), CkEdit(190), CkDel(190))
+            Case 5
+                ds.Tables("EvaData").Clear()
+                GroupBox2.Enabled = False
+                ModuleToolBar.ToolsBarADE(tlbMenubar, mDBType.United, CkAdd(190), CkEdit(190), CkDel(190))
+            Case 13
+                Me.Close()
+        End Select
+    End Sub
+
     Private Sub btnShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnShow.Click
         GetdataPeriodPromotion()
         ' The group box is enabled only after data is loaded.

@@ -500,7 +500,7 @@ Public Module Translator
         Return k < toks.Count AndAlso toks(k).Kind = TokKind.Op AndAlso "+-*/%||".Contains(toks(k).T)
     End Function
 
-    ' f(...) >= '5' where f gives a number: T-SQL converts the text to the number, SQLite would not.
+    ' f(...) >= '5' (or BETWEEN '1' AND '6') where f gives a number: T-SQL converts the text to the number, SQLite would not.
     Private ReadOnly NumberFunctions As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase) From {
         "date2", "tsql_datediff", "tsql_datepart", "year", "month", "day", "tsql_len", "charindex", "count", "sum", "abs"}
     Private ReadOnly Comparisons As New HashSet(Of String) From {"=", "<", ">", "<=", ">=", "<>", "!="}
@@ -509,7 +509,8 @@ Public Module Translator
         For i = 2 To toks.Count - 1
             Dim t = toks(i)
             Dim v As Double
-            If t.Kind <> TokKind.Str OrElse Not Comparisons.Contains(toks(i - 1).T) OrElse toks(i - 2).T <> ")" Then Continue For
+            Dim between = toks(i - 1).U = "BETWEEN"
+            If t.Kind <> TokKind.Str OrElse Not (Comparisons.Contains(toks(i - 1).T) OrElse between) OrElse toks(i - 2).T <> ")" Then Continue For
             Dim inner = t.T.Substring(1, t.T.Length - 2).Trim()
             If Not Double.TryParse(inner, Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, v) Then Continue For
             Dim d = 0
@@ -518,7 +519,14 @@ Public Module Translator
                 If toks(k).T = "(" Then
                     d -= 1
                     If d = 0 Then
-                        If NumberFunctions.Contains(toks(k - 1).T) Then toks(i) = New Tok(TokKind.Num, inner)
+                        If NumberFunctions.Contains(toks(k - 1).T) Then
+                            toks(i) = New Tok(TokKind.Num, inner)
+                            Dim upper As Double
+                            If between AndAlso i + 2 < toks.Count AndAlso toks(i + 1).U = "AND" AndAlso toks(i + 2).Kind = TokKind.Str AndAlso
+                               Double.TryParse(toks(i + 2).T.Trim("'"c).Trim(), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, upper) Then
+                                toks(i + 2) = New Tok(TokKind.Num, toks(i + 2).T.Trim("'"c).Trim())
+                            End If
+                        End If
                         Exit For
                     End If
                 End If

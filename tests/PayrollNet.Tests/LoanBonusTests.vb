@@ -404,4 +404,34 @@ Public Class LoanBonusTests
         Assert.Equal({"2026", "A", "B", "2026", "BA", "C"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
+    ' Job 24, approval (MenuItem417). An employee at level S1 (start in January, round 2) whose 2026 check says
+    ' "if this year B or BA or A" and whose 2026 grade is B: แสดง proposes S2 and 22,000 (110 %), บันทึก stores the
+    ' approval.
+    <Fact>
+    Public Sub Promotion_approval_proposes_the_next_level_and_is_saved()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
+                   Insert("PNM_Level", "LevelCode", "S2", "LevelE", "S2", "LevelT", "S2")
+                   id = SeedEmployee("E001", 20000)
+                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level WHERE LevelE = 'S1')")
+                   Insert("PRT_Gradekubota", "PersonID", id, "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
+                   Insert("PRT_EvaCheck", "EvaYear", "2026", "NumberEva", 1, "PersonID", id, "LevelName", "S1", "CompanyID", 1, "Group_", "F",
+                          "ForPromotion", "Consider level up at Feb-2026 , if this year B or BA or A")
+                   Checked(Sub()
+                               m.MenuItem417.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmApprovePromotion = m.MdiChildren.OfType(Of frmApprovePromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.ComboBox1.SelectedIndex = 1
+                               f.btnShow.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim a As DataRow = Query("SELECT * FROM PRT_EvaApprove WHERE PersonID = @p", "@p", id).Rows(0)
+        Assert.Equal({"S2", "22000", "2"}, {a("LevelNewName") & "", a("NewSalaryRound") & "", a("NumberEva") & ""})
+    End Sub
+
 End Class
