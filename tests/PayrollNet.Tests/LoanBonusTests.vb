@@ -303,4 +303,135 @@ Public Class LoanBonusTests
         Assert.Equal(3, d.Rows.Count)
     End Sub
 
+    ' Job 25. Two monthly employees (one pay period a month, 30 days for salary and overtime) whose salaries were raised, saved on 5 March 2026
+    ' (20,000 to 22,000 and 30,000 to 31,500), with time sheets for January and February: payback for March
+    ' period 01 from its menu item pays back the two earlier periods' difference, 4,000 and 3,000.
+    <Fact>
+    Public Sub Payback_of_two_raises_covers_the_earlier_periods()
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each p In {({"E001", 20000, 22000}), ({"E002", 30000, 31500})}
+                       Dim id As Integer = SeedEmployee(p(0), p(1))
+                       Insert("PNT_ChangeSalary", "PersonID", id, "OldSalary", p(1), "NewSalary", p(2), "Savedate", New Date(2026, 3, 5))
+                       For month As Integer = 1 To 2
+                           InsertSetting("PRT_TimeSheet", "PersonID", id, "TSYear", "2026", "TSMonth", "0" & month, "TSPeriod", "01")
+                       Next
+                   Next
+                   Execute("UPDATE PRT_DataPay SET MonthProcessOT = 30")
+                   Checked(Sub()
+                               m.MenuItem425.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmPayback = m.MdiChildren.OfType(Of frmPayback)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 2
+                               f.cmbPeriod.Text = "01"
+                               f.ccbSaveDate.Value = New Date(2026, 3, 1)
+                               f.ccbChangeDate.Value = New Date(2026, 3, 31)
+                               f.btnShow.PerformClick()
+                               rows = f.GridEX2.RowCount
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.txtRate.Text = "0"
+                               f.Button1.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(2, rows)
+        Dim t As DataTable = Query("SELECT Payback_Period, Payback_Basic_Income, Payback_Total FROM PRT_TmpPayback ORDER BY Personid")
+        Assert.Equal({2.0, 4000.0, 4000.0, 2.0, 3000.0, 3000.0}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) CDbl(v))).ToArray())
+    End Sub
+
+    ' Job 23. Evaluation grades in score mode (MenuItem235) for two employees with 85 and 60 points: >> moves both
+    ' scores to the chosen list, the grades are calculated on the points and saved on each evaluation.
+    <Fact>
+    Public Sub Evaluation_scores_of_two_employees_are_moved_all_graded_and_saved()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("Evm_Year", "yea_id", 2026)
+                   Insert("Evm_Month", "mon_id", 3)
+                   Insert("Evm_setevolution", "set_id", 1, "set_name", "รอบแรก", "DateF", New Date(2026, 1, 1), "DateE", New Date(2026, 3, 31))
+                   For Each p In {({"E001", 1, 85}), ({"E002", 2, 60})}
+                       Insert("EVP_mainevolution", "PersonID", SeedEmployee(p(0), 20000), "mev_id", p(1), "mev_no", "1", "yea_id", 2026, "mon_id", 3, "set_id", 1, "Finalpoint", p(2), "ckSave", False)
+                   Next
+                   Checked(Sub()
+                               WhenShown(Of frmEvp_Tscore)(Sub(f)
+                                                               f.rdbScore.Checked = True
+                                                               For Each c In {f.mccMonth, f.mccEvolution, f.mccMev_No, f.mccYear}
+                                                                   Dim combo As ComboBox = c.Controls.OfType(Of ComboBox)().Single()
+                                                                   combo.SelectedIndex = 0
+                                                                   Raise(combo, "OnDropDownClosed", EventArgs.Empty)
+                                                               Next
+                                                               f.Button2.PerformClick()
+                                                               f.Button5.PerformClick()
+                                                               f.btnCalT_Score.PerformClick()
+                                                               f.Button6.PerformClick()
+                                                               f.Close()
+                                                           End Sub)
+                               m.MenuItem235.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim t As DataTable = Query("SELECT Grade_Name, FinalPointEVP, ckSave FROM EVP_MainEvolution ORDER BY mev_id")
+        Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
+    End Sub
+
+    ' Job 24. The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง lists
+    ' both with those grades under the last two years, บันทึก stores the check of 2026. (The promotion rule itself,
+    ' CalForPromotion, is not in this source: the note stays empty.)
+    <Fact>
+    Public Sub Promotion_check_lists_the_grades_of_the_last_years_and_is_saved()
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each p In {({"E001", "A", "B"}), ({"E002", "BA", "C"})}
+                       Dim id As Integer = SeedEmployee(p(0), 20000)
+                       Insert("PRT_Gradekubota", "PersonID", id, "Grade", p(1), "GradeYear", "2024", "CompanyID", 1)
+                       Insert("PRT_Gradekubota", "PersonID", id, "Grade", p(2), "GradeYear", "2025", "CompanyID", 1)
+                   Next
+                   Checked(Sub()
+                               m.MenuItem415.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmCheckPromotion = m.MdiChildren.OfType(Of frmCheckPromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.chkAll.Checked = True
+                               f.btnShow.PerformClick()
+                               rows = f.GridEX1.RowCount
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(2, rows)
+        Dim t As DataTable = Query("SELECT EvaYear, y4, y5 FROM PRT_EvaCheck ORDER BY PersonID")
+        Assert.Equal({"2026", "A", "B", "2026", "BA", "C"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
+    End Sub
+
+    ' Job 24, approval (MenuItem417). An employee at level S1 (start in January, round 2) whose 2026 check says
+    ' "if this year B or BA or A" and whose 2026 grade is B: แสดง proposes S2 and 22,000 (110 %), บันทึก stores the
+    ' approval.
+    <Fact>
+    Public Sub Promotion_approval_proposes_the_next_level_and_is_saved()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
+                   Insert("PNM_Level", "LevelCode", "S2", "LevelE", "S2", "LevelT", "S2")
+                   id = SeedEmployee("E001", 20000)
+                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level WHERE LevelE = 'S1')")
+                   Insert("PRT_Gradekubota", "PersonID", id, "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
+                   Insert("PRT_EvaCheck", "EvaYear", "2026", "NumberEva", 1, "PersonID", id, "LevelName", "S1", "CompanyID", 1, "Group_", "F",
+                          "ForPromotion", "Consider level up at Feb-2026 , if this year B or BA or A")
+                   Checked(Sub()
+                               m.MenuItem417.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmApprovePromotion = m.MdiChildren.OfType(Of frmApprovePromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.ComboBox1.SelectedIndex = 1
+                               f.btnShow.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim a As DataRow = Query("SELECT * FROM PRT_EvaApprove WHERE PersonID = @p", "@p", id).Rows(0)
+        Assert.Equal({"S2", "22000", "2"}, {a("LevelNewName") & "", a("NewSalaryRound") & "", a("NumberEva") & ""})
+    End Sub
+
 End Class
