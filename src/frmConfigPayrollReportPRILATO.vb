@@ -11,6 +11,9 @@ Partial Public Class frmConfigPayrollReportPRILATO
     Dim ndr() As DataRow
     Dim ds As New DataSet
     Dim da As New Mydata(adoConn)
+    Dim daConfig As New Mydata(adoConn)
+    Dim IncomeAuto, IncomeAutoE As String
+    Dim CountList As Integer
 
     ''' <summary>
     ''' As frmConfigPayrollReport's Load: the first report type, paper and line count, the chosen
@@ -34,11 +37,240 @@ Partial Public Class frmConfigPayrollReportPRILATO
         GridEX2.SetDataBinding(ds, "Write")
         ColName = "11"
         GetIncome()
-        Dim dtConfig As DataTable = Module1.QueryTable("select * from PRT_ConfigPayrollReport where CompanyID = @CompanyID", "@CompanyID", CompanyID)
-        If dtConfig IsNot Nothing Then
-            dtConfig.TableName = "Config"
-            ds.Merge(dtConfig)
+        GetConfig()
+    End Sub
+
+    ''' <summary>
+    ''' Reloads the company's saved layouts into Config through daConfig, whose Update then saves or
+    ''' deletes them, as frmConfigPayrollReport's GetConfig.
+    ''' </summary>
+    Private Sub GetConfig()
+        Try
+            ds.Tables("Config").Clear()
+        Catch ex As Exception
+        End Try
+        sql = "select * from PRT_ConfigPayrollReport where CompanyID = " & CompanyID
+        daConfig.GetDataset(ds, sql, "Config")
+    End Sub
+
+    ''' <summary>
+    ''' Choosing a column shows its saved items. As ShowData labels them, RadioButton1 to 20 are
+    ''' Column11 to Column120, RadioButton40 down to 21 are Column21 to Column220, and RadioButton41
+    ''' to 97 are Column41 to Column97.
+    ''' </summary>
+    Private Sub RadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged, RadioButton3.CheckedChanged, RadioButton4.CheckedChanged, RadioButton5.CheckedChanged, RadioButton6.CheckedChanged, RadioButton7.CheckedChanged, RadioButton8.CheckedChanged, _
+        RadioButton9.CheckedChanged, RadioButton10.CheckedChanged, RadioButton11.CheckedChanged, RadioButton12.CheckedChanged, RadioButton13.CheckedChanged, RadioButton14.CheckedChanged, RadioButton15.CheckedChanged, RadioButton16.CheckedChanged, _
+        RadioButton17.CheckedChanged, RadioButton18.CheckedChanged, RadioButton19.CheckedChanged, RadioButton20.CheckedChanged, RadioButton21.CheckedChanged, RadioButton22.CheckedChanged, RadioButton23.CheckedChanged, RadioButton24.CheckedChanged, _
+        RadioButton25.CheckedChanged, RadioButton26.CheckedChanged, RadioButton27.CheckedChanged, RadioButton28.CheckedChanged, RadioButton29.CheckedChanged, RadioButton30.CheckedChanged, RadioButton31.CheckedChanged, RadioButton32.CheckedChanged, _
+        RadioButton33.CheckedChanged, RadioButton34.CheckedChanged, RadioButton35.CheckedChanged, RadioButton36.CheckedChanged, RadioButton37.CheckedChanged, RadioButton38.CheckedChanged, RadioButton39.CheckedChanged, RadioButton40.CheckedChanged, _
+        RadioButton41.CheckedChanged, RadioButton42.CheckedChanged, RadioButton43.CheckedChanged, RadioButton44.CheckedChanged, RadioButton45.CheckedChanged, RadioButton46.CheckedChanged, RadioButton47.CheckedChanged, RadioButton48.CheckedChanged, _
+        RadioButton49.CheckedChanged, RadioButton50.CheckedChanged, RadioButton51.CheckedChanged, RadioButton52.CheckedChanged, RadioButton53.CheckedChanged, RadioButton54.CheckedChanged, RadioButton55.CheckedChanged, RadioButton56.CheckedChanged, _
+        RadioButton57.CheckedChanged, RadioButton58.CheckedChanged, RadioButton59.CheckedChanged, RadioButton60.CheckedChanged, RadioButton61.CheckedChanged, RadioButton62.CheckedChanged, RadioButton63.CheckedChanged, RadioButton64.CheckedChanged, _
+        RadioButton65.CheckedChanged, RadioButton66.CheckedChanged, RadioButton67.CheckedChanged, RadioButton68.CheckedChanged, RadioButton69.CheckedChanged, RadioButton70.CheckedChanged, RadioButton71.CheckedChanged, RadioButton72.CheckedChanged, _
+        RadioButton73.CheckedChanged, RadioButton74.CheckedChanged, RadioButton75.CheckedChanged, RadioButton76.CheckedChanged, RadioButton77.CheckedChanged, RadioButton78.CheckedChanged, RadioButton79.CheckedChanged, RadioButton80.CheckedChanged, _
+        RadioButton81.CheckedChanged, RadioButton82.CheckedChanged, RadioButton83.CheckedChanged, RadioButton84.CheckedChanged, RadioButton85.CheckedChanged, RadioButton86.CheckedChanged, RadioButton87.CheckedChanged, RadioButton88.CheckedChanged, _
+        RadioButton89.CheckedChanged, RadioButton90.CheckedChanged, RadioButton91.CheckedChanged, RadioButton92.CheckedChanged, RadioButton93.CheckedChanged, RadioButton94.CheckedChanged, RadioButton95.CheckedChanged, RadioButton96.CheckedChanged, _
+        RadioButton97.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        Dim n As Integer = Val(CType(sender, RadioButton).Name.Substring(11))
+        If n <= 20 Then
+            ColName = "1" & n
+        ElseIf n <= 40 Then
+            ColName = "2" & (41 - n)
+        Else
+            ColName = CStr(n)
         End If
+        ShowData()
+    End Sub
+
+    ''' <summary>
+    ''' Moves the current available item into the chosen list, as frmConfigPayrollReport's SelectRow:
+    ''' an item already chosen is refused, and outside edition 3 a column takes at most 32 items.
+    ''' </summary>
+    Private Sub SelectRow()
+        If GridEX1.RowCount = 0 Then Exit Sub
+        ndr = ds.Tables("Write").Select("IncomeAuto='" & GridEX1.GetValue("IncomeAuto") & "'")
+        If ndr.Length <> 0 Then
+            MessageBox.Show(IIf(Lang = "E", "List has already been selected", "รายการนี้ได้ถูกเลือกแล้ว"), IIf(Lang = "E", "Result", "ผลการทำงาน"))
+            Return
+        End If
+        If Module_Eco.Ck_TypeProgram_Eco <> 3 AndAlso CountList > 32 Then
+            MsgBox(IIf(Lang = "E", "List Over 32", "จำนวนรายการเกิน 32 รายการ"))
+            Return
+        End If
+        dr = ds.Tables("Write").NewRow
+        dr("IncomeAuto") = GridEX1.GetValue("IncomeAuto")
+        dr(IIf(Lang = "E", "IncomeNameE", "IncomeNameT")) = GridEX1.GetValue(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"))
+        dr("IncomeType") = GridEX1.GetValue("IncomeType")
+        ds.Tables("Write").Rows.Add(dr)
+        txtColumnNameT.Text = GridEX1.GetValue("IncomeNameT") & ""
+        txtColumnNameE.Text = GridEX1.GetValue("IncomeNameE") & ""
+        CountList += 1
+        GridEX1.Delete()
+    End Sub
+
+    ''' <summary>
+    ''' Moves every available item into the chosen list; the limit is tested once for all of them.
+    ''' </summary>
+    Private Sub SelectAllRow()
+        If Module_Eco.Ck_TypeProgram_Eco <> 3 AndAlso CountList + GridEX1.RowCount > 32 Then
+            MsgBox(IIf(Lang = "E", "List Over 32", "จำนวนรายการเกิน 32 รายการ"))
+            Return
+        End If
+        Dim n As Integer = GridEX1.RowCount
+        For j As Integer = 1 To n
+            GridEX1.MoveFirst()
+            If ds.Tables("Write").Select("IncomeAuto='" & GridEX1.GetValue("IncomeAuto") & "'").Length <> 0 Then GridEX1.Delete() Else SelectRow()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves the current chosen item back to the available list; an item that list still holds is
+    ''' only taken off the chosen one.
+    ''' </summary>
+    Private Sub ReturnRow()
+        If GridEX2.RowCount = 0 Then Exit Sub
+        ndr = ds.Tables("Income").Select("IncomeAuto='" & GridEX2.GetValue("IncomeAuto") & "'")
+        If ndr.Length = 0 Then
+            dr = ds.Tables("Income").NewRow()
+            dr("IncomeAuto") = GridEX2.GetValue("IncomeAuto")
+            dr(IIf(Lang = "E", "IncomeNameE", "IncomeNameT")) = GridEX2.GetValue(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"))
+            dr("IncomeType") = GridEX2.GetValue("IncomeType")
+            ds.Tables("Income").Rows.Add(dr)
+        End If
+        GridEX2.Delete()
+        CountList -= 1
+    End Sub
+
+    ''' <summary>
+    ''' Moves every chosen item back to the available list.
+    ''' </summary>
+    Private Sub ReturnAllRow()
+        GridEX2.MoveFirst()
+        While GridEX2.RowCount > 0
+            ReturnRow()
+        End While
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        SelectRow()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        SelectAllRow()
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ReturnAllRow()
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        ReturnRow()
+    End Sub
+
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
+        SelectRow()
+    End Sub
+
+    ''' <summary>
+    ''' The chosen items as quoted lists split by type, as frmConfigPayrollReport's GetIncomeAuto:
+    ''' deductions (E) in IncomeAutoE, the rest in IncomeAuto.
+    ''' </summary>
+    Private Sub GetIncomeAuto()
+        IncomeAuto = ""
+        IncomeAutoE = ""
+        For Each r As DataRow In ds.Tables("Write").Rows
+            If r.RowState = DataRowState.Deleted Then Continue For
+            If r("IncomeType") & "" = "E" Then
+                IncomeAutoE = IncomeAutoE & ",'" & r("IncomeAuto") & "'"
+            Else
+                IncomeAuto = IncomeAuto & ",'" & r("IncomeAuto") & "'"
+            End If
+        Next
+        If IncomeAuto <> "" Then IncomeAuto = IncomeAuto.Substring(1)
+        If IncomeAutoE <> "" Then IncomeAutoE = IncomeAutoE.Substring(1)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the report's names, type, paper, line count and the chosen column's names and items, as
+    ''' frmConfigPayrollReport's AddData and UpdateData: a new row for a new code, else its row.
+    ''' </summary>
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        GetConfig()
+        GetIncomeAuto()
+        Try
+            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+            If ndr.Length = 0 Then
+                dr = ds.Tables("Config").NewRow()
+                dr("ReportCode") = txtReportCode.Text
+                ds.Tables("Config").Rows.Add(dr)
+            Else
+                dr = ndr(0)
+            End If
+            dr("ReportNameT") = txtReportNameT.Text
+            dr("ReportNameE") = txtReportNameE.Text
+            dr("ReportType") = ComboBox1.SelectedIndex
+            dr("PeperType") = ComboBox2.SelectedIndex
+            dr("nLine") = ComboBox3.SelectedIndex
+            dr("Column" & ColName & "NameT") = txtColumnNameT.Text
+            dr("Column" & ColName & "NameE") = txtColumnNameE.Text
+            dr("Column" & ColName & "Field") = IncomeAuto
+            dr("Column" & ColName & "FieldE") = IncomeAutoE
+            dr("CompanyID") = CompanyID
+            Me.BindingContext(ds, "Config").EndCurrentEdit()
+            daConfig.Update(ds, "Config")
+            App.msgBoxNew.msgSaveComplete()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            App.msgBoxNew.msgSaveUnComplete()
+        End Try
+    End Sub
+
+    Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Picks a saved code in frmReportCode, as frmConfigPayrollReport's Button7, and shows it.
+    ''' </summary>
+    Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
+        Dim frm As New frmReportCode
+        ReportType = "0"
+        frm.ShowDialog()
+        txtReportCode.Text = ReportCode
+        ShowData()
+    End Sub
+
+    ''' <summary>
+    ''' Deletes the report's layout after the question and the password, as frmConfigPayrollReport's
+    ''' Button8.
+    ''' </summary>
+    Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
+        If MsgBox(IIf(Lang = "E", "Do you want Delete Report ? ", "ต้องการลบรายงาน ? "), MsgBoxStyle.YesNo, IIf(Lang = "E", "Alert", "คำเตือน")) = MsgBoxResult.No Then Exit Sub
+        ChkForm = "DeleteReport"
+        Dim frm As New frmInputPWS
+        frm.ShowDialog()
+        If ChkPass = False Then Exit Sub
+        GetConfig()
+        Try
+            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+            ndr(0).Delete()
+            daConfig.Update(ds, "Config")
+            msgBoxNew.msgDeleteComplete()
+            txtReportCode.Text = ""
+            txtReportNameT.Text = ""
+            txtReportNameE.Text = ""
+            txtColumnNameT.Text = ""
+            txtColumnNameE.Text = ""
+            ds.Tables("Write").Clear()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            msgBoxNew.msgDoNotDelete()
+        End Try
+    End Sub
+
+    Private Sub txtReportCode_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtReportCode.LostFocus
+        ShowData()
     End Sub
 
     ''' <summary>

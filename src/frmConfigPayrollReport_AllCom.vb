@@ -11,6 +11,8 @@ Partial Public Class frmConfigPayrollReport_AllCom
     Dim ColumnName As String
     Dim IncomeAuto As String
     Dim CountList As Integer
+    Dim ColName, IncomeAutoE As String
+    Dim dr As DataRow
 
     Public chkAllcom As Boolean
 
@@ -470,9 +472,222 @@ Partial Public Class frmConfigPayrollReport_AllCom
         GridEX1.SetDataBinding(ds, "Income")
     End Sub
 
-    ' ShowData's code is not in this source, nor is this screen's set-up (a Load that makes ds, da and
-    ' daConfig, the Write table, and a ColName set by the column buttons), so which column it shows
-    ' and where its items go cannot be told.
+    ''' <summary>
+    ''' Choosing a column shows its saved items, as in frmConfigPayrollReport: RadioButton1 to 20 are
+    ''' Column11 to Column120, RadioButton40 down to 21 are Column21 to Column220.
+    ''' </summary>
+    Private Sub RadioButton_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged, RadioButton2.CheckedChanged, RadioButton3.CheckedChanged, RadioButton4.CheckedChanged, RadioButton5.CheckedChanged, RadioButton6.CheckedChanged, RadioButton7.CheckedChanged, RadioButton8.CheckedChanged, _
+        RadioButton9.CheckedChanged, RadioButton10.CheckedChanged, RadioButton11.CheckedChanged, RadioButton12.CheckedChanged, RadioButton13.CheckedChanged, RadioButton14.CheckedChanged, RadioButton15.CheckedChanged, RadioButton16.CheckedChanged, _
+        RadioButton17.CheckedChanged, RadioButton18.CheckedChanged, RadioButton19.CheckedChanged, RadioButton20.CheckedChanged, RadioButton21.CheckedChanged, RadioButton22.CheckedChanged, RadioButton23.CheckedChanged, RadioButton24.CheckedChanged, _
+        RadioButton25.CheckedChanged, RadioButton26.CheckedChanged, RadioButton27.CheckedChanged, RadioButton28.CheckedChanged, RadioButton29.CheckedChanged, RadioButton30.CheckedChanged, RadioButton31.CheckedChanged, RadioButton32.CheckedChanged, _
+        RadioButton33.CheckedChanged, RadioButton34.CheckedChanged, RadioButton35.CheckedChanged, RadioButton36.CheckedChanged, RadioButton37.CheckedChanged, RadioButton38.CheckedChanged, RadioButton39.CheckedChanged, RadioButton40.CheckedChanged
+        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        Dim n As Integer = Val(CType(sender, RadioButton).Name.Substring(11))
+        ColName = If(n <= 20, "1" & n, "2" & (41 - n))
+        ShowData(CountList)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the screen from the saved layout whose ReportCode matches txtReportCode, as
+    ''' frmConfigPayrollReport's ShowData: names, combos, the forty column captions, and in Write the
+    ''' items of the column chosen by ColName. The items come from the list rdAdd chooses: every
+    ''' company's shared items (GetDesGrid) or the company's own (GetDesGridDefault), which then keeps
+    ''' the items not chosen.
+    ''' </summary>
     Private Sub ShowData(ByVal CountList As Integer)
+        If txtReportCode.Text = "" Then Exit Sub
+        Try
+            ds.Tables("Write").Clear()
+        Catch ex As Exception
+        End Try
+        ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+        If ndr.Length = 0 Then Exit Sub
+        ColumnName = ndr(0)("Column" & ColName & "Field") & ""
+        If ColumnName <> "" Then
+            If (ndr(0)("Column" & ColName & "FieldE") & "").Trim() <> "" Then ColumnName = ColumnName & "," & ndr(0)("Column" & ColName & "FieldE")
+        Else
+            ColumnName = ndr(0)("Column" & ColName & "FieldE") & ""
+        End If
+        txtReportNameT.Text = ndr(0)("ReportNameT") & ""
+        txtReportNameE.Text = ndr(0)("ReportNameE") & ""
+        txtColumnNameT.Text = ndr(0)("Column" & ColName & "NameT") & ""
+        txtColumnNameE.Text = ndr(0)("Column" & ColName & "NameE") & ""
+        ComboBox1.SelectedIndex = ndr(0)("ReportType")
+        ComboBox2.SelectedIndex = ndr(0)("PeperType")
+        ComboBox3.SelectedIndex = ndr(0)("nLine")
+        Dim Group1() As RadioButton = {RadioButton1, RadioButton2, RadioButton3, RadioButton4, RadioButton5, RadioButton6, RadioButton7, RadioButton8, RadioButton9, RadioButton10,
+                                       RadioButton11, RadioButton12, RadioButton13, RadioButton14, RadioButton15, RadioButton16, RadioButton17, RadioButton18, RadioButton19, RadioButton20}
+        Dim Group2() As RadioButton = {RadioButton40, RadioButton39, RadioButton38, RadioButton37, RadioButton36, RadioButton35, RadioButton34, RadioButton33, RadioButton32, RadioButton31,
+                                       RadioButton30, RadioButton29, RadioButton28, RadioButton27, RadioButton26, RadioButton25, RadioButton24, RadioButton23, RadioButton22, RadioButton21}
+        Dim NameLang As String = If(Lang = "E", "NameE", "NameT")
+        SetDefault()
+        For i As Integer = 1 To 20
+            If Not IsDBNull(ndr(0)("Column1" & i & NameLang)) Then Group1(i - 1).Text = ndr(0)("Column1" & i & NameLang)
+            If Not IsDBNull(ndr(0)("Column2" & i & NameLang)) Then Group2(i - 1).Text = ndr(0)("Column2" & i & NameLang)
+        Next
+        If ColumnName = "" Then
+            If rdAdd.Checked Then GetIncome() Else GetIncomeDefault()
+            Exit Sub
+        End If
+        ' The IN list is the saved Field text, already a quoted SQL list, so it stays in the text.
+        Dim dtShow As DataTable
+        If rdAdd.Checked Then
+            dtShow = Module1.QueryTable("select * from PR_ConfigIncome where IncomeAuto IN(" & ColumnName & ") and IncomeShow = 1 and IncomeCodeFix = '1' order by IncomeType,IncomeID")
+            GetDesGrid()
+        Else
+            dtShow = Module1.QueryTable("select * from PR_ConfigIncome where IncomeAuto IN(" & ColumnName & ") and ID_Company = @CompanyID order by IncomeType,IncomeID", "@CompanyID", ModulClass.CompanyID)
+            GetDesGridDefault()
+        End If
+        If dtShow Is Nothing Then Exit Sub
+        For Each r As DataRow In dtShow.Rows
+            dr = ds.Tables("Write").NewRow
+            dr("IncomeAuto") = r("IncomeAuto")
+            dr("IncomeType") = r("IncomeType")
+            dr(If(Lang = "E", "IncomeNameE", "IncomeNameT")) = r(If(Lang = "E", "IncomeNameE", "IncomeNameT"))
+            ds.Tables("Write").Rows.Add(dr)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves the current available item into the chosen list, as frmConfigPayrollReport's SelectRow:
+    ''' an item already chosen is refused, and outside edition 3 a column takes at most 32 items.
+    ''' </summary>
+    Private Sub SelectRow()
+        If GridEX1.RowCount = 0 Then Exit Sub
+        ndr = ds.Tables("Write").Select("IncomeAuto='" & GridEX1.GetValue("IncomeAuto") & "'")
+        If ndr.Length <> 0 Then
+            MessageBox.Show(IIf(Lang = "E", "List has already been selected", "รายการนี้ได้ถูกเลือกแล้ว"), IIf(Lang = "E", "Result", "ผลการทำงาน"))
+            Return
+        End If
+        If Module_Eco.Ck_TypeProgram_Eco <> 3 AndAlso CountList > 32 Then
+            MsgBox(IIf(Lang = "E", "List Over 32", "จำนวนรายการเกิน 32 รายการ"))
+            Return
+        End If
+        dr = ds.Tables("Write").NewRow
+        dr("IncomeAuto") = GridEX1.GetValue("IncomeAuto")
+        dr(IIf(Lang = "E", "IncomeNameE", "IncomeNameT")) = GridEX1.GetValue(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"))
+        dr("IncomeType") = GridEX1.GetValue("IncomeType")
+        ds.Tables("Write").Rows.Add(dr)
+        txtColumnNameT.Text = GridEX1.GetValue("IncomeNameT") & ""
+        txtColumnNameE.Text = GridEX1.GetValue("IncomeNameE") & ""
+        CountList += 1
+        GridEX1.Delete()
+    End Sub
+
+    ''' <summary>
+    ''' Moves every available item into the chosen list; the limit is tested once for all of them.
+    ''' </summary>
+    Private Sub SelectAllRow()
+        If Module_Eco.Ck_TypeProgram_Eco <> 3 AndAlso CountList + GridEX1.RowCount > 32 Then
+            MsgBox(IIf(Lang = "E", "List Over 32", "จำนวนรายการเกิน 32 รายการ"))
+            Return
+        End If
+        Dim n As Integer = GridEX1.RowCount
+        For j As Integer = 1 To n
+            GridEX1.MoveFirst()
+            If ds.Tables("Write").Select("IncomeAuto='" & GridEX1.GetValue("IncomeAuto") & "'").Length <> 0 Then GridEX1.Delete() Else SelectRow()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Moves the current chosen item back to the available list; an item that list still holds is
+    ''' only taken off the chosen one.
+    ''' </summary>
+    Private Sub ReturnRow()
+        If GridEX2.RowCount = 0 Then Exit Sub
+        ndr = ds.Tables("Income").Select("IncomeAuto='" & GridEX2.GetValue("IncomeAuto") & "'")
+        If ndr.Length = 0 Then
+            dr = ds.Tables("Income").NewRow()
+            dr("IncomeAuto") = GridEX2.GetValue("IncomeAuto")
+            dr(IIf(Lang = "E", "IncomeNameE", "IncomeNameT")) = GridEX2.GetValue(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"))
+            dr("IncomeType") = GridEX2.GetValue("IncomeType")
+            ds.Tables("Income").Rows.Add(dr)
+        End If
+        GridEX2.Delete()
+        CountList -= 1
+    End Sub
+
+    ''' <summary>
+    ''' Moves every chosen item back to the available list.
+    ''' </summary>
+    Private Sub ReturnAllRow()
+        GridEX2.MoveFirst()
+        While GridEX2.RowCount > 0
+            ReturnRow()
+        End While
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        SelectRow()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        SelectAllRow()
+    End Sub
+
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        ReturnAllRow()
+    End Sub
+
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        ReturnRow()
+    End Sub
+
+    Private Sub GridEX1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.DoubleClick
+        SelectRow()
+    End Sub
+
+    ''' <summary>
+    ''' The chosen items as quoted lists split by type, as frmConfigPayrollReport's GetIncomeAuto:
+    ''' deductions (E) in IncomeAutoE, the rest in IncomeAuto.
+    ''' </summary>
+    Private Sub GetIncomeAuto()
+        IncomeAuto = ""
+        IncomeAutoE = ""
+        For Each r As DataRow In ds.Tables("Write").Rows
+            If r.RowState = DataRowState.Deleted Then Continue For
+            If r("IncomeType") & "" = "E" Then
+                IncomeAutoE = IncomeAutoE & ",'" & r("IncomeAuto") & "'"
+            Else
+                IncomeAuto = IncomeAuto & ",'" & r("IncomeAuto") & "'"
+            End If
+        Next
+        If IncomeAuto <> "" Then IncomeAuto = IncomeAuto.Substring(1)
+        If IncomeAutoE <> "" Then IncomeAutoE = IncomeAutoE.Substring(1)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the report's names, type, paper, line count and the chosen column's names and items, as
+    ''' frmConfigPayrollReport's AddData and UpdateData: a new row for a new code, else its row.
+    ''' </summary>
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
+        GetConfig()
+        GetIncomeAuto()
+        Try
+            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+            If ndr.Length = 0 Then
+                dr = ds.Tables("Config").NewRow()
+                dr("ReportCode") = txtReportCode.Text
+                ds.Tables("Config").Rows.Add(dr)
+            Else
+                dr = ndr(0)
+            End If
+            dr("ReportNameT") = txtReportNameT.Text
+            dr("ReportNameE") = txtReportNameE.Text
+            dr("ReportType") = ComboBox1.SelectedIndex
+            dr("PeperType") = ComboBox2.SelectedIndex
+            dr("nLine") = ComboBox3.SelectedIndex
+            dr("Column" & ColName & "NameT") = txtColumnNameT.Text
+            dr("Column" & ColName & "NameE") = txtColumnNameE.Text
+            dr("Column" & ColName & "Field") = IncomeAuto
+            dr("Column" & ColName & "FieldE") = IncomeAutoE
+            dr("CompanyID") = CompanyID
+            Me.BindingContext(ds, "Config").EndCurrentEdit()
+            daConfig.Update(ds, "Config")
+            App.msgBoxNew.msgSaveComplete()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            App.msgBoxNew.msgSaveUnComplete()
+        End Try
     End Sub
 End Class

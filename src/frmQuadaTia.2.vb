@@ -295,8 +295,37 @@ Partial Public Class frmQuadaTia
         End With
     End Sub
 
-    ' ShowGrid's code is not in this source. What GridEX2 lists (which table, which filter, whether
-    ' RadioButton2/3 or the second period set choose it) is not implied by anything here.
+    ''' <summary>
+    ''' Fills the five amounts with the person's processed pay of the period chosen (year, month,
+    ''' period), as the payroll run posts it in PRT_Payment: salary A1, overtime A2 to A7 (Cal_OT),
+    ''' compensation A18 (Cal_CPS1), and the company's social security and provident fund
+    ''' contributions A21 and A22. What GridEX2 lists is not in this source, so the grid is left as
+    ''' it is.
+    ''' </summary>
     Private Sub ShowGrid()
+        If cmbYear.Text = "" OrElse cmbPeriod.Text = "" Then Exit Sub
+        Dim dt As DataTable = Module1.QueryTable("select IncomeAuto, Amount from PRT_Payment where PersonID = @PersonID and PayYear = @PayYear and PayMonth = @PayMonth and PayPeriod = @PayPeriod", _
+                                                 "@PersonID", TmpPerID, "@PayYear", Trim(cmbYear.Text), "@PayMonth", Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"), "@PayPeriod", Trim(cmbPeriod.Text).PadLeft(2, "0"))
+        If dt Is Nothing Then Exit Sub
+        Dim Salary, OT, CPS, SSF, PF As Double
+        For Each r As DataRow In dt.Rows
+            Select Case r("IncomeAuto") & ""
+                Case "A1"
+                    Salary += Val(r("Amount") & "")
+                Case "A2", "A3", "A4", "A5", "A6", "A7"
+                    OT += Val(r("Amount") & "")
+                Case "A18"
+                    CPS += Val(r("Amount") & "")
+                Case "A21"
+                    SSF += Val(r("Amount") & "")
+                Case "A22"
+                    PF += Val(r("Amount") & "")
+            End Select
+        Next
+        txtSalary.Text = Salary
+        txtOT.Text = OT
+        txtCPS.Text = CPS
+        txtSSF.Text = SSF
+        txtPF.Text = PF
     End Sub
 End Class

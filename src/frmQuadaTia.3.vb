@@ -1936,8 +1936,29 @@ Partial Public Class frmQuadaTia
 
     End Sub
 
-    ' Update_Allocate_Report's code is not in this source. It writes PRT_Allocate_Report (one row
-    ' per cost and RType), and no code here says which RType each kind of cost takes.
+    ''' <summary>
+    ''' Writes the person's saved allocation of the period again as PRT_Allocate_Report rows (the
+    ''' table the slot deletes clear with it): for each of his PRT_Allocate_Cost rows of the period,
+    ''' one row per kind of cost with its cost centre and allocated amount. RType numbers the kinds in
+    ''' the order the screen and PRT_Allocate_Cost hold them: 1 salary, 2 OT, 3 CPS, 4 SSF, 5 PF. A
+    ''' kind with no cost centre chosen gets no row.
+    ''' </summary>
     Private Sub Update_Allocate_Report()
+        Dim Where() As Object = {"@PersonID", TmpPerID, "@PayYear", Trim(cmbYear.Text), "@PayMonth", Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"), "@PayPeriod", Trim(cmbPeriod.Text).PadLeft(2, "0")}
+        Module1.ExecuteSql("Delete PRT_Allocate_Report where PersonID = @PersonID and PayYear = @PayYear and PayMonth = @PayMonth and PayPeriod = @PayPeriod", Where)
+        Dim dt As DataTable = Module1.QueryTable("select * from PRT_Allocate_Cost where PersonID = @PersonID and PayYear = @PayYear and PayMonth = @PayMonth and PayPeriod = @PayPeriod", Where)
+        If dt Is Nothing Then Exit Sub
+        Dim Kinds() As String = {"Salary", "OT", "CPS", "SSF", "PF"}
+        For Each r As DataRow In dt.Rows
+            For RType As Integer = 1 To 5
+                Dim Kind As String = Kinds(RType - 1)
+                If Val(r("Cost" & Kind & "ID") & "") = 0 Then Continue For
+                Module1.ExecuteSql("Insert PRT_Allocate_Report (PersonID,PayPeriod,PayMonth,PayYear,PersonCode,ProJectID,ProJectCode,CostID,CostCode,CostNameT,RMoney,RType,usersave,datesave) " & _
+                                   "values (@PersonID,@PayPeriod,@PayMonth,@PayYear,@PersonCode,@ProJectID,@ProJectCode,@CostID,@CostCode,@CostNameT,@RMoney,@RType,@usersave,@datesave)", _
+                                   "@PersonID", r("PersonID"), "@PayPeriod", r("PayPeriod"), "@PayMonth", r("PayMonth"), "@PayYear", r("PayYear"), "@PersonCode", r("PersonCode"), _
+                                   "@ProJectID", r("ProJectID"), "@ProJectCode", r("ProJectCode"), "@CostID", r("Cost" & Kind & "ID"), "@CostCode", r("Cost" & Kind & "Code"), _
+                                   "@CostNameT", r("Cost" & Kind & "NameT"), "@RMoney", r("Alocate" & Kind), "@RType", RType, "@usersave", UserName, "@datesave", Now.Date)
+            Next
+        Next
     End Sub
 End Class
