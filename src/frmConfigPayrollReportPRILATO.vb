@@ -71,7 +71,8 @@ Partial Public Class frmConfigPayrollReportPRILATO
         RadioButton81.CheckedChanged, RadioButton82.CheckedChanged, RadioButton83.CheckedChanged, RadioButton84.CheckedChanged, RadioButton85.CheckedChanged, RadioButton86.CheckedChanged, RadioButton87.CheckedChanged, RadioButton88.CheckedChanged, _
         RadioButton89.CheckedChanged, RadioButton90.CheckedChanged, RadioButton91.CheckedChanged, RadioButton92.CheckedChanged, RadioButton93.CheckedChanged, RadioButton94.CheckedChanged, RadioButton95.CheckedChanged, RadioButton96.CheckedChanged, _
         RadioButton97.CheckedChanged
-        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        ' The designer checks RadioButton1 before it names it; Load starts on column 1.
+        If Not CType(sender, RadioButton).Checked OrElse CType(sender, RadioButton).Name = "" Then Exit Sub
         Dim n As Integer = Val(CType(sender, RadioButton).Name.Substring(11))
         If n <= 20 Then
             ColName = "1" & n

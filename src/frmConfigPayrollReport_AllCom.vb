@@ -86,6 +86,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
         tb.Columns.Add(New DataColumn("IncomeType", GetType(String)))
         ds.Tables.Add(tb)
         GridEX2.SetDataBinding(ds, "Write")
+        ColName = "11"
         GetConfig()
         GetIncomeDefault()
     End Sub
@@ -481,7 +482,8 @@ Partial Public Class frmConfigPayrollReport_AllCom
         RadioButton17.CheckedChanged, RadioButton18.CheckedChanged, RadioButton19.CheckedChanged, RadioButton20.CheckedChanged, RadioButton21.CheckedChanged, RadioButton22.CheckedChanged, RadioButton23.CheckedChanged, RadioButton24.CheckedChanged, _
         RadioButton25.CheckedChanged, RadioButton26.CheckedChanged, RadioButton27.CheckedChanged, RadioButton28.CheckedChanged, RadioButton29.CheckedChanged, RadioButton30.CheckedChanged, RadioButton31.CheckedChanged, RadioButton32.CheckedChanged, _
         RadioButton33.CheckedChanged, RadioButton34.CheckedChanged, RadioButton35.CheckedChanged, RadioButton36.CheckedChanged, RadioButton37.CheckedChanged, RadioButton38.CheckedChanged, RadioButton39.CheckedChanged, RadioButton40.CheckedChanged
-        If Not CType(sender, RadioButton).Checked Then Exit Sub
+        ' The designer checks RadioButton1 before it names it; Load starts on column 1.
+        If Not CType(sender, RadioButton).Checked OrElse CType(sender, RadioButton).Name = "" Then Exit Sub
         Dim n As Integer = Val(CType(sender, RadioButton).Name.Substring(11))
         ColName = If(n <= 20, "1" & n, "2" & (41 - n))
         ShowData(CountList)
