@@ -61,9 +61,9 @@ Public Class LayoutAllocationTests
     End Sub
 
     ' January 2026 processed (a fund member); the period, the person's code and Enter show his
-    ' processed salary and the company's social security and fund; one project and cost centre take all of it, Save: the
-    ' allocation holds the period's amounts, and the report rows the salary (RType 1), social
-    ' security (4) and fund (5) of that cost centre.
+    ' processed salary and the company's social security and fund; one project and cost centre,
+    ' Alloc% 100 splits them to it, Save: the allocation holds the period's amounts, and the report
+    ' rows the salary (RType 1), social security (4) and fund (5) of that cost centre.
     <Fact>
     Public Sub Salary_allocation_holds_the_processed_amounts_of_the_period()
         Dim id As Integer
@@ -104,9 +104,7 @@ Public Class LayoutAllocationTests
                                    Application.DoEvents()
                                Next
                                f.txt_A1.Text = "100"
-                               f.txt_S1.Text = f.txtSalary.Text
-                               f.txt_SSF1.Text = f.txtSSF.Text
-                               f.txt_PF1.Text = f.txtPF.Text
+                               GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.txt_A1, New Object() {New KeyEventArgs(Keys.D0)})
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                f.Close()
                            End Sub)
@@ -116,8 +114,8 @@ Public Class LayoutAllocationTests
         Dim amount = Function(code As String) paid.Select("IncomeAuto = '" & code & "'").Sum(Function(r) Val(r("Amount") & ""))
         Assert.True(amount("A1") = 20000, "processed: " & String.Join(", ", paid.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1))) & "; messages: " & String.Join(" / ", Messages))
         Assert.True(amount("A21") > 0 AndAlso amount("A22") > 0, "the run posted no company social security or fund")
-        Dim saved As DataTable = Query("SELECT Salary, OT, CPS, SSF, PF FROM PRT_Allocate_Cost WHERE PersonID = @p", "@p", id)
-        Assert.Equal({amount("A1"), 0, 0, amount("A21"), amount("A22")}, saved.Rows.Cast(Of DataRow)().Single().ItemArray.Select(Function(v) Val(v & "")).ToArray())
+        Dim saved As DataTable = Query("SELECT Salary, OT, CPS, SSF, PF, SalaryPercent, AlocateSalary, AlocateSSF, AlocatePF FROM PRT_Allocate_Cost WHERE PersonID = @p", "@p", id)
+        Assert.Equal({amount("A1"), 0, 0, amount("A21"), amount("A22"), 100, amount("A1"), amount("A21"), amount("A22")}, saved.Rows.Cast(Of DataRow)().Single().ItemArray.Select(Function(v) Val(v & "")).ToArray())
         Dim report As DataTable = Query("SELECT RType, ProJectCode, CostCode, RMoney FROM PRT_Allocate_Report WHERE PersonID = @p ORDER BY RType", "@p", id)
         Assert.Equal({"1|PJ1|CC1|20000", "4|PJ1|CC1|" & amount("A21"), "5|PJ1|CC1|" & amount("A22")}, report.Rows.Cast(Of DataRow)().Select(Function(r) r("RType") & "|" & r("ProJectCode") & "|" & r("CostCode") & "|" & Val(r("RMoney") & "")).ToArray())
     End Sub
