@@ -298,9 +298,10 @@ Partial Public Class frmQuadaTia
     ''' <summary>
     ''' Fills the five amounts with the person's processed pay of the period chosen (year, month,
     ''' period), as the payroll run posts it in PRT_Payment: salary A1, overtime A2 to A7 (Cal_OT),
-    ''' compensation A18 (Cal_CPS1), and the company's social security and provident fund
-    ''' contributions A21 and A22. What GridEX2 lists is not in this source, so the grid is left as
-    ''' it is.
+    ''' compensation A18 and A19 (Cal_CPS1, Cal_CPS2), and the company's social security and
+    ''' provident fund contributions A21 and A22 (Save_SSF, Save_Provident). What GridEX2 lists (a
+    ''' list of people as in frmBeforeProcess, by the look of Button6 and the second period set) is
+    ''' not in this source, so the grid is left as it is.
     ''' </summary>
     Private Sub ShowGrid()
         If cmbYear.Text = "" OrElse cmbPeriod.Text = "" Then Exit Sub
@@ -314,7 +315,7 @@ Partial Public Class frmQuadaTia
                     Salary += Val(r("Amount") & "")
                 Case "A2", "A3", "A4", "A5", "A6", "A7"
                     OT += Val(r("Amount") & "")
-                Case "A18"
+                Case "A18", "A19"
                     CPS += Val(r("Amount") & "")
                 Case "A21"
                     SSF += Val(r("Amount") & "")
