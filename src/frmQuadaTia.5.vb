@@ -217,7 +217,9 @@ Partial Public Class frmQuadaTia
 
     ' ShowAfterProcess's code is not in this source. Its callers (the toolbar moves over dsLoad's
     ' "Load" table and the slot deletes) imply it redisplays the current record, but that table is
-    ' filled nowhere here, so what it reads is not known.
+    ' filled nowhere here, so what it reads is not known. (frmBeforeProcess, whose toolbar moves and
+    ' fields this screen shares, lists the current person's processed pay there in GridAllow and
+    ' GridExp, grids this screen does not have.)
     Private Sub ShowAfterProcess()
     End Sub
 End Class
