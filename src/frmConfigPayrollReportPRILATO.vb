@@ -26,10 +26,11 @@ Partial Public Class frmConfigPayrollReportPRILATO
         Me.ComboBox3.SelectedIndex = 0
         If Lang = "E" Then App.SetCtrl(Me, Panel1, GroupBox1, GroupBox3)
         Try
+            ' The chosen list holds the Thai name in either language, as ShowData fills it.
             Dim tb As New DataTable
             tb.TableName = "Write"
             tb.Columns.Add(New DataColumn("IncomeAuto", GetType(String)))
-            tb.Columns.Add(New DataColumn(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"), GetType(String)))
+            tb.Columns.Add(New DataColumn("IncomeNameT", GetType(String)))
             tb.Columns.Add(New DataColumn("IncomeType", GetType(String)))
             ds.Tables.Add(tb)
         Catch ex As Exception
@@ -101,7 +102,7 @@ Partial Public Class frmConfigPayrollReportPRILATO
         End If
         dr = ds.Tables("Write").NewRow
         dr("IncomeAuto") = GridEX1.GetValue("IncomeAuto")
-        dr(IIf(Lang = "E", "IncomeNameE", "IncomeNameT")) = GridEX1.GetValue(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"))
+        dr("IncomeNameT") = GridEX1.GetValue("IncomeNameT")
         dr("IncomeType") = GridEX1.GetValue("IncomeType")
         ds.Tables("Write").Rows.Add(dr)
         txtColumnNameT.Text = GridEX1.GetValue("IncomeNameT") & ""
@@ -135,7 +136,7 @@ Partial Public Class frmConfigPayrollReportPRILATO
         If ndr.Length = 0 Then
             dr = ds.Tables("Income").NewRow()
             dr("IncomeAuto") = GridEX2.GetValue("IncomeAuto")
-            dr(IIf(Lang = "E", "IncomeNameE", "IncomeNameT")) = GridEX2.GetValue(IIf(Lang = "E", "IncomeNameE", "IncomeNameT"))
+            dr("IncomeNameT") = GridEX2.GetValue("IncomeNameT")
             dr("IncomeType") = GridEX2.GetValue("IncomeType")
             ds.Tables("Income").Rows.Add(dr)
         End If
