@@ -1235,7 +1235,7 @@ CREATE TABLE [dbo].[PNT_Person] (
     [PersonCardID] varchar(20) NULL,
     [PersonCode] varchar(50) NULL,
     [PersonPic] image NULL,
-    [PFID] numeric(18,0) NULL,
+    [PFID] varchar(20) NULL,
     [PositionID] numeric(18,0) NULL,
     [Remarktmp_Month] varchar(2) NULL,
     [Remarktmp_Period] varchar(2) NULL,

@@ -36,6 +36,7 @@ Namespace Janus.Windows.GridEX
         Private _gridLineColor As Color = Color.Empty
         Private _totalRow As InheritableBoolean = InheritableBoolean.Default
         Private _pushing As Boolean
+        Private _selected As DataRow
         Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
 
         ' The DataGridView underneath; clears the per-paint row formatting before each paint.
@@ -126,6 +127,7 @@ Namespace Janus.Windows.GridEX
         End Sub
 
         Private Sub Rebind()
+            _selected = Nothing
             _grid.DataSource = Nothing
             _grid.DataMember = ""
             For Each c In _root.Columns.List
@@ -504,10 +506,19 @@ Namespace Janus.Windows.GridEX
         End Sub
 
         Private Sub Grid_SelectionChanged(sender As Object, e As EventArgs) Handles _grid.SelectionChanged
-            ' Raised only when a row becomes current: a grid with no rows (an empty table bound, the
-            ' grid closing) has no selection to change.
+            ' Raised once a row becomes current: a grid with no rows (an empty table bound, the
+            ' grid closing) has no selection to change. As in Janus, the row is then the bound
+            ' list's current one and the boxes bound to it show its values (the DataGridView
+            ' changes its selection twice per move, before those bindings are pushed).
             Dim cm = Manager()
             If _grid.CurrentRow Is Nothing OrElse cm Is Nothing OrElse cm.Count = 0 Then Return
+            If _grid.CurrentRow.Index <> cm.Position Then Return
+            Dim row = TryCast(cm.Current, DataRowView)
+            If row IsNot Nothing AndAlso _selected Is row.Row Then Return
+            _selected = If(row Is Nothing, Nothing, row.Row)
+            For Each b As Binding In cm.Bindings
+                b.ReadValue()
+            Next
             RaiseEvent SelectionChanged(Me, e)
         End Sub
 
