@@ -60,9 +60,9 @@ Public Class EmployeeScreenTests
 
     ' Job 2: the resigned-staff record (Cyber MenuItem132: frmPersonDetailOut_Smart; Eco PR1_2:
     ' frmPersonDetailOut) opens on the first resigned employee; Last, Previous, First and Next
-    ' show the rows they name, and Exit closes the screen. (Under Mono the close is then cancelled:
-    ' Mono validates every bound box on closing, and one showing a NULL number can't be written
-    ' back; .NET validates only the focused one.)
+    ' show the rows they name, and Exit starts the close. (Its employees have no social-security
+    ' number: Mono validates every bound box on closing and cancels the close at that empty number
+    ' box; the close for employees as the README makes them is checked below.)
     <Theory>
     <InlineData(1)>
     <InlineData(2)>
@@ -98,6 +98,58 @@ Public Class EmployeeScreenTests
                End Sub)
         Assert.Equal({"E001", "E003", "E002", "E001", "E002"}, shown.ToArray())
         Assert.True(closing, "Exit did not close the screen")
+    End Sub
+
+    ' Jobs 1 and 2 from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
+    ' PR1_2) for two employees as the README makes them (no fund number): Next and First show each
+    ' one's own pay part (its account number); an account number saved goes to that employee, the
+    ' resigned-staff screens log its old value; after Cancel, Exit closes the screen.
+    <Theory>
+    <InlineData(1, False)>
+    <InlineData(1, True)>
+    <InlineData(2, False)>
+    <InlineData(2, True)>
+    <InlineData(3, False)>
+    <InlineData(3, True)>
+    Public Sub Employee_screens_show_save_and_log_each_employees_pay_part_and_exit(ByVal edition As Integer, ByVal resigned As Boolean)
+        Dim shown As New List(Of String)
+        Dim closed As Boolean
+        Ui.Run(Sub()
+                   Dim m As Form = StartBehindLicence(edition)
+                   For Each code As String In {"E001", "E002"}
+                       PayrollData.Execute("UPDATE PRT_DataPay SET AccountNO = @a WHERE PersonID = @p", "@a", code & "0", "@p", PayrollData.SeedEmployee(code, 15000, resigned))
+                   Next
+                   PayrollData.Checked(Sub()
+                                           Dim item As ToolStripMenuItem
+                                           If edition = 1 Then
+                                               item = If(resigned, CType(m, frmMainCyber).MenuItem132, CType(m, frmMainCyber).MenuItem2)
+                                           ElseIf edition = 2 Then
+                                               item = If(resigned, CType(m, frmMainEco).PR1_2, CType(m, frmMainEco).PR1_1)
+                                           Else
+                                               item = If(resigned, CType(m, frmMainETelbeLio).PR1_2, CType(m, frmMainETelbeLio).PR1_1)
+                                           End If
+                                           item.PerformClick()
+                                           Application.DoEvents()
+                                           Dim f As Form = m.MdiChildren.Single(Function(c) c.Name.StartsWith("frmPersonDetail"))
+                                           Dim bar = CType(f.Controls.Find("tlbMenubar", True)(0), ToolBar)
+                                           Dim account = f.Controls.Find("txtAccountNO", True)(0)
+                                           ' Next, First (buttons 8, 6), then Edit, Save, Cancel (2, 4, 5) and Exit (13).
+                                           For Each i As Integer In {7, 5}
+                                               EmployeeTests.ClickToolbar(bar, i)
+                                               shown.Add(account.Text)
+                                           Next
+                                           EmployeeTests.ClickToolbar(bar, 1)
+                                           account.Text = "999"
+                                           For Each i As Integer In {3, 4, 12}
+                                               EmployeeTests.ClickToolbar(bar, i)
+                                           Next
+                                           closed = f.IsDisposed
+                                       End Sub)
+               End Sub)
+        Assert.Equal({"E0020", "E0010"}, shown.ToArray())
+        Assert.Equal("999,E0020", EmployeeTests.Values("SELECT AccountNO FROM PRT_DataPay ORDER BY PersonID"))
+        Assert.Equal(If(resigned, "E001 E0010 999", ""), EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))
+        Assert.True(closed, "Exit did not close the screen")
     End Sub
 
     ' Job 4: the setting "คิดภาษี" (tax) set to "ไม่คิดภาษี" (no tax): แสดง lists the employees
