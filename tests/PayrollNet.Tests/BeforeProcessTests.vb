@@ -23,10 +23,8 @@ Public Class BeforeProcessTests
         Dim editedRows, editedTotal, otRates As String
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedPeriodItem("101", "A")
-                   SeedPeriodItem("102", "E")
                    id = SeedEmployee("E001", 30000)
-                   SeedAmount(id, "01", "101", 1000)
+                   SeedAmount(id, "01", "301", 1000) ' the seed's per-period items: 301 other income, 302 other deduction
                    Dim f = RunPayroll("2026", 1, "01")
                    Checked(Sub()
                                For Each g In {f.GridEX3, f.GridEX5}
@@ -42,7 +40,7 @@ Public Class BeforeProcessTests
                                editedTotal = f.txtSumAllow_Temp.Text
                            End Sub)
                End Sub)
-        Assert.Equal({"101=1000/1", "102=/0"}, items)
+        Assert.Equal({"301=1000/1", "302=/0"}, items)
         Assert.Equal("1.5/2", otRates)
         Dim temp = Query("SELECT IncomeAuto, Amount, Amountbefore, PersonEdit FROM PRT_Payment_Temp WHERE PersonID = @p AND PayYear = '2026' AND PayMonth = '01' AND PayPeriod = '01'", "@p", id)
         Assert.Equal(1, temp.Rows.Count)
@@ -56,7 +54,6 @@ Public Class BeforeProcessTests
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   SeedPeriodItem("101", "A")
                    id = SeedEmployee("E001", 30000)
                    Dim f = RunPayroll("2026", 1, "01")
                    Checked(Sub()
@@ -66,11 +63,11 @@ Public Class BeforeProcessTests
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                            End Sub)
                End Sub)
-        Dim amount = Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND AmountPeriod = '01' AND IncomeAuto = '101'", "@p", id)
+        Dim amount = Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND AmountPeriod = '01' AND IncomeAuto = '301'", "@p", id)
         Assert.True(amount.Rows.Count = 1, "not stored; messages: " & String.Join(" / ", Messages))
         Assert.Equal(1500.0, CDbl(amount.Rows(0)(0)))
         Dim log = Query("SELECT EditType, OldValue, NewValue FROM PRT_LogFile WHERE PersonCode = 'E001'")
-        Assert.Equal({"ประมวลผล>>เพิ่มรายได้ต่องวด>>I101", "-", "1500"}, log.Rows(0).ItemArray.Select(Function(v) v & "").ToArray())
+        Assert.Equal({"ประมวลผล>>เพิ่มรายได้ต่องวด>>รายได้อื่น", "-", "1500"}, log.Rows(0).ItemArray.Select(Function(v) v & "").ToArray())
     End Sub
 
     <Fact>

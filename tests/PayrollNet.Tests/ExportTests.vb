@@ -54,7 +54,8 @@ Public Class ExportTests
     End Sub
 
     ' Menu MenuItem176 (frmExportPayment): search all employees, choose them all (>>), pick month,
-    ' period and year and click Excel: a row per chosen employee with his salary and recurring pay.
+    ' period and year and click Excel: a row per chosen employee with his salary and recurring pay,
+    ' and the processed period's amounts each under its item's heading.
     <Fact>
     Public Sub Payment_of_the_chosen_employees_is_exported_to_Excel()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
@@ -65,6 +66,7 @@ Public Class ExportTests
                        Dim id As Integer = SeedEmployee("E001", 30000)
                        Insert("TAP_DataTime", "PersonID", id)
                        Insert("PRT_AmountFix", "PersonID", id, "IncomeAuto", "A1", "AmountMoney", 30000)
+                       RunPayroll("2026", 1, "01")
                        Checked(Sub()
                                    WhenShown(Of frmExportPayment)(
                                        Sub(f)
@@ -89,6 +91,9 @@ Public Class ExportTests
         Using book As New ClosedXML.Excel.XLWorkbook(files(0))
             Dim row = book.Worksheet(1).RowsUsed().First(Function(r) r.Cell(1).GetString().TrimStart("'"c) = "E001")
             Assert.Equal(30000.0, row.Cell(13).GetDouble())
+            Dim under As Func(Of String, Double) = Function(h) row.Cell(book.Worksheet(1).Row(1).CellsUsed().First(Function(c) c.GetString() = h).Address.ColumnNumber).GetDouble()
+            Assert.Equal(170.83, under("ภาษี"))
+            Assert.Equal(750.0, under("ประกันสังคม"))
         End Using
     End Sub
 

@@ -22,7 +22,7 @@ Public Class IncomeDeductionTests
     End Sub
 
     ' Job 8, tab by employee: year, month and period, "!" lists the period's employees, the second
-    ' one chosen, แสดง lists the items, Edit, an income and a deduction entered, Save: PRT_Amount
+    ' one chosen, แสดง lists the seed's items, Edit, an income and a deduction entered, Save: PRT_Amount
     ' holds both rows of that employee and period.
     <Fact>
     Public Sub Items_entered_for_the_chosen_employee_are_saved()
@@ -31,8 +31,6 @@ Public Class IncomeDeductionTests
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    SeedEmployee("E001", 20000)
                    id = SeedEmployee("E002", 30000)
-                   Item("A30", "ค่าพาหนะ")
-                   Item("E30", "หักค่าอาหาร")
                    Checked(Sub()
                                m.MenuItem16.PerformClick()
                                Dim f As frmAllowExp = m.MdiChildren.OfType(Of frmAllowExp)().Single()
@@ -53,13 +51,13 @@ Public Class IncomeDeductionTests
                                f.Close()
                            End Sub)
                End Sub)
-        Assert.Equal("A30,E30", items)
-        Assert.Equal("A30:800:01:03:2026,E30:150:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0 ORDER BY IncomeAuto", id))
+        Assert.Equal("301,302", items)
+        Assert.Equal("301:800:01:03:2026,302:150:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0 ORDER BY IncomeAuto", id))
         Assert.Equal("2", EmployeeTests.Values("SELECT COUNT(*) FROM PRT_Amount"))
     End Sub
 
     ' Job 13: a loan with instalments in March and April; March period 01 chosen, Edit, the loan
-    ' deduction item chosen, ดึงข้อมูล shows March's instalment, โอนข้อมูล (net) writes it to
+    ' deduction item chosen (the seed's 302), ดึงข้อมูล shows March's instalment, โอนข้อมูล (net) writes it to
     ' PRT_Amount and marks that instalment paid.
     <Fact>
     Public Sub Loan_instalment_of_the_period_is_pulled_and_transferred()
@@ -67,7 +65,6 @@ Public Class IncomeDeductionTests
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 20000)
-                   Item("E30", "หักเงินกู้")
                    Insert("WFP_PersonLoan", "Person_ID", id, "Loan_Code", "L01", "LoanPay_Period", 2, "LoanPay_Money", 2000, "Loan_Request", 2000, "CompanyID", 1)
                    Dim loan = Query("SELECT PersonLoan_ID FROM WFP_PersonLoan").Rows(0)(0)
                    For Each d As Date In {New Date(2026, 3, 25), New Date(2026, 4, 25)}
@@ -90,19 +87,18 @@ Public Class IncomeDeductionTests
                            End Sub)
                End Sub)
         Assert.Equal("E001:1000", shown)
-        Assert.Equal("E30:1000:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id))
+        Assert.Equal("302:1000:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id))
         Assert.Equal("True,False", EmployeeTests.Values("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate"))
     End Sub
 
     ' Job 14: two web claims of March of one pay type; period chosen, Edit, the pay type chosen,
-    ' ดึงข้อมูล lists their sum, the deduction item chosen, โอนข้อมูล answered Yes: PRT_Amount.
+    ' ดึงข้อมูล lists their sum, the deduction item chosen (the seed's 302), โอนข้อมูล answered Yes: PRT_Amount.
     <Fact>
     Public Sub Web_deductions_of_the_period_are_transferred()
         Dim id As Integer, shown As String = ""
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 20000)
-                   Item("E30", "หักสวัสดิการ")
                    Insert("PRM_TanaPayType", "PayTypeID", "W", "PayTypeNameT", "เบิกค่ารักษา", "PayTypeNameE", "Medical")
                    For Each amount As Double In {300, 200}
                        Insert("PR_TanaInvoice", "PersonID", id, "CompanyID", 1, "InvoiceDate", New Date(2026, 3, 10), "Monney", amount, "PayTypeID", "W", "StatusDel", False)
@@ -128,7 +124,7 @@ Public Class IncomeDeductionTests
                    End Try
                End Sub)
         Assert.Equal("E001:500", shown)
-        Assert.Equal("E30:500:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id))
+        Assert.Equal("302:500:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id))
     End Sub
 
     ' Job 17: rent 10 % of the new salary (between 500 and 3,000) for the unit; a salary change

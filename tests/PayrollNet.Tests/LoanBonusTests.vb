@@ -77,7 +77,7 @@ Public Class LoanBonusTests
     End Sub
 
     ' Job 31. A loan of 900 in three instalments of 300 (the first due 25 January 2026): แสดง takes the January
-    ' instalment under deduction item 201, โอนข้อมูล writes it to January's deductions and marks it paid, and the
+    ' instalment under the seed's deduction item 302, โอนข้อมูล writes it to January's deductions and marks it paid, and the
     ' payroll run deducts it.
     <Fact>
     Public Sub Loan_instalment_of_the_month_is_transferred_to_the_deductions_and_deducted()
@@ -85,9 +85,6 @@ Public Class LoanBonusTests
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 30000)
-                   ' The company's own deduction item 201 for loans (the income settings screen makes it).
-                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "201", "IncomeCode", "L1", "IncomeType", "E", "IncomeCodeFix", "1",
-                                 "IncomeNameT", "เงินกู้", "IncomeNameE", "Loan", "IncomeShow", 1, "IncomeTypeNum", -1)
                    SeedLoan(id, "L01")
                    Checked(Sub()
                                m.MenuItem224.PerformClick()
@@ -97,7 +94,7 @@ Public Class LoanBonusTests
                                f.ccmYear1.Value = New Date(2026, 1, 1)
                                f.cmbMonth.SelectedIndex = 0
                                f.cmbPeriod.Text = "01"
-                               f.mccPayType.Value = "201"
+                               f.mccPayType.Value = "302"
                                f.ccb1.Value = New Date(2026, 1, 1)
                                f.ccb2.Value = New Date(2026, 1, 31)
                                f.btnInsert.PerformClick()
@@ -106,9 +103,9 @@ Public Class LoanBonusTests
                            End Sub)
                    RunPayroll("2026", 1, "01")
                End Sub)
-        Assert.Equal(300.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND IncomeAuto = '201'", "@p", id).Rows(0)(0)))
+        Assert.Equal(300.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND IncomeAuto = '302'", "@p", id).Rows(0)(0)))
         Assert.Equal({True, False, False}, Query("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate").Rows.Cast(Of DataRow)().Select(Function(r) CBool(r(0))).ToArray())
-        Assert.Equal(300.0, Payment(id, "2026", "01", "01")("201"))
+        Assert.Equal(300.0, Payment(id, "2026", "01", "01")("302"))
     End Sub
 
     ' Job 32. A car loan (type Loan002) of 600 in two instalments cut on the 10th, entered from the car-loan

@@ -7,7 +7,7 @@ Public Class NewDatabaseTests
 
     ''' <summary>
     ''' An employee as the HR program writes one (README): PNT_Person, PNT_PersonDetail and PRT_DataPay with
-    ''' the values it sets (0 in PRT_DataPay's other number columns); the other code columns and the flags of
+    ''' the values it sets (0 in PRT_DataPay's other number columns but the bank's, the default 1); the other code columns and the flags of
     ''' PNT_Person take the schema's defaults; without numbers, only PersonID and Period1 in PRT_DataPay. The new PersonID.
     ''' </summary>
     Private Shared Function HrEmployee(ByVal code As String, ByVal salary As Double, ByVal resignStatus As Integer, Optional ByVal numbers As Boolean = True) As Integer
@@ -22,7 +22,7 @@ Public Class NewDatabaseTests
             Return id
         End If
         InsertSetting("PRT_DataPay", "PersonID", id, "Period1", True, "ChkTax", True, "ChkSSF", True, "AccountNO", "1234567890",
-               "TotalPeriod", "1", "MaxPeriod", "1", "MonthProcess", 30, "HourMProcess", 8)
+               "TotalPeriod", "1", "MaxPeriod", "1", "MonthProcess", 30, "HourMProcess", 8, "BranchSSFID", "000000", "BankNameID", 1)
         Return id
     End Function
 

@@ -98,6 +98,27 @@ Public Class PayrollReportTests
         Assert.Equal(Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & ""), seen("A0"))
     End Sub
 
+    ' Job 47: the cash payment report (MenuItem131, รายงานการจ่ายเงินสด) lists the staff paid in cash: pay type
+    ' เงินสด picked on the employee record (MenuItem2, Edit, Save) before the run.
+    <Fact>
+    Public Sub Cash_report_lists_the_staff_paid_in_cash()
+        Dim rows As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False, Sub(id)
+                                        DirectCast(FMain, frmMainCyber).MenuItem2.PerformClick()
+                                        Application.DoEvents()
+                                        Dim f As frmPersonDetail = FMain.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                                        EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                                        f.cmbPayType.Text = "เงินสด"
+                                        EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                                        f.Close()
+                                    End Sub)
+                   rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem131)
+               End Sub)
+        Assert.True(rows IsNot Nothing, "no rows reached the report; messages: " & String.Join(" / ", Messages))
+        Assert.True(rows.Rows.Cast(Of DataRow)().Any(Function(r) r("PersonCode") & "" = "E001"), "E001 not listed")
+    End Sub
+
     ' Job: the payroll register (MenuItem26, รายงานการจ่ายเงินเดือน): PayrollReport.rpt reads every pay line of the period.
     <Fact>
     Public Sub Payroll_register_hands_the_report_the_employees_pay_lines_of_the_period()

@@ -60,7 +60,7 @@ Public Module PayrollData
         End Using
     End Function
 
-    ''' <summary>One employee (active unless resigned) on monthly salary, paid in period 01 by bank, with social security and tax.</summary>
+    ''' <summary>One employee (active unless resigned) on monthly salary, paid in period 01 by bank, with social security and tax (head office).</summary>
     Public Function SeedEmployee(ByVal code As String, ByVal salary As Double, Optional ByVal resigned As Boolean = False) As Integer
         Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
                "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1,
@@ -71,7 +71,7 @@ Public Module PayrollData
         Insert("PNT_PersonDetail", "PersonID", id, "MaritalID", 1)
         InsertSetting("PRT_DataPay", "PersonID", id, "PayTypeID", "B", "Period1", True, "ChkSSF", True, "ChkTax", True,
                       "TaxTypeID", "X", "TaxMode", "P", "WorkSpouseID", "N", "SpouseTaxTypeID", "S", "PFComCal", "P", "OT6", "0", "AccountNO", "1234567890", "BankNameID", 1,
-                      "MonthProcess", 30, "HourMProcess", 8, "TotalPeriod", "1", "MaxPeriod", "1")
+                      "MonthProcess", 30, "HourMProcess", 8, "TotalPeriod", "1", "MaxPeriod", "1", "BranchSSFID", "000000")
         Return id
     End Function
 

@@ -16,8 +16,6 @@ Public Class TaxReportTests
         Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
         Ids = {SeedEmployee("E001", 30000), SeedEmployee("E002", 20000)}
         Execute("UPDATE PNT_Person SET IdentityID = '3210987654321' WHERE PersonID = @p", "@p", Ids(1))
-        ' The employees filed under the head office (0000), which the program's update step records.
-        Execute("UPDATE PRT_DataPay SET BranchTaxID = '0000'")
         RunPayroll("2026", 1, "01")
     End Sub
 
@@ -99,7 +97,6 @@ Public Class TaxReportTests
         Ui.Run(Sub()
                    Processed()
                    Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
-                   Execute("UPDATE PR_ConfigIncome SET ReportCode1 = 1 WHERE IncomeAuto = 'A1'")
                    tax = Payment(Ids(0), "2026", "01", "01")("E5")
                    rows = Preview(Main.MenuItem105, Sub(f) f.mccMonth.Value = 1, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
                End Sub)
@@ -124,6 +121,21 @@ Public Class TaxReportTests
         Assert.Contains("E002/A1/20000", got)
     End Sub
 
+    ' PND.95 (MenuItem361): the employee filed for it (ChkTax95) with his year's salary, on the seed's tax branch.
+    <Fact>
+    Public Sub PND95_print_holds_the_filed_employees_salary()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET ChkTax95 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   rows = Preview(Main.MenuItem361, Sub(f)
+                                                     End Sub, "Pnt_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
+               End Sub)
+        Dim got = Lines(rows, "PersonCode", "IncomeAuto", "Amount")
+        Assert.Contains("E001/A1/30000", got)
+        Assert.DoesNotContain("E002/A1/20000", got)
+    End Sub
+
     ' PND.91 (MenuItem59): the year's income and tax worked out into PRT_TmpTax91.
     <Fact>
     Public Sub PND91_print_lists_the_years_income_and_tax()
@@ -145,9 +157,6 @@ Public Class TaxReportTests
         Dim rows As DataTable = Nothing, file As String = Nothing
         Ui.Run(Sub()
                    Processed()
-                   ' The company's social-security branch, the employees registered under it.
-                   Insert("PRM_BranchSSF", "BranchSSFNameT", "สำนักงานใหญ่", "CompanyID", 1)
-                   Execute("UPDATE PRT_DataPay SET BranchSSFID = '1'")
                    rows = Preview(Main.MenuItem43, Sub(f)
                                                     f.mccMonth.Value = 1
                                                     f.rb2.Checked = True
