@@ -1180,6 +1180,7 @@ GO
 
 CREATE TABLE [dbo].[PNT_Person] (
     [PersonID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
+    [Age] tinyint NULL,
     [BirthDate] datetime NULL,
     [CardAddress] nvarchar(255) NULL,
     [CardAmphur] nvarchar(255) NULL,
@@ -3218,6 +3219,7 @@ INSERT INTO [dbo].[PNM_Cmb5] ([Cmb5Code], [Cmb5NameT], [Cmb5NameE]) VALUES ('01'
 INSERT INTO [dbo].[PNM_Cmb6] ([Cmb6Code], [Cmb6NameT], [Cmb6NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
 INSERT INTO [dbo].[PNM_Initial] ([InitialCode], [InitialT], [InitialE]) VALUES (N'003', N'นาย', N'Mr.')
 INSERT INTO [dbo].[PNM_Marital] ([MaritalT]) VALUES (N'โสด')
+INSERT INTO [dbo].[PNM_Sex] ([SexT]) VALUES (N'ชาย')
 INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('X', N'Withholding')
 INSERT INTO [dbo].[PNM_Position] ([PositionCode], [PositionNameT], [PositionNameE]) VALUES ('01', N'พนักงาน', N'Staff')
 INSERT INTO [dbo].[PRM_BankName] ([BankNameT], [BankNameE], [BankName], [BankNameCode]) VALUES (N'กรุงไทย', N'Krung Thai', 'KTB', '006')

@@ -943,6 +943,7 @@ Partial Public Class FrmReportPayroll
                 ' at 908.
                 Case Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง
                     GetCol()
+                    If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then Exit Select
                     GetHCol()
 
                     Dim TMPTHCulDateTime As String = CultureInfo.CurrentCulture.Name
@@ -1545,7 +1546,7 @@ Partial Public Class FrmReportPayroll
                     cry1.Action = 1
                     System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(TMPTHCulDateTime)
                 ' The reports this screen's own routines serve, each named in its routine's code.
-                Case "SlipNewVersion"
+                Case "SlipNewVersion", Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่
                     SlipNewVersion(Wh)
                 Case "PayrollReportNew"
                     PayrollReport(Wh)

@@ -94,7 +94,7 @@ Partial Public Class FrmReportPayroll
     End Sub
 
 
-    ''' <summary>What the screen's pieces read before the user presses a button: the data sets and the group arrays,
+    ''' <summary>What the screen's pieces read before the user presses a button: the data sets, the group and progress arrays,
     ''' the report viewer, the year/month/period and grouping lists, and the parts each rpt_Name shows (as its sibling screens load).</summary>
     Private Sub FrmReportPayroll_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         da = New Mydata(adoConn) : ds = New DataSet
@@ -107,7 +107,7 @@ Partial Public Class FrmReportPayroll
         daPayment = New Mydata(adoConn) : dsPayment = New DataSet
         ds_ = New DataSet
         ReDim _Group(3), _NGroup(3), _SGroup(3), GroupOrderby(3)
-        ReDim S_W(12, 4), ck(12)
+        ReDim S_W(12, 4), ck(12), PgBar(1)
         fr1 = New FrmReportView
 
         ccmYear.Value = Now
@@ -137,11 +137,15 @@ Partial Public Class FrmReportPayroll
                 Button4.Enabled = True
                 Button5.Enabled = True
                 chkWork.Visible = True
-            Case Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง
+            Case Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง, Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่, "SlipNewVersion", "SlipAllLang"
                 GetComboReport()
                 gbCaltax.Enabled = False
                 GroupBox7.Enabled = True
                 Button4.Enabled = True
+                ' Button5 opens the language sets (frmSetLangSlip3) for the all-language slip.
+                Button5.Enabled = rpt_Name = "SlipAllLang"
+            Case "CalAccident", "PayAccident"
+                Button5.Enabled = True
             Case Report_Name.รายงานใบแสดงวิธีคำนวณภาษี
                 gbCaltax.Enabled = True
                 GroupBox1.Enabled = False

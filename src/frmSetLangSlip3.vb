@@ -321,6 +321,15 @@ Partial Public Class frmSetLangSlip3
     End Sub
 
     ''' <summary>
+    ''' "+": adds a label set named as typed in ชื่อภาษา (TLangType), with insertLang's defaults, and
+    ''' lists it.
+    ''' </summary>
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        insertLang(TLangType.Text)
+        LoadLang()
+    End Sub
+
+    ''' <summary>
     ''' Saves edits to the loaded set only. No new set is inserted here.
     ''' </summary>
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click

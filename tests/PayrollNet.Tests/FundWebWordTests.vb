@@ -189,6 +189,34 @@ Public Class FundWebWordTests
         Assert.Equal("เงินเดือน", Query("SELECT HCol101 FROM PRM_SlipLangtype3 WHERE ID_SlipLang = @i", "@i", id).Rows(0)(0))
     End Sub
 
+    ' Job 78: a new payslip language set, from the all-language payslip (MenuItem391) and its button to the language sets
+    ' (Button5, frmSetLangSlip3): the name typed in ชื่อภาษา and "+" add the set with the program's captions and list it.
+    <Fact>
+    Public Sub Slip_language_set_is_added_with_plus()
+        Dim listed As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportPayroll)(Sub(r)
+                                                                  WhenShown(Of frmSetLangSlip3)(Sub(f)
+                                                                                                    f.TLangType.Text = "English"
+                                                                                                    f.Button1.PerformClick()
+                                                                                                    listed = f.mccLang.Controls.OfType(Of ComboBox)().Single().Items.Count
+                                                                                                    f.Close()
+                                                                                                End Sub)
+                                                                  r.Button5.PerformClick()
+                                                                  r.Close()
+                                                              End Sub)
+                               m.MenuItem391.Enabled = True
+                               m.MenuItem391.Visible = True
+                               m.MenuItem391.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Equal(1, listed)
+        Dim saved As DataRow = Query("SELECT * FROM PRM_SlipLangtype3").Rows(0)
+        Assert.Equal("English|1|รหัสพนักงาน", saved("LangType") & "|" & saved("ID_Company") & "|" & saved("HPersonCode"))
+    End Sub
+
     ' Job 67: the student-loan check (MenuItem427, frmKTB_Check): with the deductions KTB1 and KTB2
     ' set up and 500 of KTB1 entered for January before the run, แสดง with แสดงยอดทั้งหมด lists the
     ' employee with the amount entered, the amount the run deducted and his net pay.

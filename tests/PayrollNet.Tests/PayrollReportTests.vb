@@ -42,16 +42,16 @@ Public Class PayrollReportTests
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
 
-    ''' <summary>Runs a report menu item of the Cyber menu: the user makes a grouping by company in the screen's grouping
-    ''' dialog (Button3, FrmGroupReport), then previews.</summary>
-    Private Shared Function FromMenu(ByVal item As ToolStripItem, Optional ByVal before As Action(Of FrmReportPayroll) = Nothing) As DataTable
+    ''' <summary>Runs a report menu item of the Cyber menu: the user makes a grouping (by company unless told) in the screen's
+    ''' grouping dialog (Button3, FrmGroupReport), then previews.</summary>
+    Private Shared Function FromMenu(ByVal item As ToolStripItem, Optional ByVal before As Action(Of FrmReportPayroll) = Nothing, Optional ByVal group As String = "8") As DataTable
         Dim rows As DataTable = Nothing
         Checked(Sub()
                     WhenShown(Of FrmReportPayroll)(
                         Sub(f)
                             WhenShown(Of FrmGroupReport)(
                                 Sub(g)
-                                    CType(g.GridGroup.DataSource, DataTable).Rows.Add(Nothing, "8", "", "")
+                                    CType(g.GridGroup.DataSource, DataTable).Rows.Add(Nothing, group, "", "")
                                     g.btnSave.PerformClick()
                                     g.Close()
                                 End Sub)
@@ -214,6 +214,113 @@ Public Class PayrollReportTests
         Using wb As New ClosedXML.Excel.XLWorkbook(book)
             Dim line = wb.Worksheet(1).RowsUsed().First(Function(r) r.CellsUsed().Any(Function(c) c.GetString().TrimStart("'"c) = "E001"))
             Assert.Contains(pay("A0"), line.CellsUsed().Select(Function(c) Val(c.GetString())))
+        End Using
+    End Sub
+
+    ' Job 45: the payslips MenuItem391 (SlipAllLang, read by its layout code) and MenuItem296 (the new custom payslip, read
+    ' by the layout picked): ตั้งค่ารายงาน (Button4, frmConfigSLip) makes a layout with the salary (A1) in column 1, it is
+    ' picked, and the preview hands the viewer the employee's slip line of the period: salary and net pay. Both group by unit
+    ' (their queries join no company table). 391 slips whoever is linked to a language set (PRM_SlipPersonType, written by
+    ' the shift-group screen, which is not in this source).
+    <Fact>
+    Public Sub Payslips_391_and_296_are_set_up_on_the_screen_and_show_the_period_pay()
+        Dim got As New Dictionary(Of String, DataRow), period As DataTable = Nothing
+        Ui.Run(Sub()
+                   Insert("PRM_SlipPersonType", "PersonID", Processed(False), "ID_SlipLang", 1)
+                   period = PeriodLines()
+                   Dim m = DirectCast(FMain, frmMainCyber)
+                   For Each job In {({m.MenuItem391, "SlipAllLang", "PRT_TmpSlip3_AllLang"}), ({m.MenuItem296, "S296", "PRT_TmpPayrollSlip"})}
+                       Dim item As ToolStripItem = job(0)
+                       item.Visible = True
+                       FromMenu(item, Sub(f)
+                                          WhenShown(Of frmConfigSLip)(Sub(c)
+                                                                          c.txtReportCode.Text = job(1)
+                                                                          c.txtReportNameT.Text = job(1)
+                                                                          c.GridEX1.MoveFirst()
+                                                                          While c.GridEX1.GetValue("IncomeAuto") & "" <> "A1"
+                                                                              c.GridEX1.MoveNext()
+                                                                          End While
+                                                                          c.Button1.PerformClick()
+                                                                          c.Button5.PerformClick()
+                                                                          c.Close()
+                                                                      End Sub)
+                                          f.Button4.PerformClick()
+                                          f.MccConfigReport.Text = job(1)
+                                          WhenShown(Of FrmReportView)(Sub(v)
+                                                                          Dim t As DataTable = AllControls(v).OfType(Of DataGridView)().Select(Function(g) CType(g.DataSource, DataTable)).FirstOrDefault(Function(x) x.TableName = job(2))
+                                                                          got(job(1)) = t?.Rows.Cast(Of DataRow)().FirstOrDefault(Function(r) r("PersonCode") & "" = "E001")
+                                                                          v.Close()
+                                                                      End Sub)
+                                      End Sub, "1")
+                   Next
+               End Sub)
+        Dim pay As String = "30000|" & Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & "")
+        Assert.True(got.Count = 2 AndAlso got.Values.All(Function(r) r IsNot Nothing), "slips: " & String.Join(",", got.Keys) & "; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(pay, Val(got("SlipAllLang")("Col101") & "") & "|" & Val(got("SlipAllLang")("SumNet") & ""))
+        ' The new slip's amounts are stored encrypted (EncryptByPassPhrase, the program's phrase); the viewer gets them so.
+        Dim plain As DataRow = Query("SELECT CONVERT(varchar(30), DecryptByPassPhrase('<passphrase>', Col101)) AS a, CONVERT(varchar(30), DecryptByPassPhrase('<passphrase>', SumNet)) AS n " &
+                                     "FROM PRT_TmpPayrollSlip WHERE PersonCode = 'E001' AND ID_Slip = @r", "@r", got("S296")("ID_Slip")).Rows(0)
+        Assert.Equal(pay, Val(plain("a") & "") & "|" & Val(plain("n") & ""))
+    End Sub
+
+    ' Job 45: the custom payslip (MenuItem53) previewed with no layout picked stops at the program's "ตั้งค่ารายงานก่อน".
+    <Fact>
+    Public Sub Custom_payslip_without_a_layout_stops_at_the_programs_message()
+        Dim rows As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False)
+                   rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem53)
+               End Sub)
+        Assert.Null(rows)
+        Assert.Equal("ตั้งค่ารายงานก่อน", Messages.Last())
+    End Sub
+
+    ' Job 34's reports: an accident of E001 recorded on its screen (MenuItem407: 3,000 of repairs, 1,000 a period), then
+    ' the accident calculation (MenuItem408) and payment (MenuItem409) reports over March 2026, ส่งออก Excel (Button5):
+    ' the calculation lists E001's accident and its repairs, the payment its three deductions.
+    <Fact>
+    Public Sub Accident_reports_list_the_recorded_accident()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       Execute("UPDATE PNT_Person SET BirthDate = @d WHERE PersonID = @id", "@d", New Date(1990, 1, 1), "@id", SeedEmployee("E001", 20000))
+                       Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                       Checked(Sub()
+                                   m.MenuItem407.PerformClick()
+                                   Dim a As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                                   EmployeeTests.ClickToolbar(a.tlbMenubar, 0)
+                                   a.txtPersonCode.Text = "E001"
+                                   GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(a.txtPersonCode, {New KeyEventArgs(Keys.Enter)})
+                                   a.ccbAccident.Value = New Date(2026, 3, 10)
+                                   a.ccbSavedate.Value = New Date(2026, 3, 15)
+                                   a.txtOrbor.Text = "OB1"
+                                   a.txtCarcode.Text = "1กข 1234"
+                                   a.A.Value = 3000
+                                   a.Button3.PerformClick()
+                                   EmployeeTests.ClickToolbar(a.tlbMenubar, 3)
+                                   a.Close()
+                                   For Each item In {m.MenuItem408, m.MenuItem409}
+                                       WhenShown(Of FrmReportPayroll)(Sub(f)
+                                                                          f.ccbstartPeriod.Value = New Date(2026, 3, 1)
+                                                                          f.ccbendPeriod.Value = New Date(2026, 3, 31)
+                                                                          f.Button5.PerformClick()
+                                                                          f.Close()
+                                                                      End Sub)
+                                       item.PerformClick()
+                                   Next
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Dim books As String() = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.xlsx").OrderBy(Function(x) x).ToArray(), New String() {})
+        Assert.True(books.Length = 2, "workbooks: " & books.Length & "; messages: " & String.Join(" / ", Messages))
+        Dim text As Func(Of ClosedXML.Excel.IXLWorksheet, Integer, Integer, String) = Function(sheet, r, c) sheet.Cell(r, c).GetString().TrimStart("'"c)
+        Using calc As New ClosedXML.Excel.XLWorkbook(books(0)), paid As New ClosedXML.Excel.XLWorkbook(books(1))
+            Assert.Equal("E001|1กข 1234|3000", text(calc.Worksheet(1), 4, 2) & "|" & text(calc.Worksheet(1), 9, 5) & "|" & text(calc.Worksheet(1), 9, 11))
+            Assert.Equal({"01/04/2026=1000", "01/05/2026=1000", "01/06/2026=1000"}, Enumerable.Range(8, 3).Select(Function(r) text(paid.Worksheet(1), r, 7) & "=" & text(paid.Worksheet(1), r, 11)).ToArray())
         End Using
     End Sub
 
