@@ -16,8 +16,8 @@
 --   PR_ConfigPayroll, PR_configcompany, PR_ConfigReduce, PR_ConfigTax, PR_ConfigProvidentFund,
 --   PR_ConfigRound, PR_ConfigIncome (items A0-A22, E1-E8, 301, 302), PR_ConfigSetPeriod (2026, 2027)
 --                  company 001's payroll settings (see the comments at the rows)
---   PRM_PayType, PNM_EmpType, PNM_Cmb1-6, PNM_Initial, PNM_Marital, PRM_TaxType, PNM_Position, PRM_BankName,
---   PRM_BranchSSF  one entry of each list (the four pay types the screens offer)
+--   PRM_PayType, PNM_EmpType, PNM_Cmb1-6, PNM_Initial, PNM_Marital, PNM_Sex, PRM_TaxType, PNM_Position,
+--   PRM_BankName, PRM_BranchSSF  one entry of each list (the four pay types the screens offer)
 --   ADM_CkProgram  the admin's salary right ZVSA
 --   TAM_SETUPCompany  company 001's time-attendance setup (the payment export joins it)
 -- The flag and code columns of an employee that the employee screens bind (PNT_Person, PNT_PersonDetail,
