@@ -440,12 +440,12 @@ Partial Public Class frmDiskTax1_TELRELOR
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
-    Dim daEmpTax As Mydata
-    Dim daEmpTaxCom As Mydata
-    Dim daEmpTaxCPS As Mydata
-    Dim daPersonCode As Mydata
-    Dim daPersonEmp As Mydata
-    Dim dsPersonEmp As DataSet
+    Dim daEmpTax As New Mydata(adoConn)
+    Dim daEmpTaxCom As New Mydata(adoConn)
+    Dim daEmpTaxCPS As New Mydata(adoConn)
+    Dim daPersonCode As New Mydata(adoConn)
+    Dim daPersonEmp As New Mydata(adoConn)
+    Dim dsPersonEmp As New DataSet
     Dim Line As String
     Dim TmpNoPay As String
     Dim TmpPerson As String

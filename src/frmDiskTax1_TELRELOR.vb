@@ -25,15 +25,15 @@ Partial Public Class frmDiskTax1_TELRELOR
     Friend WithEvents chkBank As System.Windows.Forms.CheckBox
     Friend WithEvents CheckBox1 As System.Windows.Forms.CheckBox
 
-    Private dsPersonCode As DataSet
-    Private dsEmpTaxCom As DataSet
-    Private dsEmpTaxCPS As DataSet
-    Private dsEmpTax As DataSet
+    Private dsPersonCode As New DataSet
+    Private dsEmpTaxCom As New DataSet
+    Private dsEmpTaxCPS As New DataSet
+    Private dsEmpTax As New DataSet
     ' Salary_Withdraw คณะรรมการประกันสังคม
-    Private dsEmpTaxTELRELOR As DataSet
+    Private dsEmpTaxTELRELOR As New DataSet
 
     Dim drWrite As DataRow
-    Private PgBar() As Long
+    Private PgBar(2) As Long
     Dim TotalIncShow, TotalTaxShow, TotalEmpShow As Double
     Private SEQ As String  '3. ลำดับที่
     Private TranNo As Integer  '2. เลขที่ใบแนบประจำใบเสร็จฯ

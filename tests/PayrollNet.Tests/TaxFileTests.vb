@@ -83,4 +83,38 @@ Public Class TaxFileTests
         Assert.Equal("20000.00", fields(20))
     End Sub
 
+    ' The TELRELOR layout of the monthly PND.1 (MenuItem37, its TELRELOR button): a header with the
+    ' month and year, and (zero lines left out) one line with the employee's January salary and tax.
+    <Fact>
+    Public Sub Telrelor_monthly_file_holds_the_month_and_the_processed_salary_and_tax()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Dim tax As Double
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+                   Dim id As Integer = SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   tax = Payment(id, "2026", "01", "01")("E5")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem37.PerformClick()
+                               FMain.MdiChildren.OfType(Of frmDiskTax1)().Last().btnTELRELOR.PerformClick()
+                               Dim f As frmDiskTax1_TELRELOR = FMain.MdiChildren.OfType(Of frmDiskTax1_TELRELOR)().Last()
+                               f.cmbMonth.SelectedIndex = 0
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.clcSend.Value = New Date(2026, 1, 31)
+                               f.dtpPayDate.Value = New Date(2026, 1, 31)
+                               f.txtEntrepreneur.Text = "1"
+                               f.chkNoZero.Checked = True
+                               f.txtDrive.Text = dir
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim lines As String() = File.ReadAllLines(Directory.GetFiles(dir).Single(), Text.Encoding.Default)
+        Assert.Equal(2, lines.Length)
+        Assert.Equal({"H", "01", "2569"}, lines(0).Split("|"c).Where(Function(v, i) i = 0 Or i = 10 Or i = 11))
+        Assert.True(tax > 0)
+        Assert.Equal({"30000.00", Format(tax, "#0.00")}, lines(1).Split("|"c).Skip(10).Take(2))
+    End Sub
+
 End Class
