@@ -294,8 +294,8 @@ Partial Public Class frmDiskTax3
         Else : ZipCode = Mid(ZipCode, 1, 1)
         End If
         '------ TaxMonth 
-        If ChkForm = "tax1" Then
-            ' Two-digit month, e.g. 3 gives "03"; forms other than "tax1" write "00".
+        If ChkForm = "tax3" Then
+            ' Two-digit month, e.g. 3 gives "03"; forms other than "tax3" write "00".
             TaxMonth = Trim(Str(clcSend.Value.Month)).PadLeft(2, "0")
         Else
             TaxMonth = "00"

@@ -105,8 +105,8 @@ Partial Public Class frmDiskTax3
         Dim mstr As String = ""
 
 
-        ' In tax1 mode the click stops with a message if no month is chosen.
-        If ModulClass.ChkForm = "tax1" Then
+        ' In tax3 mode the click stops with a message if no month is chosen.
+        If ModulClass.ChkForm = "tax3" Then
             If cmbMonth.Text = "" Then
                 MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.เดือน & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub

@@ -210,9 +210,10 @@ Public Class TaxReportTests
         Assert.True(tax > 0)
     End Sub
 
-    ' PND.3 file (MenuItem41): E001 paid as a PND.3 payee.
+    ' PND.3 file (MenuItem41): E001 paid as a PND.3 payee, in month 01; ตกลง before a month is chosen
+    ' stops at the program's message.
     <Fact>
-    Public Sub PND3_file_has_the_payees_income_and_tax()
+    Public Sub PND3_file_has_the_payees_month_income_and_tax()
         Dim lines As String() = Nothing, tax As Double
         Ui.Run(Sub()
                    Processed()
@@ -221,6 +222,7 @@ Public Class TaxReportTests
                    tax = Payment(Ids(0), "2026", "01", "01")("E5")
                    lines = FileLines(Of frmDiskTax3)(Main.MenuItem41, Sub(f, dir)
                                                                         f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                        f.btnOK.PerformClick()
                                                                         f.cmbMonth.SelectedIndex = 0
                                                                         f.dtpPayDate.Value = New Date(2026, 1, 31)
                                                                         f.txtDrive.Text = dir
@@ -229,7 +231,8 @@ Public Class TaxReportTests
                                                                     End Sub)
                End Sub)
         Assert.True(tax > 0)
-        Assert.Contains("00|0000000000000|0105555555555|0000|1234567890123|0000000000|นาย|สมชาย|ใจดี||||00|2569|1|31012569|0.00|30000.00|" & Format(tax, "#0.00") & "|1", lines)
+        Assert.Contains(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.เดือน & " " & Tmsg.ให้เรียบร้อย, Messages)
+        Assert.Contains("00|0000000000000|0105555555555|0000|1234567890123|0000000000|นาย|สมชาย|ใจดี||||01|2569|1|31012569|0.00|30000.00|" & Format(tax, "#0.00") & "|1", lines)
     End Sub
 
     ' PND.91 file (MenuItem175): ประมวลผล works the year out, then the file has a line per employee.
