@@ -213,7 +213,7 @@ Partial Public Class frmDiskPFBKK
 
                 TypeProcessSalary = Rowdata("TypeProcessSalary")
 
-                EmpTaxID = AddBlank(10, Rowdata("TaxID"), "L")
+                EmpTaxID = AddBlank(10, Rowdata("TaxID") & "", "L")
 
                 ' The line below reads EmpName, EmpPFstr and ComPFstr, which this loop does not
                 ' set, so this call must come after EmpPF and ComPF are known.

@@ -6,7 +6,7 @@ Imports Microsoft.Office.Interop
 Partial Public Class frmDiskPFKTC
     Inherits System.Windows.Forms.Form
 
-    Dim dsPersonCode As DataSet 'แฟ้มข้อมูลพนักงาน
+    Dim dsPersonCode As New DataSet 'แฟ้มข้อมูลพนักงาน
     Dim daEmpPF As New Mydata(adoConn)
     Dim dsEmpPF As New DataSet
     Private daComPF As New Mydata(adoConn)

@@ -8,25 +8,27 @@ Imports Microsoft.Win32
 ''' </summary>
 Public Class FundWebWordTests
 
-    ''' <summary>A new database, the company settings and the fund member E001 processed for January 2026 (call on the UI thread).</summary>
-    Private Shared Function Processed() As Integer
+    ''' <summary>A new database, the company settings and the fund member E001 (with E002 on 20,000 and no tax ID when asked) processed for January 2026 (call on the UI thread).</summary>
+    Private Shared Function Processed(Optional ByVal withE002 As Boolean = False) As Integer
         StartBehindLicence(1)
         Dim id As Integer = SeedEmployee("E001", 30000)
         Execute("UPDATE PNT_Person SET TaxID = @t WHERE PersonID = @p", "@t", "1234567890", "@p", id)
-        Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d WHERE PersonID = @p", "@d", New Date(2020, 1, 1), "@p", id)
+        If withE002 Then SeedEmployee("E002", 20000)
+        Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d", "@d", New Date(2020, 1, 1))
         RunPayroll("2026", 1, "01")
         Return id
     End Function
 
     ' Job 66: the Bangkok Bank fund file (MenuItem138): month, year, period, fund and company codes,
-    ' OK writes a fixed-width line per member with the employee's (E8) and company's (A22) amounts in satang.
+    ' OK writes a fixed-width line per member with the employee's (E8) and company's (A22) amounts in
+    ' satang, E002 (no tax ID) too.
     <Fact>
     Public Sub Bangkok_bank_fund_file_has_a_line_per_member_with_both_contributions()
         Dim folder As String = Path.GetTempPath()
         Dim name As String = "pfbkk" & Guid.NewGuid().ToString("N").Substring(0, 8) & ".txt"
         Dim pay As Dictionary(Of String, Double) = Nothing
         Ui.Run(Sub()
-                   Dim id As Integer = Processed()
+                   Dim id As Integer = Processed(True)
                    pay = Payment(id, "2026", "01", "01")
                    Checked(Sub()
                                DirectCast(FMain, frmMainCyber).MenuItem138.Enabled = True
@@ -46,10 +48,47 @@ Public Class FundWebWordTests
         Assert.True(IO.File.Exists(file), "no fund file; messages: " & String.Join(" / ", Messages))
         Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.Default)
         IO.File.Delete(file)
-        Assert.Equal(1, lines.Length)
+        Assert.Equal(2, lines.Length)
         Assert.StartsWith("PF01    C01E001", lines(0))
         Dim cents As Func(Of Double, String) = Function(v) CLng(v * 100).ToString("00000000000")
         Assert.Contains(cents(pay("E8")) & " 00000000000 " & cents(pay("A22")), lines(0))
+        Assert.StartsWith("PF01    C01E002", lines(1))
+        Assert.Contains(cents(600) & " 00000000000 " & cents(600), lines(1))
+    End Sub
+
+    ' Job 66: the KTC fund file (MenuItem156): month, year, period and company code, the button
+    ' บันทึกลงแฟ้ม writes Contribute.txt with a line per member (the level as the HR program
+    ' records it), each with the employee's (E8) and company's (A22) amounts, E002 (no tax ID) too.
+    <Fact>
+    Public Sub KTC_fund_file_has_a_line_per_member_with_both_contributions()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pfktc" & Guid.NewGuid().ToString("N").Substring(0, 8)) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Ui.Run(Sub()
+                   Dim id As Integer = Processed(True)
+                   pay = Payment(id, "2026", "01", "01")
+                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
+                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level)")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem156.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem156.PerformClick()
+                               Dim f As frmDiskPFKTC = FMain.MdiChildren.OfType(Of frmDiskPFKTC)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.txtComCode.Text = "C01"
+                               f.txtDrive.Text = folder
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim file As String = Path.Combine(folder, "Contribute.txt")
+        Assert.True(IO.File.Exists(file), "no fund file; messages: " & String.Join(" / ", Messages))
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.Default)
+        Assert.Equal(2, lines.Length)
+        Assert.StartsWith("C01  E001", lines(0))
+        Assert.Contains(Format(pay("E8"), "00000000.00") & Format(pay("A22"), "00000000.00"), lines(0))
+        Assert.StartsWith("C01  E002", lines(1))
+        Assert.Contains("00000600.00" & "00000600.00", lines(1))
     End Sub
 
     ' Job 69: the web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
