@@ -191,10 +191,21 @@ Partial Public Class frmSummery
                 GridAllow.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.True
                 GridExp.AllowEdit = Janus.Windows.GridEX.InheritableBoolean.True
                 btnAdd.Enabled = True
+                If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+                    Call ToolsBarADEEco(tlbMenubar, mDBType.Save_Cancel)
+                Else
+                    Call ToolsBarADE(tlbMenubar, mDBType.Save_Cancel, CkAdd(74), CkEdit(74), CkDel(74))
+                End If
             Case 4 ' บันทึก
                 SaveData()
             Case 5 ' ยกเลิก
                 LoadData()
+                btnAdd.Enabled = False
+                If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
+                    Call ToolsBarADEEco(tlbMenubar, mDBType.EditOnly)
+                Else
+                    Call ToolsBarADE(tlbMenubar, mDBType.EditOnly, CkAdd(74), CkEdit(74), CkDel(74))
+                End If
             Case 6
                 dsLoad = daLoad.DS_MoveFirst(Me, dsLoad, "Load")
                 LoadData()

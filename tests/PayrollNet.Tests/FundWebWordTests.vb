@@ -181,7 +181,8 @@ Public Class FundWebWordTests
                                shown = f.txtPersonCode.Text & "|" & f.txtSumAllow.Text
                                f.cmbMonth.SelectedIndex = 1
                                f.Button3.PerformClick()
-                               Dim click As Action(Of Integer) = Sub(n) GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.tlbMenubar, {New ToolBarButtonClickEventArgs(f.tlbMenubar.Buttons(n))})
+                               ' A toolbar button answers a click only while it is enabled.
+                               Dim click As Action(Of Integer) = Sub(n) If f.tlbMenubar.Buttons(n).Enabled Then GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.tlbMenubar, {New ToolBarButtonClickEventArgs(f.tlbMenubar.Buttons(n))})
                                click(1)
                                f.btnAdd.PerformClick()
                                f.GridAllow.MoveFirst()
