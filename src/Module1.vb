@@ -110,7 +110,10 @@ Module Module1
         ' Login: sets the user, company, language and customer code.
         Dim login As New frmLogin_Cyber
         fLogin = login
-        If login.ShowDialog() <> DialogResult.OK Then End
+        Dim answer As DialogResult = login.ShowDialog()
+        ' A dialog stays undisposed after ShowDialog; left to the finalizer it can outlive GDI+ at End.
+        login.Dispose()
+        If answer <> DialogResult.OK Then End
         LoadLang()
 
         ' Licence lock and licensed seats.
