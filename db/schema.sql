@@ -3082,6 +3082,43 @@ CREATE TABLE [PRM_FormatBankDetail_Tmp] (
     CONSTRAINT [PK_PRM_FormatBankDetail_Tmp] PRIMARY KEY CLUSTERED ( [FormatBankDetailID] ) ON [PRIMARY] ) ON [PRIMARY]
 GO
 
+-- The loans: the program's own DDL (UpdateDatabaseModul.17.vb, with Charge_Period of Update344), made
+-- here so that its flags CalOld, CalFix (Update212) and CalPMT (Update258) default to 0, as Update213
+-- and Update259 set them: the loan screens bind them to check boxes, and a new loan leaves them empty.
+CREATE TABLE [WFP_PersonLoan] (
+    [PersonLoan_ID] [numeric](18, 0) IDENTITY (1, 1) NOT NULL ,
+    [Person_ID] [numeric](18, 0) NULL ,
+    [Loan_Code] [varchar] (50) COLLATE Thai_CI_AS NULL ,
+    [CustomerNo] [varchar] (50) COLLATE Thai_CI_AS NULL ,
+    [DocumentNo] [varchar] (50) COLLATE Thai_CI_AS NULL ,
+    [LoanApprove_Date] [smalldatetime] NULL ,
+    [LoanReceive_Date] [smalldatetime] NULL ,
+    [LoanPay_Period] [smallint] NOT NULL ,
+    [LoanPay_Money] [float] NOT NULL ,
+    [StatusLoan_Pay] [bit] NULL ,
+    [Charge] [float] NULL ,
+    [Remark] [varchar] (250) COLLATE Thai_CI_AS NULL ,
+    [StatusDelete] [bit] NULL ,
+    [CompanyID] [numeric](18, 0) NULL ,
+    [FixValue] [float] NULL ,
+    [FixLoan] [float] NULL ,
+    [Loan_Request] [float] NOT NULL ,
+    [DownValue] [float] NULL ,
+    [Loan_Tax] [float] NULL CONSTRAINT [DF_WFP_PersonLoan_LoanTax] DEFAULT (0),
+    [CarInsureCode] [nvarchar] (10) COLLATE Thai_CI_AS NULL ,
+    [CarTypeCode] [nvarchar] (10) COLLATE Thai_CI_AS NULL ,
+    [CarColorCode] [nvarchar] (10) COLLATE Thai_CI_AS NULL ,
+    [MidTerm] [datetime] NULL ,
+    [EndTerm] [datetime] NULL ,
+    [LUP] [datetime] NULL ,
+    [UserName] [varchar] (50) COLLATE Thai_CI_AS NULL ,
+    [CalOld] [bit] NOT NULL DEFAULT (0),
+    [CalFix] [bit] NOT NULL DEFAULT (0),
+    [CalPMT] [bit] NOT NULL DEFAULT (0),
+    [Charge_Period] [numeric](18, 0) NULL ,
+    CONSTRAINT [PK_WFP_PersonLoan] PRIMARY KEY CLUSTERED ( [PersonLoan_ID] ) ON [PRIMARY] ) ON [PRIMARY]
+GO
+
 
 -- dbo.date1(from, to): the time from one date to another as 'years/months/days'
 -- (C_ProcessSalary splits it at the slashes).

@@ -84,13 +84,14 @@ Partial Public Class frmCheckPromotion
         TDt.Columns.Add(New DataColumn("CompanyID", GetType(Integer)))
         TDt.Columns.Add(New DataColumn("Group_", GetType(String)))
         TDt.Columns.Add(New DataColumn("LevelcurrentYear", GetType(String)))
-        ' On a later call EvaData is already in the DataSet, so Add throws and is ignored. The
-        ' rows below then go into the existing table, not into TDt.
+        ' On a later call EvaData is already in the DataSet, so Add throws; that table is emptied
+        ' and the rows below go into it, not into TDt.
         Try
 
             ds.Tables.Add(TDt)
 
         Catch ex As Exception
+            ds.Tables("EvaData").Clear()
         End Try
 
         Me.GridEX1.SetDataBinding(ds, "EvaData")

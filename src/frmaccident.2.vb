@@ -310,6 +310,7 @@ Partial Public Class frmaccident
             GetAccidentPriviod(H)
             I = GG + H
             getcutmoney(I, J)
+            If J > I Then J = I
             ' Because K equals J, M always comes out as -LL and N as I - J. For example, I = 7200,
             ' J = 1000 and LL = 100 give M = -100 and N = 6200.
             K = J
@@ -333,8 +334,8 @@ ByRef LL As Double, _
 ByRef M As Double, _
 ByRef N As Double)
         Try
-            ' With H set to zero, the Else branch gives H = DebtNet, GG = 0 and I = DebtNet. J
-            ' keeps the caller's value, so N = DebtNet - J.
+            ' With H set to zero, the Else branch gives H = DebtNet, GG = 0 and I = DebtNet. J keeps
+            ' the caller's value up to the debt left (the last row takes the rest), so N = DebtNet - J.
             LL = 0
             GG = DebtNet
             H = 0
@@ -346,6 +347,7 @@ ByRef N As Double)
                 H = GG
                 GG = 0
             End If
+            If J > I Then J = I
 
             K = J
             M = K - J - LL
@@ -359,9 +361,9 @@ ByRef N As Double)
 
 #Region "Cal Periods and cut  money "
     ''' <summary>
-    ''' CInt rounds to the nearest whole number, with halves going to the even one, so I = 7200 and
-    ''' J = 1000 give 7.2, which becomes 7 periods. If J is 0, I / J is Infinity, CInt throws, the
-    ''' Catch swallows it, and numPeriod keeps its earlier value.
+    ''' A part period counts as a whole one, so I = 7200 and J = 1000 give 7.2, which becomes 8
+    ''' periods. If J is 0, I / J is Infinity, CInt throws, the Catch swallows it, and numPeriod
+    ''' keeps its earlier value.
     ''' </summary>
     Private Sub CalPeriod(ByRef numPeriod As Integer)
         Try
@@ -371,7 +373,7 @@ ByRef N As Double)
             GetAccidentPriviod(H)
             I = GG + H
             getcutmoney(I, J)
-            numPeriod = CInt(I / J)
+            numPeriod = CInt(Math.Ceiling(I / J))
 
         Catch ex As Exception
             Exit Try

@@ -1209,6 +1209,9 @@ Public Module Translator
             If deflt IsNot Nothing Then
                 If deflt.Contains("(") AndAlso Not deflt.StartsWith("(") Then deflt = "(" & deflt & ")"
                 sb.Append(" DEFAULT " & deflt)
+                ' NOT NULL with a default: a NULL written there takes the default, as on SQL Server, whose
+                ' SqlCommandBuilder leaves a NULL of a NOT NULL column out of its INSERT.
+                If notNull Then sb.Append(" NOT NULL ON CONFLICT REPLACE")
             End If
         End If
         cd.Sql = sb.ToString()

@@ -34,6 +34,7 @@ Public Class LoanBonusTests
     <Fact>
     Public Sub Welfare_loan_is_saved_with_its_schedule_and_guarantor()
         Dim borrower, guarantor As Integer
+        Dim shown() As Integer = Nothing
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    borrower = SeedEmployee("E001", 30000)
@@ -63,11 +64,22 @@ Public Class LoanBonusTests
                                TypeRow(f.GridEX_Guarantor, "Guarantor_ID", guarantor)
                                f.ButtonItem3.PerformClick()
                                f.Close()
+                               ' Opened again: the loan shows its schedule and guarantor, and an edit is saved.
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               f = m.MdiChildren.OfType(Of frmWelfareLoan)().Last()
+                               shown = {f.GridEX_Laon.RowCount, f.GridEX_Guarantor.RowCount}
+                               f.ButtonItem12.PerformClick()
+                               f.txtDocumentNo.Text = "L-2"
+                               Raise(f.txtDocumentNo, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
                            End Sub)
                End Sub)
+        Assert.Equal({3, 1}, shown)
         Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", borrower).Rows(0)
         Assert.Equal({900.0, 3, 300}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
-        Assert.Equal("L01", loan("Loan_Code") & "")
+        Assert.Equal({"L01", "L-2"}, {loan("Loan_Code") & "", loan("DocumentNo") & ""})
         Dim id As Object = loan("PersonLoan_ID")
         Dim schedule As DataTable = Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", id)
         Assert.Equal(3, schedule.Rows.Count)
@@ -161,6 +173,37 @@ Public Class LoanBonusTests
         Next
         Return loanId
     End Function
+
+    ' Job 28, a refused edit. The loan's January instalment is paid: a new date typed over it is refused with the
+    ' program's message and undone, so a save keeps 25 January.
+    <Fact>
+    Public Sub Refused_edit_of_a_paid_instalment_is_undone()
+        Dim shown As Date
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Status", True)
+                   SeedLoan(SeedEmployee("E001", 30000), "L01")
+                   Execute("UPDATE WFP_PersonLoanDetail SET StatusPayComplete = 1 WHERE PayDate = @d", "@d", New Date(2026, 1, 25))
+                   Checked(Sub()
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoan = m.MdiChildren.OfType(Of frmWelfareLoan)().Single()
+                               f.ButtonItem12.PerformClick()
+                               Dim grid As DataGridView = f.GridEX_Laon.Controls.OfType(Of DataGridView)().First()
+                               grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "PayDate")
+                               grid.BeginEdit(True)
+                               grid.EditingControl.Text = "2026-02-01"
+                               f.ButtonItem3.PerformClick()
+                               f.ButtonItem3.PerformClick()
+                               f.GridEX_Laon.MoveFirst()
+                               shown = CDate(f.GridEX_Laon.GetValue("PayDate"))
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Contains(Messages, Function(t) t.Contains("มีการชำระเงินแล้ว"))
+        Assert.Equal(New Date(2026, 1, 25), shown)
+        Assert.Equal(New Date(2026, 1, 25), CDate(Query("SELECT MIN(PayDate) FROM WFP_PersonLoanDetail").Rows(0)(0)))
+    End Sub
 
     ' Job 29. The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
     ' loan and its three instalments; Edit, a new document number and Save write it.
@@ -266,9 +309,9 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
-    ' Job 34. An accident of employee E001 with 3,000 of repairs, recorded on 5 January 2026, with deductions of
+    ' Job 34. An accident of employee E001 with 1,500 of repairs, recorded on 5 January 2026, with deductions of
     ' 1,000 a period for debts up to 100,000 (the cut-money setting): คำนวณ and Save write the accident and its
-    ' three deductions.
+    ' deductions, 1,000 and the 500 left.
     <Fact>
     Public Sub Accident_is_recorded_with_its_deductions()
         Dim id As Integer
@@ -288,7 +331,7 @@ Public Class LoanBonusTests
                                f.txtOrbor.Text = "OB1"
                                f.ccbAccident.Value = New Date(2026, 1, 2)
                                f.ccbSavedate.Value = New Date(2026, 1, 5)
-                               f.A.Value = 3000
+                               f.A.Value = 1500
                                f.Button3.PerformClick()
                                For Each c As Control In {f.txtCarcode, f.txtOrbor, f.A, f.E, f.ccbAccident, f.ccbSavedate}
                                    Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
@@ -298,9 +341,9 @@ Public Class LoanBonusTests
                            End Sub)
                End Sub)
         Dim a As DataRow = Query("SELECT * FROM PRT_Accident_SG WHERE Personid = @p", "@p", id).Rows(0)
-        Assert.Equal({"1กข-1234", "3000"}, {a("CarCode") & "", a("Repair") & ""})
+        Assert.Equal({"1กข-1234", "1500"}, {a("CarCode") & "", a("Repair") & ""})
         Dim d As DataTable = Query("SELECT debtpayment FROM PRT_Accident_detail_SG WHERE AccidentID = @a ORDER BY Datepayment", "@a", a("AccidentID"))
-        Assert.Equal(3, d.Rows.Count)
+        Assert.Equal({1000.0, 500}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
     ' Job 25. Two monthly employees (one pay period a month, 30 days for salary and overtime) whose salaries were raised, saved on 5 March 2026
@@ -374,8 +417,8 @@ Public Class LoanBonusTests
         Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
-    ' Job 24. The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง lists
-    ' both with those grades under the last two years, บันทึก stores the check of 2026. (The promotion rule itself,
+    ' Job 24. The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง, pressed
+    ' twice, lists both once with those grades under the last two years, บันทึก stores the check of 2026. (The promotion rule itself,
     ' CalForPromotion, is not in this source: the note stays empty.)
     <Fact>
     Public Sub Promotion_check_lists_the_grades_of_the_last_years_and_is_saved()
@@ -393,6 +436,7 @@ Public Class LoanBonusTests
                                Dim f As frmCheckPromotion = m.MdiChildren.OfType(Of frmCheckPromotion)().Single()
                                f.cmbYear.Text = "2026"
                                f.chkAll.Checked = True
+                               f.btnShow.PerformClick()
                                f.btnShow.PerformClick()
                                rows = f.GridEX1.RowCount
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 3)

@@ -155,9 +155,13 @@ Namespace Janus.Windows.GridEX
             _root.Columns.Clear()
         End Sub
 
+        ' As in Janus, the current row's pending edit is dropped and the rows are read again.
         Public Sub Refetch()
+            _grid.CancelEdit()
             Dim cm = Manager()
-            If cm IsNot Nothing Then cm.Refresh()
+            If cm Is Nothing Then Return
+            cm.CancelCurrentEdit()
+            cm.Refresh()
         End Sub
 
         Public Function UpdateData() As Boolean
