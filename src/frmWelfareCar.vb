@@ -48,7 +48,7 @@ Partial Public Class frmWelfareCar
                     ElseIf TypeOf ctrl Is NumericUpDown Then
                         ctrl.DataBindings.Add("text", ds, "PersonLoan" & "." & ctrl.tag)
                     ElseIf TypeOf ctrl Is DateTimePicker Then
-                        ctrl.DataBindings.Add("text", ds, "PersonLoan" & "." & ctrl.tag)
+                        ctrl.DataBindings.Add("Value", ds, "PersonLoan" & "." & ctrl.tag)
                     End If
                 End If
             Next

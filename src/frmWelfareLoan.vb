@@ -70,7 +70,7 @@ Partial Public Class frmWelfareLoan
                     ElseIf TypeOf ctl Is NumericUpDown Then
                         ctl.DataBindings.Add("text", ds, "PersonLoan" & "." & ctl.tag)
                     ElseIf TypeOf ctl Is DateTimePicker Then
-                        ctl.DataBindings.Add("text", ds, "PersonLoan" & "." & ctl.tag)
+                        ctl.DataBindings.Add("Value", ds, "PersonLoan" & "." & ctl.tag)
                     ElseIf TypeOf ctl Is CheckBox Then
                         ctl.DataBindings.Add("Checked", ds, "PersonLoan" & "." & ctl.tag)
                     End If

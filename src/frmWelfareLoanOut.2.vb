@@ -47,7 +47,7 @@ Partial Public Class frmWelfareLoanOut
                     ElseIf TypeOf (Val) Is NumericUpDown Then
                         Val.DataBindings.Add("text", ds, "PersonLoan" & "." & Val.tag)
                     ElseIf TypeOf (Val) Is DateTimePicker Then
-                        Val.DataBindings.Add("text", ds, "PersonLoan" & "." & Val.tag)
+                        Val.DataBindings.Add("Value", ds, "PersonLoan" & "." & Val.tag)
                     End If
                 End If
             Next

@@ -29,7 +29,8 @@ Public Class LoanBonusTests
     End Sub
 
     ' Job 28. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
-    ' guaranteed by a second employee: the loan, its 3 instalments of 300 and the guarantor are saved.
+    ' guaranteed by a second employee: the loan (its PMT, fixed and old-rate flags off), its 3 instalments of 300
+    ' and the guarantor are saved; opened again it shows them, and a new document number is saved.
     ' (Amounts under 1,000: Mono's binding can't read back "1,000.00" from a number box with thousands separators.)
     <Fact>
     Public Sub Welfare_loan_is_saved_with_its_schedule_and_guarantor()
@@ -80,6 +81,7 @@ Public Class LoanBonusTests
         Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", borrower).Rows(0)
         Assert.Equal({900.0, 3, 300}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
         Assert.Equal({"L01", "L-2"}, {loan("Loan_Code") & "", loan("DocumentNo") & ""})
+        Assert.Equal({False, False, False}, {CBool(loan("CalOld")), CBool(loan("CalFix")), CBool(loan("CalPMT"))})
         Dim id As Object = loan("PersonLoan_ID")
         Dim schedule As DataTable = Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", id)
         Assert.Equal(3, schedule.Rows.Count)
@@ -162,11 +164,12 @@ Public Class LoanBonusTests
         Assert.Equal(0.0, CDbl(schedule.Rows(1)("PayRemain")))
     End Sub
 
-    ''' <summary>A loan of 900 in three instalments of 300 from 25 January 2026, as the loan screen saves it; its PersonLoan_ID.</summary>
+    ''' <summary>A loan of 900 approved and received 1 January 2026 in three instalments of 300 cut on the 25th, as the loan screen saves it; its PersonLoan_ID.</summary>
     Private Shared Function SeedLoan(ByVal personId As Integer, ByVal loanCode As String) As Object
         Insert("WFP_PersonLoan", "Person_ID", personId, "Loan_Code", loanCode, "DocumentNo", "L-1", "LoanPay_Period", 3, "LoanPay_Money", 300,
-               "Loan_Request", 900, "CompanyID", 1, "StatusLoan_Pay", False)
+               "Loan_Request", 900, "CompanyID", 1, "StatusLoan_Pay", False, "LoanApprove_Date", New Date(2026, 1, 1), "LoanReceive_Date", New Date(2026, 1, 1))
         Dim loanId As Object = Query("SELECT MAX(PersonLoan_ID) FROM WFP_PersonLoan").Rows(0)(0)
+        Insert("WFP_PeriodDate", "PersonLoan_ID", loanId, "PeriodDate", 25)
         For i As Integer = 1 To 3
             Insert("WFP_PersonLoanDetail", "PersonLoan_ID", loanId, "PayDate", New Date(2026, i, 25), "PayLoan", 300, "PayCharge", 0, "PayAmount", 300,
                    "PayRemain", 900 - 300 * i, "StatusPayComplete", False, "StatusPayPeriod", False)
@@ -206,7 +209,8 @@ Public Class LoanBonusTests
     End Sub
 
     ' Job 29. The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
-    ' loan and its three instalments; Edit, a new document number and Save write it.
+    ' loan and its three instalments; Edit, a new document number, คำนวณ (the schedule made again, 25 January to
+    ' 25 March) and Save write it.
     <Fact>
     Public Sub Loan_of_a_resigned_employee_is_shown_and_its_edit_saved()
         Dim shown As String = Nothing
@@ -225,6 +229,7 @@ Public Class LoanBonusTests
                                f.ButtonItem12.PerformClick()
                                f.txtDocumentNo.Text = "L-9"
                                Raise(f.txtDocumentNo, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               f.btnCalculate.PerformClick()
                                f.ButtonItem3.PerformClick()
                                f.Close()
                            End Sub)
@@ -232,6 +237,7 @@ Public Class LoanBonusTests
         Assert.Equal("E001", shown)
         Assert.Equal(3, rows)
         Assert.Equal("L-9", Query("SELECT DocumentNo FROM WFP_PersonLoan").Rows(0)(0) & "")
+        Assert.Equal({New Date(2026, 1, 25), New Date(2026, 3, 25)}, Query("SELECT MIN(PayDate), MAX(PayDate) FROM WFP_PersonLoanDetail").Rows(0).ItemArray.Select(Function(v) CDate(v)).ToArray())
     End Sub
 
     ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of

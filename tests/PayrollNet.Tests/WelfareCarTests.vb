@@ -5,7 +5,7 @@
 Public Class WelfareCarTests
 
     ' Its Load lists the employees with a car loan (Loan002/Loan003) under the login's person filter,
-    ' and shows the first one's loan.
+    ' and shows the first one's loan (approved and received on a date, as the screen saves it).
     <Fact>
     Public Sub Car_loan_screen_opens_on_the_employees_with_a_car_loan()
         Ui.Run(Sub()
@@ -13,7 +13,7 @@ Public Class WelfareCarTests
                    EmployeeTests.AddEmployee("E000", "สมศรี")
                    Dim id As Integer = EmployeeTests.AddEmployee("E001", "สมชาย")
                    EmployeeTests.Sql("INSERT INTO WFM_Loan (Loan_Code, Loan_Description, Loan_Status) VALUES ('Loan002', N'ซื้อรถ', 1)")
-                   EmployeeTests.Sql("INSERT INTO WFP_PersonLoan (Person_ID, Loan_Code, DocumentNo, LoanPay_Period, LoanPay_Money, Loan_Request, CompanyID) VALUES (@p0, 'Loan002', 'CAR-1', 12, 1000, 12000, 1)", id)
+                   EmployeeTests.Sql("INSERT INTO WFP_PersonLoan (Person_ID, Loan_Code, DocumentNo, LoanPay_Period, LoanPay_Money, Loan_Request, CompanyID, LoanApprove_Date, LoanReceive_Date) VALUES (@p0, 'Loan002', 'CAR-1', 12, 1000, 12000, 1, '2026-01-01', '2026-01-01')", id)
                    Dim f As New frmWelfareCar With {.MdiParent = FMain}
                    f.Show()
                    Application.DoEvents()
