@@ -17,7 +17,7 @@
 --   PR_ConfigRound, PR_ConfigIncome (items A0-A22, E1-E8, 301, 302), PR_ConfigSetPeriod (2026, 2027)
 --                  company 001's payroll settings (see the comments at the rows)
 --   PRM_PayType, PNM_EmpType, PNM_Cmb1-6, PNM_Initial, PNM_Marital, PNM_Sex, PRM_TaxType, PNM_Position,
---   PRM_BankName, PRM_BranchSSF  one entry of each list (the four pay types the screens offer)
+--   PRM_BankName, PRM_BranchSSF  one entry of each list (three of the pay types the screens offer)
 --   ADM_CkProgram  the admin's salary right ZVSA
 --   TAM_SETUPCompany  company 001's time-attendance setup (the payment export joins it)
 -- The flag and code columns of an employee that the employee screens bind (PNT_Person, PNT_PersonDetail,
@@ -3252,13 +3252,12 @@ INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPerio
 INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '10', '01', '2027-10-01', '2027-10-31', '2027-10-31', 0)
 INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '11', '01', '2027-11-01', '2027-11-30', '2027-11-30', 0)
 INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '12', '01', '2027-12-01', '2027-12-31', '2027-12-31', 0)
--- Master lists the screens pick from. Pay types as the screens store them: M cash, B bank, C cheque,
--- X suspended; the bank named as the employee screens compare it; the social-security head office
+-- Master lists the screens pick from. Pay types as the screens store them: M cash, B bank, C cheque
+-- (X suspended the update step adds); the bank named as the employee screens compare it; the social-security head office
 -- as the tax screen's own row ('000000').
 INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('M', N'เงินสด', N'Cash')
 INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('B', N'โอนเข้าธนาคาร', N'Bank')
 INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('C', N'เช็ค', N'Cheque')
-INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('X', N'ระงับจ่าย', N'Suspended')
 INSERT INTO [dbo].[PNM_EmpType] ([EmpTypeCode], [EmpTypeNameT], [EmpTypeNameE]) VALUES (N'M', N'รายเดือน', N'Monthly')
 INSERT INTO [dbo].[PNM_Cmb1] ([Cmb1Code], [Cmb1NameT], [Cmb1NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
 INSERT INTO [dbo].[PNM_Cmb2] ([Cmb2Code], [Cmb2NameT], [Cmb2NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
