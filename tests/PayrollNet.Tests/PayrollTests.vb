@@ -179,19 +179,20 @@ Public Class PayrollTests
     <Fact>
     Public Sub Processing_again_asks_and_replaces_the_result_only_on_yes()
         Dim id As Integer
-        Ui.Run(Sub()
-                   StartBehindLicence(1)
-                   id = SeedEmployee("E001", 30000)
-                   RunPayroll("2026", 1, "01")
-               End Sub)
-        Execute("UPDATE PNT_Person SET Salary = @s WHERE PersonID = @p", "@s", 40000, "@p", id)
         Try
-            Ui.Answer = DialogResult.No
-            Ui.Run(Sub() RunPayroll("2026", 1, "01"))
-            Assert.Contains(Tmsg.มีการประมวลผลแล้วคุณต้องการประมวลผลซ้ำใช่ไม่, Messages)
-            Assert.Equal(30000, Payment(id, "2026", "01", "01")("A1"))
-            Ui.Answer = DialogResult.Yes
-            Ui.Run(Sub() RunPayroll("2026", 1, "01"))
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       id = SeedEmployee("E001", 30000)
+                       RunPayroll("2026", 1, "01")
+                       Execute("UPDATE PNT_Person SET Salary = @s WHERE PersonID = @p", "@s", 40000, "@p", id)
+                       Messages.Clear()
+                       Ui.Answer = DialogResult.No
+                       RunPayroll("2026", 1, "01")
+                       Assert.Contains(Tmsg.มีการประมวลผลแล้วคุณต้องการประมวลผลซ้ำใช่ไม่, Messages)
+                       Assert.Equal(30000, Payment(id, "2026", "01", "01")("A1"))
+                       Ui.Answer = DialogResult.Yes
+                       RunPayroll("2026", 1, "01")
+                   End Sub)
         Finally
             Ui.Answer = DialogResult.OK
         End Try

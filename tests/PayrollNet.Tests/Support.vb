@@ -28,6 +28,11 @@ Public Module Ui
                                      failure = ex
                                  Finally
                                      timer.Stop()
+                                     ' The windows this thread made go with it: a window left behind by a finished thread can
+                                     ' still be X's active one, and a later dialog that disables it waits on that thread for ever.
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not x.InvokeRequired).ToList()
+                                         f.Dispose()
+                                     Next
                                      ' What the work left for the finalizer is finalized now, while no other thread
                                      ' draws: libgdiplus frees GDI+ objects unsafely on the finalizer thread while a
                                      ' later test draws (heap corruption, "malloc_consolidate(): invalid chunk size").
