@@ -101,9 +101,10 @@ Public Class EmployeeScreenTests
     End Sub
 
     ' Jobs 1 and 2 from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
-    ' PR1_2) for two employees as the README makes them (no fund number): Next and First show each
-    ' one's own pay part (its account number); an account number saved goes to that employee, the
-    ' resigned-staff screens log its old value; after Cancel, Exit closes the screen.
+    ' PR1_2) for two employees as the README makes them (no fund number): the list shows each one's
+    ' code and name; Next and First show each one's own pay part (its account number); an account
+    ' number saved goes to that employee, the resigned-staff screens log its old value; after
+    ' Cancel, Exit closes the screen.
     <Theory>
     <InlineData(1, False)>
     <InlineData(1, True)>
@@ -113,6 +114,7 @@ Public Class EmployeeScreenTests
     <InlineData(3, True)>
     Public Sub Employee_screens_show_save_and_log_each_employees_pay_part_and_exit(ByVal edition As Integer, ByVal resigned As Boolean)
         Dim shown As New List(Of String)
+        Dim listed As String = ""
         Dim closed As Boolean
         Ui.Run(Sub()
                    Dim m As Form = StartBehindLicence(edition)
@@ -133,6 +135,8 @@ Public Class EmployeeScreenTests
                                            Dim f As Form = m.MdiChildren.Single(Function(c) c.Name.StartsWith("frmPersonDetail"))
                                            Dim bar = CType(f.Controls.Find("tlbMenubar", True)(0), ToolBar)
                                            Dim account = f.Controls.Find("txtAccountNO", True)(0)
+                                           Dim list = f.Controls.Find("GridEX1", True)(0).Controls.OfType(Of DataGridView)().Single()
+                                           listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", list.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) r.Cells(c.Index).FormattedValue)).Trim()))
                                            ' Next, First (buttons 8, 6), then Edit, Save, Cancel (2, 4, 5) and Exit (13).
                                            For Each i As Integer In {7, 5}
                                                EmployeeTests.ClickToolbar(bar, i)
@@ -146,6 +150,7 @@ Public Class EmployeeScreenTests
                                            closed = f.IsDisposed
                                        End Sub)
                End Sub)
+        Assert.Equal("E001 สมชาย  ใจดี,E002 สมชาย  ใจดี", listed)
         Assert.Equal({"E0020", "E0010"}, shown.ToArray())
         Assert.Equal("999,E0020", EmployeeTests.Values("SELECT AccountNO FROM PRT_DataPay ORDER BY PersonID"))
         Assert.Equal(If(resigned, "E001 E0010 999", ""), EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))
