@@ -644,7 +644,8 @@ Partial Public Class frmPersonDetail
     ''' PNT_Person (salary, IDs, spouse and parents, a picture chosen with btnPic) and of the
     ''' LoadDetail row to PRT_DataPay (payment type, bank and account, periods, tax, SSF, PF and
     ''' the allowances), with the salary type and the tax mode, which ShowCheck shows unbound.
-    ''' Both are written in one transaction; on failure nothing is saved and the user is told.
+    ''' Each changed field the resigned-staff screens log is logged first (CheckLog). Both rows are
+    ''' written in one transaction; on failure nothing is saved and the user is told.
     ''' </summary>
     Private Sub UpdateDataPay()
         Dim PersonID As Object = daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load")
@@ -664,6 +665,8 @@ Partial Public Class frmPersonDetail
             drDetail = dsLoadDetail.Tables("LoadDetail").Rows(Me.BindingContext(dsLoadDetail, "LoadDetail").Position)
             If rdiTaxModeC.Checked Or rdiTaxModeP.Checked Then drDetail("TaxMode") = IIf(rdiTaxModeC.Checked, "C", "P")
         End If
+        CheckLog(drLoad, "Salary", "เงินเดือน", "TypeProcessSalary", "วิธีการคิดค่าจ้าง")
+        CheckLog(drDetail, "PayTypeID", "วิธีการจ่ายเงินเดือน", "AccountNO", "เลขที่บัญชี", "BankNameID", "ชื่อธนาคาร", "Period1", "งวดประมวลผล งวดที่1 ", "Period2", "งวดประมวลผล งวดที่2 ", "Period3", "งวดประมวลผล งวดที่3 ", "Period4", "งวดประมวลผล งวดที่4 ", "Period5", "งวดประมวลผล งวดที่5 ", "PeriodSP", "งวดประมวลผล งวดพิเศษ ", "ChkTax", "คิดภาษี", "ChkSSF", "คิดประกันสังคม", "ChkPF", "คิดกองทุนสำรองเลี้ยงชีพ")
 
         cExecute = New connExecute("")
         cExecute.BeginTransaction()

@@ -37,6 +37,21 @@ Partial Public Class frmPersonDetail
 #End Region
 
     ''' <summary>
+    ''' Writes one log row (SaveLog) for each named column of dr whose value, as text, differs from the
+    ''' loaded one (an empty box on a NULL is no change), under the edit type that follows the column's
+    ''' name; a row with no loaded version logs nothing.
+    ''' </summary>
+    Private Sub CheckLog(ByVal dr As DataRow, ByVal ParamArray ColumnAndEditType() As String)
+        Dim i As Integer
+        Dim OldValue As String
+        If dr Is Nothing OrElse Not dr.HasVersion(DataRowVersion.Original) Then Exit Sub
+        For i = 0 To ColumnAndEditType.Length - 2 Step 2
+            OldValue = dr(ColumnAndEditType(i), DataRowVersion.Original) & ""
+            If OldValue <> dr(ColumnAndEditType(i)) & "" Then SaveLog(Me.BindingContext(dsLoad, "Load").Position, ColumnAndEditType(i + 1), OldValue, dr(ColumnAndEditType(i)) & "")
+        Next
+    End Sub
+
+    ''' <summary>
     ''' TmpPos must be a valid row index in the Load table; that row supplies the PersonCode.
     ''' </summary>
     Private Sub SaveLog(ByVal TmpPos As Integer, ByVal TmpEditType As String, ByVal TmpOldValue As String, ByVal TmpNewValue As String)

@@ -183,4 +183,32 @@ Public Class EmployeeScreenTests
         Assert.Equal("False,False,True", EmployeeTests.Values("SELECT ChkTax FROM PRT_DataPay WHERE PersonID IN (@p0, @p1, @p2) ORDER BY ChkTax", ids(0), ids(1), ids(2)))
     End Sub
 
+    ' Job 1, the change log (Cyber MenuItem2): a save of a new salary and account writes one
+    ' PRT_LogFile row for each, with the employee's code and the old and new values, under the edit
+    ' types the resigned-staff screens write; a save that changes nothing writes none.
+    <Fact>
+    Public Sub Employee_record_save_logs_each_changed_field_once()
+        Dim logged As String = Nothing
+        Const log As String = "SELECT PersonCode + ' ' + EditType + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE PersonCode = 'E001' ORDER BY LogID"
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   PayrollData.SeedEmployee("E001", 25000)
+                   PayrollData.Checked(Sub()
+                                           m.MenuItem2.PerformClick()
+                                           Application.DoEvents()
+                                           Dim f As frmPersonDetail = m.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                                           ' Edit, Save (buttons 2, 4); Save again changes nothing.
+                                           EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                                           f.txtSalary.Text = "26000"
+                                           f.txtAccountNO.Text = "5550001"
+                                           EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                                           logged = EmployeeTests.Values(log)
+                                           EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                                           f.Close()
+                                       End Sub)
+               End Sub)
+        Assert.Equal("E001 เงินเดือน 25000 26000,E001 เลขที่บัญชี 1234567890 5550001", logged)
+        Assert.Equal(logged, EmployeeTests.Values(log))
+    End Sub
+
 End Class
