@@ -103,7 +103,7 @@ Public Class EmployeeScreenTests
     ' Jobs 1 and 2 from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
     ' PR1_2) for two employees as the README makes them (no fund number): the list shows each one's
     ' code and name; Next and First show each one's own pay part (its account number); an account
-    ' number saved goes to that employee, the resigned-staff screens log its old value; after
+    ' number saved goes to that employee and its old value is logged; after
     ' Cancel, Exit closes the screen.
     <Theory>
     <InlineData(1, False)>
@@ -153,7 +153,7 @@ Public Class EmployeeScreenTests
         Assert.Equal("E001 สมชาย  ใจดี,E002 สมชาย  ใจดี", listed)
         Assert.Equal({"E0020", "E0010"}, shown.ToArray())
         Assert.Equal("999,E0020", EmployeeTests.Values("SELECT AccountNO FROM PRT_DataPay ORDER BY PersonID"))
-        Assert.Equal(If(resigned, "E001 E0010 999", ""), EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))
+        Assert.Equal("E001 E0010 999", EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))
         Assert.True(closed, "Exit did not close the screen")
     End Sub
 
