@@ -1838,6 +1838,9 @@ CREATE TABLE [dbo].[PRT_Amount] (
 )
 GO
 
+CREATE UNIQUE INDEX [UX_PRT_Amount] ON [dbo].[PRT_Amount] ([PersonID], [AmountPeriod], [AmountMonth], [AmountYear], [IncomeAuto])
+GO
+
 CREATE TABLE [dbo].[PRT_AmountFix] (
     [AmountFixID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [AmountMoney] float NULL,
@@ -3270,6 +3273,7 @@ INSERT INTO [dbo].[PNM_Marital] ([MaritalT]) VALUES (N'โสด')
 INSERT INTO [dbo].[PNM_Sex] ([SexT]) VALUES (N'ชาย')
 INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('X', N'Withholding')
 INSERT INTO [dbo].[PNM_Position] ([PositionCode], [PositionNameT], [PositionNameE]) VALUES ('01', N'พนักงาน', N'Staff')
+INSERT INTO [dbo].[PNM_Level] ([LevelCode], [LevelE], [LevelT]) VALUES ('01', 'Level 1', N'ระดับ 1')
 INSERT INTO [dbo].[PRM_BankName] ([BankNameT], [BankNameE], [BankName], [BankNameCode]) VALUES (N'กรุงไทย จำกัด (มหาชน)', N'Krung Thai', 'KTB', '006')
 INSERT INTO [dbo].[PRM_BranchSSF] ([BranchSSFID], [BranchSSFNameT], [CompanyID]) VALUES ('000000', N'สำนักงานใหญ่', 1)
 -- The company's time-attendance setup, which the payment export joins (names of its special items).

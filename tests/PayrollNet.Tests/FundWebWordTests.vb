@@ -67,8 +67,6 @@ Public Class FundWebWordTests
         Ui.Run(Sub()
                    Dim id As Integer = Processed(True)
                    pay = Payment(id, "2026", "01", "01")
-                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
-                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level)")
                    Checked(Sub()
                                DirectCast(FMain, frmMainCyber).MenuItem156.Enabled = True
                                DirectCast(FMain, frmMainCyber).MenuItem156.PerformClick()

@@ -93,14 +93,15 @@ Public Class IncomeDeductionTests
 
     ' Job 14: two web claims of March of one pay type; period chosen, Edit, the pay type chosen,
     ' ดึงข้อมูล lists their sum, the deduction item chosen (the seed's 302), โอนข้อมูล answered Yes: PRT_Amount.
+    ' A late claim pulled and transferred again replaces the amount, and the run deducts it.
     <Fact>
     Public Sub Web_deductions_of_the_period_are_transferred()
-        Dim id As Integer, shown As String = ""
+        Dim id As Integer, shown As New List(Of String), rows As String = ""
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 20000)
                    Insert("PRM_TanaPayType", "PayTypeID", "W", "PayTypeNameT", "เบิกค่ารักษา", "PayTypeNameE", "Medical")
-                   For Each amount As Double In {300, 200}
+                   For Each amount As Double In {300, 450}
                        Insert("PR_TanaInvoice", "PersonID", id, "CompanyID", 1, "InvoiceDate", New Date(2026, 3, 10), "Monney", amount, "PayTypeID", "W", "StatusDel", False)
                    Next
                    Ui.Answer = DialogResult.Yes
@@ -113,18 +114,25 @@ Public Class IncomeDeductionTests
                                    f.cmbPeriod.Text = "01"
                                    EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
                                    Pick(f.mccPaytypetana, 0)
-                                   f.btnInsert.PerformClick()
-                                   shown = String.Join(",", f.GridEX1.GetRows().Select(Function(r) r.Cells("PersonCode").Value & ":" & r.Cells("InDeAmount").Value))
-                                   Pick(f.mccPayType, 0)
-                                   f.Button2.PerformClick()
+                                   For Each late As Double In {0, 100}
+                                       If late > 0 Then Insert("PR_TanaInvoice", "PersonID", id, "CompanyID", 1, "InvoiceDate", New Date(2026, 3, 20), "Monney", late, "PayTypeID", "W", "StatusDel", False)
+                                       f.btnInsert.PerformClick()
+                                       shown.Add(String.Join(",", f.GridEX1.GetRows().Select(Function(r) r.Cells("PersonCode").Value & ":" & r.Cells("InDeAmount").Value)))
+                                       Pick(f.mccPayType, 0)
+                                       f.Button2.PerformClick()
+                                       If late = 0 Then rows = EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id)
+                                   Next
                                    f.Close()
                                End Sub)
                    Finally
                        Ui.Answer = DialogResult.OK
                    End Try
+                   RunPayroll("2026", 3, "01")
                End Sub)
-        Assert.Equal("E001:500", shown)
-        Assert.Equal("302:500:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id))
+        Assert.Equal({"E001:750", "E001:850"}, shown.ToArray())
+        Assert.Equal("302:750:01:03:2026", rows)
+        Assert.Equal("302:850:01:03:2026", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) + ':' + AmountPeriod + ':' + AmountMonth + ':' + AmountYear FROM PRT_Amount WHERE PersonID = @p0", id))
+        Assert.Equal(850, Payment(id, "2026", "03", "01")("302"))
     End Sub
 
     ' Job 17: rent 10 % of the new salary (between 500 and 3,000) for the unit; a salary change

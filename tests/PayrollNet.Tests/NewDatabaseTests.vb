@@ -12,7 +12,7 @@ Public Class NewDatabaseTests
     ''' </summary>
     Private Shared Function HrEmployee(ByVal code As String, ByVal salary As Double, ByVal resignStatus As Integer, Optional ByVal numbers As Boolean = True) As Integer
         Insert("PNT_Person", "PersonCode", code, "InitialID", 1, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
-               "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1, "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "Cmb6ID", 1,
+               "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1, "LevelID", 1, "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "Cmb6ID", 1,
                "Salary", salary, "TypeProcessSalary", "M", "StartDate", New Date(2020, 1, 1), "ResignStatus", resignStatus,
                "IdentityID", "1234567890123", "SSFID", "1234567890123")
         Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))

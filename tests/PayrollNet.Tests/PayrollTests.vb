@@ -63,7 +63,7 @@ Public Module PayrollData
     ''' <summary>One employee (active unless resigned) on monthly salary, paid in period 01 by bank, with social security and tax (head office).</summary>
     Public Function SeedEmployee(ByVal code As String, ByVal salary As Double, Optional ByVal resigned As Boolean = False) As Integer
         Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
-               "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1,
+               "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1, "LevelID", 1,
                "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "cmb6ID", 1, "Salary", salary, "TypeProcessSalary", "M", "StartDate", New Date(2020, 1, 1),
                "ResignStatus", If(resigned, 0, 1), "ChkDeletePerson", True, "ChkNation", False, "IdentityID", "1234567890123",
                "SSFID", "1234567890123", "InitialID", 1)
