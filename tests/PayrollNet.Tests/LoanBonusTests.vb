@@ -174,8 +174,8 @@ Public Class LoanBonusTests
         Return loanId
     End Function
 
-    ' Job 28, a refused edit. The loan's January instalment is paid: a new date typed over it is refused with the
-    ' program's message and undone, so a save keeps 25 January.
+    ' Job 28, a refused edit. The loan's January instalment is paid: a new date typed over it and saved is refused
+    ' with the program's message and undone, so the table and the database keep 25 January.
     <Fact>
     Public Sub Refused_edit_of_a_paid_instalment_is_undone()
         Dim shown As Date
@@ -191,9 +191,9 @@ Public Class LoanBonusTests
                                f.ButtonItem12.PerformClick()
                                Dim grid As DataGridView = f.GridEX_Laon.Controls.OfType(Of DataGridView)().First()
                                grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "PayDate")
+                               grid.Focus()
                                grid.BeginEdit(True)
-                               grid.EditingControl.Text = "2026-02-01"
-                               f.ButtonItem3.PerformClick()
+                               grid.EditingControl.Text = "20/12/2026"
                                f.ButtonItem3.PerformClick()
                                f.GridEX_Laon.MoveFirst()
                                shown = CDate(f.GridEX_Laon.GetValue("PayDate"))

@@ -39,14 +39,20 @@ Namespace Janus.Windows.GridEX
         Private _selected As DataRow
         Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
 
-        ' The DataGridView underneath; clears the per-paint row formatting before each paint.
+        ' The DataGridView underneath; clears the per-paint row formatting before each paint, and asks
+        ' RowLeaving before the current row changes (Mono's grid raises no RowValidating then).
         Private Class GridView
             Inherits DataGridView
             Friend Painting As Action
+            Friend RowLeaving As Func(Of Boolean)
             Protected Overrides Sub OnPaint(e As PaintEventArgs)
                 If Painting IsNot Nothing Then Painting()
                 MyBase.OnPaint(e)
             End Sub
+            Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCell As Boolean, throughMouseClick As Boolean) As Boolean
+                If CurrentCell IsNot Nothing AndAlso rowIndex <> CurrentCell.RowIndex AndAlso Not RowLeaving() Then Return False
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            End Function
         End Class
 
         ' The total row: each summed column's total drawn under that column.
@@ -79,6 +85,7 @@ Namespace Janus.Windows.GridEX
                                  _formatted.Clear()
                                  If _totals.Visible Then _totals.Invalidate()
                              End Sub
+            _grid.RowLeaving = AddressOf LeavingRow
             _totals.Owner = Me
             Controls.Add(_grid)
             Controls.Add(_totals)
@@ -170,10 +177,10 @@ Namespace Janus.Windows.GridEX
             Try
                 _grid.EndEdit()
                 Dim cm = Manager()
-                ' As in Janus, a record still being added or edited raises AddingRecord or UpdatingRecord
-                ' before it is committed; a cancel keeps it uncommitted.
+                ' As in Janus, a record being added or with changed values raises AddingRecord or
+                ' UpdatingRecord before it is committed; a cancel keeps it uncommitted.
                 Dim row = If(cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0, Nothing, TryCast(cm.Current, DataRowView))
-                If row IsNot Nothing AndAlso (row.IsNew OrElse row.IsEdit) Then
+                If row IsNot Nothing AndAlso (row.IsNew OrElse row.Row.HasVersion(DataRowVersion.Proposed)) Then
                     Dim c As New CancelEventArgs
                     If row.IsNew Then RaiseEvent AddingRecord(Me, c) Else RaiseEvent UpdatingRecord(Me, c)
                     If c.Cancel Then Return False
@@ -525,6 +532,29 @@ Namespace Janus.Windows.GridEX
             Next
             RaiseEvent SelectionChanged(Me, e)
         End Sub
+
+        ' A cell the user edits puts its row in edit: the typed value reaches the table only when the
+        ' record is committed, after UpdatingRecord.
+        Private Sub Grid_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles _grid.CellBeginEdit
+            Dim row = TryCast(_grid.Rows(e.RowIndex).DataBoundItem, DataRowView)
+            If row IsNot Nothing AndAlso Not row.IsNew Then row.BeginEdit()
+        End Sub
+
+        ' As in Janus, a row with changed values raises UpdatingRecord before it is committed when the
+        ' user leaves it (a key, a click on another row); a cancel drops the changes and keeps the row.
+        Private Function LeavingRow() As Boolean
+            If _grid.IsCurrentCellInEditMode AndAlso Not _grid.EndEdit() Then Return False
+            Dim row = TryCast(_grid.CurrentRow.DataBoundItem, DataRowView)
+            If row Is Nothing OrElse row.IsNew OrElse Not row.Row.HasVersion(DataRowVersion.Proposed) Then Return True
+            Dim c As New CancelEventArgs
+            RaiseEvent UpdatingRecord(Me, c)
+            If c.Cancel Then
+                row.CancelEdit()
+            Else
+                row.EndEdit()
+            End If
+            Return Not c.Cancel
+        End Function
 
         Private Sub Grid_RowValidating(sender As Object, e As DataGridViewCellCancelEventArgs) Handles _grid.RowValidating
             Dim row = TryCast(If(e.RowIndex < _grid.Rows.Count, _grid.Rows(e.RowIndex).DataBoundItem, Nothing), DataRowView)
