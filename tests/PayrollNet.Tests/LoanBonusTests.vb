@@ -174,7 +174,7 @@ Public Class LoanBonusTests
         Return loanId
     End Function
 
-    ' Job 28, a refused edit. The loan's January instalment is paid: a new date typed over it and saved is refused
+    ' Job 28, a refused edit. The loan's January instalment is paid: a new date typed over it, the row left and saved is refused
     ' with the program's message and undone, so the table and the database keep 25 January.
     <Fact>
     Public Sub Refused_edit_of_a_paid_instalment_is_undone()
@@ -194,6 +194,7 @@ Public Class LoanBonusTests
                                grid.Focus()
                                grid.BeginEdit(True)
                                grid.EditingControl.Text = "20/12/2026"
+                               grid.CurrentCell = grid.Rows(1).Cells(grid.CurrentCell.ColumnIndex)
                                f.ButtonItem3.PerformClick()
                                f.GridEX_Laon.MoveFirst()
                                shown = CDate(f.GridEX_Laon.GetValue("PayDate"))
