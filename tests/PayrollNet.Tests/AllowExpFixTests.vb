@@ -27,7 +27,7 @@ Public Class AllowExpFixTests
                    EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                    f.Close()
                End Sub)
-        Assert.Equal("E002 สมหญิง   ทดสอบ", shownName)
+        Assert.Equal("E002 สมหญิง   ใจดี", shownName)
         Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
         Assert.Equal("A01:1500", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_AmountFix WHERE PersonID = @p0", id))
         Assert.Equal("I", EmployeeTests.Values("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0", id))

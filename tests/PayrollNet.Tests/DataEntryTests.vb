@@ -65,7 +65,6 @@ Public Class DataEntryTests
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    id = SeedEmployee("E001", 20000)
-                   Execute("UPDATE PNT_Person SET BirthDate = @d WHERE PersonID = @id", "@d", New Date(1990, 1, 1), "@id", id)
                    Insert("PRM_CutMoneySG", "CutMoney_Rang", 5000, "CutMoney_Money", 1000)
                    Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 2000)
                    Checked(Sub()

@@ -18,13 +18,13 @@ Public Class EmployeePayTests
                    EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
                    f.txtSalary.Text = "18500"
                    f.cmbBankName.Value = bank
-                   f.txtAccountNO.Text = "1234567890"
+                   f.txtAccountNO.Text = "5550001"
                    EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                    f.Close()
                End Sub)
         Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
         Assert.Equal(18500.0, CDbl(EmployeeTests.Sql("SELECT Salary FROM PNT_Person WHERE PersonID = @p0", id)))
-        Assert.Equal(bank & ",1234567890", EmployeeTests.Values("SELECT BankNameID FROM PRT_DataPay WHERE PersonID = @p0 UNION ALL SELECT AccountNO FROM PRT_DataPay WHERE PersonID = @p0", id))
+        Assert.Equal(bank & ",5550001", EmployeeTests.Values("SELECT BankNameID FROM PRT_DataPay WHERE PersonID = @p0 UNION ALL SELECT AccountNO FROM PRT_DataPay WHERE PersonID = @p0", id))
     End Sub
 
 End Class

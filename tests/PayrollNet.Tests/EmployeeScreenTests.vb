@@ -60,9 +60,7 @@ Public Class EmployeeScreenTests
 
     ' Job 2: the resigned-staff record (Cyber MenuItem132: frmPersonDetailOut_Smart; Eco PR1_2:
     ' frmPersonDetailOut) opens on the first resigned employee; Last, Previous, First and Next
-    ' show the rows they name, and Exit starts the close. (Its employees have no social-security
-    ' number: Mono validates every bound box on closing and cancels the close at that empty number
-    ' box; the close for employees as the README makes them is checked below.)
+    ' show the rows they name, and Exit starts the close.
     <Theory>
     <InlineData(1)>
     <InlineData(2)>
@@ -72,8 +70,7 @@ Public Class EmployeeScreenTests
         Ui.Run(Sub()
                    Dim m As Form = StartBehindLicence(edition)
                    For Each code As String In {"E001", "E002", "E003"}
-                       Dim id As Integer = EmployeeTests.AddEmployee(code, "สมชาย")
-                       EmployeeTests.Sql("UPDATE PNT_Person SET ResignStatus = 0 WHERE PersonID = @p0; UPDATE PRT_DataPay SET TaxMode = 'P' WHERE PersonID = @p0", id)
+                       PayrollData.SeedEmployee(code, 15000, True)
                    Next
                    PayrollData.Checked(Sub()
                                            If edition = 1 Then CType(m, frmMainCyber).MenuItem132.PerformClick() Else CType(m, frmMainEco).PR1_2.PerformClick()

@@ -29,12 +29,9 @@ Public Class EmployeeTests
         Return String.Join(",", t.Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString()))
     End Function
 
-    ''' <summary>An active employee of company 1 with the rows the employee screens read; the new PersonID.</summary>
+    ''' <summary>An active employee as the README adds one (PayrollData.SeedEmployee, salary 15000) with the given first name; the new PersonID.</summary>
     Friend Shared Function AddEmployee(ByVal code As String, ByVal name As String) As Integer
-        Dim id As Integer = CInt(Sql("INSERT INTO PNT_Person (PersonCode, FnameT, LnameT, CompanyID, ResignStatus, ChkDeletePerson, ChkNation, SexID, Salary, TypeProcessSalary) VALUES (@p0, @p1, @p2, 1, 1, 1, 0, 1, 15000, 'M'); SELECT @@IDENTITY", code, name, "ทดสอบ"))
-        Sql("INSERT INTO PRT_DataPay (PersonID, Period1, Period2, Period3, Period4, Period5, PeriodSP, ChkTax, ChkSSF, ChkPF, ChkFather, ChkMather, SPChkFather, SPChkMather, Chk20, Disabled, ChkTax95, TaxTypeID, PayTypeID) VALUES (@p0, 1, 0, 0, 0, 0, 0, 1, 1, 0, 0, 0, 0, 0, 0, 0, 0, 'P', '1')", id)
-        Sql("INSERT INTO PNT_PersonDetail (PersonID) VALUES (@p0)", id)
-        Return id
+        Return SeedEmployee(code, 15000, firstName:=name)
     End Function
 
     ''' <summary>Clicks a button of a screen's toolbar (System.Windows.Forms.ToolBar) as a user does.</summary>

@@ -321,7 +321,6 @@ Public Class LoanBonusTests
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 30000)
-                   Execute("UPDATE PNT_Person SET BirthDate = @b", "@b", New Date(1990, 1, 1))
                    Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
                    Checked(Sub()
                                m.MenuItem407.PerformClick()

@@ -306,7 +306,7 @@ Public Class PayrollReportTests
         Try
             Ui.Run(Sub()
                        Dim m As frmMainCyber = StartBehindLicence(1)
-                       Execute("UPDATE PNT_Person SET BirthDate = @d WHERE PersonID = @id", "@d", New Date(1990, 1, 1), "@id", SeedEmployee("E001", 20000))
+                       SeedEmployee("E001", 20000)
                        Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
                        Checked(Sub()
                                    m.MenuItem407.PerformClick()

@@ -61,16 +61,16 @@ Public Module PayrollData
     End Function
 
     ''' <summary>One employee (active unless resigned) on monthly salary, paid in period 01 by bank, with social security and tax (head office).</summary>
-    Public Function SeedEmployee(ByVal code As String, ByVal salary As Double, Optional ByVal resigned As Boolean = False) As Integer
-        Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
+    Public Function SeedEmployee(ByVal code As String, ByVal salary As Double, Optional ByVal resigned As Boolean = False, Optional ByVal firstName As String = "สมชาย") As Integer
+        Insert("PNT_Person", "PersonCode", code, "FnameT", firstName, "LnameT", "ใจดี", "FnameE", "Somchai", "LnameE", "Jaidee",
                "CompanyID", 1, "EmpTypeID", 1, "PositionID", 1, "LevelID", 1,
                "Cmb1ID", 1, "Cmb2ID", 1, "Cmb3ID", 1, "Cmb4ID", 1, "Cmb5ID", 1, "cmb6ID", 1, "Salary", salary, "TypeProcessSalary", "M", "StartDate", New Date(2020, 1, 1),
                "ResignStatus", If(resigned, 0, 1), "ChkDeletePerson", True, "ChkNation", False, "IdentityID", "1234567890123",
-               "SSFID", "1234567890123", "InitialID", 1)
+               "SSFID", "1234567890123", "InitialID", 1, "BirthDate", New Date(1990, 1, 1), "Age", 36)
         Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))
         Insert("PNT_PersonDetail", "PersonID", id, "MaritalID", 1)
         InsertSetting("PRT_DataPay", "PersonID", id, "PayTypeID", "B", "Period1", True, "ChkSSF", True, "ChkTax", True,
-                      "TaxTypeID", "X", "TaxMode", "P", "WorkSpouseID", "N", "SpouseTaxTypeID", "S", "PFComCal", "P", "OT6", "0", "AccountNO", "1234567890", "BankNameID", 1,
+                      "TaxTypeID", "X", "TaxMode", "P", "OT6", "0", "AccountNO", "1234567890", "BankNameID", 1,
                       "MonthProcess", 30, "HourMProcess", 8, "TotalPeriod", "1", "MaxPeriod", "1", "BranchSSFID", "000000")
         Return id
     End Function

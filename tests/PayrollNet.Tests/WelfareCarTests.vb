@@ -18,7 +18,7 @@ Public Class WelfareCarTests
                    f.Show()
                    Application.DoEvents()
                    Assert.Equal("E001", f.txtPersonCode.Text)
-                   Assert.Equal("E001  สมชาย  ทดสอบ", f.Label7.Text)
+                   Assert.Equal("E001  สมชาย  ใจดี", f.Label7.Text)
                    Assert.Equal("CAR-1", f.txtDocumentNo.Text)
                    f.Close()
                End Sub)
