@@ -51,11 +51,10 @@ Public Class PrtPayrollTests
                      Query("SELECT WorkD, TSMonth, TSPeriod FROM PRT_TimeSheet").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
     End Sub
 
-    ''' <summary>A person whose pay data marks period 1 as paid or not, and period 2 as not paid; the PersonID.</summary>
+    ''' <summary>An employee as the README adds one, paid in period 1 or not, not in period 2; the PersonID.</summary>
     Private Shared Function NewPerson(ByVal code As String, ByVal paidInPeriod1 As Boolean) As Integer
-        Insert("PNT_Person", "PersonCode", code, "FnameT", "สมชาย", "LnameT", "ใจดี")
-        Dim id As Integer = CInt(Query("SELECT PersonID FROM PNT_Person WHERE PersonCode = @c", "@c", code).Rows(0)(0))
-        Insert("PRT_DataPay", "PersonID", id, "Period1", paidInPeriod1, "Period2", False)
+        Dim id As Integer = SeedEmployee(code, 15000)
+        Execute("UPDATE PRT_DataPay SET Period1 = @p1, Period2 = 0 WHERE PersonID = @id", "@p1", paidInPeriod1, "@id", id)
         Return id
     End Function
 
