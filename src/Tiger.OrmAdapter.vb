@@ -25,10 +25,21 @@ Namespace Global.Tiger.Mydata
             End Get
         End Property
 
-        ' Loads the table afresh with the current parameter values.
+        ' Loads the table afresh with the current parameter values. A table already there is filled
+        ' apart and its rows added once the reader is closed: its currency manager moves to the first
+        ' row as the first one comes (a load's reset moves it under Mono only after a PositionChanged
+        ' at -1), while the connection is free for the loads its PositionChanged handlers start.
         Public Sub Fill()
-            If ds.Tables.Contains(tbName) Then ds.Tables(tbName).Clear()
-            da.Fill(ds, tbName)
+            If Not ds.Tables.Contains(tbName) Then
+                da.Fill(ds, tbName)
+                Exit Sub
+            End If
+            Dim rows As DataTable = ds.Tables(tbName).Clone()
+            da.Fill(rows)
+            ds.Tables(tbName).Clear()
+            For Each row As DataRow In rows.Rows
+                ds.Tables(tbName).ImportRow(row)
+            Next
         End Sub
 
         Public Sub Update(ByVal tran As OrmTransection)

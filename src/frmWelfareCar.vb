@@ -46,7 +46,7 @@ Partial Public Class frmWelfareCar
                         ctrl.DataBindings.Add("bindablevalue", ds, "PersonLoan" & "." & ctrl.tag)
 
                     ElseIf TypeOf ctrl Is NumericUpDown Then
-                        ctrl.DataBindings.Add("text", ds, "PersonLoan" & "." & ctrl.tag)
+                        ctrl.DataBindings.Add("Value", ds, "PersonLoan" & "." & ctrl.tag, True)
                     ElseIf TypeOf ctrl Is DateTimePicker Then
                         ctrl.DataBindings.Add("Value", ds, "PersonLoan" & "." & ctrl.tag)
                     End If

@@ -68,7 +68,7 @@ Partial Public Class frmWelfareLoan
                     ElseIf TypeOf ctl Is Janus.Windows.CalendarCombo.CalendarCombo Then
                         ctl.DataBindings.Add("bindablevalue", ds, "PersonLoan" & "." & ctl.tag)
                     ElseIf TypeOf ctl Is NumericUpDown Then
-                        ctl.DataBindings.Add("text", ds, "PersonLoan" & "." & ctl.tag)
+                        ctl.DataBindings.Add("Value", ds, "PersonLoan" & "." & ctl.tag, True)
                     ElseIf TypeOf ctl Is DateTimePicker Then
                         ctl.DataBindings.Add("Value", ds, "PersonLoan" & "." & ctl.tag)
                     ElseIf TypeOf ctl Is CheckBox Then
@@ -1309,6 +1309,8 @@ Partial Public Class frmWelfareLoan
     End Sub
 
     Private Sub NudLoanPeriod_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles NudLoanPeriod.ValueChanged
+        ' The second period box, which the schedule counts, follows (under Mono its shared binding does not).
+        NudPM.Value = NudLoanPeriod.Value
         CalChkChange()
     End Sub
 

@@ -45,7 +45,7 @@ Partial Public Class frmWelfareLoanOut
                     ElseIf TypeOf (Val) Is Janus.Windows.CalendarCombo.CalendarCombo Then
                         Val.DataBindings.Add("bindablevalue", ds, "PersonLoan" & "." & Val.tag)
                     ElseIf TypeOf (Val) Is NumericUpDown Then
-                        Val.DataBindings.Add("text", ds, "PersonLoan" & "." & Val.tag)
+                        Val.DataBindings.Add("Value", ds, "PersonLoan" & "." & Val.tag, True)
                     ElseIf TypeOf (Val) Is DateTimePicker Then
                         Val.DataBindings.Add("Value", ds, "PersonLoan" & "." & Val.tag)
                     End If

@@ -31,7 +31,6 @@ Public Class LoanBonusTests
     ' Job 28. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
     ' guaranteed by a second employee: the loan (its PMT, fixed and old-rate flags off), its 3 instalments of 300
     ' and the guarantor are saved; opened again it shows them, and a new document number is saved.
-    ' (Amounts under 1,000: Mono's binding can't read back "1,000.00" from a number box with thousands separators.)
     <Fact>
     Public Sub Welfare_loan_is_saved_with_its_schedule_and_guarantor()
         Dim borrower, guarantor As Integer
@@ -54,9 +53,6 @@ Public Class LoanBonusTests
                                f.NudLoanRequest.Value = 900
                                f.OptPeriod.Checked = True
                                f.NudLoanPeriod.Value = 3
-                               ' (On Windows the second box of the period, NudPM, follows through their shared binding; Mono re-reads
-                               ' a binding only when the row changes, so the user's number is typed there too.)
-                               f.NudPM.Value = 3
                                For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
                                    Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
                                Next
@@ -89,6 +85,96 @@ Public Class LoanBonusTests
         Assert.Equal(0.0, CDbl(schedule.Rows(2)("PayRemain")))
         Assert.Equal(guarantor, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", id).Rows(0)(0)))
     End Sub
+
+    ' Job 28, each listed employee. Three employees' car loans (2, 3 and 4 instalments of 300 cut on the 25th, each
+    ' guaranteed by the next employee) typed on MenuItem211: picked from the list of MenuItem216 and MenuItem211, and
+    ' of MenuItem209 once they have resigned, each employee opens with his own schedule and guarantor.
+    <Fact>
+    Public Sub Each_listed_employee_opens_with_his_own_loan()
+        Dim ids(2) As Integer
+        Dim shown As New List(Of String)
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For i As Integer = 0 To 2
+                       ids(i) = SeedEmployee("E00" & (i + 1), 30000)
+                   Next
+                   Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               For i As Integer = 0 To 2
+                                   m.MenuItem211.PerformClick()
+                                   Application.DoEvents()
+                                   EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E00" & (i + 1), 300 * (i + 2), i + 2, ids((i + 1) Mod 3))
+                               Next
+                               For Each item As ToolStripMenuItem In {m.MenuItem216, m.MenuItem211, m.MenuItem209}
+                                   ' The HR program marks the resignations.
+                                   If item Is m.MenuItem209 Then Execute("UPDATE PNT_Person SET ResignStatus = 0")
+                                   item.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f As Form = m.MdiChildren.Single()
+                                   For i As Integer = 0 To 2
+                                       Ctl(f, "GridEX_ShowPerson").MoveTo(i)
+                                       Application.DoEvents()
+                                       shown.Add(Ctl(f, "txtPersonCode").Text & " " & Ctl(f, "GridEX_Laon").RowCount & " " & Ctl(f, "GridEX_Guarantor").GetValue("Guarantor_ID"))
+                                   Next
+                                   f.Close()
+                               Next
+                           End Sub)
+               End Sub)
+        Dim loans As String() = {"E001 2 " & ids(1), "E002 3 " & ids(2), "E003 4 " & ids(0)}
+        Assert.Equal(loans.Concat(loans).Concat(loans), shown)
+    End Sub
+
+    ' Job 28, an amount of thousands. A loan of 12,000 in 6 instalments typed on MenuItem211 (the period into its
+    ' first box) is saved as typed: 12,000 in 6 instalments of 2,000.
+    <Fact>
+    Public Sub Loan_of_12000_in_6_instalments_is_saved_as_typed()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Dim guarantor As Integer = SeedEmployee("E002", 20000)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E001", 12000, 6, guarantor)
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
+        Assert.Equal({12000.0, 6, 2000}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
+        Assert.Equal(Enumerable.Repeat(2000.0, 6), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
+    End Sub
+
+    ''' <summary>
+    ''' A new loan typed on a loan screen as a user does (the period into its first box, then Enter), received
+    ''' 1 January 2026 and cut on the 25th, with its guarantor; saved, and the screen closed.
+    ''' </summary>
+    Private Shared Sub EnterLoan(ByVal f As Form, ByVal code As String, ByVal amount As Decimal, ByVal periods As Integer, ByVal guarantor As Integer)
+        Ctl(f, "ButtonItem1").PerformClick()
+        Ctl(f, "txtPersonCode").Text = code
+        Raise(Ctl(f, "txtPersonCode"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+        Ctl(f, "txtDocumentNo").Text = "L-" & code
+        Ctl(f, "DateTimePicker1").Value = New Date(2026, 1, 1)
+        Ctl(f, "NudLoanRequest").Value = amount
+        Ctl(f, "OptPeriod").Checked = True
+        Ctl(f, "NudLoanPeriod").Value = periods
+        Raise(Ctl(f, "NudLoanPeriod"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+        For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), Ctl(f, "NudLoanPeriod"), Ctl(f, "NudLoanMoney"), Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
+            Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+        Next
+        TypeRow(Ctl(f, "GridEX1"), "PeriodDate", 25)
+        Ctl(f, "btnCalculate").PerformClick()
+        TypeRow(Ctl(f, "GridEX_Guarantor"), "Guarantor_ID", guarantor)
+        Ctl(f, "ButtonItem3").PerformClick()
+        f.Close()
+    End Sub
+
+    ''' <summary>A control of a screen by its name (the screens' controls are Friend).</summary>
+    Private Shared Function Ctl(ByVal f As Form, ByVal name As String) As Object
+        Return f.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f)
+    End Function
 
     ' Job 31. A loan of 900 in three instalments of 300 (the first due 25 January 2026): แสดง takes the January
     ' instalment under the seed's deduction item 302, โอนข้อมูล writes it to January's deductions and marks it paid, and the

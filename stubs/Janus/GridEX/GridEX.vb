@@ -47,6 +47,13 @@ Namespace Janus.Windows.GridEX
                 If Painting IsNot Nothing Then Painting()
                 MyBase.OnPaint(e)
             End Sub
+            ' Mono's grid makes its new-row line current when its list is emptied, and adds a record for it
+            ' (a refill then leaves the current row on that blank record); as in Janus, that line becomes
+            ' current only when the user goes to it.
+            Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCellAddress As Boolean, throughMouseClick As Boolean) As Boolean
+                If AllowUserToAddRows AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso Not ContainsFocus Then Return False
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCellAddress, throughMouseClick)
+            End Function
         End Class
 
         ' The total row: each summed column's total drawn under that column.
