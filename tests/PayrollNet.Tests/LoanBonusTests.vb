@@ -313,6 +313,51 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
+    ' Job 33, an instalment edit. A deposit of 3,000 in three periods from last month: its first instalment, of a month
+    ' gone by, is written paid. Edit, 1,500 typed over it and the cell left is refused with the program's message;
+    ' 800 typed over the second and saved (บันทึก of the instalments) is written, the paid one keeps 1,000.
+    <Fact>
+    Public Sub Guarantee_instalment_edit_is_saved_and_a_paid_one_refused()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Checked(Sub()
+                               m.MenuItem246.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmGuarantee = m.MdiChildren.OfType(Of frmGuarantee)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtGAmount.Text = "3000"
+                               f.OptPeriod.Checked = True
+                               f.NudPayPeriod.Value = 3
+                               f.clcDDate.Value = New Date(Today.Year, Today.Month, 1).AddMonths(-1)
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                               m.MenuItem246.PerformClick()
+                               Application.DoEvents()
+                               f = m.MdiChildren.OfType(Of frmGuarantee)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               Dim grid As DataGridView = f.GridEX3.Controls.OfType(Of DataGridView)().First()
+                               Dim col As Integer = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "PayAmountDetail").Index
+                               For Each typed In {"1500", "800"}
+                                   grid.CurrentCell = grid.Rows(If(typed = "800", 1, 0)).Cells(col)
+                                   grid.Focus()
+                                   grid.BeginEdit(True)
+                                   grid.EditingControl.Text = typed
+                                   grid.CurrentCell = grid.Rows(2).Cells(col)
+                               Next
+                               f.Button5.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Contains(Messages, Function(t) t.Contains("มีการชำระเงินแล้ว"))
+        Dim d As DataTable = Query("SELECT PayAmountDetail FROM WFP_GuaranteeEmpDetail ORDER BY Ord")
+        Assert.Equal({1000.0, 800, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
+    End Sub
+
     ' Job 34. An accident of employee E001 with 1,500 of repairs, recorded on 5 January 2026, with deductions of
     ' 1,000 a period for debts up to 100,000 (the cut-money setting): คำนวณ and Save write the accident and its
     ' deductions, 1,000 and the 500 left.

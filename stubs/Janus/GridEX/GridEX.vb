@@ -36,6 +36,7 @@ Namespace Janus.Windows.GridEX
         Private _gridLineColor As Color = Color.Empty
         Private _totalRow As InheritableBoolean = InheritableBoolean.Default
         Private _pushing As Boolean
+        Private _inCell As Boolean
         Private _selected As DataRow
         Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
 
@@ -538,6 +539,20 @@ Namespace Janus.Windows.GridEX
         Private Sub Grid_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles _grid.CellBeginEdit
             Dim row = TryCast(_grid.Rows(e.RowIndex).DataBoundItem, DataRowView)
             If row IsNot Nothing AndAlso Not row.IsNew Then row.BeginEdit()
+        End Sub
+
+        ' As in Janus, a value the user changed raises UpdatingCell before it reaches the row (GetValue
+        ' still reads the old value); a cancel drops it and keeps the cell. Not raised again while a
+        ' handler runs (its GetValue of an unbound column ends the edit; a Refetch cancels it).
+        Private Sub Grid_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles _grid.CellValidating
+            Dim cell = _grid.CurrentCell
+            If _inCell OrElse Equals(cell.EditedFormattedValue, cell.FormattedValue) Then Return
+            Dim c As New UpdatingCellEventArgs
+            _inCell = True
+            RaiseEvent UpdatingCell(Me, c)
+            _inCell = False
+            If c.Cancel Then _grid.CancelEdit()
+            e.Cancel = c.Cancel
         End Sub
 
         ' As in Janus, a row with changed values raises UpdatingRecord before it is committed when the
