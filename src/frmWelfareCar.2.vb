@@ -79,6 +79,10 @@ Partial Public Class frmWelfareCar
         ' children can reference it.
         dr("Personloan_id") = ModulClass.GetMaxID
         ds.Tables("PersonLoan").Rows.Add(dr)
+        ' The new loan starts with no edit pending: Mono's currency manager still edits the loan shown at
+        ' open, and while it edits, each box that commits its value reloads every box from the row (the
+        ' person found and the amounts typed were lost).
+        pos_da.CancelCurrentEdit()
 
 
         If ds.Tables("Master_Loan").Rows.Count <> 0 Then
@@ -349,10 +353,10 @@ Partial Public Class frmWelfareCar
     End Sub
 
 
-    Private Sub GridEX1_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX1.AddingRecord
+    Private Sub GridEX1_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX1.AddingRecord, GridEX_Guarantor.AddingRecord
 
         If sender.GetRow.RowType = RowType.NewRecord Then
-            ' A new period row is linked to the first PersonLoan row.
+            ' A new period or guarantor row is linked to the first PersonLoan row.
             sender.SetValue("PersonLoan_ID", ds.Tables("PersonLoan").Rows(0)("Personloan_id"))
         End If
     End Sub

@@ -86,9 +86,10 @@ Public Class LoanBonusTests
         Assert.Equal(guarantor, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", id).Rows(0)(0)))
     End Sub
 
-    ' Job 28, each listed employee. Three employees' car loans (2, 3 and 4 instalments of 300 cut on the 25th, each
-    ' guaranteed by the next employee) typed on MenuItem211: picked from the list of MenuItem216 and MenuItem211, and
-    ' of MenuItem209 once they have resigned, each employee opens with his own schedule and guarantor.
+    ' Jobs 28 and 32, each listed employee. Three employees' car loans (2, 3 and 4 instalments of 300 cut on the
+    ' 25th, each guaranteed by the next employee) typed on MenuItem211, the third on the car-loan item MenuItem216:
+    ' the car loan is saved with its schedule and guarantor; picked from the list of MenuItem216 and MenuItem211,
+    ' and of MenuItem209 once they have resigned, each employee opens with his own schedule and guarantor.
     <Fact>
     Public Sub Each_listed_employee_opens_with_his_own_loan()
         Dim ids(2) As Integer
@@ -102,9 +103,9 @@ Public Class LoanBonusTests
                           "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
                    Checked(Sub()
                                For i As Integer = 0 To 2
-                                   m.MenuItem211.PerformClick()
+                                   CType(If(i = 2, m.MenuItem216, m.MenuItem211), ToolStripMenuItem).PerformClick()
                                    Application.DoEvents()
-                                   EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E00" & (i + 1), 300 * (i + 2), i + 2, ids((i + 1) Mod 3))
+                                   EnterLoan(m.MdiChildren.Single(), "E00" & (i + 1), 300 * (i + 2), i + 2, ids((i + 1) Mod 3))
                                Next
                                For Each item As ToolStripMenuItem In {m.MenuItem216, m.MenuItem211, m.MenuItem209}
                                    ' The HR program marks the resignations.
@@ -123,6 +124,12 @@ Public Class LoanBonusTests
                End Sub)
         Dim loans As String() = {"E001 2 " & ids(1), "E002 3 " & ids(2), "E003 4 " & ids(0)}
         Assert.Equal(loans.Concat(loans).Concat(loans), shown)
+        Dim car As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", ids(2)).Rows(0)
+        Assert.Equal({"Loan002", "1200", "4", "300"}, {car("Loan_Code") & "", car("Loan_Request") & "", car("LoanPay_Period") & "", car("LoanPay_Money") & ""})
+        Dim schedule As DataTable = Query("SELECT PayDate, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", car("PersonLoan_ID"))
+        Assert.Equal({New Date(2026, 1, 25), New Date(2026, 4, 25)}, {CDate(schedule.Rows(0)(0)), CDate(schedule.Rows(3)(0))})
+        Assert.Equal(0.0, CDbl(schedule.Rows(3)("PayRemain")))
+        Assert.Equal(ids(0), CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", car("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
     ' Job 28, an amount of thousands. A loan of 12,000 in 6 instalments typed on MenuItem211 (the period into its
@@ -149,7 +156,8 @@ Public Class LoanBonusTests
 
     ''' <summary>
     ''' A new loan typed on a loan screen as a user does (the period into its first box, then Enter), received
-    ''' 1 January 2026 and cut on the 25th, with its guarantor; saved, and the screen closed.
+    ''' 1 January 2026 and cut on the 25th, with its guarantor; saved, and after ยกเลิก the screen closed (Mono
+    ''' validates every bound box on closing, and the next new loan's empty person box can't be written back).
     ''' </summary>
     Private Shared Sub EnterLoan(ByVal f As Form, ByVal code As String, ByVal amount As Decimal, ByVal periods As Integer, ByVal guarantor As Integer)
         Ctl(f, "ButtonItem1").PerformClick()
@@ -168,6 +176,7 @@ Public Class LoanBonusTests
         Ctl(f, "btnCalculate").PerformClick()
         TypeRow(Ctl(f, "GridEX_Guarantor"), "Guarantor_ID", guarantor)
         Ctl(f, "ButtonItem3").PerformClick()
+        Ctl(f, "ButtonItem4").PerformClick()
         f.Close()
     End Sub
 
@@ -206,45 +215,6 @@ Public Class LoanBonusTests
         Assert.Equal(300.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND IncomeAuto = '302'", "@p", id).Rows(0)(0)))
         Assert.Equal({True, False, False}, Query("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate").Rows.Cast(Of DataRow)().Select(Function(r) CBool(r(0))).ToArray())
         Assert.Equal(300.0, Payment(id, "2026", "01", "01")("302"))
-    End Sub
-
-    ' Job 32. A car loan (type Loan002) of 600 in two instalments cut on the 10th, entered from the car-loan
-    ' menu item: the loan and its two instalments are saved.
-    <Fact>
-    Public Sub Car_loan_is_entered_from_its_menu_item_with_its_schedule()
-        Dim id As Integer
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   id = SeedEmployee("E001", 30000)
-                   Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
-                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
-                   Checked(Sub()
-                               m.MenuItem216.PerformClick()
-                               Application.DoEvents()
-                               Dim f As frmWelfareCar = m.MdiChildren.OfType(Of frmWelfareCar)().Single()
-                               f.ButtonItem1.PerformClick()
-                               f.txtPersonCode.Text = "E001"
-                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-                               f.txtDocumentNo.Text = "CAR-1"
-                               f.DateTimePicker1.Value = New Date(2026, 1, 1)
-                               f.NudLoanRequest.Value = 600
-                               f.OptPeriod.Checked = True
-                               f.NudLoanPeriod.Value = 2
-                               Raise(f.NudLoanPeriod, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-                               For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
-                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
-                               Next
-                               TypeRow(f.GridEX1, "PeriodDate", 10)
-                               f.btnCalculate.PerformClick()
-                               f.ButtonItem3.PerformClick()
-                               f.Close()
-                           End Sub)
-               End Sub)
-        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
-        Assert.Equal({"Loan002", "600", "2", "300"}, {loan("Loan_Code") & "", loan("Loan_Request") & "", loan("LoanPay_Period") & "", loan("LoanPay_Money") & ""})
-        Dim schedule As DataTable = Query("SELECT PayDate, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID"))
-        Assert.Equal({New Date(2026, 1, 10), New Date(2026, 2, 10)}, schedule.Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0))).ToArray())
-        Assert.Equal(0.0, CDbl(schedule.Rows(1)("PayRemain")))
     End Sub
 
     ''' <summary>A loan of 900 approved and received 1 January 2026 in three instalments of 300 cut on the 25th, as the loan screen saves it; its PersonLoan_ID.</summary>
