@@ -238,6 +238,10 @@ Partial Public Class frmWelfareLoanOut
         ' e.m_NewID.
         dr("Personloan_id") = GetMaxID
         ds.Tables("PersonLoan").Rows.Add(dr)
+        ' The new loan starts with no edit pending: Mono's currency manager still edits the loan shown at
+        ' open, and while it edits, each box that commits its value reloads every box from the row (the
+        ' person found and the amounts typed were lost).
+        pos_da.CancelCurrentEdit()
         ' The first Master_Loan row supplies the default loan type and rate. This is skipped when
         ' that table is empty.
         If ds.Tables("Master_Loan").Rows.Count <> 0 Then

@@ -263,23 +263,31 @@ Public Class LoanBonusTests
     End Sub
 
     ' Job 29. The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
-    ' loan and its three instalments; Edit, a new document number, คำนวณ (the schedule made again, 25 January to
-    ' 25 March) and Save write it.
+    ' loan and its three instalments; a loan typed there after เพิ่ม (600 in 2 instalments, with its guarantor) for a
+    ' second employee (the person box finds employees still at work) is saved; Edit, a new document number, คำนวณ
+    ' (the schedule made again, 25 January to 25 March) and Save write the listed loan.
     <Fact>
     Public Sub Loan_of_a_resigned_employee_is_shown_and_its_edit_saved()
         Dim shown As String = Nothing
-        Dim rows As Integer
+        Dim rows, id, second As Integer
+        Dim listed As Object = Nothing
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
-                   Dim id As Integer = SeedEmployee("E001", 30000, resigned:=True)
-                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Status", True)
-                   SeedLoan(id, "L01")
+                   id = SeedEmployee("E001", 30000, resigned:=True)
+                   second = SeedEmployee("E002", 30000)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   listed = SeedLoan(id, "L01")
                    Checked(Sub()
                                m.MenuItem209.PerformClick()
                                Application.DoEvents()
                                Dim f As frmWelfareLoanOut = m.MdiChildren.OfType(Of frmWelfareLoanOut)().Single()
                                shown = f.txtPersonCode.Text
                                rows = f.GridEX_Laon.RowCount
+                               EnterLoan(f, "E002", 600, 2, id)
+                               m.MenuItem209.PerformClick()
+                               Application.DoEvents()
+                               f = m.MdiChildren.OfType(Of frmWelfareLoanOut)().Single()
                                f.ButtonItem12.PerformClick()
                                f.txtDocumentNo.Text = "L-9"
                                Raise(f.txtDocumentNo, "OnValidating", New System.ComponentModel.CancelEventArgs())
@@ -290,8 +298,12 @@ Public Class LoanBonusTests
                End Sub)
         Assert.Equal("E001", shown)
         Assert.Equal(3, rows)
-        Assert.Equal("L-9", Query("SELECT DocumentNo FROM WFP_PersonLoan").Rows(0)(0) & "")
-        Assert.Equal({New Date(2026, 1, 25), New Date(2026, 3, 25)}, Query("SELECT MIN(PayDate), MAX(PayDate) FROM WFP_PersonLoanDetail").Rows(0).ItemArray.Select(Function(v) CDate(v)).ToArray())
+        Assert.Equal("L-9", Query("SELECT DocumentNo FROM WFP_PersonLoan WHERE PersonLoan_ID = @l", "@l", listed).Rows(0)(0) & "")
+        Assert.Equal({New Date(2026, 1, 25), New Date(2026, 3, 25)}, Query("SELECT MIN(PayDate), MAX(PayDate) FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l", "@l", listed).Rows(0).ItemArray.Select(Function(v) CDate(v)).ToArray())
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", second).Rows(0)
+        Assert.Equal({"L-E002", "600", "2", "300"}, {loan("DocumentNo") & "", loan("Loan_Request") & "", loan("LoanPay_Period") & "", loan("LoanPay_Money") & ""})
+        Assert.Equal(2, CInt(Query("SELECT COUNT(*) FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows(0)(0)))
+        Assert.Equal(id, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
     ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
