@@ -44,27 +44,11 @@ Public Class LoanBonusTests
                    Checked(Sub()
                                m.MenuItem211.PerformClick()
                                Application.DoEvents()
-                               Dim f As frmWelfareLoan = m.MdiChildren.OfType(Of frmWelfareLoan)().Single()
-                               f.ButtonItem1.PerformClick()
-                               f.txtPersonCode.Text = "E001"
-                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-                               f.txtDocumentNo.Text = "L-1"
-                               f.DateTimePicker1.Value = New Date(2026, 1, 1)
-                               f.NudLoanRequest.Value = 900
-                               f.OptPeriod.Checked = True
-                               f.NudLoanPeriod.Value = 3
-                               For Each c As Control In {f.cboLoan, f.NudLoanRequest, f.NudLoanPeriod, f.NudLoanMoney, f.txtDocumentNo, f.DateTimePicker1}
-                                   Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
-                               Next
-                               TypeRow(f.GridEX1, "PeriodDate", 25)
-                               f.btnCalculate.PerformClick()
-                               TypeRow(f.GridEX_Guarantor, "Guarantor_ID", guarantor)
-                               f.ButtonItem3.PerformClick()
-                               f.Close()
+                               EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E001", 900, 3, guarantor)
                                ' Opened again: the loan shows its schedule and guarantor, and an edit is saved.
                                m.MenuItem211.PerformClick()
                                Application.DoEvents()
-                               f = m.MdiChildren.OfType(Of frmWelfareLoan)().Last()
+                               Dim f As frmWelfareLoan = m.MdiChildren.OfType(Of frmWelfareLoan)().Single()
                                shown = {f.GridEX_Laon.RowCount, f.GridEX_Guarantor.RowCount}
                                f.ButtonItem12.PerformClick()
                                f.txtDocumentNo.Text = "L-2"
