@@ -611,6 +611,8 @@ Partial Public Class frmWelfareCar
                 If (Val(NudLoanRequest.Value) / Val(NudLoanPeriod.Value)) Mod 1 > 0 Then
                     NudLoanMoney.Value = NudLoanMoney.Value + 1
                 End If
+                ' The box is disabled in this mode and never validates: its value goes to the row here.
+                NudLoanMoney.DataBindings("Value").WriteValue()
             ElseIf OptNonPeriod.Checked Then
                 'หาจำนวนงวด
                 NudLoanPeriod.Value = Int((Val(NudLoanRequest.Value) / Val(NudLoanMoney.Value)))

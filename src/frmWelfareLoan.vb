@@ -911,6 +911,8 @@ Partial Public Class frmWelfareLoan
 
 
                 End If
+                ' The box is disabled in this mode and never validates: its value goes to the row here.
+                NudLoanMoney.DataBindings("Value").WriteValue()
 
 
             ElseIf OptNonPeriod.Checked = True Then

@@ -222,6 +222,8 @@ Partial Public Class frmWelfareLoanOut
 
 
                 End If
+                ' The box is disabled in this mode and never validates: its value goes to the row here.
+                NudLoanMoney.DataBindings("Value").WriteValue()
 
 
             ElseIf OptNonPeriod.Checked = True Then

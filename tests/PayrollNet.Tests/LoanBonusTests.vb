@@ -153,7 +153,7 @@ Public Class LoanBonusTests
         Ctl(f, "OptPeriod").Checked = True
         Ctl(f, "NudLoanPeriod").Value = periods
         Raise(Ctl(f, "NudLoanPeriod"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
-        For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), Ctl(f, "NudLoanPeriod"), Ctl(f, "NudLoanMoney"), Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
+        For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), Ctl(f, "NudLoanPeriod"), Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
             Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
         Next
         TypeRow(Ctl(f, "GridEX1"), "PeriodDate", 25)
