@@ -728,8 +728,8 @@ Partial Public Class frmWelfareLoan
 
                 Call CkloadData()
             Case 10
-                ModulClass.ChkForm = "Other"
-                ModulClass.SearchForm = "Other"
+                ModulClass.ChkForm = "Car"
+                ModulClass.SearchForm = "Car"
                 Dim frm As New frmSearchPerson2
                 frm.ShowDialog()
                 If Not ckID = "" Then

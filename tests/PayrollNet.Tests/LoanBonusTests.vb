@@ -138,6 +138,43 @@ Public Class LoanBonusTests
         Assert.Equal(Enumerable.Repeat(2000.0, 6), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
     End Sub
 
+    ' Job 28, ค้นหา. With loans of E001 (900 in 3) and E002 (600 in 2) typed on MenuItem211, its ค้นหา lists both (at
+    ' work); E002 picked shows his loan, and แก้ไข, คำนวณ make its schedule again: 2 instalments of 300.
+    <Fact>
+    Public Sub Search_on_the_loan_screen_finds_a_working_employee_whose_loan_is_calculated()
+        Dim listed As String() = Nothing
+        Dim shown As String = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Dim ids() As Integer = {SeedEmployee("E001", 30000), SeedEmployee("E002", 20000)}
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               For i As Integer = 0 To 1
+                                   m.MenuItem211.PerformClick()
+                                   Application.DoEvents()
+                                   EnterLoan(m.MdiChildren.Single(), "E00" & (i + 1), 900 - 300 * i, 3 - i, ids(1 - i))
+                               Next
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoan = m.MdiChildren.OfType(Of frmWelfareLoan)().Single()
+                               WhenShown(Of frmSearchPerson2)(Sub(s)
+                                                                  listed = s.GridPerson.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("PersonCode").Value)).ToArray()
+                                                                  s.GridPerson.CurrentCell = s.GridPerson.Rows(1).Cells("PersonCode")
+                                                                  s.btnOK.PerformClick()
+                                                              End Sub)
+                               f.ButtonItem9.PerformClick()
+                               f.ButtonItem12.PerformClick()
+                               f.btnCalculate.PerformClick()
+                               shown = f.txtPersonCode.Text & " " & String.Join(" ", f.GridEX_Laon.GetRows().Select(Function(r) CDate(r.Cells("PayDate").Value).ToString("d/M") & " " & CDbl(r.Cells("PayLoan").Value)))
+                               f.ButtonItem4.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal({"E001", "E002"}, listed)
+        Assert.Equal("E002 25/1 300 25/2 300", shown)
+    End Sub
+
     ''' <summary>
     ''' A new loan typed on a loan screen as a user does (the period into its first box, then Enter), received
     ''' 1 January 2026 and cut on the 25th, with its guarantor; saved, and after ยกเลิก the screen closed (Mono
