@@ -619,6 +619,8 @@ Partial Public Class frmWelfareCar
                 If (Val(NudLoanRequest.Value) / Val(NudLoanMoney.Value)) Mod 1 > 0 Then
                     NudLoanPeriod.Value = NudLoanPeriod.Value + 1
                 End If
+                ' The box is disabled in this mode and never validates: its value goes to the row here.
+                NudLoanPeriod.DataBindings("Value").WriteValue()
 
             End If
         Catch ex As Exception

@@ -1010,6 +1010,9 @@ Partial Public Class frmWelfareLoan
     Private Sub CalLoan()
         ' Installment size and count are brought up to date before rows are built from them.
         CalChkChange()
+        ' "By amount" the period box is disabled and never validates: its value goes to the row here
+        ' (CalChkChange also runs while a loan is loaded into the boxes, where this write breaks the load).
+        NudLoanPeriod.DataBindings("Value").WriteValue()
         clsGrid()
 
 

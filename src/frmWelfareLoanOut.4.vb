@@ -257,6 +257,8 @@ Partial Public Class frmWelfareLoanOut
 
 
                 End If
+                ' The box is disabled in this mode and never validates: its value goes to the row here.
+                NudLoanPeriod.DataBindings("Value").WriteValue()
             End If
         Catch ex As Exception
         End Try

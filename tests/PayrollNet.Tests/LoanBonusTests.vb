@@ -138,6 +138,28 @@ Public Class LoanBonusTests
         Assert.Equal(Enumerable.Repeat(2000.0, 6), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
     End Sub
 
+    ' Job 28, by amount. A loan of 12,000 at 2,000 an instalment typed on MenuItem211 is saved in the 6 instalments
+    ' worked out.
+    <Fact>
+    Public Sub Loan_of_12000_at_2000_an_instalment_is_saved_in_6_instalments()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Dim guarantor As Integer = SeedEmployee("E002", 20000)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem211.PerformClick()
+                               Application.DoEvents()
+                               EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E001", 12000, 0, guarantor, 2000)
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
+        Assert.Equal({12000.0, 6, 2000}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
+        Assert.Equal(6, Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Count)
+    End Sub
+
     ' Job 28, ค้นหา. With loans of E001 (900 in 3) and E002 (600 in 2) typed on MenuItem211, its ค้นหา lists both (at
     ' work); E002 picked shows his loan, and แก้ไข, คำนวณ make its schedule again: 2 instalments of 300.
     <Fact>
@@ -176,21 +198,22 @@ Public Class LoanBonusTests
     End Sub
 
     ''' <summary>
-    ''' A new loan typed on a loan screen as a user does (the period into its first box, then Enter), received
+    ''' A new loan typed on a loan screen as a user does (the period, or by amount the instalment, then Enter), received
     ''' 1 January 2026 and cut on the 25th, with its guarantor; saved, and after ยกเลิก the screen closed (Mono
     ''' validates every bound box on closing, and the next new loan's empty person box can't be written back).
     ''' </summary>
-    Private Shared Sub EnterLoan(ByVal f As Form, ByVal code As String, ByVal amount As Decimal, ByVal periods As Integer, ByVal guarantor As Integer)
+    Private Shared Sub EnterLoan(ByVal f As Form, ByVal code As String, ByVal amount As Decimal, ByVal periods As Integer, ByVal guarantor As Integer, Optional ByVal instalment As Decimal = 0)
         Ctl(f, "ButtonItem1").PerformClick()
         Ctl(f, "txtPersonCode").Text = code
         Raise(Ctl(f, "txtPersonCode"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
         Ctl(f, "txtDocumentNo").Text = "L-" & code
         Ctl(f, "DateTimePicker1").Value = New Date(2026, 1, 1)
         Ctl(f, "NudLoanRequest").Value = amount
-        Ctl(f, "OptPeriod").Checked = True
-        Ctl(f, "NudLoanPeriod").Value = periods
-        Raise(Ctl(f, "NudLoanPeriod"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
-        For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), Ctl(f, "NudLoanPeriod"), Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
+        Ctl(f, If(instalment = 0, "OptPeriod", "OptNonPeriod")).Checked = True
+        Dim typed As Control = Ctl(f, If(instalment = 0, "NudLoanPeriod", "NudLoanMoney"))
+        CType(typed, NumericUpDown).Value = If(instalment = 0, periods, instalment)
+        Raise(typed, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+        For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), typed, Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
             Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
         Next
         TypeRow(Ctl(f, "GridEX1"), "PeriodDate", 25)
