@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Column chart of the caller's rows (dt). The category axis is the column caseG (e.g. employee
-''' code and name); the values are every numeric column of dt, one series each. CK_Show, when
+''' code and name); the values are every amount column of dt (Decimal, Double or Single, not a
+''' whole-number key such as PersonID), one series each. CK_Show, when
 ''' set, names the value column and the category column instead ({"Amount", "Grade"}). The caller
 ''' styles ChartAreas(0) and Series(0) before ShowDialog. Chart1 is drawn here (GraphChart), with
 ''' the members of the chart control that the callers set, because Mono has no working
@@ -31,7 +32,7 @@ Public Class frmGraph
         Else
             For Each c As DataColumn In dt.Table.Columns
                 Select Case Type.GetTypeCode(c.DataType)
-                    Case TypeCode.Decimal, TypeCode.Double, TypeCode.Single, TypeCode.Int16, TypeCode.Int32, TypeCode.Int64
+                    Case TypeCode.Decimal, TypeCode.Double, TypeCode.Single
                         yColumns.Add(c.ColumnName)
                 End Select
             Next
@@ -101,11 +102,12 @@ Public Class frmGraph
             MyBase.OnPaint(e)
             Dim g As Graphics = e.Graphics
             Dim n As Integer = 0
-            Dim max As Double = 0
+            Dim max As Double = 0, min As Double = 0
             For Each s As GraphSeries In Series
                 n = Math.Max(n, s.Points.Count)
                 For Each p In s.Points
                     max = Math.Max(max, p.Value)
+                    min = Math.Min(min, p.Value)
                 Next
             Next
             If n = 0 Then Exit Sub
@@ -117,9 +119,11 @@ Public Class frmGraph
             End Using
             For k As Integer = 0 To 4
                 Dim y As Integer = plot.Bottom - CInt(plot.Height * k / 4)
-                g.DrawString(Format(max * k / 4, "#,##0.##"), Font, Brushes.Black, 2, y - 7)
+                g.DrawString(Format(min + (max - min) * k / 4, "#,##0.##"), Font, Brushes.Black, 2, y - 7)
                 g.DrawLine(Pens.LightGray, plot.Left, y, plot.Right, y)
             Next
+            Dim zero As Single = plot.Bottom + CSng(plot.Height * min / (max - min))
+            g.DrawLine(Pens.Gray, plot.Left, zero, plot.Right, zero)
             Dim slot As Single = CSng(plot.Width / n)
             Dim colors() As Color = {Color.SteelBlue, Color.IndianRed, Color.SeaGreen, Color.Goldenrod, Color.MediumPurple, Color.Gray}
             For si As Integer = 0 To Series.Count - 1
@@ -127,11 +131,11 @@ Public Class frmGraph
                 Dim share As Double = If(Val(s("PointWidth")) > 0, Val(s("PointWidth")), 0.8)
                 Dim barW As Single = CSng(slot * share / Series.Count)
                 For i As Integer = 0 To s.Points.Count - 1
-                    Dim h As Single = CSng(plot.Height * Math.Max(0, s.Points(i).Value) / max)
+                    Dim h As Single = CSng(plot.Height * s.Points(i).Value / (max - min))
                     Dim x As Single = plot.Left + slot * i + CSng(slot * (1 - share) / 2) + barW * si
-                    If s.ShadowOffset > 0 Then g.FillRectangle(Brushes.Silver, x + s.ShadowOffset, plot.Bottom - h + s.ShadowOffset, barW, h - s.ShadowOffset)
+                    If s.ShadowOffset > 0 Then g.FillRectangle(Brushes.Silver, x + s.ShadowOffset, zero - Math.Max(h, 0) + s.ShadowOffset, barW, Math.Abs(h) - s.ShadowOffset)
                     Using b As New SolidBrush(colors(si Mod colors.Length))
-                        g.FillRectangle(b, x, plot.Bottom - h, barW, h)
+                        g.FillRectangle(b, x, zero - Math.Max(h, 0), barW, Math.Abs(h))
                     End Using
                     If si = 0 Then
                         g.DrawString(s.Points(i).Key, Font, Brushes.Black, New RectangleF(plot.Left + slot * i, plot.Bottom + 4, slot, 60))

@@ -42,4 +42,52 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Equal(income - deduct, CDbl(cells("สุทธิ")), 2)
     End Sub
 
+    ' แสดงกราฟ draws the amount columns the grid shows, not its hidden PersonID; in the compare mode
+    ' (net pay of January against February, the salary lowered) the fall is drawn below the axis:
+    ' below the bottom of January's bar.
+    <Fact>
+    Public Sub Graph_draws_the_amount_columns_and_a_fall_below_the_axis()
+        Dim series As String() = Nothing
+        Dim bmp As New Drawing.Bitmap(1000, 600)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Dim id As Integer = SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Execute("UPDATE PNT_Person SET Salary = 20000 WHERE PersonID = @p", "@p", id)
+                   RunPayroll("2026", 2, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.btnShow.PerformClick()
+                               WhenShown(Of frmGraph)(Sub(g)
+                                                          series = g.Chart1.Series.Select(Function(s) s.Name).ToArray()
+                                                          g.Close()
+                                                      End Sub)
+                               f.Button2.PerformClick()
+                               f.RadioButton2.PerformClick()
+                               f.cmbYear2.Text = "2026"
+                               f.cmbMonth2.SelectedIndex = 1
+                               f.cmbPeriod2.Text = "01"
+                               f.MultiColumnCombo1.Text = "เงินได้สุทธิ"
+                               f.btnShow.PerformClick()
+                               WhenShown(Of frmGraph)(Sub(g)
+                                                          g.Chart1.DrawToBitmap(bmp, New Drawing.Rectangle(0, 0, bmp.Width, bmp.Height))
+                                                          g.Close()
+                                                      End Sub)
+                               f.Button2.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Contains("สุทธิ", series)
+        Assert.DoesNotContain("PersonID", series)
+        ' Rows (below the names at the top) holding January's bar (the first series) and the difference's (the third).
+        Dim rows = Function(c As Drawing.Color) Enumerable.Range(20, bmp.Height - 20).Where(Function(y) Enumerable.Range(0, bmp.Width).Any(Function(x) bmp.GetPixel(x, y).ToArgb() = c.ToArgb())).ToList()
+        Dim january = rows(Drawing.Color.SteelBlue), fall = rows(Drawing.Color.SeaGreen)
+        Assert.NotEmpty(fall)
+        Assert.True(fall.Min() >= january.Max(), "fall at " & fall.Min() & ", January's bar ends at " & january.Max())
+    End Sub
+
 End Class
