@@ -701,10 +701,11 @@ Partial Public Class frmPersonDetail
 
     ''' <summary>
     ''' The Out screens' save: the salary and its type (kept when TypeSalary is Nothing) to PNT_Person
-    ''' and the edited columns of the pay row to PRT_DataPay, in one transaction; on failure nothing
-    ''' is saved and the user is told.
+    ''' and the edited columns of the pay row to PRT_DataPay, in one transaction; once saved, the
+    ''' person's loaded row holds the saved salary and type. On failure nothing is saved and the user
+    ''' is told.
     ''' </summary>
-    Friend Shared Sub SaveSalaryAndPay(ByVal PersonID As Object, ByVal Salary As Double, ByVal TypeSalary As String, ByVal drDetail As DataRow)
+    Friend Shared Sub SaveSalaryAndPay(ByVal PersonID As Object, ByVal Salary As Double, ByVal TypeSalary As String, ByVal drDetail As DataRow, ByVal drLoad As DataRow)
         cExecute = New connExecute("")
         cExecute.BeginTransaction()
         Try
@@ -720,6 +721,9 @@ Partial Public Class frmPersonDetail
             UpdateEditedColumns("PRT_DataPay", drDetail, PersonID)
             cExecute.Commit()
             If drDetail IsNot Nothing Then drDetail.AcceptChanges()
+            drLoad("Salary") = Salary
+            If TypeSalary IsNot Nothing Then drLoad("TypeProcessSalary") = TypeSalary
+            drLoad.AcceptChanges()
         Catch ex As Exception
             cExecute.Rollback()
 

@@ -166,8 +166,9 @@ Partial Public Class frmPersonDetailOut
             Case Res.ลบ
 
             Case Res.บันทึก
-                ' AcceptChanges marks the current Load row unchanged, so from here on its Original
-                ' version holds the values now shown on the form.
+                ' AcceptChanges marks the current Load row unchanged; its Original version then holds
+                ' the salary loaded or last saved (UpdateDataPay puts it there), which CheckLog compares
+                ' with the box.
                 dsLoad.Tables("Load").Rows(Me.BindingContext(dsLoad, "Load").Position).AcceptChanges()
                 UpdateDataPay()
                 MessageBox.Show(Tmsg.บันทึกข้อมูลเรียบร้อย, Tmsg.ผลการทำงาน, MessageBoxButtons.OK)
@@ -591,8 +592,8 @@ Partial Public Class frmPersonDetailOut
     ''' <summary>
     ''' Logs the changed pay fields (CheckLog), then saves the salary and its type to PNT_Person and
     ''' the edited columns of the LoadDetail row, with the tax mode ShowCheck shows unbound, to
-    ''' PRT_DataPay, in one transaction. The caller has accepted the Load row, so the salary and
-    ''' its type are taken from their boxes.
+    ''' PRT_DataPay, in one transaction. The salary and its type are taken from their boxes and
+    ''' then put into the Load row.
     ''' </summary>
     Private Sub UpdateDataPay()
         Dim PersonID As Object = daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load")
@@ -612,6 +613,6 @@ Partial Public Class frmPersonDetailOut
             If rdiTaxModeC.Checked Or rdiTaxModeP.Checked Then drDetail("TaxMode") = IIf(rdiTaxModeC.Checked, "C", "P")
         End If
 
-        frmPersonDetail.SaveSalaryAndPay(PersonID, Val(txtSalary.Text), TypeSalary, drDetail)
+        frmPersonDetail.SaveSalaryAndPay(PersonID, Val(txtSalary.Text), TypeSalary, drDetail, dsLoad.Tables("Load").Rows(Me.BindingContext(dsLoad, "Load").Position))
     End Sub
 End Class

@@ -401,8 +401,8 @@ Partial Public Class frmPersonDetailOut_Smart
     ''' <summary>
     ''' Logs the changed pay fields (CheckLog), then saves the salary and its type to PNT_Person and
     ''' the edited columns of the LoadDetail row, with the tax mode ShowCheck shows unbound, to
-    ''' PRT_DataPay, in one transaction. The caller has accepted the Load row, so the salary and
-    ''' its type are taken from their boxes.
+    ''' PRT_DataPay, in one transaction. The salary and its type are taken from their boxes and
+    ''' then put into the Load row.
     ''' </summary>
     Private Sub UpdateDataPay()
         Dim PersonID As Object = daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load")
@@ -422,6 +422,6 @@ Partial Public Class frmPersonDetailOut_Smart
             If rdiTaxModeC.Checked Or rdiTaxModeP.Checked Then drDetail("TaxMode") = IIf(rdiTaxModeC.Checked, "C", "P")
         End If
 
-        frmPersonDetail.SaveSalaryAndPay(PersonID, Val(txtSalary.Text), TypeSalary, drDetail)
+        frmPersonDetail.SaveSalaryAndPay(PersonID, Val(txtSalary.Text), TypeSalary, drDetail, dsLoad.Tables("Load").Rows(Me.BindingContext(dsLoad, "Load").Position))
     End Sub
 End Class

@@ -99,9 +99,9 @@ Public Class EmployeeScreenTests
 
     ' Jobs 1 and 2 from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
     ' PR1_2) for two employees as the README makes them (no fund number): the list shows each one's
-    ' code and name; Next and First show each one's own pay part (its account number); an account
-    ' number saved goes to that employee and its old value is logged; after
-    ' Cancel, Exit closes the screen.
+    ' code and name; an account number and salary saved go to that employee and their old values
+    ' are logged; Next and First show each one's own pay part (its account number) and the saved
+    ' salary, which a save with nothing changed keeps (issue 33); after Cancel, Exit closes the screen.
     <Theory>
     <InlineData(1, False)>
     <InlineData(1, True)>
@@ -134,13 +134,18 @@ Public Class EmployeeScreenTests
                                            Dim account = f.Controls.Find("txtAccountNO", True)(0)
                                            Dim list = f.Controls.Find("GridEX1", True)(0).Controls.OfType(Of DataGridView)().Single()
                                            listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", list.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) r.Cells(c.Index).FormattedValue)).Trim()))
-                                           ' Next, First (buttons 8, 6), then Edit, Save, Cancel (2, 4, 5) and Exit (13).
-                                           For Each i As Integer In {7, 5}
-                                               EmployeeTests.ClickToolbar(bar, i)
-                                               shown.Add(account.Text)
-                                           Next
+                                           Dim salary = f.Controls.Find("txtSalary", True)(0)
+                                           ' Edit, Save, Cancel (buttons 2, 4, 5); Next, First (8, 6); Edit, Save with nothing
+                                           ' changed; a new salary, Save, Cancel and Exit (13).
                                            EmployeeTests.ClickToolbar(bar, 1)
                                            account.Text = "999"
+                                           salary.Text = "31500"
+                                           For Each i As Integer In {3, 4, 7, 5, 1, 3}
+                                               EmployeeTests.ClickToolbar(bar, i)
+                                               If i > 4 Then shown.Add(account.Text)
+                                           Next
+                                           shown.Add(Val(salary.Text) & " " & EmployeeTests.Values("SELECT Salary FROM PNT_Person WHERE PersonCode = 'E001'"))
+                                           salary.Text = "32000"
                                            For Each i As Integer In {3, 4, 12}
                                                EmployeeTests.ClickToolbar(bar, i)
                                            Next
@@ -148,9 +153,10 @@ Public Class EmployeeScreenTests
                                        End Sub)
                End Sub)
         Assert.Equal("E001 สมชาย  ใจดี,E002 สมชาย  ใจดี", listed)
-        Assert.Equal({"E0020", "E0010"}, shown.ToArray())
+        Assert.Equal({"E0020", "999", "31500 31500"}, shown.ToArray())
         Assert.Equal("999,E0020", EmployeeTests.Values("SELECT AccountNO FROM PRT_DataPay ORDER BY PersonID"))
         Assert.Equal("E001 E0010 999", EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))
+        Assert.Equal("15000 31500,31500 32000", EmployeeTests.Values("SELECT OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0 ORDER BY LogID", "เงินเดือน"))
         Assert.True(closed, "Exit did not close the screen")
     End Sub
 
