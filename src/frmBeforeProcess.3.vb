@@ -57,10 +57,12 @@ Partial Public Class frmBeforeProcess
                 End If
 
             Case 4 ' บันทึก/P10080913
-                ' Tabs 0 and 2 save through UpdateData. Any other tab saves through UpdateAfter
-                ' and then reloads with ShowAfterProcess.
+                ' Tabs 0 and 2 save through UpdateData and then reload the per-period items with
+                ' ShowInDe, so a next save compares with the stored amounts. Any other tab saves
+                ' through UpdateAfter and then reloads with ShowAfterProcess.
                 If (TabControl1.SelectedIndex = 0 Or TabControl1.SelectedIndex = 2) Then
                     Call UpdateData()
+                    Call ShowInDe()
 
                 Else
                     Call UpdateAfter()

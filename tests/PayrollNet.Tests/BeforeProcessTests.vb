@@ -70,6 +70,49 @@ Public Class BeforeProcessTests
         Assert.Equal({"ประมวลผล>>เพิ่มรายได้ต่องวด>>รายได้อื่น", "-", "1500"}, log.Rows(0).ItemArray.Select(Function(v) v & "").ToArray())
     End Sub
 
+    ' E001: 30,000 and OT1 20:40 (3,875) less social security 750 and tax 364.58 (PayrollRuleTests).
+    <Fact>
+    Public Sub The_after_run_tab_totals_the_income_and_the_deductions_of_the_employee()
+        Dim sums As String = ""
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Dim id = SeedEmployee("E001", 30000)
+                   PayrollRuleTests.SeedTimeSheet(id, "E001", "OT1H", 20)
+                   Execute("UPDATE PRT_TimeSheet SET OT1M = 40 WHERE PersonID = @p", "@p", id)
+                   Dim f = RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               f.TabControl1.SelectedIndex = 1
+                               sums = f.txtSumAllow.Text & "/" & f.txtSumExp.Text
+                           End Sub)
+               End Sub)
+        Assert.Equal("33875.00/1114.58", sums)
+    End Sub
+
+    ' E002: 301 typed with no stored row and 302 changed, saved; 301 changed again and saved again.
+    <Fact>
+    Public Sub A_new_per_period_amount_saved_twice_on_its_tab_keeps_the_second_amount()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   id = SeedEmployee("E002", 20000)
+                   SeedAmount(id, "01", "302", 500)
+                   Dim f = RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               f.TabControl1.SelectedIndex = 2
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.GridEX3.SetValue("AmountMoney", 1000)
+                               f.GridEX5.SetValue("AmountMoney", 550)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.GridEX3.SetValue("AmountMoney", 1200)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                           End Sub)
+               End Sub)
+        Dim amounts = Query("SELECT IncomeAuto, AmountMoney FROM PRT_Amount WHERE PersonID = @p ORDER BY IncomeAuto", "@p", id)
+        Assert.Equal({"301=1200", "302=550"}, amounts.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & CDbl(r(1))).ToArray())
+        Dim log = Query("SELECT OldValue, NewValue FROM PRT_LogFile WHERE PersonCode = @c AND EditType LIKE @t", "@c", "E002", "@t", "%รายได้ต่องวด%")
+        Assert.Equal({"-:1000", "1000:1200"}, log.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub The_check_of_an_employee_lists_the_per_period_amounts_of_the_year_with_their_totals()
         Dim rows As New List(Of String)

@@ -5,7 +5,7 @@
 Public Class PayrollRuleTests
 
     ''' <summary>Hours of OT1 or days of absence in the person's January 2026 timesheet.</summary>
-    Private Shared Sub SeedTimeSheet(ByVal id As Integer, ByVal code As String, ByVal column As String, ByVal value As Integer)
+    Friend Shared Sub SeedTimeSheet(ByVal id As Integer, ByVal code As String, ByVal column As String, ByVal value As Integer)
         Insert("PRT_TimeSheet", "PersonID", id, "PersonCode", code, "TSYear", "2026", "TSMonth", "01", "TSPeriod", "01", "StatusType", "N",
                "WorkD", 30, column, value)
     End Sub
