@@ -911,8 +911,6 @@ Partial Public Class frmWelfareLoan
 
 
                 End If
-                ' The box is disabled in this mode and never validates: its value goes to the row here.
-                NudLoanMoney.DataBindings("Value").WriteValue()
 
 
             ElseIf OptNonPeriod.Checked = True Then
@@ -1010,8 +1008,10 @@ Partial Public Class frmWelfareLoan
     Private Sub CalLoan()
         ' Installment size and count are brought up to date before rows are built from them.
         CalChkChange()
-        ' "By amount" the period box is disabled and never validates: its value goes to the row here
-        ' (CalChkChange also runs while a loan is loaded into the boxes, where this write breaks the load).
+        ' The box CalChkChange fills (the instalment "by period", the periods "by amount") is disabled and
+        ' never validates: its value goes to the row here (CalChkChange also runs while a loan is loaded
+        ' into the boxes, where a write breaks the load).
+        NudLoanMoney.DataBindings("Value").WriteValue()
         NudLoanPeriod.DataBindings("Value").WriteValue()
         clsGrid()
 
