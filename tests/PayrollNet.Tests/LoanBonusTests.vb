@@ -116,10 +116,13 @@ Public Class LoanBonusTests
         Assert.Equal(ids(0), CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", car("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
-    ' Job 28, an amount of thousands. A loan of 12,000 in 6 instalments typed on MenuItem211 (the period into its
-    ' first box) is saved as typed: 12,000 in 6 instalments of 2,000.
-    <Fact>
-    Public Sub Loan_of_12000_in_6_instalments_is_saved_as_typed()
+    ' Job 28, an amount of thousands. A loan of 12,000 typed on MenuItem211, by period (6 into the period box) or by
+    ' amount (2,000 into the instalment box), is saved as 12,000 in 6 instalments of 2,000: the box worked out, which
+    ' is disabled, reaches the row.
+    <Theory>
+    <InlineData(6, 0)>
+    <InlineData(0, 2000)>
+    Public Sub Loan_of_12000_is_saved_in_6_instalments_of_2000(ByVal periods As Integer, ByVal instalment As Decimal)
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
@@ -130,34 +133,12 @@ Public Class LoanBonusTests
                    Checked(Sub()
                                m.MenuItem211.PerformClick()
                                Application.DoEvents()
-                               EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E001", 12000, 6, guarantor)
+                               EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E001", 12000, periods, guarantor, instalment)
                            End Sub)
                End Sub)
         Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
         Assert.Equal({12000.0, 6, 2000}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
         Assert.Equal(Enumerable.Repeat(2000.0, 6), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
-    End Sub
-
-    ' Job 28, by amount. A loan of 12,000 at 2,000 an instalment typed on MenuItem211 is saved in the 6 instalments
-    ' worked out.
-    <Fact>
-    Public Sub Loan_of_12000_at_2000_an_instalment_is_saved_in_6_instalments()
-        Dim id As Integer
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   id = SeedEmployee("E001", 30000)
-                   Dim guarantor As Integer = SeedEmployee("E002", 20000)
-                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
-                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
-                   Checked(Sub()
-                               m.MenuItem211.PerformClick()
-                               Application.DoEvents()
-                               EnterLoan(m.MdiChildren.OfType(Of frmWelfareLoan)().Single(), "E001", 12000, 0, guarantor, 2000)
-                           End Sub)
-               End Sub)
-        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
-        Assert.Equal({12000.0, 6, 2000}, {CDbl(loan("Loan_Request")), CDbl(loan("LoanPay_Period")), CDbl(loan("LoanPay_Money"))})
-        Assert.Equal(6, Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Count)
     End Sub
 
     ' Job 28, ค้นหา. With loans of E001 (900 in 3) and E002 (600 in 2) typed on MenuItem211, its ค้นหา lists both (at
