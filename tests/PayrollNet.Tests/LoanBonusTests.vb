@@ -589,6 +589,33 @@ Public Class LoanBonusTests
         Assert.Equal({"2026", "A", "B", "2026", "BA", "C"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
+    ' Job 24, the promotion report (พิมพ์ on MenuItem415's screen) for 2026: its five year headings are 2021 to 2025.
+    <Fact>
+    Public Sub Promotion_report_heads_its_grades_with_the_last_five_years()
+        Dim heads As New List(Of String)
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedEmployee("E001", 20000)
+                   Checked(Sub()
+                               m.MenuItem415.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmCheckPromotion = m.MdiChildren.OfType(Of frmCheckPromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.chkAll.Checked = True
+                               f.btnShow.PerformClick()
+                               WhenShown(Of FrmReportView)(Sub(v)
+                                                               For Each y In {"y1", "y2", "y3", "y4", "y5"}
+                                                                   heads.Add(CType(v._ReportFile, ReportClass).DataDefinition.FormulaFields(y).Text)
+                                                               Next
+                                                               v.Close()
+                                                           End Sub)
+                               f.BtnPrint.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal({"'2021'", "'2022'", "'2023'", "'2024'", "'2025'"}, heads.ToArray())
+    End Sub
+
     ' Job 24, approval (MenuItem417). An employee at level S1 (start in January, round 2) whose 2026 check says
     ' "if this year B or BA or A" and whose 2026 grade is B: แสดง proposes S2 and 22,000 (110 %), บันทึก stores the
     ' approval.
