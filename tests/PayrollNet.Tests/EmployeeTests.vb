@@ -108,4 +108,28 @@ Public Class EmployeeTests
         Assert.Equal(15000, CDbl(shownSalary))
     End Sub
 
+    ' Job 1, provident-fund shares over several funds (tab 2, Button5, edition 1): two fund rows of
+    ' 4 / 6 and 3 / 5 typed in belong to the employee, and ตกลง (Button6) puts their totals in the new rates.
+    <Fact>
+    Public Sub Employee_fund_shares_over_several_funds_total_into_the_new_rates()
+        Dim rates As String = "", owner As String = ""
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = AddEmployee("E001", "สมชาย")
+                   Dim f As frmPersonDetail = OpenPersonDetail(m)
+                   ClickToolbar(f.tlbMenubar, 1)
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   Application.DoEvents()
+                   f.Button5.PerformClick()
+                   LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "01", "EPay", 4, "CPay", 6)
+                   LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "02", "EPay", 3, "CPay", 5)
+                   owner = f.GridEX2.GetValue("PersonID") & ""
+                   f.Button6.PerformClick()
+                   rates = f.txtPF_ERateNew.Text & " " & f.txtPF_CRateNew.Text
+                   f.Close()
+               End Sub)
+        Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
+    End Sub
+
 End Class

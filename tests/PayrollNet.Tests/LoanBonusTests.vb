@@ -19,7 +19,7 @@ Public Class LoanBonusTests
     End Sub
 
     ''' <summary>Types a new row into a grid (column key, value pairs) and leaves it, as a user does.</summary>
-    Private Shared Sub TypeRow(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal ParamArray keyValue() As Object)
+    Friend Shared Sub TypeRow(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal ParamArray keyValue() As Object)
         grid.MoveToNewRecord()
         For i As Integer = 0 To keyValue.Length - 2 Step 2
             grid.SetValue(keyValue(i), keyValue(i + 1))
