@@ -219,4 +219,30 @@ Public Class EmployeeScreenTests
         Assert.Equal(logged, EmployeeTests.Values(log))
     End Sub
 
+    ' Job 2 (Cyber MenuItem132), provident-fund shares over several funds (tab 2, Button5): two fund
+    ' rows of 4 / 6 and 3 / 5 typed in belong to the employee, and ตกลง (Button6) totals them in the rates.
+    <Fact>
+    Public Sub Resigned_staff_fund_shares_over_several_funds_total_into_the_rates()
+        Dim rates As String = "", owner As String = ""
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = PayrollData.SeedEmployee("E001", 15000, True)
+                   m.MenuItem132.PerformClick()
+                   Application.DoEvents()
+                   Dim f As frmPersonDetailOut_Smart = m.MdiChildren.OfType(Of frmPersonDetailOut_Smart)().Single()
+                   EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   Application.DoEvents()
+                   f.Button5.PerformClick()
+                   LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "01", "EPay", 4, "CPay", 6)
+                   LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "02", "EPay", 3, "CPay", 5)
+                   owner = f.GridEX2.GetValue("PersonID") & ""
+                   f.Button6.PerformClick()
+                   rates = f.txtPF_ERate.Text & " " & f.txtPF_CRate.Text
+                   f.Close()
+               End Sub)
+        Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
+    End Sub
+
 End Class
