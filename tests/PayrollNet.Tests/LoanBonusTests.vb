@@ -619,4 +619,54 @@ Public Class LoanBonusTests
         Assert.Equal({"S2", "22000", "2"}, {a("LevelNewName") & "", a("NewSalaryRound") & "", a("NumberEva") & ""})
     End Sub
 
+    ' Job 33, a deposit looked up: deposits of 2,000 for E002, then 3,000 and 5,000 for E001 entered
+    ' (MenuItem246); the screen opened again (or, once both have resigned, MenuItem273), E001 typed
+    ' with Enter, a click on each of his deposits shows its amount.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Guarantee_clicked_in_the_employees_list_shows_its_amount(ByVal resigned As Boolean)
+        Dim shown As String = ""
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   SeedEmployee("E002", 30000)
+                   Checked(Sub()
+                               Dim f As Form = Nothing
+                               Dim ctl = Function(name As String) As Object
+                                           Return f.Controls.Find(name, True)(0)
+                                       End Function
+                               For Each deposit In {New String() {"E002", "2000", "1"}, New String() {"E001", "3000", "1"}, New String() {"E001", "5000", "2"}}
+                                   m.MenuItem246.PerformClick()
+                                   Application.DoEvents()
+                                   f = m.MdiChildren.Last(Function(c) c.Name.StartsWith("frmGuarantee"))
+                                   EmployeeTests.ClickToolbar(CType(ctl("tlbMenubar"), ToolBar), 0)
+                                   ctl("txtPersonCode").Text = deposit(0)
+                                   Raise(CType(ctl("txtPersonCode"), Control), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                                   ctl("txtGAmount").Text = deposit(1)
+                                   ctl("OptPeriod").Checked = True
+                                   ctl("NudPayPeriod").Value = 3
+                                   ctl("clcDDate").Value = New Date(2026, CInt(deposit(2)), 20)
+                                   ctl("Button3").PerformClick()
+                                   EmployeeTests.ClickToolbar(CType(ctl("tlbMenubar"), ToolBar), 3)
+                                   f.Close()
+                               Next
+                               If resigned Then Execute("UPDATE PNT_Person SET ResignStatus = 0")
+                               Call If(resigned, m.MenuItem273, m.MenuItem246).PerformClick()
+                               Application.DoEvents()
+                               f = m.MdiChildren.Last(Function(c) c.Name.StartsWith("frmGuarantee"))
+                               ctl("txtPersonCode").Text = "E001"
+                               Raise(CType(ctl("txtPersonCode"), Control), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               Dim grid As DataGridView = CType(ctl("GridEX1"), Control).Controls.OfType(Of DataGridView)().First()
+                               For Each r As Integer In {1, 0}
+                                   grid.CurrentCell = grid.Rows(r).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                                   Application.DoEvents()
+                                   shown &= Val(ctl("txtGAmount").Text) & " "
+                               Next
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("5000 3000 ", shown)
+    End Sub
+
 End Class
