@@ -109,7 +109,8 @@ Public Class EmployeeTests
     End Sub
 
     ' Job 1, provident-fund shares over several funds (tab 2, Button5, edition 1): two fund rows of
-    ' 4 / 6 and 3 / 5 typed in belong to the employee, and ตกลง (Button6) puts their totals in the new rates.
+    ' 4 / 6 and 3 / 5 typed in (the second left by a click on the first) are saved for the employee,
+    ' and ตกลง (Button6) puts their totals in the new rates.
     <Fact>
     Public Sub Employee_fund_shares_over_several_funds_total_into_the_new_rates()
         Dim rates As String = "", owner As String = ""
@@ -123,13 +124,22 @@ Public Class EmployeeTests
                    Application.DoEvents()
                    f.Button5.PerformClick()
                    LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "01", "EPay", 4, "CPay", 6)
-                   LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "02", "EPay", 3, "CPay", 5)
+                   f.GridEX2.MoveToNewRecord()
+                   f.GridEX2.SetValue("BranchPFID", "02")
+                   f.GridEX2.SetValue("EPay", 3)
+                   f.GridEX2.SetValue("CPay", 5)
+                   Dim grid As DataGridView = f.GridEX2.Controls.OfType(Of DataGridView)().First()
+                   grid.Focus()
+                   grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                   Application.DoEvents()
                    owner = f.GridEX2.GetValue("PersonID") & ""
                    f.Button6.PerformClick()
                    rates = f.txtPF_ERateNew.Text & " " & f.txtPF_CRateNew.Text
                    f.Close()
                End Sub)
         Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
+        Dim saved = Query("SELECT * FROM PRT_PFOvr WHERE PersonID = @p ORDER BY BranchPFID", "@p", id).Rows.Cast(Of DataRow)()
+        Assert.Equal({"01 4 6", "02 3 5"}, saved.Select(Function(r) r("BranchPFID") & " " & CDbl(r("EPay")) & " " & CDbl(r("CPay"))))
     End Sub
 
 End Class

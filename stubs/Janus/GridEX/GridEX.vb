@@ -46,15 +46,16 @@ Namespace Janus.Windows.GridEX
             Inherits DataGridView
             Friend Painting As Action
             Friend RowLeaving As Func(Of Boolean)
+            Friend Committing As Boolean
             Protected Overrides Sub OnPaint(e As PaintEventArgs)
                 If Painting IsNot Nothing Then Painting()
                 MyBase.OnPaint(e)
             End Sub
             ' Mono's grid makes its new-row line current when its list is emptied, and adds a record for it
             ' (a refill then leaves the current row on that blank record); as in Janus, that line becomes
-            ' current only when the user goes to it.
+            ' current only when the user goes to it (not while a handler of a commit reloads the grid).
             Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCellAddress As Boolean, throughMouseClick As Boolean) As Boolean
-                If AllowUserToAddRows AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso Not ContainsFocus Then Return False
+                If AllowUserToAddRows AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso (Committing OrElse Not ContainsFocus) Then Return False
                 If CurrentCell IsNot Nothing AndAlso rowIndex <> CurrentCell.RowIndex AndAlso Not RowLeaving() Then Return False
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCellAddress, throughMouseClick)
             End Function
@@ -185,12 +186,15 @@ Namespace Janus.Windows.GridEX
                 ' As in Janus, a record being added or with changed values raises AddingRecord or
                 ' UpdatingRecord before it is committed; a cancel keeps it uncommitted.
                 Dim row = If(cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0, Nothing, TryCast(cm.Current, DataRowView))
-                If row IsNot Nothing AndAlso (row.IsNew OrElse row.Row.HasVersion(DataRowVersion.Proposed)) Then
+                Dim added = row IsNot Nothing AndAlso row.IsNew
+                Dim updated = row IsNot Nothing AndAlso Not added AndAlso row.Row.HasVersion(DataRowVersion.Proposed)
+                If added OrElse updated Then
                     Dim c As New CancelEventArgs
-                    If row.IsNew Then RaiseEvent AddingRecord(Me, c) Else RaiseEvent UpdatingRecord(Me, c)
+                    If added Then RaiseEvent AddingRecord(Me, c) Else RaiseEvent UpdatingRecord(Me, c)
                     If c.Cancel Then Return False
                 End If
                 If cm IsNot Nothing Then cm.EndCurrentEdit()
+                If added OrElse updated Then Committed(added)
                 Return True
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
@@ -561,19 +565,39 @@ Namespace Janus.Windows.GridEX
 
         ' As in Janus, a row with changed values raises UpdatingRecord before it is committed when the
         ' user leaves it (a key, a click on another row); a cancel drops the changes and keeps the row.
+        ' A new row with values raises AddingRecord (a cancel keeps the row); one left blank is dropped.
+        ' RecordUpdated or RecordAdded follow the commit, before the move; a handler that reloads the
+        ' grid ends the move.
         Private Function LeavingRow() As Boolean
             If _grid.IsCurrentCellInEditMode AndAlso Not _grid.EndEdit() Then Return False
             Dim row = TryCast(_grid.CurrentRow.DataBoundItem, DataRowView)
-            If row Is Nothing OrElse row.IsNew OrElse Not row.Row.HasVersion(DataRowVersion.Proposed) Then Return True
-            Dim c As New CancelEventArgs
-            RaiseEvent UpdatingRecord(Me, c)
-            If c.Cancel Then
+            If row Is Nothing OrElse Not row.IsNew AndAlso Not row.Row.HasVersion(DataRowVersion.Proposed) Then Return True
+            Dim added = row.IsNew
+            If added AndAlso row.Row.Table.Columns.Cast(Of DataColumn)().All(Function(col) col.AutoIncrement OrElse Equals(row.Row(col), col.DefaultValue)) Then
                 row.CancelEdit()
-            Else
-                row.EndEdit()
+                Return True
             End If
-            Return Not c.Cancel
+            Dim c As New CancelEventArgs
+            If added Then RaiseEvent AddingRecord(Me, c) Else RaiseEvent UpdatingRecord(Me, c)
+            If c.Cancel Then
+                If Not added Then row.CancelEdit()
+                Return False
+            End If
+            row.EndEdit()
+            Committed(added)
+            Dim now = If(_grid.CurrentRow Is Nothing, Nothing, TryCast(_grid.CurrentRow.DataBoundItem, DataRowView))
+            Return now IsNot Nothing AndAlso now.Row Is row.Row
         End Function
+
+        ' As in Janus, RecordAdded or RecordUpdated follow a committed record.
+        Private Sub Committed(added As Boolean)
+            _grid.Committing = True
+            Try
+                If added Then RaiseEvent RecordAdded(Me, EventArgs.Empty) Else RaiseEvent RecordUpdated(Me, EventArgs.Empty)
+            Finally
+                _grid.Committing = False
+            End Try
+        End Sub
 
         Private Sub Grid_RowValidating(sender As Object, e As DataGridViewCellCancelEventArgs) Handles _grid.RowValidating
             Dim row = TryCast(If(e.RowIndex < _grid.Rows.Count, _grid.Rows(e.RowIndex).DataBoundItem, Nothing), DataRowView)
