@@ -135,15 +135,20 @@ Public Class EmployeeScreenTests
                                            Dim list = f.Controls.Find("GridEX1", True)(0).Controls.OfType(Of DataGridView)().Single()
                                            listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", list.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) r.Cells(c.Index).FormattedValue)).Trim()))
                                            Dim salary = f.Controls.Find("txtSalary", True)(0)
-                                           ' Edit, Save, Cancel (buttons 2, 4, 5); Next, First (8, 6); Edit, Save with nothing
-                                           ' changed; a new salary, Save, Cancel and Exit (13).
+                                           ' Edit, Save, Cancel (buttons 2, 4, 5); Next (8), Edit, a salary saved there; First (6);
+                                           ' Edit, Save with nothing changed; a new salary, Save, Cancel and Exit (13).
                                            EmployeeTests.ClickToolbar(bar, 1)
                                            account.Text = "999"
                                            salary.Text = "31500"
-                                           For Each i As Integer In {3, 4, 7, 5, 1, 3}
+                                           For Each i As Integer In {3, 4, 7, 1}
                                                EmployeeTests.ClickToolbar(bar, i)
-                                               If i > 4 Then shown.Add(account.Text)
                                            Next
+                                           shown.Add(account.Text)
+                                           salary.Text = "20500"
+                                           For Each i As Integer In {3, 4, 5, 1, 3}
+                                               EmployeeTests.ClickToolbar(bar, i)
+                                           Next
+                                           shown.Add(account.Text)
                                            shown.Add(Val(salary.Text) & " " & EmployeeTests.Values("SELECT Salary FROM PNT_Person WHERE PersonCode = 'E001'"))
                                            salary.Text = "32000"
                                            For Each i As Integer In {3, 4, 12}
@@ -156,7 +161,7 @@ Public Class EmployeeScreenTests
         Assert.Equal({"E0020", "999", "31500 31500"}, shown.ToArray())
         Assert.Equal("999,E0020", EmployeeTests.Values("SELECT AccountNO FROM PRT_DataPay ORDER BY PersonID"))
         Assert.Equal("E001 E0010 999", EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))
-        Assert.Equal("15000 31500,31500 32000", EmployeeTests.Values("SELECT OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0 ORDER BY LogID", "เงินเดือน"))
+        Assert.Equal("15000 31500,15000 20500,31500 32000", EmployeeTests.Values("SELECT OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0 ORDER BY LogID", "เงินเดือน"))
         Assert.True(closed, "Exit did not close the screen")
     End Sub
 
