@@ -109,7 +109,7 @@ Public Class EmployeeTests
     End Sub
 
     ' Job 1, provident-fund shares over several funds (tab 2, Button5, edition 1): two fund rows of
-    ' 4 / 6 and 3 / 5 typed in (the second left by a click on the first) are saved for the employee,
+    ' 4 / 6 and 3 / 5 typed in (the second into the grid's new-row line, Tab after each value) are saved for the employee,
     ' and ตกลง (Button6) puts their totals in the new rates.
     <Fact>
     Public Sub Employee_fund_shares_over_several_funds_total_into_the_new_rates()
@@ -124,12 +124,14 @@ Public Class EmployeeTests
                    Application.DoEvents()
                    f.Button5.PerformClick()
                    LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "01", "EPay", 4, "CPay", 6)
-                   f.GridEX2.MoveToNewRecord()
-                   f.GridEX2.SetValue("BranchPFID", "02")
-                   f.GridEX2.SetValue("EPay", 3)
-                   f.GridEX2.SetValue("CPay", 5)
                    Dim grid As DataGridView = f.GridEX2.Controls.OfType(Of DataGridView)().First()
                    grid.Focus()
+                   grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "BranchPFID")
+                   For Each typed In {"02", "3", "5"}
+                       grid.BeginEdit(True)
+                       grid.EditingControl.Text = typed
+                       GetType(DataGridView).GetMethod("ProcessDialogKey", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, New Object() {Keys.Tab})
+                   Next
                    grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
                    Application.DoEvents()
                    owner = f.GridEX2.GetValue("PersonID") & ""
@@ -138,8 +140,8 @@ Public Class EmployeeTests
                    f.Close()
                End Sub)
         Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
-        Dim saved = Query("SELECT * FROM PRT_PFOvr WHERE PersonID = @p ORDER BY BranchPFID", "@p", id).Rows.Cast(Of DataRow)()
-        Assert.Equal({"01 4 6", "02 3 5"}, saved.Select(Function(r) r("BranchPFID") & " " & CDbl(r("EPay")) & " " & CDbl(r("CPay"))))
+        Dim saved = Query("SELECT * FROM PRT_PFOvr ORDER BY BranchPFID").Rows.Cast(Of DataRow)()
+        Assert.Equal({id & " 01 4 6", id & " 02 3 5"}, saved.Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
     End Sub
 
 End Class

@@ -46,6 +46,7 @@ Namespace Janus.Windows.GridEX
             Inherits DataGridView
             Friend Painting As Action
             Friend RowLeaving As Func(Of Boolean)
+            Friend AddingNew As Action
             Friend Committing As Boolean
             Protected Overrides Sub OnPaint(e As PaintEventArgs)
                 If Painting IsNot Nothing Then Painting()
@@ -54,9 +55,18 @@ Namespace Janus.Windows.GridEX
             ' Mono's grid makes its new-row line current when its list is emptied, and adds a record for it
             ' (a refill then leaves the current row on that blank record); as in Janus, that line becomes
             ' current only when the user goes to it (not while a handler of a commit reloads the grid).
+            ' Going there, Mono's grid adds a record for it and goes to the line again from that record's
+            ' position change, which adds a second one and commits the first blank: the record is started
+            ' as MoveToNewRecord does, and the cell taken on it.
             Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCellAddress As Boolean, throughMouseClick As Boolean) As Boolean
-                If AllowUserToAddRows AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex AndAlso (Committing OrElse Not ContainsFocus) Then Return False
+                Dim toNewRow = AllowUserToAddRows AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex
+                If toNewRow AndAlso (Committing OrElse Not ContainsFocus) Then Return False
                 If CurrentCell IsNot Nothing AndAlso rowIndex <> CurrentCell.RowIndex AndAlso Not RowLeaving() Then Return False
+                If toNewRow AndAlso DataSource IsNot Nothing Then
+                    AddingNew()
+                    If CurrentCell Is Nothing OrElse CurrentCell.RowIndex = NewRowIndex Then Return False
+                    rowIndex = CurrentCell.RowIndex
+                End If
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCellAddress, throughMouseClick)
             End Function
         End Class
@@ -92,6 +102,7 @@ Namespace Janus.Windows.GridEX
                                  If _totals.Visible Then _totals.Invalidate()
                              End Sub
             _grid.RowLeaving = AddressOf LeavingRow
+            _grid.AddingNew = AddressOf MoveToNewRecord
             _totals.Owner = Me
             Controls.Add(_grid)
             Controls.Add(_totals)
