@@ -660,35 +660,32 @@ Public Class LoanBonusTests
                    SeedEmployee("E002", 30000)
                    Checked(Sub()
                                Dim f As Form = Nothing
-                               Dim ctl = Function(name As String) As Object
-                                           Return f.Controls.Find(name, True)(0)
-                                       End Function
                                For Each deposit In {New String() {"E002", "2000", "1"}, New String() {"E001", "3000", "1"}, New String() {"E001", "5000", "2"}}
                                    m.MenuItem246.PerformClick()
                                    Application.DoEvents()
                                    f = m.MdiChildren.Last(Function(c) c.Name.StartsWith("frmGuarantee"))
-                                   EmployeeTests.ClickToolbar(CType(ctl("tlbMenubar"), ToolBar), 0)
-                                   ctl("txtPersonCode").Text = deposit(0)
-                                   Raise(CType(ctl("txtPersonCode"), Control), "OnKeyUp", New KeyEventArgs(Keys.Enter))
-                                   ctl("txtGAmount").Text = deposit(1)
-                                   ctl("OptPeriod").Checked = True
-                                   ctl("NudPayPeriod").Value = 3
-                                   ctl("clcDDate").Value = New Date(2026, CInt(deposit(2)), 20)
-                                   ctl("Button3").PerformClick()
-                                   EmployeeTests.ClickToolbar(CType(ctl("tlbMenubar"), ToolBar), 3)
+                                   EmployeeTests.ClickToolbar(Ctl(f, "tlbMenubar"), 0)
+                                   Ctl(f, "txtPersonCode").Text = deposit(0)
+                                   Raise(Ctl(f, "txtPersonCode"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                                   Ctl(f, "txtGAmount").Text = deposit(1)
+                                   Ctl(f, "OptPeriod").Checked = True
+                                   Ctl(f, "NudPayPeriod").Value = 3
+                                   Ctl(f, "clcDDate").Value = New Date(2026, CInt(deposit(2)), 20)
+                                   Ctl(f, "Button3").PerformClick()
+                                   EmployeeTests.ClickToolbar(Ctl(f, "tlbMenubar"), 3)
                                    f.Close()
                                Next
                                If resigned Then Execute("UPDATE PNT_Person SET ResignStatus = 0")
                                Call If(resigned, m.MenuItem273, m.MenuItem246).PerformClick()
                                Application.DoEvents()
                                f = m.MdiChildren.Last(Function(c) c.Name.StartsWith("frmGuarantee"))
-                               ctl("txtPersonCode").Text = "E001"
-                               Raise(CType(ctl("txtPersonCode"), Control), "OnKeyUp", New KeyEventArgs(Keys.Enter))
-                               Dim grid As DataGridView = CType(ctl("GridEX1"), Control).Controls.OfType(Of DataGridView)().First()
+                               Ctl(f, "txtPersonCode").Text = "E001"
+                               Raise(Ctl(f, "txtPersonCode"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               Dim grid As DataGridView = CType(Ctl(f, "GridEX1"), Control).Controls.OfType(Of DataGridView)().First()
                                For Each r As Integer In {1, 0}
                                    grid.CurrentCell = grid.Rows(r).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
                                    Application.DoEvents()
-                                   shown &= Val(ctl("txtGAmount").Text) & " "
+                                   shown &= Val(Ctl(f, "txtGAmount").Text) & " "
                                Next
                                f.Close()
                            End Sub)
