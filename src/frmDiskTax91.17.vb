@@ -398,7 +398,7 @@ Partial Public Class frmDiskTax91
         ' "01".
         TM = Trim((cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
         TP = Trim(cmbPeriod.Text).PadLeft(2, "0")
-        TY = Trim(cmbYear.Text)
+        TY = Me.ccmYear.Value.Year
 
         ' Frmpersontest receives month, year and period through these shared fields, so they are
         ' set before the dialog opens.

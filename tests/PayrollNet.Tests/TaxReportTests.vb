@@ -266,6 +266,35 @@ Public Class TaxReportTests
         Assert.Equal({"1234567890123/30000/" & tax, "3210987654321/20000/0"}, fields)
     End Sub
 
+    ' PND.91 file (MenuItem175), self-filers (Button2): E002 ticked in Frmpersontest and saved is
+    ' kept for the year on screen, so the file leaves him out and the self-filers' report (Button3) lists him.
+    <Fact>
+    Public Sub PND91_self_filer_ticked_is_left_out_of_the_file_and_listed_in_the_report()
+        Dim written As String() = Nothing, rows As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   written = FileLines(Of frmDiskTax91)(Main.MenuItem175, Sub(f, dir)
+                                                                          f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                          f.Button1.PerformClick()
+                                                                          WhenShown(Of Frmpersontest)(Sub(p)
+                                                                                                          ' Space on E002's tick box, handed to the grid's key handler (SendKeys needs an active window, none under Xvfb).
+                                                                                                          p.GridPerson.CurrentCell = p.GridPerson.Rows(1).Cells("SelfFile")
+                                                                                                          GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(p.GridPerson, New Object() {New KeyEventArgs(Keys.Space)})
+                                                                                                          p.btnSave.PerformClick()
+                                                                                                          p.Close()
+                                                                                                      End Sub)
+                                                                          f.Button2.PerformClick()
+                                                                          f.txtDrive.Text = dir
+                                                                          f.txtFileName.Text = "PND91.txt"
+                                                                          f.btnOK.PerformClick()
+                                                                          f.Button3.PerformClick()
+                                                                          rows = Query("SELECT PNT_Person.PersonCode, PRT_TmpTax91.TaxSum, PRT_TmpTax91.TaxAll " & f.cry1.SQLQuery)
+                                                                      End Sub)
+               End Sub)
+        Assert.Equal({"1234567890123"}, written.Select(Function(l) l.Split("|"c)(1)).ToArray())
+        Assert.Equal({"E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
+    End Sub
+
     ' SSO file (MenuItem44): header and detail lines of one width, the branch field 000000 when
     ' no branch is chosen, the header's totals the processed contributions.
     <Fact>
