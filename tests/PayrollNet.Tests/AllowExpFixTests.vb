@@ -33,4 +33,37 @@ Public Class AllowExpFixTests
         Assert.Equal("I", EmployeeTests.Values("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0", id))
     End Sub
 
+    ' A saved allowance of 303 cleared in its grid cell (the cell's text deleted, then Enter) and saved: a blank
+    ' amount removes the stored allowance from PRT_AmountFix, and another employee can then be chosen.
+    <Fact>
+    Public Sub Allowance_cleared_in_its_cell_is_removed()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = EmployeeTests.AddEmployee("E001", "สมชาย")
+                   EmployeeTests.AddEmployee("E002", "สมหญิง")
+                   PayrollData.Insert("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A01", "IncomeID", 1, "IncomeNameT", "ค่าตำแหน่ง",
+                                      "IncomeType", "A", "IncomeCodeFix", "1", "IncomeShow", 1, "IncomeFix", 1)
+                   m.MenuItem15.PerformClick()
+                   Application.DoEvents()
+                   Dim f As frmAllowExpFix = m.MdiChildren.OfType(Of frmAllowExpFix)().Single()
+                   EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                   Dim grid As DataGridView = f.grpAllow.Controls.OfType(Of DataGridView)().First()
+                   For Each typed In {"303", ""}
+                       grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "AmountMoney")
+                       grid.Focus()
+                       grid.BeginEdit(True)
+                       grid.EditingControl.Text = typed
+                       GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {Keys.Enter})
+                       EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                   Next
+                   f.GridEX1.MoveNext()
+                   Application.DoEvents()
+                   f.Close()
+               End Sub)
+        Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย), CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
+        Assert.Equal("", EmployeeTests.Values("SELECT AmountMoney FROM PRT_AmountFix WHERE PersonID = @p0", id))
+        Assert.Equal("I,D", EmployeeTests.Values("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0 ORDER BY AmountMoney DESC", id))
+    End Sub
+
 End Class

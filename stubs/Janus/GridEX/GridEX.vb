@@ -90,6 +90,16 @@ Namespace Janus.Windows.GridEX
             End Sub
         End Class
 
+        ' A text cell; as in Janus, one the user empties gives its row DBNull (Mono's grid parses "" as a
+        ' value, refuses it for a number and keeps the old one).
+        Private Class TextCell
+            Inherits DataGridViewTextBoxCell
+            Public Overrides Function ParseFormattedValue(formattedValue As Object, cellStyle As DataGridViewCellStyle, formattedValueTypeConverter As TypeConverter, valueTypeConverter As TypeConverter) As Object
+                If Equals(formattedValue, "") Then Return cellStyle.DataSourceNullValue
+                Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
+            End Function
+        End Class
+
         Public Sub New()
             _grid.Dock = DockStyle.Fill
             _grid.AutoGenerateColumns = False
@@ -447,7 +457,7 @@ Namespace Janus.Windows.GridEX
         Private Sub ColumnChanged(c As GridEXColumn) Implements IColumnOwner.ColumnChanged
             If c.Owner IsNot _root.Columns Then Return
             If c.ViewColumn Is Nothing Then
-                c.ViewColumn = If(c.ColumnType = ColumnType.CheckBox, New DataGridViewCheckBoxColumn(), DirectCast(New DataGridViewTextBoxColumn(), DataGridViewColumn))
+                c.ViewColumn = If(c.ColumnType = ColumnType.CheckBox, New DataGridViewCheckBoxColumn(), DirectCast(New DataGridViewTextBoxColumn() With {.CellTemplate = New TextCell}, DataGridViewColumn))
                 c.ViewColumn.Name = c.Key
                 c.ViewColumn.SortMode = If(AutomaticSort, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
                 _grid.Columns.Add(c.ViewColumn)
