@@ -98,8 +98,8 @@ Public Class EmployeeScreenTests
     End Sub
 
     ' Jobs 1 and 2 from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
-    ' PR1_2) for two employees as the README makes them (no fund number): the list shows each one's
-    ' code and name; an account number and salary saved go to that employee and their old values
+    ' PR1_2) for two employees as the README makes them (no fund number): the list shows and draws each
+    ' one's code and name; an account number and salary saved go to that employee and their old values
     ' are logged; Next and First show each one's own pay part (its account number) and the saved
     ' salary, which a save with nothing changed keeps (issue 33); after Cancel, Exit closes the screen.
     <Theory>
@@ -112,6 +112,7 @@ Public Class EmployeeScreenTests
     Public Sub Employee_screens_show_save_and_log_each_employees_pay_part_and_exit(ByVal edition As Integer, ByVal resigned As Boolean)
         Dim shown As New List(Of String)
         Dim listed As String = ""
+        Dim inked As New List(Of Integer)
         Dim closed As Boolean
         Ui.Run(Sub()
                    Dim m As Form = StartBehindLicence(edition)
@@ -134,6 +135,16 @@ Public Class EmployeeScreenTests
                                            Dim account = f.Controls.Find("txtAccountNO", True)(0)
                                            Dim list = f.Controls.Find("GridEX1", True)(0).Controls.OfType(Of DataGridView)().Single()
                                            listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join(" ", list.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) r.Cells(c.Index).FormattedValue)).Trim()))
+                                           ' Each cell with text is drawn with it: pixels other than its background inside it.
+                                           Using shot As New Drawing.Bitmap(list.Width, list.Height)
+                                               list.DrawToBitmap(shot, New Drawing.Rectangle(0, 0, shot.Width, shot.Height))
+                                               For Each cell In list.Rows.Cast(Of DataGridViewRow)().SelectMany(Function(r) r.Cells.Cast(Of DataGridViewCell)()).Where(Function(c) c.Visible AndAlso CStr(c.FormattedValue) <> "")
+                                                   Dim box = list.GetCellDisplayRectangle(cell.ColumnIndex, cell.RowIndex, False)
+                                                   box.Inflate(-3, -3)
+                                                   Dim back = shot.GetPixel(box.Right - 1, box.Top)
+                                                   inked.Add(Enumerable.Range(box.Left, box.Width).Sum(Function(x) Enumerable.Range(box.Top, box.Height).Count(Function(y) shot.GetPixel(x, y) <> back)))
+                                               Next
+                                           End Using
                                            Dim salary = f.Controls.Find("txtSalary", True)(0)
                                            ' Edit, Save, Cancel (buttons 2, 4, 5); Next (8), Edit, a salary saved there; First (6);
                                            ' Edit, Save with nothing changed; a new salary, Save, Cancel and Exit (13).
@@ -158,6 +169,7 @@ Public Class EmployeeScreenTests
                                        End Sub)
                End Sub)
         Assert.Equal("E001 สมชาย  ใจดี,E002 สมชาย  ใจดี", listed)
+        Assert.Equal(2, inked.Where(Function(n) n > 20).Count())
         Assert.Equal({"E0020", "999", "31500 31500"}, shown.ToArray())
         Assert.Equal("999,E0020", EmployeeTests.Values("SELECT AccountNO FROM PRT_DataPay ORDER BY PersonID"))
         Assert.Equal("E001 E0010 999", EmployeeTests.Values("SELECT PersonCode + ' ' + OldValue + ' ' + NewValue FROM PRT_LogFile WHERE EditType = @p0", "เลขที่บัญชี"))

@@ -710,6 +710,9 @@ Namespace Janus.Windows.GridEX
             _grid.ColumnHeadersVisible = _columnHeaders <> InheritableBoolean.False
             _grid.MultiSelect = _selectionMode = SelectionMode.MultipleSelection
             _grid.AutoSizeColumnsMode = If(_columnAutoResize, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+            ' Rows as tall as a line of the font (as in Janus): Mono draws no text in a cell whose line does
+            ' not fit, and a Thai line is taller than its 22-pixel rows leave the first one without headers.
+            _grid.RowTemplate.Height = TextRenderer.MeasureText("ก", Font).Height + 5
             Dim alt = If(_alternatingColors AndAlso Not AlternatingRowFormatStyle.BackColor.IsEmpty, AlternatingRowFormatStyle.BackColor, Color.Empty)
             _grid.AlternatingRowsDefaultCellStyle.BackColor = alt
             If Not RowFormatStyle.BackColor.IsEmpty Then _grid.DefaultCellStyle.BackColor = RowFormatStyle.BackColor
