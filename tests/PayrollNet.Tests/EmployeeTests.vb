@@ -144,4 +144,37 @@ Public Class EmployeeTests
         Assert.Equal({id & " 01 4 6", id & " 02 3 5"}, saved.Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
     End Sub
 
+    ' Tab 2's fund shares: of three shares the user clicks the last and ลบ: it is deleted, and "..." shows
+    ' the two left (a click on a button takes the focus from the grid).
+    <Fact>
+    Public Sub Employee_fund_share_deleted_leaves_the_others_shown()
+        Dim shown As String = ""
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = AddEmployee("E001", "สมชาย")
+                   Dim f As frmPersonDetail = OpenPersonDetail(m)
+                   ClickToolbar(f.tlbMenubar, 1)
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   Application.DoEvents()
+                   f.Button5.PerformClick()
+                   For Each share In {"01", "02", "03"}
+                       LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", share, "EPay", 1, "CPay", 2)
+                   Next
+                   Dim grid As DataGridView = f.GridEX2.Controls.OfType(Of DataGridView)().First()
+                   grid.Focus()
+                   grid.CurrentCell = grid.Rows(2).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                   Application.DoEvents()
+                   For Each b In {f.Button10, f.Button5}
+                       b.Focus()
+                       b.PerformClick()
+                   Next
+                   Application.DoEvents()
+                   shown = String.Join(" ", f.GridEX2.GetRows().Select(Function(r) r.Cells("BranchPFID").Value & ""))
+                   f.Close()
+               End Sub)
+        Assert.Equal("01 02", shown)
+        Assert.Equal("01,02", Values("SELECT BranchPFID FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY BranchPFID", id))
+    End Sub
+
 End Class

@@ -53,6 +53,48 @@ Public Class ExportTests
         End Using
     End Sub
 
+    ' Menu MenuItem117: the user chooses E001 with ">", clicks E002 in the list and chooses him with ">":
+    ' the workbook has rows for E001 and E002.
+    <Fact>
+    Public Sub Employees_chosen_one_by_one_are_exported_to_Excel()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       For Each code In {"E001", "E002", "E003"}
+                           Dim id As Integer = SeedEmployee(code, 30000)
+                           Insert("TAP_DataTime", "PersonID", id)
+                           Insert("PRT_Amount", "PersonID", id, "AmountPeriod", "01", "AmountMonth", "01", "AmountYear", "2026", "IncomeAuto", "A5", "AmountMoney", 1200)
+                       Next
+                       Checked(Sub()
+                                   m.MenuItem117.Enabled = True
+                                   m.MenuItem117.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f As frmExportAllowExpEmp = m.MdiChildren.OfType(Of frmExportAllowExpEmp)().Single()
+                                   f.Button4.PerformClick()
+                                   Dim list As DataGridView = f.GridEX1.Controls.OfType(Of DataGridView)().First()
+                                   list.Focus()
+                                   list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().First(Function(r) r.Cells("PersonCode").Value = "E002").Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                                   Application.DoEvents()
+                                   f.Button4.PerformClick()
+                                   f.cbbMonth.SelectedIndex = 0
+                                   f.cbbPeriod.SelectedIndex = 0
+                                   f.CalendarCombo1.Value = New Date(2026, 1, 1)
+                                   f.Button8.PerformClick()
+                                   f.Close()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Dim files As String() = If(Directory.Exists(dir), Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using book As New ClosedXML.Excel.XLWorkbook(files(0))
+            Assert.Equal({"E001", "E002"}, book.Worksheet(1).RowsUsed().Skip(1).Select(Function(r) r.Cell(1).GetString().TrimStart("'"c)).ToArray())
+        End Using
+    End Sub
+
     ' Menu MenuItem176 (frmExportPayment): search all employees, choose them all (>>), pick month,
     ' period and year and click Excel: a row per chosen employee with his salary and recurring pay,
     ' and the processed period's amounts each under its item's heading.

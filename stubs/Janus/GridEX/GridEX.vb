@@ -358,9 +358,17 @@ Namespace Janus.Windows.GridEX
             End Try
         End Sub
 
+        ' As in Janus, the record current after a delete is the highlighted row. Mono's grid moves its
+        ' current cell off a removed row after the list has lost it (the list then stands one record past
+        ' the highlighted row) or, towards the new-row line, not at all (the cell stays on the removed
+        ' row): the cell is let go before the remove and taken again on the list's current record.
         Public Sub Delete()
             Dim cm = Manager()
-            If cm IsNot Nothing AndAlso cm.Count > 0 AndAlso cm.Position >= 0 Then cm.RemoveAt(cm.Position)
+            If cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0 Then Return
+            Dim col = _grid.CurrentCellAddress.X
+            _grid.CurrentCell = Nothing
+            cm.RemoveAt(cm.Position)
+            If col >= 0 AndAlso cm.Count > 0 Then _grid.CurrentCell = _grid(col, cm.Position)
         End Sub
 
         Public Function GetRow() As GridEXRow
