@@ -45,8 +45,10 @@ Public Class FrmGroupReport
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         GridGroup.EndEdit()
         If dtGroup Is Nothing Then Exit Sub
+        BindingContext(dtGroup).EndCurrentEdit()
         Try
             For Each r As DataRow In dtGroup.Rows
+                If r.RowState <> DataRowState.Deleted AndAlso r("Group1") & r("Group2") & r("Group3") & "" = "" Then Continue For
                 Select Case r.RowState
                     Case DataRowState.Added
                         ExecuteSql("INSERT INTO PRM_GroupReport (ID_Company, Group1, Group2, Group3) VALUES (@company, @g1, @g2, @g3)",
