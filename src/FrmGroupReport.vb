@@ -42,6 +42,11 @@ Public Class FrmGroupReport
         If dtGroup IsNot Nothing Then GridGroup.Columns("ID_GroupReport").Visible = False
     End Sub
 
+    Private Sub GridGroup_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GridGroup.CellEndEdit
+        Dim v As DataRowView = CType(GridGroup.Rows(e.RowIndex).DataBoundItem, DataRowView)
+        If Not v.IsNew Then v.EndEdit()
+    End Sub
+
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         GridGroup.EndEdit()
         If dtGroup Is Nothing Then Exit Sub
