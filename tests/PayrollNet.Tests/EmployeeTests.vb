@@ -144,4 +144,31 @@ Public Class EmployeeTests
         Assert.Equal({id & " 01 4 6", id & " 02 3 5"}, saved.Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
     End Sub
 
+    ' Job 1, fund shares typed into the grid's new-row line (issue 38): after two rows typed (each ended by Down), a click on
+    ' the new-row line and away from it leaves no row, and a third row typed is saved too: exactly the three rows.
+    <Fact>
+    Public Sub Fund_shares_typed_around_a_new_row_line_left_blank_are_saved_once_each()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = AddEmployee("E001", "สมชาย")
+                   Dim f As frmPersonDetail = OpenPersonDetail(m)
+                   ClickToolbar(f.tlbMenubar, 1)
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   Application.DoEvents()
+                   f.Button5.PerformClick()
+                   Dim grid As DataGridView = f.GridEX2.Controls.OfType(Of DataGridView)().First()
+                   grid.Focus()
+                   Checked(Sub()
+                               For Each share As Keys() In {({Keys.D0, Keys.D1, Keys.Tab, Keys.D4, Keys.Tab, Keys.D6}), ({Keys.D0, Keys.D2, Keys.Tab, Keys.D3, Keys.Tab, Keys.D5}), Nothing, ({Keys.D0, Keys.D3, Keys.Tab, Keys.D2, Keys.Tab, Keys.D1})}
+                                   grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "BranchPFID")
+                                   If share Is Nothing Then grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible) Else LoanBonusTests.Press(grid, share.Concat({Keys.Down}).ToArray())
+                               Next
+                           End Sub)
+                   f.Close()
+               End Sub)
+        Dim saved = Query("SELECT * FROM PRT_PFOvr ORDER BY BranchPFID").Rows.Cast(Of DataRow)()
+        Assert.Equal({id & " 01 4 6", id & " 02 3 5", id & " 03 2 1"}, saved.Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
+    End Sub
+
 End Class

@@ -28,6 +28,21 @@ Public Class LoanBonusTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>
+    ''' Keys typed into a grid as the message loop hands a user's keys on: each key (and a digit's character) is
+    ''' pre-processed, then handled by the control with the focus, the cell's editor once typing has begun.
+    ''' </summary>
+    Friend Shared Sub Press(ByVal grid As DataGridView, ByVal ParamArray pressed() As Keys)
+        For Each k As Keys In pressed
+            Dim c As Control = If(grid.EditingControl, grid)
+            For Each msg As Integer In If(k >= Keys.D0 AndAlso k <= Keys.D9, {&H100, &H102}, {&H100})
+                Dim m As Message = Message.Create(c.Handle, msg, New IntPtr(k), IntPtr.Zero)
+                If c.PreProcessControlMessage(m) <> PreProcessControlState.MessageProcessed Then GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {m})
+            Next
+            Application.DoEvents()
+        Next
+    End Sub
+
     ' Job 28. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
     ' guaranteed by a second employee: the loan (its PMT, fixed and old-rate flags off), its 3 instalments of 300
     ' and the guarantor are saved; opened again it shows them, and a new document number is saved.
@@ -116,6 +131,36 @@ Public Class LoanBonusTests
         Assert.Equal(ids(0), CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", car("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
+    ' Job 28 (issue 38), the cut-off day typed as a user types it. On the loan screen (MenuItem211) and the car-loan
+    ' screen (MenuItem216), 1,200 in 4 periods with the cut-off day 25 typed into the cut-off grid's new-row line and
+    ' ended by Down, Enter or Tab, then คำนวณ and บันทึก: the loan is saved as 4 instalments of 300 with that one cut-off row.
+    <Theory>
+    <InlineData(False, Keys.Down)>
+    <InlineData(False, Keys.Enter)>
+    <InlineData(False, Keys.Tab)>
+    <InlineData(True, Keys.Down)>
+    <InlineData(True, Keys.Enter)>
+    <InlineData(True, Keys.Tab)>
+    Public Sub Cut_off_day_typed_into_the_new_row_line_is_saved_with_the_loan(ByVal car As Boolean, ByVal endKey As Keys)
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Dim guarantor As Integer = SeedEmployee("E002", 20000)
+                   Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               CType(If(car, m.MenuItem216, m.MenuItem211), ToolStripMenuItem).PerformClick()
+                               Application.DoEvents()
+                               EnterLoan(m.MdiChildren.Single(), "E001", 1200, 4, guarantor, endKey:=endKey)
+                           End Sub)
+               End Sub)
+        Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
+        Assert.Equal({"1200", "4", "300"}, {loan("Loan_Request") & "", loan("LoanPay_Period") & "", loan("LoanPay_Money") & ""})
+        Assert.Equal(Enumerable.Repeat(300.0, 4), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
+        Assert.Equal({"25"}, Query("SELECT PeriodDate FROM WFP_PeriodDate WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ""))
+    End Sub
+
     ' Job 28, an amount of thousands. A loan of 12,000 typed on MenuItem211, by period (6 into the period box) or by
     ' amount (2,000 into the instalment box), is saved as 12,000 in 6 instalments of 2,000: the box worked out, which
     ' is disabled, reaches the row.
@@ -183,7 +228,7 @@ Public Class LoanBonusTests
     ''' 1 January 2026 and cut on the 25th, with its guarantor; saved, and after ยกเลิก the screen closed (Mono
     ''' validates every bound box on closing, and the next new loan's empty person box can't be written back).
     ''' </summary>
-    Private Shared Sub EnterLoan(ByVal f As Form, ByVal code As String, ByVal amount As Decimal, ByVal periods As Integer, ByVal guarantor As Integer, Optional ByVal instalment As Decimal = 0)
+    Private Shared Sub EnterLoan(ByVal f As Form, ByVal code As String, ByVal amount As Decimal, ByVal periods As Integer, ByVal guarantor As Integer, Optional ByVal instalment As Decimal = 0, Optional ByVal endKey As Keys = Keys.Down)
         Ctl(f, "ButtonItem1").PerformClick()
         Ctl(f, "txtPersonCode").Text = code
         Raise(Ctl(f, "txtPersonCode"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
@@ -197,7 +242,12 @@ Public Class LoanBonusTests
         For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), typed, Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
             Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
         Next
-        TypeRow(Ctl(f, "GridEX1"), "PeriodDate", 25)
+        ' The cut-off day typed into the grid's new-row line and ended by endKey.
+        Dim grid As DataGridView = CType(Ctl(f, "GridEX1"), Control).Controls.OfType(Of DataGridView)().First()
+        grid.Focus()
+        grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "PeriodDate")
+        Press(grid, Keys.D2, Keys.D5, endKey)
+        Ctl(f, "btnCalculate").Focus()
         Ctl(f, "btnCalculate").PerformClick()
         TypeRow(Ctl(f, "GridEX_Guarantor"), "Guarantor_ID", guarantor)
         Ctl(f, "ButtonItem3").PerformClick()

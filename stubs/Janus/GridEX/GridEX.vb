@@ -46,7 +46,6 @@ Namespace Janus.Windows.GridEX
             Inherits DataGridView
             Friend Painting As Action
             Friend RowLeaving As Func(Of Boolean)
-            Friend AddingNew As Action
             Friend Committing As Boolean
             Protected Overrides Sub OnPaint(e As PaintEventArgs)
                 If Painting IsNot Nothing Then Painting()
@@ -55,20 +54,24 @@ Namespace Janus.Windows.GridEX
             ' Mono's grid makes its new-row line current when its list is emptied, and adds a record for it
             ' (a refill then leaves the current row on that blank record); as in Janus, that line becomes
             ' current only when the user goes to it (not while a handler of a commit reloads the grid).
-            ' Going there, Mono's grid adds a record for it and goes to the line again from that record's
-            ' position change, which adds a second one and commits the first blank: the record is started
-            ' as MoveToNewRecord does, and the cell taken on it.
             Protected Overrides Function SetCurrentCellAddressCore(columnIndex As Integer, rowIndex As Integer, setAnchorCellAddress As Boolean, validateCurrentCellAddress As Boolean, throughMouseClick As Boolean) As Boolean
                 Dim toNewRow = AllowUserToAddRows AndAlso rowIndex >= 0 AndAlso rowIndex = NewRowIndex
                 If toNewRow AndAlso (Committing OrElse Not ContainsFocus) Then Return False
                 If CurrentCell IsNot Nothing AndAlso rowIndex <> CurrentCell.RowIndex AndAlso Not RowLeaving() Then Return False
-                If toNewRow AndAlso DataSource IsNot Nothing Then
-                    AddingNew()
-                    If CurrentCell Is Nothing OrElse CurrentCell.RowIndex = NewRowIndex Then Return False
-                    rowIndex = CurrentCell.RowIndex
-                End If
+                ' Going there, Mono's grid puts its list at the line's position, which the list takes as its last
+                ' record, and moves to that record: the last record is made current first.
+                If toNewRow AndAlso rowIndex > 0 AndAlso DataSource IsNot Nothing Then BindingContext(DataSource, DataMember).Position = rowIndex - 1
                 Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCellAddress, throughMouseClick)
             End Function
+            ' As in Janus, the new-row line holds no record until the user types into it (Grid_CellBeginEdit
+            ' starts one); Mono's grid adds one as soon as the line is current.
+            Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
+            End Sub
+            ' As in Janus, the user leaving the grid (for a button) leaves its row too.
+            Protected Overrides Sub OnLeave(e As EventArgs)
+                MyBase.OnLeave(e)
+                If CurrentCell IsNot Nothing Then RowLeaving()
+            End Sub
         End Class
 
         ' The total row: each summed column's total drawn under that column.
@@ -102,7 +105,6 @@ Namespace Janus.Windows.GridEX
                                  If _totals.Visible Then _totals.Invalidate()
                              End Sub
             _grid.RowLeaving = AddressOf LeavingRow
-            _grid.AddingNew = AddressOf MoveToNewRecord
             _totals.Owner = Me
             Controls.Add(_grid)
             Controls.Add(_totals)
@@ -558,6 +560,12 @@ Namespace Janus.Windows.GridEX
         Private Sub Grid_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles _grid.CellBeginEdit
             Dim row = TryCast(_grid.Rows(e.RowIndex).DataBoundItem, DataRowView)
             If row IsNot Nothing AndAlso Not row.IsNew Then row.BeginEdit()
+            ' Typing into the new-row line starts its record, and the edit goes on in that record's cell.
+            If Not _grid.Rows(e.RowIndex).IsNewRow Then Return
+            e.Cancel = True
+            MoveToNewRecord()
+            _grid.CurrentCell = _grid.CurrentRow.Cells(e.ColumnIndex)
+            _grid.BeginEdit(True)
         End Sub
 
         ' As in Janus, a value the user changed raises UpdatingCell before it reaches the row (GetValue
