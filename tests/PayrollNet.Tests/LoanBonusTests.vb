@@ -133,7 +133,8 @@ Public Class LoanBonusTests
 
     ' Job 28 (issue 38), the cut-off day typed as a user types it. On the loan screen (MenuItem211) and the car-loan
     ' screen (MenuItem216), 1,200 in 4 periods with the cut-off day 25 typed into the cut-off grid's new-row line and
-    ' ended by Down, Enter or Tab, then คำนวณ and บันทึก: the loan is saved as 4 instalments of 300 with that one cut-off row.
+    ' ended by Down, Enter or Tab, then คำนวณ and บันทึก: the loan is saved as 4 instalments of 300 due on the 25th, with that one
+    ' cut-off row.
     <Theory>
     <InlineData(False, Keys.Down)>
     <InlineData(False, Keys.Enter)>
@@ -157,7 +158,7 @@ Public Class LoanBonusTests
                End Sub)
         Dim loan As DataRow = Query("SELECT * FROM WFP_PersonLoan WHERE Person_ID = @p", "@p", id).Rows(0)
         Assert.Equal({"1200", "4", "300"}, {loan("Loan_Request") & "", loan("LoanPay_Period") & "", loan("LoanPay_Money") & ""})
-        Assert.Equal(Enumerable.Repeat(300.0, 4), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
+        Assert.Equal({"25/1 300", "25/2 300", "25/3 300", "25/4 300"}, Query("SELECT PayDate, PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0)).ToString("d/M") & " " & CDbl(r(1))))
         Assert.Equal({"25"}, Query("SELECT PeriodDate FROM WFP_PeriodDate WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ""))
     End Sub
 
