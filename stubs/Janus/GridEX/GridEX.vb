@@ -67,6 +67,12 @@ Namespace Janus.Windows.GridEX
             ' starts one); Mono's grid adds one as soon as the line is current.
             Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             End Sub
+            ' Mono's grid hands Enter typed in a cell's editor to the editor alone: as in Janus, it ends the
+            ' cell and goes down.
+            Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
+                If m.Msg = &H100 AndAlso CInt(m.WParam) = Keys.Enter AndAlso IsCurrentCellInEditMode Then Return ProcessDataGridViewKey(New KeyEventArgs(Keys.Enter))
+                Return MyBase.ProcessKeyPreview(m)
+            End Function
             ' As in Janus, the user leaving the grid (for a button) leaves its row too.
             Protected Overrides Sub OnLeave(e As EventArgs)
                 MyBase.OnLeave(e)
