@@ -67,10 +67,10 @@ Namespace Janus.Windows.GridEX
             ' starts one); Mono's grid adds one as soon as the line is current.
             Protected Overrides Sub OnUserAddedRow(e As DataGridViewRowEventArgs)
             End Sub
-            ' Mono's grid hands Enter typed in a cell's editor to the editor alone: as in Janus, it ends the
-            ' cell and goes down.
+            ' Mono's grid hands Enter and Tab typed in a cell's editor to the editor alone: as in Janus, they
+            ' end the cell and go down or to the next cell.
             Protected Overrides Function ProcessKeyPreview(ByRef m As Message) As Boolean
-                If m.Msg = &H100 AndAlso CInt(m.WParam) = Keys.Enter AndAlso IsCurrentCellInEditMode Then Return ProcessDataGridViewKey(New KeyEventArgs(Keys.Enter))
+                If m.Msg = &H100 AndAlso (CInt(m.WParam) = Keys.Enter OrElse CInt(m.WParam) = Keys.Tab) AndAlso IsCurrentCellInEditMode Then Return ProcessDataGridViewKey(New KeyEventArgs(CType(CInt(m.WParam), Keys) Or ModifierKeys))
                 Return MyBase.ProcessKeyPreview(m)
             End Function
             ' As in Janus, the user leaving the grid (for a button) leaves its row too.
