@@ -144,11 +144,12 @@ Public Class EmployeeTests
         Assert.Equal({id & " 01 4 6", id & " 02 3 5"}, saved.Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
     End Sub
 
-    ' Tab 2's fund shares: of three shares the user clicks the last and ลบ: it is deleted, and "..." shows
-    ' the two left (a click on a button takes the focus from the grid).
+    ' Job 1, fund shares typed into the grid's new-row line (issue 38): after two rows typed (each ended by Down), a click on
+    ' the new-row line and away from it leaves no row, and a third row typed is saved too: exactly the three rows. The user
+    ' then clicks the last and ลบ: it is deleted, and "..." shows the two left (a click on a button takes the focus from the grid).
     <Fact>
-    Public Sub Employee_fund_share_deleted_leaves_the_others_shown()
-        Dim shown As String = ""
+    Public Sub Fund_shares_typed_around_a_new_row_line_left_blank_are_saved_once_each_and_one_deleted()
+        Dim typed As String = "", shown As String = ""
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
@@ -158,10 +159,15 @@ Public Class EmployeeTests
                    f.TabControl1.SelectedTab = f.TabPage2
                    Application.DoEvents()
                    f.Button5.PerformClick()
-                   For Each share In {"01", "02", "03"}
-                       LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", share, "EPay", 1, "CPay", 2)
-                   Next
                    Dim grid As DataGridView = f.GridEX2.Controls.OfType(Of DataGridView)().First()
+                   grid.Focus()
+                   Checked(Sub()
+                               For Each share As Keys() In {({Keys.D0, Keys.D1, Keys.Tab, Keys.D4, Keys.Tab, Keys.D6}), ({Keys.D0, Keys.D2, Keys.Tab, Keys.D3, Keys.Tab, Keys.D5}), Nothing, ({Keys.D0, Keys.D3, Keys.Tab, Keys.D2, Keys.Tab, Keys.D1})}
+                                   grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "BranchPFID")
+                                   If share Is Nothing Then grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible) Else LoanBonusTests.Press(grid, share.Concat({Keys.Down}).ToArray())
+                               Next
+                           End Sub)
+                   typed = String.Join(",", Query("SELECT * FROM PRT_PFOvr ORDER BY BranchPFID").Rows.Cast(Of DataRow)().Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
                    grid.Focus()
                    grid.CurrentCell = grid.Rows(2).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
                    Application.DoEvents()
@@ -173,6 +179,7 @@ Public Class EmployeeTests
                    shown = String.Join(" ", f.GridEX2.GetRows().Select(Function(r) r.Cells("BranchPFID").Value & ""))
                    f.Close()
                End Sub)
+        Assert.Equal(String.Join(",", {id & " 01 4 6", id & " 02 3 5", id & " 03 2 1"}), typed)
         Assert.Equal("01 02", shown)
         Assert.Equal("01,02", Values("SELECT BranchPFID FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY BranchPFID", id))
     End Sub
