@@ -18,6 +18,7 @@ Public Class FrmGroupReport
         Size = New Size(620, 420)
         StartPosition = FormStartPosition.CenterParent
         GridGroup.Dock = DockStyle.Fill
+        GridGroup.AllowUserToAddRows = False
         lblCodes.Dock = DockStyle.Top
         lblCodes.Height = 40
         btnSave.Text = "บันทึก"
@@ -40,11 +41,11 @@ Public Class FrmGroupReport
         dtGroup = QueryTable("SELECT ID_GroupReport, Group1, Group2, Group3 FROM PRM_GroupReport WHERE ID_Company = @company ORDER BY ID_GroupReport", "@company", CompanyID)
         GridGroup.DataSource = dtGroup
         If dtGroup IsNot Nothing Then GridGroup.Columns("ID_GroupReport").Visible = False
+        If dtGroup IsNot Nothing Then dtGroup.Rows.Add()
     End Sub
 
     Private Sub GridGroup_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GridGroup.CellEndEdit
-        Dim v As DataRowView = CType(GridGroup.Rows(e.RowIndex).DataBoundItem, DataRowView)
-        If Not v.IsNew Then v.EndEdit()
+        If e.RowIndex = GridGroup.RowCount - 1 AndAlso GridGroup(e.ColumnIndex, e.RowIndex).Value & "" <> "" Then dtGroup.Rows.Add()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
@@ -65,7 +66,7 @@ Public Class FrmGroupReport
                         ExecuteSql("DELETE FROM PRM_GroupReport WHERE ID_GroupReport = @id", "@id", r("ID_GroupReport", DataRowVersion.Original))
                 End Select
             Next
-            dtGroup.AcceptChanges()
+            FrmGroupReport_Load(Nothing, Nothing)
             App.msgBoxNew.msgSaveComplete()
         Catch ex As Exception
             MessageBox.Show(ex.Message)

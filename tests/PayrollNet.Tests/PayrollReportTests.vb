@@ -98,9 +98,10 @@ Public Class PayrollReportTests
         Assert.Equal(Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & ""), seen("A0"))
     End Sub
 
-    ' Job 65: the bank transfer report (MenuItem32, เอกสารนำส่งธนาคาร). The user types a grouping by company (8) into the new row
-    ' of the screen's grouping dialog (Button3, FrmGroupReport), ends it with Enter and saves (บันทึก): that grouping alone is
-    ' saved, no blank row, and ภาพก่อนพิมพ์ runs ReportToBank.rpt with it on the employee's pay.
+    ' Job 65: the bank transfer report (MenuItem32, เอกสารนำส่งธนาคาร). The user types a grouping by company (8) into the last (blank)
+    ' line of the screen's grouping dialog (Button3, FrmGroupReport), ends it with Enter and saves (บันทึก), then reopens the dialog
+    ' for a second and a third grouping: the three are saved, no blank row, and ภาพก่อนพิมพ์ runs ReportToBank.rpt with the first
+    ' on the employee's pay.
     <Fact>
     Public Sub Bank_transfer_report_runs_with_the_grouping_typed_in_the_dialog()
         Dim rows As DataTable = Nothing, file As String = Nothing
@@ -109,17 +110,19 @@ Public Class PayrollReportTests
                    Checked(Sub()
                                WhenShown(Of FrmReportPayroll)(
                                    Sub(f)
-                                       WhenShown(Of FrmGroupReport)(
-                                           Sub(g)
-                                               g.GridGroup.Focus()
-                                               g.GridGroup.CurrentCell = g.GridGroup.Rows(g.GridGroup.NewRowIndex).Cells("Group1")
-                                               g.GridGroup.BeginEdit(True)
-                                               g.GridGroup.EditingControl.Text = "8"
-                                               GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.GridGroup, New Object() {Keys.Enter})
-                                               g.btnSave.PerformClick()
-                                               g.Close()
-                                           End Sub)
-                                       f.Button3.PerformClick()
+                                       For Each group As String In {"8", "7", "9"}
+                                           WhenShown(Of FrmGroupReport)(
+                                               Sub(g)
+                                                   g.GridGroup.Focus()
+                                                   g.GridGroup.CurrentCell = g.GridGroup.Rows(g.GridGroup.RowCount - 1).Cells("Group1")
+                                                   g.GridGroup.BeginEdit(True)
+                                                   g.GridGroup.EditingControl.Text = group
+                                                   GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.GridGroup, New Object() {Keys.Enter})
+                                                   g.btnSave.PerformClick()
+                                                   g.Close()
+                                               End Sub)
+                                           f.Button3.PerformClick()
+                                       Next
                                        rows = Preview(f)
                                        file = f.cry1.ReportFileName
                                        f.Close()
@@ -128,7 +131,7 @@ Public Class PayrollReportTests
                                DirectCast(FMain, frmMainCyber).MenuItem32.PerformClick()
                            End Sub)
                End Sub)
-        Assert.Equal({"8||"}, Query("SELECT Group1, Group2, Group3 FROM PRM_GroupReport").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & r(2)).ToArray())
+        Assert.Equal({"8||", "7||", "9||"}, Query("SELECT Group1, Group2, Group3 FROM PRM_GroupReport ORDER BY ID_GroupReport").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1) & "|" & r(2)).ToArray())
         Assert.True(rows IsNot Nothing, "no rows reached the report; messages: " & String.Join(" / ", Messages))
         Assert.EndsWith("ReportToBank.rpt", file.Trim())
         Assert.Contains(rows.Rows.Cast(Of DataRow)(), Function(r) r("PersonCode") & "" = "E001")
