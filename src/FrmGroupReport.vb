@@ -40,8 +40,10 @@ Public Class FrmGroupReport
         lblCodes.Text = codes
         dtGroup = QueryTable("SELECT ID_GroupReport, Group1, Group2, Group3 FROM PRM_GroupReport WHERE ID_Company = @company ORDER BY ID_GroupReport", "@company", CompanyID)
         GridGroup.DataSource = dtGroup
-        If dtGroup IsNot Nothing Then GridGroup.Columns("ID_GroupReport").Visible = False
-        If dtGroup IsNot Nothing Then dtGroup.Rows.Add()
+        If dtGroup IsNot Nothing Then
+            GridGroup.Columns("ID_GroupReport").Visible = False
+            dtGroup.Rows.Add()
+        End If
     End Sub
 
     Private Sub GridGroup_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GridGroup.CellEndEdit

@@ -341,9 +341,10 @@ Namespace Janus.Windows.GridEX
 
         Public Sub MoveTo(position As Integer)
             Dim cm = Manager()
-            If cm IsNot Nothing AndAlso cm.Count > 0 Then cm.Position = Math.Max(0, Math.Min(position, cm.Count - 1))
+            If cm Is Nothing OrElse cm.Count = 0 Then Return
+            cm.Position = Math.Max(0, Math.Min(position, cm.Count - 1))
             ' (On the new-row line the list is at its last record already: the grid goes to the record too.)
-            If cm IsNot Nothing AndAlso cm.Count > 0 AndAlso _grid.CurrentRow IsNot Nothing AndAlso _grid.CurrentRow.IsNewRow Then _grid.CurrentCell = _grid.Rows(cm.Position).Cells(_grid.CurrentCell.ColumnIndex)
+            If _grid.CurrentRow IsNot Nothing AndAlso _grid.CurrentRow.IsNewRow Then _grid.CurrentCell = _grid.Rows(cm.Position).Cells(_grid.CurrentCell.ColumnIndex)
         End Sub
 
         Public Sub MoveFirst()
@@ -638,9 +639,13 @@ Namespace Janus.Windows.GridEX
         Private Sub Committed(added As Boolean)
             _grid.Committing = True
             Try
-                ' (Mono's grid adds a second, unbound line for a committed new record: its lines are read again.)
-                If added Then Manager().Refresh()
-                If added Then RaiseEvent RecordAdded(Me, EventArgs.Empty) Else RaiseEvent RecordUpdated(Me, EventArgs.Empty)
+                If added Then
+                    ' (Mono's grid adds a second, unbound line for a committed new record: its lines are read again.)
+                    Manager().Refresh()
+                    RaiseEvent RecordAdded(Me, EventArgs.Empty)
+                Else
+                    RaiseEvent RecordUpdated(Me, EventArgs.Empty)
+                End If
             Finally
                 _grid.Committing = False
             End Try
