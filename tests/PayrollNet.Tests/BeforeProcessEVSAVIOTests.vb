@@ -29,8 +29,8 @@ Public Class BeforeProcessEVSAVIOTests
                            End Sub)
                End Sub)
         Dim pay = Payment(id, "2026", "01", "01")
-        ' Pay (type A) and deductions (type E); net pay A0 is type Z, in neither.
-        Dim income = pay.Where(Function(p) p.Key.StartsWith("A") AndAlso p.Key <> "A0" AndAlso p.Value <> 0).Sum(Function(p) p.Value)
+        ' Pay (type A) and deductions (type E); net pay A0 and the company's A21 and A22 are type Z, in neither.
+        Dim income = pay.Where(Function(p) p.Key.StartsWith("A") AndAlso Not {"A0", "A21", "A22"}.Contains(p.Key) AndAlso p.Value <> 0).Sum(Function(p) p.Value)
         Dim deduct = pay.Where(Function(p) p.Key.StartsWith("E") AndAlso p.Value <> 0).Sum(Function(p) p.Value)
         Assert.Equal(1, rows)
         Assert.Equal("E001", cells("รหัสพนักงาน"))

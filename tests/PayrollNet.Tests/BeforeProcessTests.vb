@@ -139,4 +139,28 @@ Public Class BeforeProcessTests
         Assert.Equal({"2026/01/01 1000 200 1000 200 800", "2026/02/01 500  500  500"}, rows)
     End Sub
 
+    ' The company's social security (A21) is none of the employee's income: the checked month's
+    ' income is his salary and its net his net pay (A0).
+    <Fact>
+    Public Sub The_check_of_an_employee_totals_a_processed_month_to_his_net_pay()
+        Dim id As Integer
+        Dim cells As Object() = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem290.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmPersonBeforeProcess)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.RadioButton2.Checked = True
+                               Dim r = f.gexBeforeProcess.GetRows().Single(Function(x) x.Cells("ปี/เดือน/งวด").Value & "" = "2026/01/01")
+                               cells = {r.Cells("รวมรายได้").Value, r.Cells("สุทธิ").Value}
+                           End Sub)
+               End Sub)
+        Assert.Equal(30000.0, CDbl(cells(0)))
+        Assert.Equal(Payment(id, "2026", "01", "01")("A0"), CDbl(cells(1)), 2)
+    End Sub
+
 End Class
