@@ -76,7 +76,7 @@ Partial Public Class frmSummery
     ''' <summary>
     ''' Shows the PRT_Payment amounts of the current employee (dsLoad "Load") for the chosen year,
     ''' month and period: the allowances (type A) in GridAllow, the deductions (type E) in GridExp,
-    ''' with their sums and the net.
+    ''' with their sums and the net; the company's social security and fund share (type Z) in their boxes.
     ''' </summary>
     Private Sub LoadData()
         txtPersonID.Text = ""
@@ -89,7 +89,7 @@ Partial Public Class frmSummery
         txtPersonCode.Text = r("PersonCode") & ""
         If Lang = "E" Then txtFName.Text = r("FNameE") & "  " & r("LNameE") Else txtFName.Text = r("FNameT") & "  " & r("LNameT")
         txtSalary.Text = Val(r("Salary") & "")
-        For Each kind As String In {"A", "E"}
+        For Each kind As String In {"A", "E", "Z"}
             Try
                 ds.Tables("Pay" & kind).Clear()
             Catch ex As Exception
@@ -110,8 +110,8 @@ Partial Public Class frmSummery
     Private Sub ShowSum()
         Dim allow As Double = Val(ds.Tables("PayA").Compute("Sum(Amount)", "IncomeAuto <> 'A21' and IncomeAuto <> 'A22' and IncomeAuto <> 'A0'") & "")
         Dim exp As Double = Val(ds.Tables("PayE").Compute("Sum(Amount)", "") & "")
-        txtSSFCom.Text = Val(ds.Tables("PayA").Compute("Sum(Amount)", "IncomeAuto = 'A21'") & "")
-        txtPFCom.Text = Val(ds.Tables("PayA").Compute("Sum(Amount)", "IncomeAuto = 'A22'") & "")
+        txtSSFCom.Text = Val(ds.Tables("PayZ").Compute("Sum(Amount)", "IncomeAuto = 'A21'") & "")
+        txtPFCom.Text = Val(ds.Tables("PayZ").Compute("Sum(Amount)", "IncomeAuto = 'A22'") & "")
         txtSumAllow.Text = Format(allow, "#0.00")
         txtSumExp.Text = Format(exp, "#0.00")
         txtTotal.Text = Format(allow - exp, "#0.00")

@@ -176,7 +176,7 @@ Public Class FundWebWordTests
                                f.cmbMonth.SelectedIndex = 0
                                f.cmbPeriod.Text = "01"
                                f.Button3.PerformClick()
-                               shown = f.txtPersonCode.Text & "|" & f.txtSumAllow.Text
+                               shown = f.txtPersonCode.Text & "|" & f.txtSumAllow.Text & "|" & f.txtSSFCom.Text
                                f.cmbMonth.SelectedIndex = 1
                                f.Button3.PerformClick()
                                ' A toolbar button answers a click only while it is enabled.
@@ -192,8 +192,8 @@ Public Class FundWebWordTests
                                click(3)
                            End Sub)
                End Sub)
-        ' January as processed: E001 and his allowances (salary 30,000; the company's shares left out).
-        Assert.Equal("E001|30000.00", shown)
+        ' January as processed: E001 and his allowances (salary 30,000), the company's social security apart.
+        Assert.Equal("E001|30000.00|750", shown)
         Dim saved As DataTable = Query("SELECT IncomeAuto, Amount FROM PRT_Payment WHERE PersonID = @p AND PayYear = '2026' AND PayMonth = '02' AND PayPeriod = '01'", "@p", id)
         Assert.True(saved.Rows.Count = 1, "rows: " & saved.Rows.Count & "; messages: " & String.Join(" / ", Messages))
         Assert.Equal("A5", Trim(saved.Rows(0)("IncomeAuto")))
