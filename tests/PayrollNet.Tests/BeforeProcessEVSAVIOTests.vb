@@ -90,4 +90,48 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.True(fall.Min() >= january.Max(), "fall at " & fall.Min() & ", January's bar ends at " & january.Max())
     End Sub
 
+    ' A period's grid scrolled to its right-hand columns with its scroll bar, then the compare option and
+    ' the comparison: the grid draws, its compare columns from the first.
+    <Fact>
+    Public Sub Comparing_after_scrolling_right_shows_the_comparison()
+        Dim shown As String = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   RunPayroll("2026", 2, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.btnShow.PerformClick()
+                               Dim grid = f.gexBeforeProcess.Controls.OfType(Of DataGridView)().Single()
+                               grid.Refresh()
+                               ' The user clicks the horizontal scroll bar right of its thumb, page by page.
+                               Dim bar = grid.Controls.OfType(Of HScrollBar)().Single()
+                               For i = 1 To 6
+                                   For Each wm As Integer In {&H201, &H202}
+                                       GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, {Message.Create(bar.Handle, wm, New IntPtr(If(wm = &H201, 1, 0)), New IntPtr((bar.Height \ 2) << 16 Or (bar.Width - bar.Height - 3)))})
+                                   Next
+                                   Application.DoEvents()
+                               Next
+                               grid.Refresh()
+                               f.RadioButton2.PerformClick()
+                               grid.Refresh()
+                               f.cmbYear2.Text = "2026"
+                               f.cmbMonth2.SelectedIndex = 1
+                               f.cmbPeriod2.Text = "01"
+                               f.MultiColumnCombo1.Text = "เงินได้สุทธิ"
+                               f.btnShow.PerformClick()
+                               grid.Refresh()
+                               shown = String.Join(",", grid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Displayed).Select(Function(c) c.HeaderText))
+                           End Sub)
+               End Sub)
+        Assert.StartsWith("รหัสพนักงาน,", shown)
+        Assert.Contains("ส่วนต่าง (บาท)", shown)
+    End Sub
+
 End Class

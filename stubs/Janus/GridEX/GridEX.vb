@@ -78,6 +78,12 @@ Namespace Janus.Windows.GridEX
                 MyBase.OnLeave(e)
                 If CurrentCell IsNot Nothing Then RowLeaving()
             End Sub
+            ' Mono's grid stays on the column it was scrolled to when its columns go (and fails to draw when that
+            ' column is gone): its scroll bar is put back at the start, which its resize reads.
+            Friend Sub ScrollToStart()
+                Controls.OfType(Of HScrollBar)().Single().Value = 0
+                OnResize(EventArgs.Empty)
+            End Sub
         End Class
 
         ' The total row: each summed column's total drawn under that column.
@@ -195,7 +201,9 @@ Namespace Janus.Windows.GridEX
             _root.Columns.Fill(BoundTable())
         End Sub
 
+        ' As in Janus, a grid built again shows its new columns from the first.
         Public Sub ClearStructure()
+            _grid.ScrollToStart()
             _root.Columns.Clear()
         End Sub
 
