@@ -91,7 +91,7 @@ Public Class BeforeProcessEVSAVIOTests
     End Sub
 
     ' A period's grid scrolled to its right-hand columns with its scroll bar, then the compare option and
-    ' the comparison: the grid draws, its compare columns from the first.
+    ' the comparison: the grid draws, its compare columns from the first, with their values.
     <Fact>
     Public Sub Comparing_after_scrolling_right_shows_the_comparison()
         Dim shown As String = Nothing
@@ -127,11 +127,11 @@ Public Class BeforeProcessEVSAVIOTests
                                f.MultiColumnCombo1.Text = "เงินได้สุทธิ"
                                f.btnShow.PerformClick()
                                grid.Refresh()
-                               shown = String.Join(",", grid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Displayed).Select(Function(c) c.HeaderText))
+                               shown = String.Join(",", grid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Displayed).Select(Function(c) c.HeaderText & "=" & CStr(grid.Rows(0).Cells(c.Index).FormattedValue)))
                            End Sub)
                End Sub)
-        Assert.StartsWith("รหัสพนักงาน,", shown)
-        Assert.Contains("ส่วนต่าง (บาท)", shown)
+        Assert.StartsWith("รหัสพนักงาน=E001,", shown)
+        Assert.Contains("ส่วนต่าง (บาท)=", shown)
     End Sub
 
 End Class

@@ -487,6 +487,8 @@ Namespace Janus.Windows.GridEX
                 c.ViewColumn = If(c.ColumnType = ColumnType.CheckBox, New DataGridViewCheckBoxColumn(), DirectCast(New DataGridViewTextBoxColumn() With {.CellTemplate = New TextCell}, DataGridViewColumn))
                 c.ViewColumn.Name = c.Key
                 c.ViewColumn.SortMode = If(AutomaticSort, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
+                ' (Mono's grid binds a column to its field when the column is added, not after.)
+                c.ViewColumn.DataPropertyName = c.DataMember
                 _grid.Columns.Add(c.ViewColumn)
             End If
             Dim v = c.ViewColumn
