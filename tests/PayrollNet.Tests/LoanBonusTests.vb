@@ -162,6 +162,34 @@ Public Class LoanBonusTests
         Assert.Equal({"25"}, Query("SELECT PeriodDate FROM WFP_PeriodDate WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ""))
     End Sub
 
+    ' Job 32 (issue 43). A car loan of 1,200 in 4 periods saved on MenuItem216 for its only borrower: the screen opened
+    ' again shows his 4 instalments (a screen that does not open within a minute is stopped and fails the test).
+    <Fact>
+    Public Sub Car_loan_screen_opens_again_on_a_4_instalment_loan()
+        Dim shown As String = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   Dim guarantor As Integer = SeedEmployee("E002", 20000)
+                   Insert("WFM_Loan", "Loan_Code", "Loan002", "Loan_Description", "ซื้อรถ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   Checked(Sub()
+                               m.MenuItem216.PerformClick()
+                               Application.DoEvents()
+                               EnterLoan(m.MdiChildren.Single(), "E001", 1200, 4, guarantor)
+                               Dim uiThread As Threading.Thread = Threading.Thread.CurrentThread
+                               Using New Threading.Timer(Sub(s) uiThread.Abort(), Nothing, 60000, Threading.Timeout.Infinite)
+                                   m.MenuItem216.PerformClick()
+                                   Application.DoEvents()
+                               End Using
+                               Dim f As frmWelfareCar = m.MdiChildren.OfType(Of frmWelfareCar)().Single()
+                               shown = f.txtPersonCode.Text & " " & f.GridEX_Laon.RowCount
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("E001 4", shown)
+    End Sub
+
     ' Job 28, an amount of thousands. A loan of 12,000 typed on MenuItem211, by period (6 into the period box) or by
     ' amount (2,000 into the instalment box), is saved as 12,000 in 6 instalments of 2,000: the box worked out, which
     ' is disabled, reaches the row.

@@ -751,6 +751,9 @@ Namespace Janus.Windows.GridEX
             _grid.ColumnHeadersVisible = _columnHeaders <> InheritableBoolean.False
             _grid.MultiSelect = _selectionMode = SelectionMode.MultipleSelection
             _grid.AutoSizeColumnsMode = If(_columnAutoResize, DataGridViewAutoSizeColumnsMode.Fill, DataGridViewAutoSizeColumnsMode.None)
+            ' As in Janus, columns sized to the grid have no horizontal scroll bar: Mono's filled columns leave no room
+            ' for a vertical one, so with rows just short of the grid's height each bar showed and hid the other for ever.
+            _grid.ScrollBars = If(_columnAutoResize, ScrollBars.Vertical, ScrollBars.Both)
             ' Rows as tall as a line of the font (as in Janus): Mono draws no text in a cell whose line does
             ' not fit, and a Thai line is taller than its 22-pixel rows leave the first one without headers.
             _grid.RowTemplate.Height = TextRenderer.MeasureText("ก", Font).Height + 5
