@@ -14,6 +14,19 @@ Public Module Ui
     ''' <summary>How the next message boxes are answered (a Yes/No question gets this answer).</summary>
     Public Answer As DialogResult = DialogResult.OK
 
+    ''' <summary>
+    ''' The runner's process ends as soon as it has written its results, with its exit code: Mono would go
+    ''' on to finalize every object still referenced while it shuts down, and libgdiplus now and then aborts
+    ''' freeing a font's family then ("double free or corruption"), with a crash report that never ends.
+    ''' </summary>
+    Sub New()
+        AddHandler AppDomain.CurrentDomain.ProcessExit, Sub() EndProcess(Environment.ExitCode)
+    End Sub
+
+    <Runtime.InteropServices.DllImport("libc", EntryPoint:="_exit")>
+    Private Sub EndProcess(ByVal code As Integer)
+    End Sub
+
     ''' <summary>Runs work on an STA thread with a message loop, answering message boxes; rethrows its exception.</summary>
     Public Function Run(Of T)(ByVal work As Func(Of T)) As T
         Messages.Clear()
