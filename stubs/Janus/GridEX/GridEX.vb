@@ -38,6 +38,7 @@ Namespace Janus.Windows.GridEX
         Private _pushing As Boolean
         Private _inCell As Boolean
         Private _selected As DataRow
+        Private _lineFont As Font
         Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
 
         ' The DataGridView underneath; clears the per-paint row formatting before each paint, and asks
@@ -766,7 +767,11 @@ Namespace Janus.Windows.GridEX
             _grid.ScrollBars = If(_columnAutoResize, ScrollBars.Vertical, ScrollBars.Both)
             ' Rows as tall as a line of the font (as in Janus): Mono draws no text in a cell whose line does
             ' not fit, and a Thai line is taller than its 22-pixel rows leave the first one without headers.
-            _grid.RowTemplate.Height = TextRenderer.MeasureText("ก", Font).Height + 5
+            ' Measured once for each font, not on every setting.
+            If _lineFont IsNot Font Then
+                _lineFont = Font
+                _grid.RowTemplate.Height = TextRenderer.MeasureText("ก", Font).Height + 5
+            End If
             Dim alt = If(_alternatingColors AndAlso Not AlternatingRowFormatStyle.BackColor.IsEmpty, AlternatingRowFormatStyle.BackColor, Color.Empty)
             _grid.AlternatingRowsDefaultCellStyle.BackColor = alt
             If Not RowFormatStyle.BackColor.IsEmpty Then _grid.DefaultCellStyle.BackColor = RowFormatStyle.BackColor
