@@ -268,7 +268,7 @@ Public Class LoanBonusTests
         Dim typed As Control = Ctl(f, If(instalment = 0, "NudLoanPeriod", "NudLoanMoney"))
         CType(typed, NumericUpDown).Value = If(instalment = 0, periods, instalment)
         Raise(typed, "OnKeyUp", New KeyEventArgs(Keys.Enter))
-        For Each c As Control In {Ctl(f, "cboLoan"), Ctl(f, "NudLoanRequest"), typed, Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
+        For Each c As Control In {Ctl(f, "NudLoanRequest"), typed, Ctl(f, "txtDocumentNo"), Ctl(f, "DateTimePicker1")}
             Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
         Next
         ' The cut-off day typed into the grid's new-row line and ended by endKey.

@@ -86,6 +86,12 @@ Namespace Janus.Windows.GridEX.EditControls
                 SelectValue()
                 _syncing = False
                 If changed Then OnValueChanged(EventArgs.Empty)
+                ' .NET's EndCurrentEdit writes a bound control's changed value to the record; Mono's doesn't, so a
+                ' value the code sets (a new loan's first loan type) is written at once where the record differs.
+                For Each b As Binding In DataBindings
+                    Dim record = TryCast(If(b.IsBinding, b.BindingManagerBase.Current, Nothing), DataRowView)
+                    If String.Equals(b.PropertyName, "Value", StringComparison.OrdinalIgnoreCase) AndAlso record IsNot Nothing AndAlso Not DataHelp.SameValue(DataHelp.ValueOf(record, b.BindingMemberInfo.BindingField), value) Then b.WriteValue()
+                Next
             End Set
         End Property
 
