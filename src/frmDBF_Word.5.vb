@@ -160,7 +160,7 @@ Partial Public Class frmDBF_Word
                 If CheckBox3.Checked = True Then
                     AllowOther(ds_Navigation.Tables("Navigation").Rows(i)("PersonID"))
                     OtherWelfare = 0
-                    For Each drPay As DataRow In ds_Table.Tables("PayOther").Rows
+                    For Each drPay As DataRow In ds_Table.Tables("AllowOther").Rows
                         ' Payments with neither a month nor a year can never match and are
                         ' skipped.
                         If (drPay("PayMonth") & "") = "" And (drPay("PayYear") & "") = "" Then

@@ -160,6 +160,58 @@ Public Class FundWebWordTests
         Assert.Equal("", field("PassDate"))
     End Sub
 
+    ' Issue 49: for the customer obnedor (COM_Company.SetupPR), > and then >> with other welfare
+    ' (CheckBox3) for January write E001's 301 of 1,000 (entered before the run) averaged over the 3
+    ' months asked, the company's A21/A22 not counted; >> writes E001 as > does, and a second >> works.
+    <Fact>
+    Public Sub Word_data_file_for_obnedor_has_the_same_other_welfare_with_all_employees_as_one_at_a_time()
+        Dim lines As String() = Nothing
+        Try
+            Ui.Run(Sub()
+                       NewDatabase(1)
+                       Execute("UPDATE COM_Company SET SetupPR = 'obnedor'")
+                       If Login("admin", "admin") <> DialogResult.OK Then Throw New Exception("login refused")
+                       LoadLang()
+                       OpenMainWindow()
+                       FMain.Show()
+                       SeedEmployee("E001", 30000)
+                       SeedEmployee("E002", 20000)
+                       Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 3, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d", "@d", New Date(2020, 1, 1))
+                       Dim b = RunPayroll("2026", 1, "01")
+                       Checked(Sub()
+                                   b.TabControl1.SelectedIndex = 2
+                                   EmployeeTests.ClickToolbar(b.tlbMenubar, 1)
+                                   b.GridEX3.SetValue("AmountMoney", 1000)
+                                   EmployeeTests.ClickToolbar(b.tlbMenubar, 3)
+                                   WhenShown(Of frmProcess)(Sub(p)
+                                                                p.btnOK.PerformClick()
+                                                                p.Close()
+                                                            End Sub)
+                                   b.btnProcess.PerformClick()
+                                   WhenShown(Of frmDBF_Word)(Sub(f)
+                                                                 f.cmbYear.Text = "2026"
+                                                                 f.cmbMonth.SelectedIndex = 0
+                                                                 f.Button1.PerformClick()
+                                                                 f.Button6.PerformClick()
+                                                                 f.Button6.PerformClick()
+                                                                 lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                                 f.Close()
+                                                             End Sub)
+                                   DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem401.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.True(lines IsNot Nothing AndAlso lines.Length = 6, "lines: " & If(lines Is Nothing, "none", String.Join(" / ", lines)))
+        ' > wrote E001, then each >> E001 and E002.
+        Assert.Equal({lines(1), lines(1), lines(3), lines(1), lines(3)}, lines.Skip(1))
+        Dim names As String() = lines(0).Split(","c)
+        Dim figures As Func(Of Integer, String) = Function(n) String.Join("|", {"ID_Emp", "SumSalaryAndWelfare", "OtherWelfare", "Total"}.Select(Function(c) lines(n).Split(","c)(Array.IndexOf(names, c))))
+        Assert.Equal({"E001|30000|333.33|30333.33", "E002|20000|.00|20000.00"}, {figures(1), figures(3)})
+    End Sub
+
     ' Job 74: previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
     ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount and saves:
     ' PRT_Payment holds it for that period, where the year's run reads it.
