@@ -140,14 +140,17 @@ Public Class BeforeProcessTests
     End Sub
 
     ' The company's social security (A21) is none of the employee's income: the checked month's
-    ' income is his salary and its net his net pay (A0).
+    ' income is his salary and its net his net pay (A0). The list shows each employee as "code - name"
+    ' in its one column of text; E002 is picked there.
     <Fact>
     Public Sub The_check_of_an_employee_totals_a_processed_month_to_his_net_pay()
         Dim id As Integer
+        Dim listed As String = ""
         Dim cells As Object() = Nothing
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   id = SeedEmployee("E001", 30000)
+                   SeedEmployee("E001", 30000)
+                   id = SeedEmployee("E002", 20000, firstName:="สมหญิง")
                    RunPayroll("2026", 1, "01")
                    Checked(Sub()
                                DirectCast(FMain, frmMainCyber).MenuItem290.PerformClick()
@@ -155,11 +158,16 @@ Public Class BeforeProcessTests
                                Dim f = FMain.MdiChildren.OfType(Of frmPersonBeforeProcess)().Single()
                                f.cmbYear.Text = "2026"
                                f.RadioButton2.Checked = True
+                               Dim list = f.GridEX2.Controls.OfType(Of DataGridView)().Single()
+                               Dim shown = list.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).ToArray()
+                               listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(x) String.Join("|", shown.Select(Function(c) x.Cells(c.Index).FormattedValue))))
+                               list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().Single(Function(x) CStr(x.Cells("PersonCode").FormattedValue).StartsWith("E002")).Cells("PersonCode")
                                Dim r = f.gexBeforeProcess.GetRows().Single(Function(x) x.Cells("ปี/เดือน/งวด").Value & "" = "2026/01/01")
                                cells = {r.Cells("รวมรายได้").Value, r.Cells("สุทธิ").Value}
                            End Sub)
                End Sub)
-        Assert.Equal(30000.0, CDbl(cells(0)))
+        Assert.Equal("|E001 - สมชาย  ใจดี,|E002 - สมหญิง  ใจดี", listed)
+        Assert.Equal(20000.0, CDbl(cells(0)))
         Assert.Equal(Payment(id, "2026", "01", "01")("A0"), CDbl(cells(1)), 2)
     End Sub
 
