@@ -161,8 +161,9 @@ Public Class FundWebWordTests
     End Sub
 
     ' Job 74: previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
-    ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount and saves:
-    ' PRT_Payment holds it for that period, where the year's run reads it.
+    ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount into its
+    ' row's amount cell and saves: PRT_Payment holds it for that period, where the year's run reads it,
+    ' and the sum shows it.
     <Fact>
     Public Sub Previous_income_typed_for_a_period_is_saved_to_the_payments()
         Dim id As Integer, shown As String = Nothing
@@ -183,17 +184,18 @@ Public Class FundWebWordTests
                                Dim click As Action(Of Integer) = Sub(n) If f.tlbMenubar.Buttons(n).Enabled Then GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.tlbMenubar, {New ToolBarButtonClickEventArgs(f.tlbMenubar.Buttons(n))})
                                click(1)
                                f.btnAdd.PerformClick()
-                               f.GridAllow.MoveFirst()
-                               For k As Integer = 1 To f.GridAllow.RowCount
-                                   If Trim(f.GridAllow.GetValue("IncomeAuto") & "") = "A5" Then Exit For
-                                   f.GridAllow.MoveNext()
-                               Next
-                               f.GridAllow.SetValue("Amount", 5000)
+                               ' A click on the item A5, Right to its amount, 5000 and Enter.
+                               Dim grid As DataGridView = f.GridAllow.Controls.OfType(Of DataGridView)().First()
+                               grid.CurrentCell = grid.Rows.Cast(Of DataGridViewRow)().First(Function(r) Trim(DirectCast(r.DataBoundItem, DataRowView)("IncomeAuto")) = "A5").Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                               grid.Focus()
+                               LoanBonusTests.Press(grid, Keys.Right, Keys.D5, Keys.D0, Keys.D0, Keys.D0, Keys.Enter)
                                click(3)
+                               shown &= "|" & f.txtSumAllow.Text
                            End Sub)
                End Sub)
-        ' January as processed: E001 and his allowances (salary 30,000), the company's social security apart.
-        Assert.Equal("E001|30000.00|750", shown)
+        ' January as processed: E001 and his allowances (salary 30,000), the company's social security apart;
+        ' February's sum after the save.
+        Assert.Equal("E001|30000.00|750|5000.00", shown)
         Dim saved As DataTable = Query("SELECT IncomeAuto, Amount FROM PRT_Payment WHERE PersonID = @p AND PayYear = '2026' AND PayMonth = '02' AND PayPeriod = '01'", "@p", id)
         Assert.True(saved.Rows.Count = 1, "rows: " & saved.Rows.Count & "; messages: " & String.Join(" / ", Messages))
         Assert.Equal("A5", Trim(saved.Rows(0)("IncomeAuto")))
