@@ -17,7 +17,9 @@
 --   PR_ConfigRound, PR_ConfigIncome (items A0-A22, E1-E8, 301, 302), PR_ConfigSetPeriod (2026, 2027)
 --                  company 001's payroll settings (see the comments at the rows)
 --   PRM_PayType, PNM_EmpType, PNM_Cmb1-6, PNM_Initial, PNM_Marital, PNM_Sex, PRM_TaxType, PNM_Position,
---   PRM_BankName, PRM_BranchSSF  one entry of each list (three of the pay types the screens offer)
+--   PRM_BankName, PRM_BranchSSF  one entry of each list (three of the pay types the screens offer; the
+--                  title with Status 1, single and married, the five tax types A, C, P, V and X)
+--   PRM_WorkSpouse, PRM_SpouseTaxType  the spouse's work Y, N, - and the spouse's tax type S, C, -
 --   ADM_CkProgram  the admin's salary right ZVSA
 --   TAM_SETUPCompany  company 001's time-attendance setup (the payment export joins it)
 -- The flag and code columns of an employee that the employee screens bind (PNT_Person, PNT_PersonDetail,
@@ -3258,7 +3260,8 @@ INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPerio
 INSERT INTO [dbo].[PR_ConfigSetPeriod] ([ID_Company], [SetPeriodYear], [SetPeriodMonth], [SetPeriodPeriod], [SetPeriodDateStart], [SetPeriodDateEnd], [setperioddatepay], [SetPeriodSpecial]) VALUES (1, '2027', '12', '01', '2027-12-01', '2027-12-31', '2027-12-31', 0)
 -- Master lists the screens pick from. Pay types as the screens store them: M cash, B bank, C cheque
 -- (X suspended the update step adds); the bank named as the employee screens compare it; the social-security head office
--- as the tax screen's own row ('000000').
+-- as the tax screen's own row ('000000'); the codes the employee screens and the run read: the title the screens
+-- list (Status 1), married as MaritalID 2, the tax types named as Update239 names them, the spouse's work and tax type.
 INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('M', N'เงินสด', N'Cash')
 INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('B', N'โอนเข้าธนาคาร', N'Bank')
 INSERT INTO [dbo].[PRM_PayType] ([PayTypeID], [PayTypeNameT], [PayTypeNameE]) VALUES ('C', N'เช็ค', N'Cheque')
@@ -3269,10 +3272,21 @@ INSERT INTO [dbo].[PNM_Cmb3] ([Cmb3Code], [Cmb3NameT], [Cmb3NameE]) VALUES ('01'
 INSERT INTO [dbo].[PNM_Cmb4] ([Cmb4Code], [Cmb4NameT], [Cmb4NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
 INSERT INTO [dbo].[PNM_Cmb5] ([Cmb5Code], [Cmb5NameT], [Cmb5NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
 INSERT INTO [dbo].[PNM_Cmb6] ([Cmb6Code], [Cmb6NameT], [Cmb6NameE]) VALUES ('01', N'ส่วนกลาง', N'Head office')
-INSERT INTO [dbo].[PNM_Initial] ([InitialCode], [InitialT], [InitialE]) VALUES (N'003', N'นาย', N'Mr.')
+INSERT INTO [dbo].[PNM_Initial] ([InitialCode], [InitialT], [InitialE], [Status]) VALUES (N'003', N'นาย', N'Mr.', '1')
 INSERT INTO [dbo].[PNM_Marital] ([MaritalT]) VALUES (N'โสด')
+INSERT INTO [dbo].[PNM_Marital] ([MaritalT]) VALUES (N'สมรส')
 INSERT INTO [dbo].[PNM_Sex] ([SexT]) VALUES (N'ชาย')
+INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('A', N'Average tax rate')
+INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('C', N'Cumulative tax')
+INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('P', N'Percent tax rate')
+INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('V', N'Fixed tax rate')
 INSERT INTO [dbo].[PRM_TaxType] ([TaxTypeID], [taxtypeNameE]) VALUES ('X', N'Withholding')
+INSERT INTO [dbo].[PRM_WorkSpouse] ([WorkSpouseID]) VALUES ('Y')
+INSERT INTO [dbo].[PRM_WorkSpouse] ([WorkSpouseID]) VALUES ('N')
+INSERT INTO [dbo].[PRM_WorkSpouse] ([WorkSpouseID]) VALUES ('-')
+INSERT INTO [dbo].[PRM_SpouseTaxType] ([SpouseTaxTypeID]) VALUES ('S')
+INSERT INTO [dbo].[PRM_SpouseTaxType] ([SpouseTaxTypeID]) VALUES ('C')
+INSERT INTO [dbo].[PRM_SpouseTaxType] ([SpouseTaxTypeID]) VALUES ('-')
 INSERT INTO [dbo].[PNM_Position] ([PositionCode], [PositionNameT], [PositionNameE]) VALUES ('01', N'พนักงาน', N'Staff')
 INSERT INTO [dbo].[PNM_Level] ([LevelCode], [LevelE], [LevelT]) VALUES ('01', 'Level 1', N'ระดับ 1')
 INSERT INTO [dbo].[PRM_BankName] ([BankNameT], [BankNameE], [BankName], [BankNameCode]) VALUES (N'กรุงไทย จำกัด (มหาชน)', N'Krung Thai', 'KTB', '006')

@@ -78,6 +78,39 @@ Public Class EmployeeTests
         Assert.True(CBool(Sql("SELECT chkSaving FROM PRT_DataPay WHERE PersonID = @p0", id)))
     End Sub
 
+    ' Job 1 and the run (issue 48): E002 married (MaritalID 2, as the HR program writes it) is shown so; his spouse's work
+    ' N chosen from its list sets the spouse tax type C and is saved; January's run gives him the spouse allowance of
+    ' 60,000 a year: on 50,000 a month 1,216.67 tax where single E001 pays 1,716.67 (10 % of 5,000 a month less).
+    <Fact>
+    Public Sub Spouse_without_work_chosen_on_the_record_gives_the_married_employee_the_spouse_allowance()
+        Dim unmarried, married As Integer
+        Dim shown As String = ""
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   unmarried = SeedEmployee("E001", 50000)
+                   married = SeedEmployee("E002", 50000)
+                   Sql("UPDATE PNT_PersonDetail SET MaritalID = 2 WHERE PersonID = @p0", married)
+                   Checked(Sub()
+                               Dim f As frmPersonDetail = OpenPersonDetail(m)
+                               ' Next, Edit (buttons 8, 2); the spouse's work on the tab วิธีคำนวณ/ค่าลดหย่อน; Save (4).
+                               ClickToolbar(f.tlbMenubar, 7)
+                               ClickToolbar(f.tlbMenubar, 1)
+                               f.TabControl1.SelectedTab = f.TabPage3
+                               Dim combo As ComboBox = f.cmbSpouseWS.Controls.OfType(Of ComboBox)().Single()
+                               combo.SelectedIndex = combo.FindStringExact("N")
+                               GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(combo, New Object() {EventArgs.Empty})
+                               shown = f.mccMaritalID.Text & " " & f.cmbTaxTypeSP.Value
+                               ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Assert.Equal("สมรส C", shown)
+        Assert.Equal("N C", Values("SELECT WorkSpouseID + ' ' + SpouseTaxTypeID FROM PRT_DataPay WHERE PersonID = @p0", married))
+        Assert.Equal(1716.67, Payment(unmarried, "2026", "01", "01")("E5"))
+        Assert.Equal(1216.67, Payment(married, "2026", "01", "01")("E5"))
+    End Sub
+
     ' Job 1, refused saves: a customer check of Save stops it with the program's message instead of
     ' the saved one (a child's ID not of 13 digits; a salary over the employee's ceiling, which
     ' also puts the stored salary back).
