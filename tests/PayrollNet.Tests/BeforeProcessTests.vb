@@ -141,7 +141,8 @@ Public Class BeforeProcessTests
 
     ' The company's social security (A21) is none of the employee's income: the checked month's
     ' income is his salary and its net his net pay (A0). The list shows each employee as "code - name"
-    ' in its one column of text; E002 is picked there.
+    ' in its one column of text; E002 is picked there. The month grid lies within its page (its last
+    ' columns, the totals, can be scrolled to).
     <Fact>
     Public Sub The_check_of_an_employee_totals_a_processed_month_to_his_net_pay()
         Dim id As Integer
@@ -163,9 +164,10 @@ Public Class BeforeProcessTests
                                listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(x) String.Join("|", shown.Select(Function(c) x.Cells(c.Index).FormattedValue))))
                                list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().Single(Function(x) CStr(x.Cells("PersonCode").FormattedValue).StartsWith("E002")).Cells("PersonCode")
                                Dim r = f.gexBeforeProcess.GetRows().Single(Function(x) x.Cells("ปี/เดือน/งวด").Value & "" = "2026/01/01")
-                               cells = {r.Cells("รวมรายได้").Value, r.Cells("สุทธิ").Value}
+                               cells = {r.Cells("รวมรายได้").Value, r.Cells("สุทธิ").Value, f.gexBeforeProcess.Right <= f.TabPage1.ClientSize.Width}
                            End Sub)
                End Sub)
+        Assert.True(CBool(cells(2)), "the month grid runs past its page")
         Assert.Equal("|E001 - สมชาย  ใจดี,|E002 - สมหญิง  ใจดี", listed)
         Assert.Equal(20000.0, CDbl(cells(0)))
         Assert.Equal(Payment(id, "2026", "01", "01")("A0"), CDbl(cells(1)), 2)
