@@ -148,6 +148,7 @@ Public Class BeforeProcessTests
         Dim id As Integer
         Dim listed As String = ""
         Dim cells As Object() = Nothing
+        Dim fits As Boolean
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    SeedEmployee("E001", 30000)
@@ -164,10 +165,11 @@ Public Class BeforeProcessTests
                                listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(x) String.Join("|", shown.Select(Function(c) x.Cells(c.Index).FormattedValue))))
                                list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().Single(Function(x) CStr(x.Cells("PersonCode").FormattedValue).StartsWith("E002")).Cells("PersonCode")
                                Dim r = f.gexBeforeProcess.GetRows().Single(Function(x) x.Cells("ปี/เดือน/งวด").Value & "" = "2026/01/01")
-                               cells = {r.Cells("รวมรายได้").Value, r.Cells("สุทธิ").Value, f.gexBeforeProcess.Right <= f.TabPage1.ClientSize.Width}
+                               cells = {r.Cells("รวมรายได้").Value, r.Cells("สุทธิ").Value}
+                               fits = f.gexBeforeProcess.Right <= f.TabPage1.ClientSize.Width
                            End Sub)
                End Sub)
-        Assert.True(CBool(cells(2)), "the month grid runs past its page")
+        Assert.True(fits, "the month grid runs past its page")
         Assert.Equal("|E001 - สมชาย  ใจดี,|E002 - สมหญิง  ใจดี", listed)
         Assert.Equal(20000.0, CDbl(cells(0)))
         Assert.Equal(Payment(id, "2026", "01", "01")("A0"), CDbl(cells(1)), 2)
