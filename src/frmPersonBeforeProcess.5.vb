@@ -275,6 +275,108 @@ Partial Public Class frmPersonBeforeProcess
 
     End Sub
 
+    Private Sub ExportBeforeProcess_NEW()
+        Dim Ncc As Integer
+        Dim omvariable(2) As Long
+        Dim i, r As Integer
+        Dim wbExcel As New ClosedXML.Excel.XLWorkbook
+        Dim wsExcel As ClosedXML.Excel.IXLWorksheet = wbExcel.Worksheets.Add("sheet1")
+
+        Try
+            r = 2
+            omvariable(0) = ds.Tables("Export").Rows.Count : omvariable(1) = 0
+            XtraProgressBar1.BarValue = 0
+
+            Ncc = gexBeforeProcess.RootTable.Columns.Count
+            If RadioButton1.Checked = True Then
+                wsExcel.Cell(1, 6).SetValue("ข้อมูลหลังการประมวลผล  " & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ของทุกปี")
+            Else
+                wsExcel.Cell(1, 6).SetValue("ข้อมูลหลังการประมวลผล  " & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ประจำปี " & cmbYear.Text)
+            End If
+
+            For i = 0 To Ncc - 1
+                wsExcel.Cell(2, i + 1).SetValue(gexBeforeProcess.RootTable.Columns(i).Caption)
+            Next
+            gexBeforeProcess.MoveFirst()
+
+            xgp1.Visible = True
+            xgp2.Visible = True
+
+            For rc = 1 To gexBeforeProcess.RecordCount
+
+                System.Windows.Forms.Application.DoEvents()
+                omvariable(1) = omvariable(1) + 1
+                If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
+                    XtraProgressBar1.BarValue = Int(omvariable(1) / omvariable(0) * 100)
+                    XtraProgressBar1.TextBegin = "กำลังส่งออกข้อมูล...  "
+                    XtraProgressBar1.BarPerformStep(False)
+                End If
+
+                r += 1
+                For i = 0 To Ncc - 1
+                    If TypeOf gexBeforeProcess.GetValue(i) Is String Then
+                        wsExcel.Cell(r, i + 1).SetValue("'" & gexBeforeProcess.GetValue(i))
+                    Else
+                        wsExcel.Cell(r, i + 1).SetValue(gexBeforeProcess.GetValue(i))
+                    End If
+                Next
+
+                gexBeforeProcess.MoveNext()
+            Next
+
+            r += 1
+            wsExcel.Cell(r, 1).Value = "ยอดรวม"
+            Dim sum As Double
+
+            For Kk = 3 To gexBeforeProcess.RootTable.Columns.Count - 1
+                sum = 0
+                For i = 0 To ds.Tables("Export").Rows.Count - 1
+                    If Not IsDBNull(ds.Tables("Export").Rows(i).Item(Kk)) Then
+                        sum += Val(ds.Tables("Export").Rows(i).Item(Kk) & "")
+                    End If
+                Next
+
+                If sum <> 0 Then
+                    wsExcel.Cell(r, Kk + 1).SetValue(sum)
+                End If
+            Next
+
+            xgp1.Visible = False
+            xgp2.Visible = False
+            Dim spk As String = ("TmpData") & Date.Now.ToString("HHmmss") & ".xlsx"
+            Dim mdx As String = Application.StartupPath
+
+            Try
+                MkDir(mdx & "\tmpExcel")
+            Catch ex As Exception
+            End Try
+            For Each file As String In System.IO.Directory.GetFiles(mdx & "\tmpExcel", "*.xlsx")
+                Try
+                    System.IO.File.Delete(file)
+                Catch ex As Exception
+                End Try
+            Next
+
+            wbExcel.SaveAs(mdx + "\tmpExcel\" + spk)
+            Try
+                System.Diagnostics.Process.Start(mdx & "\tmpExcel\" & spk)
+            Catch ex As Exception
+            End Try
+
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
+
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ExportBeforeProcess_NEW()
+    End Sub
+
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        ExportAllowExp_NEW()
+    End Sub
+
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
         If RadioButton1.Checked = True Then
             ' This is the form field i, not the local i in the export methods. The first change

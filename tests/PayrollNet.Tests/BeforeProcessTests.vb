@@ -175,4 +175,45 @@ Public Class BeforeProcessTests
         Assert.Equal(Payment(id, "2026", "01", "01")("A0"), CDbl(cells(1)), 2)
     End Sub
 
+    ' Each tab's "ส่งออก Excel" writes its grid to a workbook in tmpExcel below the program's folder, read back
+    ' under the captions of its second line: the picked employee's month after the run (tab 1; E001: 30,000 and
+    ' item 301, less tax 220.83 and social security 750) and his per-period amounts (tab 2), with the totals line.
+    <Fact>
+    Public Sub The_check_of_an_employee_exports_each_tab_to_a_workbook()
+        Dim lines As New List(Of String)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedAmount(SeedEmployee("E001", 30000), "01", "301", 1000)
+                   SeedAmount(SeedEmployee("E002", 20000), "01", "302", 500)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem290.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmPersonBeforeProcess)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.RadioButton2.Checked = True
+                               Dim list = f.GridEX2.Controls.OfType(Of DataGridView)().Single()
+                               For Each code In {"E001", "E002"}
+                                   list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().Single(Function(x) CStr(x.Cells("PersonCode").FormattedValue).StartsWith(code)).Cells("PersonCode")
+                                   For Each b In {f.Button1, f.Button2}
+                                       f.TabControl1.SelectedTab = b.Parent
+                                       b.PerformClick()
+                                       Using wb As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(IO.Path.Combine(Application.StartupPath, "tmpExcel"), "TmpData*.xlsx").Single())
+                                           Dim ws = wb.Worksheet(1)
+                                           Dim cols = {"ปี", "เดือน", "รายได้อื่น", "รายการหักอื่น", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"}.Select(Function(c) ws.Row(2).CellsUsed().Single(Function(x) x.GetString() = c).Address.ColumnNumber)
+                                           lines.Add(ws.Cell(1, 6).GetString())
+                                           For Each r In ws.RowsUsed().Skip(2)
+                                               lines.Add(String.Join(" ", cols.Select(Function(c) r.Cell(c).GetString().TrimStart("'"c))))
+                                           Next
+                                       End Using
+                                   Next
+                               Next
+                           End Sub)
+               End Sub)
+        Assert.Equal({"ข้อมูลหลังการประมวลผล  E001  สมชาย   ใจดี  ประจำปี 2026", "2026 01 1000  31000 970.83 30029.17", "ยอดรวม  1000  31000 970.83 30029.17",
+                      "ข้อมูลรายได้/รายหัก  E001  สมชาย   ใจดี  ประจำปี 2026", "2026 01 1000  1000  1000", "ยอดรวม  1000  1000  1000",
+                      "ข้อมูลหลังการประมวลผล  E002  สมชาย   ใจดี  ประจำปี 2026", "2026 01  500 20000 1250 18750", "ยอดรวม   500 20000 1250 18750",
+                      "ข้อมูลรายได้/รายหัก  E002  สมชาย   ใจดี  ประจำปี 2026", "2026 01  500  500 -500", "ยอดรวม   500  500 -500"}, lines)
+    End Sub
+
 End Class
