@@ -208,6 +208,31 @@ Public Class EmployeeScreenTests
         Assert.Equal("False,False,True", EmployeeTests.Values("SELECT ChkTax FROM PRT_DataPay WHERE PersonID IN (@p0, @p1, @p2) ORDER BY ChkTax", ids(0), ids(1), ids(2)))
     End Sub
 
+    ' Job 4 in English (Lang as the login's English choice sets it): each list shows an employee as
+    ' "code - first name  last name" in its one column of text, the names those its columns 2 and 3
+    ' are switched to; E002 picked in the list and > move him to the chosen list.
+    <Fact>
+    Public Sub Per_employee_setting_lists_show_each_employee_by_code_and_English_name()
+        Dim listed As String() = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Lang = "E"
+                   EmployeeTests.AddEmployee("E001", "สมชาย")
+                   EmployeeTests.AddEmployee("E002", "สมหญิง")
+                   PayrollData.Checked(Sub()
+                                           WhenShown(Of frmComfigPersonData)(Sub(f)
+                                                                                 Dim lists = {f.GridEX1, f.GridEX2}.Select(Function(g) g.Controls.OfType(Of DataGridView)().Single()).ToArray()
+                                                                                 lists(0).CurrentCell = lists(0).Rows(1).Cells("PersonCode")
+                                                                                 f.Button4.PerformClick()
+                                                                                 listed = lists.Select(Function(l) String.Join(",", l.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", l.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) r.Cells(c.Index).FormattedValue))))).ToArray()
+                                                                                 f.Close()
+                                                                             End Sub)
+                                           m.MenuItem10.PerformClick()
+                                       End Sub)
+               End Sub)
+        Assert.Equal({"E001 - Somchai  Jaidee", "E002 - Somchai  Jaidee"}, listed)
+    End Sub
+
     ' Job 1, the change log (Cyber MenuItem2): a save of a new salary and account writes one
     ' PRT_LogFile row for each, with the employee's code and the old and new values, under the edit
     ' types the resigned-staff screens write; a save that changes nothing writes none.
