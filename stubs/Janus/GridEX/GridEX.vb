@@ -484,13 +484,20 @@ Namespace Janus.Windows.GridEX
 
         Private Sub ColumnChanged(c As GridEXColumn) Implements IColumnOwner.ColumnChanged
             If c.Owner IsNot _root.Columns Then Return
+            Dim at = _grid.Columns.Count
+            ' (Mono's grid binds a column to its field only when the column is added: one given another field is made anew in its place.)
+            If c.ViewColumn IsNot Nothing AndAlso c.ViewColumn.DataPropertyName <> c.DataMember Then
+                at = c.ViewColumn.Index
+                _grid.Columns.Remove(c.ViewColumn)
+                c.ViewColumn = Nothing
+            End If
             If c.ViewColumn Is Nothing Then
                 c.ViewColumn = If(c.ColumnType = ColumnType.CheckBox, New DataGridViewCheckBoxColumn(), DirectCast(New DataGridViewTextBoxColumn() With {.CellTemplate = New TextCell}, DataGridViewColumn))
                 c.ViewColumn.Name = c.Key
                 c.ViewColumn.SortMode = If(AutomaticSort, DataGridViewColumnSortMode.Automatic, DataGridViewColumnSortMode.NotSortable)
                 ' (Mono's grid binds a column to its field when the column is added, not after.)
                 c.ViewColumn.DataPropertyName = c.DataMember
-                _grid.Columns.Add(c.ViewColumn)
+                _grid.Columns.Insert(at, c.ViewColumn)
             End If
             Dim v = c.ViewColumn
             v.DataPropertyName = c.DataMember
