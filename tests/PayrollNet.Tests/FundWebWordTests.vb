@@ -212,6 +212,41 @@ Public Class FundWebWordTests
         Assert.Equal({"E001|30000|333.33|30333.33", "E002|20000|.00|20000.00"}, {figures(1), figures(3)})
     End Sub
 
+    ' Issue 53: the Word data file's employee list (MenuItem401) shows each employee's code and name; in
+    ' English its columns 2 and 3, which the screen switches to the English names by position. E002
+    ' clicked there, > writes his line.
+    <Fact>
+    Public Sub Word_data_file_writes_the_employee_clicked_in_the_list_by_code_and_name()
+        Dim listed As String = "", lines As String() = Nothing
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       SeedEmployee("E001", 30000)
+                       SeedEmployee("E002", 20000)
+                       Execute("UPDATE PNT_Person SET FnameE = 'Somying' WHERE PersonCode = 'E002'")
+                       ' As the login sets it for a user working in English.
+                       Lang = "E"
+                       Checked(Sub()
+                                   WhenShown(Of frmDBF_Word)(Sub(f)
+                                                                 Dim list = f.grd_Detail.Controls.OfType(Of DataGridView)().Single()
+                                                                 Dim shown = list.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).ToArray()
+                                                                 listed = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(x) String.Join("|", shown.Select(Function(c) x.Cells(c.Index).FormattedValue))))
+                                                                 list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().Single(Function(x) x.Cells(shown(1).Index).FormattedValue = "E002").Cells(shown(1).Index)
+                                                                 f.Button1.PerformClick()
+                                                                 lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                                 f.Close()
+                                                             End Sub)
+                                   DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem401.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Lang = "T"
+        End Try
+        Assert.Equal("|E001|Somchai|Jaidee,|E002|Somying|Jaidee", listed)
+        Assert.Equal({"E002"}, lines.Skip(1).Select(Function(l) l.Split(","c)(11)))
+    End Sub
+
     ' Job 74: previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
     ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount into its
     ' row's amount cell and saves: PRT_Payment holds it for that period, where the year's run reads it,
