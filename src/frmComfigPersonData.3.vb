@@ -310,8 +310,8 @@ Partial Public Class frmComfigPersonData
                 dr = ds.Tables("Person").NewRow
                 dr("PersonID") = GridEX2.GetValue("PersonID")
                 dr("PersonCOde") = GridEX2.GetValue("PersonCode")
-                dr("FnameT") = GridEX2.GetValue("FnameT")
-                dr("LnameT") = GridEX2.GetValue("LnameT")
+                dr(If(Lang = "E", "FnameE", "FnameT")) = GridEX2.GetValue("FnameT")
+                dr(If(Lang = "E", "LnameE", "LnameT")) = GridEX2.GetValue("LnameT")
 
                 ds.Tables("Person").Rows.Add(dr)
                 GridEX2.Delete()
@@ -382,8 +382,8 @@ Partial Public Class frmComfigPersonData
             dr = ds.Tables("Person").NewRow
             dr("PersonID") = GridEX2.GetValue("PersonID")
             dr("PersonCOde") = GridEX2.GetValue("PersonCode")
-            dr("FnameT") = GridEX2.GetValue("FnameT")
-            dr("LnameT") = GridEX2.GetValue("LnameT")
+            dr(If(Lang = "E", "FnameE", "FnameT")) = GridEX2.GetValue("FnameT")
+            dr(If(Lang = "E", "LnameE", "LnameT")) = GridEX2.GetValue("LnameT")
 
             ds.Tables("Person").Rows.Add(dr)
             GridEX2.Delete()

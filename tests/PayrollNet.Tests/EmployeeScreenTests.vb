@@ -233,6 +233,31 @@ Public Class EmployeeScreenTests
         Assert.Equal({"E001 - Somchai  Jaidee", "E002 - Somchai  Jaidee"}, listed)
     End Sub
 
+    ' Job 4 in English: E002 moved into the chosen list with > and taken back with < is listed
+    ' again, under his English name, and the chosen list is empty.
+    <Fact>
+    Public Sub Per_employee_setting_in_English_takes_the_chosen_employee_back()
+        Dim listed As String() = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Lang = "E"
+                   EmployeeTests.AddEmployee("E001", "สมชาย")
+                   EmployeeTests.AddEmployee("E002", "สมหญิง")
+                   PayrollData.Checked(Sub()
+                                           WhenShown(Of frmComfigPersonData)(Sub(f)
+                                                                                 Dim lists = {f.GridEX1, f.GridEX2}.Select(Function(g) g.Controls.OfType(Of DataGridView)().Single()).ToArray()
+                                                                                 lists(0).CurrentCell = lists(0).Rows(1).Cells("PersonCode")
+                                                                                 f.Button4.PerformClick()
+                                                                                 f.Button6.PerformClick()
+                                                                                 listed = lists.Select(Function(l) String.Join(",", l.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("PersonCode").FormattedValue))).ToArray()
+                                                                                 f.Close()
+                                                                             End Sub)
+                                           m.MenuItem10.PerformClick()
+                                       End Sub)
+               End Sub)
+        Assert.Equal({"E001 - Somchai  Jaidee,E002 - Somchai  Jaidee", ""}, listed)
+    End Sub
+
     ' Job 1, the change log (Cyber MenuItem2): a save of a new salary and account writes one
     ' PRT_LogFile row for each, with the employee's code and the old and new values, under the edit
     ' types the resigned-staff screens write; a save that changes nothing writes none.
