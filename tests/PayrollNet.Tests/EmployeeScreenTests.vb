@@ -233,6 +233,31 @@ Public Class EmployeeScreenTests
         Assert.Equal({"E001 - Somchai  Jaidee", "E002 - Somchai  Jaidee"}, listed)
     End Sub
 
+    ' Job 1 in English (Lang as the login's English choice sets it): the employee record opens
+    ' without an error, its list gives the employee's position and level 1 their English names and
+    ' its second tab offers the tax-branch box (MultiColumnCombo1) instead of the old one.
+    <Fact>
+    Public Sub Employee_record_opens_in_English_with_English_positions_and_the_tax_branch_box()
+        Dim names As String = Nothing, taxBranch As Boolean
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Lang = "E"
+                   EmployeeTests.AddEmployee("E001", "สมชาย")
+                   PayrollData.Checked(Sub()
+                                           m.MenuItem2.PerformClick()
+                                           Application.DoEvents()
+                                           Dim f As frmPersonDetail = m.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                                           Dim g = f.GridEX1.Controls.OfType(Of DataGridView)().Single()
+                                           names = g.Rows(0).Cells("PositionID").FormattedValue & "|" & g.Rows(0).Cells("Cmb1ID").FormattedValue
+                                           f.TabControl1.SelectedTab = f.TabPage2
+                                           taxBranch = f.MultiColumnCombo1.Visible AndAlso Not f.cmbBranchTax.Visible
+                                           f.Close()
+                                       End Sub)
+               End Sub)
+        Assert.Equal("01 Staff|01 Head office", names)
+        Assert.True(taxBranch)
+    End Sub
+
     ' Job 1, the change log (Cyber MenuItem2): a save of a new salary and account writes one
     ' PRT_LogFile row for each, with the employee's code and the old and new values, under the edit
     ' types the resigned-staff screens write; a save that changes nothing writes none.

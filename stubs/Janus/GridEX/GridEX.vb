@@ -240,12 +240,13 @@ Namespace Janus.Windows.GridEX
             End Try
         End Function
 
-        ' The CurrencyManager of the bound list, shared with the form's other bindings.
+        ' The CurrencyManager of the bound list, shared with the form's other bindings. A DataMember naming
+        ' a field (a drop-down's, as its DisplayMember) is no list: none, and its texts come from the table.
         Private Function Manager() As CurrencyManager
             If _dataSource Is Nothing Then Return Nothing
             Dim bc = If(BindingContext, _ownContext)
             Try
-                Return DirectCast(bc(_dataSource, _dataMember), CurrencyManager)
+                Return TryCast(bc(_dataSource, _dataMember), CurrencyManager)
             Catch ex As ArgumentException
                 Return Nothing
             End Try
