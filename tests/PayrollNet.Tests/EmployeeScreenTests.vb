@@ -287,4 +287,43 @@ Public Class EmployeeScreenTests
         Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
     End Sub
 
+    ' Job 2 (Cyber MenuItem132) on a list sorted by clicks on its header "พนักงาน" (twice: E004 above E003):
+    ' the salary saved after a click on E004, แก้ไข and บันทึก goes to E004 (issue 57).
+    <Fact>
+    Public Sub Resigned_staff_salary_saved_from_a_sorted_list_goes_to_the_employee_clicked()
+        Dim order As String = ""
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each code As String In {"E001", "E002", "E003", "E004"}
+                       PayrollData.SeedEmployee(code, 40000, True)
+                   Next
+                   PayrollData.Checked(Sub()
+                                           m.MenuItem132.PerformClick()
+                                           Application.DoEvents()
+                                           Dim f As frmPersonDetailOut_Smart = m.MdiChildren.OfType(Of frmPersonDetailOut_Smart)().Single()
+                                           Dim list = f.GridEX1.Controls.OfType(Of DataGridView)().Single()
+                                           Dim code = list.Columns.Cast(Of DataGridViewColumn)().Single(Function(c) c.Visible AndAlso c.HeaderText = "พนักงาน").Index
+                                           ClickCell(list, code, -1)
+                                           ClickCell(list, code, -1)
+                                           order = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) Left(CStr(r.Cells(code).FormattedValue), 4)))
+                                           ClickCell(list, code, list.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(code).FormattedValue).StartsWith("E004")).Index)
+                                           EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                                           f.txtSalary.Text = "45678"
+                                           EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                                       End Sub)
+               End Sub)
+        Assert.Equal("E004,E003,E002,E001", order)
+        Assert.Equal("E001 40000,E002 40000,E003 40000,E004 45678", EmployeeTests.Values("SELECT PersonCode + ' ' + CAST(CAST(Salary AS int) AS varchar(10)) FROM PNT_Person ORDER BY PersonCode"))
+    End Sub
+
+    ' A click of the mouse on a cell of the grid (row -1: the column's header).
+    Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+        Dim box = grid.GetCellDisplayRectangle(column, row, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0)
+        For Each name As String In {"OnMouseDown", "OnMouseUp", "OnClick", "OnMouseClick"}
+            GetType(DataGridView).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, New Object() {e})
+        Next
+        Application.DoEvents()
+    End Sub
+
 End Class

@@ -4,9 +4,11 @@
 ' API the program uses (GetValue/SetValue, Move*, RowCount, Delete, UpdateData, GetTotal, Find).
 ' Row formatting comes from the FormattingRow event and the RootTable's format conditions.
 ' With TotalRow on, a bar under the grid shows the sums of the columns whose AggregateFunction is
-' Sum. Groups and card view are accepted and not shown. Columns and drop-downs come from the
-' DesignTimeLayout's string where the form has one (this stand-in's own format, Styles.vb); its
-' unbound columns keep their values here per data row (GetValue/SetValue, a tick box the user sets).
+' Sum. Groups and card view are accepted and not shown; sorted or grouped, the grid shows its own view
+' of the table in that order, while the form's list keeps the table's order (ShowSorted). Columns and
+' drop-downs come from the DesignTimeLayout's string where the form has one (this stand-in's own
+' format, Styles.vb); its unbound columns keep their values here per data row (GetValue/SetValue, a
+' tick box the user sets).
 Imports System.ComponentModel
 
 Namespace Janus.Windows.GridEX
@@ -23,6 +25,8 @@ Namespace Janus.Windows.GridEX
         Private ReadOnly _formatted As New Dictionary(Of Integer, GridEXRow)
         Private _validated As String
         Private _sorted As Boolean
+        Private _ownView As DataView
+        Private _moving As Boolean
         Private _allowEdit As InheritableBoolean = InheritableBoolean.Default
         Private _allowDelete As InheritableBoolean = InheritableBoolean.Default
         Private _allowAddNew As InheritableBoolean = InheritableBoolean.Default
@@ -48,6 +52,11 @@ Namespace Janus.Windows.GridEX
             Friend Painting As Action
             Friend RowLeaving As Func(Of Boolean)
             Friend Committing As Boolean
+            Friend Owner As GridEX
+            ' A click on a column header sorts the grid's own view of the table (ShowSorted), not the form's list.
+            Public Overrides Sub Sort(dataGridViewColumn As DataGridViewColumn, direction As ListSortDirection)
+                Owner.ShowSorted(Sub() MyBase.Sort(dataGridViewColumn, direction))
+            End Sub
             Protected Overrides Sub OnPaint(e As PaintEventArgs)
                 If Painting IsNot Nothing Then Painting()
                 MyBase.OnPaint(e)
@@ -129,6 +138,7 @@ Namespace Janus.Windows.GridEX
                              End Sub
             _grid.RowLeaving = AddressOf LeavingRow
             _totals.Owner = Me
+            _grid.Owner = Me
             Controls.Add(_grid)
             Controls.Add(_totals)
             _root.Columns.Owner = Me
@@ -177,6 +187,7 @@ Namespace Janus.Windows.GridEX
 
         Private Sub Rebind()
             _selected = Nothing
+            _ownView = Nothing
             _grid.DataSource = Nothing
             _grid.DataMember = ""
             For Each c In _root.Columns.List
@@ -215,12 +226,13 @@ Namespace Janus.Windows.GridEX
             If cm Is Nothing Then Return
             cm.CancelCurrentEdit()
             cm.Refresh()
+            If Shown() IsNot cm Then Shown().Refresh()
         End Sub
 
         Public Function UpdateData() As Boolean
             Try
                 _grid.EndEdit()
-                Dim cm = Manager()
+                Dim cm = Shown()
                 ' As in Janus, a record being added or with changed values raises AddingRecord or
                 ' UpdatingRecord before it is committed; a cancel keeps it uncommitted.
                 Dim row = If(cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0, Nothing, TryCast(cm.Current, DataRowView))
@@ -251,6 +263,12 @@ Namespace Janus.Windows.GridEX
             End Try
         End Function
 
+        ' The CurrencyManager of the rows the grid shows: the form's, or while sorted the grid's own view's.
+        Private Function Shown() As CurrencyManager
+            If _ownView Is Nothing Then Return Manager()
+            Return DirectCast(If(BindingContext, _ownContext)(_ownView, ""), CurrencyManager)
+        End Function
+
         Friend Function BoundTable() As DataTable Implements IColumnOwner.BoundTable
             Return DataHelp.TableOf(_dataSource, _dataMember)
         End Function
@@ -268,7 +286,7 @@ Namespace Janus.Windows.GridEX
         Private Function CurrentRowView() As DataRowView
             If RowSource IsNot Nothing Then Return RowSource()
             If _grid.CurrentRow IsNot Nothing AndAlso _grid.CurrentRow.IsNewRow Then Return Nothing
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0 Then Return Nothing
             Return TryCast(cm.Current, DataRowView)
         End Function
@@ -337,7 +355,7 @@ Namespace Janus.Windows.GridEX
 
         Public ReadOnly Property RowCount As Integer
             Get
-                Dim cm = Manager()
+                Dim cm = Shown()
                 Return If(cm Is Nothing, 0, cm.Count)
             End Get
         End Property
@@ -349,7 +367,7 @@ Namespace Janus.Windows.GridEX
         End Property
 
         Public Sub MoveTo(position As Integer)
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm Is Nothing OrElse cm.Count = 0 Then Return
             cm.Position = Math.Max(0, Math.Min(position, cm.Count - 1))
             ' (On the new-row line the list is at its last record already: the grid goes to the record too.)
@@ -365,19 +383,19 @@ Namespace Janus.Windows.GridEX
         End Sub
 
         Public Sub MoveNext()
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm IsNot Nothing Then MoveTo(cm.Position + 1)
         End Sub
 
         Public Sub MovePrevious()
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm IsNot Nothing Then MoveTo(cm.Position - 1)
         End Sub
 
         ' Starts a new record (when adding is allowed) and makes it the current row; it is
         ' committed to the table when the row is left or UpdateData is called.
         Public Sub MoveToNewRecord()
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm Is Nothing OrElse Not _grid.AllowUserToAddRows Then Return
             ' (Mono's DataGridView fails on AddNew while it shows its own new-row line.)
             _grid.AllowUserToAddRows = False
@@ -393,7 +411,7 @@ Namespace Janus.Windows.GridEX
         ' the highlighted row) or, towards the new-row line, not at all (the cell stays on the removed
         ' row): the cell is let go before the remove and taken again on the list's current record.
         Public Sub Delete()
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0 Then Return
             Dim col = _grid.CurrentCellAddress.X
             _grid.CurrentCell = Nothing
@@ -407,7 +425,7 @@ Namespace Janus.Windows.GridEX
         End Function
 
         Public Function GetRows() As GridEXRow()
-            Dim cm = Manager()
+            Dim cm = Shown()
             Dim rows As New List(Of GridEXRow)
             If cm IsNot Nothing Then
                 For i = 0 To cm.Count - 1
@@ -424,7 +442,7 @@ Namespace Janus.Windows.GridEX
         ' Moves to the first row from startRow on (direction 1 forward, -1 backward) whose value
         ' meets the condition; False when there is none.
         Public Function Find(column As GridEXColumn, conditionOperator As ConditionOperator, value As Object, Optional startRow As Integer = -1, Optional direction As Integer = 1) As Boolean
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm Is Nothing OrElse column Is Nothing OrElse cm.Count = 0 Then Return False
             Dim stepBy = If(direction < 0, -1, 1)
             Dim i = If(startRow < 0, If(stepBy > 0, 0, cm.Count - 1), startRow)
@@ -524,9 +542,60 @@ Namespace Janus.Windows.GridEX
             For Each k In _root.SortKeys.List
                 If k.Column IsNot Nothing AndAlso table.Columns.Contains(k.Column.DataMember) Then parts.Add("[" & k.Column.DataMember & "]")
             Next
-            If parts.Count > 0 OrElse _sorted Then DirectCast(cm.List, DataView).Sort = String.Join(",", parts)
+            If parts.Count > 0 Then
+                ShowSorted(Sub() _ownView.Sort = String.Join(",", parts))
+            ElseIf _sorted Then
+                ShowSorted(Nothing)
+            End If
             _sorted = parts.Count > 0
         End Sub
+
+        ' Sorted or grouped (sort orders the grid's own view), the grid shows its own view of the table and the
+        ' form's list keeps its order, as the code reads the table's row at the form's position; the current row
+        ' stays, and the form's position and the grid's current row follow each other. Unsorted (Nothing), the
+        ' grid shows the form's list.
+        Private Sub ShowSorted(sort As Action)
+            Dim cm = Manager()
+            Dim list = TryCast(If(cm Is Nothing, Nothing, cm.List), DataView)
+            If list Is Nothing OrElse sort Is Nothing AndAlso _ownView Is Nothing Then Return
+            _moving = True
+            Try
+                If sort Is Nothing OrElse _ownView Is Nothing Then
+                    _ownView = If(sort Is Nothing, Nothing, New DataView(list.Table, list.RowFilter, list.Sort, list.RowStateFilter))
+                    _grid.DataSource = If(_ownView, _dataSource)
+                    _grid.DataMember = If(_ownView Is Nothing, _dataMember, "")
+                    If _ownView IsNot Nothing Then AddHandler Shown().CurrentChanged, AddressOf FollowGrid
+                    RemoveHandler cm.PositionChanged, AddressOf FollowList
+                    AddHandler cm.PositionChanged, AddressOf FollowList
+                End If
+                If sort IsNot Nothing Then sort()
+            Finally
+                _moving = False
+            End Try
+            FollowList(cm, EventArgs.Empty)
+        End Sub
+
+        Private Sub FollowList(sender As Object, e As EventArgs)
+            Dim cm = Manager()
+            If _moving OrElse _ownView Is Nothing OrElse cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0 Then Return
+            Dim at = IndexOf(_ownView, DirectCast(cm.Current, DataRowView).Row)
+            If at >= 0 Then Shown().Position = at
+        End Sub
+
+        Private Sub FollowGrid(sender As Object, e As EventArgs)
+            Dim own = Shown()
+            If _moving OrElse _ownView Is Nothing OrElse sender IsNot own OrElse own.Count = 0 OrElse own.Position < 0 Then Return
+            Dim at = IndexOf(Manager().List, DirectCast(own.Current, DataRowView).Row)
+            If at >= 0 Then Manager().Position = at
+        End Sub
+
+        ' The index of the table's row in a list of its rows' views, -1 when it is not there.
+        Private Shared Function IndexOf(list As IList, row As DataRow) As Integer
+            For i = 0 To list.Count - 1
+                If DirectCast(list(i), DataRowView).Row Is row Then Return i
+            Next
+            Return -1
+        End Function
 #End Region
 
 #Region "Row formatting and events"
@@ -548,7 +617,7 @@ Namespace Janus.Windows.GridEX
         Private Function FormattedRow(index As Integer) As GridEXRow
             Dim r As GridEXRow = Nothing
             If _formatted.TryGetValue(index, r) Then Return r
-            Dim cm = Manager()
+            Dim cm = Shown()
             If cm Is Nothing OrElse index >= cm.Count Then Return Nothing
             r = MakeRow(TryCast(cm.List(index), DataRowView))
             RaiseEvent FormattingRow(Me, New RowLoadEventArgs(r))
@@ -588,13 +657,13 @@ Namespace Janus.Windows.GridEX
             ' grid closing) has no selection to change. As in Janus, the row is then the bound
             ' list's current one and the boxes bound to it show its values (the DataGridView
             ' changes its selection twice per move, before those bindings are pushed).
-            Dim cm = Manager()
-            If _grid.CurrentRow Is Nothing OrElse cm Is Nothing OrElse cm.Count = 0 Then Return
+            Dim cm = Shown()
+            If _moving OrElse _grid.CurrentRow Is Nothing OrElse cm Is Nothing OrElse cm.Count = 0 Then Return
             If _grid.CurrentRow.Index <> cm.Position Then Return
             Dim row = TryCast(cm.Current, DataRowView)
             If row IsNot Nothing AndAlso _selected Is row.Row Then Return
             _selected = If(row Is Nothing, Nothing, row.Row)
-            For Each b As Binding In cm.Bindings
+            For Each b As Binding In Manager().Bindings
                 b.ReadValue()
             Next
             RaiseEvent SelectionChanged(Me, e)
@@ -659,7 +728,7 @@ Namespace Janus.Windows.GridEX
             Try
                 If added Then
                     ' (Mono's grid adds a second, unbound line for a committed new record: its lines are read again.)
-                    Manager().Refresh()
+                    Shown().Refresh()
                     RaiseEvent RecordAdded(Me, EventArgs.Empty)
                 Else
                     RaiseEvent RecordUpdated(Me, EventArgs.Empty)
