@@ -210,10 +210,10 @@ Public Class EmployeeScreenTests
 
     ' Job 4 in English (Lang as the login's English choice sets it): each list shows an employee as
     ' "code - first name  last name" in its one column of text, the names those its columns 2 and 3
-    ' are switched to; E002 picked in the list and > move him to the chosen list.
+    ' are switched to; E002 picked in the list and > move him to the chosen list, < takes him back.
     <Fact>
-    Public Sub Per_employee_setting_lists_show_each_employee_by_code_and_English_name()
-        Dim listed As String() = Nothing
+    Public Sub Per_employee_setting_lists_show_each_employee_by_code_and_English_name_and_take_him_back()
+        Dim listed As String() = Nothing, back As String = Nothing
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    Lang = "E"
@@ -225,37 +225,15 @@ Public Class EmployeeScreenTests
                                                                                  lists(0).CurrentCell = lists(0).Rows(1).Cells("PersonCode")
                                                                                  f.Button4.PerformClick()
                                                                                  listed = lists.Select(Function(l) String.Join(",", l.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", l.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).Select(Function(c) r.Cells(c.Index).FormattedValue))))).ToArray()
+                                                                                 f.Button6.PerformClick()
+                                                                                 back = String.Join(",", lists(0).Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("PersonCode").FormattedValue)) & " | " & lists(1).Rows.Count
                                                                                  f.Close()
                                                                              End Sub)
                                            m.MenuItem10.PerformClick()
                                        End Sub)
                End Sub)
         Assert.Equal({"E001 - Somchai  Jaidee", "E002 - Somchai  Jaidee"}, listed)
-    End Sub
-
-    ' Job 4 in English: E002 moved into the chosen list with > and taken back with < is listed
-    ' again, under his English name, and the chosen list is empty.
-    <Fact>
-    Public Sub Per_employee_setting_in_English_takes_the_chosen_employee_back()
-        Dim listed As String() = Nothing
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   Lang = "E"
-                   EmployeeTests.AddEmployee("E001", "สมชาย")
-                   EmployeeTests.AddEmployee("E002", "สมหญิง")
-                   PayrollData.Checked(Sub()
-                                           WhenShown(Of frmComfigPersonData)(Sub(f)
-                                                                                 Dim lists = {f.GridEX1, f.GridEX2}.Select(Function(g) g.Controls.OfType(Of DataGridView)().Single()).ToArray()
-                                                                                 lists(0).CurrentCell = lists(0).Rows(1).Cells("PersonCode")
-                                                                                 f.Button4.PerformClick()
-                                                                                 f.Button6.PerformClick()
-                                                                                 listed = lists.Select(Function(l) String.Join(",", l.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells("PersonCode").FormattedValue))).ToArray()
-                                                                                 f.Close()
-                                                                             End Sub)
-                                           m.MenuItem10.PerformClick()
-                                       End Sub)
-               End Sub)
-        Assert.Equal({"E001 - Somchai  Jaidee,E002 - Somchai  Jaidee", ""}, listed)
+        Assert.Equal("E001 - Somchai  Jaidee,E002 - Somchai  Jaidee | 0", back)
     End Sub
 
     ' Job 1 in English (Lang as the login's English choice sets it): the employee record opens
