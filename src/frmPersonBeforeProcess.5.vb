@@ -144,6 +144,16 @@ Partial Public Class frmPersonBeforeProcess
     End Sub
 
     Private Sub ExportAllowExp_NEW()
+        ExportGrid_NEW(gexAllowExp, ds2.Tables("AllowExp"), "ข้อมูลรายได้/รายหัก  ", XtraProgressBar2, xgp3, xgp4)
+    End Sub
+
+    Private Sub ExportBeforeProcess_NEW()
+        ExportGrid_NEW(gexBeforeProcess, ds.Tables("Export"), "ข้อมูลหลังการประมวลผล  ", XtraProgressBar1, xgp1, xgp2)
+    End Sub
+
+    ' A tab's grid to a workbook: the title with the employee and year, the columns' captions, its rows and the
+    ' totals line, with the tab's progress bar on its panels shown meanwhile.
+    Private Sub ExportGrid_NEW(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal table As DataTable, ByVal title As String, ByVal bar As GotXtraCC.XtraProgressBar, ByVal panel1 As mdobler.XPCommonControls.XPGradientPanel, ByVal panel2 As mdobler.XPCommonControls.XPGradientPanel)
         Dim lowRow, Ncc As Integer
         Dim daX As Mydata = New Mydata(adoConn)
         Dim dsX As DataSet = New DataSet
@@ -154,42 +164,42 @@ Partial Public Class frmPersonBeforeProcess
         Dim wsExcel As ClosedXML.Excel.IXLWorksheet = wbExcel.Worksheets.Add("sheet1")
 
         Try
-            dsX2.Tables.Add(ds2.Tables("AllowExp").Copy)
+            dsX2.Tables.Add(table.Copy)
 
-            lowRow = dsX2.Tables("AllowExp").Rows.Count
+            lowRow = dsX2.Tables(0).Rows.Count
             ii = 0 : r = 2 : c = 1
             omvariable(0) = 0 : omvariable(1) = 0 : omvariable(2) = 0
-            omvariable(0) = gexAllowExp.RowCount
-            XtraProgressBar2.BarValue = 0
+            omvariable(0) = grid.RowCount
+            bar.BarValue = 0
 
-            Ncc = gexAllowExp.RootTable.Columns.Count
+            Ncc = grid.RootTable.Columns.Count
             If RadioButton1.Checked = True Then
-                wsExcel.Cell(1, 6).SetValue("ข้อมูลรายได้/รายหัก  " & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ของทุกปี")
+                wsExcel.Cell(1, 6).SetValue(title & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ของทุกปี")
             Else
-                wsExcel.Cell(1, 6).SetValue("ข้อมูลรายได้/รายหัก  " & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ประจำปี " & cmbYear.Text)
+                wsExcel.Cell(1, 6).SetValue(title & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ประจำปี " & cmbYear.Text)
             End If
 
 
             For i = 0 To Ncc - 1
-                wsExcel.Cell(2, i + 1).SetValue(gexAllowExp.RootTable.Columns(i).Caption)
+                wsExcel.Cell(2, i + 1).SetValue(grid.RootTable.Columns(i).Caption)
 
             Next
-            gexAllowExp.MoveFirst()
+            grid.MoveFirst()
 
-            omvariable(0) = dsX2.Tables("AllowExp").Rows.Count
+            omvariable(0) = dsX2.Tables(0).Rows.Count
 
 
-            xgp3.Visible = True
-            xgp4.Visible = True
+            panel1.Visible = True
+            panel2.Visible = True
 
-            For rc = 1 To gexAllowExp.RecordCount
+            For rc = 1 To grid.RecordCount
 
                 System.Windows.Forms.Application.DoEvents()
                 omvariable(1) = omvariable(1) + 1
-                If XtraProgressBar2.BarValue < XtraProgressBar2.BarMax Then
-                    XtraProgressBar2.BarValue = Int(omvariable(1) / omvariable(0) * 100)
-                    XtraProgressBar2.TextBegin = "กำลังส่งออกข้อมูล...  "
-                    XtraProgressBar2.BarPerformStep(False)
+                If bar.BarValue < bar.BarMax Then
+                    bar.BarValue = Int(omvariable(1) / omvariable(0) * 100)
+                    bar.TextBegin = "กำลังส่งออกข้อมูล...  "
+                    bar.BarPerformStep(False)
 
                 End If
 
@@ -200,14 +210,14 @@ Partial Public Class frmPersonBeforeProcess
                 For i = 0 To Ncc - 1
 
                     ' Strings get the same leading apostrophe as in the Interop export.
-                    If TypeOf gexAllowExp.GetValue(i) Is String Then
-                        wsExcel.Cell(r, i + 1).SetValue("'" & gexAllowExp.GetValue(i))
+                    If TypeOf grid.GetValue(i) Is String Then
+                        wsExcel.Cell(r, i + 1).SetValue("'" & grid.GetValue(i))
                     Else
-                        wsExcel.Cell(r, i + 1).SetValue(gexAllowExp.GetValue(i))
+                        wsExcel.Cell(r, i + 1).SetValue(grid.GetValue(i))
                     End If
                 Next
 
-                gexAllowExp.MoveNext()
+                grid.MoveNext()
             Next
 
 
@@ -216,13 +226,13 @@ Partial Public Class frmPersonBeforeProcess
             Dim sum As Double
 
             ' Same totals rule as the Interop export: columns from index 3 on, read from the
-            ' AllowExp table by the same index as the grid column.
-            For Kk = 3 To gexAllowExp.RootTable.Columns.Count - 1
+            ' tab's table by the same index as the grid column.
+            For Kk = 3 To grid.RootTable.Columns.Count - 1
                 sum = 0
-                For i = 0 To ds2.Tables("AllowExp").Rows.Count - 1
+                For i = 0 To table.Rows.Count - 1
                     'ถ้าข้อมูลไม่ว่าง
-                    If Not IsDBNull(ds2.Tables("AllowExp").Rows(i).Item(Kk)) Then
-                        sum += Val(ds2.Tables("AllowExp").Rows(i).Item(Kk) & "")
+                    If Not IsDBNull(table.Rows(i).Item(Kk)) Then
+                        sum += Val(table.Rows(i).Item(Kk) & "")
                     End If
 
                 Next
@@ -233,8 +243,8 @@ Partial Public Class frmPersonBeforeProcess
                 End If
             Next
 
-            xgp3.Visible = False
-            xgp4.Visible = False
+            panel1.Visible = False
+            panel2.Visible = False
             ' The file name carries the time down to the second, so each export normally gets a
             ' new file.
             Dim spk As String = ("TmpData") & Date.Now.ToString("HHmmss") & ".xlsx"
@@ -272,100 +282,6 @@ Partial Public Class frmPersonBeforeProcess
             MsgBox(Err.Description)
         End Try
 
-
-    End Sub
-
-    Private Sub ExportBeforeProcess_NEW()
-        Dim Ncc As Integer
-        Dim omvariable(2) As Long
-        Dim i, r As Integer
-        Dim wbExcel As New ClosedXML.Excel.XLWorkbook
-        Dim wsExcel As ClosedXML.Excel.IXLWorksheet = wbExcel.Worksheets.Add("sheet1")
-
-        Try
-            r = 2
-            omvariable(0) = ds.Tables("Export").Rows.Count : omvariable(1) = 0
-            XtraProgressBar1.BarValue = 0
-
-            Ncc = gexBeforeProcess.RootTable.Columns.Count
-            If RadioButton1.Checked = True Then
-                wsExcel.Cell(1, 6).SetValue("ข้อมูลหลังการประมวลผล  " & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ของทุกปี")
-            Else
-                wsExcel.Cell(1, 6).SetValue("ข้อมูลหลังการประมวลผล  " & da.DS_GetColum(Me, ds, "PersonCode", "Person") & "  " & da.DS_GetColum(Me, ds, "FnameT", "Person") & "   " & da.DS_GetColum(Me, ds, "LnameT", "Person") & "  ประจำปี " & cmbYear.Text)
-            End If
-
-            For i = 0 To Ncc - 1
-                wsExcel.Cell(2, i + 1).SetValue(gexBeforeProcess.RootTable.Columns(i).Caption)
-            Next
-            gexBeforeProcess.MoveFirst()
-
-            xgp1.Visible = True
-            xgp2.Visible = True
-
-            For rc = 1 To gexBeforeProcess.RecordCount
-
-                System.Windows.Forms.Application.DoEvents()
-                omvariable(1) = omvariable(1) + 1
-                If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                    XtraProgressBar1.BarValue = Int(omvariable(1) / omvariable(0) * 100)
-                    XtraProgressBar1.TextBegin = "กำลังส่งออกข้อมูล...  "
-                    XtraProgressBar1.BarPerformStep(False)
-                End If
-
-                r += 1
-                For i = 0 To Ncc - 1
-                    If TypeOf gexBeforeProcess.GetValue(i) Is String Then
-                        wsExcel.Cell(r, i + 1).SetValue("'" & gexBeforeProcess.GetValue(i))
-                    Else
-                        wsExcel.Cell(r, i + 1).SetValue(gexBeforeProcess.GetValue(i))
-                    End If
-                Next
-
-                gexBeforeProcess.MoveNext()
-            Next
-
-            r += 1
-            wsExcel.Cell(r, 1).Value = "ยอดรวม"
-            Dim sum As Double
-
-            For Kk = 3 To gexBeforeProcess.RootTable.Columns.Count - 1
-                sum = 0
-                For i = 0 To ds.Tables("Export").Rows.Count - 1
-                    If Not IsDBNull(ds.Tables("Export").Rows(i).Item(Kk)) Then
-                        sum += Val(ds.Tables("Export").Rows(i).Item(Kk) & "")
-                    End If
-                Next
-
-                If sum <> 0 Then
-                    wsExcel.Cell(r, Kk + 1).SetValue(sum)
-                End If
-            Next
-
-            xgp1.Visible = False
-            xgp2.Visible = False
-            Dim spk As String = ("TmpData") & Date.Now.ToString("HHmmss") & ".xlsx"
-            Dim mdx As String = Application.StartupPath
-
-            Try
-                MkDir(mdx & "\tmpExcel")
-            Catch ex As Exception
-            End Try
-            For Each file As String In System.IO.Directory.GetFiles(mdx & "\tmpExcel", "*.xlsx")
-                Try
-                    System.IO.File.Delete(file)
-                Catch ex As Exception
-                End Try
-            Next
-
-            wbExcel.SaveAs(mdx + "\tmpExcel\" + spk)
-            Try
-                System.Diagnostics.Process.Start(mdx & "\tmpExcel\" & spk)
-            Catch ex As Exception
-            End Try
-
-        Catch ex As Exception
-            MsgBox(Err.Description)
-        End Try
 
     End Sub
 
