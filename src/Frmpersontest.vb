@@ -48,6 +48,7 @@ Public Class Frmpersontest
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         GridPerson.EndEdit()
         If dtPerson Is Nothing Then Exit Sub
+        BindingContext(dtPerson).EndCurrentEdit()
         Try
             For Each r As DataRow In dtPerson.Rows
                 If r.RowState <> DataRowState.Modified OrElse CBool(r("SelfFile")) = CBool(r("SelfFile", DataRowVersion.Original)) Then Continue For

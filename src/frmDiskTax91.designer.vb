@@ -599,7 +599,7 @@ Partial Public Class frmDiskTax91
         Me.cmbPerson2.Name = "cmbPerson2"
         Me.cmbPerson2.Size = New System.Drawing.Size(168, 20)
         Me.cmbPerson2.TabIndex = 40
-        Me.cmbPerson2.ValueMember = "PersonCode"
+        Me.cmbPerson2.ValueMember = "PersonID"
         '
         'cmbGroup
         '
@@ -638,7 +638,7 @@ Partial Public Class frmDiskTax91
         Me.cmbPerson1.Name = "cmbPerson1"
         Me.cmbPerson1.Size = New System.Drawing.Size(168, 20)
         Me.cmbPerson1.TabIndex = 38
-        Me.cmbPerson1.ValueMember = "PersonCode"
+        Me.cmbPerson1.ValueMember = "PersonID"
         '
         'Label2
         '

@@ -266,8 +266,35 @@ Public Class TaxReportTests
         Assert.Equal({"1234567890123/30000/" & tax, "3210987654321/20000/0"}, fields)
     End Sub
 
-    ' PND.91 file (MenuItem175), self-filers (Button2): E002 ticked in Frmpersontest and saved is
-    ' kept for the year on screen, so the file leaves him out and the self-filers' report (Button3) lists him.
+    ' PND.91 file (MenuItem175), employee range: E002..E002 writes E002's line alone, E001..E002 the
+    ' file of no range.
+    <Fact>
+    Public Sub PND91_file_of_an_employee_range_has_the_range_employees_lines()
+        Dim files As New List(Of String())
+        Ui.Run(Sub()
+                   Processed()
+                   For Each first As Integer In {-1, 1, 0}
+                       files.Add(FileLines(Of frmDiskTax91)(Main.MenuItem175, Sub(f, dir)
+                                                                                  f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                                  If first >= 0 Then
+                                                                                      f.rdiPersonCode.Checked = True
+                                                                                      f.cmbPerson1.Controls.OfType(Of ComboBox)().Single().SelectedIndex = first
+                                                                                      f.cmbPerson2.Controls.OfType(Of ComboBox)().Single().SelectedIndex = 1
+                                                                                  End If
+                                                                                  f.Button1.PerformClick()
+                                                                                  f.txtDrive.Text = dir
+                                                                                  f.txtFileName.Text = "PND91.txt"
+                                                                                  f.btnOK.PerformClick()
+                                                                              End Sub))
+                   Next
+               End Sub)
+        Assert.Equal(files(0).Where(Function(l) l.Contains("|3210987654321|")), files(1))
+        Assert.Equal(files(0), files(2))
+    End Sub
+
+    ' PND.91 file (MenuItem175), self-filers (Button2): E001 alone ticked in Frmpersontest (the row the
+    ' screen opens on) and saved is kept for the year, so the file leaves him out and the self-filers'
+    ' report (Button3) lists him.
     <Fact>
     Public Sub PND91_self_filer_ticked_is_left_out_of_the_file_and_listed_in_the_report()
         Dim written As String() = Nothing, rows As DataTable = Nothing
@@ -278,7 +305,7 @@ Public Class TaxReportTests
                                                                           f.Button1.PerformClick()
                                                                           WhenShown(Of Frmpersontest)(Sub(p)
                                                                                                           ' Space on E002's tick box, handed to the grid's key handler (SendKeys needs an active window, none under Xvfb).
-                                                                                                          p.GridPerson.CurrentCell = p.GridPerson.Rows(1).Cells("SelfFile")
+                                                                                                          p.GridPerson.CurrentCell = p.GridPerson.Rows(0).Cells("SelfFile")
                                                                                                           GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(p.GridPerson, New Object() {New KeyEventArgs(Keys.Space)})
                                                                                                           p.btnSave.PerformClick()
                                                                                                           p.Close()
@@ -291,8 +318,8 @@ Public Class TaxReportTests
                                                                           rows = Query("SELECT PNT_Person.PersonCode, PRT_TmpTax91.TaxSum, PRT_TmpTax91.TaxAll " & f.cry1.SQLQuery)
                                                                       End Sub)
                End Sub)
-        Assert.Equal({"1234567890123"}, written.Select(Function(l) l.Split("|"c)(1)).ToArray())
-        Assert.Equal({"E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
+        Assert.Equal({"3210987654321"}, written.Select(Function(l) l.Split("|"c)(1)).ToArray())
+        Assert.Equal({"E001/30000"}, Lines(rows, "PersonCode", "TaxSum"))
     End Sub
 
     ' SSO file (MenuItem44): header and detail lines of one width, the branch field 000000 when
