@@ -304,7 +304,7 @@ Public Class TaxReportTests
                                                                           f.ccmYear.Value = New Date(2026, 1, 1)
                                                                           f.Button1.PerformClick()
                                                                           WhenShown(Of Frmpersontest)(Sub(p)
-                                                                                                          ' Space on E002's tick box, handed to the grid's key handler (SendKeys needs an active window, none under Xvfb).
+                                                                                                          ' Space on E001's tick box, handed to the grid's key handler (SendKeys needs an active window, none under Xvfb).
                                                                                                           p.GridPerson.CurrentCell = p.GridPerson.Rows(0).Cells("SelfFile")
                                                                                                           GetType(DataGridView).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(p.GridPerson, New Object() {New KeyEventArgs(Keys.Space)})
                                                                                                           p.btnSave.PerformClick()
