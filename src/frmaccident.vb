@@ -152,11 +152,12 @@ Partial Public Class frmaccident
     End Sub
 
     Private Sub FindPersonID(ByVal PersonID As String)
-        ndr = ds.Tables("Person").Select("PersonID='" & PersonID & "' ")
+        ndr = ds.Tables("navigation_person").Select("PersonID='" & PersonID & "' ")
         ' No match leaves txtPersonID and Label6 unchanged.
         If ndr.Length = 0 Then Exit Sub
 
         txtPersonID.Text = ndr(0).Item("PersonID")
+        txtPersonCode.Text = ndr(0).Item("PersonCode")
         ' Lang "E" shows the English name fields; any other value shows the Thai ones.
         If Lang = "E" Then
             Label6.Text = ndr(0).Item("FnameE") & "   " & ndr(0).Item("LnameE")
@@ -629,6 +630,7 @@ Partial Public Class frmaccident
         Catch ex As Exception
             Value = 0
         End Try
+        FindPersonID(Value)
         da("navigation_Accident").IParameters("@p1").Value = Value
         da("navigation_Accident").Fill()
         CkloadData_Accident()

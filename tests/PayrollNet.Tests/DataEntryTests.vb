@@ -93,4 +93,45 @@ Public Class DataEntryTests
         Assert.Equal(New Date(2026, 4, 1), CDate(d(0)("Datepayment")))
     End Sub
 
+    ' Accident picked from the list: with accidents of E001 and E002 recorded, E002 clicked in the list after E001
+    ' shows E002 in the person boxes; แก้ไข, a new orbor code and บันทึก change E002's accident only.
+    <Fact>
+    Public Sub Accident_picked_from_the_list_is_edited()
+        Dim shown As String = "", id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedEmployee("E001", 20000)
+                   id = SeedEmployee("E002", 20000, False, "สมหญิง")
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                   Checked(Sub()
+                               m.MenuItem407.PerformClick()
+                               Dim f As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               For Each code In {"E001", "E002"}
+                                   EnterCode(f.txtPersonCode, code)
+                                   f.txtOrbor.Text = "OB1"
+                                   f.txtCarcode.Text = "1กข 1234"
+                                   f.A.Value = 3000
+                                   f.Button3.PerformClick()
+                                   EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               Next
+                               f.Close()
+                               m.MenuItem407.PerformClick()
+                               f = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               Dim list = f.GridEX_ShowPerson.Controls.OfType(Of DataGridView)().Single()
+                               Dim col As Integer = list.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible).Index
+                               EmployeeScreenTests.ClickCell(list, col, 0)
+                               EmployeeScreenTests.ClickCell(list, col, 1)
+                               shown = f.txtPersonCode.Text & "|" & f.txtPersonID.Text & "|" & f.Label6.Text
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.txtOrbor.Focus()
+                               f.txtOrbor.Text = "OB2"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("E002|" & id & "|สมหญิง   ใจดี", shown)
+        Assert.Equal("E001 OB1,E002 OB2", EmployeeTests.Values("SELECT p.PersonCode + ' ' + a.OrborCode FROM PRT_Accident_SG a JOIN PNT_Person p ON p.PersonID = a.Personid ORDER BY p.PersonCode"))
+    End Sub
+
 End Class
