@@ -153,7 +153,7 @@ Partial Public Class frmaccident
 
     Private Sub FindPersonID(ByVal PersonID As String)
         ndr = ds.Tables("navigation_person").Select("PersonID='" & PersonID & "' ")
-        ' No match leaves txtPersonID and Label6 unchanged.
+        ' No match leaves the person boxes unchanged.
         If ndr.Length = 0 Then Exit Sub
 
         txtPersonID.Text = ndr(0).Item("PersonID")
