@@ -1159,13 +1159,19 @@ GO
 CREATE TABLE [dbo].[PNT_ChangeSalary] (
     [ChangeSalaryID] numeric(18, 0) IDENTITY (1, 1) NOT NULL,
     [ChangeDate] datetime NULL,
+    [ClassChange] nvarchar(255) NULL,
+    [Comment1] nvarchar(255) NULL,
+    [GradeChange] nvarchar(255) NULL,
     [JGNew] nvarchar(255) NULL,
     [JGOld] nvarchar(255) NULL,
     [NewSalary] float NULL,
     [OldSalary] float NULL,
     [PersonID] numeric(18,0) NULL,
     [Salaryid] numeric(18,0) NULL,
+    [SalaryStatus] int NULL,
     [Savedate] date NULL,
+    [TypeProcessNew] nvarchar(10) NULL,
+    [TypeProcessOld] nvarchar(255) NULL,
     CONSTRAINT [PK_PNT_ChangeSalary] PRIMARY KEY ([ChangeSalaryID])
 )
 GO
