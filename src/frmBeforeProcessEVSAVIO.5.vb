@@ -314,6 +314,10 @@ Partial Public Class frmBeforeProcessEVSAVIO
             MsgBox(Err.Description)
         End Try
     End Sub
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ExportExcel()
+    End Sub
+
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
             Dim ng As New frmGraph

@@ -42,6 +42,45 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Equal(income - deduct, CDbl(cells("สุทธิ")), 2)
     End Sub
 
+    ' Its "ส่งออก Excel" (from MenuItem289) writes the grid shown to a workbook: under the captions of the second
+    ' line a line per employee with his amounts, then the totals line.
+    <Fact>
+    Public Sub Export_writes_the_rows_of_the_grid_and_their_totals_to_a_workbook()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Dim cols = {"รหัสพนักงาน", "เงินเดือน", "ประกันสังคม", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"}
+        Dim lines As New List(Of String)
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       SeedEmployee("E001", 30000)
+                       SeedEmployee("E002", 20000)
+                       RunPayroll("2026", 1, "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem289.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.btnShow.PerformClick()
+                                   f.Button1.PerformClick()
+                               End Sub)
+                   End Sub)
+            Using wb As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx").Single())
+                Dim ws = wb.Worksheet(1)
+                Dim at = cols.Select(Function(c) ws.Row(2).CellsUsed().Single(Function(x) x.GetString() = c).Address.ColumnNumber)
+                For Each r In ws.RowsUsed().Skip(2)
+                    lines.Add(String.Join(" ", at.Select(Function(c) r.Cell(c).GetString().TrimStart("'"c))))
+                Next
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        End Try
+        Assert.Equal({"E001 30000 750 30000 920.83 29079.17", "E002 20000 750 20000 750 19250", "ยอดรวม 50000 1500 50000 1670.83 48329.17"}, lines)
+    End Sub
+
     ' แสดงกราฟ draws the amount columns the grid shows, not its hidden PersonID; in the compare mode
     ' (net pay of January against February, the salary lowered) the fall is drawn below the axis:
     ' below the bottom of January's bar.
