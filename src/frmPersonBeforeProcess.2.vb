@@ -69,7 +69,7 @@ Partial Public Class frmPersonBeforeProcess
             Next
             ' The totals must stay the last three columns, because the loop at the end styles
             ' Count-3 to Count-1.
-            Tb.Columns.Add(New DataColumn("TotalIncome", GetType(Double))) : Tb.Columns.Add(New DataColumn("Total expenses", GetType(Double))) : Tb.Columns.Add(New DataColumn("Net", GetType(Double)))
+            Tb.Columns.Add(New DataColumn("TotalIncome", GetType(Double))) : Tb.Columns.Add(New DataColumn("Totalexpenses", GetType(Double))) : Tb.Columns.Add(New DataColumn("Net", GetType(Double)))
             Try
                 ' If ds2 already holds an AllowExp table, Add throws and the grid binds to that
                 ' existing table instead of Tb.

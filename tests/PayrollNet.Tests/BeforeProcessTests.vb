@@ -216,4 +216,36 @@ Public Class BeforeProcessTests
                       "ข้อมูลรายได้/รายหัก  E002  สมชาย   ใจดี  ประจำปี 2026", "2026 01  500  500 -500", "ยอดรวม   500  500 -500"}, lines)
     End Sub
 
+    ' In English (Lang as the login's English choice sets it) tab 2 totals the per-period amounts as in Thai: its
+    ' workbook has the grid's line, E002's 777 other income less 500 other deduction, and the totals line.
+    <Fact>
+    Public Sub The_check_of_an_employee_in_English_totals_the_per_period_amounts()
+        Dim lines As New List(Of String)
+        Dim cols = {"Other income", "Other deduction", "TotalIncome", "Totalexpenses", "Net"}
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Lang = "E"
+                   Dim id = SeedEmployee("E002", 20000)
+                   SeedAmount(id, "01", "301", 777)
+                   SeedAmount(id, "01", "302", 500)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem290.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmPersonBeforeProcess)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.RadioButton2.Checked = True
+                               f.TabControl1.SelectedTab = f.Button2.Parent
+                               f.Button2.PerformClick()
+                               Dim file = IO.Directory.GetFiles(IO.Path.Combine(Application.StartupPath, "tmpExcel"), "TmpData*.xlsx").Single()
+                               Using wb As New ClosedXML.Excel.XLWorkbook(file)
+                                   Dim ws = wb.Worksheet(1)
+                                   Dim at = cols.Select(Function(c) ws.Row(2).CellsUsed().Single(Function(x) x.GetString() = c).Address.ColumnNumber)
+                                   lines.AddRange(ws.RowsUsed().Skip(2).Select(Function(r) r.Cell(1).GetString().TrimStart("'"c) & ": " & String.Join(" ", at.Select(Function(c) r.Cell(c).GetString()))))
+                               End Using
+                               IO.File.Delete(file)
+                           End Sub)
+               End Sub)
+        Assert.Equal({"2026: 777 500 777 500 277", "ยอดรวม: 777 500 777 500 277"}, lines)
+    End Sub
+
 End Class
