@@ -357,7 +357,7 @@ Partial Public Class frmDiskSSF
     ''' dsPersonID receives the period-aware person list. ds receives the month-only list from
     ''' GetPersonAll.
     ''' </summary>
-    Dim daPersonID As Mydata, dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn), dsPersonID As New DataSet
     Private Sub GetPersonAll()
         ' Same pattern as the grouping list: the first call finds no table yet, so the error is
         ' ignored. Later calls empty the table before it is refilled.

@@ -19,8 +19,8 @@ Partial Public Class frmDiskTax1
     ''' </summary>
     Dim daCmbGroup As Mydata
     Dim dsCmbGroup As DataSet
-    Dim daPersonID As Mydata
-    Dim dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn)
+    Dim dsPersonID As New DataSet
     ''' <summary>
     ''' GetFormatBank1 reads the format row whose FormatBankID equals this value, so it has to be
     ''' set before that method runs.
@@ -567,7 +567,7 @@ Partial Public Class frmDiskTax1
                   " from ( PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID ) INNER JOIN PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID" & _
                   " where " & ModulClass.WhereUser & ModulClass.WhereCompany & _
             "  and    PayMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c) & "' " & _
-           " and PayYear = '" & SqlText(cmbYear.Text) & "'  "
+           " and PayYear = '" & ccmYear.Value.Year & "'  "
         da.GetDataset(ds, ModulClass.sqlStr, "PersonPayment")
         ' Both combos share one table, so the from and to person lists always hold the same rows.
         cmbPerson1.SetDataBinding(ds, "PersonPayment")

@@ -23,6 +23,15 @@ Partial Public Class frmDiskTax1_TELRELOR
         txtTaxIDCom.Text = QueryTable("Select EntityID FROM PR_ConfigCompany where ID_Company = @c", "@c", CompanyID).Rows(0)("EntityID") & ""
     End Sub
 
+    ''' <summary>
+    ''' Fills the person range with the employees paid in the chosen month of ccmYear's year, as
+    ''' frmDiskTax1 does.
+    ''' </summary>
+    Private Sub cmbMonth_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.SelectedIndexChanged
+        cmbPerson1.DataSource = QueryTable("select Distinct PRT_Payment.PersonID, PersonCode, FNameT, LNameT from ( PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID ) INNER JOIN PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID where " & WhereUser & WhereCompany & " and PayMonth = @m and PayYear = @y", "@m", Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0"), "@y", Trim(ccmYear.Value.Year))
+        cmbPerson2.DataSource = cmbPerson1.DataSource
+    End Sub
+
 #Region "InsertTmpPayment"
     ''' <summary>
     ''' Adds each employee of the company with at least one PRT_Payment row matching Tmpsql to

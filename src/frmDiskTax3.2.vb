@@ -522,7 +522,7 @@ Partial Public Class frmDiskTax3
                   " from ( PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID ) INNER JOIN PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID" & _
                   " where " & ModulClass.WhereUser & ModulClass.WhereCompany & _
             "  and    PayMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0"c) & "' " & _
-           " and PayYear = '" & SqlText(cmbYear.Text) & "'  "
+           " and PayYear = '" & ccmYear.Value.Year & "'  "
         da.GetDataset(ds, ModulClass.sqlStr, "PersonPayment")
         ' Both combos share one table, so the from and to person lists always hold the same rows.
         cmbPerson1.SetDataBinding(ds, "PersonPayment")
@@ -530,8 +530,4 @@ Partial Public Class frmDiskTax3
     End Sub
 
     Dim CompanyTaxID, CompanySSFID, CompanyAccID As String
-
-    Private Function SqlText(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
 End Class

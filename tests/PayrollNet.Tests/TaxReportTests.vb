@@ -219,6 +219,29 @@ Public Class TaxReportTests
         Assert.True(tax > 0)
     End Sub
 
+    ' PND.1 disk file (MenuItem37) of the employee range (its option ticked, both pickers on E002
+    ' in the month's list): E002's lines alone (income codes 0 and 1).
+    <Fact>
+    Public Sub PND1_disk_file_of_an_employee_range_has_that_employees_lines_alone()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   lines = FileLines(Of frmDiskTax1)(Main.MenuItem37, Sub(f, dir)
+                                                                        f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.dtpPayDate.Value = New Date(2026, 1, 31)
+                                                                        f.rbDisk.Checked = True
+                                                                        f.rdiPersonCode.Checked = True
+                                                                        f.cmbPerson1.Controls.OfType(Of ComboBox)().Single().SelectedIndex = 1
+                                                                        f.cmbPerson2.Controls.OfType(Of ComboBox)().Single().SelectedIndex = 1
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "PND1.txt"
+                                                                        f.Button1.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        Assert.Equal({"3210987654321|0.00", "3210987654321|20000.00"}, lines.Select(Function(l) l.Split("|"c)(4) & "|" & l.Split("|"c)(17)))
+    End Sub
+
     ' PND.3 file (MenuItem41): E001 paid as a PND.3 payee, in month 01; ตกลง before a month is chosen
     ' stops at the program's message.
     <Fact>
