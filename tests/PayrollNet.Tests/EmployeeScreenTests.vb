@@ -345,7 +345,7 @@ Public Class EmployeeScreenTests
     End Sub
 
     ' A click of the mouse on a cell of the grid (row -1: the column's header).
-    Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+    Friend Shared Sub ClickCell(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
         Dim box = grid.GetCellDisplayRectangle(column, row, False)
         Dim e As New MouseEventArgs(MouseButtons.Left, 1, box.X + box.Width \ 2, box.Y + box.Height \ 2, 0)
         For Each name As String In {"OnMouseDown", "OnMouseUp", "OnClick", "OnMouseClick"}

@@ -217,4 +217,32 @@ Public Class EmployeeTests
         Assert.Equal("01,02", Values("SELECT BranchPFID FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY BranchPFID", id))
     End Sub
 
+    ' Job 1, fund shares (issue 61): after two clicks on the cell of share 01 (4 / 6), the second of which starts its edit,
+    ' a click on the new-row line and 02, 7, 8 typed there add a second share and leave 01 as it was.
+    <Fact>
+    Public Sub Fund_share_typed_after_a_click_on_another_share_is_added()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = AddEmployee("E001", "สมชาย")
+                   Dim f As frmPersonDetail = OpenPersonDetail(m)
+                   ClickToolbar(f.tlbMenubar, 1)
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   Application.DoEvents()
+                   f.Button5.PerformClick()
+                   LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "01", "EPay", 4, "CPay", 6)
+                   Dim grid As DataGridView = f.GridEX2.Controls.OfType(Of DataGridView)().First()
+                   grid.Focus()
+                   Dim branch = grid.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.DataPropertyName = "BranchPFID").Index
+                   Checked(Sub()
+                               For Each row In {0, 0, grid.NewRowIndex}
+                                   EmployeeScreenTests.ClickCell(grid, branch, row)
+                               Next
+                               LoanBonusTests.Press(grid, Keys.D0, Keys.D2, Keys.Tab, Keys.D7, Keys.Tab, Keys.D8, Keys.Down)
+                           End Sub)
+                   f.Close()
+               End Sub)
+        Assert.Equal("01 4 6,02 7 8", Values("SELECT BranchPFID + ' ' + CAST(CAST(EPay AS int) AS varchar(9)) + ' ' + CAST(CAST(CPay AS int) AS varchar(9)) FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY PFOverID", id))
+    End Sub
+
 End Class

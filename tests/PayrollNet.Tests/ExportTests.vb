@@ -95,6 +95,35 @@ Public Class ExportTests
         End Using
     End Sub
 
+    ' Menu MenuItem117 on a list sorted by two clicks on its header (E003 first, issue 61): a click on E003 and ">", then
+    ' on E001 and ">" choose those two, and the list keeps E002.
+    <Fact>
+    Public Sub Employees_chosen_from_a_sorted_list_leave_the_others_in_it()
+        Dim chosen As String = "", left As String = ""
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each code In {"E001", "E002", "E003"}
+                       Insert("TAP_DataTime", "PersonID", SeedEmployee(code, 30000))
+                   Next
+                   m.MenuItem117.Enabled = True
+                   m.MenuItem117.PerformClick()
+                   Application.DoEvents()
+                   Dim f As frmExportAllowExpEmp = m.MdiChildren.OfType(Of frmExportAllowExpEmp)().Single()
+                   Dim list As DataGridView = f.GridEX1.Controls.OfType(Of DataGridView)().First()
+                   Dim col = list.Columns("PersonCode").Index
+                   EmployeeScreenTests.ClickCell(list, col, -1)
+                   EmployeeScreenTests.ClickCell(list, col, -1)
+                   For Each pick In {"E003", "E001"}
+                       EmployeeScreenTests.ClickCell(list, col, list.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells(col).Value = pick).Index)
+                       f.Button4.PerformClick()
+                   Next
+                   chosen = String.Join(",", f.GridEX2.GetRows().Select(Function(r) r.Cells("PersonCode").Value))
+                   left = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(col).Value))
+                   f.Close()
+               End Sub)
+        Assert.Equal("E003,E001 | E002", chosen & " | " & left)
+    End Sub
+
     ' Menu MenuItem176 (frmExportPayment): search all employees, choose them all (>>), pick month,
     ' period and year and click Excel: a row per chosen employee with his salary and recurring pay,
     ' and the processed period's amounts each under its item's heading.

@@ -237,7 +237,7 @@ Namespace Janus.Windows.GridEX
                 ' UpdatingRecord before it is committed; a cancel keeps it uncommitted.
                 Dim row = If(cm Is Nothing OrElse cm.Count = 0 OrElse cm.Position < 0, Nothing, TryCast(cm.Current, DataRowView))
                 Dim added = row IsNot Nothing AndAlso row.IsNew
-                Dim updated = row IsNot Nothing AndAlso Not added AndAlso row.Row.HasVersion(DataRowVersion.Proposed)
+                Dim updated = row IsNot Nothing AndAlso Not added AndAlso Changed(row)
                 If added OrElse updated Then
                     Dim c As New CancelEventArgs
                     If added Then RaiseEvent AddingRecord(Me, c) Else RaiseEvent UpdatingRecord(Me, c)
@@ -563,6 +563,8 @@ Namespace Janus.Windows.GridEX
             Try
                 If sort Is Nothing OrElse _ownView Is Nothing Then
                     _ownView = If(sort Is Nothing, Nothing, New DataView(list.Table, list.RowFilter, list.Sort, list.RowStateFilter))
+                    ' (Mono's grid given a DataSource empties its DataMember before letting go of its list, so it kept the form's list: it lets go first.)
+                    _grid.DataSource = Nothing
                     _grid.DataSource = If(_ownView, _dataSource)
                     _grid.DataMember = If(_ownView Is Nothing, _dataMember, "")
                     If _ownView IsNot Nothing Then AddHandler Shown().CurrentChanged, AddressOf FollowGrid
@@ -705,7 +707,7 @@ Namespace Janus.Windows.GridEX
         Private Function LeavingRow() As Boolean
             If _grid.IsCurrentCellInEditMode AndAlso Not _grid.EndEdit() Then Return False
             Dim row = TryCast(_grid.CurrentRow.DataBoundItem, DataRowView)
-            If row Is Nothing OrElse Not row.IsNew AndAlso Not row.Row.HasVersion(DataRowVersion.Proposed) Then Return True
+            If row Is Nothing OrElse Not row.IsNew AndAlso Not Changed(row) Then Return True
             Dim added = row.IsNew
             If added AndAlso row.Row.Table.Columns.Cast(Of DataColumn)().All(Function(col) col.AutoIncrement OrElse Equals(row.Row(col), col.DefaultValue)) Then
                 row.CancelEdit()
@@ -721,6 +723,11 @@ Namespace Janus.Windows.GridEX
             Committed(added)
             Dim now = If(_grid.CurrentRow Is Nothing, Nothing, TryCast(_grid.CurrentRow.DataBoundItem, DataRowView))
             Return now IsNot Nothing AndAlso now.Row Is row.Row
+        End Function
+
+        ' As in Janus, a record counts as updated when a value of it was changed, not when its edit was only begun.
+        Private Shared Function Changed(row As DataRowView) As Boolean
+            Return row.Row.HasVersion(DataRowVersion.Proposed) AndAlso row.Row.Table.Columns.Cast(Of DataColumn)().Any(Function(c) Not Equals(row.Row(c, DataRowVersion.Proposed), row.Row(c, DataRowVersion.Current)))
         End Function
 
         ' As in Janus, RecordAdded or RecordUpdated follow a committed record.
