@@ -371,9 +371,11 @@ Partial Public Class frmPersonDetail
     End Sub
 
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
-        ' The row is removed from the grid first, so it is marked Deleted before the push runs.
+        ' The row is removed from the grid first, so it is marked Deleted before the push runs. The reload
+        ' then drops it, or the adapter's next update would send its delete again and fail.
         setGridEx.DeleteRow(Me.GridEX2)
         UpdateDataPF1()
+        GetDataPF()
     End Sub
 
     Private Sub GridEX2_DeletingRecords(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.DeletingRecords

@@ -121,6 +121,7 @@ Partial Public Class frmPersonDetailOut
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         App.setGridEx.DeleteRow(GridEX2)
         UpdateDataPF1()
+        GetDataPF()
     End Sub
 
     Private Sub GridEX2_DeletingRecords(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.DeletingRecords

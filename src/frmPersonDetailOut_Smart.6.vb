@@ -131,6 +131,7 @@ Partial Public Class frmPersonDetailOut_Smart
     Private Sub Button10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button10.Click
         App.setGridEx.DeleteRow(GridEX2)
         Call UpdateDataPF1()
+        Call GetDataPF()
     End Sub
 
     Private Sub GridEX2_DeletingRecords(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.DeletingRecords

@@ -179,9 +179,10 @@ Public Class EmployeeTests
 
     ' Job 1, fund shares typed into the grid's new-row line (issue 38): after two rows typed (each ended by Down), a click on
     ' the new-row line and away from it leaves no row, and a third row typed is saved too: exactly the three rows. The user
-    ' then clicks the last and ลบ: it is deleted, and "..." shows the two left (a click on a button takes the focus from the grid).
+    ' then clicks the last and ลบ: it is deleted, a share typed next is saved (issue 61), and "..." shows the three (a click on a
+    ' button takes the focus from the grid).
     <Fact>
-    Public Sub Fund_shares_typed_around_a_new_row_line_left_blank_are_saved_once_each_and_one_deleted()
+    Public Sub Fund_shares_typed_around_a_new_row_line_left_blank_are_saved_once_each_and_one_deleted_and_one_added_after()
         Dim typed As String = "", shown As String = ""
         Dim id As Integer
         Ui.Run(Sub()
@@ -204,17 +205,20 @@ Public Class EmployeeTests
                    grid.Focus()
                    grid.CurrentCell = grid.Rows(2).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
                    Application.DoEvents()
-                   For Each b In {f.Button10, f.Button5}
-                       b.Focus()
-                       b.PerformClick()
-                   Next
+                   f.Button10.Focus()
+                   f.Button10.PerformClick()
+                   grid.Focus()
+                   grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "BranchPFID")
+                   Checked(Sub() LoanBonusTests.Press(grid, Keys.D0, Keys.D4, Keys.Tab, Keys.D1, Keys.Tab, Keys.D2, Keys.Down))
+                   f.Button5.Focus()
+                   f.Button5.PerformClick()
                    Application.DoEvents()
                    shown = String.Join(" ", f.GridEX2.GetRows().Select(Function(r) r.Cells("BranchPFID").Value & ""))
                    f.Close()
                End Sub)
         Assert.Equal(String.Join(",", {id & " 01 4 6", id & " 02 3 5", id & " 03 2 1"}), typed)
-        Assert.Equal("01 02", shown)
-        Assert.Equal("01,02", Values("SELECT BranchPFID FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY BranchPFID", id))
+        Assert.Equal("01 02 04", shown)
+        Assert.Equal("01,02,04", Values("SELECT BranchPFID FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY BranchPFID", id))
     End Sub
 
     ' Job 1, fund shares (issue 61): after two clicks on the cell of share 01 (4 / 6), the second of which starts its edit,
