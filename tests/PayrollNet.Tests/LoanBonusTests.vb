@@ -695,46 +695,19 @@ Public Class LoanBonusTests
         Assert.Equal({"'2021'", "'2022'", "'2023'", "'2024'", "'2025'"}, heads.ToArray())
     End Sub
 
-    ' Job 24, approval (MenuItem417). An employee at level S1 (start in January, round 2) whose 2026 check says
-    ' "if this year B or BA or A" and whose 2026 grade is B: แสดง proposes S2 and 22,000 (110 %), บันทึก stores the
-    ' approval.
+    ' Job 24, approval (MenuItem417). E001 and E002 at level S1 (start in January, round 2) whose 2026 check says
+    ' "if this year B or BA or A" and whose 2026 grade is B: แสดง proposes S2 and 22,000 (110 %); E001's row ticked,
+    ' บันทึก stores both approvals and writes E001's salary history (20,000 to 22,000, the two dates, the note), none
+    ' for E002.
     <Fact>
-    Public Sub Promotion_approval_proposes_the_next_level_and_is_saved()
+    Public Sub Promotion_approval_proposes_the_next_level_is_saved_and_a_ticked_row_writes_its_salary_history()
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
                    Insert("PNM_Level", "LevelCode", "S2", "LevelE", "S2", "LevelT", "S2")
-                   id = SeedEmployee("E001", 20000)
-                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level WHERE LevelE = 'S1')")
-                   Insert("PRT_Gradekubota", "PersonID", id, "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
-                   Insert("PRT_EvaCheck", "EvaYear", "2026", "NumberEva", 1, "PersonID", id, "LevelName", "S1", "CompanyID", 1, "Group_", "F",
-                          "ForPromotion", "Consider level up at Feb-2026 , if this year B or BA or A")
-                   Checked(Sub()
-                               m.MenuItem417.PerformClick()
-                               Application.DoEvents()
-                               Dim f As frmApprovePromotion = m.MdiChildren.OfType(Of frmApprovePromotion)().Single()
-                               f.cmbYear.Text = "2026"
-                               f.ComboBox1.SelectedIndex = 1
-                               f.btnShow.PerformClick()
-                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
-                               f.Close()
-                           End Sub)
-               End Sub)
-        Dim a As DataRow = Query("SELECT * FROM PRT_EvaApprove WHERE PersonID = @p", "@p", id).Rows(0)
-        Assert.Equal({"S2", "22000", "2"}, {a("LevelNewName") & "", a("NewSalaryRound") & "", a("NumberEva") & ""})
-    End Sub
-
-    ' Job 24, approval (MenuItem417) of E001 and E002 as above, E001's row ticked: บันทึก writes E001's salary
-    ' history (20,000 to 22,000, the two dates, the note) and saves both approvals; E002 gets no history.
-    <Fact>
-    Public Sub Promotion_approval_of_a_ticked_row_writes_its_salary_history()
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
-                   Insert("PNM_Level", "LevelCode", "S2", "LevelE", "S2", "LevelT", "S2")
                    For Each code In {"E001", "E002"}
-                       Dim id As Integer = SeedEmployee(code, 20000)
+                       id = SeedEmployee(code, 20000)
                        Insert("PRT_Gradekubota", "PersonID", id, "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
                        Insert("PRT_EvaCheck", "EvaYear", "2026", "NumberEva", 1, "PersonID", id, "LevelName", "S1", "CompanyID", 1, "Group_", "F",
                               "ForPromotion", "Consider level up at Feb-2026 , if this year B or BA or A")
@@ -756,10 +729,12 @@ Public Class LoanBonusTests
                                f.Close()
                            End Sub)
                End Sub)
+        Dim a As DataRow = Query("SELECT * FROM PRT_EvaApprove WHERE PersonID = @p", "@p", id).Rows(0)
+        Assert.Equal({"S2", "22000", "2"}, {a("LevelNewName") & "", a("NewSalaryRound") & "", a("NumberEva") & ""})
+        Assert.Equal("2", EmployeeTests.Values("SELECT COUNT(*) FROM PRT_EvaApprove"))
         Dim t As DataTable = Query("SELECT PersonCode, OldSalary, NewSalary, ChangeDate, Savedate, Comment1 FROM PNT_ChangeSalary c JOIN PNT_Person p ON p.PersonID = c.PersonID")
         Assert.Equal({"E001", "20000", "22000", "2026-02-01", "2026-01-20", "* ปรับเงินเดือพนักงาน จากการการประเมินประจำปี 2026 ครั้งที่ 2"},
                      t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("yyyy-MM-dd"), v.ToString()))).ToArray())
-        Assert.Equal("2", EmployeeTests.Values("SELECT COUNT(*) FROM PRT_EvaApprove"))
     End Sub
 
     ' Job 33, a deposit looked up: deposits of 2,000 for E002, then 3,000 and 5,000 for E001 entered
