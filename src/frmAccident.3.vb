@@ -323,7 +323,7 @@ Partial Public Class frmaccident
 
     ''' <summary>
     ''' Binds the entry controls to the current PersonAccident row, in the columns Data_SaveEdit
-    ''' writes, and the instalment grid to Accidentdetail.
+    ''' writes (the amounts by the Value it reads), and the instalment grid to Accidentdetail.
     ''' </summary>
     Private Sub SetDataBindings()
         For Each ctrl As Control In New Control() {ccbAccident, ccbSavedate, txtOrbor, txtCarcode, lblRemark, A, B, C, D, E, F, L}
@@ -334,13 +334,13 @@ Partial Public Class frmaccident
         txtOrbor.DataBindings.Add("text", ds, "PersonAccident.OrborCode")
         txtCarcode.DataBindings.Add("text", ds, "PersonAccident.CarCode")
         lblRemark.DataBindings.Add("text", ds, "PersonAccident.Remark")
-        A.DataBindings.Add("text", ds, "PersonAccident.Repair")
-        B.DataBindings.Add("text", ds, "PersonAccident.glass")
-        C.DataBindings.Add("text", ds, "PersonAccident.spares")
-        D.DataBindings.Add("text", ds, "PersonAccident.Other")
-        E.DataBindings.Add("text", ds, "PersonAccident.TotalCostAccident")
-        F.DataBindings.Add("text", ds, "PersonAccident.Employer")
-        L.DataBindings.Add("text", ds, "PersonAccident.debtpaycash")
+        A.DataBindings.Add("Value", ds, "PersonAccident.Repair")
+        B.DataBindings.Add("Value", ds, "PersonAccident.glass")
+        C.DataBindings.Add("Value", ds, "PersonAccident.spares")
+        D.DataBindings.Add("Value", ds, "PersonAccident.Other")
+        E.DataBindings.Add("Value", ds, "PersonAccident.TotalCostAccident")
+        F.DataBindings.Add("Value", ds, "PersonAccident.Employer")
+        L.DataBindings.Add("Value", ds, "PersonAccident.debtpaycash")
         GridEX1.SetDataBinding(ds, "Accidentdetail")
     End Sub
 

@@ -93,8 +93,8 @@ Public Class DataEntryTests
         Assert.Equal(New Date(2026, 4, 1), CDate(d(0)("Datepayment")))
     End Sub
 
-    ' Accident picked from the list: with accidents of E001 and E002 recorded, E002 clicked in the list after E001
-    ' shows E002 in the person boxes; แก้ไข, a new orbor code and บันทึก change E002's accident only.
+    ' Accident picked from the list: with accidents of E001 (repair 3,000) and E002 (2,000) recorded, E002 clicked in
+    ' the list after E001 shows E002 in the person boxes; แก้ไข, a new orbor code and บันทึก change E002's orbor code only.
     <Fact>
     Public Sub Accident_picked_from_the_list_is_edited()
         Dim shown As String = "", id As Integer
@@ -111,7 +111,7 @@ Public Class DataEntryTests
                                    EnterCode(f.txtPersonCode, code)
                                    f.txtOrbor.Text = "OB1"
                                    f.txtCarcode.Text = "1กข 1234"
-                                   f.A.Value = 3000
+                                   f.A.Value = If(code = "E001", 3000, 2000)
                                    f.Button3.PerformClick()
                                    EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                Next
@@ -131,7 +131,7 @@ Public Class DataEntryTests
                            End Sub)
                End Sub)
         Assert.Equal("E002|" & id & "|สมหญิง   ใจดี", shown)
-        Assert.Equal("E001 OB1,E002 OB2", EmployeeTests.Values("SELECT p.PersonCode + ' ' + a.OrborCode FROM PRT_Accident_SG a JOIN PNT_Person p ON p.PersonID = a.Personid ORDER BY p.PersonCode"))
+        Assert.Equal("E001 OB1 3000,E002 OB2 2000", EmployeeTests.Values("SELECT p.PersonCode + ' ' + a.OrborCode + ' ' + CAST(CAST(a.Repair AS int) AS varchar(9)) FROM PRT_Accident_SG a JOIN PNT_Person p ON p.PersonID = a.Personid ORDER BY p.PersonCode"))
     End Sub
 
 End Class
