@@ -179,8 +179,8 @@ Public Class EmployeeTests
 
     ' Job 1, fund shares typed into the grid's new-row line (issue 38): after two rows typed (each ended by Down), a click on
     ' the new-row line and away from it leaves no row, and a third row typed is saved too: exactly the three rows. The user
-    ' then clicks the last and ลบ: it is deleted, a share typed next is saved (issue 61), and "..." shows the three (a click on a
-    ' button takes the focus from the grid).
+    ' then clicks the last, its cell in edit, and ลบ with the mouse: ลบ has the focus, the share is deleted, a share typed next is
+    ' saved (issue 61), and "..." shows the three (a click on a button takes the focus from the grid).
     <Fact>
     Public Sub Fund_shares_typed_around_a_new_row_line_left_blank_are_saved_once_each_and_one_deleted_and_one_added_after()
         Dim typed As String = "", shown As String = ""
@@ -204,9 +204,12 @@ Public Class EmployeeTests
                    typed = String.Join(",", Query("SELECT * FROM PRT_PFOvr ORDER BY BranchPFID").Rows.Cast(Of DataRow)().Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
                    grid.Focus()
                    grid.CurrentCell = grid.Rows(2).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+                   grid.BeginEdit(True)
                    Application.DoEvents()
-                   f.Button10.Focus()
-                   f.Button10.PerformClick()
+                   For Each wm As Integer In {&H201, &H202}
+                       GetType(Control).GetMethod("WndProc", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.Button10, {Message.Create(f.Button10.Handle, wm, New IntPtr(If(wm = &H201, 1, 0)), New IntPtr(5 << 16 Or 5))})
+                   Next
+                   Assert.True(f.Button10.Focused, "ลบ clicked has no focus")
                    grid.Focus()
                    grid.CurrentCell = grid.Rows(grid.NewRowIndex).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "BranchPFID")
                    Checked(Sub() LoanBonusTests.Press(grid, Keys.D0, Keys.D4, Keys.Tab, Keys.D1, Keys.Tab, Keys.D2, Keys.Down))

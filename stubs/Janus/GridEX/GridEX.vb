@@ -83,8 +83,11 @@ Namespace Janus.Windows.GridEX
                 If m.Msg = &H100 AndAlso (CInt(m.WParam) = Keys.Enter OrElse CInt(m.WParam) = Keys.Tab) AndAlso IsCurrentCellInEditMode Then Return ProcessDataGridViewKey(New KeyEventArgs(CType(CInt(m.WParam), Keys) Or ModifierKeys))
                 Return MyBase.ProcessKeyPreview(m)
             End Function
-            ' As in Janus, the user leaving the grid (for a button) leaves its row too.
+            ' As in Janus, the user leaving the grid (for a button) leaves its row too. Mono's grid drops its cell's editor here
+            ' while that still has the focus, which leaves the form with none and the control gone to without it: as in Windows,
+            ' that control (the form's active one by now) takes the focus first.
             Protected Overrides Sub OnLeave(e As EventArgs)
+                If EditingControl IsNot Nothing AndAlso EditingControl.ContainsFocus Then GetContainerControl().ActiveControl.Focus()
                 MyBase.OnLeave(e)
                 If CurrentCell IsNot Nothing Then RowLeaving()
             End Sub
