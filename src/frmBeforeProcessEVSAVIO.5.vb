@@ -329,7 +329,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                 dv = New DataView(dscom.Tables("Export"))
             End If
             ng.dt = dv
-            ng.caseG = "รหัสพนักงาน - ชื่อสกุล"
+            ng.caseG = If(Lang = "E", "Personcode - Name Surname", "รหัสพนักงาน - ชื่อสกุล")
             ng.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False
             If ng.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False Then
                 ng.Chart1.ChartAreas(0).AxisX.MajorGrid.Enabled = False

@@ -333,7 +333,7 @@ Partial Public Class frmPersonBeforeProcess
             ' Charts the Export table of ds. Button4 charts the AllowExp table of ds2 instead.
             Dim Dview As New DataView(ds.Tables("Export"))
             fg.dt = Dview
-            fg.caseG = "ปี/เดือน/งวด"
+            fg.caseG = If(Lang = "E", "Year/month/Period", "ปี/เดือน/งวด")
             fg.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False
             If fg.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False Then
                 fg.Chart1.ChartAreas(0).AxisX.MajorGrid.Enabled = False
@@ -355,7 +355,7 @@ Partial Public Class frmPersonBeforeProcess
             Dim fg As New frmGraph
             Dim Dview As New DataView(ds2.Tables("AllowExp"))
             fg.dt = Dview
-            fg.caseG = "ปี/เดือน/งวด"
+            fg.caseG = If(Lang = "E", "Year/month/Period", "ปี/เดือน/งวด")
             fg.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False
             If fg.Chart1.ChartAreas(0).Area3DStyle.Enable3D = False Then
                 fg.Chart1.ChartAreas(0).AxisX.MajorGrid.Enabled = False

@@ -129,6 +129,35 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.True(fall.Min() >= january.Max(), "fall at " & fall.Min() & ", January's bar ends at " & january.Max())
     End Sub
 
+    ' In English (Lang as the login's English choice sets it) แสดงกราฟ labels each bar with the employee's code
+    ' and name, as in Thai.
+    <Fact>
+    Public Sub Graph_in_English_labels_each_bar_with_the_employee()
+        Dim labels As String() = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Lang = "E"
+                   SeedEmployee("E001", 30000)
+                   SeedEmployee("E002", 20000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.btnShow.PerformClick()
+                               WhenShown(Of frmGraph)(Sub(g)
+                                                          labels = g.Chart1.Series(0).Points.Select(Function(p) p.Key).ToArray()
+                                                          g.Close()
+                                                      End Sub)
+                               f.Button2.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Equal({"E001 Somchai   Jaidee", "E002 Somchai   Jaidee"}, labels)
+    End Sub
+
     ' A period's grid scrolled to its right-hand columns with its scroll bar, then the compare option and
     ' the comparison: the grid draws, its compare columns from the first, with their values.
     <Fact>

@@ -217,10 +217,12 @@ Public Class BeforeProcessTests
     End Sub
 
     ' In English (Lang as the login's English choice sets it) tab 2 totals the per-period amounts as in Thai: its
-    ' workbook has the grid's line, E002's 777 other income less 500 other deduction, and the totals line.
+    ' workbook has the grid's line, E002's 777 other income less 500 other deduction, and the totals line. Each
+    ' tab's graph labels its bar with the period.
     <Fact>
     Public Sub The_check_of_an_employee_in_English_totals_the_per_period_amounts()
         Dim lines As New List(Of String)
+        Dim labels As New List(Of String)
         Dim cols = {"Other income", "Other deduction", "TotalIncome", "Totalexpenses", "Net"}
         Ui.Run(Sub()
                    StartBehindLicence(1)
@@ -228,6 +230,7 @@ Public Class BeforeProcessTests
                    Dim id = SeedEmployee("E002", 20000)
                    SeedAmount(id, "01", "301", 777)
                    SeedAmount(id, "01", "302", 500)
+                   RunPayroll("2026", 1, "01")
                    Checked(Sub()
                                DirectCast(FMain, frmMainCyber).MenuItem290.PerformClick()
                                Application.DoEvents()
@@ -243,9 +246,18 @@ Public Class BeforeProcessTests
                                    lines.AddRange(ws.RowsUsed().Skip(2).Select(Function(r) r.Cell(1).GetString().TrimStart("'"c) & ": " & String.Join(" ", at.Select(Function(c) r.Cell(c).GetString()))))
                                End Using
                                IO.File.Delete(file)
+                               For Each b In {f.Button3, f.Button4}
+                                   f.TabControl1.SelectedTab = b.Parent
+                                   WhenShown(Of frmGraph)(Sub(g)
+                                                              labels.Add(String.Join(",", g.Chart1.Series(0).Points.Select(Function(p) p.Key)))
+                                                              g.Close()
+                                                          End Sub)
+                                   b.PerformClick()
+                               Next
                            End Sub)
                End Sub)
         Assert.Equal({"2026: 777 500 777 500 277", "ยอดรวม: 777 500 777 500 277"}, lines)
+        Assert.Equal({"2026/01/01", "2026/01/01"}, labels)
     End Sub
 
 End Class
