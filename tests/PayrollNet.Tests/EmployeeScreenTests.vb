@@ -315,6 +315,37 @@ Public Class EmployeeScreenTests
         Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
     End Sub
 
+    ' Job 2 (Eco PR1_2: frmPersonDetailOut, customer Workplaze), fund shares over several funds (tab 2, Button5):
+    ' two fund rows of 4 / 6 and 3 / 5 typed in are saved to the employee, and ปิด (Button6) totals them (issue 67).
+    <Fact>
+    Public Sub Eco_resigned_staff_fund_shares_typed_are_saved_to_the_employee()
+        Dim rates As String = ""
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainEco = StartBehindLicence(2)
+                       ChkCust = "Workplaze"
+                       id = PayrollData.SeedEmployee("E001", 15000, True)
+                       m.PR1_2.PerformClick()
+                       Application.DoEvents()
+                       Dim f As frmPersonDetailOut = m.MdiChildren.OfType(Of frmPersonDetailOut)().Single()
+                       EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                       f.TabControl1.SelectedTab = f.TabPage2
+                       Application.DoEvents()
+                       f.Button5.PerformClick()
+                       LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "01", "EPay", 4, "CPay", 6)
+                       LoanBonusTests.TypeRow(f.GridEX2, "BranchPFID", "02", "EPay", 3, "CPay", 5)
+                       f.Button6.PerformClick()
+                       rates = f.txtPF_ERate.Text & " " & f.txtPF_CRate.Text
+                       f.Close()
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.Equal("07.00 11.00", rates)
+        Assert.Equal(id & " 01 4 6," & id & " 02 3 5", EmployeeTests.Values("SELECT CAST(CAST(PersonID AS int) AS varchar(9)) + ' ' + BranchPFID + ' ' + CAST(CAST(EPay AS int) AS varchar(9)) + ' ' + CAST(CAST(CPay AS int) AS varchar(9)) FROM PRT_PFOvr ORDER BY BranchPFID"))
+    End Sub
+
     ' Job 2 (Cyber MenuItem132) on a list sorted by clicks on its header "พนักงาน" (twice: E004 above E003):
     ' the salary saved after a click on E004, แก้ไข and บันทึก goes to E004 (issue 57).
     <Fact>
