@@ -12,6 +12,7 @@ Public Class FrmGroupReport
     Friend WithEvents btnSave As New Button
     Friend WithEvents btnClose As New Button
     Private dtGroup As DataTable
+    Private bsGroup As New BindingSource
 
     Public Sub New()
         Text = "กลุ่มรายงาน"
@@ -39,21 +40,29 @@ Public Class FrmGroupReport
         Next
         lblCodes.Text = codes
         dtGroup = QueryTable("SELECT ID_GroupReport, Group1, Group2, Group3 FROM PRM_GroupReport WHERE ID_Company = @company ORDER BY ID_GroupReport", "@company", CompanyID)
-        GridGroup.DataSource = dtGroup
+        bsGroup.DataSource = dtGroup
+        GridGroup.DataSource = bsGroup
         If dtGroup IsNot Nothing Then
             GridGroup.Columns("ID_GroupReport").Visible = False
             dtGroup.Rows.Add()
         End If
     End Sub
 
+    ' While the grid writes a typed value, the list's events are held: in a list sorted by a header click the row moves, and Mono's
+    ' grid, told of the move before its edit has ended, wrote the value again into each row sliding under the line.
+    Private Sub GridGroup_CellValidated(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GridGroup.CellValidated
+        bsGroup.RaiseListChangedEvents = False
+    End Sub
+
     Private Sub GridGroup_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GridGroup.CellEndEdit
-        If e.RowIndex = GridGroup.RowCount - 1 AndAlso GridGroup(e.ColumnIndex, e.RowIndex).Value & "" <> "" Then dtGroup.Rows.Add()
+        bsGroup.RaiseListChangedEvents = True
+        If dtGroup.Select("Group1 IS NULL AND Group2 IS NULL AND Group3 IS NULL").Length = 0 Then dtGroup.Rows.Add()
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSave.Click
         GridGroup.EndEdit()
         If dtGroup Is Nothing Then Exit Sub
-        BindingContext(dtGroup).EndCurrentEdit()
+        bsGroup.EndEdit()
         Try
             For Each r As DataRow In dtGroup.Rows
                 If r.RowState <> DataRowState.Deleted AndAlso r("Group1") & r("Group2") & r("Group3") & "" = "" Then Continue For

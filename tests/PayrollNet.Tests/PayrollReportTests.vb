@@ -51,7 +51,7 @@ Public Class PayrollReportTests
                         Sub(f)
                             WhenShown(Of FrmGroupReport)(
                                 Sub(g)
-                                    CType(g.GridGroup.DataSource, DataTable).Rows.Add(Nothing, group, "", "")
+                                    CType(CType(g.GridGroup.DataSource, BindingSource).DataSource, DataTable).Rows.Add(Nothing, group, "", "")
                                     g.btnSave.PerformClick()
                                     g.Close()
                                 End Sub)
@@ -100,8 +100,9 @@ Public Class PayrollReportTests
 
     ' Job 65: the bank transfer report (MenuItem32, เอกสารนำส่งธนาคาร). The user types a grouping by company (8) into the last (blank)
     ' line of the screen's grouping dialog (Button3, FrmGroupReport), ends it with Enter and saves (บันทึก), then reopens the dialog
-    ' for a second and a third grouping: the three are saved, no blank row, and ภาพก่อนพิมพ์ runs ReportToBank.rpt with the first
-    ' on the employee's pay.
+    ' for a second and a third grouping, typed into the blank line with the list sorted by a click on the Group1 header (the second
+    ' ascending, the third descending; issue 69): the three are saved, each alone, no blank row, and ภาพก่อนพิมพ์ runs
+    ' ReportToBank.rpt with the first on the employee's pay.
     <Fact>
     Public Sub Bank_transfer_report_runs_with_the_grouping_typed_in_the_dialog()
         Dim rows As DataTable = Nothing, file As String = Nothing
@@ -110,11 +111,15 @@ Public Class PayrollReportTests
                    Checked(Sub()
                                WhenShown(Of FrmReportPayroll)(
                                    Sub(f)
-                                       For Each group As String In {"8", "7", "9"}
+                                       For Each clicks As Integer In {0, 1, 2}
+                                           Dim group As String = {"8", "7", "9"}(clicks)
                                            WhenShown(Of FrmGroupReport)(
                                                Sub(g)
+                                                   For i As Integer = 1 To clicks
+                                                       EmployeeScreenTests.ClickCell(g.GridGroup, g.GridGroup.Columns("Group1").Index, -1)
+                                                   Next
                                                    g.GridGroup.Focus()
-                                                   g.GridGroup.CurrentCell = g.GridGroup.Rows(g.GridGroup.RowCount - 1).Cells("Group1")
+                                                   g.GridGroup.CurrentCell = g.GridGroup.Rows.Cast(Of DataGridViewRow)().Single(Function(r) r.Cells("Group1").Value & "" = "").Cells("Group1")
                                                    g.GridGroup.BeginEdit(True)
                                                    g.GridGroup.EditingControl.Text = group
                                                    GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g.GridGroup, New Object() {Keys.Enter})
