@@ -21,39 +21,52 @@ Public Class DataEntryTests
         Application.DoEvents()
     End Sub
 
-    ' Regular income adjustment: a new monthly amount of a fixed income for period 1 is kept in the
-    ' history with the unit names of the person, and becomes the person's fixed amount.
+    ' Regular income adjustment: new monthly amounts of a fixed income for period 1 (1,000, then 1,500 and
+    ' 2,000) are kept in the history with the unit names of the person, each becomes the person's fixed
+    ' amount; the second change clicked in the history and deleted (ลบ, Yes to both questions) goes alone,
+    ' and its old amount (1,000) is the fixed amount again.
     <Fact>
     Public Sub Income_adjustment_saves_the_history_and_the_fixed_amount()
         Dim id As Integer, unitLine As String = ""
         Ui.Run(Sub()
-                   StartBehindLicence(1)
+                   Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 20000)
                    InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A30", "IncomeCode", "A30", "IncomeType", "A",
                                  "IncomeNameT", "ค่าตำแหน่ง", "IncomeNameE", "Position pay", "IncomeShow", 1, "IncomeTypeNum", 1,
                                  "IncomeFix", 1, "IncomeCodeFix", "1")
                    Checked(Sub()
-                               DirectCast(FMain, frmMainCyber).MenuItem120.PerformClick()
-                               Dim f As frmChangeAllw = FMain.MdiChildren.OfType(Of frmChangeAllw)().Single()
+                               m.MenuItem120.PerformClick()
+                               Dim f As frmChangeAllw = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
-                               EnterCode(f.txtPersonCode, "E001")
-                               unitLine = f.lblPersonData.Text
-                               Pick(f.cmbDetailName, 0)
-                               f.txtAllwNew.Text = "1500"
-                               f.chkP1.Checked = True
-                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               For Each amount In {"1000", "1500", "2000"}
+                                   EnterCode(f.txtPersonCode, "E001")
+                                   unitLine = f.lblPersonData.Text
+                                   Pick(f.cmbDetailName, 0)
+                                   f.txtAllwNew.Text = amount
+                                   f.chkP1.Checked = True
+                                   EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               Next
+                               f.Close()
+                               m.MenuItem120.PerformClick()
+                               f = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
+                               Dim history = f.GridEX1.Controls.OfType(Of DataGridView)().Single()
+                               Application.DoEvents()
+                               EmployeeScreenTests.ClickCell(history, history.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible).Index, 1)
+                               Ui.Answer = DialogResult.Yes
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 2)
+                               Ui.Answer = DialogResult.OK
                                f.Close()
                            End Sub)
                End Sub)
         Assert.StartsWith(LabelT(0) & " ส่วนกลาง,", unitLine)
         Assert.EndsWith(", ตำแหน่ง พนักงาน", unitLine)
-        Dim h As DataRow = Query("SELECT * FROM PRT_HistoryAllwance WHERE PersonID = @id", "@id", id).Rows.Cast(Of DataRow)().Single()
-        Assert.Equal("A30", h("IncomeAuto"))
-        Assert.Equal(1500.0, CDbl(h("AmountAllw")))
-        Assert.Equal("ส่วนกลาง", h("BCmb1NameT"))
+        Dim h = Query("SELECT * FROM PRT_HistoryAllwance WHERE PersonID = @id ORDER BY HistoryAllwID", "@id", id).Rows.Cast(Of DataRow)().ToList()
+        Assert.Equal({1000.0, 2000.0}, h.Select(Function(r) CDbl(r("AmountAllw"))).ToArray())
+        Assert.Equal("A30", h(0)("IncomeAuto"))
+        Assert.Equal("ส่วนกลาง", h(0)("BCmb1NameT"))
         Dim fix As DataRow = Query("SELECT * FROM PRT_AmountFix WHERE PersonID = @id", "@id", id).Rows.Cast(Of DataRow)().Single()
         Assert.Equal("A30", fix("IncomeAuto"))
-        Assert.Equal(1500.0, CDbl(fix("AmountMoney")))
+        Assert.Equal(1000.0, CDbl(fix("AmountMoney")))
         Assert.True(CBool(fix("Period1")))
     End Sub
 

@@ -23,6 +23,7 @@ Namespace Janus.Windows.GridEX
         Private ReadOnly _ownContext As New BindingContext
         Private ReadOnly _root As New GridEXTable
         Private ReadOnly _formatted As New Dictionary(Of Integer, GridEXRow)
+        Private _loaded As IBindingList
         Private _validated As String
         Private _sorted As Boolean
         Private _ownView As DataView
@@ -45,8 +46,8 @@ Namespace Janus.Windows.GridEX
         Private _lineFont As Font
         Private ReadOnly _totals As New TotalBar With {.Dock = DockStyle.Bottom, .Height = 20, .Visible = False}
 
-        ' The DataGridView underneath; clears the per-paint row formatting before each paint, and asks
-        ' RowLeaving before the current row changes (Mono's grid raises no RowValidating then).
+        ' The DataGridView underneath; redraws the total bar with each paint, and asks RowLeaving before
+        ' the current row changes (Mono's grid raises no RowValidating then).
         Private Class GridView
             Inherits DataGridView
             Friend Painting As Action
@@ -135,10 +136,7 @@ Namespace Janus.Windows.GridEX
             _grid.MultiSelect = False
             _grid.RowHeadersWidth = 22
             _grid.BackgroundColor = SystemColors.Window
-            _grid.Painting = Sub()
-                                 _formatted.Clear()
-                                 If _totals.Visible Then _totals.Invalidate()
-                             End Sub
+            _grid.Painting = Sub() If _totals.Visible Then _totals.Invalidate()
             _grid.RowLeaving = AddressOf LeavingRow
             _totals.Owner = Me
             _grid.Owner = Me
@@ -204,6 +202,7 @@ Namespace Janus.Windows.GridEX
                 _grid.DataMember = _dataMember
                 ApplySort()
             End If
+            Loading()
             Rebound()
         End Sub
 
@@ -230,6 +229,7 @@ Namespace Janus.Windows.GridEX
             cm.CancelCurrentEdit()
             cm.Refresh()
             If Shown() IsNot cm Then Shown().Refresh()
+            _formatted.Clear()
         End Sub
 
         Public Function UpdateData() As Boolean
@@ -496,6 +496,7 @@ Namespace Janus.Windows.GridEX
         Public ReadOnly Property DropDowns As New GridEXDropDownCollection
 
         Private Sub ColumnsChanged() Implements IColumnOwner.ColumnsChanged
+            _formatted.Clear()
             _grid.Columns.Clear()
             For Each c In _root.Columns.List
                 c.ViewColumn = Nothing
@@ -573,6 +574,7 @@ Namespace Janus.Windows.GridEX
                     If _ownView IsNot Nothing Then AddHandler Shown().CurrentChanged, AddressOf FollowGrid
                     RemoveHandler cm.PositionChanged, AddressOf FollowList
                     AddHandler cm.PositionChanged, AddressOf FollowList
+                    Loading()
                 End If
                 If sort IsNot Nothing Then sort()
             Finally
@@ -619,6 +621,19 @@ Namespace Janus.Windows.GridEX
         Public Event InitCustomEdit As EventHandler(Of InitCustomEditEventArgs)
         Public Event EndCustomEdit As EventHandler(Of EndCustomEditEventArgs)
         Public Event ExpandingRow As EventHandler(Of RowActionCancelEventArgs)
+
+        ' As in Janus, a row raises FormattingRow when it is loaded (first shown), and again when the shown list
+        ' is loaded anew (a new binding, a reload, a sort, Refetch) or the row's data change; not for a repaint.
+        Private Sub Loading()
+            If _loaded IsNot Nothing Then RemoveHandler _loaded.ListChanged, AddressOf ListChanged
+            _loaded = If(Shown() Is Nothing, Nothing, TryCast(Shown().List, IBindingList))
+            If _loaded IsNot Nothing Then AddHandler _loaded.ListChanged, AddressOf ListChanged
+            _formatted.Clear()
+        End Sub
+
+        Private Sub ListChanged(sender As Object, e As ListChangedEventArgs)
+            If e.ListChangedType = ListChangedType.ItemChanged Then _formatted.Remove(e.NewIndex) Else _formatted.Clear()
+        End Sub
 
         Private Function FormattedRow(index As Integer) As GridEXRow
             Dim r As GridEXRow = Nothing
