@@ -214,8 +214,8 @@ Partial Public Class frmBeforeProcessEVSAVIO
             End Try
             da.GetDataset(ds, sqlStr, "PR_ConfigIncome")
 
-            ColCompare = ds.Tables("PR_ConfigIncome").Rows(0)("incomeNameT") & "  " & TYY & "/" & TMM & "/" & TPP
-            ColCompare2 = ds.Tables("PR_ConfigIncome").Rows(0)("incomeNameT") & "  " & TYY2 & "/" & TMM2 & "/" & TPP2
+            ColCompare = ds.Tables("PR_ConfigIncome").Rows(0)(If(Lang = "E", "incomeNameE", "incomeNameT")) & "  " & TYY & "/" & TMM & "/" & TPP
+            ColCompare2 = ds.Tables("PR_ConfigIncome").Rows(0)(If(Lang = "E", "incomeNameE", "incomeNameT")) & "  " & TYY2 & "/" & TMM2 & "/" & TPP2
 
             Dim dt As New DataTable
             dt.TableName = "Export"

@@ -173,4 +173,51 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Contains("ส่วนต่าง (บาท)=", shown)
     End Sub
 
+    ' In English (Lang as the login's English choice sets it) the comparison of January's net pay with February's
+    ' (E001's salary lowered) shows each employee's two amounts and the difference, and its export writes them.
+    <Fact>
+    Public Sub Comparing_two_months_in_English_shows_and_exports_each_employees_two_net_amounts_and_the_difference()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Dim cols = {"Personcode", "Net Income  2026/01/01", "Net Income  2026/02/01", "Difference (Baht)"}
+        Dim lines As New List(Of String)
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       Lang = "E"
+                       Dim id As Integer = SeedEmployee("E001", 30000)
+                       SeedEmployee("E002", 20000)
+                       RunPayroll("2026", 1, "01")
+                       Execute("UPDATE PNT_Person SET Salary = 20000 WHERE PersonID = @p", "@p", id)
+                       RunPayroll("2026", 2, "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                                   f.RadioButton2.PerformClick()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.cmbYear2.Text = "2026"
+                                   f.cmbMonth2.SelectedIndex = 1
+                                   f.cmbPeriod2.Text = "01"
+                                   f.MultiColumnCombo1.Text = "เงินได้สุทธิ"
+                                   f.btnShow.PerformClick()
+                                   f.Button1.PerformClick()
+                               End Sub)
+                   End Sub)
+            Using wb As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx").Single())
+                Dim ws = wb.Worksheet(1)
+                Dim at = cols.Select(Function(c) ws.Row(2).CellsUsed().Single(Function(x) x.GetString() = c).Address.ColumnNumber)
+                For Each r In ws.RowsUsed().Skip(2)
+                    lines.Add(String.Join(" ", at.Select(Function(c) r.Cell(c).GetString().TrimStart("'"c))))
+                Next
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+        End Try
+        Assert.Equal({"E001 29079.17 19250 -9829.17", "E002 19250 19250 0", "ยอดรวม 48329.17 38500 -9829.17"}, lines)
+    End Sub
+
 End Class
