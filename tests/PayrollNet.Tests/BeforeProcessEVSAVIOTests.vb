@@ -129,35 +129,6 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.True(fall.Min() >= january.Max(), "fall at " & fall.Min() & ", January's bar ends at " & january.Max())
     End Sub
 
-    ' In English (Lang as the login's English choice sets it) แสดงกราฟ labels each bar with the employee's code
-    ' and name, as in Thai.
-    <Fact>
-    Public Sub Graph_in_English_labels_each_bar_with_the_employee()
-        Dim labels As String() = Nothing
-        Ui.Run(Sub()
-                   StartBehindLicence(1)
-                   Lang = "E"
-                   SeedEmployee("E001", 30000)
-                   SeedEmployee("E002", 20000)
-                   RunPayroll("2026", 1, "01")
-                   Checked(Sub()
-                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
-                               Application.DoEvents()
-                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
-                               f.cmbYear.Text = "2026"
-                               f.cmbMonth.SelectedIndex = 0
-                               f.cmbPeriod.Text = "01"
-                               f.btnShow.PerformClick()
-                               WhenShown(Of frmGraph)(Sub(g)
-                                                          labels = g.Chart1.Series(0).Points.Select(Function(p) p.Key).ToArray()
-                                                          g.Close()
-                                                      End Sub)
-                               f.Button2.PerformClick()
-                           End Sub)
-               End Sub)
-        Assert.Equal({"E001 Somchai   Jaidee", "E002 Somchai   Jaidee"}, labels)
-    End Sub
-
     ' A period's grid scrolled to its right-hand columns with its scroll bar, then the compare option and
     ' the comparison: the grid draws, its compare columns from the first, with their values.
     <Fact>
@@ -203,12 +174,14 @@ Public Class BeforeProcessEVSAVIOTests
     End Sub
 
     ' In English (Lang as the login's English choice sets it) the comparison of January's net pay with February's
-    ' (E001's salary lowered) shows each employee's two amounts and the difference, and its export writes them.
+    ' (E001's salary lowered) shows each employee's two amounts and the difference, its export writes them, and
+    ' แสดงกราฟ labels each bar with the employee's code and name, as in Thai.
     <Fact>
-    Public Sub Comparing_two_months_in_English_shows_and_exports_each_employees_two_net_amounts_and_the_difference()
+    Public Sub Comparing_two_months_in_English_exports_each_employees_two_net_amounts_and_the_difference_and_graphs_them_by_employee()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
         Dim cols = {"Personcode", "Net Income  2026/01/01", "Net Income  2026/02/01", "Difference (Baht)"}
         Dim lines As New List(Of String)
+        Dim labels As String() = Nothing
         Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
         Try
             Ui.Run(Sub()
@@ -233,6 +206,11 @@ Public Class BeforeProcessEVSAVIOTests
                                    f.MultiColumnCombo1.Text = "เงินได้สุทธิ"
                                    f.btnShow.PerformClick()
                                    f.Button1.PerformClick()
+                                   WhenShown(Of frmGraph)(Sub(g)
+                                                              labels = g.Chart1.Series(0).Points.Select(Function(p) p.Key).ToArray()
+                                                              g.Close()
+                                                          End Sub)
+                                   f.Button2.PerformClick()
                                End Sub)
                    End Sub)
             Using wb As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx").Single())
@@ -247,6 +225,7 @@ Public Class BeforeProcessEVSAVIOTests
             If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
         End Try
         Assert.Equal({"E001 29079.17 19250 -9829.17", "E002 19250 19250 0", "ยอดรวม 48329.17 38500 -9829.17"}, lines)
+        Assert.Equal({"E001 Somchai   Jaidee", "E002 Somchai   Jaidee"}, labels)
     End Sub
 
 End Class
