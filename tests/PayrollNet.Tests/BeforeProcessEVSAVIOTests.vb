@@ -46,12 +46,8 @@ Public Class BeforeProcessEVSAVIOTests
     ' line a line per employee with his amounts, then the totals line.
     <Fact>
     Public Sub Export_writes_the_rows_of_the_grid_and_their_totals_to_a_workbook()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
-        Dim cols = {"รหัสพนักงาน", "เงินเดือน", "ประกันสังคม", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"}
-        Dim lines As New List(Of String)
-        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
-        Try
-            Ui.Run(Sub()
+        Dim lines = ExportedLines({"รหัสพนักงาน", "เงินเดือน", "ประกันสังคม", "รวมรายได้", "รวมรายจ่าย", "สุทธิ"},
+                   Sub()
                        StartBehindLicence(1)
                        SeedEmployee("E001", 30000)
                        SeedEmployee("E002", 20000)
@@ -67,17 +63,6 @@ Public Class BeforeProcessEVSAVIOTests
                                    f.Button1.PerformClick()
                                End Sub)
                    End Sub)
-            Using wb As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx").Single())
-                Dim ws = wb.Worksheet(1)
-                Dim at = cols.Select(Function(c) ws.Row(2).CellsUsed().Single(Function(x) x.GetString() = c).Address.ColumnNumber)
-                For Each r In ws.RowsUsed().Skip(2)
-                    lines.Add(String.Join(" ", at.Select(Function(c) r.Cell(c).GetString().TrimStart("'"c))))
-                Next
-            End Using
-        Finally
-            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
-            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
-        End Try
         Assert.Equal({"E001 30000 750 30000 920.83 29079.17", "E002 20000 750 20000 750 19250", "ยอดรวม 50000 1500 50000 1670.83 48329.17"}, lines)
     End Sub
 
@@ -178,13 +163,9 @@ Public Class BeforeProcessEVSAVIOTests
     ' แสดงกราฟ labels each bar with the employee's code and name, as in Thai.
     <Fact>
     Public Sub Comparing_two_months_in_English_exports_each_employees_two_net_amounts_and_the_difference_and_graphs_them_by_employee()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
-        Dim cols = {"Personcode", "Net Income  2026/01/01", "Net Income  2026/02/01", "Difference (Baht)"}
-        Dim lines As New List(Of String)
         Dim labels As String() = Nothing
-        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
-        Try
-            Ui.Run(Sub()
+        Dim lines = ExportedLines({"Personcode", "Net Income  2026/01/01", "Net Income  2026/02/01", "Difference (Baht)"},
+                   Sub()
                        StartBehindLicence(1)
                        Lang = "E"
                        Dim id As Integer = SeedEmployee("E001", 30000)
@@ -213,6 +194,18 @@ Public Class BeforeProcessEVSAVIOTests
                                    f.Button2.PerformClick()
                                End Sub)
                    End Sub)
+        Assert.Equal({"E001 29079.17 19250 -9829.17", "E002 19250 19250 0", "ยอดรวม 48329.17 38500 -9829.17"}, lines)
+        Assert.Equal({"E001 Somchai   Jaidee", "E002 Somchai   Jaidee"}, labels)
+    End Sub
+
+    ' The lines of the workbook that work (run as a user, on the UI thread) exports, under the captions cols of its
+    ' second line.
+    Private Shared Function ExportedLines(ByVal cols As String(), ByVal work As Action) As List(Of String)
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Dim lines As New List(Of String)
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(work)
             Using wb As New ClosedXML.Excel.XLWorkbook(IO.Directory.GetFiles(dir, "*.xlsx").Single())
                 Dim ws = wb.Worksheet(1)
                 Dim at = cols.Select(Function(c) ws.Row(2).CellsUsed().Single(Function(x) x.GetString() = c).Address.ColumnNumber)
@@ -224,8 +217,7 @@ Public Class BeforeProcessEVSAVIOTests
             Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
             If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
         End Try
-        Assert.Equal({"E001 29079.17 19250 -9829.17", "E002 19250 19250 0", "ยอดรวม 48329.17 38500 -9829.17"}, lines)
-        Assert.Equal({"E001 Somchai   Jaidee", "E002 Somchai   Jaidee"}, labels)
-    End Sub
+        Return lines
+    End Function
 
 End Class
