@@ -270,9 +270,12 @@ Public Class C_ExportSlip
         TotalE = TotalE & "Accumulate Tax" & vbCrLf
         TotalE = TotalE & "Accumulate Provident Fund" & vbCrLf
         TotalE = TotalE & "Accumulate Social Security Fund" & vbCrLf
-        ' Rows(0) assumes the grouped query returned a row. With no qualifying payment for this
-        ' person and year there is none, and the call throws. A CASE with no match gives NULL, and
+        ' With no qualifying payment for this person and year the grouped query returns no row, so
+        ' an empty row is added and every total prints as zero. A CASE with no match gives NULL, and
         ' Val(NULL & "") reads as 0.
+        If ds_DataLoad.Tables("Payroll").Rows.Count = 0 Then
+            ds_DataLoad.Tables("Payroll").Rows.Add(ds_DataLoad.Tables("Payroll").NewRow())
+        End If
         If Val(ds_DataLoad.Tables("Payroll").Rows(0).Item("YTDIncTax") & "") < 0 Then
             ' Negative sums are flipped so they print as positive amounts. YTDNetIncome and the
             ' YTD...C columns are computed but never printed.
@@ -314,14 +317,14 @@ Public Class C_ExportSlip
 
         End Try
 
-        ' Unlike the payment queries, these filters use TSYear, TSMonth and TSPeriod as passed,
-        ' without padding, so they must match the stored text exactly. SUM over no rows still
+        ' Like the payment queries, these filters pad TSYear, TSMonth and TSPeriod before matching
+        ' them against the stored text. SUM over no rows still
         ' returns one row of NULLs, so Rows(0) exists and each line prints "00:00".
         sqlStr = " Select SUM(OT1H) AS OH1, SUM(OT1M) AS OM1, SUM(OT2H) AS OH2," _
             & " SUM(OT2M) AS OM2, SUM(OT3H) AS OH3, SUM(OT3M) AS OM3, SUM(OT4H) AS OH4, SUM(OT4M) AS OM4, SUM(OT5H) AS OH5,  " _
             & " SUM(OT5M) AS OM5 " _
             & " From   PRT_TimeSheet Where   PersonID=" & PersonID & " and TSYear = '" _
-                    & Replace(TSYear, "'", "''") & "'  and TSMonth ='" & Replace(TSMonth, "'", "''") & "' and  TSPeriod='" & Replace(TSPeriod, "'", "''") & "' "
+                    & Format(Val(TSYear), "0000") & "'  and TSMonth ='" & Format(Val(TSMonth), "00") & "' and  TSPeriod='" & Format(Val(TSPeriod), "00") & "' "
 
         da_DataLoad.GetDataset(ds_DataLoad, sqlStr, "PRT_TimeSheet")
         OT = Val(ds_DataLoad.Tables("PRT_TimeSheet").Rows(0).Item("OM1") & "")
