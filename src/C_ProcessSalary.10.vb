@@ -207,7 +207,7 @@ Partial Public Class C_ProcessSalary
                             TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerEmp") & "")
                         End If
                     Else
-                        If YrService > ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
+                        If YrService >= ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
                             TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerEmp") & "")
                         Else
                             TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerEmp") & "")
@@ -215,7 +215,7 @@ Partial Public Class C_ProcessSalary
                     End If
                 Else
                     ' When no row matches, service under the smallest Year uses the first row.
-                    If YrService >= ds_LPF.Tables("LevelPF").Rows(0)("Year") Then
+                    If YrService > ds_LPF.Tables("LevelPF").Rows(0)("Year") Then
                         sEnd = ds_LPF.Tables("LevelPF").Rows.Count - 1
                         TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerEmp") & "")
                     Else
@@ -284,14 +284,14 @@ Partial Public Class C_ProcessSalary
                             TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerCom") & "")
                         End If
                     Else
-                        If YrService > ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
+                        If YrService >= ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
                             TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerCom") & "")
                         Else
                             TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerCom") & "")
                         End If
                     End If
                 Else
-                    If YrService >= ds_LPF.Tables("LevelPF").Rows(0)("Year") Then
+                    If YrService > ds_LPF.Tables("LevelPF").Rows(0)("Year") Then
                         sEnd = ds_LPF.Tables("LevelPF").Rows.Count - 1
                         TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerCom") & "")
                     Else
