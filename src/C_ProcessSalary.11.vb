@@ -335,8 +335,7 @@ Partial Public Class C_ProcessSalary
     ''' <summary>
     ''' Reloads the auto-deduct loan settings for CompanyID. The clear stops a reload from appending
     ''' to rows already held. The inner Try covers the first load, when the table does not exist
-    ''' yet. Every error is swallowed, so a failed query leaves the table empty or absent without
-    ''' notice.
+    ''' yet. An error from the query itself is passed on to the caller.
     ''' </summary>
     Private Sub GetConfigLoan()
         Try
@@ -349,7 +348,7 @@ Partial Public Class C_ProcessSalary
             daConfigLoan.GetDataset(dsConfigLoan, sqlStr, "ConfigLoan")
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 
@@ -365,12 +364,12 @@ Partial Public Class C_ProcessSalary
             daConfigLoanInt.GetDataset(dsConfigLoanInt, sqlStr, "ConfigLoanint")
 
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
     ''' <summary>
-    ''' The parameter shadows the public field TmpPersonID, so the field is not read here. Errors
-    ''' are swallowed as in the loan loaders.
+    ''' The parameter shadows the public field TmpPersonID, so the field is not read here. An error
+    ''' from the query is passed on to the caller.
     ''' </summary>
     Private Sub GetConfigCALACC(ByVal TmpPersonID As Integer)
         Try
@@ -383,7 +382,7 @@ Partial Public Class C_ProcessSalary
             End Try
             daConfigAcc.GetDataset(dsConfigAcc, sqlStr, "ConfigAcc")
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 End Class
