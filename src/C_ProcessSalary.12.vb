@@ -183,14 +183,14 @@ Partial Public Class C_ProcessSalary
             sqlStr = " Select Sum(PayAmount) as SumAmount" & _
         " FROM         WFP_PersonLoanDetail INNER JOIN" & _
         "                      WFP_PersonLoan ON WFP_PersonLoanDetail.PersonLoan_ID = WFP_PersonLoan.PersonLoan_ID" & _
-        " Where Person_id = " & TmpPersonID & _
+        " Where Person_id = " & TmpPersonIDAcc & _
         " and PayDate >=  '" & ConvertDate(C_Salary.V_PeriodDateStartWorkP) & "' and PayDate <=  '" & ConvertDate(C_Salary.V_PeriodDateEndWorkP) & "' and WFP_PersonLoanDetail.StatusPayComplete = 0 Group by Person_id  "
 
         Else
             sqlStr = " Select Sum(PayAmount) as SumAmount" & _
         " FROM         WFP_PersonLoanDetail INNER JOIN" & _
         "                      WFP_PersonLoan ON WFP_PersonLoanDetail.PersonLoan_ID = WFP_PersonLoan.PersonLoan_ID" & _
-        " Where Person_id = " & TmpPersonID & _
+        " Where Person_id = " & TmpPersonIDAcc & _
         "   and PayDate >=  '" & ConvertDate(C_Salary.V_PeriodDateStartWorkLoan) & "' and PayDate <=  '" & ConvertDate(C_Salary.V_PeriodDateEndWorkLoan) & "' and WFP_PersonLoanDetail.StatusPayComplete = 0 Group by Person_id  "
 
         End If
