@@ -83,8 +83,7 @@ Partial Public Class C_ProcessSalary
                 C_Salary.V_SalaryDiff = 0
             End If
 
-            ' Each branch needs an exact mix of the three flags. When start, end and change are
-            ' all true, no branch runs.
+            ' Each branch needs an exact mix of the three flags.
             If CkStartDate = False And CkEndDate = False And ChkChangeSalaryWork = False Then
                 C_Salary.V_TimeCut = 0
                 ' A full period uses real calendar days, not DPM, so the 30-day setting does not
@@ -186,6 +185,20 @@ Partial Public Class C_ProcessSalary
                     C_Salary.V_DateWorkD = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_EmpEndDate)
                     C_Salary.V_DateWorkDP = DateDiff(DateInterval.Day, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate")), C_Salary.V_EmpEndDate)
                 End If
+            ElseIf CkStartDate = True And CkEndDate = True And ChkChangeSalaryWork = True Then
+                C_Salary.V_TimeCut = 0
+                C_Salary.V_TimeCutP = 0
+                ' As in the start-and-end case, the base rate covers the start date up to the end
+                ' date; as in the end-and-change case, the difference covers the change date up to
+                ' the end date.
+                C_Salary.V_TimeCut = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_EmpStartDate) + DateDiff(DateInterval.Day, C_Salary.V_EmpEndDate, C_Salary.V_PeriodDateEndWork) + 1
+                C_Salary.V_TimeCutP = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate"))) + DateDiff(DateInterval.Day, C_Salary.V_EmpEndDate, C_Salary.V_PeriodDateEndWork) + 1
+                C_Salary.V_DateWorkD = DPM - C_Salary.V_TimeCut
+                C_Salary.V_DateWorkDP = DPM - C_Salary.V_TimeCutP
+                If C_Salary.V_Chk30 = True Then
+                    C_Salary.V_DateWorkD = DateDiff(DateInterval.Day, C_Salary.V_EmpStartDate, C_Salary.V_EmpEndDate)
+                    C_Salary.V_DateWorkDP = DateDiff(DateInterval.Day, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate")), C_Salary.V_EmpEndDate)
+                End If
             End If
 
         End If
@@ -222,7 +235,7 @@ Partial Public Class C_ProcessSalary
             If C_Salary.V_SalaryCal = "P" And C_Salary.V_TypeProcessSalary = "D" Then
                 sqlStr = "select * from PNT_ChangeSalary Where ( ChangeDate >= '" & ConvertDate(C_Salary.V_PeriodDateStartOTP) & "' and ChangeDate <= '" & _
                         ConvertDate(C_Salary.V_PeriodDateEndOTP) & "' " _
-                 & " or (ChangeDate > '" & ConvertDate(C_Salary.V_PeriodDateStartOT) & "' ) ) and PersonID = " & C_Salary.V_PersonID & " order by Salaryid desc "
+                 & " or (ChangeDate >= '" & ConvertDate(C_Salary.V_PeriodDateStartOT) & "' ) ) and PersonID = " & C_Salary.V_PersonID & " order by Salaryid desc "
             Else
                 sqlStr = "select * from PNT_ChangeSalary Where ( ChangeDate >= '" & ConvertDate(C_Salary.V_PeriodDateStartOTP) & "' and ChangeDate <= '" & _
                         ConvertDate(C_Salary.V_PeriodDateEndOTP) & "' " _
