@@ -78,7 +78,7 @@ Partial Public Class C_ProcessSalary
             ChkChangeSalaryALLB = True
             ' Old salary and change date still come from ChangeSal even when ChangeALLE is empty.
             ' In that case the new allowance base is 0.
-            If dsChangeSal.Tables("ChangeALLE").Rows.Count > 0 Then
+            If dsChangeSal.Tables("ChangeALLE") Is Nothing OrElse dsChangeSal.Tables("ChangeALLE").Rows.Count > 0 Then
                 C_Salary.V_SalaryALLBP = CDbl(dsChangeSal.Tables("ChangeSal").Rows(0).Item("NewSalary"))
             Else
                 C_Salary.V_SalaryALLBP = 0
@@ -244,7 +244,7 @@ Partial Public Class C_ProcessSalary
                     End If
                 End If
 
-                If drChange.Item("SDDateOld") > C_Salary.V_PeriodDateStartWork And drChange.Item("SDDateOld") < C_Salary.V_PeriodDateEndWork Then
+                If drChange.Item("SDDateOld") >= C_Salary.V_PeriodDateStartWork And drChange.Item("SDDateOld") < C_Salary.V_PeriodDateEndWork Then
                     If drChange.Item("EDDateOld") < C_Salary.V_PeriodDateEndWork Then
                         ChkCase = "A4.4"
                         TDiffDate = DateDiff(DateInterval.Day, CDate(drChange.Item("SDDateOld")), CDate(drChange.Item("EDDateOld"))) + 1
