@@ -359,7 +359,7 @@ Partial Public Class C_ProcessSalary
                                 If mrowAF("DateStart") < C_Salary.V_PeriodDateStartWork Then
                                     NumDays = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_EmpEndDate)
                                 Else
-                                    NumDays = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_EmpEndDate)
+                                    NumDays = DateDiff(DateInterval.Day, mrowAF("DateStart"), C_Salary.V_EmpEndDate)
                                 End If
                                 If NumDays < 0 Then
                                     NumDays = 0
@@ -469,7 +469,7 @@ Partial Public Class C_ProcessSalary
                         If ModulClass.ChkChangeSalaryWork = True Then
                             If mrowAF("DateStart") <= C_Salary.V_PeriodDateEndWorkP Then
                                 If C_Salary.V_Chk30 = True And C_Salary.V_ChkInReg = "N" Then
-                                    NumDays = 30 - DateDiff(DateInterval.Day, C_Salary.V_PeriodDateEndWorkP, mrowAF("DateStart"))
+                                    NumDays = 30 - DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, mrowAF("DateStart"))
                                 Else
                                     NumDays = DateDiff(DateInterval.Day, mrowAF("DateStart"), C_Salary.V_PeriodDateEndWorkP) + 1
                                 End If
@@ -577,6 +577,7 @@ Partial Public Class C_ProcessSalary
                                 mAmount = ((mrowAF("AmountMoney") / C_Salary.V_RealWD) * NumDays)
                             End If
                         Else
+                            NumDays = DateDiff(DateInterval.Day, mrowAF("DateStart"), C_Salary.V_PeriodDateEndWork) + 1
                             sql1 = "A4.5"
                             sql2 = " and PDate >= '" & ConvertDate(mrowAF("DateStart")) & "' and Pdate <= '" & ConvertDate(C_Salary.V_PeriodDateEnd) & "'  "
                             If C_Salary.V_ChkRealWD = "N" And C_Salary.V_ChkInReg = "N" Then
