@@ -47,6 +47,7 @@ Partial Public Class C_ProcessSalary
                 If dr("DateEnd") < C_Salary.V_PeriodDateStartWork Then
                     Rt = 0
                 ElseIf dr("DateEnd") < C_Salary.V_PeriodDateEndWork Then
+                    MonthProcess = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, dr("DateEnd")) + 1
                     If CkStartDate Then
                     Else
                     End If
@@ -100,6 +101,7 @@ Partial Public Class C_ProcessSalary
                         Rt = 0
                     ElseIf dr("DateEnd") < C_Salary.V_PeriodDateEndWork Then
                         ShowCheck = "A4.2"
+                        MonthProcess = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, dr("DateEnd")) + 1
                         If C_Salary.V_ChkRealWD = "N" And C_Salary.V_ChkInReg = "N" Then
                             Rt = dr("AmountMoney") / C_Salary.V_MonthProcess * MonthProcess
                         ElseIf C_Salary.V_ChkRealWD = "N" And C_Salary.V_ChkInReg = "Y" Then
