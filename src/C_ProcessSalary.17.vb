@@ -164,7 +164,7 @@ Partial Public Class C_ProcessSalary
                         Then Dayleft = 30
                     End If
                 ElseIf IsDBNull(drChangeSalary("EDDate")) = False And IsDBNull(drChangeSalary("SDDate")) = False Then
-                    Dayleft = DateDiff(DateInterval.Day, CDate(drChangeSalary("SDDate")), C_Salary.V_PeriodDateEndWork) + 1
+                    Dayleft = DateDiff(DateInterval.Day, CDate(drChangeSalary("SDDate")), CDate(IIf(CDate(drChangeSalary("EDDate")) < CDate(C_Salary.V_PeriodDateEndWork), drChangeSalary("EDDate"), C_Salary.V_PeriodDateEndWork))) + 1
                     If C_Salary.V_Chk30 = True And C_Salary.V_ChkInReg = "N" Then ' คิดเงินหัก ทุกกรณี ให้คิดเป็น 30 วัน
                         If C_Salary.V_SalaryCal = "T" Then
                             Dayleft = TotalWorkingDayofPeriod - TmpWorkChangeAllw
@@ -215,6 +215,8 @@ Partial Public Class C_ProcessSalary
                         If ConvertDate(drChangeSalary("SDDate")) = ConvertDate(C_Salary.V_PeriodDateStartWorkP) Then
                             If Dayleft >= 30 Then
                                 AmountProrate3 = ((drChangeSalary("AmountAllw") - AmountProrate2) / C_Salary.V_MonthProcess) * 30
+                            Else
+                                AmountProrate3 = ((drChangeSalary("AmountAllw") - AmountProrate2) / C_Salary.V_MonthProcess) * Dayleft
                             End If ' ถ้าเริ่มที่วันที่ 1 1 2 สูตรคำนวณจะเป็น ค่าเบี้ยเลี้ยงใหม่ -ค่าเบี้ยเลี้ยงเก่า / จำนวนวันในเดือน X จำนวนวันที่ทำงานจริง
                         Else
                             ' Daily-paid staff outside 30-day mode are prorated over Dayleft - 1
