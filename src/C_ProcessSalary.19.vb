@@ -168,7 +168,7 @@ Partial Public Class C_ProcessSalary
         TmpSqlNoPeriod = " PRT_Payment.PersonID='" & C_Salary.V_PersonID & "'  and PRT_Payment.PayMonth= '" & C_Salary.V_Month & "' and PRT_Payment.PayYear= '" & C_Salary.V_Year & "' "
         TmpSqlNoYear = " PRT_Payment.PersonID='" & C_Salary.V_PersonID & "' and PRT_Payment.PayYear= '" & C_Salary.V_Year & "' and ( PRT_Payment.PayMonth= '01' or PRT_Payment.PayMonth <= '" & C_Salary.V_Month & "') "
 
-        TmpSqlYear = " PRT_Payment.PersonID='" & C_Salary.V_PersonID & "' and  PRT_Payment.PayPeriod>= '1' and PRT_Payment.PayPeriod < '" & C_Salary.V_Period & "' and PRT_Payment.PayMonth >='1' and PRT_Payment.PayMonth <= '" & C_Salary.V_Month & "' and PRT_Payment.PayYear= '" & C_Salary.V_Year & "' "
+        TmpSqlYear = " PRT_Payment.PersonID='" & C_Salary.V_PersonID & "' and  PRT_Payment.PayPeriod>= '01' and PRT_Payment.PayPeriod < '" & C_Salary.V_Period & "' and PRT_Payment.PayMonth >='01' and PRT_Payment.PayMonth <= '" & C_Salary.V_Month & "' and PRT_Payment.PayYear= '" & C_Salary.V_Year & "' "
 
         ' TmpYearPast covers January up to the month before this one. TmpYearPastSP also includes
         ' this month. TmpSqlYear2 covers the year up to, but not including, this period (from
