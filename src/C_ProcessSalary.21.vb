@@ -58,7 +58,7 @@ Partial Public Class C_ProcessSalary
         Dim tmpfujiALL As Double
         ' Needs at least one timesheet row. Fuji_MLD is read as "days-hh:mm". For example,
         ' "2-03:30" gives day "2", hour "03" and minute "30".
-        If ChkCust = "dorvovel" And ds.Tables("Period").Rows(0)("Statustype") = "N" Then
+        If ChkCust = "dorvovel" AndAlso ds.Tables("Period").Rows(0)("Statustype") & "" = "N" Then
             tmpfujiH = (ds.Tables("Period").Rows(0)("Fuji_MLI") & "")
             tmpfujiD = (ds.Tables("Period").Rows(0)("Fuji_MLD") & "")
             Try
@@ -84,12 +84,12 @@ Partial Public Class C_ProcessSalary
             Try
                 tmpfujiDH = tmpfujiD.Split("-")(1).Split(":")(0)
             Catch ex As Exception
-                tmpfujiDH = "0-00:00"
+                tmpfujiDH = "0"
             End Try
             Try
                 tmpfujiDM = tmpfujiD.Split(":")(1)
             Catch ex As Exception
-                tmpfujiDM = "00:00"
+                tmpfujiDM = "0"
             End Try
         End If
 
@@ -165,7 +165,7 @@ Partial Public Class C_ProcessSalary
                     ' For this customer's status N, the Fuji_MLD days, hours and minutes are also
                     ' deducted at the day, hour and minute rates. For example, with a 1000 day
                     ' rate, "1-02:00" deducts 1000 plus 2 times the hour rate.
-                    If ChkCust = "dorvovel" And ds.Tables("Period").Rows(0)("Statustype") = "N" Then
+                    If ChkCust = "dorvovel" AndAlso ds.Tables("Period").Rows(0)("Statustype") & "" = "N" Then
                         If tmpfujiD <> "" Then
                             tmpfujiDay = C_Salary.V_SalaryDateD * CDbl(tmpfujiDD)
                             tmpfuji = C_Salary.V_SalaryDateH * CDbl(tmpfujiDH)
