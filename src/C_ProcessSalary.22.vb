@@ -19,7 +19,7 @@ Partial Public Class C_ProcessSalary
 
         End If
         'Load TaxSc Begin Cal Tax Company
-        If (Not C_Salary.V_TaxType = "P") Or (Not C_Salary.V_TaxType = "V") Then LoadTax()
+        If (Not C_Salary.V_TaxType = "P") And (Not C_Salary.V_TaxType = "V") Then LoadTax()
 
         ' Both flags are reset on every call so that a value from an earlier call does not carry
         ' over.
