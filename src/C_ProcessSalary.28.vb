@@ -13,7 +13,7 @@ Partial Public Class C_ProcessSalary
             ' T2=300000, Tax3=10 and income 400000, this gives 100000*10/100=10000 plus Step1 and
             ' Step2.
             If TempTax11(I) <= C_Salary.T1 Then
-                C_Salary.V_TaxPayEmp = TempTax11(I) * C_Salary.Tax1 / 100
+                C_Salary.V_TaxPay(I) = TempTax11(I) * C_Salary.Tax1 / 100
 
             Else
                 If TempTax11(I) <= C_Salary.T2 Then
