@@ -51,7 +51,7 @@ Partial Public Class C_ProcessSalary
                     C_Salary.V_DateWorkD = dsTS.Tables("TS").Rows(i)("WorkD") + Val(dsTS.Tables("TS").Rows(i)("HolidayPay") & "")
                 End If
                 ' Set from the same sum whether or not WorkD was empty above.
-                C_Salary.V_DateWorkDCTK = dsTS.Tables("TS").Rows(i)("WorkD") + Val(dsTS.Tables("TS").Rows(i)("HolidayPay") & "")
+                C_Salary.V_DateWorkDCTK = Val(dsTS.Tables("TS").Rows(i)("WorkD") & "") + Val(dsTS.Tables("TS").Rows(i)("HolidayPay") & "")
                 '-----------------------------------------------------------------------
                 If (dsTS.Tables("TS").Rows(i)("WorkH") & "") = "" Then 'GetTime  Working
                     C_Salary.V_DateWorkH = 0
@@ -163,10 +163,10 @@ Partial Public Class C_ProcessSalary
                 If (dsTS.Tables("TS").Rows(i)("WorkD") & "") = "" Then 'GetDate Working
                     C_Salary.V_DateWorkDP = 0
                 Else
-                    ' Unlike the "N" branch, HolidayPay is added here without Val.
-                    C_Salary.V_DateWorkDP = dsTS.Tables("TS").Rows(i)("WorkD") + dsTS.Tables("TS").Rows(i)("HolidayPay")
+                    ' As in the "N" branch, Val turns a null HolidayPay into 0.
+                    C_Salary.V_DateWorkDP = dsTS.Tables("TS").Rows(i)("WorkD") + Val(dsTS.Tables("TS").Rows(i)("HolidayPay") & "")
                 End If
-                C_Salary.V_DateWorkDPCTK = dsTS.Tables("TS").Rows(i)("WorkD") + dsTS.Tables("TS").Rows(i)("HolidayPay")
+                C_Salary.V_DateWorkDPCTK = Val(dsTS.Tables("TS").Rows(i)("WorkD") & "") + Val(dsTS.Tables("TS").Rows(i)("HolidayPay") & "")
                 '-----------------------------------------------------------------------
                 If (dsTS.Tables("TS").Rows(i)("WorkH") & "") = "" Then 'GetTime  Working
                     C_Salary.V_DateWorkHP = 0
