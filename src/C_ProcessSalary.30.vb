@@ -14,6 +14,10 @@ Partial Public Class C_ProcessSalary
         C_Salary.V_PayLeave = 0 'ยอดเงินลา
         C_Salary.V_PayLate = 0
         C_Salary.V_PayEarly = 0
+        C_Salary.V_PayAbsentP = 0
+        C_Salary.V_PayLeaveP = 0
+        C_Salary.V_PayLateP = 0
+        C_Salary.V_PayEarlyP = 0
         MaxSalaryLeave = 0
         MaxSalaryAbsent = 0
         MaxSalaryLeaveP = 0
@@ -276,8 +280,8 @@ Partial Public Class C_ProcessSalary
             Else
                 If C_Salary.V_TypeProcessSalary = "D" Then
                     ' Partial amounts are assigned, not added, so only the last non-N row counts.
-                    ' These P fields are not reset at the top, so with no non-N row they keep
-                    ' their earlier values.
+                    ' These P fields are reset at the top, so with no non-N row they stay
+                    ' 0.
                     C_Salary.V_PayAbsentP = (NumDAbsentP * SumSalaryAbsentP * C_Salary.V_CalAbsentDCom) + (NumHAbsentP * V_HourLe * C_Salary.V_CalAbsentDCom) + Val(dsTS.Tables("TS").Rows(I)("AbsentB") & "")
                     C_Salary.V_PayLeaveP = ((NumDLeaveP * SumSalaryLeaveP) * C_Salary.V_CalLeaveDCom) + (NumHLeaveP * V_HourLeP * C_Salary.V_CalLeaveDCom) + Val(dsTS.Tables("TS").Rows(I)("LeaveDB") & "")
                     C_Salary.V_PayLateP = (NumHLateP * V_HourLa) + Val(dsTS.Tables("TS").Rows(I)("LateB") & "")
@@ -459,13 +463,13 @@ Partial Public Class C_ProcessSalary
                 If drr(0)("IncomeTax") = True Then
                     If drr(0)("IncomeFix") = True Then
                         ' Fixed incomes replace E_SumTotalTax with the Cal_SumAllow result instead
-                        ' of adding to it, and the code passed comes from dr("IncomeAuto").
-                        C_Salary.E_SumTotalTax = Cal_SumAllow(dr("IncomeAuto"), V_PayTemp, "N")
+                        ' of adding to it, and the code passed is the current E code.
+                        C_Salary.E_SumTotalTax = Cal_SumAllow(V_IncomeT, V_PayTemp, "N")
                         ' The filter stays set after the loop, so later readers of dvPersonTaxCom
                         ' see it filtered to E4.
                         dvPersonTaxCom.RowFilter = "IncomeAuto= '" & V_IncomeT & "' "
                         If dvPersonTaxCom.Count <> 0 Then
-                            C_Salary.E_SumTotalTaxCom = Cal_SumAllow(dr("IncomeAuto"), V_PayTemp, "N")
+                            C_Salary.E_SumTotalTaxCom = Cal_SumAllow(V_IncomeT, V_PayTemp, "N")
                         End If
                     Else
                         C_Salary.E_SumTax += V_PayTemp
@@ -686,10 +690,10 @@ Partial Public Class C_ProcessSalary
                 drr = dsAdd.Tables("Add").Select("IncomeAuto='" & V_IncomeT & "'")
                 If drr(0)("IncomeTax") = True Then
                     If drr(0)("IncomeFix") = True Then
-                        C_Salary.E_SumTotalTax = Cal_SumAllow(dr("IncomeAuto"), V_PayTemp, "N")
+                        C_Salary.E_SumTotalTax = Cal_SumAllow(V_IncomeT, V_PayTemp, "N")
                         dvPersonTaxCom.RowFilter = "IncomeAuto= '" & V_IncomeT & "' "
                         If dvPersonTaxCom.Count <> 0 Then
-                            C_Salary.E_SumTotalTaxCom = Cal_SumAllow(dr("IncomeAuto"), V_PayTemp, "N")
+                            C_Salary.E_SumTotalTaxCom = Cal_SumAllow(V_IncomeT, V_PayTemp, "N")
                         End If
                     Else
                         C_Salary.E_SumTax += V_PayTemp
