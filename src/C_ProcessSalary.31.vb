@@ -8,7 +8,7 @@ Partial Public Class C_ProcessSalary
     ''' totals. Results go only into C_Salary fields.
     ''' </summary>
     Function Cal_TimeOther()
-        ' ChkShift1 starts at 0 and is shared by all ten passes.
+        ' ChkShift1 is set to 0 at the start of each of the ten passes.
         Dim ChkShift As Double, ChkShift1 As Double
         Dim TempType As String
         Dim drAdd() As DataRow
@@ -16,6 +16,7 @@ Partial Public Class C_ProcessSalary
         ' Pass order matters where a pass does not set TempType, because it then keeps the code
         ' from the pass before.
         For N = 1 To 10
+            ChkShift1 = 0
             If N = 1 Then
                 TempType = "A8"
                 ChkShift = 0
@@ -68,17 +69,15 @@ Partial Public Class C_ProcessSalary
                                 ' throws IndexOutOfRangeException. Under Option Compare Text the
                                 ' ChkCust test is also case-insensitive.
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                ' ChkShift1 holds the running total at the last N row. It is never
-                                ' reset between passes. So the first non-N rows of a pass compare
-                                ' against a total left by an earlier pass, or against 0 if no N
-                                ' row has been seen in this call.
-                                ChkShift1 = ChkShift
+                                ' ChkShift1 holds the part of the running total already counted
+                                ' in the saving. It is reset to 0 at the start of each pass.
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True Then
-                                        ' This adds the running total, not the row amount, times
-                                        ' incomeTypenum. With a rate of 10 and N rows of 2 and 3,
-                                        ' it adds 20 and then 50, 70 in all.
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        ' This adds the part of the running total not yet counted,
+                                        ' times incomeTypenum. With a rate of 10 and N rows of 2 and
+                                        ' 3, it adds 20 and then 30, 50 in all.
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -94,14 +93,14 @@ Partial Public Class C_ProcessSalary
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     ' A non-N row adds to the saving only when the running total
-                                    ' has moved since the last N row. With N 2 then other 0,
+                                    ' has moved since the last counted row. With N 2 then other 0,
                                     ' ChkShift stays 2, which equals ChkShift1, so nothing is
-                                    ' added. With N 2 then other 1, ChkShift is 3 and 3 times
-                                    ' incomeTypenum is added. A later non-N row of 0 adds 3 times
-                                    ' the rate again, because ChkShift1 is not updated in this
-                                    ' branch.
+                                    ' added. With N 2 then other 1, ChkShift is 3 and 1 times
+                                    ' incomeTypenum is added. A later non-N row of 0 adds nothing,
+                                    ' because ChkShift1 is updated in this branch too.
                                     If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -140,10 +139,10 @@ Partial Public Class C_ProcessSalary
                             C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("ShiftOT") & ""))
                             If ChkCust = "zalnorex" Then
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                ChkShift1 = ChkShift
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -156,7 +155,8 @@ Partial Public Class C_ProcessSalary
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -198,10 +198,10 @@ Partial Public Class C_ProcessSalary
                                 C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("ShiftOVOT") & ""))
                                 If ChkCust = "zalnorex" Then
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                    ChkShift1 = ChkShift
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -214,7 +214,8 @@ Partial Public Class C_ProcessSalary
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -254,10 +255,10 @@ Partial Public Class C_ProcessSalary
                             C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("FoodN") & ""))
                             If ChkCust = "zalnorex" Then
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                ChkShift1 = ChkShift
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -270,7 +271,8 @@ Partial Public Class C_ProcessSalary
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -307,10 +309,10 @@ Partial Public Class C_ProcessSalary
                             C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("FoodOT") & ""))
                             If ChkCust = "zalnorex" Then
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                ChkShift1 = ChkShift
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -323,7 +325,8 @@ Partial Public Class C_ProcessSalary
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -361,10 +364,10 @@ Partial Public Class C_ProcessSalary
                                 C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("FoodOVOT") & ""))
                                 If ChkCust = "zalnorex" Then
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                    ChkShift1 = ChkShift
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -377,7 +380,8 @@ Partial Public Class C_ProcessSalary
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -418,10 +422,10 @@ Partial Public Class C_ProcessSalary
                                 C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("Special1") & ""))
                                 If ChkCust = "zalnorex" Then
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                    ChkShift1 = ChkShift
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -434,7 +438,8 @@ Partial Public Class C_ProcessSalary
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -474,10 +479,10 @@ Partial Public Class C_ProcessSalary
                             C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("Special2") & ""))
                             If ChkCust = "zalnorex" Then
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                ChkShift1 = ChkShift
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -490,7 +495,8 @@ Partial Public Class C_ProcessSalary
                                 drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                 If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                     If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                        C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                        C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                        ChkShift1 = ChkShift
                                     End If
                                 Else
                                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -528,10 +534,10 @@ Partial Public Class C_ProcessSalary
                                 C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("Special3") & ""))
                                 If ChkCust = "zalnorex" Then
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                    ChkShift1 = ChkShift
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -544,7 +550,8 @@ Partial Public Class C_ProcessSalary
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -585,10 +592,10 @@ Partial Public Class C_ProcessSalary
                                 C_Salary.A_SumER += Cal_Cal("ER", TempType, Val(dsTS.Tables("TS").Rows(I).Item("Special4") & ""))
                                 If ChkCust = "zalnorex" Then
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
-                                    ChkShift1 = ChkShift
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -601,7 +608,8 @@ Partial Public Class C_ProcessSalary
                                     drAdd = dsAdd.Tables("Add").Select("IncomeAuto='" & TempType & "'")
                                     If Not IsDBNull(drAdd(0).Item("Per5")) Then
                                         If drAdd(0).Item("Per5") = True And ChkShift1 <> ChkShift Then
-                                            C_Salary.V_SavingPaySum += ChkShift * drAdd(0).Item("incomeTypenum")
+                                            C_Salary.V_SavingPaySum += (ChkShift - ChkShift1) * drAdd(0).Item("incomeTypenum")
+                                            ChkShift1 = ChkShift
                                         End If
                                     Else
                                         C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
