@@ -314,7 +314,7 @@ Partial Public Class C_ProcessSalary
         RateFCEmp = C_Salary.V_FCPerEmp
 
         C_Salary.V_FCPayCom = C_Salary.V_PFPaySum * C_Salary.V_FCPerCom / 100
-        RatePFCom = C_Salary.V_PFPerCom
+        RateFCCom = C_Salary.V_FCPerCom
 
     End Function
 
