@@ -32,7 +32,7 @@ Partial Public Class C_ProcessSalary
         C_Salary.V_SavingPayEmp = C_Salary.V_SavingPaySum * CDbl(C_Salary.V_SavingPerEmp) / 100
         If ChkCust = "garrivex" Then
             'Fixed Round....
-            C_Salary.V_SavingPerEmp = Format(C_Salary.V_SavingPayEmp, "#0.00")
+            C_Salary.V_SavingPayEmp = Format(C_Salary.V_SavingPayEmp, "#0.00")
         End If
         RateSavingEmp = CDbl(C_Salary.V_SavingPerEmp)
 
@@ -135,6 +135,7 @@ Partial Public Class C_ProcessSalary
 
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
 
     End Function
@@ -205,6 +206,7 @@ Partial Public Class C_ProcessSalary
 
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
 
     End Function
@@ -349,6 +351,7 @@ Partial Public Class C_ProcessSalary
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
 
     End Function
