@@ -101,19 +101,19 @@ Partial Public Class C_ProcessSalary
                         Income_Type = "E3"
                         Check_Temp(Income_Type, ChkIncome, ChkIncome)
                         C_Salary.V_PayLate = ChkIncome
-                        Income = C_Salary.E_ChkTaxER
-                        Income_Ck = C_Salary.E_ChkSSFER
-                        Income_PF = C_Salary.E_ChkPFER
-                        Income_20 = C_Salary.E_Chk20ER
+                        Income = C_Salary.E_ChkTaxLA
+                        Income_Ck = C_Salary.E_ChkSSFLA
+                        Income_PF = C_Salary.E_ChkPFLA
+                        Income_20 = C_Salary.E_Chk20LA
                     ElseIf Income_no = 3 Then
                         ChkIncome = RoundM(C_Salary.V_PayEarly + C_Salary.V_PayEarlyP, "EA")
                         Income_Type = "E4"
                         Check_Temp(Income_Type, ChkIncome, ChkIncome)
                         C_Salary.V_PayEarly = ChkIncome
-                        Income = C_Salary.E_ChkTaxLA
-                        Income_Ck = C_Salary.E_ChkSSFLA
-                        Income_PF = C_Salary.E_ChkPFLA
-                        Income_20 = C_Salary.E_Chk20LA
+                        Income = C_Salary.E_ChkTaxER
+                        Income_Ck = C_Salary.E_ChkSSFER
+                        Income_PF = C_Salary.E_ChkPFER
+                        Income_20 = C_Salary.E_Chk20ER
                     End If
 
                     '--- Insert ข้อมูล ----
@@ -159,6 +159,7 @@ Partial Public Class C_ProcessSalary
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                Throw
             End Try
 
 
@@ -250,6 +251,7 @@ Partial Public Class C_ProcessSalary
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                Throw
             End Try
         End If
 
@@ -366,6 +368,7 @@ Partial Public Class C_ProcessSalary
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Function
 #End Region
