@@ -86,6 +86,7 @@ Partial Public Class C_ProcessSalary
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                Throw
             End Try
 
         Else
@@ -135,6 +136,7 @@ Partial Public Class C_ProcessSalary
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                Throw
             End Try
         End If
     End Function
@@ -161,9 +163,9 @@ Partial Public Class C_ProcessSalary
                     cExecute.sqlParameter_Value("@p2", "NV", Trim(C_Salary.V_Period))
                     cExecute.sqlParameter_Value("@p3", "NV", Trim(C_Salary.V_Month))
                     cExecute.sqlParameter_Value("@p4", "NV", Trim(C_Salary.V_Year))
-                    ' The code is padded before it is trimmed. "5" becomes "05", while " 5" is
-                    ' already two characters, is not padded, and is saved as "5".
-                    cExecute.sqlParameter_Value("@p5", "NV", Trim(dvAmount(i)("IncomeAuto").ToString.PadLeft(2, "0"c)))
+                    ' The code is trimmed before it is padded, so "5" and " 5" are both saved
+                    ' as "05".
+                    cExecute.sqlParameter_Value("@p5", "NV", Trim(dvAmount(i)("IncomeAuto").ToString).PadLeft(2, "0"c))
                     cExecute.sqlParameter_Value("@p6", "DO", Val(dvAmount(i)("AmountTotal")))
                     cExecute.sqlParameter_Value("@p7", "B", Trim(dvAmount(i)("ChkTax") & ""))
                     cExecute.sqlParameter_Value("@p8", "B", Trim(dvAmount(i)("ChkSSF") & ""))
@@ -191,6 +193,7 @@ Partial Public Class C_ProcessSalary
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Function
 
@@ -265,6 +268,7 @@ Partial Public Class C_ProcessSalary
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Function
 
