@@ -119,8 +119,8 @@ Partial Public Class C_ProcessSalary
                 End If
                 cExecute.Commit()
             Catch ex As Exception
-                ' Any failure in this branch rolls back all rows. No message is shown and nothing
-                ' is returned to signal the failure.
+                ' Any failure in this branch rolls back all rows and shows the error.
+                MsgBox(ex.Message, , "Save_Provident")
                 cExecute.Rollback()
             End Try
 
@@ -203,6 +203,7 @@ Partial Public Class C_ProcessSalary
                 End If
                 cExecute.Commit()
             Catch ex As Exception
+                MsgBox(ex.Message, , "Save_Provident")
                 cExecute.Rollback()
             End Try
         End If
@@ -218,7 +219,7 @@ Partial Public Class C_ProcessSalary
         Dim dsCps1 As New DataSet
         Dim AMount As Double
         ' Sorting by IncomeAuto puts any A18 row before any E6 row. The code below relies on that,
-        ' reading row 0 as the A18 amount and row 1 as the amount passed to CPSTAX.
+        ' reading row 0 as the A18 amount and row 1 as the amount passed to CPSTAX when an A18 row exists.
         sqlStr = " select * from PRT_Payment_Temp  where PersonID =" & PersonID & " and PayMonth = '" & Month & "' " & " and PayYear = '" & Year & "'  and PayPeriod = '" & Period & "'  and (IncomeAuto = 'A18' or IncomeAuto = 'E6') " & " order by IncomeAuto"
         Try
             ' ds is shared across calls, so rows left from the previous person are cleared first.
@@ -241,8 +242,12 @@ Partial Public Class C_ProcessSalary
             cExecute = New connExecute("")
             cExecute.BeginTransaction()
             Try
-                ' Row 0 is always inserted under code A18, whatever its IncomeAuto holds.
-                ChkIncome = ds.Tables("PRT_Payment_Temp").Rows(0)("Amount")
+                ' Row 0 is inserted under code A18 when it is an A18 row; otherwise the A18 amount is 0.
+                If Trim(ds.Tables("PRT_Payment_Temp").Rows(0)("IncomeAuto") & "") = "A18" Then
+                    ChkIncome = ds.Tables("PRT_Payment_Temp").Rows(0)("Amount")
+                Else
+                    ChkIncome = 0
+                End If
                 cmdsqlStr = "Insert Into PRT_Payment(PersonID,PayPeriod,PayMonth,PayYear,IncomeAuto,Amount" & _
                      " ,Cmb1NameT , Cmb2NameT , Cmb3NameT , Cmb4NameT , Cmb5NameT ,  Cmb6NameT , PositionNameT" & _
                     ",Cmb1Code ,Cmb2Code ,Cmb3Code ,Cmb4Code , Cmb5Code ,Cmb6Code ,PositionCode ,NoTawi50  )" & _
@@ -290,7 +295,11 @@ Partial Public Class C_ProcessSalary
             End Try
             Try
                 ' If there is no second row, CPSTAX is still called, with an amount of 0.
-                AMount = ds.Tables("PRT_Payment_Temp").Rows(1)("Amount")
+                If Trim(ds.Tables("PRT_Payment_Temp").Rows(0)("IncomeAuto") & "") = "A18" Then
+                    AMount = ds.Tables("PRT_Payment_Temp").Rows(1)("Amount")
+                Else
+                    AMount = ds.Tables("PRT_Payment_Temp").Rows(0)("Amount")
+                End If
             Catch
                 AMount = 0
             End Try
@@ -299,7 +308,11 @@ Partial Public Class C_ProcessSalary
             cExecute = New connExecute("")
             cExecute.BeginTransaction()
             Try
-                ChkIncome = dsCps1.Tables("CPS1").Rows(0)("AmountMoney")
+                If Trim(dsCps1.Tables("CPS1").Rows(0)("IncomeAuto") & "") = "A18" Then
+                    ChkIncome = dsCps1.Tables("CPS1").Rows(0)("AmountMoney")
+                Else
+                    ChkIncome = 0
+                End If
                 cmdsqlStr = "Insert Into PRT_Payment(PersonID,PayPeriod,PayMonth,PayYear,IncomeAuto,Amount" & _
                     " ,Cmb1NameT , Cmb2NameT , Cmb3NameT , Cmb4NameT , Cmb5NameT ,  Cmb6NameT , PositionNameT" & _
                     ",Cmb1Code ,Cmb2Code ,Cmb3Code ,Cmb4Code , Cmb5Code ,Cmb6Code ,PositionCode ,NoTawi50  )" & _
@@ -339,7 +352,11 @@ Partial Public Class C_ProcessSalary
                 GoTo UpdateErr
             End Try
             Try
-                AMount = dsCps1.Tables("CPS1").Rows(1)("AmountMoney")
+                If Trim(dsCps1.Tables("CPS1").Rows(0)("IncomeAuto") & "") = "A18" Then
+                    AMount = dsCps1.Tables("CPS1").Rows(1)("AmountMoney")
+                Else
+                    AMount = dsCps1.Tables("CPS1").Rows(0)("AmountMoney")
+                End If
             Catch
                 AMount = 0
             End Try
