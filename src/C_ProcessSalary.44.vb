@@ -206,8 +206,8 @@ Partial Public Class C_ProcessSalary
                 ChkIncome = 0
             End If
 
-            ' The row amount is taken from the Amount argument itself.
-            cExecute.sqlParameter_Value("@p6", "DO", Val(Amount))
+            ' The row amount is taken from the Amount argument, or 0 when the end date check above applies.
+            cExecute.sqlParameter_Value("@p6", "DO", Val(ChkIncome))
             cExecute.sqlParameter_Value("@p7", "NV", TmpCmb1)
             cExecute.sqlParameter_Value("@p8", "NV", TmpCmb2)
             cExecute.sqlParameter_Value("@p9", "NV", TmpCmb3)
