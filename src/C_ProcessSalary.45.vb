@@ -163,9 +163,14 @@ Partial Public Class C_ProcessSalary
         cExecute.sqlParameter_Value("@p86", "NM", Val(StatusFamily & ""))
         cExecute.sqlParameter_Value("@p87", "NV", Trim(C_Salary.V_TmpFatherIden))
         cExecute.sqlParameter_Value("@p88", "NV", Trim(C_Salary.V_TmpMotherIden))
-        cExecute.Transaction()
-        cExecute.ExecuteNonQuery("")
-        cExecute.Commit()
+        Try
+            cExecute.Transaction()
+            cExecute.ExecuteNonQuery("")
+            cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+            Throw
+        End Try
 
     End Function
 
@@ -262,6 +267,7 @@ Partial Public Class C_ProcessSalary
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                Throw
             End Try
 
         Else
@@ -310,6 +316,7 @@ Partial Public Class C_ProcessSalary
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                Throw
             End Try
 
         End If
