@@ -57,6 +57,7 @@ Partial Public Class C_ProcessSalary
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
         Catch ex As System.Exception
+            MsgBox(ex.Message, , "Save_SavingKV")
             cExecute.Rollback()
 
         End Try
@@ -101,6 +102,7 @@ Partial Public Class C_ProcessSalary
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
         Catch ex As System.Exception
+            MsgBox(ex.Message, , "Save_SavingKVcom")
             cExecute.Rollback()
 
         End Try
@@ -140,7 +142,7 @@ Partial Public Class C_ProcessSalary
             cExecute.sqlParameter_Value("@p8", "DO", IncomeCom)
             cExecute.ExecuteNonQuery("")
         Catch ex As Exception
-
+            MsgBox(ex.Message, , "SavePF")
         End Try
 
     End Sub
@@ -185,6 +187,7 @@ Partial Public Class C_ProcessSalary
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
         Catch ex As System.Exception
+            MsgBox(ex.Message, , "Save_Saving")
             cExecute.Rollback()
 
         End Try
@@ -208,6 +211,7 @@ Partial Public Class C_ProcessSalary
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
         Catch ex As System.Exception
+            MsgBox(ex.Message, , "Save_SSFIncomeYKK")
             cExecute.Rollback()
         End Try
     End Function
