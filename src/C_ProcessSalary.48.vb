@@ -53,7 +53,7 @@ Partial Public Class C_ProcessSalary
                     ' (00–99).
                     X = (CInt(RMoney)).ToString().Substring(CInt(RMoney).ToString().Length - 1, 1)
                 Else
-                    X = (CInt(RMoney)).ToString().Substring(CInt(RMoney).ToString().Length - 2, 2)
+                    X = (CInt(RMoney)).ToString().PadLeft(2, "0"c).Substring(CInt(RMoney).ToString().PadLeft(2, "0"c).Length - 2, 2)
                 End If
 
                 ' Ranges are tested in order 1 to 10 and the first match wins. If none matches, X
@@ -122,9 +122,9 @@ Partial Public Class C_ProcessSalary
 
     Public Function SplitDouble(ByVal x As Double) As SplitDoubleClass
 
-        ' The dot position comes from the four-decimal form. For 12.75 the text ".75" gives D2 =
-        ' 0.75 and D1 = 12. A whole 12 leaves an empty tail, so D2 = 0.
-        Dim D2 As Double = Val(x.ToString().Substring(x.ToString("0.0000").IndexOf(".")))
+        ' The dot position comes from the four-decimal form. For 12.75 the text ".7500" gives D2 =
+        ' 0.75 and D1 = 12. A whole 12 leaves the tail ".0000", so D2 = 0.
+        Dim D2 As Double = Val(x.ToString("0.0000").Substring(x.ToString("0.0000").IndexOf(".")))
         Dim D1 As Integer = x - D2
 
         Dim ret As New SplitDoubleClass
