@@ -233,7 +233,11 @@ Partial Public Class C_ProcessSalary
             If C_Salary.V_PFBTypeC(1) = "P" Then
                 PayFund1 = C_Salary.V_PFM2C(1) * RatePF / 100
                 If CkPeriodSP <> 0 Then
-                    PayFund1 = C_Salary.V_PFM2C(1) * RatePF / 100
+                    If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                        PayFund2Sp = C_Salary.V_PFM2C(1) * RatePF / 100
+                    Else
+                        PayFund2Sp = C_Salary.A_SumPFCSp * RatePF / 100
+                    End If
                 End If
             Else
                 ' A non-P first tier applies V_PFCondC(1) to the whole pay, not only to the part
