@@ -48,6 +48,11 @@ Partial Public Class C_ProcessSalary
             dsTaxcomP.Clear()
         Catch ex As Exception
         End Try
+
+        Try
+            dsTaxcomEmp.Clear()
+        Catch ex As Exception
+        End Try
         ' When V_ChkNation is False the banded calculation runs; otherwise the flat rate at the
         ' end applies.
         If Not C_Salary.V_ChkNation Then
