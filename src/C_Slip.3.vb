@@ -250,7 +250,7 @@ Partial Public Class C_Slip
 
             Next
         Else
-            tmpincomeAuto13 = "  0 as Column13 ,"
+            tmpincomeAuto13 += "  0 as Column13 ,"
         End If
         If tmp_HeadSlip.HColF14 <> "" Then
             For IncomeNo As Integer = 0 To tmp_HeadSlip.HColF14.Split(",").Count
