@@ -62,8 +62,11 @@ Partial Public Class C_Slip
         ' be an unaliased expression ending in a comma, since the timesheet list follows directly.
         ' The first 20 must be earnings and the next 20 deductions to match the fields below.
         da.GetDataset(ds, sqlStr, "SalaryPerper")
-        ' Every field below assumes the query returned at least one row. With no matching payment
-        ' rows, Rows(0) throws and SumYTD is never reached.
+        If ds.Tables("SalaryPerper").Rows.Count = 0 Then
+            ds.Tables("SalaryPerper").Rows.Add(ds.Tables("SalaryPerper").NewRow())
+        End If
+        ' Every field below reads Rows(0). With no matching payment rows, an empty row is added
+        ' above, so every field reads as 0 and SumYTD still runs.
         Income1 = Val(ds.Tables("SalaryPerper").Rows(0).Item("Column1") & "")
         ' The & "" turns a DBNull sum into an empty string, and Val of that is 0. So a code with
         ' no rows in the period reads as 0 instead of throwing.
