@@ -44,16 +44,19 @@ Partial Public Class C_Slip
         " group by PRT_Payment.personid ,ID_company,PayYear;"
 
         da.GetDataset(ds, sqlStr, "SumYTD")
-        ' When no payment matches, the grouped query returns no rows, so Rows(0) throws and the
-        ' exception reaches the caller with the YTD fields still holding the previous person's
-        ' totals. A matching row with a NULL sum becomes 0 through the & "" and Val.
-        YTD_income = Val(ds.Tables("SumYTD").Rows(0).Item("YTDIncTax") & "")
-        YTD_TXT = Val(ds.Tables("SumYTD").Rows(0).Item("YTDTax") & "")
-        YTD_TXTCo = Val(ds.Tables("SumYTD").Rows(0).Item("YTDTaxC") & "")
-        YTD_Social = Val(ds.Tables("SumYTD").Rows(0).Item("YTDSSF") & "")
-        YTD_SocialCo = Val(ds.Tables("SumYTD").Rows(0).Item("YTDSSFC") & "")
-        YTD_Provident_Fun = Val(ds.Tables("SumYTD").Rows(0).Item("YTDPF") & "")
-        YTD_Co_contribution = Val(ds.Tables("SumYTD").Rows(0).Item("YTDPFC") & "")
+        ' When no payment matches, the grouped query returns no rows, so the YTD fields are set
+        ' to 0. A matching row with a NULL sum becomes 0 through the & "" and Val.
+        If ds.Tables("SumYTD").Rows.Count = 0 Then
+            YTD_income = 0 : YTD_TXT = 0 : YTD_TXTCo = 0 : YTD_Social = 0 : YTD_SocialCo = 0 : YTD_Provident_Fun = 0 : YTD_Co_contribution = 0
+        Else
+            YTD_income = Val(ds.Tables("SumYTD").Rows(0).Item("YTDIncTax") & "")
+            YTD_TXT = Val(ds.Tables("SumYTD").Rows(0).Item("YTDTax") & "")
+            YTD_TXTCo = Val(ds.Tables("SumYTD").Rows(0).Item("YTDTaxC") & "")
+            YTD_Social = Val(ds.Tables("SumYTD").Rows(0).Item("YTDSSF") & "")
+            YTD_SocialCo = Val(ds.Tables("SumYTD").Rows(0).Item("YTDSSFC") & "")
+            YTD_Provident_Fun = Val(ds.Tables("SumYTD").Rows(0).Item("YTDPF") & "")
+            YTD_Co_contribution = Val(ds.Tables("SumYTD").Rows(0).Item("YTDPFC") & "")
+        End If
         ' Pending window messages are processed here, so event handlers may run before this call
         ' returns.
         Call Application.DoEvents()
