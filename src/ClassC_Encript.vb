@@ -103,7 +103,7 @@ Public Class ClassC_Encript
     '------------------------Decript  ---------------------------------
     Function ChangesalaryDe(ByVal xDT As DataTable)
         ' The delete runs and commits before any insert. If it fails, the message is shown, the
-        ' delete is rolled back, and the inserts below still run on top of the old rows.
+        ' delete is rolled back, and the function returns without inserting.
         cExecute = New connExecute("")
         Try
             cExecute.BeginTransaction()
@@ -116,6 +116,7 @@ Public Class ClassC_Encript
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            Exit Function
         End Try
 
         ' The inserts run row by row with no transaction. A failure part-way leaves the earlier
@@ -152,6 +153,7 @@ Public Class ClassC_Encript
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            Exit Function
         End Try
 
         cExecute = New connExecute("")
@@ -183,6 +185,7 @@ Public Class ClassC_Encript
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            Exit Function
         End Try
 
         cExecute = New connExecute("")
