@@ -574,13 +574,14 @@ Public Class ClassC_LineSlip
 
     ''' <summary>
     ''' Needs tmpincomeAuto built by AddData and a Person row with TypeProcessSalary. Without the
-    ''' Column aliases, the reads below throw and the Catch leaves everything as Clr set it.
+    ''' Column aliases, the reads below throw, and the Catch resets through Clr and passes the error on.
     ''' </summary>
     Public Sub GetDatailSlip(ByVal TYY As String, ByVal TMM As String, ByVal TPP As String, ByVal personid As Integer, ByVal IDCompany As Integer)
 
         ' Clears the previous employee's values first. A period with no payment rows then reports
         ' zeros instead of old figures.
         Clr()
+        SumWork = ""
 
         Try
             ds_tr.Tables("DatailSlip").Clear()
@@ -648,7 +649,7 @@ Public Class ClassC_LineSlip
 
 
                 ' A missing Person row throws here, and the Catch resets through Clr.
-                If ds_tr.Tables("Person").Rows(0).Item("TypeProcessSalary") = "D" Then
+                If ds_tr.Tables("Person").Rows(0).Item("TypeProcessSalary") & "" = "D" Then
 
                     ' Salary type D adds paid holidays to worked days. For example, Workd 20,
                     ' HolidayPay 2, WorkH 5 and WorkM 30 give "22 - 5 : 30". "+" binds tighter
@@ -700,9 +701,9 @@ Public Class ClassC_LineSlip
             End If
 
         Catch ex As Exception
-            ' On any failure every amount is zeroed again. SumWork is not among the values Clr
-            ' resets.
+            ' On any failure every amount is zeroed again and the error goes to the caller.
             Clr()
+            Throw
         End Try
 
     End Sub
@@ -813,7 +814,7 @@ Public Class ClassC_LineSlip
 
     ''' <summary>
     ''' Totals from January up to month TMM of year TYY, with Amount decrypted by
-    ''' DECRYPTBYPASSPHRASE. Errors are swallowed and the YTD fields keep their earlier values.
+    ''' DECRYPTBYPASSPHRASE. Errors reach the caller and the YTD fields keep their earlier values.
     ''' </summary>
     Public Sub GetSumYTD(ByVal TYY As String, ByVal TMM As String, ByVal TPP As String, ByVal personid As Integer, ByVal IDCompany As Integer)
 
@@ -871,7 +872,7 @@ Public Class ClassC_LineSlip
             End If
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
@@ -924,7 +925,7 @@ Public Class ClassC_LineSlip
 
     ''' <summary>
     ''' Writes one encrypted row into PRT_TmpPayrollReport for a person who has payments in the
-    ''' period. AddData must have run first, or every column is written as 0. No earlier row for the
+    ''' period. AddData must have run first, or GetDatailSlip raises an error. No earlier row for the
     ''' same person and period is deleted here.
     ''' </summary>
     Public Sub Payrollreport(ByVal TYY As String, ByVal TMM As String, ByVal TPP As String, _
