@@ -217,6 +217,7 @@ Partial Public Class ClassC_Slip
                     EmpSumCPSReduce = dsConfigReduce.Tables("ConfigReduce").Rows(0)("CPSOver")
                 End If
 
+                PayDisabled = 0
                 Try
                     If dr91("Disabled") = True Then
                         PayDisabled = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Disabled") & "")
@@ -234,6 +235,12 @@ Partial Public Class ClassC_Slip
                 '----------------------------------
 
                 SumKH = 0
+                PayFatherSW = 0
+                PayMatherSW = 0
+                PaySpouse = 0
+                PayChildNStudy = 0
+                PayChildYStudy = 0
+                PayInsureSW = 0
                 PersonMoney = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Person"))
                 If dr91("Maritalid") = 2 Then
                     If dr91("WorkSpouseID") = "Y" And dr91("SpouseTaxTypeID") = "S" And dr91("ChkMarried") = True Then
@@ -293,6 +300,8 @@ Partial Public Class ClassC_Slip
                     PayChildYStudy = dr91("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                 End If
 
+                PayFatherPE = 0
+                PayMatherPE = 0
                 If dr91("ChkFather") <> 0 Then
                     PayFatherPE = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Family"))
                 End If
@@ -429,8 +438,8 @@ Partial Public Class ClassC_Slip
                 PayRMFPE = dr91("RMF")
 
                 If dr91("RMF") > (dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFPay") * SumIncTax / 100) Then
-                    If (PayRMFPE + PayPFKHPE) + PayPFKPE > dr91("RMF") Then
-                        PayRMFPE = dr91("RMF") - (PayPFKHPE + PayPFKPE)
+                    If (dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFPay") * SumIncTax / 100 + PayPFKHPE) + PayPFKPE > dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFMax") Then
+                        PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFMax") - (PayPFKHPE + PayPFKPE)
                     Else
                         PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFPay") * SumIncTax / 100
                     End If
