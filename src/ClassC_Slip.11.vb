@@ -169,30 +169,32 @@ Partial Public Class ClassC_Slip
                 InsertDataEN_TmpTax91(sqlweb)
             Else
                 ' TmpPersonID equals drT("PersonId") here because the local query filtered on it.
-                DeleteEN_TmpTax91(sqlweb, TmpPersonID)
-                InsertDataEN_TmpTax91(sqlweb)
+                If DeleteEN_TmpTax91(sqlweb, TmpPersonID, TYY) Then
+                    InsertDataEN_TmpTax91(sqlweb)
+                End If
             End If
         Next
 
     End Sub
 
     ''' <summary>
-    ''' The return value is always Nothing, because oResult is never set. A failure is shown in a
-    ''' message box and rolled back rather than thrown, so the caller goes on to insert anyway.
+    ''' The return value is True after a committed delete and Nothing otherwise. A failure is shown
+    ''' in a message box and rolled back rather than thrown, so the caller skips the insert.
     ''' </summary>
-    Function DeleteEN_TmpTax91(ByVal sqlweb As String, ByVal TmpPersonID As Integer)
+    Function DeleteEN_TmpTax91(ByVal sqlweb As String, ByVal TmpPersonID As Integer, ByVal TYY As String)
         cExecute = New connExecute(sqlweb)
         Dim oResult
         Try
             cExecute.BeginTransaction()
-            ' The delete matches on Personid only, so it removes that person's EN_TmpTax91 rows
-            ' for every PayYear, not just TYY.
-            sql = "delete from EN_TmpTax91 where Personid = " & TmpPersonID
+            ' The delete matches on Personid and PayYear, so it removes that person's EN_TmpTax91
+            ' rows for TYY only.
+            sql = "delete from EN_TmpTax91 where Personid = " & TmpPersonID & " and PayYear = '" & Replace(TYY, "'", "''") & "'"
             cExecute.sqlStr = sql
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
+            oResult = True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
