@@ -11,8 +11,8 @@ Partial Public Class ClassC_Slip
     ''' <summary>
     ''' Writes the current drT row as one EN_TmpTax91 row inside a transaction. drT must already
     ''' hold a row with every column read below. A missing column or an unset drT throws, the insert
-    ''' is rolled back, and the error is not rethrown. The function returns Nothing on every path
-    ''' because a is never assigned, so callers cannot tell success from failure.
+    ''' is rolled back, and the error is rethrown to the caller. The function returns Nothing on
+    ''' success because a is never assigned.
     ''' </summary>
     Public Function InsertDataEN_TmpTax91(ByVal sqlweb As String) As Object
         ' ModulClass.cExecute is shared module state, so two calls to this routine must not
@@ -106,9 +106,9 @@ Partial Public Class ClassC_Slip
             ' failed executor.
             ModulClass.cExecute = Nothing
         Catch ex As Exception
-            ' The exception is discarded here. Only the rollback signals that the row was not
-            ' saved.
+            ' The insert is rolled back and the exception is passed on to the caller.
             ModulClass.cExecute.Rollback()
+            Throw
         End Try
         Return a
     End Function
