@@ -146,10 +146,11 @@ Partial Public Class ClassC_Slip
                 exeWeb.sqlParameter_Value("@p21", "C", PYear)
                 exeWeb.sqlParameter_Value("@p22", "NM", CntOrd_N)
 
-                ' A failed insert is ignored, and the updates that follow then find no row.
+                ' A failed insert is reported, and the updates that follow then find no row.
                 Try
                     exeWeb.ExecuteNonQuery("")
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 
@@ -221,7 +222,7 @@ Partial Public Class ClassC_Slip
                 Try
                     exeWeb.ExecuteNonQuery("")
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 
@@ -308,6 +309,7 @@ Partial Public Class ClassC_Slip
                 Try
                     exeWeb.ExecuteNonQuery("")
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 
