@@ -180,6 +180,7 @@ Partial Public Class ClassC_Slip
                         Try
                             .ExecuteNonQuery("")
                         Catch ex As Exception
+                            Throw
                         End Try
                     End With
                 End If
