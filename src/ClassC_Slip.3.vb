@@ -250,7 +250,7 @@ Partial Public Class ClassC_Slip
                 End If
             Next
         Else
-            tmpincomeAuto13 = "  0 as Column13 ,"
+            tmpincomeAuto13 = tmpincomeAuto13 & "  0 as Column13 ,"
         End If
         If tmp_HeadSlip.HColF14 <> "" Then
             Dim i As Integer = 0
