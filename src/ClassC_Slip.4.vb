@@ -25,7 +25,7 @@ Partial Public Class ClassC_Slip
             cExecute.sqlParameter_Value("@p2", "NV", TYY)
             cExecute.sqlParameter_Value("@p3", "NV", TMM)
             cExecute.sqlParameter_Value("@p4", "NV", TPP)
-            ' If this fails, the error is shown and rolled back, but the insert below still runs.
+            ' If this fails, the error is shown and rolled back, and the insert below is skipped.
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
@@ -33,6 +33,7 @@ Partial Public Class ClassC_Slip
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            Exit Sub
         End Try
         ' This delete is already committed, so a failed insert leaves the period with no heading
         ' row.
@@ -146,9 +147,9 @@ Partial Public Class ClassC_Slip
             cExecute.Commit()
 
         Catch ex As Exception
-            ' Insert errors are rolled back without a message, unlike the delete above, so the
-            ' caller gets no sign of failure.
+            ' Insert errors are rolled back and then passed on to the caller.
             cExecute.Rollback()
+            Throw
         End Try
 
 
