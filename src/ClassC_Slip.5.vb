@@ -271,10 +271,11 @@ Partial Public Class ClassC_Slip
                 cExecute.sqlParameter_Value("@p91", "C", Val(dr("OT6H") & ""))
                 cExecute.sqlParameter_Value("@p92", "C", Val(dr("OT6M") & ""))
                 cExecute.sqlParameter_Value("@p93", "C", Val(dr("OT6B") & ""))
-                ' An insert failure is swallowed here without a message.
+                ' An insert failure is shown here, and the method carries on.
                 Try
                     cExecute.ExecuteNonQuery("")
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
 
             End If
