@@ -89,6 +89,7 @@ Partial Public Class ClassC_Slip
                 Try
                     cExecute.ExecuteNonQuery("")
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
         Finally
