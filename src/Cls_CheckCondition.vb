@@ -34,6 +34,9 @@ Public Class Cls_CheckCondition
     Public Function ChkMultiGuarantor(ByVal tmpPersonCode As String) As Boolean
         ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
         ds = da.GetDataset(ds, SelectQuery.Load_GuarantorCondition(""), "ChkGuarantorCondition")
+        If ds.Tables("Person").Rows.Count = 0 Then
+            Exit Function
+        End If
         ' Guarantor_ID is this person, so these rows are loans they already guarantee.
         ds = da.GetDataset(ds, SelectQuery.Load_Guarantor(" Where Guarantor_ID =  " & ds.Tables("Person").Rows(0)("PersonID") & " "), "Guarantor")
 
@@ -72,6 +75,9 @@ Public Class Cls_CheckCondition
         End If
 
         If ds.Tables("ChkGuarantorCondition").Rows(0)("MorethanSalary") <> 1 Then
+            If ds.Tables("Person").Rows.Count = 0 OrElse ds.Tables("GuarantorPerson").Rows.Count = 0 Then
+                Exit Function
+            End If
             ' Only a strictly higher borrower salary fails: 5000 against 5000 passes.
             If ds.Tables("Person").Rows(0)("Salary") > ds.Tables("GuarantorPerson").Rows(0)("Salary") Then
                 ChkMorethanSalary = False
@@ -97,6 +103,9 @@ Public Class Cls_CheckCondition
         End If
 
         If ds.Tables("ChkGuarantorCondition").Rows(0)("ReverseGuarantor") <> 1 Then
+            If ds.Tables("Person").Rows.Count = 0 OrElse ds.Tables("GuarantorPerson").Rows.Count = 0 Then
+                Exit Function
+            End If
             Dim tmpDrow As DataRow()
             ' Finds a row where the proposed guarantor is the borrower and this person is their
             ' guarantor.
