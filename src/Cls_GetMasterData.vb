@@ -261,7 +261,7 @@ Public Class Cls_GetMasterData
         Catch ex As Exception
         End Try
         sql = "select * from PNT_PersonDetail Order By PersonDetailID"
-        daName.getDataset(dsName, sql, "PersonDetailID")
+        daName.getDataset(dsName, sql, "PersonDetail")
         Return dsName
     End Function
 
