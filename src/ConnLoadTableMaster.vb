@@ -23,9 +23,9 @@ Public Class ConnLoadTableMaster
         dt.Columns.Add(New DataColumn("ID", GetType(Integer)))
         dt.Columns.Add(New DataColumn("P_Name", GetType(String)))
 
-        ' This Add is outside any Try. A second call on the same DataSet throws because a table
-        ' named TAM_SelectGroup already exists.
-        ds_Table.Tables.Add(dt)
+        ' The table is added only once. A second call on the same DataSet reuses the table
+        ' named TAM_SelectGroup that already exists.
+        If Not ds_Table.Tables.Contains("TAM_SelectGroup") Then ds_Table.Tables.Add(dt)
 
         ' On a fresh table Clear has nothing to remove. FileSystem.Reset closes every file the
         ' process opened with FileOpen, not only files tied to this table.
@@ -274,6 +274,7 @@ Public Class ConnLoadTableMaster
 
             ' Group1 holds comma-separated codes. For example, "a,b" gives getStr(a) -> getStr(b).
             sp = Split(dtr("Group1"), ",")
+            P_Name(0) = ""
 
             ''ตรวจสอบระดับชั้นต่างๆหากว่างให้ทำการสร้างค่าให้ 
             P_Name(1) = ""
@@ -346,7 +347,7 @@ Public Class ConnLoadTableMaster
         dt.Columns.Add(New DataColumn("ID", GetType(Integer)))
         dt.Columns.Add(New DataColumn("M_Name", GetType(String)))
 
-        ds_Table.Tables.Add(dt)
+        If Not ds_Table.Tables.Contains("PRM_Month") Then ds_Table.Tables.Add(dt)
 
         Try
 
@@ -401,7 +402,7 @@ Public Class ConnLoadTableMaster
         dt.TableName = "PRM_PeriodSP"
         dt.Columns.Add(New DataColumn("SP_Name", GetType(String)))
 
-        ds_Table.Tables.Add(dt)
+        If Not ds_Table.Tables.Contains("PRM_PeriodSP") Then ds_Table.Tables.Add(dt)
 
         Try
             'Delete All Data on Dataset
@@ -475,7 +476,7 @@ Public Class ConnLoadTableMaster
         ' Create a new table with append column 
         dt.TableName = "PRM_Year"
         dt.Columns.Add(New DataColumn("Y_Name", GetType(String)))
-        ds_Table.Tables.Add(dt)
+        If Not ds_Table.Tables.Contains("PRM_Year") Then ds_Table.Tables.Add(dt)
 
         Try
             'Delete All Data on Dataset
@@ -515,7 +516,7 @@ Public Class ConnLoadTableMaster
         dt.Columns.Add(New DataColumn("ID", GetType(Integer)))
         dt.Columns.Add(New DataColumn("P_Name", GetType(String)))
 
-        ds_Table.Tables.Add(dt)
+        If Not ds_Table.Tables.Contains("Func_Case") Then ds_Table.Tables.Add(dt)
 
         Try
             'Delete All Data on Dataset
