@@ -203,6 +203,7 @@ Partial Public Class FrmBonusPm
                         cExecute.Commit()
                     Catch ex As Exception
                         cExecute.Rollback()
+                        MsgBox(ex.Message)
                     End Try
                 Else
                     ' Doubling the quotes keeps BMax inside the string literal.
@@ -240,6 +241,7 @@ Partial Public Class FrmBonusPm
                             cExecute.Commit()
                         Catch ex As Exception
                             cExecute.Rollback()
+                            MsgBox(ex.Message)
                         End Try
                     Else
                         Try
@@ -269,10 +271,12 @@ Partial Public Class FrmBonusPm
                             cExecute.Commit()
                         Catch ex As Exception
                             cExecute.Rollback()
+                            MsgBox(ex.Message)
                         End Try
                     End If
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
             GridEX1.MoveNext()
         Next iRow
