@@ -56,8 +56,8 @@ Partial Public Class FrmBonusPm
             "  PNT_Bonus.PersonCode,BStartDate , BYrService  ) values  (" & GridEX1.GetValue("PersonID") & "  ," & _
             "'" & ConvertDate(CDate(RecDate)) & "' ,  " & _
              Salarynew & "  ,  " & Salarynew & " , '" & SqlText(UserID) & "' , '" & SqlText(GridEX1.GetValue("Salary")) & "'  , '" & SqlText(GridEX1.GetValue("Cmb1NameT")) & "'  , '" & _
-             SqlText(GridEX1.GetValue("Cmb2NameT")) & "'  , '" & SqlText(GridEX1.GetValue("Cmb3NameT")) & "'  , '" & SqlText(GridEX1.GetValue("Cmb4NameT")) & "',   '" & SqlText(GridEX1.GetValue("Cmb5NameT")) & "',   ' " & _
-             SqlText(GridEX1.GetValue("Cmb6NameT")) & "',   ' " & SqlText(GridEX1.GetValue("PositionNameT")) & "'  , '" & SqlText(GridEX1.GetValue("EmpTypeNameT")) & "',  '" & _
+             SqlText(GridEX1.GetValue("Cmb2NameT")) & "'  , '" & SqlText(GridEX1.GetValue("Cmb3NameT")) & "'  , '" & SqlText(GridEX1.GetValue("Cmb4NameT")) & "',   '" & SqlText(GridEX1.GetValue("Cmb5NameT")) & "',   '" & _
+             SqlText(GridEX1.GetValue("Cmb6NameT")) & "',   '" & SqlText(GridEX1.GetValue("PositionNameT")) & "'  , '" & SqlText(GridEX1.GetValue("EmpTypeNameT")) & "',  '" & _
               SqlText(GridEX1.GetValue("TypeProcessSalary")) & "'  , '" & _
              SqlText(GridEX1.GetValue("PersonCode")) & "' , '" & _
              ConvertDate(GridEX1.GetValue("StartDate")) & "'  , '" & _
@@ -80,12 +80,13 @@ Partial Public Class FrmBonusPm
                 ' PersonID and ReceiveDate is then overwritten, so re-saving a date updates it
                 ' instead of failing. Any other error is shown and that employee is skipped.
                 If ex.Message Like "*unique*" Then
+                    Try
                     sqlStr = "Update  PNT_Bonus set PNT_Bonus.NewBonus = " & Salarynew & " ,PNT_Bonus.AmountBonus =  " & Salarynew & " ,PNT_Bonus.UserID =  '" & SqlText(UserID) & "'," & _
                      "PNT_Bonus.BSalary = '" & SqlText(GridEX1.GetValue("Salary")) & "' ,PNT_Bonus.BCmb1NameT =   '" & SqlText(GridEX1.GetValue("Cmb1NameT")) & "' ,PNT_Bonus.BCmb2NameT =  '" & _
                      SqlText(GridEX1.GetValue("Cmb2NameT")) & "' ,PNT_Bonus.BCmb3NameT = '" & SqlText(GridEX1.GetValue("Cmb3NameT")) & "' ,PNT_Bonus.BCmb4NameT = '" & SqlText(GridEX1.GetValue("Cmb4NameT")) & "' ,PNT_Bonus.BCmb5NameT  = '" & _
-                     SqlText(GridEX1.GetValue("Cmb5NameT")) & "'  ,PNT_Bonus.BCmb6NameT = ' " & SqlText(GridEX1.GetValue("Cmb6NameT")) & " '  ,PNT_Bonus.BPositionNameT = ' " & _
-                     SqlText(GridEX1.GetValue("PositionNameT")) & " '   ,PNT_Bonus.BEmpType =  '" & SqlText(GridEX1.GetValue("EmpTypeNameT")) & _
-                    " ' ,PNT_Bonus.BTypeProcessSalary =  '" & SqlText(GridEX1.GetValue("TypeProcessSalary")) & "'  ,   PNT_Bonus.PersonCode = '" & _
+                     SqlText(GridEX1.GetValue("Cmb5NameT")) & "'  ,PNT_Bonus.BCmb6NameT = '" & SqlText(GridEX1.GetValue("Cmb6NameT")) & "'  ,PNT_Bonus.BPositionNameT = '" & _
+                     SqlText(GridEX1.GetValue("PositionNameT")) & "'   ,PNT_Bonus.BEmpType =  '" & SqlText(GridEX1.GetValue("EmpTypeNameT")) & _
+                    "' ,PNT_Bonus.BTypeProcessSalary =  '" & SqlText(GridEX1.GetValue("TypeProcessSalary")) & "'  ,   PNT_Bonus.PersonCode = '" & _
                      SqlText(GridEX1.GetValue("PersonCode")) & "'  ,BStartDate =  '" & _
                      ConvertDate(GridEX1.GetValue("StartDate")) & "' , BYrService =  '" & _
                      SqlText(GridEX1.GetValue("Yr")) & "' where PersonID = " & _
@@ -101,6 +102,10 @@ Partial Public Class FrmBonusPm
                     cExecute.ExecuteNonQuery("")
 
                     cExecute.Commit()
+
+                    Catch ex2 As Exception
+                        MsgBox(ex2.Message, , "ERROR")
+                    End Try
 
                 Else
 
