@@ -243,7 +243,9 @@ Partial Public Class FrmBonusPm
                 ' The result is the plan amount minus 100, so an Amount of 105 gives 5.
                 rows("AmountA") = ck(0)("Amount") - 100
             End If
-            rows("workday") = DateDiff(DateInterval.Day, rows("StartDate"), d2)
+            If Not IsDBNull(rows("StartDate")) Then
+                rows("workday") = DateDiff(DateInterval.Day, rows("StartDate"), d2)
+            End If
         Next
         GridEX1.SetDataBinding(dsConfigBonus, "BOnus")
     End Sub
