@@ -149,7 +149,8 @@ Partial Public Class FrmConfigperBonus
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
         ' ShowDialog blocks this form until the import dialog closes; its result is not read.
-        Dim fg As New frmImportGrade
-        fg.ShowDialog()
+        Using fg As New frmImportGrade
+            fg.ShowDialog()
+        End Using
     End Sub
 End Class
