@@ -162,6 +162,14 @@ Partial Public Class FrmConfigperBonus
            "   PRT_Pbonus ON PNT_Person.PersonID = PRT_Pbonus.PersonID where CompanyID = " & CompanyID & _
              "  and  PNT_Person.ResignStatus = 1   and ( " & vallimit1 & "  '" & SqlLiteral(cmbLimit1.Value) & "' and '" & SqlLiteral(cmbLimit2.Value) & "' )  ORDER BY PNT_Person.PersonCode  "
 
+            Else
+                ' Any other combination of filters leaves the grid empty.
+                Try
+                    ds.Tables("TrainPersongri4").Clear()
+                Catch ex As Exception
+
+                End Try
+                Exit Sub
             End If
         End If
         ' Old rows are cleared before the refill. On the first call the table does not exist yet,
