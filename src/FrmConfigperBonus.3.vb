@@ -19,7 +19,7 @@ Partial Public Class FrmConfigperBonus
                         & "    where CompanyID = " & CompanyID & "  and ResignStatus= 1  " _
                         & "  and PersonID not in (" & GraidstrToTal & ") and PNT_Person.ChkDeletePerson = 1 " _
                         & " order by PNT_Person.Personcode"
-        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text = "" And cmbLimit2.Text = "" Then
+        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And (cmbLimit1.Text = "" Or cmbLimit2.Text = "") Then
             sql = "select  PNT_Person.personid,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.StartDate from PNT_Person " _
                         & " INNER JOIN " _
                         & " PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID" _
@@ -27,7 +27,7 @@ Partial Public Class FrmConfigperBonus
                         & "  and PersonID not in (" & GraidstrToTal & ") " _
                         & " and PNT_Person.ChkDeletePerson = 1 " _
                         & " order by PNT_Person.Personcode"
-        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text = "" And cmbPeriod.Text = "" And TextBox1.Text = "" And TextBox2.Text = "" Then
+        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text = "" And cmbPeriod.Text = "" And (TextBox1.Text = "" Or TextBox2.Text = "") Then
             sql = "select distinct PNT_Person.PersonID,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.PersonCode, PNM_Initial.InitialT " _
             & " FROM " _
             & " PNT_Person" _
@@ -60,7 +60,7 @@ Partial Public Class FrmConfigperBonus
             & " and ( " & vallimit1 & "  '" & Convert.ToString(cmbLimit1.Value).Replace("'", "''") & "' and '" & Convert.ToString(cmbLimit2.Value).Replace("'", "''") & "' )" _
             & " and PNT_Person.PersonID  not in (" & GraidstrToTal & ") " _
             & "   order by PNT_Person.PersonCode "
-        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text <> "" And cmbPeriod.Text = "" And TextBox1.Text = "" And TextBox2.Text = "" Then
+        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text <> "" And cmbPeriod.Text = "" And (TextBox1.Text = "" Or TextBox2.Text = "") Then
             sql = "select  PNT_Person.personid,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.StartDate,PNM_Emptype.EmpTypeNameT" _
             & " from PNT_Person" _
             & " LEFT OUTER JOIN    " _
@@ -160,7 +160,7 @@ Partial Public Class FrmConfigperBonus
                 & " and dbo.date2(startdate ,getdate()) <= '" & TextBox2.Text.Replace("'", "''") & "'" _
                 & " and PNM_Emptype.EmpTypeID = '" & Convert.ToString(mccEmpType.Value).Replace("'", "''") & "'  and PNT_Person.ChkDeletePerson = 1 " _
                 & " order by PNT_Person.Personcode"
-        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text = "" And cmbPeriod.Text <> "" And TextBox1.Text = "" And TextBox2.Text = "" Then
+        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text = "" And cmbPeriod.Text <> "" And (TextBox1.Text = "" Or TextBox2.Text = "") Then
             sql = "select  PNT_Person.personid,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.StartDate,PNM_Emptype.EmpTypeNameT" _
                 & " from PNT_Person" _
                 & " LEFT OUTER JOIN    " _
@@ -191,7 +191,7 @@ Partial Public Class FrmConfigperBonus
                 & "  and PersonID not in (" & GraidstrToTal & ") and ( " & vallimit1 & "  '" & Convert.ToString(cmbLimit1.Value).Replace("'", "''") & "' and '" & Convert.ToString(cmbLimit2.Value).Replace("'", "''") & "' )" _
                 & " and PNT_Person.ChkDeletePerson = 1 " _
                 & " order by PNT_Person.Personcode"
-        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text <> "" And cmbPeriod.Text <> "" And TextBox1.Text = "" And TextBox2.Text = "" Then
+        ElseIf GraidstrToTal <> "" And cmbGroup.Text <> "" And cmbLimit1.Text <> "" And cmbLimit2.Text <> "" And mccEmpType.Text <> "" And cmbPeriod.Text <> "" And (TextBox1.Text = "" Or TextBox2.Text = "") Then
             sql = "select  PNT_Person.personid,PNT_Person.PersonCode, PNM_Initial.InitialT,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.StartDate,PNM_Emptype.EmpTypeNameT" _
                     & " from PNT_Person" _
                     & " LEFT OUTER JOIN    " _
