@@ -182,8 +182,7 @@ Partial Public Class FrmConfigperBonus
         gridcount()
         CompanyID = mcc_Company.Value
 
-        If lang = "E" Then
-            sql = "SELECT     PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, TN_TrainPersonAllow.PersonID " & _
+        sql = "SELECT     PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_Person.PersonID " & _
                     "FROM  PNT_Person LEFT OUTER JOIN" & _
                                   " PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN" & _
                                   " PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" & _
@@ -191,8 +190,7 @@ Partial Public Class FrmConfigperBonus
                                   " PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID" & _
                                   " where CompanyID = " & CompanyID & "  and  " & vallimit1 & " between '" & SqlText(cmbLimit1.Text) & "'   and   '" & SqlText(cmbLimit2.Text) & "' " & _
                                   " and PNT_Person.companyid = " & CompanyID & " and PNT_Person.ResignStatus= 1" & _
-                                  " and TN_TrainPersonAllow.PersonID not in (" & GraidstrToTal & ") "
-        End If
+                                  " and PNT_Person.PersonID not in (" & GraidstrToTal & ") "
 
 
         Try
@@ -342,6 +340,7 @@ Partial Public Class FrmConfigperBonus
             ds.Tables("TrainPersongri4").RejectChanges()
         Catch ex As Exception
             cExecute.Rollback()
+            MessageBox.Show(ex.Message, "ผลการทำงาน", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
