@@ -123,7 +123,7 @@ Partial Public Class FrmConfigperBonus
                                 " LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID" & _
                                 " where Companyid = " & CompanyID & "   and PNT_Person.ResignStatus= 1 and " & _
                                 " dbo.date2(startdate ,getdate()) like '" & TextBox1.Text & "' and PNT_Person.ChkDeletePerson=1 " & _
-                                " and ( " & vallimit1 & "  '" & cmbLimit1.Value & "' and '" & cmbLimit2.Value & "' )  and    PNT_Person.PersonID  not in (" & GraidstrToTal & ")"
+                                If(cmbLimit2.Text <> "", " and ( " & vallimit1 & "  '" & cmbLimit1.Value & "' and '" & cmbLimit2.Value & "' )", "") & "  and    PNT_Person.PersonID  not in (" & GraidstrToTal & ")"
                         End If
                     End If
                 End If
@@ -364,7 +364,8 @@ Partial Public Class FrmConfigperBonus
                                         " LEFT OUTER JOIN  PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID" & _
                                         " LEFT OUTER JOIN  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID" & _
                                         " LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID" & _
-                                        " where   Companyid = " & CompanyID & "   and PNT_Person.ResignStatus= 1 and dbo.date2(startdate ,getdate()) >= '" & TextBox1.Text & "'  and  dbo.date2(startdate ,getdate()) <= '" & TextBox2.Text & "' and PNT_Person.ChkDeletePerson=1    and    PNT_Person.PersonID  not in (" & GraidstrToTal & ") "
+                                        " where   Companyid = " & CompanyID & "   and PNT_Person.ResignStatus= 1 and dbo.date2(startdate ,getdate()) >= '" & TextBox1.Text & "'  and  dbo.date2(startdate ,getdate()) <= '" & TextBox2.Text & "' and PNT_Person.ChkDeletePerson=1    and    PNT_Person.PersonID  not in (" & GraidstrToTal & ") " & _
+                                        If(mccEmpType.Text <> "", " and PNT_Person.EmpTypeID = " & Trim(mccEmpType.Value) & " ", "")
                                 End If
                             End If
                         End If
