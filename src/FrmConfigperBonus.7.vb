@@ -78,7 +78,7 @@ Partial Public Class FrmConfigperBonus
                                 " LEFT OUTER JOIN   PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID" & _
                                 " LEFT OUTER JOIN  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID" & _
                                 " LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID where  Companyid = " & CompanyID & _
-                                "   and PNT_Person.ResignStatus= 1 and dbo.date2(startdate ,getdate()) like '" & IntMonthTest & "'" & _
+                                "   and PNT_Person.ResignStatus= 1 and dbo.date2(PassDate ,getdate()) like '" & IntMonthTest & "'" & _
                                 " and PNT_Person.ChkDeletePerson=1 and    PNT_Person.PersonID  not in (" & GraidstrToTal & ")"
 
                     End If
@@ -130,7 +130,7 @@ Partial Public Class FrmConfigperBonus
                                 " LEFT OUTER JOIN  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID" & _
                                 " LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID where Companyid = " & CompanyID & _
                              "   and PNT_Person.ResignStatus= 1 and  dbo.date2(PassDate ,getdate()) like '" & IntMonthTest & "'" & _
-                                " and PNT_Person.ChkDeletePerson=1  and ( " & vallimit1 & "  '" & SqlText(cmbLimit1.Value) & "' and '" & SqlText(cmbLimit2.Value) & "' )" & _
+                                " and PNT_Person.ChkDeletePerson=1 " & IIf(cmbLimit2.Text <> "", " and ( " & vallimit1 & "  '" & SqlText(cmbLimit1.Value) & "' and '" & SqlText(cmbLimit2.Value) & "' )", "") & _
                                 "  and    PNT_Person.PersonID  not in (" & GraidstrToTal & ")"
 
                     End If
@@ -371,6 +371,22 @@ Partial Public Class FrmConfigperBonus
                                 " LEFT OUTER JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID INNER JOIN PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID where  Companyid = " & CompanyID & _
                                       "   and PNT_Person.ResignStatus= 1 and dbo.date2(PassDate ,getdate()) >= '" & IntMonthTest & "' " & _
                                 " and dbo.date2(PassDate ,getdate()) <= '" & IntYearTest & "' and PNT_Person.ChkDeletePerson=1 and ( " & vallimit1 & "  '" & SqlText(cmbLimit1.Value) & "' and '" & SqlText(cmbLimit2.Value) & "' )  and PNT_Person.PersonID  not in (" & GraidstrToTal & ")    AND (PNM_EmpType.EmpTypeID = '" & SqlText(Trim(mccEmpType.Value)) & "') order by PNT_Person.PersonCode    "
+
+                    Else
+
+                        sql33 = "SELECT   personid ,Personcode,Fnamet,Lnamet,dbo.date2(PassDate ,getdate()) as tt ," & _
+                                " PNM_Initial.InitialT  FROM   PNT_Person" & _
+                                " INNER JOIN  PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID" & _
+                                " LEFT OUTER JOIN  PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID" & _
+                                " LEFT OUTER JOIN  PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID" & _
+                                " LEFT OUTER JOIN  PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID" & _
+                                " LEFT OUTER JOIN  PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID" & _
+                                " LEFT OUTER JOIN  PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID" & _
+                                " LEFT OUTER JOIN  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID" & _
+                                " LEFT OUTER JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID where  Companyid = " & CompanyID & _
+                                "   and PNT_Person.ResignStatus= 1 and dbo.date2(PassDate ,getdate()) >= '" & IntMonthTest & "' " & _
+                                " and dbo.date2(PassDate ,getdate()) <= '" & IntYearTest & "' and PNT_Person.ChkDeletePerson=1 " & IIf(mccEmpType.Text <> "", " and PNT_Person.EmpTypeID = " & Trim(mccEmpType.Value), "") & _
+                                " and PNT_Person.PersonID  not in (" & GraidstrToTal & ") order by PNT_Person.PersonCode   "
 
 
                     End If
