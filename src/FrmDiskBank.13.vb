@@ -396,11 +396,12 @@ L0:
                         Call cmdExecute(sqlStr)
                     End While
                 End If
-                reader.Close()
-                REFile.Close()
                 MsgBox("บันทึกเรียบร้อย")
             Catch ex As Exception
                 MsgBox(Err.Description)
+            Finally
+                reader.Close()
+                REFile.Close()
             End Try
         End If
     End Sub
