@@ -20,6 +20,7 @@ Partial Public Class FrmReportMelbevan
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim rptSub2 As ReportDocument
+        Dim tmp_Lan As String = Lang
 
         Try
 
@@ -38,7 +39,7 @@ Partial Public Class FrmReportMelbevan
 
             ' Lang is shared state that is overwritten below, so its entry value is kept to put
             ' back at the end.
-            Dim tmp_Lan As String = Lang
+            tmp_Lan = Lang
             ' The month is padded to two digits, so 3 becomes "03" and matches stored month text.
             TMM = Trim(mccMonth.Value).PadLeft(2, "0")
             TYY = ccmYear.Value.Year
@@ -195,6 +196,7 @@ Partial Public Class FrmReportMelbevan
             If GroupOrderby(3) <> "" Then
                 sGroup = sGroup & "," & GroupOrderby(3) & ""
             End If
+            sGroup = sGroup.TrimStart(","c)
 
             If sGroup <> "" Then
                 If rpt_Name <> Report_Name.รายงานสรุปค่าจ้างและค่าล่วงเวลา Then
@@ -410,11 +412,11 @@ Partial Public Class FrmReportMelbevan
                     cry1.Formulas(201) = "ISONo =  '" & ISONo & "' "
                     cry1.Formulas(202) = "SDate =  #" & Format(clcSLDate.Value, "yyyy/MM/dd") & "# "
                     cry1.Formulas(203) = "TDate =  #" & Format(clcELDate.Value, "yyyy/MM/dd") & "# "
-                    ' The comparison range is the same dates one month earlier. DateSerial rolls
-                    ' over, so 15/01/2024 gives 15/12/2023, and 31/03/2024 asks for 31 February
-                    ' and yields 02/03/2024.
-                    Dim vSDateBe As Date = DateSerial(clcSLDate.Value.Year, clcSLDate.Value.Month - 1, clcSLDate.Value.Day)
-                    Dim vTDateBe As Date = DateSerial(clcELDate.Value.Year, clcELDate.Value.Month - 1, clcELDate.Value.Day)
+                    ' The comparison range is the same dates one month earlier. AddMonths keeps
+                    ' the day within the earlier month, so 15/01/2024 gives 15/12/2023, and
+                    ' 31/03/2024 gives 29/02/2024.
+                    Dim vSDateBe As Date = clcSLDate.Value.AddMonths(-1)
+                    Dim vTDateBe As Date = clcELDate.Value.AddMonths(-1)
                     cry1.Formulas(204) = "SDateBe =  #" & Format(vSDateBe, "yyyy/MM/dd") & "# "
                     cry1.Formulas(205) = "TDateBe =  #" & Format(vTDateBe, "yyyy/MM/dd") & "# "
 
@@ -647,7 +649,7 @@ Partial Public Class FrmReportMelbevan
                                 cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\OTDailyJobDetailM.rpt"
                             Else
                                 If ChkNoEmp.Checked Then
-                                    cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\OTDailyDetail.rpt "
+                                    cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\OTDailyJobDetail.rpt"
                                 Else
                                     cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\OTDailyJobDetail.rpt"
                                 End If
@@ -670,12 +672,12 @@ Partial Public Class FrmReportMelbevan
 
             End Select
 
-            ' Puts back the Lang saved at entry, after every report has read the chosen value.
-            ' This line is inside the Try, so it runs only when no step above throws.
-            Lang = tmp_Lan
-
         Catch ex As Exception
             MsgBox(ex.Message & Err.Description)
+        Finally
+            ' Puts back the Lang saved at entry, after every report has read the chosen value.
+            ' This runs in the Finally, so it happens whether or not a step above throws.
+            Lang = tmp_Lan
         End Try
 
     End Sub
