@@ -21,7 +21,7 @@ Partial Public Class FrmReportMelbevan
         TxtFC2 = ""
         If Trim(TmpFColumn & "") = "" Then
         ElseIf TmpFColumn.Length > 250 Then
-            While RepeatCount < 34
+            While RepeatCount < 34 AndAlso InStr(tmpCal, ",", CompareMethod.Text) > 0
                 ' On the 34th name the comma is left out, so FC1 ends without a trailing comma and
                 ' FC2 starts right after it.
                 If RepeatCount = 33 Then
