@@ -262,7 +262,7 @@ Partial Public Class FrmReportMelbevan
 
             ' Range.Cells indexes relative to A1 and may address cells outside this range, so the
             ' range size does not limit how many rows are written.
-            Rng = newsheet.Range("A1", "R" & rowCount)
+            Rng = newsheet.Range("A1", "R" & Math.Max(rowCount, 1))
             ' Layout: company name in I1, title with the date range in D2, column headers in
             ' A4:E4.
             Rng.Cells(1, 9).value = TmpCompanyName
