@@ -26,8 +26,8 @@ Partial Public Class FrmReportMelbevan
         FileName = InputBox("FileName", "FileName", "")
 
         ' Passing False overwrites any existing file. A cancelled InputBox returns an empty
-        ' string, which the StreamWriter constructor rejects with an exception before anything is
-        ' queried.
+        ' string, in which case nothing is exported.
+        If Trim(FileName) = "" Then Exit Sub
         sw = New System.IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
 
         ' Pads the month to two digits, e.g. 3 becomes "03", so it compares against PayMonth in
@@ -104,9 +104,9 @@ Partial Public Class FrmReportMelbevan
                         sBranchCode = "TH10"
                 End Select
 
-                ' Columns are: posting key, GL code, DrCr, amount, "p5", account name, "TH10" and
+                ' Columns are: posting key, GL code, DrCr, amount, "p5", account name, branch code and
                 ' department name.
-                sAULInterface = sDrCr & "," & drd("IncomeCodeGL") & "," & drd("DrCr") & "," & drd("Amount") & "," & "p5" & "," & drd("AccountName") & "," & "TH10" & "," & drd("Cmb1NameT")
+                sAULInterface = sDrCr & "," & drd("IncomeCodeGL") & "," & drd("DrCr") & "," & drd("Amount") & "," & "p5" & "," & drd("AccountName") & "," & sBranchCode & "," & drd("Cmb1NameT")
 
                 ' Zero totals are dropped, but negative totals are still written.
                 If drd.Item("Amount") <> 0 Then
@@ -139,6 +139,7 @@ Partial Public Class FrmReportMelbevan
 
         FileName = InputBox("FileName", "FileName", "")
 
+        If Trim(FileName) = "" Then Exit Sub
         sw = New System.IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
 
         TMM = Trim(CStr(mccMonth.Value)).PadLeft(2, "0")
