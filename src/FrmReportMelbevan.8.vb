@@ -26,7 +26,7 @@ Partial Public Class FrmReportMelbevan
         Dim WherePeriod As String
         Dim Whmno0 As String
         Dim WhN As String
-        Dim vLanguage As String
+        Dim vLanguage As String = If(rdoTorE.Checked, "T", "E")
         Dim Objsht_Period As Microsoft.Office.Interop.Excel.Range
         Dim applistSheet As Microsoft.Office.Interop.Excel.Workbook
         Dim Sht_Period As Microsoft.Office.Interop.Excel.Worksheet
@@ -64,6 +64,7 @@ Partial Public Class FrmReportMelbevan
         daConfigReportPR.GetDataset(dsConfigReportPR, sqlStr, "ConfigReportPR")
         If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
             MsgBox("ตั้งค่ารายงานก่อน")
+            ExcelApp.Quit()
             Exit Sub
         End If
         drConfigReportPR = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
@@ -82,6 +83,7 @@ Partial Public Class FrmReportMelbevan
         If GroupOrderby(3) <> "" Then
             vOrder = vOrder & "," & GroupOrderby(3) & ""
         End If
+        vOrder = vOrder.TrimStart(","c)
         If vOrder <> "" Then
             GroupOrderby(1) = " Order by  " & vOrder & ", Pnt_Person.PersonCode"
         Else
@@ -194,6 +196,8 @@ Partial Public Class FrmReportMelbevan
 
         If RecordsNo = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            applistSheet.Close(False)
+            ExcelApp.Quit()
             Exit Sub
         End If
 
@@ -243,7 +247,7 @@ Partial Public Class FrmReportMelbevan
         For Each drPersonCode In dsStuff1.Tables("PersonCode").Rows
             m = m + 1
             Objsht_Period.Cells(m, 1).value = drPersonCode("PersonCode")
-            Objsht_Period.Cells(m, 2).value = drPersonCode("FnameT") & " " & drPersonCode("LnameT")
+            Objsht_Period.Cells(m, 2).value = drPersonCode("Fname" & vLanguage) & " " & drPersonCode("Lname" & vLanguage)
             For i = 1 To 19
 
                 a = a + 1
