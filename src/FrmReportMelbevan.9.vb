@@ -54,6 +54,7 @@ Partial Public Class FrmReportMelbevan
         If GroupOrderby(3) <> "" Then
             sqlglevel = sqlglevel & "," & GroupOrderby(3) & ""
         End If
+        sqlglevel = sqlglevel.TrimStart(","c)
         If sqlglevel <> "" Then
             GroupOrderby(1) = " Order by  " & sqlglevel & ", Pnt_Person.PersonCode"
         Else
@@ -180,6 +181,8 @@ Partial Public Class FrmReportMelbevan
 
         If index = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            objWorkBook.Close(False)
+            oExcel.Quit()
             Exit Sub
         End If
 
@@ -382,7 +385,7 @@ Partial Public Class FrmReportMelbevan
             For Each dr2 In ds_Excel.Tables("Excel").Rows
                 c = c + 1
                 sum1 = 0
-                If Val(dr2("SumAmount") & "") > 0 Then
+                If Val(dr2("SumAmount") & "") <> 0 Then
                     sum1 = Val(dr2("SumAmount") & "")
                     objCell.Cells(i, c).value = sum1
                 End If
@@ -413,10 +416,10 @@ Partial Public Class FrmReportMelbevan
                      "                      SUM(OT5H) AS OT5H, SUM(OT5M) AS OT5M, SUM(OT5B) AS OT5B, SUM(OT6H) AS OT6H, SUM(OT6M) AS OT6M, SUM(OT6B) AS OT6B, " & _
                      "                      SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M, " & _
                      "                      (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, (SUM(OT1H) * 60) + (SUM(OT1M)) AS OT1, (SUM(OT2H) * 60) + (SUM(OT2M)) AS OT2, " & _
-                     "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, TSYear,  " & _
-                     "           TSMonth , TSPeriod " & _
+                     "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, MAX(TSYear) AS TSYear,  " & _
+                     "           MAX(TSMonth) AS TSMonth , MAX(TSPeriod) AS TSPeriod " & _
                       "   FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & dr1("PersonID") & " " & StartWorkTS & _
-                     "  GROUP BY PersonID, TSYear, TSMonth, TSPeriod "
+                     "  GROUP BY PersonID "
 
             Try
                 ds_TS.Tables("TS").Clear()
