@@ -83,9 +83,8 @@ Partial Public Class FrmReportPayroll
                 cExecute = New connExecute("")
                 Try
                     cExecute.BeginTransaction()
-                    ' These rows are deleted and committed in their own transaction before any
-                    ' insert starts. A failure in the insert loop below therefore leaves no rows
-                    ' for this company and period.
+                    ' These rows are deleted in the same transaction as the inserts below, so they
+                    ' are only removed once the new rows for this company and period are committed.
                     sql = "delete from PRT_TmpAllLeave where CompanyID =? and PRT_TmpAllLeave.Tmp_Period=? " & " and PRT_TmpAllLeave.Tmp_Month=? " & " and PRT_TmpAllLeave.Tmp_Year=?  "
                     cExecute.sqlStr = sql
                     cExecute.cmdConnection()
@@ -101,20 +100,19 @@ Partial Public Class FrmReportPayroll
                     cExecute.sqlParameter_Value("@p4", "C", ccmYear.Value.Year)
 
                     cExecute.ExecuteNonQuery("")
-                    cExecute.Commit()
                 Catch ex As Exception
-                    ' After a rollback the error is only shown, and the insert step still runs.
+                    ' After a rollback the error is shown and the insert step is skipped.
                     MessageBox.Show(ex.Message)
                     cExecute.Rollback()
+                    XtraProgressBar1.Visible = False
+                    Exit Sub
                 End Try
                 Dim cConn As connExecute = New connExecute("")
                 cConn.cmdConnection()
-                cExecute = New connExecute("")
                 ' There are 43 placeholders, matching the 43 parameters added per row below in the
                 ' same order.
                 cmdsqlStr = " INSERT INTO PRT_TmpAllLeave(Personid,Tmp_Year,Tmp_Month,Tmp_Period,Tmp_Time,C_DayAbs_D,C_DayInc_D,LeaveD1,LeaveD2,LeaveD3,LeaveD4,LeaveD5,LeaveD6,LeaveD7,LeaveD8,LeaveD9,LeaveD10,LeaveD11,LeaveD12,LeaveD13,LeaveD14,LeaveD15,LeaveD16,LeaveD17,LeaveD18,LeaveD19,LeaveD20,C_DayAbs_D_1,Beforce_TimeOut,Late_TimeIn,LeaveI1,LeaveI2,LeaveI3,LeaveI4,LeaveI5,LeaveI6,LeaveI7,LeaveI8,LeaveI9,LeaveI10,UserName,ComName,CompanyID) VALUES(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                 cExecute.sqlStr = cmdsqlStr
-                cExecute.BeginTransaction()
                 cExecute.cmdConnection()
                 cExecute.Transaction()
                 For Each sRows As Object In ds.Tables("TAP_AllLeave").Rows
@@ -163,17 +161,17 @@ Partial Public Class FrmReportPayroll
                     cExecute.sqlParameter_Value("@p42", "NV", ComName)
                     cExecute.sqlParameter_Value("@p43", "NM", CompanyID)
                     cExecute.ExecuteNonQuery("")
+                    Application.DoEvents()
+                    PgBar(1) += 1
+                    If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
+                        ' The percentage is truncated, for example 1 of 40 rows gives Int(2.5) = 2.
+                        XtraProgressBar1.BarValue = Int(PgBar(1) / PgBar(0) * 100)
+                        XtraProgressBar1.TextBegin = ""
+                        XtraProgressBar1.BarPerformStep(False)
+                    End If
                 Next
                 ' All rows for the period are committed together in one transaction.
                 cExecute.Commit()
-                Application.DoEvents()
-                PgBar(1) += 1
-                If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                    ' The percentage is truncated, for example 1 of 40 rows gives Int(2.5) = 2.
-                    XtraProgressBar1.BarValue = Int(PgBar(1) / PgBar(0) * 100)
-                    XtraProgressBar1.TextBegin = ""
-                    XtraProgressBar1.BarPerformStep(False)
-                End If
                 XtraProgressBar1.Visible = False
                 Sumtimesheet(TYY, TMM, TPP, showresing, TmpAmountZero, TmpWh, TmpZero, TmpZero2, TmpZeroAmount, TmpNoTawi50)
             Else
