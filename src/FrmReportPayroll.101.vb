@@ -84,13 +84,17 @@ Partial Public Class FrmReportPayroll
                      ",OT6H=" & Val(ds.Tables("PRT_TimeSheet").Rows(0).Item("OT6H") & "") & _
                      ",OT6M=" & Val(ds.Tables("PRT_TimeSheet").Rows(0).Item("OT6M") & "") & _
                      " where Personid =" & dr2("Personid") & ""
+                    cExecute.BeginTransaction()
                     cExecute.sqlStr = cmdsqlStr
                     cExecute.cmdConnection()
                     cExecute.Transaction()
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
-
+                    cExecute.Rollback()
+                    XtraProgressBar1.Visible = False
+                    MessageBox.Show(ex.Message, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
             End If
 
@@ -208,7 +212,7 @@ Partial Public Class FrmReportPayroll
         End If
 
         rpt.Load(pn)
-        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameE & "'"
+        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
         rpt.DataDefinition.FormulaFields("MM").Text = "'" & TMM & "'"
         rpt.DataDefinition.FormulaFields("YYY").Text = "'" & TYY & "'"
         rpt.DataDefinition.FormulaFields("PP").Text = "'" & TPP & "'"
