@@ -46,6 +46,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
             RaiseEvent InitReport(Me, EventArgs.Empty)
         End Sub
 
+        ''' <summary>Closes the loaded report: the stand-in holds no open file or engine, so nothing is released.</summary>
+        Public Sub Close()
+        End Sub
+
         ''' <summary>Binds the data to the report's first table (named after the data table).</summary>
         Public Sub SetDataSource(ByVal dataSet As Object)
             If TypeOf dataSet Is DataSet Then
