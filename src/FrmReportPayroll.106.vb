@@ -8,6 +8,8 @@ Imports System.Drawing.Printing
 Partial Public Class FrmReportPayroll
     Inherits System.Windows.Forms.Form
 
+    Private rptPeltenoSettingsOk As Boolean = False
+
 
     Public Sub GetComboReportAllCom()
 
@@ -165,6 +167,7 @@ Partial Public Class FrmReportPayroll
 
 
     Public Sub GetTMP_RptPelteno()
+        rptPeltenoSettingsOk = False
         Try
             dsName2.Tables("TMP_RptPelteno").Clear()
         Catch ex As Exception
@@ -230,6 +233,7 @@ Partial Public Class FrmReportPayroll
 
 
             End Select
+            rptPeltenoSettingsOk = True
         Else
 
             MessageBox.Show("กรุณาตั้งค่า Path บน Ftp", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -380,6 +384,7 @@ Partial Public Class FrmReportPayroll
             ' and report settings must be loaded first.
             Call getMonth()
             Call GetTMP_RptPelteno()
+            If Not rptPeltenoSettingsOk Then Exit Sub
             ' Recomputes the latest send number for the month, period and year selected now, in
             ' case the selection changed after the preview.
             Call Num()
@@ -387,6 +392,11 @@ Partial Public Class FrmReportPayroll
             ' Looks for ERR rows on the latest send whose OpenErorStatus is still 0. Any such row
             ' blocks sending until the document is opened from the check screen.
             sql2 = "select * from TMP_PayrollPelteno where WP_NumSend = " & Val(lblNum.Text) & " and RPT_ID =" & txtRPT_ID & " and WP_Status = 'ERR' and WP_Year ='" & chkY & "' and WP_Month='" & txtMonth & "' and WP_Period ='" & Trim(ccmPeriod.Text).PadLeft(2, "0"c).Replace("'", "''") & "' and WP_Company = " & CompanyID & " and  OpenErorStatus = 0"
+            Try
+                dsName2.Tables("chkOpenErorStatus").Clear()
+            Catch ex As Exception
+
+            End Try
             daName2.GetDataset(dsName2, sql2, "chkOpenErorStatus")
 
             If dsName2.Tables("chkOpenErorStatus").Rows.Count <> 0 Then
