@@ -19,6 +19,7 @@ Partial Public Class FrmReportPayroll
 
     Sub GetPDF_New()
         Dim rp As New ReportClass
+        Dim CultureOrig As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Dim SelectionFm As String
         Dim strSQLChk As String
         Dim ZoomMax As Integer
@@ -66,9 +67,9 @@ Partial Public Class FrmReportPayroll
                 If RadioButton2.Checked = True Then
                     ' The formula text is a Crystal string literal in single quotes, so the value
                     ' must not contain a single quote or the formula stops parsing.
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameE & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
                 Else
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & TmpCompanyName & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(TmpCompanyName & "", "'", "''") & "'"
                 End If
 
                 rp.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & TitleText & "'"
@@ -161,6 +162,7 @@ Partial Public Class FrmReportPayroll
                 ' first. The method returns before any folder is created or file exported.
                 If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
                     MsgBox("ตั้งค่ารายงานก่อน")
+                    rp.Dispose()
                     Exit Sub
                 Else
                     ' Only the first matching config row is used.
@@ -485,9 +487,9 @@ Partial Public Class FrmReportPayroll
                     End If
                 End If
                 If Lang = "E" Or _TorE = "E" Then
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameE & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
                 Else
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameT & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
                 End If
                 ' The date range is added only when the start and end period texts differ. When
                 ' they match, the title ends with the month text.
@@ -503,9 +505,9 @@ Partial Public Class FrmReportPayroll
                     rp.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & ReportNameT & "' "
                 End If
                 rp.DataDefinition.FormulaFields("YMP").Text = "'" & MSG2 & "'"
-                rp.DataDefinition.FormulaFields("HR1").Text = "'" & NameSP1 & "'"
-                rp.DataDefinition.FormulaFields("HR2").Text = "'" & NameSP2 & "'"
-                rp.DataDefinition.FormulaFields("HR3").Text = "'" & NameSP3 & "'"
+                rp.DataDefinition.FormulaFields("HR1").Text = "'" & Replace(NameSP1 & "", "'", "''") & "'"
+                rp.DataDefinition.FormulaFields("HR2").Text = "'" & Replace(NameSP2 & "", "'", "''") & "'"
+                rp.DataDefinition.FormulaFields("HR3").Text = "'" & Replace(NameSP3 & "", "'", "''") & "'"
                 rp.DataDefinition.FormulaFields("Lang").Text = "'" & _TorE & "'"
                 If chkWork.Checked = True Then
                     rp.DataDefinition.FormulaFields("CKWork").Text = "'S'"
@@ -620,7 +622,7 @@ Partial Public Class FrmReportPayroll
             Dim request3 As FtpWebRequest = DirectCast(WebRequest.Create(SaveF), FtpWebRequest)
 
             request3.Proxy = Nothing
-            request3.UseBinary = False
+            request3.UseBinary = True
 
             request3.UsePassive = False
             request3.KeepAlive = False
@@ -641,6 +643,9 @@ Partial Public Class FrmReportPayroll
             ' nothing is recorded.
             MessageBox.Show("ไม่สามารถส่งไฟล์ไปยัง ftp ได้", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
+        rp.Close()
+        rp.Dispose()
+        Threading.Thread.CurrentThread.CurrentCulture = CultureOrig
     End Sub
 
 
