@@ -49,7 +49,7 @@ Partial Public Class FrmReportPayroll
                 ModulClass.cExecute.sqlParameter_Value("@P4", "NV", Trim(chkY & ""))
                 ModulClass.cExecute.sqlParameter_Value("@P5", "NV", Trim(txtMonth & ""))
                 ModulClass.cExecute.sqlParameter_Value("@P6", "NV", Trim(ccmPeriod.Text).PadLeft(2, "0") & "")
-                ModulClass.cExecute.sqlParameter_Value("@P7", "NM", Val(((lblNum.Text) + 1) & ""))
+                ModulClass.cExecute.sqlParameter_Value("@P7", "NM", Val(lblNum.Text & "") + 1)
                 ModulClass.cExecute.sqlParameter_Value("@P8", "NM", CompanyID)
                 ModulClass.cExecute.sqlParameter_Value("@P9", "NV", UserID)
                 ModulClass.cExecute.sqlParameter_Value("@P10", "NV", "SND")
@@ -60,14 +60,18 @@ Partial Public Class FrmReportPayroll
                 Select Case rpt_Name
                     Case "รายงานกองทุนสำรองเลี้ยงชีพ"
 
-                        SaveLogFile("", 0, "ส่งออก รายงานกองทุนสำรองเลี้ยงชีพ วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & ((lblNum.Text) + 1), "", "", "รายงานกองทุนสำรองเลี้ยงชีพ")
+                        SaveLogFile("", 0, "ส่งออก รายงานกองทุนสำรองเลี้ยงชีพ วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (Val(lblNum.Text & "") + 1), "", "", "รายงานกองทุนสำรองเลี้ยงชีพ")
                     Case "รายงานการจ่ายเงินเดือนสร้างเอง"
-                        SaveLogFile("", 0, "ส่งออก รายงานการจ่ายเงินเดือนสร้างเอง วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & ((lblNum.Text) + 1), "", "", "รายงานการจ่ายเงินเดือนสร้างเอง")
+                        SaveLogFile("", 0, "ส่งออก รายงานการจ่ายเงินเดือนสร้างเอง วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (Val(lblNum.Text & "") + 1), "", "", "รายงานการจ่ายเงินเดือนสร้างเอง")
                 End Select
 
 
             Catch ex As Exception
-
+                Try
+                    ModulClass.cExecute.Rollback()
+                Catch
+                End Try
+                MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             End Try
             ' This runs whether or not the insert above failed.
@@ -269,9 +273,11 @@ Partial Public Class FrmReportPayroll
 
                         Catch ex As Exception
 
-                            ' After a rollback the code carries on, so the file deletion and label
-                            ' refresh below still run.
+                            ' After a rollback the handler stops, so the file and label are left
+                            ' as they are.
                             ModulClass.cExecute.Rollback()
+                            MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Exit Sub
                         End Try
 
                         'ลบ Ftp
@@ -334,6 +340,7 @@ Partial Public Class FrmReportPayroll
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
