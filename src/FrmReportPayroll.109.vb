@@ -60,8 +60,7 @@ Partial Public Class FrmReportPayroll
             tmppay = "T"
         End If
 
-        ' W1 is appended only to the header query and the per-person query, not to the person
-        ' query.
+        ' W1 is appended to the person query, the header query and the per-person query.
         If chkshowresign.Checked = True Then
             W1 = " and PNT_Person.ResignStatus = 1"
         Else
@@ -147,7 +146,7 @@ Partial Public Class FrmReportPayroll
                                & " PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN    " _
                                & "  PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN  " _
                                & "    PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID " _
-                               & "Where " & WhereUser & WhereCompany & tmpPeriod & Wh & TmpWh3 & TmpWh4 & TmpWh2 & TmpWh5 _
+                               & "Where " & WhereUser & W1 & WhereCompany & tmpPeriod & Wh & TmpWh3 & TmpWh4 & TmpWh2 & TmpWh5 _
                                & "  and Pr_ConfigIncome.ID_Company  = " & CompanyID & " " & GroupOrderby(1)
 
         Else
@@ -185,7 +184,7 @@ Partial Public Class FrmReportPayroll
                              & " PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN    " _
                              & "  PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN  " _
                              & "    PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID " _
-                             & "Where " & WhereUser & WhereCompany & tmpPeriod & Wh & TmpWh3 & TmpWh4 & TmpWh2 & TmpWh5 _
+                             & "Where " & WhereUser & W1 & WhereCompany & tmpPeriod & Wh & TmpWh3 & TmpWh4 & TmpWh2 & TmpWh5 _
                              & "  and Pr_ConfigIncome.ID_Company  = " & CompanyID & " " & GroupOrderby(1)
         End If
         ' On a new DataSet the table does not exist yet, so Tables returns Nothing. The resulting
