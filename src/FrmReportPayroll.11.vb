@@ -187,7 +187,8 @@ Partial Public Class FrmReportPayroll
                  " then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount  End ) )as Column40  " & _
                  " FROM    PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto LEFT OUTER JOIN     PRM_PayrollReportCodeCom ON PR_ConfigIncome.ReportCodeCom = PRM_PayrollReportCodeCom.ReportCodeCom " & _
                  " WHERE   (PRT_Payment.NoTawi50 = 0 OR  PRT_Payment.NoTawi50 IS NULL) AND (PRT_Payment.PayYear = ?  and  Prt_payment.PayMonth = ?" _
-                  & "  )   AND (PR_ConfigIncome.ID_Company = " & dr("ID_Company") & ") AND " & "(PRT_Payment.PersonID = ? ) AND (PRT_Payment.Amount <> 0)  group by personid ,ID_company,PayYear,PayMonth ,PayPeriod;"
+                  & "  and  PRT_Payment.PayPeriod = '" & Trim(ccmPeriod.Text).PadLeft(2, "0").Replace("'", "''") _
+                  & "'  )   AND (PR_ConfigIncome.ID_Company = " & dr("ID_Company") & ") AND " & "(PRT_Payment.PersonID = ? ) AND (PRT_Payment.Amount <> 0)  group by personid ,ID_company,PayYear,PayMonth ,PayPeriod;"
                 .cmdConnection()
                 ' Year and month are the same for every person, so they are bound once here. @p3,
                 ' the person, is bound inside the loop before each run.
