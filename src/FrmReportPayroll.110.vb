@@ -96,7 +96,7 @@ Partial Public Class FrmReportPayroll
             NPay = ""
         End If
 
-        If ChkMZero.Checked = True Then
+        If ChkMZero.Checked = True And chkN.Checked = False Then
             MZero = " and PRT_Payment.Personid in ( select Personid From Prt_payment where IncomeAuto = 'A0' and Amount = 0 " & WhPeriod_New & " ) "
 
         End If
