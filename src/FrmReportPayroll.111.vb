@@ -109,10 +109,11 @@ Partial Public Class FrmReportPayroll
                         MessageBox.Show("บันทึกเรียบร้อย", "ผลการทำงาน")
                     End If
 
-                    sr.Close()
-                    fs.Close()
                 Catch ex As Exception
                     MessageBox.Show("ไม่สามารถบันทึกได้", "ผลการทำงาน")
+                Finally
+                    sr.Close()
+                    fs.Close()
                 End Try
 
             End If
