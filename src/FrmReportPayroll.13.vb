@@ -78,9 +78,8 @@ Partial Public Class FrmReportPayroll
                     TmpkeyDeduct = "รวมรายหัก"
                 End If
 
-                ' Unlike Column12..Column120, this block has no Else. A null Column11NameT leaves
-                ' Formulas(22) and (23) untouched, so they keep whatever they held before this
-                ' call.
+                ' As in Column12..Column120, a null Column11NameT falls back to the plain item
+                ' mapping in Formulas(22) and (23).
                 If IsDBNull(drConfigReportPR("Column11NameT")) = False Then
                     ' The Thai name is checked against the keyword and the English name against a
                     ' fixed text; either one is enough. Under Option Compare Text both checks
@@ -112,6 +111,10 @@ Partial Public Class FrmReportPayroll
                         cry1.Formulas(23) = "FC101_1 = " & FC2
 
                     End If
+                Else
+                    FindFC(GetFCol1(drConfigReportPR("Column11field") & ""))
+                    cry1.Formulas(22) = "FCol101  =" & FC1
+                    cry1.Formulas(23) = "FC101_1 = " & FC2
                 End If
 
 
@@ -1358,7 +1361,7 @@ Partial Public Class FrmReportPayroll
             ' Lists of 250 characters or fewer go whole into FC1, however many entries they hold.
             If TmpFColumn.Length > 250 Then
 
-                Do While Ci < 34
+                Do While Ci < 34 AndAlso InStr(TopT, ",", CompareMethod.Text) > 0
                     Ci = Ci + 1
                     ' The 34th entry is cut without its comma, so FC1 ends on an entry and FC2
                     ' starts with the 35th.
