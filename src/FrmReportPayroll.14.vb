@@ -49,8 +49,12 @@ Partial Public Class FrmReportPayroll
                 cry1.Formulas(22) = "FCol101  =" & FC1
                 cry1.Formulas(23) = "FC101_1 = " & FC2
             End If
+        Else
+            FindFC(GetFCol1(drConfigReportPR("Column11field") & ""))
+            cry1.Formulas(22) = "FCol101  =" & FC1
+            cry1.Formulas(23) = "FC101_1 = " & FC2
         End If
-        ' From column 102 on, a DBNull Thai name does not skip the column: the outer Else still
+        ' As for column 101, a DBNull Thai name does not skip the column: the outer Else still
         ' fills both value slots from the configured field.
         If Not IsDBNull(drConfigReportPR("Column12NameT")) Then
             If Trim(drConfigReportPR("Column12NameT") & "") = "รวมรายได้" Or Trim(drConfigReportPR("Column12NameE") & "") = "Total Income" Then
