@@ -147,12 +147,10 @@ Partial Public Class FrmReportPayroll
 
                             LTStr1 = tmpstr1.Split(",")
                             If LTStr1.Length <> 0 Then
-                                ' Only the first two groups are read, and the second one
-                                ' overwrites the first. For example, "4,10" picks the STAFF
-                                ' template and then the SUP one. A list with a single group throws
-                                ' on LTStr1(1). The counter is the form's field i, so the loop
-                                ' leaves it at 2.
-                                For i = 0 To 1
+                                ' Every group is read in order, and the first group with its own
+                                ' template decides it. For example, "4,10" picks the STAFF
+                                ' template. The counter is the form's field i.
+                                For i = 0 To LTStr1.Length - 1
                                     ' Each group is compared as a number. Groups 1, 2 and 5 pick
                                     ' the _D template, and any unlisted group falls to the plain
                                     ' template.
@@ -165,6 +163,7 @@ Partial Public Class FrmReportPayroll
                                             Else
                                                 sFilename1 = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L_Tortetra_D.rpt "
                                             End If
+                                            Exit For
                                         Case 4, 13
                                             'STAFF
                                             If chkmonth.Checked = True Then
@@ -173,6 +172,7 @@ Partial Public Class FrmReportPayroll
 
                                                 sFilename1 = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L_Tortetra_STAFF.rpt "
                                             End If
+                                            Exit For
                                         Case 10, 14
                                             'SUP
                                             If chkmonth.Checked = True Then
@@ -180,6 +180,7 @@ Partial Public Class FrmReportPayroll
                                             Else
                                                 sFilename1 = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L_Tortetra_SUP.rpt "
                                             End If
+                                            Exit For
                                         Case Else
                                             If chkmonth.Checked = True Then
                                                 sFilename1 = Application.StartupPath & "\ReportPayroll\FPayrollReportLE1L_TortetraM.rpt "
