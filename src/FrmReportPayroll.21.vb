@@ -271,11 +271,12 @@ Partial Public Class FrmReportPayroll
                         If err Then ExportExcel_PayrollReport3_New()
                     End If
 
-                    ' This restores the culture captured at the start, which also undoes the
-                    ' switch made in the taldevex branch.
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(digitLang)
                 End If
         End Select
+
+        ' This restores the culture captured at the start, which also undoes the
+        ' switch made in the taldevex branch.
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(digitLang)
 
     End Sub
     Private Sub ExportCSVSection()
@@ -289,10 +290,12 @@ Partial Public Class FrmReportPayroll
         Dim _path As String
         Dim objWriter As System.IO.StreamWriter
         _path = InputBox("FileName", "FileName")
+        If _path = "" Then Exit Sub
 
         ' The file is overwritten rather than appended to, and it is written in the system ANSI
-        ' code page. If Cancel returns an empty name, the StreamWriter constructor throws.
+        ' code page. If Cancel returns an empty name, nothing is written.
         objWriter = New System.IO.StreamWriter(_path, False, System.Text.Encoding.Default)
+        Try
 
         ' PayMonth is compared as text, so a month of 3 becomes "03".
         TMM = Trim(mccMonth.Value).PadLeft(2, "0")
@@ -367,7 +370,7 @@ Partial Public Class FrmReportPayroll
                 Dim txt As String
                 ' The Amount field is formatted with the current culture, which Button5_Click sets
                 ' to en-US when it starts under th-TH.
-                txt = _Dr & "," & dr("IncomeCodeGL") & "," & dr("DrCr") & "," & dr("Amount") & "," & "p5" & "," & dr("AccountName") & "," & "TH10" & "," & dr("Cmb1NameT")
+                txt = _Dr & "," & dr("IncomeCodeGL") & "," & dr("DrCr") & "," & dr("Amount") & "," & "p5" & "," & dr("AccountName") & "," & txtComCode & "," & dr("Cmb1NameT")
                 ' Totals that net to zero are not written, so an account can be missing from a
                 ' section's lines.
                 If dr("Amount") <> 0 Then
@@ -376,7 +379,9 @@ Partial Public Class FrmReportPayroll
 
             Next
         End If
-        objWriter.Close()
+        Finally
+            objWriter.Close()
+        End Try
         XtraProgressBar1.Visible = False
 
     End Sub
@@ -455,6 +460,7 @@ Partial Public Class FrmReportPayroll
         If GroupOrderby(3) <> "" Then
             GroupOrderby2 = GroupOrderby2 & "," & GroupOrderby(3) & ""
         End If
+        GroupOrderby2 = GroupOrderby2.TrimStart(","c)
         ' PersonCode is always the last sort key, so employees in the same group keep a stable
         ' order.
         If GroupOrderby2 <> "" Then
@@ -869,16 +875,15 @@ Partial Public Class FrmReportPayroll
             For Each rows In DsPayment.Tables("Excel").Rows
                 intIncomeColumn = intIncomeColumn + 1
                 Dim Sumamount As Double = 0
-                ' NULL & "" gives an empty string, and Val of that is 0. Only totals above zero
-                ' are written: 0 and negative totals leave the cell blank.
-                If Val(rows.Item("SumAmount") & "") > 0 Then
+                ' NULL & "" gives an empty string, and Val of that is 0. Non-zero totals are
+                ' written, negative ones too: 0 leaves the cell blank.
+                If Val(rows.Item("SumAmount") & "") <> 0 Then
                     Sumamount = Val(rows.Item("SumAmount") & "")
                     Rng.Cells(rowTitle, intIncomeColumn).value = Sumamount
                 End If
             Next
 
-            ' Rows are grouped by year, month and period. Only the first returned row is exported
-            ' below, even when the filter matches several periods.
+            ' The person's rows are summed into one, over all the periods the filter matches.
             sqlStr = "SELECT     SUM(WorkD) AS Workd, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, SUM(WorkB) AS WorkB, SUM(WorkHoliday) AS WorkHoliday,   " & _
                       "                SUM(HolidayPay) AS HolidayPay, SUM(HolidayNoPay) AS HolidayNoPay, SUM(AbsentD) AS AbsentD, SUM(AbsentH) AS AbsentH, SUM(AbsentM)   " & _
                       "                    AS AbsentM, SUM(AbsentB) AS AbsentB, SUM(WorkDec) AS WorkDec, SUM(LeaveDD) AS LeaveDD, SUM(LeaveDH) AS LeaveDH, SUM(LeaveDM)   " & _
@@ -902,8 +907,8 @@ Partial Public Class FrmReportPayroll
                       "              SUM(OT5H) AS OT5H, SUM(OT5M) AS OT5M, SUM(OT5B) AS OT5B, SUM(OT6H) AS OT6H, SUM(OT6M) AS OT6M, SUM(OT6B) AS OT6B,   " & _
                       "              SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M,   " & _
                       "              (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, (SUM(OT1H) * 60) + (SUM(OT1M)) AS OT1, (SUM(OT2H) * 60) + (SUM(OT2M)) AS OT2,   " & _
-                      "              (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, TSYear,   " & _
-                      "           TSMonth , TSPeriod    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & MyRow("PersonID") & " " & strWhereCase & "  GROUP BY PersonID, TSYear, TSMonth, TSPeriod "
+                      "              (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, MAX(TSYear) AS TSYear,   " & _
+                      "           MAX(TSMonth) AS TSMonth , MAX(TSPeriod) AS TSPeriod    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & MyRow("PersonID") & " " & strWhereCase & "  GROUP BY PersonID "
 
             Try
                 DsTS.Tables("TS").Clear()
