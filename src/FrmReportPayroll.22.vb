@@ -24,6 +24,7 @@ Partial Public Class FrmReportPayroll
         Dim sb As String
         Dim file As System.IO.StreamWriter
         sb = InputBox("FileName", "FileName")
+        If Trim(sb) = "" Then Exit Sub
         ' False overwrites any existing file; Encoding.Default writes in the machine's ANSI code
         ' page, not UTF-8.
         file = New System.IO.StreamWriter(sb, False, System.Text.Encoding.Default)
