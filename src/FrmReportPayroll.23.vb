@@ -46,6 +46,7 @@ Partial Public Class FrmReportPayroll
         OrderBy = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then OrderBy = OrderBy & "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then OrderBy = OrderBy & "," & GroupOrderby(3) & ""
+        OrderBy = OrderBy.TrimStart(","c)
 
         If OrderBy <> "" Then
             ' String.Replace is ordinal and case-sensitive even under Option Compare Text. Every
@@ -762,6 +763,8 @@ GroupOrderby(1)
                             End If
                         End If
 
+                        colCount = colCount + 1
+                        xlSheet.Cell(RowCount, colCount).SetValue(Trim(DrData("IdentityID") & ""))
                         colCount = colCount + 1
                         If ChkCust = "zaltanix" Then
                             If chkold.Checked Then
