@@ -55,6 +55,7 @@ Partial Public Class FrmReportPayroll
         daConfigReportPR.GetDataset(dsConfigReportPR, sqlStr, "ConfigReportPR")
         If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
             MsgBox("ตั้งค่ารายงานก่อน")
+            EX.Quit()
             Exit Sub
         Else
             drConfigReportPR = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
@@ -76,6 +77,7 @@ Partial Public Class FrmReportPayroll
             If GroupOrderby(3) <> "" Then
                 Str &= "," & GroupOrderby(3) & ""
             End If
+            Str = Str.TrimStart(","c)
 
             If Str <> "" Then
                 GroupOrderby(1) = " Order by  " & Str & ", Pnt_Person.PersonCode"
@@ -193,7 +195,7 @@ Partial Public Class FrmReportPayroll
 
             TotalRows = dsPersonCode.Tables("PersonCode").Rows.Count
             ' When there are no employees, nothing is written to the workbook.
-            If TotalRows = 0 Then MsgBox("ไม่มีข้อมูลส่งออก") : Exit Sub
+            If TotalRows = 0 Then MsgBox("ไม่มีข้อมูลส่งออก") : oBook.Close(False) : EX.Quit() : Exit Sub
 
             ' The range is anchored at A1, so Cells(r, c) match sheet coordinates, and Cells may
             ' address rows past the range. Column 1 holds the code, column 2 the name, and columns
