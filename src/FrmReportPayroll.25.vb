@@ -121,7 +121,7 @@ Partial Public Class FrmReportPayroll
         Dim ZAutoZero As String
 
         If ChkMZero.Checked Then
-            ZAutoZero = " and PRT_Payment.Personid in ( select Personid From Prt_payment where IncomeAuto = 'A0' and Amount = 0 " & dateBetween & " ) "
+            ZAutoZero = " and PNT_Person.PersonID in ( select Personid From Prt_payment where IncomeAuto = 'A0' and Amount = 0 " & dateBetween & " ) "
         End If
 
         If TypeSalary = "E" Then
@@ -134,7 +134,7 @@ Partial Public Class FrmReportPayroll
             "  PNM_Cmb3.Cmb3Code + PNM_Cmb3.Cmb3NameT AS Expr3 , " & _
             "  PNM_Cmb4.Cmb4Code + PNM_Cmb4.Cmb4NameT AS Expr4 , " & _
             "  PNM_Cmb5.Cmb5Code + PNM_Cmb5.Cmb5NameT AS Expr5 , " & _
-            "  PNM_Cmb6.Cmb6Code + PNM_Cmb6.Cmb6NameT AS Expr6 ,COM_Company.Company_NameT , PNM_Initial.InitialE ,PNT_Person.TypeProcessSalary, PNT_Person.IdentityID, PNT_Person.TaxID,PNT_Person.CurrentAddress,PNT_Person.CurrentBuilding,PNT_Person.Currentsoi,PNT_Person.CurrentRoad,PNT_Person.CurrentPostID,PNT_Person.Startdate,PNT_Person.Birthdate,PNT_Person.Passdate,PNM_Province.ProveNameT, PNM_District.DistrictT,PNM_Amphur.AmphurT,SexID,Chknation,PNM_Marital.MaritalID ,PRT_datapay.PayTypeID,PRM_BankName.BankNameCode,PRT_datapay.AccountCode,PRT_datapay.TotalPeriod,PNT_Person.TypeProcessSalary,PRT_datapay.TaxTypeID,PNT_Person.Salary, PRM_SalaryCode.SalaryCode, PRM_SalaryCode.SalaryRemark " & _
+            "  PNM_Cmb6.Cmb6Code + PNM_Cmb6.Cmb6NameT AS Expr6 ,COM_Company.Company_NameT , PNM_Initial.InitialE ,PNT_Person.TypeProcessSalary, PNT_Person.IdentityID, PNT_Person.TaxID,PNT_Person.CurrentAddress,PNT_Person.CurrentBuilding,PNT_Person.Currentsoi,PNT_Person.CurrentRoad,PNT_Person.CurrentPostID,PNT_Person.Startdate,PNT_Person.Birthdate,PNT_Person.Passdate,PNM_Province.ProveNameT, PNM_District.DistrictT,PNM_Amphur.AmphurT,PNT_Person.SexID,PNT_Person.Chknation,PNT_PersonDetail.MaritalID ,PRT_datapay.PayTypeID,PRM_BankName.BankNameCode,PRT_datapay.AccountCode,PRT_datapay.TotalPeriod,PNT_Person.TypeProcessSalary,PRT_datapay.TaxTypeID,PNT_Person.Salary, PRM_SalaryCode.SalaryCode, PRM_SalaryCode.SalaryRemark " & _
             " FROM    PRT_DataPay INNER JOIN " & _
             "        PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN " & _
             "   PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID INNER JOIN " & _
@@ -262,7 +262,7 @@ Partial Public Class FrmReportPayroll
           "  PNM_Cmb3.Cmb3Code + PNM_Cmb3.Cmb3NameT AS Expr3 , " & _
           "  PNM_Cmb4.Cmb4Code + PNM_Cmb4.Cmb4NameT AS Expr4 , " & _
           "  PNM_Cmb5.Cmb5Code + PNM_Cmb5.Cmb5NameT AS Expr5 , " & _
-          "  PNM_Cmb6.Cmb6Code + PNM_Cmb6.Cmb6NameT AS Expr6 ,COM_Company.Company_NameT , PNM_Initial.InitialE ,PNT_Person.TypeProcessSalary, PNT_Person.IdentityID, PNT_Person.TaxID,PNT_Person.CurrentAddress,PNT_Person.CurrentBuilding,PNT_Person.Currentsoi,PNT_Person.CurrentRoad,PNT_Person.CurrentPostID,PNT_Person.Startdate,PNT_Person.Birthdate,PNT_Person.Passdate,PNM_Province.ProveNameT, PNM_District.DistrictT,PNM_Amphur.AmphurT,SexID,Chknation,PNM_Marital.MaritalID ,PRT_datapay.PayTypeID,PRM_BankName.BankNameCode,PRT_datapay.AccountCode,PRT_datapay.TotalPeriod,PNT_Person.TypeProcessSalary,PRT_datapay.TaxTypeID,PNT_Person.Salary, PRM_SalaryCode.SalaryCode, PRM_SalaryCode.SalaryRemark  " & _
+          "  PNM_Cmb6.Cmb6Code + PNM_Cmb6.Cmb6NameT AS Expr6 ,COM_Company.Company_NameT , PNM_Initial.InitialE ,PNT_Person.TypeProcessSalary, PNT_Person.IdentityID, PNT_Person.TaxID,PNT_Person.CurrentAddress,PNT_Person.CurrentBuilding,PNT_Person.Currentsoi,PNT_Person.CurrentRoad,PNT_Person.CurrentPostID,PNT_Person.Startdate,PNT_Person.Birthdate,PNT_Person.Passdate,PNM_Province.ProveNameT, PNM_District.DistrictT,PNM_Amphur.AmphurT,PNT_Person.SexID,PNT_Person.Chknation,PNT_PersonDetail.MaritalID ,PRT_datapay.PayTypeID,PRM_BankName.BankNameCode,PRT_datapay.AccountCode,PRT_datapay.TotalPeriod,PNT_Person.TypeProcessSalary,PRT_datapay.TaxTypeID,PNT_Person.Salary, PRM_SalaryCode.SalaryCode, PRM_SalaryCode.SalaryRemark  " & _
           " FROM    PNM_Initial RIGHT OUTER JOIN " & _
           "   PRT_Logfile INNER JOIN " & _
           "        PRT_DataPay INNER JOIN " & _
@@ -346,7 +346,7 @@ Partial Public Class FrmReportPayroll
           "  PNM_Cmb3.Cmb3Code + PNM_Cmb3.Cmb3NameT AS Expr3 , " & _
           "  PNM_Cmb4.Cmb4Code + PNM_Cmb4.Cmb4NameT AS Expr4 , " & _
           "  PNM_Cmb5.Cmb5Code + PNM_Cmb5.Cmb5NameT AS Expr5 , " & _
-          "  PNM_Cmb6.Cmb6Code + PNM_Cmb6.Cmb6NameT AS Expr6 ,COM_Company.Company_NameT , PNM_Initial.InitialE ,PNT_Person.TypeProcessSalary, PNT_Person.IdentityID, PNT_Person.TaxID,PNT_Person.CurrentAddress,PNT_Person.CurrentBuilding,PNT_Person.Currentsoi,PNT_Person.CurrentRoad,PNT_Person.CurrentPostID,PNT_Person.Startdate,PNT_Person.Birthdate,PNT_Person.Passdate,PNM_Province.ProveNameT, PNM_District.DistrictT,PNM_Amphur.AmphurT,SexID,Chknation,PNM_Marital.MaritalID ,PRT_datapay.PayTypeID,PRM_BankName.BankNameCode,PRT_datapay.AccountCode,PRT_datapay.TotalPeriod,PNT_Person.TypeProcessSalary,PRT_datapay.TaxTypeID,PNT_Person.Salary , PRM_SalaryCode.SalaryCode, PRM_SalaryCode.SalaryRemark " & _
+          "  PNM_Cmb6.Cmb6Code + PNM_Cmb6.Cmb6NameT AS Expr6 ,COM_Company.Company_NameT , PNM_Initial.InitialE ,PNT_Person.TypeProcessSalary, PNT_Person.IdentityID, PNT_Person.TaxID,PNT_Person.CurrentAddress,PNT_Person.CurrentBuilding,PNT_Person.Currentsoi,PNT_Person.CurrentRoad,PNT_Person.CurrentPostID,PNT_Person.Startdate,PNT_Person.Birthdate,PNT_Person.Passdate,PNM_Province.ProveNameT, PNM_District.DistrictT,PNM_Amphur.AmphurT,PNT_Person.SexID,PNT_Person.Chknation,PNT_PersonDetail.MaritalID ,PRT_datapay.PayTypeID,PRM_BankName.BankNameCode,PRT_datapay.AccountCode,PRT_datapay.TotalPeriod,PNT_Person.TypeProcessSalary,PRT_datapay.TaxTypeID,PNT_Person.Salary , PRM_SalaryCode.SalaryCode, PRM_SalaryCode.SalaryRemark " & _
           " FROM    PNM_Initial RIGHT OUTER JOIN " & _
           "   PNT_Logfile INNER JOIN " & _
           "        PRT_DataPay INNER JOIN " & _
@@ -445,7 +445,7 @@ Partial Public Class FrmReportPayroll
         xlsheet = xls.Worksheets.Add("sheet1")
         Dim Cont As Integer
         Cont = dsPerson.Tables("PersonCode").Rows.Count
-        If Cont = 0 And dsPerson.Tables("PersonCode_ACC").Rows.Count = 0 Then
+        If Cont = 0 And dsPerson.Tables("PersonCode_ACC").Rows.Count = 0 And dsPerson.Tables("PersonCode_ACC_P").Rows.Count = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
             Exit Sub
         End If
