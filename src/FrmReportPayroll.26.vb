@@ -67,8 +67,8 @@ Partial Public Class FrmReportPayroll
         GroupOrderby(3) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group3"))
 
         TmpStr = GroupOrderby(1)
-        If GroupOrderby(2) <> "" Then TmpStr = TmpStr & "," & GroupOrderby(2) & ""
-        If GroupOrderby(3) <> "" Then TmpStr = TmpStr & "," & GroupOrderby(3) & ""
+        If GroupOrderby(2) <> "" Then TmpStr = TmpStr & If(TmpStr = "", "", ",") & GroupOrderby(2) & ""
+        If GroupOrderby(3) <> "" Then TmpStr = TmpStr & If(TmpStr = "", "", ",") & GroupOrderby(3) & ""
 
         ' The ORDER BY always ends with PersonCode, so persons within the same group keep a fixed
         ' order.
@@ -84,7 +84,7 @@ Partial Public Class FrmReportPayroll
             ' A January-to-December range covers the whole year, so only the year is compared.
             If MccMonth2.Value = 12 And mccMonth.Value = 1 Then
                 If chkExcelnew.Checked = True Then
-                    TmpPeriod = " and  b.PayYear  ='" & ccmYear.Value.Year & "' "
+                    TmpPeriod = " and  PRT_Payment.PayYear  ='" & ccmYear.Value.Year & "' "
 
                 Else
                     TmpPeriod = " and  PRT_Payment.PayYear  ='" & ccmYear.Value.Year & "' "
@@ -94,8 +94,8 @@ Partial Public Class FrmReportPayroll
                 ' Same string range as below: year followed by the two-digit month, for example
                 ' '201403' to '201406'.
                 If chkExcelnew.Checked = True Then
-                    TmpPeriod = " and   b.PayYear + b.PayMonth   >=  '" & ccmYear.Value.Year & Trim(mccMonth.Value).PadLeft(2, "0") & "' " _
-                       & " and b.PayYear + b.PayMonth  <=  '" & ccmYear.Value.Year & Trim(MccMonth2.Value).PadLeft(2, "0") & "' "
+                    TmpPeriod = " and   PRT_Payment.PayYear + PRT_Payment.PayMonth   >=  '" & ccmYear.Value.Year & Trim(mccMonth.Value).PadLeft(2, "0") & "' " _
+                       & " and PRT_Payment.PayYear + PRT_Payment.PayMonth  <=  '" & ccmYear.Value.Year & Trim(MccMonth2.Value).PadLeft(2, "0") & "' "
                 Else
                     ' Year and month are compared as one string: year 2014 with month 3 gives
                     ' '201403'. This orders correctly against PayYear + PayMonth only while the
@@ -446,12 +446,12 @@ Partial Public Class FrmReportPayroll
                     End Try
                     Db1.GetDataset(DsTS, sqlStr, "TS")
 
-                    ' Both branches leave B at 17 before the income loop. This branch adds 4 and
-                    ' then ten single steps, and the other adds 14. So each period's amounts start
+                    ' Both branches leave B at 16 before the income loop. This branch adds 3 and
+                    ' then ten single steps, and the other adds 13. So each period's amounts start
                     ' in the same column whether or not a timesheet row exists.
                     If DsTS.Tables("TS").Rows.Count > 0 Then
 
-                        B = B + 4
+                        B = B + 3
                         If ChkHoliday.Checked = True Then
 
 
@@ -534,8 +534,8 @@ Partial Public Class FrmReportPayroll
 
                         Next
                     Else
-                        ' Without timesheet data the 14 timesheet columns stay empty.
-                        B = B + 14
+                        ' Without timesheet data the timesheet columns stay empty.
+                        B = B + 13
 
                         sqlStr = " SELECT     PR_ConfigIncome.IncomeType, PR_ConfigIncome.IncomeID,   PR_ConfigIncome.IncomeAuto,  SUM(PRT_Payment.Amount) AS SumAmount " _
                          & " FROM   PR_ConfigIncome LEFT OUTER JOIN " _
