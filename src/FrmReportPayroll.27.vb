@@ -106,7 +106,7 @@ Partial Public Class FrmReportPayroll
             ' A January-to-December range covers the whole year, so only PayYear is compared.
             If mccMonth2.Value = 12 And mccMonth.Value = 1 Then
                 If chkExcelnew.Checked = True Then
-                    Str_Bdate = " and  b.PayYear  ='" & ccmYear.Value.Year & "' "
+                    Str_Bdate = " and  PRT_Payment.PayYear  ='" & ccmYear.Value.Year & "' "
                 Else
                     Str_Bdate = " and  PRT_Payment.PayYear  ='" & ccmYear.Value.Year & "' "
                 End If
@@ -116,8 +116,8 @@ Partial Public Class FrmReportPayroll
                     ' digits so the text order matches date order: "202403" sorts before "202410",
                     ' but "20243" would not. Both bounds use the same year, so a range never
                     ' crosses a year end.
-                    Str_Bdate = " and   b.PayYear + b.PayMonth   >=  '" & ccmYear.Value.Year & Trim(mccMonth.Value).PadLeft(2, "0") & "' " _
-      & " and b.PayYear + b.PayMonth  <=  '" & ccmYear.Value.Year & Trim(MccMonth2.Value).PadLeft(2, "0") & "' "
+                    Str_Bdate = " and   PRT_Payment.PayYear + PRT_Payment.PayMonth   >=  '" & ccmYear.Value.Year & Trim(mccMonth.Value).PadLeft(2, "0") & "' " _
+      & " and PRT_Payment.PayYear + PRT_Payment.PayMonth  <=  '" & ccmYear.Value.Year & Trim(MccMonth2.Value).PadLeft(2, "0") & "' "
                 Else
                     Str_Bdate = " and  PRT_Payment.PayYear + PRT_Payment.PayMonth   >=  '" & ccmYear.Value.Year & Trim(mccMonth.Value).PadLeft(2, "0") & "' " _
       & " and PRT_Payment.PayYear + PRT_Payment.PayMonth  <=  '" & ccmYear.Value.Year & Trim(MccMonth2.Value).PadLeft(2, "0") & "' "
@@ -186,6 +186,7 @@ Partial Public Class FrmReportPayroll
             & " AND (PR_ConfigIncome.IncomeCode = 'Loan') and ((Pr_ConfigIncome.ID_Company  = " & CompanyID & " and incomecodeFix <> '1') or incomecodeFix='1') " _
                 & "" & WhereData _
                 & "" & BoxData _
+                & "" & tPayDate _
                 & "" & IncomeCondition _
                 & "" & PayTypeDesc _
                 & "" & Inc_Tawi50 _
