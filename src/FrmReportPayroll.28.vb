@@ -189,6 +189,8 @@ Partial Public Class FrmReportPayroll
         RowReport = myds.Tables("PersonCode").Rows.Count
         If RowReport = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            wb.Close(False)
+            xlsApp.Quit()
             Exit Sub
         End If
         range = ws.Range("A1", "AZ" & RowReport)
@@ -323,6 +325,7 @@ Partial Public Class FrmReportPayroll
             End If
         End If
 
+        Try
         For Each DsTmpPerson In myds.Tables("PersonCode").Rows
             ' DoEvents lets queued window messages run, so the progress bar repaints during the
             ' long loop. Other input on the form is also processed meanwhile.
@@ -472,6 +475,15 @@ Partial Public Class FrmReportPayroll
                          "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, TSYear,  " &
                          "           TSMonth , TSPeriod    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & DsTmpPerson("PersonID") & " " & con_OTtd & "  GROUP BY PersonID, TSYear, TSMonth, TSPeriod "
             End If
+            ' A month range is summed into a single row.
+            If MccMonth2.Text <> "" Then
+                sqlStr = "SELECT SUM(Workd) AS Workd, SUM(HolidayPay) AS HolidayPay, SUM(WorkHoliday) AS WorkHoliday, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, " &
+                         " SUM(OT1H) AS OT1H, SUM(OT1M) AS OT1M, SUM(OT2H) AS OT2H, SUM(OT2M) AS OT2M, SUM(OT3H) AS OT3H, SUM(OT3M) AS OT3M, " &
+                         " SUM(OT4H) AS OT4H, SUM(OT4M) AS OT4M, SUM(OT5H) AS OT5H, SUM(OT5M) AS OT5M, SUM(OT6H) AS OT6H, SUM(OT6M) AS OT6M, " &
+                         " SUM(AbsentD) AS AbsentD, SUM(AbsentH) AS AbsentH, SUM(AbsentM) AS AbsentM, SUM(LeaveDD) AS LeaveDD, SUM(LeaveDH) AS LeaveDH, SUM(LeaveDM) AS LeaveDM, " &
+                         " SUM(LateH) AS LateH, SUM(LateM) AS LateM, SUM(EarlyH) AS EarlyH, SUM(EarlyM) AS EarlyM " &
+                         " FROM (" & sqlStr & ") AS TSRange HAVING COUNT(*) > 0 "
+            End If
             Try
                 myDatatime.Tables("TS").Clear()
 
@@ -544,6 +556,11 @@ Partial Public Class FrmReportPayroll
         Next
 
         XtraProgressBar1.Visible = False
+        Catch ex As Exception
+            wb.Close(False)
+            xlsApp.Quit()
+            Throw
+        End Try
 
         ' Excel is only shown once all rows are written. The workbook is left unsaved for the
         ' user.
