@@ -42,10 +42,10 @@ Partial Public Class FrmReportPayroll
         Dim strOrderBy As String
         strOrderBy = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then
-            strOrderBy = strOrderBy & "," & GroupOrderby(2) & ""
+            strOrderBy = strOrderBy & If(strOrderBy = "", "", ",") & GroupOrderby(2) & ""
         End If
         If GroupOrderby(3) <> "" Then
-            strOrderBy = strOrderBy & "," & GroupOrderby(3) & ""
+            strOrderBy = strOrderBy & If(strOrderBy = "", "", ",") & GroupOrderby(3) & ""
         End If
 
         If strOrderBy <> "" Then
@@ -155,6 +155,8 @@ Partial Public Class FrmReportPayroll
         ' dividing by zero.
         If I = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlWb.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
         ' Cells on a range is indexed from its top-left cell, A1, so the indices used below equal
