@@ -31,8 +31,8 @@ Partial Public Class FrmReportPayroll
         GroupOrderby(2) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group2"))
         GroupOrderby(3) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group3"))
         Wh_Group = GroupOrderby(1)
-        If Not GroupOrderby(2) = "" Then Wh_Group &= "," & GroupOrderby(2) & ""
-        If Not GroupOrderby(3) = "" Then Wh_Group &= "," & GroupOrderby(3) & ""
+        If Not GroupOrderby(2) = "" Then Wh_Group &= If(Wh_Group = "", "", ",") & GroupOrderby(2) & ""
+        If Not GroupOrderby(3) = "" Then Wh_Group &= If(Wh_Group = "", "", ",") & GroupOrderby(3) & ""
         If Not Wh_Group = "" Then GroupOrderby(1) = " Order by  " & Wh_Group & ", Pnt_Person.PersonCode" Else GroupOrderby(1) = " Order by   pnt_Person.PersonCode "
 
 
@@ -77,7 +77,7 @@ Partial Public Class FrmReportPayroll
         oWB = ocx.Workbooks.Add
         oSheet = oWB.Worksheets("sheet1")
         xrow = PersonCodeDS.Tables("PersonCode").Rows.Count
-        If xrow = 0 Then MsgBox("ไม่มีข้อมูลส่งออก", MsgBoxStyle.OkOnly) : Exit Sub
+        If xrow = 0 Then MsgBox("ไม่มีข้อมูลส่งออก", MsgBoxStyle.OkOnly) : oWB.Close(False) : ocx.Quit() : Exit Sub
         ' Cells is indexed from A1, the top-left of this range, so rows and columns beyond AZ or
         ' the row count still land on the sheet.
         oRng = oSheet.Range("A1", "AZ" & xrow)
@@ -175,9 +175,9 @@ Partial Public Class FrmReportPayroll
             For Each r2 In PayrollDS.Tables("Excel").Rows
                 xCol += 1
                 xSal = 0
-                ' Only positive sums are written. Zero, negative and null sums (Val of "" is 0)
+                ' Non-zero sums are written, negative ones too. Zero and null sums (Val of "" is 0)
                 ' leave the cell blank.
-                If Val(r2("SumAmount") & "") > 0 Then
+                If Val(r2("SumAmount") & "") <> 0 Then
                     xSal = Val(r2("SumAmount") & "")
                     oRng.Cells(xrow, xCol).value = xSal
                 End If
