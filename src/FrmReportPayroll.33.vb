@@ -69,6 +69,7 @@ Partial Public Class FrmReportPayroll
                 End If
             Next
         Else
+            If ds.Tables("setperiodPF").Rows.Count = 0 Then Exit Sub
             setPeriodDateStart = ds.Tables("setperiodPF").Rows(0)("SetPeriodDateStart")
             setPeriodDateEnd = ds.Tables("setperiodPF").Rows(0)("SetPeriodDateEnd")
         End If
@@ -90,6 +91,7 @@ Partial Public Class FrmReportPayroll
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 cExecute.Rollback()
+                Exit Sub
             End Try
             Dim cExecuteCom As connExecute = New connExecute("")
             cExecuteCom.cmdConnection()
@@ -149,7 +151,7 @@ Partial Public Class FrmReportPayroll
 
 
                     cExecute.sqlParameter_Value("@p7", "DO", Format(Val(drdg(0)("amount") & ""), "0.00"))
-                    cExecute.sqlParameter_Value("@p8", "DO", Format(Val(drdgcom(0)("amount") & ""), "0.00"))
+                    cExecute.sqlParameter_Value("@p8", "DO", Format(Val(If(drdgcom.Length <> 0, drdgcom(0)("amount"), "") & ""), "0.00"))
                     cExecute.sqlParameter_Value("@p9", "C", "" & Trim(Me.mccBankName.Text) & "")
 
                     cExecute.ExecuteNonQuery("")
@@ -292,6 +294,7 @@ Partial Public Class FrmReportPayroll
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
                 cExecute.Rollback()
+                Exit Sub
             End Try
             Dim cExecuteCom As connExecute = New connExecute("")
             cExecuteCom.cmdConnection()
@@ -350,7 +353,7 @@ Partial Public Class FrmReportPayroll
                     End If
 
                     cExecute.sqlParameter_Value("@p7", "DO", Format(Val(drdg(0)("amount") & ""), "0.00"))
-                    cExecute.sqlParameter_Value("@p8", "DO", Format(Val(drdgcom(0)("amount") & ""), "0.00"))
+                    cExecute.sqlParameter_Value("@p8", "DO", Format(Val(If(drdgcom.Length <> 0, drdgcom(0)("amount"), "") & ""), "0.00"))
                     cExecute.sqlParameter_Value("@p9", "C", "" & Trim(Me.mccBankName.Text) & "")
 
                     cExecute.ExecuteNonQuery("")
