@@ -30,6 +30,13 @@ Partial Public Class FrmReportPayroll
         Return Convert.ToString(value).Replace("'", "''")
     End Function
 
+    ''' <summary>
+    ''' Doubles single quotes so the value can sit inside a single-quoted report formula string.
+    ''' </summary>
+    Private Shared Function FormulaText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
+
     Private Sub CheckLog(ByVal TYY, ByVal TMM, ByVal TPP)
         Dim DetailLog As String
         DetailLog = " ประจำปี " & TYY & " เดือน " & TMM & " งวด " & TPP & " เงื่อนไข " & chkvan
@@ -229,15 +236,15 @@ Partial Public Class FrmReportPayroll
         End If
 
 
-        ' Each value is wrapped in single quotes so that the formula evaluates to a string. The
-        ' values themselves are not escaped.
+        ' Each value is wrapped in single quotes so that the formula evaluates to a string. Names
+        ' that may contain quotes are escaped with FormulaText.
         cryRpt.DataDefinition.FormulaFields.Item("TXT_ReportName").Text = "'" & mccMonth.Text & "-" & ccmYear.Value.Year & "'"
         ' The English company name is used when either the global Lang or _TorE is "E". Because of
         ' Option Compare Text, "e" also matches.
         If Lang = "E" Or _TorE = "E" Then
-            cryRpt.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & CompanyNameE & "'"
+            cryRpt.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
         Else
-            cryRpt.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & CompanyNameT & "'"
+            cryRpt.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
         End If
 
         ' The Month and Year formulas are set only for the social security report.
@@ -246,9 +253,9 @@ Partial Public Class FrmReportPayroll
             cryRpt.DataDefinition.FormulaFields.Item("Year").Text = "'" & ccmYear.Value.Year & "'"
         End If
         cryRpt.DataDefinition.FormulaFields.Item("YMP").Text = "'" & YMP & "'"
-        cryRpt.DataDefinition.FormulaFields.Item("HR1").Text = "'" & NameSP1 & "'"
-        cryRpt.DataDefinition.FormulaFields.Item("HR2").Text = "'" & NameSP2 & "'"
-        cryRpt.DataDefinition.FormulaFields.Item("HR3").Text = "'" & NameSP3 & "'"
+        cryRpt.DataDefinition.FormulaFields.Item("HR1").Text = "'" & FormulaText(NameSP1) & "'"
+        cryRpt.DataDefinition.FormulaFields.Item("HR2").Text = "'" & FormulaText(NameSP2) & "'"
+        cryRpt.DataDefinition.FormulaFields.Item("HR3").Text = "'" & FormulaText(NameSP3) & "'"
         cryRpt.DataDefinition.FormulaFields.Item("Lang").Text = "'" & _TorE & "'"
 
         ' These formulas are always set to empty strings on this screen.
@@ -258,6 +265,9 @@ Partial Public Class FrmReportPayroll
         frm._ReportFile = cryRpt
         ' This call blocks until the viewer is closed.
         frm.ShowDialog()
+        frm.Dispose()
+        cryRpt.Close()
+        cryRpt.Dispose()
     End Sub
 
 End Class
