@@ -8,8 +8,8 @@ Partial Public Class FrmReportPayroll
     ''' <summary>
     ''' Loads the saved column settings for the selected ReportID. It then picks a slip layout from
     ''' PaperSize, NColumn and the customer, and fills the 80 Thai and English caption formulas. Any
-    ''' error after the settings load is swallowed by the Catch at the end, which leaves the report
-    ''' partly set up.
+    ''' error after the settings load is shown in a message by the Catch at the end, which leaves the
+    ''' report partly set up.
     ''' </summary>
     Private Sub GetCol1_0_Mail()
         ' The whole DataSet is emptied so no rows from an earlier report remain.
@@ -232,6 +232,7 @@ Partial Public Class FrmReportPayroll
 
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
