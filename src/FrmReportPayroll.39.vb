@@ -199,11 +199,11 @@ Partial Public Class FrmReportPayroll
 
             OrderbyP = GroupOrderby(1)
             If GroupOrderby(2) <> "" Then
-                OrderbyP = OrderbyP & "," & GroupOrderby(2) & ""
+                OrderbyP = OrderbyP & If(OrderbyP = "", "", ",") & GroupOrderby(2) & ""
             End If
 
             If GroupOrderby(3) <> "" Then
-                OrderbyP = OrderbyP & "," & GroupOrderby(3) & ""
+                OrderbyP = OrderbyP & If(OrderbyP = "", "", ",") & GroupOrderby(3) & ""
             End If
 
             If OrderbyP <> "" Then
@@ -270,6 +270,7 @@ Partial Public Class FrmReportPayroll
                     Call GetHCol_Mail()
 
                     Dim languageName As String = Globalization.CultureInfo.CurrentCulture.Name
+                    Try
                     If ModulClass.Lang = "E" Or _TorE = "E" Then
                         If (languageName = "th-TH") Then
                             CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
@@ -287,12 +288,12 @@ Partial Public Class FrmReportPayroll
                     End If
 
                     ReportNameT = ReportNameT & " " & ReportNaemFM
-                    rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & ReportNameT & "' "
+                    rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & Replace(ReportNameT & "", "'", "''") & "' "
 
                     If [ModulClass].Lang = "T" Or _TorE = "T" Then
-                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameT & "'"
+                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
                     Else
-                        rpt.DataDefinition.FormulaFields("TXT_Compสany").Text = "'" & CompanyNameE & "'"
+                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
                     End If
 
                     rpt.DataDefinition.FormulaFields("YMP").Text = "'" & ynp & "'"
@@ -360,7 +361,9 @@ Partial Public Class FrmReportPayroll
                         rpt.DataDefinition.FormulaFields("HCmb1").Text = "'" & LabelT(1) & "'"
                     End If
 
-                    CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(languageName)
+                    Finally
+                        CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(languageName)
+                    End Try
 
                     If ChkCust = "fenroro" Then
                         btnStop.Visible = False
