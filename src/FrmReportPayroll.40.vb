@@ -58,7 +58,7 @@ Partial Public Class FrmReportPayroll
 
         e.Result = ComputeFibonacci(CInt(e.Argument), e)
         Try
-            For i = 0 To file_path.Length
+            For i = 0 To file_path.Length - 1
                 ' Each delete has its own Try, so a missing or locked file does not stop the
                 ' remaining files from being deleted.
                 Try
@@ -129,8 +129,7 @@ Partial Public Class FrmReportPayroll
         sb.Append(Trim("44"))
         sb.Append(vbCrLf)
         Try
-            Dim newMsg As New MailMessage()
-            Dim SmtpMail As New SmtpClient()
+            Using newMsg As New MailMessage(), SmtpMail As New SmtpClient()
 
             ' Code page 874 is Windows Thai, so Thai text in the body is encoded correctly.
             newMsg.BodyEncoding = Encoding.GetEncoding(874)
@@ -147,6 +146,7 @@ Partial Public Class FrmReportPayroll
             newMsg.IsBodyHtml = False
             SmtpMail.Send(newMsg)
             MessageBox.Show("Your email has been successfully sent!", "Email Send Status", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Using
 
         Catch ex As Exception
             MessageBox.Show("The following problem occurred when attempting to send your email: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
