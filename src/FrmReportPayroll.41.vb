@@ -9,6 +9,7 @@ Imports Janus.Windows.GridEX
 Imports Janus.Windows.CalendarCombo
 Imports System.Globalization
 Imports System.Threading
+Imports System.Diagnostics
 
 
 Imports System.Drawing.Color
@@ -69,7 +70,9 @@ Partial Public Class FrmReportPayroll
 
             Module1.rpt.RecordSelectionFormula = "   {pr_configincome.id_company}  = " & ModulClass.CompanyID & "   and  {pnt_person.personcode}  = '" & Code_pass.Replace("'", "''") & "'  and {PNT_Person.CompanyID}  = " & ModulClass.CompanyID & "    and  {prt_payment.amount} <>  0 and {PRT_Payment.Payyear}  = '" & TYY & "' "
             Module1.rpt.Refresh()
-            P = Path.ChangeExtension(Path.GetTempFileName(), "pdf")
+            Dim tmpFile As String = Path.GetTempFileName()
+            P = Path.ChangeExtension(tmpFile, "pdf")
+            File.Delete(tmpFile)
             Module1.rpt.ExportToDisk(ExportFormatType.PortableDocFormat, P)
 
             If Module1.ChkCust = "aisin" Or Module1.ChkCust = "ime" Then
@@ -311,7 +314,7 @@ Partial Public Class FrmReportPayroll
                 index = dr("IdentityID").ToString().Count()
                 If index <> 13 Then
                     rF = index - 5
-                    Password = Mid(Trim(dr("IdentityID") & ""), rF, 6)
+                    Password = Mid(Trim(dr("IdentityID") & ""), Math.Max(rF, 1), 6)
                 Else
                     Password = Mid(Trim(dr("IdentityID") & ""), 8, 6)
                 End If
@@ -486,9 +489,12 @@ Partial Public Class FrmReportPayroll
                 sbMail.Append(Trim("44"))
                 sbMail.Append(vbCrLf)
 
+                Dim mail As MailMessage = Nothing
+                Dim smtp As SmtpClient = Nothing
+                Dim sendWatch As New Stopwatch()
                 Try
-                    Dim mail As New MailMessage()
-                    Dim smtp As New SmtpClient()
+                    mail = New MailMessage()
+                    smtp = New SmtpClient()
                     mail.BodyEncoding = Encoding.GetEncoding(874)
                     mail.IsBodyHtml = False
                     mail.To.Add(Email)
@@ -553,9 +559,10 @@ Partial Public Class FrmReportPayroll
                         smtp.Credentials = New System.Net.NetworkCredential(Module1.Login_Mail, Module1.PassWord_mail)
                     End If
                     smtp.Port = CInt(Module1.port_mail)
+                    sendWatch.Start()
                     smtp.Send(mail)
                 Catch ex As Exception
-                    If ex.Message = "The operation has timed out." Then
+                    If ex.Message = "The operation has timed out." OrElse (TypeOf ex Is SmtpException AndAlso smtp IsNot Nothing AndAlso sendWatch.ElapsedMilliseconds >= smtp.Timeout) Then
                         If ModulClass.Lang = "E" Or _TorE = "E" Then
                             MessageBox.Show("You check setting email please")
                         Else
@@ -570,6 +577,9 @@ Partial Public Class FrmReportPayroll
                         Str = "( การส่งผิดพลาด !! )"
                     End If
                     loop_ = loop_ - 1
+                Finally
+                    If mail IsNot Nothing Then mail.Dispose()
+                    If smtp IsNot Nothing Then smtp.Dispose()
                 End Try
 
                 If File1 = "" Then
@@ -582,21 +592,21 @@ Partial Public Class FrmReportPayroll
                 Me.AddListBox(Code_pass & "  " & NameTH & " " & Str & " ")
                 AddLabel("รายการที่ส่งทั้งหมด   " & CStr(loop_) & " คน")
                 loop_ = loop_ + 1
-
-                If BackgroundWorker1.CancellationPending Then
-                    Thread.Sleep(500)
-                    BackgroundWorker1.ReportProgress(percentage)
-                    Exit For
-                End If
-
-                Do While btnStop.Text = "Continue"
-                    Thread.Sleep(1000)
-                    BackgroundWorker1.ReportProgress(percentage)
-                    If btnStop.Text = "Pause" Then
-                        Exit Do
-                    End If
-                Loop
             End If
+
+            If BackgroundWorker1.CancellationPending Then
+                Thread.Sleep(500)
+                BackgroundWorker1.ReportProgress(percentage)
+                Exit For
+            End If
+
+            Do While btnStop.Text = "Continue"
+                Thread.Sleep(1000)
+                BackgroundWorker1.ReportProgress(percentage)
+                If btnStop.Text = "Pause" Then
+                    Exit Do
+                End If
+            Loop
         Next
 
         AddListBox2(CStr(Now))
