@@ -49,4 +49,30 @@ Public Class PayrollRuleTests
         Assert.Equal({12000.0, 400.0, 580.0}, {pay("A1"), pay("E1"), pay("E7")})
     End Sub
 
+    ' Joining or leaving within January 2026 (allowances prorated, fixed 30-day month):
+    ' E004 leaves on 21 January with an allowance that starts on 11 January and runs past the
+    ' period: 10 days of 3,000 / 30 = 1,000 (not the 20 days from the period start, 2,000).
+    ' E005 joins on 11 January, is raised from 30,000 to 36,000 on 16 January and leaves on 21
+    ' January: 10 days at 1,000 and 5 of them 200 more, 11,000 (not nothing).
+    <Fact>
+    Public Sub Joining_and_leaving_within_the_period_are_prorated()
+        Dim e4, e5 As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PR_ConfigPayroll SET ChkRealWD = 'N', ChkIncomeReg = 'N'")
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "101", "IncomeCode", "X101", "IncomeType", "A",
+                                 "IncomeNameT", "I101", "IncomeNameE", "I101", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeTypeNum", 1, "IncomeTax", 1, "IncomeFix", 1, "Prorate", True)
+                   e4 = SeedEmployee("E004", 30000)
+                   InsertSetting("PRT_AmountFix", "PersonID", e4, "IncomeAuto", "101", "AmountMoney", 3000, "Period1", True, "PeriodMax", 1, "PeriodTotal", 1,
+                                 "DateStart", New Date(2026, 1, 11), "DateEnd", New Date(2026, 12, 31))
+                   Insert("PNT_Resign", "PersonID", e4, "ResignDate", New Date(2026, 1, 21), "ResignStatus", 1)
+                   e5 = SeedEmployee("E005", 36000)
+                   Execute("UPDATE PNT_Person SET StartDate = @d WHERE PersonID = @p", "@d", New Date(2026, 1, 11), "@p", e5)
+                   Insert("PNT_ChangeSalary", "PersonID", e5, "ChangeDate", New Date(2026, 1, 16), "OldSalary", 30000, "NewSalary", 36000)
+                   Insert("PNT_Resign", "PersonID", e5, "ResignDate", New Date(2026, 1, 21), "ResignStatus", 1)
+                   RunPayroll("2026", 1, "01")
+               End Sub)
+        Assert.Equal({1000.0, 11000.0}, {Payment(e4, "2026", "01", "01")("101"), Payment(e5, "2026", "01", "01")("A1")})
+    End Sub
+
 End Class
