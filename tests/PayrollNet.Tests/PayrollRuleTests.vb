@@ -15,7 +15,7 @@ Public Class PayrollRuleTests
     ' (270.83); the OT of 1,875 adds 5 %, 93.75. E003: 80,000 x 12 gives 73,200 (6,100); 1,750 at 20 % adds 350.
     <Fact>
     Public Sub Overtime_is_taxed_with_the_regular_pay()
-        Dim e1, e3 As Integer
+        Dim e1, e3, e4 As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "101", "IncomeCode", "X101", "IncomeType", "A",
@@ -26,11 +26,16 @@ Public Class PayrollRuleTests
                    e3 = SeedEmployee("E003", 80000)
                    SeedTimeSheet(e3, "E003", "OT1H", 3)
                    Execute("UPDATE PRT_TimeSheet SET OT1M = 30 WHERE PersonID = @p", "@p", e3)
+                   ' E004's timesheet row holds overtime only; its working days are left empty.
+                   e4 = SeedEmployee("E004", 30000)
+                   SeedTimeSheet(e4, "E004", "OT1H", 10)
+                   Execute("UPDATE PRT_TimeSheet SET WorkD = NULL WHERE PersonID = @p", "@p", e4)
                    RunPayroll("2026", 1, "01")
                End Sub)
-        Dim p1 = Payment(e1, "2026", "01", "01"), p3 = Payment(e3, "2026", "01", "01")
+        Dim p1 = Payment(e1, "2026", "01", "01"), p3 = Payment(e3, "2026", "01", "01"), p4 = Payment(e4, "2026", "01", "01")
         Assert.Equal({1875.0, 364.58}, {p1("A2"), p1("E5")})
         Assert.Equal({1750.0, 6450.0}, {p3("A2"), p3("E5")})
+        Assert.Equal({30000.0, 1875.0}, {p4("A1"), p4("A2")})
     End Sub
 
     ' A day absent costs a day's pay (12,000 / 30 = 400, the company's absence rate 1) and social
