@@ -29,6 +29,13 @@ Partial Public Class C_ProcessSalary
         If C_Salary.V_PFPaySum > C_Salary.V_PFM2(1) Then
             If C_Salary.V_PFBType(1) = "P" Then
                 PayFund1 = C_Salary.V_PFM2(1) * RatePF / 100
+                If CkPeriodSP <> 0 Then
+                    If C_Salary.A_SumPFCSp > C_Salary.V_PFM2(1) Then
+                        PayFund2Sp = C_Salary.V_PFM2(1) * RatePF / 100
+                    Else
+                        PayFund2Sp = C_Salary.A_SumPFCSp * RatePF / 100
+                    End If
+                End If
             Else
                 PayFund1 = C_Salary.V_PFPaySum * C_Salary.V_PFCond(1) / 100
                 If CkPeriodSP <> 0 Then
@@ -100,6 +107,13 @@ Partial Public Class C_ProcessSalary
         If C_Salary.V_PFPaySum > C_Salary.V_PFM2C(1) Then
             If C_Salary.V_PFBTypeC(1) = "P" Then
                 PayFund1 = C_Salary.V_PFM2C(1) * RatePF / 100
+                If CkPeriodSP <> 0 Then
+                    If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                        PayFund2Sp = C_Salary.V_PFM2C(1) * RatePF / 100
+                    Else
+                        PayFund2Sp = C_Salary.A_SumPFCSp * RatePF / 100
+                    End If
+                End If
             Else
                 PayFund1 = C_Salary.V_PFPaySum * C_Salary.V_PFCondC(1) / 100
                 If CkPeriodSP <> 0 Then
