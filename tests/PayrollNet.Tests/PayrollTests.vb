@@ -139,10 +139,16 @@ Public Class PayrollTests
 
     <Fact>
     Public Sub Processing_the_month_saves_salary_social_security_and_tax_of_a_monthly_employee()
-        Dim id As Integer
+        Dim id, id2, id3 As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    id = SeedEmployee("E001", 30000)
+                   ' Tax on compensation (E6) with no compensation (A18) in the period: entered for the
+                   ' period (E002), or edited after an earlier run (E003).
+                   id2 = SeedEmployee("E002", 20000)
+                   Insert("PRT_Amount", "PersonID", id2, "AmountPeriod", "01", "AmountMonth", "01", "AmountYear", "2026", "IncomeAuto", "E6", "AmountMoney", 400)
+                   id3 = SeedEmployee("E003", 20000)
+                   Insert("PRT_Payment_Temp", "PersonID", id3, "PayPeriod", "01", "PayMonth", "01", "PayYear", "2026", "IncomeAuto", "E6", "Amount", 500, "Amountbefore", 0)
                    RunPayroll("2026", 1, "01")
                End Sub)
         Dim pay = Payment(id, "2026", "01", "01")
@@ -156,6 +162,11 @@ Public Class PayrollTests
         ' year, 170.83 in each of the twelve months.
         Assert.Equal(170.83, pay("E5"))
         Assert.Equal(30000 - 750 - 170.83, pay("A0"), 2)
+        ' The E6 amount is deducted as E6, not paid as compensation A18: E002 gets 20,000 less social
+        ' security 750 and the 400.
+        Dim total = Function(p As Integer, item As String) Val(Query("SELECT SUM(Amount) FROM PRT_Payment WHERE PersonID = @p AND IncomeAuto = @i AND PayYear = '2026' AND PayMonth = '01' AND PayPeriod = '01'", "@p", p, "@i", item).Rows(0)(0) & "")
+        Assert.Equal({0.0, 400.0, 20000 - 750 - 400}, {total(id2, "A18"), total(id2, "E6"), Payment(id2, "2026", "01", "01")("A0")})
+        Assert.Equal({0.0, 500.0}, {total(id3, "A18"), total(id3, "E6")})
     End Sub
 
     ' Social security is 5 % of the month's pay; pay under the 1,650 minimum still pays the minimum 83.
