@@ -15,11 +15,26 @@ Public Class ProvidentAgeTests
                    ' The employee screen's "calculated by work age" for both sides.
                    Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFEmpCal = 'Y', PFComCal = 'Y' WHERE PersonID = @p", "@p", id)
                    RunPayroll("2026", 1, "01")
+                   ' Then the first tier capped at 20,000 on both sides (both tiers P, so the rate
+                   ' stays), and a special period (11, set up for January) that pays only a bonus of
+                   ' 30,000 counted for the fund. The second band is widened, as a special period
+                   ' counts service up to today.
+                   Execute("UPDATE PR_ConfigProvidentFund SET M12 = 20000, MC12 = 20000, PAge2 = 100 WHERE ID_Company = @c", "@c", 1)
+                   Insert("PR_ConfigSetPeriod", "ID_Company", 1, "SetPeriodYear", "2026", "SetPeriodMonth", "01", "SetPeriodPeriod", "11",
+                          "SetPeriodDateStart", New Date(2026, 1, 1), "SetPeriodDateEnd", New Date(2026, 1, 31), "setperioddatepay", New Date(2026, 1, 31), "SetPeriodSpecial", 1)
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "303", "IncomeCode", "X303", "IncomeType", "A", "IncomeNameT", "โบนัส",
+                                 "IncomeNameE", "Bonus", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeTypeNum", 1, "IncomeTax", 1, "IncomePF", 1)
+                   Execute("UPDATE PRT_DataPay SET PeriodSP = 1 WHERE PersonID = @p", "@p", id)
+                   Insert("PRT_Amount", "PersonID", id, "AmountYear", "2026", "AmountMonth", "01", "AmountPeriod", "11", "IncomeAuto", "303", "AmountMoney", 30000)
+                   RunPayroll("2026", 1, "11")
                End Sub)
         Dim pay = Payment(id, "2026", "01", "01")
         Assert.True(pay.ContainsKey("E8"), "no fund deduction; messages: " & String.Join(" / ", Messages))
         Assert.Equal(1500, pay("E8"))
         Assert.Equal(2100, pay("A22"))
+        ' The bonus pays 5 % and 7 % of all of it: the 20,000 up to the cap and the 10,000 above.
+        Dim special = Payment(id, "2026", "01", "11")
+        Assert.Equal({30000.0, 1500.0, 2100.0}, {special("303"), special("E8"), special("A22")})
     End Sub
 
 End Class
