@@ -214,11 +214,11 @@ Partial Public Class ClassC_Slip
                     cExecute.sqlParameter_Value("@p91", "C", Val(dr("OT6H") & ""))
                     cExecute.sqlParameter_Value("@p92", "C", Val(dr("OT6M") & ""))
                     cExecute.sqlParameter_Value("@p93", "C", Val(dr("OT6B") & ""))
-                    ' An insert error is not reported. The slip row then stays missing while the
-                    ' delete above remains committed, and the YTD update still runs.
+                    ' An insert error is shown, and the YTD update still runs.
                     Try
                         cExecute.ExecuteNonQuery("")
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message)
                     End Try
                 End If
             End Using
