@@ -74,6 +74,9 @@ Public Class BonusTests
         Assert.Equal("30,000.00", total)
         Assert.Equal(30000.0, CDbl(Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", id).Rows(0)(0)))
         Assert.Equal(30000.0, CDbl(Query("SELECT NewBonus FROM PNT_Bonus WHERE PersonID = @p", "@p", id).Rows(0)(0)))
+        ' The history keeps the seed's level 6, position and employee type names as they are, with no added spaces.
+        Dim history As DataRow = Query("SELECT BCmb6NameT, BPositionNameT, BEmpType FROM PNT_Bonus WHERE PersonID = @p", "@p", id).Rows(0)
+        Assert.Equal({"ส่วนกลาง", "พนักงาน", "รายเดือน"}, {history("BCmb6NameT") & "", history("BPositionNameT") & "", history("BEmpType") & ""})
         Assert.Equal(30000.0, CDbl(Query("SELECT AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2027' AND AmountMonth = '01' AND AmountPeriod = '01' AND IncomeAuto = 'A3'", "@p", id).Rows(0)(0)))
     End Sub
 
