@@ -411,14 +411,18 @@ Public Class LoanBonusTests
     End Sub
 
     ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
-    ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1.
+    ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1. A second
+    ' employee whose start date was never entered has a rate too: the list still loads and his row is saved.
     <Fact>
     Public Sub Bonus_without_an_evaluation_score_is_saved()
-        Dim id As Integer
+        Dim id, noStart As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    id = SeedEmployee("E001", 20000)
                    Insert("PRT_Pbonus", "PersonID", id, "yBonus", "2026", "Mbonus", 12, "SetPeriodPeriod", "01", "Bonusrate", 150, "Unit", "(%)", "Grade", "A")
+                   noStart = SeedEmployee("E002", 10000)
+                   EmployeeTests.Sql("UPDATE PNT_Person SET StartDate = NULL WHERE PersonID = @p0", noStart)
+                   Insert("PRT_Pbonus", "PersonID", noStart, "yBonus", "2026", "Mbonus", 12, "SetPeriodPeriod", "01", "Bonusrate", 150, "Unit", "(%)", "Grade", "A")
                    Checked(Sub()
                                DirectCast(FMain, frmMainCyber).MenuItem103.PerformClick()
                                Dim f As FrmBonusPm = FMain.MdiChildren.OfType(Of FrmBonusPm)().Last()
@@ -433,6 +437,7 @@ Public Class LoanBonusTests
                            End Sub)
                End Sub)
         Assert.Equal(30000.0, CDbl(Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", id).Rows(0)(0)))
+        Assert.Equal(1, Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", noStart).Rows.Count)
     End Sub
 
     ' Job 21. Cancel after an Add on the compensation screen of a company with no compensation yet puts the
