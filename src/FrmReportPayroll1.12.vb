@@ -50,6 +50,7 @@ Partial Public Class FrmReportPayroll1
         OrderBy = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then OrderBy = OrderBy & "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then OrderBy = OrderBy & "," & GroupOrderby(3) & ""
+        OrderBy = OrderBy.TrimStart(","c)
         If OrderBy <> "" Then
             ' PersonCode is always the last sort key, so rows within a group come out in a fixed
             ' order. Element 1 is reused to hold the whole ORDER BY clause.
