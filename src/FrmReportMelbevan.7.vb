@@ -63,6 +63,7 @@ Partial Public Class FrmReportMelbevan
         If GroupOrderby(3) <> "" Then
             Group_order_mark = Group_order_mark & "," & GroupOrderby(3) & ""
         End If
+        Group_order_mark = Group_order_mark.TrimStart(","c)
         ' PersonCode is always the last sort key, so people within the same group come out in code
         ' order.
         If Group_order_mark <> "" Then
