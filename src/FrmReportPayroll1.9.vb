@@ -60,6 +60,7 @@ Partial Public Class FrmReportPayroll1
         ' "A,C".
         If GroupOrderby(2) <> "" Then GroupByParam = GroupByParam & "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then GroupByParam = GroupByParam & "," & GroupOrderby(3) & ""
+        GroupByParam = GroupByParam.TrimStart(","c)
         If GroupByParam <> "" Then
             ' GroupOrderby(1) now holds the whole ORDER BY clause. PersonCode comes last so people
             ' within one group are listed by code.
