@@ -66,6 +66,7 @@ Partial Public Class FrmReportPayrollPF
         If GroupOrderby(3) <> "" Then
             ElementText &= "," & GroupOrderby(3) & ""
         End If
+        ElementText = ElementText.TrimStart(","c)
         If Not ElementText = "" Then
             GroupOrderby(1) = " Order by  " & ElementText & ", Pnt_Person.PersonCode"
         Else
