@@ -43,6 +43,7 @@ Partial Public Class FrmReportPayrollnew
         If GroupOrderby(3) <> "" Then
             OrderbyStr += "," & GroupOrderby(3) & ""
         End If
+        OrderbyStr = OrderbyStr.TrimStart(","c)
         If OrderbyStr <> "" Then
             ' PersonCode is always the last sort key, so rows inside a group come out in a fixed
             ' order.
