@@ -3100,6 +3100,7 @@ Partial Public Class FrmReportPayrollPF
                             If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
                                 GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAll_new" + ".rpt"
                             End If
+                            If ChkCust = "gen" Then GetFileReport2 = Application.StartupPath + "\ReportPayroll\PayrollReportA42LYrAll_gen.rpt "
                         Else
                             ' The gen override for the เปรียบเทียบ report without the tax option.
                             ' It sits after the generic เปรียบเทียบ assignment so it wins.
@@ -3226,8 +3227,8 @@ Partial Public Class FrmReportPayrollPF
                     End If
                 End If
 
-                ' Runs after every Case 6 choice, whatever the report, so it can replace both
-                ' comparison and customer layouts. Any exception from a missing table, a missing
+                ' Runs after every Case 6 choice, whatever the report, so it can replace customer
+                ' layouts other than comparison ones. Any exception from a missing table, a missing
                 ' row 0 or a failed comparison is swallowed, and the path chosen above is kept.
                 Try
                     If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
@@ -3235,7 +3236,7 @@ Partial Public Class FrmReportPayrollPF
                         ' PaperSize or NColumn. And does not short-circuit, so both Items are read
                         ' even when PeperType is not 6.
                         If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 6 And dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
-                            If ChkCust = "fenlador" Then
+                            If ChkCust = "fenlador" And rpt_Name <> Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
                                 If rdbTaxX.Checked = True Then
                                     ' Applies only to fenlador, only when totals rows exist and
                                     ' only when the config row gives 6 and 0. The tax option picks
