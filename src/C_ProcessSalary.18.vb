@@ -168,8 +168,7 @@ Partial Public Class C_ProcessSalary
         If ds.Tables("TaxCPS1").Rows.Count > 0 Then
             C_Salary.V_TaxCPS1Person = Val(ds.Tables("TaxCPS1").Rows(0)("Amount") & "")
         End If
-        ' Uses V_CPS1Person as its base, so Cal_CPS1 must run first.
-        Check_Temp("E6", C_Salary.V_TaxCPS1Person, C_Salary.V_CPS1Person)
+        Check_Temp("E6", C_Salary.V_TaxCPS1Person, C_Salary.V_TaxCPS1Person)
 
     End Sub
     Sub Cal_CPS2()
