@@ -166,7 +166,7 @@ Public Class PayrollTests
         ' security 750 and the 400.
         Dim total = Function(p As Integer, item As String) Val(Query("SELECT SUM(Amount) FROM PRT_Payment WHERE PersonID = @p AND IncomeAuto = @i AND PayYear = '2026' AND PayMonth = '01' AND PayPeriod = '01'", "@p", p, "@i", item).Rows(0)(0) & "")
         Assert.Equal({0.0, 400.0, 20000 - 750 - 400}, {total(id2, "A18"), total(id2, "E6"), Payment(id2, "2026", "01", "01")("A0")})
-        Assert.Equal({0.0, 500.0}, {total(id3, "A18"), total(id3, "E6")})
+        Assert.Equal({0.0, 500.0, 20000 - 750 - 500}, {total(id3, "A18"), total(id3, "E6"), Payment(id3, "2026", "01", "01")("A0")})
     End Sub
 
     ' Social security is 5 % of the month's pay; pay under the 1,650 minimum still pays the minimum 83.
