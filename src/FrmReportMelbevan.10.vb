@@ -47,6 +47,7 @@ Partial Public Class FrmReportMelbevan
         If GroupOrderby(3) <> "" Then
             GPBy0 = GPBy0 & "," & GroupOrderby(3) & ""
         End If
+        GPBy0 = GPBy0.TrimStart(","c)
 
         ' PersonCode is always the last sort key, so rows keep a fixed order within each group.
         If GPBy0 <> "" Then
