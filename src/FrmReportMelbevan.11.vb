@@ -42,6 +42,7 @@ Partial  Public Class FrmReportMelbevan
         If GroupOrderby(3) <> "" Then
             Sb += ("," & GroupOrderby(3) & "")
         End If
+        Sb = Sb.TrimStart(","c)
 
 
         If Sb <> "" Then
