@@ -138,6 +138,7 @@ Partial Public Class FrmReportPayroll
             If GroupOrderby(3) <> "" Then
                 Orber = Orber & "," & GroupOrderby(3) & ""
             End If
+            Orber = Orber.TrimStart(","c)
             If Orber <> "" Then
                 GroupOrderby(1) = " Order by  " & Orber & ", PersonCode"
             Else
