@@ -53,6 +53,7 @@ Partial Public Class FrmReportPayroll1
         If GroupOrderby(3) <> "" Then
             AddGroupOrderBy &= "," & GroupOrderby(3) & ""
         End If
+        AddGroupOrderBy = AddGroupOrderBy.TrimStart(","c)
         If AddGroupOrderBy <> "" Then
             ' Person code is the last sort key, so people within the same group always come out in
             ' a fixed order. Only element 1 is rewritten into the full ORDER BY clause.
