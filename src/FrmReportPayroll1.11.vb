@@ -36,6 +36,7 @@ Partial Public Class FrmReportPayroll1
         GO = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then GO = GO & "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then GO = GO & "," & GroupOrderby(3) & ""
+        GO = GO.TrimStart(","c)
         If GO <> "" Then
             GroupOrderby(1) = " Order by  " & GO & ", Pnt_Person.PersonCode"
         Else
