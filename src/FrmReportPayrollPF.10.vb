@@ -44,6 +44,7 @@ Partial Public Class FrmReportPayrollPF
         If GroupOrderby(3) <> "" Then
             SSFF = SSFF & "," & GroupOrderby(3) & ""
         End If
+        SSFF = SSFF.TrimStart(","c)
         If SSFF <> "" Then
             ' PersonCode is the last sort key, so persons with equal group keys still come out in
             ' a fixed order.
