@@ -220,6 +220,7 @@ Partial Public Class FrmReportPayrollPF
 
             GroupOrderby1 = GroupOrderby1 & "," & GroupOrderby(3) & ""
         End If
+        GroupOrderby1 = GroupOrderby1.TrimStart(","c)
 
         If GroupOrderby1 <> "" Then
             GroupOrderby(1) = " Order by  " & GroupOrderby1 & ", PersonCode"
