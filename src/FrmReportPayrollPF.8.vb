@@ -46,6 +46,7 @@ Partial Public Class FrmReportPayrollPF
         OrderbyGroup = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then OrderbyGroup = OrderbyGroup & "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then OrderbyGroup = OrderbyGroup & "," & GroupOrderby(3) & ""
+        OrderbyGroup = OrderbyGroup.TrimStart(","c)
 
         If OrderbyGroup <> "" Then
             GroupOrderby(1) = " Order by  " & OrderbyGroup & ", Pnt_Person.PersonCode"
