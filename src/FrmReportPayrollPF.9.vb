@@ -43,6 +43,7 @@ Partial Public Class FrmReportPayrollPF
         If GroupOrderby(3) <> "" Then
             TmpOrder = TmpOrder & "," & GroupOrderby(3) & ""
         End If
+        TmpOrder = TmpOrder.TrimStart(","c)
         ' PersonCode is always the last sort key, so rows with equal group values keep a fixed
         ' order. With Group1 "A" and Group3 "B" the clause is " Order by A,B,
         ' Pnt_Person.PersonCode".
