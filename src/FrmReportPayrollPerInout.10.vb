@@ -73,6 +73,7 @@ Partial Public Class FrmReportPayrollPerInout
         If GroupOrderby(3) <> "" Then
             GroupOrder = GroupOrder & "," & GroupOrderby(3) & ""
         End If
+        GroupOrder = GroupOrder.TrimStart(","c)
 
         ' With no grouping chosen, rows are ordered by PersonCode alone.
         If GroupOrder <> "" Then
