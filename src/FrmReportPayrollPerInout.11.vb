@@ -40,6 +40,7 @@ Partial Public Class FrmReportPayrollPerInout
         GroupBy = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then GroupBy &= "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then GroupBy &= "," & GroupOrderby(3) & ""
+        GroupBy = GroupBy.TrimStart(","c)
         If GroupBy <> "" Then
             GroupOrderby(1) = " Order by  " & GroupBy & ", Pnt_Person.PersonCode"
         Else
