@@ -49,6 +49,7 @@ Partial Public Class FrmReportPayrollPerInout
         If GroupOrderby(3) <> "" Then
             Keyos = Keyos & "," & GroupOrderby(3) & ""
         End If
+        Keyos = Keyos.TrimStart(","c)
 
         ' PersonCode is always the last sort key. For example, groups X and Y give " Order by X,Y,
         ' Pnt_Person.PersonCode".
