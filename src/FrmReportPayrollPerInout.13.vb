@@ -116,6 +116,7 @@ Partial Public Class FrmReportPayrollPerInout
             If GroupOrderby(3) <> "" Then
                 TmpOrderby = TmpOrderby & "," & GroupOrderby(3) & ""
             End If
+            TmpOrderby = TmpOrderby.TrimStart(","c)
 
 
             If TmpOrderby <> "" Then
