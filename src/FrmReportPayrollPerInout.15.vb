@@ -118,6 +118,7 @@ Partial Public Class FrmReportPayrollPerInout
             GroupOrderby_ = GroupOrderby(1)
             If GroupOrderby(2) <> "" Then GroupOrderby_ &= "," & GroupOrderby(2) & ""
             If GroupOrderby(3) <> "" Then GroupOrderby_ &= "," & GroupOrderby(3) & ""
+            GroupOrderby_ = GroupOrderby_.TrimStart(","c)
             If GroupOrderby_ <> "" Then
                 If rpt_Name <> Report_Name.รายงานสรุปค่าจ้างและค่าล่วงเวลา Then
                     GroupOrderby(1) = " Order by  " & GroupOrderby_ & ", Pnt_Person.PersonCode"
