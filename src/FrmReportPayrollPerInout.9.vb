@@ -98,6 +98,7 @@ Partial Public Class FrmReportPayrollPerInout
             If GroupOrderby(3) <> "" Then
                 str &= "," & GroupOrderby(3) & ""
             End If
+            str = str.TrimStart(","c)
             If str <> "" Then
                 ' GroupOrderby(1) is overwritten with the whole ORDER BY clause. From here on it
                 ' no longer holds the first group key. PersonCode is always the last sort key.
