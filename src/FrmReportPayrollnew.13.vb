@@ -91,6 +91,7 @@ Partial Public Class FrmReportPayrollnew
         If GroupOrderby(3) <> "" Then
             Temps = Temps & "," & GroupOrderby(3) & ""
         End If
+        Temps = Temps.TrimStart(","c)
 
         If Temps <> "" Then
             GroupOrderby(1) = " Order by  " & Temps & ", Pnt_Person.PersonCode"
