@@ -62,6 +62,7 @@ Partial Public Class FrmReportPayrollnew
         If GroupOrderby(3) <> "" Then
             GroupOrderby2 = GroupOrderby2 & "," & GroupOrderby(3) & ""
         End If
+        GroupOrderby2 = GroupOrderby2.TrimStart(","c)
         ' PersonCode is always the last sort key, so employees in the same group keep a stable
         ' order.
         If GroupOrderby2 <> "" Then
