@@ -37,6 +37,7 @@ Partial Public Class FrmReportPayrollnew
         WstrTmp = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then WstrTmp = WstrTmp & "," & GroupOrderby(2) & ""
         If GroupOrderby(3) <> "" Then WstrTmp = WstrTmp & "," & GroupOrderby(3) & ""
+        WstrTmp = WstrTmp.TrimStart(","c)
 
         If WstrTmp <> "" Then
             GroupOrderby(1) = " Order by  " & WstrTmp & ", Pnt_Person.PersonCode"
