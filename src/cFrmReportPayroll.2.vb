@@ -251,6 +251,7 @@ Partial Public Class cFrmReportPayroll
             If GroupOrderby(3) <> "" Then
                 GroupOrderby(1) = GroupOrderby(1) & "," & GroupOrderby(3)
             End If
+            GroupOrderby(1) = GroupOrderby(1).TrimStart(","c)
             ' The ORDER BY text is stored in GroupOrderby(1), which GetQuery appends only to the
             ' payroll and bank-transfer queries. It must be built before any GetQuery call.
             GroupOrderby(1) = " Order by  " & GroupOrderby(1)
