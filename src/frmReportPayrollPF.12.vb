@@ -172,6 +172,7 @@ Partial Public Class FrmReportPayrollPF
             Dim obySum As String = GroupOrderby(1)
             If GroupOrderby(2) <> "" Then obySum &= "," & GroupOrderby(2) & ""
             If GroupOrderby(3) <> "" Then obySum &= "," & GroupOrderby(3) & ""
+            obySum = obySum.TrimStart(","c)
 
             If obySum <> "" Then
                 GroupOrderby(1) = " Order by  " & obySum & ", Pnt_Person.PersonCode"
