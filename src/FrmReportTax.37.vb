@@ -360,7 +360,7 @@ Partial Public Class FrmReportTax
 
             Dim request As FtpWebRequest = WebRequest.Create(uri)
             request.Proxy = Nothing
-            request.UseBinary = False
+            request.UseBinary = True
             ' Active mode is used, and the connection is closed once the upload ends.
             request.UsePassive = False
             request.KeepAlive = False
