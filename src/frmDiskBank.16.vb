@@ -225,7 +225,7 @@ Partial Public Class frmDiskBank
 
             Dim ftpRequest = CType(WebRequest.Create(ftpFilenameTo), FtpWebRequest)
             ftpRequest.Proxy = Nothing
-            ftpRequest.UseBinary = False
+            ftpRequest.UseBinary = True
             ftpRequest.UsePassive = False
             ftpRequest.KeepAlive = False
             ftpRequest.Method = WebRequestMethods.Ftp.UploadFile 'If ftp supports uploadfile method use uploadfile instead of append file
