@@ -168,10 +168,9 @@ Partial Public Class FrmReportPayroll1
         End If
 
         If TmpFColumn.Length > 250 Then
-            ' Lists longer than 250 characters are split after the 34th item. The list must hold
-            ' at least 34 commas here: on the 34th pass a missing comma makes InStr return 0, and
-            ' Mid is then given a length of -1.
-            Do While i < 34
+            ' Lists longer than 250 characters are split after the 34th item. A list with fewer
+            ' than 34 commas stops at its last comma, and its last item goes to FC2.
+            Do While i < 34 AndAlso InStr(TmpTotal, ",") > 0
                 i = i + 1
                 If i = 34 Then
                     ' The 34th item is cut without its trailing comma, so FC1 never ends in a
