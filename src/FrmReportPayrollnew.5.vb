@@ -34,7 +34,7 @@ Partial Public Class FrmReportPayrollnew
             ' Lists of 250 characters or fewer go whole into FC1, however many entries they hold.
             If TmpFColumn.Length > 250 Then
 
-                Do While Ci < 34
+                Do While Ci < 34 AndAlso InStr(TopT, ",", CompareMethod.Text) > 0
                     Ci = Ci + 1
                     ' The 34th entry is cut without its comma, so FC1 ends on an entry and FC2
                     ' starts with the 35th.
