@@ -2125,7 +2125,7 @@ Partial Public Class FrmReportPayrollPF
 
         ' Only lists longer than 250 characters are split. Shorter lists go whole into FC1.
         If Len(TmpFColumn) > 250 Then
-            While CountComa < 34
+            While CountComa < 34 AndAlso InStr(STR, ",") > 0
                 CountComa = CountComa + 1
                 ' The 34th entry is taken without its comma, so FC1 ends on an entry and FC2
                 ' starts at entry 35.
