@@ -245,6 +245,7 @@ Partial Public Class FrmReportPayroll1
         ' Cancel returns an empty string, and StreamWriter rejects an empty path with an
         ' exception.
         TmpFilename = InputBox("FileName", "FileName")
+        If Trim(TmpFilename) = "" Then Exit Sub
         ' False overwrites any existing file. Encoding.Default writes in the machine's ANSI code
         ' page, so Thai section and account names depend on that code page.
         fw = New StreamWriter(TmpFilename, False, System.Text.Encoding.Default)
