@@ -21,6 +21,7 @@ Partial Public Class FrmReportPayroll1
         Dim s As String
         Dim c(2) As Int64
         FName = InputBox("FileName", "FileName")
+        If Trim(FName) = "" Then Exit Sub
         sw = New StreamWriter(FName, False, System.Text.Encoding.Default)
         TMM = Trim(mccMonth.Value).PadLeft(2, "0")
         TYY = ccmYear.Value.Year
