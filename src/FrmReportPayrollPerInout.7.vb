@@ -149,6 +149,7 @@ Partial Public Class FrmReportPayrollPerInout
         Dim ds_t As New DataSet
 
         Dim SelectFileName As String = InputBox("FileName", "FileName")
+        If Trim(SelectFileName) = "" Then Exit Sub
         ' Append is False, so an existing file of that name is overwritten. Encoding.Default
         ' writes in the system ANSI code page.
         Dim sw As New StreamWriter(SelectFileName, False, System.Text.Encoding.Default)
