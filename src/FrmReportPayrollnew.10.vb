@@ -205,6 +205,7 @@ Partial Public Class FrmReportPayrollnew
         Dim CountRow(2) As Long
         Dim TDC As String
         CSVFile = InputBox("FileName", "FileName")
+        If Trim(CSVFile) = "" Then Exit Sub
 
         ' The file is overwritten and opened before the query runs, so an existing file is emptied
         ' even when no rows match. The system ANSI code page is used for the Thai section names.
