@@ -260,9 +260,9 @@ Partial Public Class FrmReportPayrollnew
                     Case Else
                         NameBR = "TH10"
                 End Select
-                ' Columns are posting key, GL code, Dr/Cr, amount, "p5", account name, "TH10" and
+                ' Columns are posting key, GL code, Dr/Cr, amount, "p5", account name, branch code and
                 ' section name.
-                U = TDC & "," & (dr("IncomeCodeGL")) & "," & (dr("DrCr")) & "," & (dr("Amount")) & "," & "p5" & "," & (dr("AccountName")) & "," & "TH10" & "," & (dr("Cmb1NameT"))
+                U = TDC & "," & (dr("IncomeCodeGL")) & "," & (dr("DrCr")) & "," & (dr("Amount")) & "," & "p5" & "," & (dr("AccountName")) & "," & NameBR & "," & (dr("Cmb1NameT"))
                 ' Sections whose items cancel out to zero are not written.
                 If dr("Amount") <> 0 Then
                     swCSV.WriteLine(U)
