@@ -477,9 +477,9 @@ Partial Public Class FrmReportPayrollnew
             For Each rows In DsPayment.Tables("Excel").Rows
                 intIncomeColumn = intIncomeColumn + 1
                 Dim Sumamount As Double = 0
-                ' NULL & "" gives an empty string, and Val of that is 0. Only totals above zero
-                ' are written: 0 and negative totals leave the cell blank.
-                If Val(rows.Item("SumAmount") & "") > 0 Then
+                ' NULL & "" gives an empty string, and Val of that is 0. Only non-zero totals
+                ' are written: 0 leaves the cell blank.
+                If Val(rows.Item("SumAmount") & "") <> 0 Then
                     Sumamount = Val(rows.Item("SumAmount") & "")
                     Rng.Cells(rowTitle, intIncomeColumn).value = Sumamount
                 End If
@@ -510,8 +510,8 @@ Partial Public Class FrmReportPayrollnew
                       "              SUM(OT5H) AS OT5H, SUM(OT5M) AS OT5M, SUM(OT5B) AS OT5B, SUM(OT6H) AS OT6H, SUM(OT6M) AS OT6M, SUM(OT6B) AS OT6B,   " & _
                       "              SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M,   " & _
                       "              (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, (SUM(OT1H) * 60) + (SUM(OT1M)) AS OT1, (SUM(OT2H) * 60) + (SUM(OT2M)) AS OT2,   " & _
-                      "              (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, TSYear,   " & _
-                      "           TSMonth , TSPeriod    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & MyRow("PersonID") & " " & strWhereCase & "  GROUP BY PersonID, TSYear, TSMonth, TSPeriod "
+                      "              (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, MAX(TSYear) AS TSYear,   " & _
+                      "           MAX(TSMonth) AS TSMonth , MAX(TSPeriod) AS TSPeriod    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & MyRow("PersonID") & " " & strWhereCase & "  GROUP BY PersonID "
 
             Try
                 DsTS.Tables("TS").Clear()
