@@ -420,17 +420,17 @@ Partial Public Class FrmReportPayrollPerInout
                 For Each PayMoneyDr In PayMoneyDs.Tables("Excel").Rows
                     iCol = iCol + 1
                     puvssal = 0
-                    ' Only positive sums are written. Zero, negative or NULL sums leave the cell
-                    ' blank, but iCol still advances, so later columns stay aligned. Appending ""
-                    ' turns DBNull into "", which Val reads as 0.
-                    If Val(PayMoneyDr("SumAmount") & "") > 0 Then
+                    ' Only non-zero sums are written. Zero or NULL sums leave the cell blank, but
+                    ' iCol still advances, so later columns stay aligned. Appending "" turns
+                    ' DBNull into "", which Val reads as 0.
+                    If Val(PayMoneyDr("SumAmount") & "") <> 0 Then
                         puvssal = Val(PayMoneyDr("SumAmount") & "")
                         rangeleak.Cells(iRowsPerson, iCol).value = puvssal
                     End If
                 Next
 
-                ' Grouping by PersonID, TSYear, TSMonth and TSPeriod gives one row per period in
-                ' the range. The cells written below read only Rows(0).
+                ' Grouping by PersonID gives one row with the totals of every period in the range,
+                ' which the cells written below read from Rows(0).
                 sqlStr = "SELECT     SUM(WorkD) AS Workd, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, SUM(WorkB) AS WorkB, SUM(WorkHoliday) AS WorkHoliday, " & _
                          "                      SUM(HolidayPay) AS HolidayPay, SUM(HolidayNoPay) AS HolidayNoPay, SUM(AbsentD) AS AbsentD, SUM(AbsentH) AS AbsentH, SUM(AbsentM) " & _
                          "                      AS AbsentM, SUM(AbsentB) AS AbsentB, SUM(WorkDec) AS WorkDec, SUM(LeaveDD) AS LeaveDD, SUM(LeaveDH) AS LeaveDH, SUM(LeaveDM) " & _
@@ -454,9 +454,9 @@ Partial Public Class FrmReportPayrollPerInout
                          "                      SUM(OT5H) AS OT5H, SUM(OT5M) AS OT5M, SUM(OT5B) AS OT5B, SUM(OT6H) AS OT6H, SUM(OT6M) AS OT6M, SUM(OT6B) AS OT6B, " & _
                          "                      SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M, " & _
                          "                      (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, (SUM(OT1H) * 60) + (SUM(OT1M)) AS OT1, (SUM(OT2H) * 60) + (SUM(OT2M)) AS OT2, " & _
-                         "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, TSYear,             TSMonth , TSPeriod   " & _
+                         "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, MAX(TSYear) AS TSYear,             MAX(TSMonth) AS TSMonth , MAX(TSPeriod) AS TSPeriod   " & _
                          " FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & hdr("PersonID") & " " & strTsYM1 & _
-                         "  GROUP BY PersonID, TSYear, TSMonth, TSPeriod "
+                         "  GROUP BY PersonID "
                 Try
                     TSDs.Tables("TS").Clear()
                 Catch ex As Exception
