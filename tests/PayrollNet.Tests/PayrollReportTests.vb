@@ -21,10 +21,10 @@ Public Class PayrollReportTests
         Return id
     End Function
 
-    ''' <summary>Picks January 2026 period 01 and the first grouping, presses ภาพก่อนพิมพ์; the rows of the report window it opens.</summary>
-    Private Shared Function Preview(ByVal f As FrmReportPayroll) As DataTable
+    ''' <summary>Picks January 2026 (or the month given) period 01 and the first grouping, presses ภาพก่อนพิมพ์; the rows of the report window it opens.</summary>
+    Private Shared Function Preview(ByVal f As FrmReportPayroll, Optional ByVal month As Integer = 1) As DataTable
         f.ccmYear.Value = New Date(2026, 1, 1)
-        f.mccMonth.Value = 1
+        f.mccMonth.Value = month
         f.ccmPeriod.Text = "01"
         Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
         f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
@@ -44,7 +44,7 @@ Public Class PayrollReportTests
 
     ''' <summary>Runs a report menu item of the Cyber menu: the user makes a grouping (by company unless told) in the screen's
     ''' grouping dialog (Button3, FrmGroupReport), then previews.</summary>
-    Private Shared Function FromMenu(ByVal item As ToolStripItem, Optional ByVal before As Action(Of FrmReportPayroll) = Nothing, Optional ByVal group As String = "8") As DataTable
+    Private Shared Function FromMenu(ByVal item As ToolStripItem, Optional ByVal before As Action(Of FrmReportPayroll) = Nothing, Optional ByVal group As String = "8", Optional ByVal month As Integer = 1) As DataTable
         Dim rows As DataTable = Nothing
         Checked(Sub()
                     WhenShown(Of FrmReportPayroll)(
@@ -57,7 +57,7 @@ Public Class PayrollReportTests
                                 End Sub)
                             f.Button3.PerformClick()
                             If before IsNot Nothing Then before(f)
-                            rows = Preview(f)
+                            rows = Preview(f, month)
                             f.Close()
                         End Sub)
                     item.Enabled = True
@@ -289,7 +289,7 @@ Public Class PayrollReportTests
     ' the shift-group screen, which is not in this source).
     <Fact>
     Public Sub Payslips_391_and_296_are_set_up_on_the_screen_and_show_the_period_pay()
-        Dim got As New Dictionary(Of String, DataRow), period As DataTable = Nothing
+        Dim got As New Dictionary(Of String, DataRow), period As DataTable = Nothing, monthField As String = Nothing
         Ui.Run(Sub()
                    Insert("PRM_SlipPersonType", "PersonID", Processed(False), "ID_SlipLang", 1)
                    period = PeriodLines()
@@ -318,6 +318,14 @@ Public Class PayrollReportTests
                                                                       End Sub)
                                       End Sub, "1")
                    Next
+                   ' The new slip previewed for February, period 01: its month field is the month, 02 (issue 73).
+                   FromMenu(m.MenuItem296, Sub(f)
+                                               f.MccConfigReport.Text = "S296"
+                                               WhenShown(Of FrmReportView)(Sub(v)
+                                                                               monthField = CType(v._ReportFile, CrystalDecisions.CrystalReports.Engine.ReportDocument).DataDefinition.FormulaFields("MM").Text
+                                                                               v.Close()
+                                                                           End Sub)
+                                           End Sub, "1", 2)
                End Sub)
         Dim pay As String = "30000|" & Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & "")
         Assert.True(got.Count = 2 AndAlso got.Values.All(Function(r) r IsNot Nothing), "slips: " & String.Join(",", got.Keys) & "; messages: " & String.Join(" / ", Messages))
@@ -326,6 +334,7 @@ Public Class PayrollReportTests
         Dim plain As DataRow = Query("SELECT CONVERT(varchar(30), DecryptByPassPhrase('<passphrase>', Col101)) AS a, CONVERT(varchar(30), DecryptByPassPhrase('<passphrase>', SumNet)) AS n " &
                                      "FROM PRT_TmpPayrollSlip WHERE PersonCode = 'E001' AND ID_Slip = @r", "@r", got("S296")("ID_Slip")).Rows(0)
         Assert.Equal(pay, Val(plain("a") & "") & "|" & Val(plain("n") & ""))
+        Assert.Equal("'02'", monthField)
     End Sub
 
     ' Job 45: the custom payslip (MenuItem53) previewed with no layout picked stops at the program's "ตั้งค่ารายงานก่อน".
