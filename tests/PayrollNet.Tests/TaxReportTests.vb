@@ -406,4 +406,36 @@ Public Class TaxReportTests
         Assert.Equal({"E001/5000/1000"}, Lines(rows, "PersonCode", "GAmount", "PayAmountDetail"))
     End Sub
 
+    ' Loss summary (MenuItem267, FrmReportMelbevan) over March 2026: the report compares it with the
+    ' same dates a month earlier, 1 to 28 February (issue 73: the end 31 March gave 3 March).
+    <Fact>
+    Public Sub Loss_summary_compares_with_the_month_before()
+        Dim formulas As New List(Of String), shown As Boolean
+        Ui.Run(Sub()
+                   Processed()
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportMelbevan)(Sub(f)
+                                                                   f.clcSLDate.Value = New Date(2026, 3, 1)
+                                                                   f.clcELDate.Value = New Date(2026, 3, 31)
+                                                                   Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                                                   f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                                                   Dim before As Integer = Application.OpenForms.Count
+                                                                   f.Button1.PerformClick()
+                                                                   formulas.Add(f.cry1.Formulas(204))
+                                                                   formulas.Add(f.cry1.Formulas(205))
+                                                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
+                                                                       shown = True
+                                                                       w.Close()
+                                                                   Next
+                                                                   f.Close()
+                                                               End Sub)
+                               Main.MenuItem267.Enabled = True
+                               Main.MenuItem267.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(shown, "no report window; messages: " & String.Join(" / ", Messages))
+        Assert.Equal({"SDateBe =  #2026/02/01# ", "TDateBe =  #2026/02/28# "}, formulas.ToArray())
+    End Sub
+
 End Class
