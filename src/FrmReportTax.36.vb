@@ -9,6 +9,8 @@ Imports iTextSharp.text.html
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form
 
+    Private rptPeltenoSettingsOk As Boolean = False
+
     Friend WithEvents lblNum As System.Windows.Forms.Label
     Friend WithEvents Label31 As System.Windows.Forms.Label
     Friend WithEvents ListBox1 As System.Windows.Forms.ListBox
@@ -213,6 +215,7 @@ Partial Public Class FrmReportTax
     Dim dsName2 As New DataSet
     Dim txtRPT_PathAttach, txtRPT_Code, txtRPT_Spath As String
     Public Sub GetTMP_RptPelteno()
+        rptPeltenoSettingsOk = False
         Try
             dsName2.Tables("TMP_RptPelteno").Clear()
         Catch ex As Exception
@@ -253,6 +256,7 @@ Partial Public Class FrmReportTax
                     End If
                 Case Else
             End Select
+            rptPeltenoSettingsOk = True
         Else
             ' With no row, txtRPT_ID and the path fields keep their earlier values.
             MessageBox.Show("กรุณาตั้งค่า Path บน Ftp", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Hand)
@@ -341,9 +345,15 @@ Partial Public Class FrmReportTax
             ' feed Num and the query below.
             getMonth()
             GetTMP_RptPelteno()
+            If Not rptPeltenoSettingsOk Then Exit Sub
             Num()
             ' Finds error rows from the latest send number whose OpenErorStatus is still 0.
             sql2 = "select * from TMP_PayrollPelteno where WP_NumSend = " & Val(lblNum.Text) & " and RPT_ID =" & txtRPT_ID & " and WP_Status = 'ERR' and WP_Year ='" & Replace(chkY & "", "'", "''") & "' and WP_Month='" & txtMonth & "' and WP_Period ='" & Replace(Trim(ccmPeriod.Text).PadLeft(2, "0"), "'", "''") & "' and WP_Company = " & CompanyID & " and  OpenErorStatus = 0"
+            Try
+                dsName2.Tables("chkOpenErorStatus").Clear()
+            Catch ex As Exception
+
+            End Try
             daName2.GetDataset(dsName2, sql2, "chkOpenErorStatus")
             If dsName2.Tables("chkOpenErorStatus").Rows.Count <> 0 Then
                 Select Case rpt_Name
