@@ -12,6 +12,8 @@ Imports System.Net
 Partial Public Class frmDiskBank
     Inherits System.Windows.Forms.Form
 
+    Private rptPeltenoSettingsOk As Boolean = False
+
 
     Dim SPath As String
     Dim SPathW As String
@@ -68,6 +70,7 @@ Partial Public Class frmDiskBank
                 GetTMP_RptPelteno_O()
             Else
                 GetTMP_RptPelteno()
+                If Not rptPeltenoSettingsOk Then Exit Sub
             End If
 
 
@@ -323,6 +326,7 @@ Partial Public Class frmDiskBank
 
     ' Members this part uses whose own copy is not in the source, taken from FrmReportPayroll.
     Public Sub GetTMP_RptPelteno()
+        rptPeltenoSettingsOk = False
         Try
             dsName2.Tables("TMP_RptPelteno").Clear()
         Catch ex As Exception
@@ -388,6 +392,7 @@ Partial Public Class frmDiskBank
 
 
             End Select
+            rptPeltenoSettingsOk = True
         Else
 
             MessageBox.Show("กรุณาตั้งค่า Path บน Ftp", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
