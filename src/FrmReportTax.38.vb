@@ -35,8 +35,8 @@ Partial Public Class FrmReportTax
         daName2.GetDataset(dsName2, sql2, "chkNum")
 
         If dsName2.Tables("chkNum").Rows.Count = 0 Then
-            ' An error anywhere in this block, including in the insert, is swallowed without a
-            ' message. Num() still runs afterwards.
+            ' An error anywhere in this block, including in the insert, is rolled back and shown.
+            ' Num() still runs afterwards.
             Try  'จะรับผิดชอบคำสั่งต่อไปนี้ ถ้าเกิดให้ตัวไหนผิตพลาดมันจะ ไปทำ Catch  บรรทัดสุดท้ายของคำสั่ง
                 cExecute = New connExecute()
                 cExecute.BeginTransaction()
@@ -53,7 +53,7 @@ Partial Public Class FrmReportTax
                 ' The period is padded to two digits, so "1" becomes "01". This matches the
                 ' WP_Period filter in every query.
                 cExecute.sqlParameter_Value("@P6", "NV", Trim(ccmPeriod.Text).PadLeft(2, "0") & "")
-                cExecute.sqlParameter_Value("@P7", "NM", Val("" & lblNum.Text + 1 & ""))
+                cExecute.sqlParameter_Value("@P7", "NM", Val("" & lblNum.Text) + 1)
                 cExecute.sqlParameter_Value("@P8", "NM", CompanyID)
                 cExecute.sqlParameter_Value("@P9", "NV", UserID)
                 cExecute.sqlParameter_Value("@P10", "NV", "SND")
@@ -63,11 +63,16 @@ Partial Public Class FrmReportTax
 
                 Select Case rpt_Name
                     Case "รายงานสปส.1-10"
-                        SaveLogFile("", 0, "ส่งออก 1-10 วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (lblNum.Text) + 1 & "", , , "รายงานนำส่งประกันสังคม สปส.1-10")
+                        SaveLogFile("", 0, "ส่งออก 1-10 วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (Val("" & lblNum.Text) + 1) & "", , , "รายงานนำส่งประกันสังคม สปส.1-10")
                     Case "รายงานภงด. 1"
-                        SaveLogFile("", 0, "ส่งออก ภงด.1 วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (lblNum.Text) + 1 & "", , , "รายงานนำส่ง ภงด.1")
+                        SaveLogFile("", 0, "ส่งออก ภงด.1 วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (Val("" & lblNum.Text) + 1) & "", , , "รายงานนำส่ง ภงด.1")
                 End Select
             Catch ex As Exception
+                Try
+                    cExecute.Rollback()
+                Catch
+                End Try
+                MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Num()
@@ -205,6 +210,9 @@ Partial Public Class FrmReportTax
                 cExecute.ExecuteNonQuery()
                 cExecute.Commit()
             Catch ex As Exception
+                cExecute.Rollback()
+                MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             Dim a As String = ""
