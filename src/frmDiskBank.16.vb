@@ -301,16 +301,21 @@ Partial Public Class frmDiskBank
                 cExecute.sqlParameter_Value("@P4", "NV", Trim(TY & ""))
                 cExecute.sqlParameter_Value("@P5", "NV", Trim(TM & ""))
                 cExecute.sqlParameter_Value("@P6", "NV", Trim(TP & ""))
-                ' VB "+" on a String and a number adds numerically, so "4" + 1 stores 5.
-                cExecute.sqlParameter_Value("@P7", "NM", Val(lblNum.Text + 1 & ""))
+                ' Val reads "4" as 4, so 5 is stored, and an empty label as 0.
+                cExecute.sqlParameter_Value("@P7", "NM", Val(lblNum.Text & "") + 1)
                 cExecute.sqlParameter_Value("@P8", "NM", CompanyID)
                 cExecute.sqlParameter_Value("@P9", "NV", UserID)
                 cExecute.sqlParameter_Value("@P10", "NV", "SND")
                 cExecute.sqlParameter_Value("@P11", "NV", Trim(SPathW & ""))
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
-                SaveLogFile("", 0, "ส่งออกรายงานนำส่งธนาคาร วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & cmbPeriod.Text & "_" & lblNum.Text + 1, "", "", "รายงานนำส่งธนาคาร")
+                SaveLogFile("", 0, "ส่งออกรายงานนำส่งธนาคาร วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & cmbPeriod.Text & "_" & (Val(lblNum.Text & "") + 1), "", "", "รายงานนำส่งธนาคาร")
             Catch ex As Exception
+                Try
+                    cExecute.Rollback()
+                Catch
+                End Try
+                MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Num()
 
