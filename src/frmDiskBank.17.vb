@@ -154,6 +154,8 @@ Partial Public Class frmDiskBank
                                 cExecute.Commit()
                             Catch ex As Exception
                                 cExecute.Rollback()
+                                MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                Exit Sub
                             End Try
 
                             Dim PathAttach As String = ""
@@ -196,7 +198,7 @@ Partial Public Class frmDiskBank
                     End If
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
