@@ -253,9 +253,9 @@ Partial Public Class FrmReportPayroll1
             For Each drTemp In dsExcel.Tables("Excel").Rows
                 ColumnStr = ColumnStr + 1
                 Sum = 0
-                ' Only positive totals are written. Zero, negative and null sums leave the cell
-                ' blank, whatever the zero and negative checkboxes select.
-                If Val(drTemp("SumAmount") & "") > 0 Then
+                ' Only non-zero totals are written. Zero and null sums leave the cell blank,
+                ' whatever the zero checkbox selects.
+                If Val(drTemp("SumAmount") & "") <> 0 Then
                     Sum = Val(drTemp("SumAmount") & "")
                     MergeRange.Cells(i, ColumnStr).value = Sum
                 End If
