@@ -241,9 +241,9 @@ Partial Public Class FrmReportPayrollnew
             For Each dr3 In PS_Excel.Tables("Excel").Rows
                 pcount = pcount + 1
                 dolar = 0
-                ' Only positive sums are written. Zero, negative and null sums leave the cell
-                ' blank, but pcount still advances, so later columns stay aligned.
-                If Val(dr3("SumAmount") & "") > 0 Then
+                ' Only non-zero sums are written. Zero and null sums leave the cell blank, but
+                ' pcount still advances, so later columns stay aligned.
+                If Val(dr3("SumAmount") & "") <> 0 Then
                     dolar = Val(dr3("SumAmount") & "")
                     xlRange.Cells(I, pcount).value = dolar
                 End If
