@@ -374,7 +374,7 @@ Partial Public Class FrmReportPayrollPerInout
 
             ' Formula values are wrapped in single quotes so Crystal Reports reads them as string
             ' literals.
-            rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & TmpCompanyName & "'"
+            rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(TmpCompanyName & "", "'", "''") & "'"
             rptDocument.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & TopicReport & "'"
             rptDocument.DataDefinition.FormulaFields("Lang").Text = "'" & _TorE & "'"
             rptDocument.DataDefinition.FormulaFields("p").Text = "'" & TmpPeriod & "'"
