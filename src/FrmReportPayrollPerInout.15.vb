@@ -185,8 +185,8 @@ Partial Public Class FrmReportPayrollPerInout
 
                     rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & ReportNameT & "' "
                     If (Lang = "T" Or _TorE = "T") Then
-                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameT & "'"
-                    Else : rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameE & "'"
+                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+                    Else : rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
                     End If
                     rpt.DataDefinition.FormulaFields("YMP").Text = "'" & YMP & "'"
                     rpt.DataDefinition.FormulaFields("PayDate").Text = "'" & Format(calenPayDate.Value, "dd/MMM/yyyy") & "'"
