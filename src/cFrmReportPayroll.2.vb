@@ -273,7 +273,7 @@ Partial Public Class cFrmReportPayroll
                     ' FormulaFields text is a Crystal formula, so the value keeps its own quotes
                     ' here as well.
                     FmPayrollReport._ReportFile.DataDefinition.FormulaFields.Item("TXT_ReportName").Text = "'" & Report_Name.รายงานการจ่ายเงินเดือน & "'"
-                    FmPayrollReport._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & CompanyNameT & "'"
+                    FmPayrollReport._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
                     ' Logon details are applied to every table of the loaded report before the
                     ' data source is set on PRT_TmpReportPayroll.
                     SetlogDatabase(FmPayrollReport._ReportFile, Application.StartupPath & "\ReportPayroll\PayrollReportA41.rpt")
