@@ -286,7 +286,7 @@ ifx1:
 
         ' Formula values are wrapped in single quotes so Crystal Reports reads them as string
         ' literals.
-        oReport.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameT & "'"
+        oReport.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
         oReport.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & "รายงานแสดง Promotion ประจำปี " & cmbYear.Text & "'"
         ' The five year headings come from grid columns 20 to 24, so the grid needs at least 25
         ' columns.
