@@ -143,10 +143,10 @@ Partial Public Class frmDiskBank
         If Lang = "E" Then
             ' The single quotes make the text a string literal inside the Crystal formula.
             rptDocument.DataDefinition.FormulaFields("TXT_ReportName").Text = "'Bank Payment Report  " & PeriodXLS & " '"
-            rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameE & " '"
+            rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & " '"
         Else
             rptDocument.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & Report_Name.รายงานนำส่งธนาคาร & " " & PeriodXLS & " '"
-            rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameT & " '"
+            rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & " '"
         End If
         rptDocument.DataDefinition.FormulaFields("Fee").Text = ""
         rptDocument.DataDefinition.FormulaFields("Detail").Text = "'S'"
