@@ -89,7 +89,7 @@ Partial Public Class frmPayback
         Rpt.Load(GetReportPath("Tmp_Payback_king.rpt"))
 
         ' Single quotes make each value a Crystal string literal.
-        Rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & CompanyNameT & "'"
+        Rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
         Rpt.DataDefinition.FormulaFields("TXT_Period").Text = "'" & TYY & "'"
         Rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'PAYBACK CALCULATION AUDIT LIST'"
         Dim CLS As New Mydata(adoConn)
