@@ -382,24 +382,7 @@ Public Class TaxReportTests
                    ' The guarantee as the guarantee screen (บันทึกเงินค้ำประกัน) records it.
                    Insert("WFP_GuaranteeEmp", "PersonID", Ids(0), "GAmount", 5000, "PayType", "M", "PayPeriod", 5, "PayAmount", 1000, "DeductDate", New Date(2026, 1, 1), "ToBank", False)
                    Insert("WFP_GuaranteeEmpDetail", "GuaranteeID", 1, "PayDate", New Date(2026, 1, 31), "PayAmountDetail", 1000, "PayStatus", "N", "Ord", 1)
-                   Checked(Sub()
-                               WhenShown(Of FrmReportMelbevan)(Sub(f)
-                                                                   f.clcSLDate.Value = New Date(2026, 1, 1)
-                                                                   f.clcELDate.Value = New Date(2026, 1, 31)
-                                                                   Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
-                                                                   f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
-                                                                   Dim before As Integer = Application.OpenForms.Count
-                                                                   f.Button1.PerformClick()
-                                                                   sql = f.cry1.SQLQuery
-                                                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
-                                                                       shown = True
-                                                                       w.Close()
-                                                                   Next
-                                                                   f.Close()
-                                                               End Sub)
-                               Main.MenuItem263.Enabled = True
-                               Main.MenuItem263.PerformClick()
-                           End Sub)
+                   shown = MelbevanReport(Main.MenuItem263, New Date(2026, 1, 1), New Date(2026, 1, 31), Sub(f) sql = f.cry1.SQLQuery)
                End Sub)
         Assert.True(shown, "no report window; messages: " & String.Join(" / ", Messages))
         Dim rows As DataTable = Query("SELECT PNT_Person.PersonCode, WFP_GuaranteeEmp.GAmount, WFP_GuaranteeEmpDetail.PayAmountDetail " & sql)
@@ -414,28 +397,38 @@ Public Class TaxReportTests
         Ui.Run(Sub()
                    Processed()
                    Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
-                   Checked(Sub()
-                               WhenShown(Of FrmReportMelbevan)(Sub(f)
-                                                                   f.clcSLDate.Value = New Date(2026, 3, 1)
-                                                                   f.clcELDate.Value = New Date(2026, 3, 31)
-                                                                   Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
-                                                                   f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
-                                                                   Dim before As Integer = Application.OpenForms.Count
-                                                                   f.Button1.PerformClick()
-                                                                   formulas.Add(f.cry1.Formulas(204))
-                                                                   formulas.Add(f.cry1.Formulas(205))
-                                                                   For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
-                                                                       shown = True
-                                                                       w.Close()
-                                                                   Next
-                                                                   f.Close()
-                                                               End Sub)
-                               Main.MenuItem267.Enabled = True
-                               Main.MenuItem267.PerformClick()
-                           End Sub)
+                   shown = MelbevanReport(Main.MenuItem267, New Date(2026, 3, 1), New Date(2026, 3, 31), Sub(f) formulas.AddRange({f.cry1.Formulas(204), f.cry1.Formulas(205)}))
                End Sub)
         Assert.True(shown, "no report window; messages: " & String.Join(" / ", Messages))
         Assert.Equal({"SDateBe =  #2026/02/01# ", "TDateBe =  #2026/02/28# "}, formulas.ToArray())
     End Sub
+
+    ''' <summary>
+    ''' The FrmReportMelbevan of a menu item (enabled, as for the customer whose menu shows it): the dates and the
+    ''' first grouping picked, its report button pressed, read given the screen, the report window closed; whether
+    ''' a report window opened. Call on the UI thread.
+    ''' </summary>
+    Private Shared Function MelbevanReport(ByVal item As ToolStripMenuItem, ByVal first As Date, ByVal last As Date, ByVal read As Action(Of FrmReportMelbevan)) As Boolean
+        Dim shown As Boolean
+        Checked(Sub()
+                    WhenShown(Of FrmReportMelbevan)(Sub(f)
+                                                        f.clcSLDate.Value = first
+                                                        f.clcELDate.Value = last
+                                                        Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                                        f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                                        Dim before As Integer = Application.OpenForms.Count
+                                                        f.Button1.PerformClick()
+                                                        read(f)
+                                                        For Each w As Form In Application.OpenForms.Cast(Of Form)().Skip(before).ToList()
+                                                            shown = True
+                                                            w.Close()
+                                                        Next
+                                                        f.Close()
+                                                    End Sub)
+                    item.Enabled = True
+                    item.PerformClick()
+                End Sub)
+        Return shown
+    End Function
 
 End Class
