@@ -9,7 +9,6 @@ Imports Janus.Windows.GridEX
 Imports Janus.Windows.CalendarCombo
 Imports System.Globalization
 Imports System.Threading
-Imports System.Diagnostics
 
 
 Imports System.Drawing.Color
