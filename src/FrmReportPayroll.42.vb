@@ -16,6 +16,7 @@ Partial Public Class FrmReportPayroll
         ' To work with PDF document using iTextSharp, use the PdfReader object
         ' Pass the file path and the file name to the PdfReader constructor
         Dim pdfReader As New PdfReader(sourceFile)
+        Try
 
         ' Once read, use the PdfEncryptor also from iTextSharp to encrypt the file
         ' Call the static Encrypt method from the PdfEncryptor class and set the output file path, the user password to open the PDF file, the owner password and the permissions
@@ -31,6 +32,9 @@ Partial Public Class FrmReportPayroll
             ' Every other ChkCust value needs the given password to open the output file.
             PdfEncryptor.Encrypt(pdfReader, New FileStream(outputFile, FileMode.CreateNew), True, password, Nothing, PdfWriter.ALLOW_PRINTING)
         End If
+        Finally
+            pdfReader.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Can be called from a worker thread: Invoke runs c with st1 on the UI thread, so c must
@@ -82,8 +86,11 @@ Partial Public Class FrmReportPayroll
 
         End Try
         da.GetDataset(ds, sqlStr, "Period")
+        If ds.Tables("Period").Rows.Count = 0 Then
+            Exit Sub
+        End If
         Dim checkHoliday As Boolean
-        ' Needs at least one matching row. Each date is copied only when not DBNull, so a null
+        ' Without a matching row the controls keep their values. Each date is copied only when not DBNull, so a null
         ' leaves the control's earlier value. For "st" the start and end dates fill
         ' clcSDate/clcEDate; for every other customer they fill ccbstartPeriod/ccbendPeriod.
         If ChkCust = "st" Then
