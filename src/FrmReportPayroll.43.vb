@@ -291,10 +291,10 @@ Partial Public Class FrmReportPayroll
                     End If
                 Case Is = "solvivik" 'solvivik 25/06/2019
                     If ChkModify.Checked = True Then
-                        ' The five dates are copied from the dialog however it was closed, then
+                        ' The five dates are copied from the dialog when it is closed with OK, then
                         ' used by solvivik.
                         Dim frm As frmDateReconcile = New frmDateReconcile
-                        frm.ShowDialog()
+                        If frm.ShowDialog() <> DialogResult.OK Then Exit Select
                         Date_Tax = frm.Date_Tax
                         Date_SSF = frm.Date_SSF
                         Date_PF = frm.Date_PF

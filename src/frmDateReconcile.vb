@@ -1,6 +1,6 @@
 ''' <summary>
 ''' The five dates of the reconciliation report (customer solvivik): tax, social security,
-''' provident fund and two deductions. The caller reads them after the dialog closes.
+''' provident fund and two deductions. The caller reads them after the dialog closes with OK.
 ''' </summary>
 Public Class frmDateReconcile
     Inherits System.Windows.Forms.Form
@@ -34,7 +34,7 @@ Public Class frmDateReconcile
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Close()
+        DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmDateReconcile_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
