@@ -91,8 +91,11 @@ Partial Public Class FrmReportPayroll
             + "    PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID RIGHT OUTER JOIN" _
             + "  EVP_MainEvolution ON PNT_Person.PersonID = EVP_MainEvolution.PersonID LEFT OUTER JOIN" _
             + "    EVM_Month ON EVP_MainEvolution.mon_id = EVM_Month.mon_id LEFT OUTER JOIN" _
-            + "        EVM_Year ON EVP_MainEvolution.yea_id = EVM_Year.yea_id " _
-             + " Where  PNT_Person.CompanyID = " & CompanyID & TmpYMP
+            + "        EVM_Year ON EVP_MainEvolution.yea_id = EVM_Year.yea_id LEFT OUTER JOIN" _
+            + "   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
+            + "   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID " _
+             + " Where  " & WhereUser & WhereCompany & WhereChkDelete1 & Wh _
+             & " and PNT_Person.CompanyID = " & CompanyID & TmpYMP
 
 
         Try
@@ -236,8 +239,11 @@ Partial Public Class FrmReportPayroll
             + "    PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID RIGHT OUTER JOIN" _
             + "  EVP_MainEvolution ON PNT_Person.PersonID = EVP_MainEvolution.PersonID LEFT OUTER JOIN" _
             + "    EVM_Month ON EVP_MainEvolution.mon_id = EVM_Month.mon_id LEFT OUTER JOIN" _
-            + "        EVM_Year ON EVP_MainEvolution.yea_id = EVM_Year.yea_id " _
-             + " Where  PNT_Person.CompanyID = " & CompanyID & TmpYMP
+            + "        EVM_Year ON EVP_MainEvolution.yea_id = EVM_Year.yea_id LEFT OUTER JOIN" _
+            + "   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
+            + "   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID " _
+             + " Where  " & WhereUser & WhereCompany & WhereChkDelete1 & Wh _
+             & " and PNT_Person.CompanyID = " & CompanyID & TmpYMP
 
 
         Try
@@ -363,7 +369,7 @@ Partial Public Class FrmReportPayroll
                 cExecute = New connExecute("")
                 ' Parameter order here differs from the insert because FomatType_ is not set. Keep
                 ' it aligned with this column list.
-                sqlStr = " Update PRM_SetAuto Set Datalog_path=?,Filename=?,Input_date=?,Input_Time=?,ComName=?,UserName=?"
+                sqlStr = " Update PRM_SetAuto Set Datalog_path=?,Filename=?,Input_date=?,Input_Time=?,ComName=?,UserName=? where FomatType_='.xlsx'"
                 cExecute.sqlStr = sqlStr
                 cExecute.cmdConnection()
                 cExecute.sqlParameter_Value("@p1", "C", Trim(Me.txtPosition.Text) & "")
