@@ -158,8 +158,8 @@ Partial Public Class FrmReportPayroll
                     If Lang = "E" Or _TorE = "E" Then
                         ws1.Cell(4, 1).SetValue("Company")
                         ws1.Cell(4, 2).SetValue("Division")
-                        ws1.Cell(4, 3).SetValue("Department")
-                        ws1.Cell(4, 4).SetValue("Costcenter")
+                        ws1.Cell(4, 3).SetValue("Costcenter")
+                        ws1.Cell(4, 4).SetValue("Department")
                         ws1.Cell(4, 5).SetValue("Position")
                         ws1.Cell(4, 6).SetValue("NameTitle")
                         ws1.Cell(4, 7).SetValue("FirstName LastName")
