@@ -166,6 +166,7 @@ Partial Public Class FrmReportPayroll
         sqlStr += " Where " & WhereUser & WhereCompany & " and tmpExcelPelbezo.PayPeriod='" & Trim(ccmPeriod.Text).PadLeft(2, "0") & "'   and tmpExcelPelbezo.PayMonth='" & Trim(mccMonth.Value).PadLeft(2, "0") & "'  and tmpExcelPelbezo.PayYear='" & ccmYear.Value.Year & "'  " & Wh & " and  tmpExcelPelbezo.CompanyID = " & CompanyID & GroupOrderby(1)
         sqlStr += " group by  tmpExcelPelbezo.DepID,tmpExcelPelbezo.DepCode,tmpExcelPelbezo.CostID,tmpExcelPelbezo.CostCode , tmpExcelPelbezo.TypeID, tmpExcelPelbezo.TypeCode "
         sqlStr += " order by tmpExcelPelbezo.DepID, tmpExcelPelbezo.CostID , tmpExcelPelbezo.TypeID "
+        objData.GetDataset(ds, sqlStr, "tmpExcelPelbezo")
         crd.Database.Tables("tmpExcelPelbezo").SetDataSource(ds.Tables("tmpExcelPelbezo"))
         crd.DataDefinition.RecordSelectionFormula = " {tmpExcelPelbezo.PayYear} ='" & ccmYear.Value.Year & "'  and {tmpExcelPelbezo.PayMonth} ='" & Trim(mccMonth.Value).PadLeft(2, "0") & "' and {tmpExcelPelbezo.PayPeriod} ='" & Trim(ccmPeriod.Text).PadLeft(2, "0") & "' and {tmpExcelPelbezo.CompanyID} =" & CompanyID
 
