@@ -168,6 +168,7 @@ Partial Public Class FrmReportPayroll
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         Try
+            cExecute.BeginTransaction()
             For Each dr In ds.Tables("FindP").Rows
 
                 sqlStr = " SELECT Personid,Tsyear,tsmonth,tsPeriod, sum(OT1H)as OT1H ,sum(OT1M)as OT1M,sum(OT2H)as OT2H ,sum(OT2M)as OT2M,sum(OT3H)as OT3H ,sum(OT3M)as OT3M,sum(OT4H)as OT4H ,sum(OT4M)as OT4M,sum(OT5H)as OT5H ,sum(OT5M)as OT5M,sum(OT6H)as OT6H ,sum(OT6M)as OT6M "
@@ -188,6 +189,7 @@ Partial Public Class FrmReportPayroll
                     cmdsqlStr = "Insert Into tmptimesheet (Personid,ComName,TSYear,TSMonth,TSPeriod,OT1H,OT1M,OT2H,OT2M,OT3H,OT3M,OT4H,OT4M,OT5H,OT5M,OT6H,OT6M,AbsentD,AbsentH,AbsentM,LeaveDD,LeaveDH,LeaveDM,LateH,LateM,cmb2id) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                     cExecute.sqlStr = cmdsqlStr
                     cExecute.cmdConnection()
+                    cExecute.Transaction()
                     cExecute.sqlParameter_Value("@p1", "NM", ds.Tables("FindTimeSheet").Rows(0).Item("Personid"))
                     cExecute.sqlParameter_Value("@p2", "NV", ComName)
                     cExecute.sqlParameter_Value("@p3", "C", ds.Tables("FindTimeSheet").Rows(0).Item("Tsyear"))
@@ -228,7 +230,8 @@ Partial Public Class FrmReportPayroll
             cExecute.Commit()
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            cExecute.Rollback()
         End Try
         XtraProgressBar1.Visible = False
 
