@@ -172,6 +172,7 @@ Partial Public Class FrmReportPayroll
                 Try
                     cExecute.ExecuteNonQuery("")
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
 
             End If
