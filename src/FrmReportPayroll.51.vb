@@ -31,13 +31,13 @@ Partial Public Class FrmReportPayroll
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery()
-            ' The delete commits on its own, before the insert runs. If no insert follows, no row
+            ' The delete is committed together with the insert below. If no insert follows, no row
             ' remains for this combination.
-            cExecute.Commit()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
-            ' After a failed delete the method still goes on to the select and insert.
+            ' After a failed delete the method stops before the select and insert.
             cExecute.Rollback()
+            Exit Sub
         End Try
 
         Dim DtL As New connExecute
@@ -183,9 +183,15 @@ Partial Public Class FrmReportPayroll
                     cExecute.sqlParameter_Value("@p57", "NM", DivID)
                     cExecute.sqlParameter_Value("@p58", "C", DivCode)
                     Try
+                        cExecute.Transaction()
                         cExecute.ExecuteNonQuery()
+                        cExecute.Commit()
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message)
+                        cExecute.Rollback()
                     End Try
+                Else
+                    cExecute.Commit()
                 End If
             End Using
 
