@@ -51,7 +51,7 @@ Partial Public Class FrmReportPayroll
                 End If
             Next
         Else
-            tmpincomeAuto_11 = tmpincomeAuto_11 & "  0 as Column1 ,"
+            tmpincomeAuto_1 = tmpincomeAuto_1 & "  0 as Column1 ,"
         End If
         If ds.Tables("PRT_ConfigPayrollReport").Rows(0)("Column12NameT") & "" <> "" Then
             For i = 0 To HColF2.Split(",").Count
