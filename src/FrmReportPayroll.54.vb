@@ -1193,12 +1193,7 @@ Partial Public Class FrmReportPayroll
                                 End If
 
                             Else
-                                If Trim(row("CostCenterCode") & "") = "ML" Then
-                                    wsheet.Cell(5 + totalnRow, ColIncome).SetValue(Trim(ArrIncome(0)("Remark") & " " & objrowCA(0)("CostAccCode")))
-                                Else
-                                    wsheet.Cell(5 + totalnRow, ColIncome).SetValue(Trim(ArrIncome(0)("MatGroup") & " " & objrowCA(0)("CostAccCode")))
-
-                                End If
+                                wsheet.Cell(5 + totalnRow, ColIncome).SetValue("")
                             End If
 
 
@@ -1266,7 +1261,7 @@ Partial Public Class FrmReportPayroll
                                                     wsheet.Cell(6 + i, ColIncome).SetValue(Trim(ArrIncome(0)("MatGroup") & ""))
                                                 End Try
                                             End If
-                                            Dim objrowD() As DataRow = ds.Tables("Export_D").Select(" Cmb6NameT= '" & Trim(row("Cmb6NameT") & "") & "' and CostCenterCode = '" & Trim(row("CostCenterCode") & "") & "'")
+                                            Dim objrowD() As DataRow = ds.Tables("Export_D").Select(" Cmb6NameT= '" & Trim(row("Cmb6NameT") & "").Replace("'", "''") & "' and CostCenterCode = '" & Trim(row("CostCenterCode") & "").Replace("'", "''") & "'")
                                             If objrowD.Length <> 0 Then
                                                 wsheet.Cell(6 + i, ColIncome + 2).SetValue(Val(objrowD(0)("amount") & ""))
                                                 TamAmount += Val(objrowD(0)("amount") & "")
