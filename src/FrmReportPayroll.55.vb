@@ -31,6 +31,7 @@ Partial Public Class FrmReportPayroll
 		Dim Constr As String
 		Dim CP As Integer
 		Dim Fromdate, Todate As Double
+		Dim PersonRow As New System.Collections.Generic.Dictionary(Of String, Integer)
 		IncomeList.Clear()
 		dsConfigReportPR.Clear()
 		sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & MccConfigReport.Value & "  "
@@ -734,7 +735,10 @@ Partial Public Class FrmReportPayroll
 						End If
 						If workSheet.Cell(4, ColNo).Value <> "" Then
 
-							workSheet.Cell(4 + Num, ColNo).SetValue(Val(D1("amount") & ""))
+							If NA = 0 Then PersonRow(D1("PersonID") & "") = Num
+							If PersonRow.ContainsKey(D1("PersonID") & "") Then
+								workSheet.Cell(4 + PersonRow(D1("PersonID") & ""), ColNo).SetValue(Val(D1("amount") & ""))
+							End If
 							Num += 2
 						Else
 						End If
