@@ -70,6 +70,8 @@ Partial Public Class FrmReportPayroll
                     ' " and " 20". Spaces around a code are harmless in the Select expression
                     ' below.
                     Dim ss() As Object = _word.ToString.Split("/")
+                    Dim prevName As String = namecode
+                    namecode = Nothing
 
                     ' The first case whose label equals WordST wins, so if two LabelT entries are
                     ' equal, the earlier one is used.
@@ -87,11 +89,10 @@ Partial Public Class FrmReportPayroll
                                 TmpDr = ds.Tables("Cmb1").Select(" Cmb1Code= " & ss(i) & "")
 
                                 If TmpDr.Length <> 0 Then
-                                    ' The first bound starts the caption and later bounds are
-                                    ' joined with " ถึง ". If the first code has no match,
-                                    ' namecode keeps any earlier value, or the caption starts with
-                                    ' " ถึง " when there is none.
-                                    If i = 0 Then
+                                    ' The first bound found starts the caption and later bounds
+                                    ' are joined with " ถึง ". If no bound matches, namecode
+                                    ' keeps any earlier value.
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("Cmb1NameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("Cmb1NameT"))
@@ -106,7 +107,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Cmb2").Select(" Cmb2Code= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("Cmb2NameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("Cmb2NameT"))
@@ -120,7 +121,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Cmb3").Select(" Cmb3Code= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("Cmb3NameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("Cmb3NameT"))
@@ -134,7 +135,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Cmb4").Select(" Cmb4Code= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("Cmb4NameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("Cmb4NameT"))
@@ -148,7 +149,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Cmb5").Select(" Cmb5Code= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("Cmb5NameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("Cmb5NameT"))
@@ -162,7 +163,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Cmb6").Select(" Cmb6Code= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("Cmb6NameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("Cmb6NameT"))
@@ -176,7 +177,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Position").Select(" PositionCode= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("PositionNameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("PositionNameT"))
@@ -190,7 +191,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("Level").Select(" LevelCode= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("LevelNameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("LevelNameT"))
@@ -204,7 +205,7 @@ Partial Public Class FrmReportPayroll
                             For i As Integer = 0 To ss.Length - 1
                                 TmpDr = ds.Tables("EmpType").Select(" EmpTypeCode= " & ss(i) & "")
                                 If TmpDr.Length <> 0 Then
-                                    If i = 0 Then
+                                    If namecode Is Nothing Then
                                         namecode = TmpDr(0)("EmpTypeNameT")
                                     Else
                                         namecode = namecode & (" ถึง " & TmpDr(0)("EmpTypeNameT"))
@@ -212,6 +213,7 @@ Partial Public Class FrmReportPayroll
                                 End If
                             Next
                     End Select
+                    If namecode Is Nothing Then namecode = prevName
                 Else
                     ' A single-code filter such as "= 10" is reduced to " 10" before the lookup.
                     _word = _word.Replace("=", "")
