@@ -5,7 +5,7 @@ Partial Public Class FrmReportPayroll
 
     Public Sub CaretexSum()
 
-        Dim ap As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.ApplicationClass
+        Dim ap As Microsoft.Office.Interop.Excel.Application = Nothing
         Dim wb As Microsoft.Office.Interop.Excel.Workbook
         Dim sh As Microsoft.Office.Interop.Excel.Worksheet
 
@@ -46,7 +46,7 @@ Partial Public Class FrmReportPayroll
         sqlStr = "select * from PNM_Cmb1 "
 
         Try
-            ds.Tables("PNM_Cmb4").Clear()
+            ds.Tables("PNM_Cmb1").Clear()
         Catch ex As Exception
         End Try
 
@@ -97,7 +97,7 @@ Partial Public Class FrmReportPayroll
         Try
             For Each EV_ROW As DataRow In ds.Tables("PNM_Cmb1").Rows
                 For i = 1 To IncomeList.Count
-                    Str_Wh = ""
+                    Str_Wh = If(chkAmountZero.Checked, " and amount <> 0 ", "")
                     Dim ValIncome = incomenot(i)
 
                     Try
