@@ -207,11 +207,11 @@ Partial Public Class FrmReportPayroll
         sumsumb = 0.0
         sumsuma = 0.0
         If ds.Tables("Export").Rows.Count <> 0 Then
+            PgBar(0) = ds.Tables("Export").Rows.Count
+            PgBar(1) = 0
+            XtraProgressBar1.Visible = True
+            XtraProgressBar1.BarValue = 0
             For Each DR As DataRow In ds.Tables("Export").Rows
-                PgBar(0) = ds.Tables("Export").Rows.Count
-                PgBar(1) = 0
-                XtraProgressBar1.Visible = True
-                XtraProgressBar1.BarValue = 0
                 ' This grouping depends on rows arriving sorted by PersonCode, because a new
                 ' header block starts whenever the code differs from the previous row's. Under
                 ' Option Compare Text this comparison ignores case, so codes that differ only in
@@ -403,6 +403,15 @@ Partial Public Class FrmReportPayroll
                     sumsumn = Val(DR("DebtNet"))
                     Chk = Trim(DR("PersonCode"))
                 End If
+                Application.DoEvents()
+                PgBar(1) = PgBar(1) + 1
+                If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
+                    ' The result is a whole percentage of rows processed. For example, 1 of 40 rows
+                    ' gives Int(2.5) = 2.
+                    XtraProgressBar1.BarValue = Int(PgBar(1) / PgBar(0) * 100)
+                    XtraProgressBar1.TextBegin = ""
+                    XtraProgressBar1.BarPerformStep(False)
+                End If
             Next
             ' The last employee's subtotal is written here, because no change of PersonCode
             ' follows the final row to trigger it inside the loop.
@@ -421,15 +430,6 @@ Partial Public Class FrmReportPayroll
             MyRang.Cells(8 + a, 18).value = "'" & Val(sumsuml)
             MyRang.Cells(8 + a, 19).value = "'" & Val(sumsumm)
             MyRang.Cells(8 + a, 20).value = "'" & Val(sumsumn)
-            Application.DoEvents()
-            PgBar(1) = PgBar(1) + 1
-            If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                ' The result is a whole percentage of rows processed. For example, 1 of 40 rows
-                ' gives Int(2.5) = 2.
-                XtraProgressBar1.BarValue = Int(PgBar(1) / PgBar(0) * 100)
-                XtraProgressBar1.TextBegin = ""
-                XtraProgressBar1.BarPerformStep(False)
-            End If
         Else
             ' With no rows, Excel still becomes visible below, showing only the title.
             MsgBox("ไม่พบข้อมูลการส่งออก")
