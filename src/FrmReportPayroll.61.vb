@@ -69,7 +69,7 @@ Partial Public Class FrmReportPayroll
                         " PNM_EmpType RIGHT OUTER JOIN " & _
                         "   PNT_Person ON PNM_EmpType.EmpTypeID = PNT_Person.EmpTypeID LEFT OUTER JOIN " & _
                         "   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN " & _
-                        "   PNM_Cmb6 ON PNT_Person.Cmb5ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN " & _
+                        "   PNM_Cmb6 ON PNT_Person.Cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN " & _
                          "   PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN " & _
                          "   PNM_Level ON PNT_Person.LevelID = PNM_Level.LevelID LEFT OUTER JOIN " & _
                        "  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID ON " & _
@@ -117,7 +117,7 @@ Partial Public Class FrmReportPayroll
                          "  PNM_EmpType RIGHT OUTER JOIN " & _
                          "    PNT_Person ON PNM_EmpType.EmpTypeID = PNT_Person.EmpTypeID LEFT OUTER JOIN " & _
                          "    PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN " & _
-                         "     PNM_Cmb6 ON PNT_Person.Cmb5ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN " & _
+                         "     PNM_Cmb6 ON PNT_Person.Cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN " & _
                          "    PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN " & _
                          "   PNM_Level ON PNT_Person.LevelID = PNM_Level.LevelID LEFT OUTER JOIN " & _
                        "   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID ON " & _
@@ -167,11 +167,11 @@ Partial Public Class FrmReportPayroll
         ' With no rows, only a message is shown. Excel is still made visible, holding just the
         ' title.
         If ds.Tables("Export").Rows.Count <> 0 Then
+            PgBar(0) = ds.Tables("Export").Rows.Count
+            PgBar(1) = 0
+            XtraProgressBar1.Visible = True
+            XtraProgressBar1.BarValue = 0
             For Each dr As DataRow In ds.Tables("Export").Rows
-                PgBar(0) = ds.Tables("Export").Rows.Count
-                PgBar(1) = 0
-                XtraProgressBar1.Visible = True
-                XtraProgressBar1.BarValue = 0
 
                 ' Option Compare Text makes this comparison case-insensitive, so codes that differ
                 ' only in letter case count as the same employee.
@@ -261,11 +261,11 @@ Partial Public Class FrmReportPayroll
                     Else
                         cntR = cntR + 1
                     End If
-                    ' The accident columns are written only when both OrborCode and CarCode differ
-                    ' from the previous row's. A row repeating either value shows only its date
-                    ' and amounts. CheckBank and CheckNo are not reset for a new employee, so this
-                    ' comparison also runs against the previous employee's last row.
-                    If CheckBank <> Trim(dr("OrborCode")) And CheckNo <> Trim(dr("CarCode")) Then
+                    ' The accident columns are written when OrborCode or CarCode differs
+                    ' from the previous row's. A row repeating both values shows only its date
+                    ' and amounts. CheckBank and CheckNo are not reset for a new employee, so the
+                    ' changed CheckPerson makes an employee's first row always show them.
+                    If CheckPerson <> Trim(dr("PersonCode")) Or CheckBank <> Trim(dr("OrborCode")) Or CheckNo <> Trim(dr("CarCode")) Then
                         aSheet.Cells(7 + cntR, 1).Value = Val(dr("No"))
                         aSheet.Cells(7 + cntR, 2).Value = "'" & Format(dr("AccidentDate"), "dd/MM/yyyy")
                         aSheet.Cells(7 + cntR, 3).Value = "'" & Format(dr("SaveDate"), "dd/MM/yyyy")
@@ -305,9 +305,9 @@ Partial Public Class FrmReportPayroll
                 Else
                     ' Same employee: the next line follows directly, with no new header.
                     cntR = cntR + 1
-                    ' Same rule as for an employee's first row: accident columns are written only
-                    ' when both codes change.
-                    If CheckBank <> Trim(dr("OrborCode")) And CheckNo <> Trim(dr("CarCode")) Then
+                    ' Same rule as for an employee's first row: accident columns are written
+                    ' when either code changes.
+                    If CheckBank <> Trim(dr("OrborCode")) Or CheckNo <> Trim(dr("CarCode")) Then
                         aSheet.Cells(7 + cntR, 1).Value = Val(dr("No"))
                         aSheet.Cells(7 + cntR, 2).Value = "'" & Format(dr("AccidentDate"), "dd/MM/yyyy")
                         aSheet.Cells(7 + cntR, 3).Value = "'" & Format(dr("SaveDate"), "dd/MM/yyyy")
@@ -342,6 +342,13 @@ Partial Public Class FrmReportPayroll
                     CheckBank = dr("OrborCode")
                     CheckNo = Trim(dr("CarCode"))
                 End If
+                Application.DoEvents()
+                PgBar(1) = PgBar(1) + 1
+                If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
+                    XtraProgressBar1.BarValue = Int((PgBar(1) / PgBar(0)) * 100)
+                    XtraProgressBar1.TextBegin = ""
+                    XtraProgressBar1.BarPerformStep(False)
+                End If
             Next
             ' The loop writes an employee's totals only when the next employee starts, so the last
             ' employee's totals are written here.
@@ -354,13 +361,6 @@ Partial Public Class FrmReportPayroll
             aSheet.Cells(7 + cntR, 13).Value = "'" & Val(debtpaycash)
             aSheet.Cells(7 + cntR, 14).Value = "'" & Val(DebtOverdue)
             aSheet.Cells(7 + cntR, 15).Value = "'" & Val(DebtNet)
-            Application.DoEvents()
-            PgBar(1) = PgBar(1) + 1
-            If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int((PgBar(1) / PgBar(0)) * 100)
-                XtraProgressBar1.TextBegin = ""
-                XtraProgressBar1.BarPerformStep(False)
-            End If
         Else
             MsgBox("ไม่พบข้อมูลการส่งออก")
         End If
