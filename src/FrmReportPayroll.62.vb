@@ -94,7 +94,7 @@ Partial Public Class FrmReportPayroll
 
         If chkN.Checked = True Then
             ' When ticked, only negative totals are exported.
-            f = " and amount < 0 "
+            f = " and SUM(PRT_Payment.Amount) < 0 "
         Else
             f = ""
         End If
@@ -121,12 +121,13 @@ Partial Public Class FrmReportPayroll
             sqlStr += " LEFT OUTER JOIN PRM_CostCenterCode ON PNT_Person.Cmb3ID = PRM_CostCenterCode.Cmb2ID "
             ' GroupOrderby(1) is joined straight into the WHERE clause, so it must start with a
             ' condition connector or be empty.
-            sqlStr += " Where " & WhereUser & WhereCompany & TmpYMP & Wh & f & Notawi & "  and Pr_ConfigIncome.ID_Company  = " & CompanyID & " " & GroupOrderby(1)
+            sqlStr += " Where " & WhereUser & WhereCompany & TmpYMP & Wh & Notawi & "  and Pr_ConfigIncome.ID_Company  = " & CompanyID & " " & GroupOrderby(1)
             ' Each incomenot entry is put inside IN(...) as a list of IncomeAuto values. Only
             ' types A and E are exported, and zero sums are left out.
-            sqlStr += (" and incometype in('A','E') and amount <> 0  and PR_ConfigIncome.incomeauto in (" & IncomTAdd & ") ")
+            sqlStr += (" and incometype in('A','E') and PR_ConfigIncome.incomeauto in (" & IncomTAdd & ") ")
 
             sqlStr += " group by PNT_Person.PersonCode,PNM_Cmb2.Cmb2Code,  PR_ConfigIncome.IncomeType "
+            sqlStr += " having SUM(PRT_Payment.Amount) <> 0 " & f
 
             sqlStr += " order by PNT_Person.PersonCode "
 
@@ -215,15 +216,15 @@ Partial Public Class FrmReportPayroll
                 rng.Cells(1 + d, 18).value = "Gen Posting Type"
                 rng.Cells(1 + d, 19).value = "Gen Bus Posting Group"
                 rng.Cells(1 + d, 20).value = "Gen Prod Posting Group"
-            Next
 
-            Application.DoEvents()
-            PgBar(1) += 1
-            If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int(PgBar(1) / PgBar(0) * 100)
-                XtraProgressBar1.TextBegin = ""
-                XtraProgressBar1.BarPerformStep(False)
-            End If
+                Application.DoEvents()
+                PgBar(1) += 1
+                If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
+                    XtraProgressBar1.BarValue = Int(PgBar(1) / PgBar(0) * 100)
+                    XtraProgressBar1.TextBegin = ""
+                    XtraProgressBar1.BarPerformStep(False)
+                End If
+            Next
 
         Next
         XtraProgressBar1.Visible = False
