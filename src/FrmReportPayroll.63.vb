@@ -188,17 +188,15 @@ Partial Public Class FrmReportPayroll
                                 ws.Cell(1 + Count, 6).SetValue("222002")
 
                                 Try
-                                    ' When a second row exists, its amount is used. With a single
-                                    ' row, Rows(1) throws and the Catch takes the first row's
-                                    ' amount.
-                                    ws.Cell(1 + Count, 14).SetValue(Val(ds.Tables("Export").Rows(1).Item("amount") & ""))
+                                    ' Each returned row is credited with its own amount.
+                                    ws.Cell(1 + Count, 14).SetValue(Val(drxcel("amount") & ""))
                                 Catch ex As Exception
                                     ws.Cell(1 + Count, 14).SetValue(Val(ds.Tables("Export").Rows(0).Item("amount") & ""))
                                 End Try
 
                             Else
                                 ws.Cell(1 + Count, 6).SetValue("" & ds.Tables("Export").Rows(0).Item("MatGroup"))
-                                ws.Cell(1 + Count, 14).SetValue(Val(ds.Tables("Export").Rows(0).Item("amount") & ""))
+                                ws.Cell(1 + Count, 14).SetValue(Val(drxcel("amount") & ""))
 
                             End If
                             ws.Cell(1 + Count, 10).SetValue("" & ds.Tables("Export").Rows(0).Item("Remark"))
@@ -302,7 +300,7 @@ Partial Public Class FrmReportPayroll
                             ' "/". The first part is the debit account and text, and the second is
                             ' the credit account and text. Both lines get the same amount, so the
                             ' pair balances. For example, MatGroup "A1/B2" gives a debit to A1 and
-                            ' a credit to B2. Remark must also contain a "/", or Array1(1) throws.
+                            ' a credit to B2. When Remark has no "/", the credit line gets no text.
                             Dim Array() As Object
 
                             Array = ds.Tables("Export").Rows(0).Item("MatGroup").ToString.Split("/")
@@ -311,10 +309,8 @@ Partial Public Class FrmReportPayroll
                             Dim Array1() As Object
                             Array1 = ds.Tables("Export").Rows(0).Item("Remark").ToString.Split("/")
 
-                            If Array.Count > 1 Then
-                                ' When the text after the slash is empty, nothing more is written
-                                ' here. The row keeps only the common columns written above, with
-                                ' no account or amount.
+                            If Array.Count > 1 AndAlso Array(1) <> "" Then
+                                ' Only reached when there is text after the slash.
                                 If Array(1) <> "" Then
                                     ws.Cell(1 + Count, 6).SetValue("" & Array(0))
                                     ws.Cell(1 + Count, 10).SetValue("" & Array1(0))
@@ -341,7 +337,7 @@ Partial Public Class FrmReportPayroll
                                     ws.Cell(1 + Count, 11).SetValue("Bank")
                                     ws.Cell(1 + Count, 12).SetValue("SCBCA001")
                                     ws.Cell(1 + Count, 6).SetValue("" & Array(1))
-                                    ws.Cell(1 + Count, 10).SetValue("" & Array1(1))
+                                    ws.Cell(1 + Count, 10).SetValue("" & If(Array1.Length > 1, Array1(1), ""))
                                     ws.Cell(1 + Count, 13).SetValue("")
                                     ws.Cell(1 + Count, 14).SetValue(Val(ds.Tables("Export").Rows(0).Item("amount") & ""))
                                     ws.Cell(1 + Count, 15).SetValue(ds.Tables("Export").Rows(0).Item("Cmb2NameT"))
@@ -353,9 +349,9 @@ Partial Public Class FrmReportPayroll
                                 End If
 
                             Else
-                                ' A MatGroup with no slash is posted as a single credit line to
-                                ' the whole value.
-                                ws.Cell(1 + Count, 6).SetValue("" & ds.Tables("Export").Rows(0).Item("MatGroup"))
+                                ' A MatGroup with no slash, or nothing after it, is posted as a
+                                ' single credit line to the part before any slash.
+                                ws.Cell(1 + Count, 6).SetValue("" & Array(0))
                                 ws.Cell(1 + Count, 10).SetValue("" & ds.Tables("Export").Rows(0).Item("Remark"))
                                 ws.Cell(1 + Count, 13).SetValue("")
                                 ws.Cell(1 + Count, 14).SetValue(Val(ds.Tables("Export").Rows(0).Item("amount") & ""))
@@ -402,8 +398,8 @@ Partial Public Class FrmReportPayroll
         ' export on the same day reuses the name.
         DD = txtPosition.Text & Format(Now.Date, "yyyyMMdd") & ".xlsx"
         Dim filePath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
-        ' A bare file name is resolved against the process's current directory.
-        pExcel.SaveAs(DD)
+        ' The file is saved on the user's desktop.
+        pExcel.SaveAs(Path.Combine(filePath, DD))
         MessageBox.Show("Export" & " :" & DD, "Export File", MessageBoxButtons.OK)
     End Sub
 End Class
