@@ -97,8 +97,8 @@ Partial Public Class FrmReportPayroll
         CountSum = 0
         countrow = 0
         CountHead = 0
-        ' Each group code is split on "-" later, so every code returned here must contain a
-        ' hyphen, or f(1) fails.
+        ' Each group code is split on "-" later. A code without a hyphen uses the default
+        ' account mapping.
         sqlStr = "select * from PNM_CMB5 where Cmb5Code <> '-' and Cmb5Code <> '00' "
         Try
             ' The table is missing on the first run, so this clear fails there and the error is
@@ -137,7 +137,7 @@ Partial Public Class FrmReportPayroll
             SumSSO = 0
 
             ' The part after the hyphen picks the account mapping: "E", "I", or anything else.
-            f = Trim(row1("Cmb5Code") & "").Split("-")
+            f = (Trim(row1("Cmb5Code") & "") & "-").Split("-")
 
             ' Progress counts cost centers and restarts at zero for each group.
             PgBar(0) = ds.Tables("CostCenterCode").Rows.Count
@@ -198,9 +198,10 @@ Partial Public Class FrmReportPayroll
                     If ds.Tables("Export").Rows.Count = 0 Then
                         Continue For
                     Else
+                        AcctName = ""
+                        AcctNo = ""
                         If f(1) = "E" Then
-                            ' If MatGroup has no mapping row, AcctName and AcctNo keep the values
-                            ' from the previous income type.
+                            ' If MatGroup has no mapping row, AcctName and AcctNo stay blank.
                             DrData = ds.Tables("PaymentSeltalix").Select(" MatGroup= '" & Trim(ds.Tables("Export").Rows(0)("MatGroup") & "").Replace("'", "''") & "' ")
                             If DrData.Length <> 0 Then
                                 AcctName = "" & Trim(DrData(0)("NameFunds") & "")
@@ -227,9 +228,9 @@ Partial Public Class FrmReportPayroll
                             worksheet.Cell(1 + CountSum, 4).SetValue(AcctName)
                             worksheet.Cell(1 + CountSum, 5).SetValue(AcctNo)
 
-                            ' The income type and MatGroup are read from the first result row, so
-                            ' every row of this result is posted the same way.
-                            ObjNumber = ds.Tables("Export").Rows(0)("incometype") & ""
+                            ' The income type is read from each row. MatGroup is read from the
+                            ' first result row.
+                            ObjNumber = row0("incometype") & ""
 
                             ' Type "A" is a debit and also counts toward SumNet, which is later
                             ' credited to Salary Suspense.
@@ -325,8 +326,8 @@ Partial Public Class FrmReportPayroll
 
                 Next
 
-                ' This query only counts rows for income 'A0' to price the bank fee. It does not
-                ' filter PRM_DetailPaymentSeltalix by company.
+                ' This query only counts rows for income 'A0' to price the bank fee. It joins
+                ' PRM_DetailPaymentSeltalix only for this company.
                 sqlStr = "  SELECT  PNM_Cmb5.Cmb5Code ,PNM_Cmb5.Cmb5NameT,PRM_CostCenterCode.CostCenterCode,PRM_CostCenterCode.Description,count(PNT_Person.PersonID) as Personcount  "
                 sqlStr = sqlStr & " FROM PRT_DataPay "
                 sqlStr = sqlStr & " INNER JOIN  PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID "
@@ -334,7 +335,7 @@ Partial Public Class FrmReportPayroll
                 sqlStr = sqlStr & " INNER JOIN    PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID "
                 sqlStr = sqlStr & " INNER JOIN   PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto  "
                 sqlStr = sqlStr & " INNER JOIN    COM_Company ON PNT_Person.CompanyID = COM_Company.ID_Company "
-                sqlStr = sqlStr & " LEFT OUTER JOIN   PRM_DetailPaymentSeltalix ON PR_ConfigIncome.IncomeAuto = PRM_DetailPaymentSeltalix.IncomeAuto "
+                sqlStr = sqlStr & " LEFT OUTER JOIN   PRM_DetailPaymentSeltalix ON PR_ConfigIncome.IncomeAuto = PRM_DetailPaymentSeltalix.IncomeAuto and PRM_DetailPaymentSeltalix.ID_Company = " & CompanyID & " "
                 sqlStr = sqlStr & " LEFT OUTER JOIN  PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID "
                 sqlStr = sqlStr & " LEFT OUTER JOIN  PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID "
                 sqlStr = sqlStr & " LEFT OUTER JOIN  PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID  "
