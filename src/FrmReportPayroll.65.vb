@@ -310,7 +310,7 @@ Partial Public Class FrmReportPayroll
                                 ' Only the first character of the GL account column is read. Val
                                 ' turns a digit into its value and a non-digit into 0, so codes
                                 ' starting with a letter fall into the Else branch.
-                                TmpAccountHead = Trim(row3("MatGroup") & "").ToString.Substring(0, 1)
+                                TmpAccountHead = Trim(row3("MatGroup") & "").ToString.PadRight(1).Substring(0, 1)
 
                                 ' A GL code whose first digit is 5 to 9 gets a Cost Center and
                                 ' Product Group "900". A code starting with 0 to 4 leaves both
@@ -370,9 +370,9 @@ Partial Public Class FrmReportPayroll
 
                                 ' Posting key: income type A posts with 40, and type E with 50
                                 ' except the SSF account, which takes 40. Type Z, and any other
-                                ' type, leaves the key blank. The type is read from the first row
+                                ' type, leaves the key blank. The type is read from the current row
                                 ' of the current Export result.
-                                Select Case ds.Tables("Export").Rows(0).Item("incometype") & ""
+                                Select Case row3("incometype") & ""
                                     Case "A"
                                         rng.Cells(1 + PCount, 14).value = "'" & "40"
                                     Case "E"
@@ -501,7 +501,7 @@ Partial Public Class FrmReportPayroll
                                 TmpCharSplit = ""
                                 tmpAccount = ""
                                 ' The first-digit rule reads Remark here.
-                                TmpAccountHead = Trim(row3("Remark") & "").ToString.Substring(0, 1)
+                                TmpAccountHead = Trim(row3("Remark") & "").ToString.PadRight(1).Substring(0, 1)
 
                                 If Val(TmpAccountHead) >= 5 Then
 
@@ -540,7 +540,7 @@ Partial Public Class FrmReportPayroll
                                 rng.Cells(1 + PCount, 12).value = ""
                                 rng.Cells(1 + PCount, 13).value = ""
 
-                                Select Case ds.Tables("Export").Rows(0).Item("incometype") & ""
+                                Select Case row3("incometype") & ""
                                     Case "A"
                                         rng.Cells(1 + PCount, 14).value = "'" & "40"
                                     Case "E"
@@ -653,7 +653,7 @@ Partial Public Class FrmReportPayroll
                                 TmpCharSplit = ""
                                 tmpAccount = ""
                                 ' The first-digit rule reads CodeFunds here.
-                                TmpAccountHead = Trim(row3("CodeFunds") & "").ToString.Substring(0, 1)
+                                TmpAccountHead = Trim(row3("CodeFunds") & "").ToString.PadRight(1).Substring(0, 1)
 
                                 If Val(TmpAccountHead) >= 5 Then
 
@@ -691,7 +691,7 @@ Partial Public Class FrmReportPayroll
                                 rng.Cells(1 + PCount, 12).value = ""
                                 rng.Cells(1 + PCount, 13).value = ""
 
-                                Select Case ds.Tables("Export").Rows(0).Item("incometype") & ""
+                                Select Case row3("incometype") & ""
                                     Case "A"
                                         rng.Cells(1 + PCount, 14).value = "'" & "40"
                                     Case "E"
@@ -808,7 +808,7 @@ Partial Public Class FrmReportPayroll
                                 TmpCharSplit = ""
                                 tmpAccount = ""
                                 ' The first-digit rule reads NameFunds here.
-                                TmpAccountHead = Trim(row3("NameFunds") & "").ToString.Substring(0, 1)
+                                TmpAccountHead = Trim(row3("NameFunds") & "").ToString.PadRight(1).Substring(0, 1)
 
                                 If Val(TmpAccountHead) >= 5 Then
 
@@ -846,7 +846,7 @@ Partial Public Class FrmReportPayroll
                                 rng.Cells(1 + PCount, 12).value = ""
                                 rng.Cells(1 + PCount, 13).value = ""
 
-                                Select Case ds.Tables("Export").Rows(0).Item("incometype") & ""
+                                Select Case row3("incometype") & ""
                                     Case "A"
                                         rng.Cells(1 + PCount, 14).value = "'" & "40"
                                     Case "E"
@@ -964,7 +964,7 @@ Partial Public Class FrmReportPayroll
                                 TmpCharSplit = ""
                                 tmpAccount = ""
                                 ' The first-digit rule reads CC_SeparationCode here.
-                                TmpAccountHead = Trim(row3("CC_SeparationCode") & "").ToString.Substring(0, 1)
+                                TmpAccountHead = Trim(row3("CC_SeparationCode") & "").ToString.PadRight(1).Substring(0, 1)
 
                                 If Val(TmpAccountHead) >= 5 Then
 
@@ -1003,7 +1003,7 @@ Partial Public Class FrmReportPayroll
                                 rng.Cells(1 + PCount, 12).value = ""
                                 rng.Cells(1 + PCount, 13).value = ""
 
-                                Select Case ds.Tables("Export").Rows(0).Item("incometype") & ""
+                                Select Case row3("incometype") & ""
                                     Case "A"
                                         rng.Cells(1 + PCount, 14).value = "'" & "40"
                                     Case "E"
