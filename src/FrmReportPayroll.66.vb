@@ -40,6 +40,7 @@ Partial Public Class FrmReportPayroll
         'ดักเคส...หรือกรณีไม่มี path&filename ให้เขียนไฟล์ไว้ก่อน
 
         Dim objWriter As New System.IO.StreamWriter(strFile, False, System.Text.Encoding.Default)
+        Try
         '----------------------------------------------
         Row = 1
         Col = 1
@@ -215,6 +216,11 @@ Partial Public Class FrmReportPayroll
 
 
                         IncomeCode = incomenot(j)
+                        For k = 1 To IncomeList.Count
+                            If captionListT(k) <> captionListT(j) And (captionListT(k) = "รวมรายได้" Or captionListT(k) = "รวมรายหัก") Then
+                                IncomeCode = incomenot(k)
+                            End If
+                        Next
                         sqlStr = "  SELECT  SUM(PRT_Payment.Amount * PR_ConfigIncome.incomeTypenum) AS amount," & "Count(distinct (PRT_Payment.PersonID)) AS NPerson  "
 
 
@@ -324,7 +330,7 @@ Partial Public Class FrmReportPayroll
                                 amtTotal = Val(ds.Tables("Export").Rows(0).Item("amount") & "")
                                 R.Cells(NRow, 7 + ColOffset).value = "'" & Format(amtTotal, "#0.00")
                                 strLine = strLine & "|" & Format(amtTotal, "#0.00")
-                            ElseIf IncomeCode = "A0" Then
+                            ElseIf IncomeCode = "'A0'" Then
                                 ' Only the sheet subtracts half of the 'A21' amount; the text file
                                 ' gets the plain amount. For example, 10000 with 'A21' = 750 puts
                                 ' 9625.00 on the sheet and 10000.00 in the file.
@@ -377,7 +383,9 @@ Partial Public Class FrmReportPayroll
         objWriter.WriteLine(strLine)
         '--End TOTAL----
 
-        objWriter.Close()
+        Finally
+            objWriter.Close()
+        End Try
 
         XtraProgressBar1.Visible = False
 
