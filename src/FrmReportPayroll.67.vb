@@ -38,6 +38,7 @@ Partial Public Class FrmReportPayroll
 		fileName = Trim(txtPayer.Text) + "\GALRADOR_" + Format(Me.ccbstartPeriod.Value, "yyyyMMdd") + "_" + Format(Me.ccbendPeriod.Value, "yyyyMMdd") + ".txt"
 
 		oSw = New StreamWriter(fileName, False, System.Text.Encoding.Default)
+		Try
 
 		xlSheet = xlBook.Worksheets.Add("sheet1")
 		Row = 1
@@ -289,7 +290,7 @@ Partial Public Class FrmReportPayroll
 							sumIn = Val(ds.Tables("Export").Rows(0)("amount") & "")
 							xlSheet.Cell(i, l + 7).SetValue("'" & Format(sumIn, "#0.00"))
 							Text &= "|" & Format(sumIn, "#0.00")
-						ElseIf IncomeComFull = "A0" Then
+						ElseIf IncomeComFull = "'A0'" Then
 
 							' The sheet gets this item's amount minus half of the 'A21' amount
 							' kept in sumIn, while the text file gets the full amount. Example:
@@ -340,7 +341,9 @@ Partial Public Class FrmReportPayroll
 		Text = "TOTAL" & "|" & i - 1
 		oSw.WriteLine(Text)
 
-		oSw.Close()
+		Finally
+			oSw.Close()
+		End Try
 
 		XtraProgressBar1.Visible = False
 
