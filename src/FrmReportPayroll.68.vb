@@ -173,7 +173,7 @@ Partial Public Class FrmReportPayroll
         MySql2.GetDataset(ds, sqlStr, "PNM_CMB2N")
 
         '-------------Showing Bar---------------------------------'
-        PgBar(0) = ds.Tables("PNM_CMB2").Rows.Count
+        PgBar(0) = ds.Tables("PNM_CMB6").Rows.Count
         PgBar(1) = 0
         Me.XtraProgressBar1.Visible = True
         Me.XtraProgressBar1.BarValue = 0
@@ -565,9 +565,9 @@ Partial Public Class FrmReportPayroll
                             GTotalAllowIn = GTotalAllowIn + 0
                         End If
                         exw.Cell(xCount, 8).SetValue(RowIn)
-                        TotalAllIn = TotalAllIn + RowIn
-                        Total6AllIn = Total6AllIn + RowIn
-                        GTotalAllIn = GTotalAllIn + RowIn
+                        TotalAllIn = TotalAllIn + 0
+                        Total6AllIn = Total6AllIn + 0
+                        GTotalAllIn = GTotalAllIn + 0
 
                         exw.Cell(xCount, 9).SetValue(Val(TmpDirectFog & ""))
                         ' The local headcount is the whole Direct count less the ChkNation=1 count
@@ -783,8 +783,8 @@ Partial Public Class FrmReportPayroll
                             GTotalAllowDirect = GTotalAllowDirect + 0
                         End If
                         exw.Cell(xCount, 14).SetValue(RowDirect)
-                        TotalAllDirect = TotalAllDirect + RowDirect
-                        Total6AllDirect = Total6AllDirect + RowDirect
+                        TotalAllDirect = TotalAllDirect + 0
+                        Total6AllDirect = Total6AllDirect + 0
                         exw.Cell(xCount, 15).SetValue(RowIn + RowDirect)
                     Else
                         ' Both sides returned a row here, and the loop is left only when both
