@@ -34,6 +34,7 @@ Partial Public Class FrmReportPayroll
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         Try
+            cExecute.BeginTransaction()
             For Each dr In ds.Tables("FindP").Rows
                 sqlStr = " SELECT PNM_Cmb2.Cmb2ID,  Tsyear,tsmonth,tsPeriod, sum(OT1H)as OT1H ,sum(OT1M)as OT1M,sum(OT2H)as OT2H ,sum(OT2M)as OT2M,sum(OT3H)as OT3H ,sum(OT3M)as OT3M,sum(OT4H)as OT4H ,sum(OT4M)as OT4M,sum(OT5H)as OT5H ,sum(OT5M)as OT5M,sum(OT6H)as OT6H ,sum(OT6M)as OT6M,sum(abs(L1))as L1,sum(abs(L2))as L2,sum(abs(L3))as L3,sum(abs(L4))as L4,sum(abs(L5)) as L5,sum(abs(L6)) as L6,sum(abs(L7))as L7,sum(abs(L8))as L8,sum(abs(L9)) as L9,sum(abs(L10)) as L10,sum(abs(L11)) as L11,sum(abs(L12))as L12,sum(abs(L13)) as L13 "
                 sqlStr += " , sum(AbsentD)as AbsentD ,sum(AbsentH)as AbsentH, sum(AbsentM)as AbsentM ,sum(LeaveDD)as LeaveDD,sum(LeaveDH)as LeaveDH,sum(LeaveDM)as LeaveDM , sum(LateH)as LateH,sum(LateM)as LateM "
@@ -49,6 +50,7 @@ Partial Public Class FrmReportPayroll
                     cmdsqlStr = "Insert Into tmptimesheetGroup (Cmb2ID,ComName,TSYear,TSMonth,TSPeriod,OT1H,OT1M,OT2H,OT2M,OT3H,OT3M,OT4H,OT4M,OT5H,OT5M,OT6H,OT6M,L1,l2,L3,L4,L5,L6,L7,L8,L9,L10,L11,L12,L13,AbsentD,AbsentH,AbsentM,LeaveDD,LeaveDH,LeaveDM,LateH,LateM) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                     cExecute.sqlStr = cmdsqlStr
                     cExecute.cmdConnection()
+                    cExecute.Transaction()
                     cExecute.sqlParameter_Value("@p1", "NM", ds.Tables("FindTimeSheet").Rows(0)("Cmb2ID"))
                     cExecute.sqlParameter_Value("@p2", "NV", ComName)
                     cExecute.sqlParameter_Value("@p3", "C", ds.Tables("FindTimeSheet").Rows(0)("Tsyear"))
@@ -93,6 +95,7 @@ Partial Public Class FrmReportPayroll
                     cmdsqlStr = "Insert Into tmptimesheetGroup (Cmb2ID,ComName,TSYear,TSMonth,TSPeriod,OT1H,OT1M,OT2H,OT2M,OT3H,OT3M,OT4H,OT4M,OT5H,OT5M,OT6H,OT6M,L1,l2,L3,L4,L5,L6,L7,L8,L9,L10,L11,L12,L13,AbsentD,AbsentH,AbsentM,LeaveDD,LeaveDH,LeaveDM,LateH,LateM) values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                     cExecute.sqlStr = cmdsqlStr
                     cExecute.cmdConnection()
+                    cExecute.Transaction()
                     cExecute.sqlParameter_Value("@p1", "NM", dr("Cmb2id"))
                     cExecute.sqlParameter_Value("@p2", "NV", ComName)
                     cExecute.sqlParameter_Value("@p3", "C", ccmYear.Value.Year)
@@ -146,6 +149,8 @@ Partial Public Class FrmReportPayroll
             Next
             cExecute.Commit()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            cExecute.Rollback()
         End Try
 
         XtraProgressBar1.Visible = False
