@@ -104,10 +104,13 @@ Partial Public Class FrmReportPayroll
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
         Catch ex As Exception
-            ' A failed delete is reported but does not stop the export, so old staging rows may be
-            ' summed with the new ones.
+            ' A failed delete is reported and stops the export, so old staging rows are not summed
+            ' with new ones.
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            XtraProgressBar1.Visible = False
+            appExcel.Quit()
+            Exit Sub
         End Try
         Dim da11 As New connExecute("")
         da11.cmdConnection()
@@ -242,7 +245,10 @@ Partial Public Class FrmReportPayroll
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
-            MsgBox("1")
+            MsgBox("1 " & ex.Message)
+            XtraProgressBar1.Visible = False
+            appExcel.Quit()
+            Exit Sub
         End Try
 
         Dim da5 As New connExecute("")
