@@ -78,7 +78,7 @@ Partial Public Class FrmReportPayroll
             Dim vv As String
             vv = dr("AccountCode") & ""
             Dim other_account
-            vv = Mid(CStr(vv), vv.Length - 2, vv.Length)
+            vv = Mid(CStr(vv), Math.Max(1, vv.Length - 2))
             other_account = vv
             For i As Integer = 1 To IncomeList.Count
                 Dim incometmp
@@ -121,7 +121,9 @@ Partial Public Class FrmReportPayroll
                     Else
                         Items = Items + 1
                         dt.RowFilter = " incomeauto in (" & incometmp & ")"
-                        If ds.Tables("Export").Rows(0)("accountcode") = "403" Then
+                        If dt.Count = 0 Then
+                            other_account = vv
+                        ElseIf ds.Tables("Export").Rows(0)("accountcode") = "403" Then
                             other_account = dt(0)("AccountCost") & ""
                         Else
                             other_account = dt(0)("AccountAdm") & ""
@@ -226,7 +228,9 @@ Partial Public Class FrmReportPayroll
                         End If
                         Items = Items + 1
                         dt.RowFilter = " incomeauto in (" & incometmp & ")"
-                        If ds.Tables("Export").Rows(0)("accountcode") = "403" Then
+                        If dt.Count = 0 Then
+                            other_account = vv
+                        ElseIf ds.Tables("Export").Rows(0)("accountcode") = "403" Then
                             other_account = dt(0)("AccountCost") & ""
                         Else
                             other_account = dt(0)("AccountAdm") & ""
@@ -246,9 +250,6 @@ Partial Public Class FrmReportPayroll
 
             Next i
 
-            exRange.Cells(5 + Items, 2).value = " สรุป : โอนเงินเดือนเข้าธนาคาร "
-            exRange.Cells(5 + Items, 3).value = Totalincome1
-
             Application.DoEvents()
             PgBar(1) = PgBar(1) + 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
@@ -258,6 +259,8 @@ Partial Public Class FrmReportPayroll
             End If
 
         Next dr
+        exRange.Cells(5 + Items, 2).value = " สรุป : โอนเงินเดือนเข้าธนาคาร "
+        exRange.Cells(5 + Items, 3).value = Totalincome1
         XtraProgressBar1.Visible = False
         exapp.Columns.AutoFit()
         exapp.Visible = True
