@@ -7,6 +7,7 @@ Partial Public Class FrmReportPayroll
         Dim objExcel As New Excel.Application
         Dim path As String = Trim(txtPosition.Text)
         Dim writer As New System.IO.StreamWriter(path, False, System.Text.Encoding.Default)
+        Try
         Dim objBook As Excel.Workbook = objExcel.Workbooks.Add
         Dim objSheets As Excel.Worksheet = objBook.Worksheets("sheet1")
         Row = 1
@@ -46,7 +47,7 @@ Partial Public Class FrmReportPayroll
         ElseIf chkmonth.Checked = True Then
             TmpYMP = "  and PRT_Payment.PayMonth='" & Trim(mccMonth.Value).PadLeft(2, "0") & "'  and PRT_Payment.PayYear='" & Me.ccmYear.Value.Year & "'  "
         Else
-            TmpYMP = " and PRT_Payment.PayPeriod='" & Trim(ccmPeriod.Text).PadLeft(2, "0") & "'   and PRT_Payment.PayMonth='" & Trim(mccMonth.Value).PadLeft(2, "0") & "'  and PRT_Payment.PayYear='" & Me.ccmYear.Value.Year & "'  "
+            TmpYMP = " and PRT_Payment.PayPeriod='" & Trim(ccmPeriod.Text).Replace("'", "''").PadLeft(2, "0") & "'   and PRT_Payment.PayMonth='" & Trim(mccMonth.Value).PadLeft(2, "0") & "'  and PRT_Payment.PayYear='" & Me.ccmYear.Value.Year & "'  "
         End If
         '-------------------------------Condition Company  --------start---------
         Wh = _Wh()
@@ -93,6 +94,7 @@ Partial Public Class FrmReportPayroll
         Dim Bonusv As Double
         testDetail = ""
         For Each rs0 As DataRow In ds.Tables("PRM_CostCenterCode").Rows
+            Dim hasExport As Boolean = False
             AddDr = 0 : AddCr = 0 : CalTax = 0 : Inseq = 0 : TotbankCh = 0 : TotIncome = 0
             Bonusv = 0
             For I As Integer = 1 To IncomeList.Count
@@ -129,6 +131,7 @@ Partial Public Class FrmReportPayroll
                 da.GetDataset(ds, sqlStr, "Export")
                 Dim testcap As Object = captionListE(I) & "" & " - " & captionListT(I) & ""
                 If ds.Tables("Export").Rows.Count = 0 Then GoTo Line1
+                hasExport = True
                 rowNo += 1
                 dv.RowFilter = " incomeauto in (" & strw & ")"
                 Dim TypeS As Object = ds.Tables("Export").Rows(0)("MatGroup")
@@ -246,7 +249,7 @@ Partial Public Class FrmReportPayroll
                 End If
 Line1:
             Next
-            If ds.Tables("Export").Rows.Count = 0 Then GoTo ChkB
+            If Not hasExport Then GoTo ChkB
             rowNo = rowNo + 1
             sql = " SELECT     PRM_CostCenterCode.CostCenterCode, sum(PNT_Person.Salary) as BaseSalary ,count(PNT_Person.PersonID) as Personcount  "
             sql = sql & " From PRT_DataPay INNER JOIN     PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN    PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN         COM_Company ON PNT_Person.CompanyID = COM_Company.ID_Company LEFT OUTER JOIN     PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto AND     COM_Company.ID_Company = PR_ConfigIncome.ID_Company LEFT OUTER JOIN    PRM_CostCenterCode ON PNT_Person.Cmb2ID = PRM_CostCenterCode.Cmb2ID LEFT OUTER JOIN    PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN          PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN      PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN   PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN     PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN    PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN   PRM_CostCenter ON PRT_DataPay.CostCenterID = PRM_CostCenter.CostCenterID "
@@ -259,6 +262,7 @@ Line1:
             Catch ex As Exception
             End Try
             da.GetDataset(ds, sql, "personG")
+            If ds.Tables("personG").Rows.Count = 0 Then rowNo = rowNo - 1 : GoTo ChkB
             Inseq = ds.Tables("personG").Rows(0)("Personcount")
             Max6000 = ds.Tables("personG").Rows(0)("BaseSalary")
             Max6000 = Format(Max6000 / Val(txtpath.Text), "00")
@@ -377,19 +381,21 @@ ChkB:
         objRange.Cells(2 + rowNo, 14).value = "" ' ReptRate
         objRange.Cells(2 + rowNo, 15).value = ""   ' ReptAmt 
         objRange.Cells(2 + rowNo, 16).value = "C" ' D,C
-        objRange.Cells(2 + rowNo, 17).value = dtm2 & ""   'TransDESC
+        objRange.Cells(2 + rowNo, 17).value = Trim(txtDateApprove.Text) & ""   'TransDESC
         objRange.Cells(2 + rowNo, 18).value = ""  ' ID
-        objRange.Cells(2 + rowNo, 19).value = dtm3 & ""  ' TYEP NaMe
+        objRange.Cells(2 + rowNo, 19).value = "OF" & ""  ' TYEP NaMe
         objRange.Cells(2 + rowNo, 20).value = ""
         objRange.Cells(2 + rowNo, 21).value = ""
         objRange.Cells(2 + rowNo, 22).value = ""
         objRange.Cells(2 + rowNo, 23).value = ""
         objRange.Cells(2 + rowNo, 24).value = ""
         objRange.Cells(2 + rowNo, 25).value = ""
-        write = tran1 & "|" & tran2 & "|" & testDetail & "|" & GetD & "|" & TranRef & "|" & tran8 & "|" & BonusCr & " " & dateM & Mid(payyear, 3, 2) & "||" & staname & "|" & AddTotalDues + TotBudDr & "||" & AddTotalDues + TotBudDr & "|||C|" & dtm2 & "||" & dtm3 & "|||||||"
+        write = tran1 & "|" & tran2 & "|" & testDetail & "|" & GetD & "|" & TranRef & "|" & tran8 & "|" & BonusCr & " " & dateM & Mid(payyear, 3, 2) & "||" & staname & "|" & AddTotalDues + TotBudDr & "||" & AddTotalDues + TotBudDr & "|||C|" & Trim(txtDateApprove.Text) & "||" & "OF" & "|||||||"
         writer.WriteLine(write)
 
-        writer.Close()
+        Finally
+            writer.Close()
+        End Try
         XtraProgressBar1.Visible = False
         objExcel.Columns.AutoFit()
         objExcel.Visible = True
