@@ -241,8 +241,8 @@ Partial Public Class FrmReportPayroll
                 PersonCount = 0
                 TmpIncomeAuto = incomenot.Item(key)
                 captionElsCom = captionListE.Item(key) & "" & " - " & captionListT.Item(key) & ""
-                ' An item with no income codes produces no lines at all.
-                If TmpIncomeAuto <> "" Then
+                ' An item with no income codes produces lines only as bank charge 1571 or 3650.
+                If TmpIncomeAuto <> "" Or captionListE.Item(key) = "1571" Or captionListE.Item(key) = "3650" Then
                     If (TmpIncomeAuto = "" And captionListE.Item(key) = "1571") Then
                         TmpIncomeAuto = "'A1'"
                         TmpRemark = "1571"
@@ -442,7 +442,7 @@ Partial Public Class FrmReportPayroll
                         ' _Wh builds exactly; Option Compare Text only makes the case immaterial.
                         If InStr(Wh, "PNM_EmpType.EmpTypeCode  = '0001'") <> 0 And InStr(TmpIncomeAuto, "'A2'") <> 0 And InStr(TmpIncomeAuto, "'A11'") <> 0 Then
                             'Responblel แล Incharg จะคำนวณตามจำนวนคน
-                            sqlStr = "  select  sum(amount) as amount, count(PNT_Person.PersonID) as Personcount, PNM_EmpType.EmpTypeCode , PNM_Cmb5.Cmb5Code, Pr_ConfigIncome.incometype   "
+                            sqlStr = "  select  sum(amount) as amount, count(PNT_Person.PersonID) as Personcount, PNM_EmpType.EmpTypeCode , PNM_Cmb5.Cmb5Code, max(PRM_DetailPaymentSeltalix.MatGroup) as MatGroup, max(PRM_DetailPaymentSeltalix.CodeFunds) as CodeFunds, max(PRM_DetailPaymentSeltalix.Remark) as Remark, max(PRM_DetailPaymentSeltalix.Account_1) as Account_1, max(PRM_DetailPaymentSeltalix.Account_2) as Account_2, Pr_ConfigIncome.incometype   "
                             sqlStr = sqlStr & " FROM PRT_DataPay "
                             sqlStr = sqlStr & " INNER JOIN PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID  "
                             sqlStr = sqlStr & " INNER JOIN   PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID  "
@@ -464,8 +464,8 @@ Partial Public Class FrmReportPayroll
                             sqlStr = sqlStr & " and PRM_DetailPaymentSeltalix.ID_Company=" & CompanyID & " and PNM_Cmb1.Cmb1Code='0005'"
                             ' Grouping without the settings columns merges all A2 and A11 settings
                             ' rows into one sum per employee type, cost group and income type.
-                            ' MatGroup, Remark and the Account columns are therefore not part of
-                            ' this result.
+                            ' MatGroup, Remark and the Account columns are therefore taken as
+                            ' max() over the merged rows.
                             sqlStr = sqlStr & " group by  PNM_EmpType.EmpTypeCode , PNM_Cmb5.Cmb5Code , Pr_ConfigIncome.incometype  "
                             sqlStr = sqlStr & " order by PNM_Cmb5.Cmb5Code "
                             Try
@@ -511,6 +511,7 @@ Partial Public Class FrmReportPayroll
 
                         Else
                             For Each drow As DataRow In ds.Tables("Export").Rows
+                                If IsDBNull(drow("Cmb5Code")) Then drow("Cmb5Code") = ""
                                 rowExcel = rowExcel + 1
                                 ' Only a setting that is exactly 'A21' takes this path. A list
                                 ' containing 'A21' among other codes is handled like any other
@@ -741,7 +742,7 @@ Partial Public Class FrmReportPayroll
 
                 TmpIncomeAuto = incomenot.Item(key)
                 captionElsCom = captionListE.Item(key) & "" & " - " & captionListT.Item(key) & ""
-                If TmpIncomeAuto <> "" Then
+                If TmpIncomeAuto <> "" Or captionListE.Item(key) = "1571" Or captionListE.Item(key) = "3650" Then
                     If (TmpIncomeAuto = "" And captionListE.Item(key) = "1571") Then
                         TmpIncomeAuto = "'A1'"
                         TmpRemark = "1571"
@@ -910,7 +911,7 @@ Partial Public Class FrmReportPayroll
 
                         If InStr(Wh, "PNM_EmpType.EmpTypeCode  = '0001'") <> 0 And InStr(TmpIncomeAuto, "'A2'") <> 0 And InStr(TmpIncomeAuto, "'A11'") <> 0 Then
                             'Responblel แล Incharg จะคำนวณตามจำนวนคน
-                            sqlStr = "  select  sum(amount) as amount, count(PNT_Person.PersonID) as Personcount, PNM_EmpType.EmpTypeCode , PNM_Cmb5.Cmb5Code , Pr_ConfigIncome.incometype  "
+                            sqlStr = "  select  sum(amount) as amount, count(PNT_Person.PersonID) as Personcount, PNM_EmpType.EmpTypeCode , PNM_Cmb5.Cmb5Code , max(PRM_DetailPaymentSeltalix.MatGroup) as MatGroup, max(PRM_DetailPaymentSeltalix.CodeFunds) as CodeFunds, max(PRM_DetailPaymentSeltalix.Remark) as Remark, max(PRM_DetailPaymentSeltalix.Account_1) as Account_1, max(PRM_DetailPaymentSeltalix.Account_2) as Account_2, Pr_ConfigIncome.incometype  "
                             sqlStr = sqlStr & " FROM PRT_DataPay "
                             sqlStr = sqlStr & " INNER JOIN PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID  "
                             sqlStr = sqlStr & " INNER JOIN   PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID  "
@@ -975,6 +976,7 @@ Partial Public Class FrmReportPayroll
 
                         Else
                             For Each drow As DataRow In ds.Tables("Export").Rows
+                                If IsDBNull(drow("Cmb5Code")) Then drow("Cmb5Code") = ""
                                 rowExcel = rowExcel + 1
                                 If TmpIncomeAuto = "'A21'" Then
 
