@@ -1184,12 +1184,14 @@ Partial Public Class FrmReportPayroll
                 Else
                     ' Appending "" before Val turns an empty or DBNull amount into 0 instead of
                     ' raising a conversion error.
-                    tmpTotegeneral = Val(drs2s(idxNet)("Amount") & "")
+                    tmpTotegeneral = 0
+                    For Each drOT As DataRow In drs2s
+                        tmpTotegeneral += Val(drOT("Amount") & "")
+                    Next
                 End If
-                ' Row 5 holds the A0 amount less an amount taken from this cost center's A2–A7
-                ' rows, for example 40000 - 3000 = 37000. When the cost center has no A2–A7 rows
-                ' nothing is subtracted. The same difference is added into the grand total for row
-                ' 5.
+                ' Row 5 holds the A0 amount less the sum of this cost center's A2–A7 rows, for
+                ' example 40000 - 3000 = 37000. When the cost center has no A2–A7 rows nothing is
+                ' subtracted. The same difference is added into the grand total for row 5.
                 wsBud.Cell(5, 2 + dataCol).SetValue(drNetLoop(idxNet)("Amount") - tmpTotegeneral)
                 TotValueglobal = TotValueglobal + (drNetLoop(idxNet)("Amount") - tmpTotegeneral)
 
