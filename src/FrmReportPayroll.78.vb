@@ -56,6 +56,7 @@ Partial Public Class FrmReportPayroll
         Dim A1, A2, A3, A4, A5, A, A6, A7, A8 As Double
         Dim Path As String = Application.StartupPath + "\" + "Manhour_C.txt"
         W1 = New StreamWriter(Path, False, System.Text.Encoding.Default)
+        Try
         A = Val(ds.Tables("PNM_cmb1SumManhours_M").Rows(0).Item("WD") & "") * 8 + Val(ds.Tables("PNM_cmb1SumManhours_D").Rows(0).Item("WD") & "") * 8 + Val(ds.Tables("PNM_cmb1SumManhours_M").Rows(0).Item("WH") & "") + Val(ds.Tables("PNM_cmb1SumManhours_D").Rows(0).Item("WH") & "")
         A1 = Val(ds.Tables("PNM_cmb1SumManhours_M").Rows(0).Item("OT_H") & "") + Val(ds.Tables("PNM_cmb1SumManhours_D").Rows(0).Item("OT_H") & "")
         A2 = (Val(ds.Tables("PNM_cmb1SumManhours_M").Rows(0).Item("OT_M") & "") + Val(ds.Tables("PNM_cmb1SumManhours_D").Rows(0).Item("OT_M") & "")) \ 60
@@ -65,7 +66,7 @@ Partial Public Class FrmReportPayroll
         A6 = (A3 + A5) \ 60
         A7 = (A3 + A5) Mod 60
         A8 = A + A1 + A2 + A4 + A6
-        SumManhours = A8 & "." & A7
+        SumManhours = A8 & "." & A7.ToString("00")
         File_WriteLine("วันทำงาน(*8)+ชม.ทำงาน " & A)
         File_WriteLine("ชม.OT " & A1)
         File_WriteLine(A2)
@@ -78,7 +79,9 @@ Partial Public Class FrmReportPayroll
         File_WriteLine("นาที ManHours " & SumManhours)
         File_WriteLine("")
         File_WriteLine(sqlStr)
-        W1.Close()
+        Finally
+            W1.Close()
+        End Try
 
     End Sub
 End Class
