@@ -28,6 +28,7 @@ Partial Public Class FrmReportPayroll
         Dim countrow As Integer
         ' This starts a separate Excel instance that stays hidden until the sheet is complete.
         Dim xlapp As New Excel.Application
+        Try
         Dim tmpSTR As String
         Dim TmpMonth As String
         Dim MYD As String
@@ -966,7 +967,10 @@ Partial Public Class FrmReportPayroll
                     nettotal = 0
                 Else
                     ' Val with "" appended turns a DBNull amount into 0 instead of throwing.
-                    nettotal = Val(MatchOT(J)("Amount") & "")
+                    nettotal = 0
+                    For Each otRow As DataRow In MatchOT
+                        nettotal += Val(otRow("Amount") & "")
+                    Next
                 End If
                 With xlSheet.Range("A1", "E5")
                     .Cells(5, 2 + count2).value = matchnet(J)("Amount") - nettotal
@@ -1084,6 +1088,11 @@ Partial Public Class FrmReportPayroll
         xlapp.Columns.AutoFit()
         ' Making Excel visible hands the finished matrix to the user.
         xlapp.Visible = True
+        Catch exReport As Exception
+            xlapp.DisplayAlerts = False
+            xlapp.Quit()
+            Throw
+        End Try
 
     End Sub
 End Class

@@ -26,6 +26,9 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
 
+        ''' <summary>No prompt is ever shown here; callers turn them off before Quit.</summary>
+        Public Property DisplayAlerts As Boolean = True
+
         ''' <summary>Setting True saves every open workbook to a .xlsx file and prints its path.</summary>
         Public Property Visible As Boolean
             Get
