@@ -174,13 +174,12 @@ Partial Public Class FrmReportPayroll
                     If ds.Tables("Export").Rows.Count = 0 Then
                         Continue For
                     End If
-                    ' These locals have no initializer, so in VB they keep their values from the
-                    ' previous pass of the enclosing loops.
-                    Dim MB2ID As Integer
+                    ' MB2ID and the section names are set again on each pass of the enclosing loops.
+                    Dim MB2ID As Integer = 0
                     Dim MB3ID As Integer
                     Dim Amount As Double
                     Dim tSpace As String
-                    Dim MB3Name, MB3Namek As String
+                    Dim MB3Name As String = "", MB3Namek As String = ""
 
                     For Each row1 As Object In ds.Tables("Export").Rows
                         cExecute.sqlParameter_Value("@p1", "NM", rowsin("Cmb4ID"))
