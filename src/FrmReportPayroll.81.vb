@@ -17,6 +17,7 @@ Partial Public Class FrmReportPayroll
             If MessageBox.Show("ต้องการ Export ข้อมูลจำนวนพนักงานใช่หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.No Then
                 MsgBox("กรุณาเลือกเงื่อนไขระดับพนักงาน")
                 CheckData = False
+                objExcel.Quit()
                 Exit Sub
             Else
                 CheckData = True
@@ -164,6 +165,7 @@ Partial Public Class FrmReportPayroll
             UtacAuto = "N"
             TMon = Trim(txtPayer.Text) & "\Baan.csv"
             Dim OBJStreamWriter As New System.IO.StreamWriter(TMon, False, System.Text.Encoding.Default)
+            Try
             PgBar(0) = ds.Tables("PRM_CostCenterCode").Rows.Count
             PgBar(1) = 0
             XtraProgressBar1.Visible = True : XtraProgressBar1.BarValue = 0
@@ -236,6 +238,7 @@ Partial Public Class FrmReportPayroll
                     If ccmYear.Text > 2500 Then Currency = ccmYear.Text - 543 Else Currency = ccmYear.Text
 
                     If ds.Tables("Export").Rows.Count = 0 Then Continue For
+                    Dim Person121Done As Boolean = False
                     For Each dr In ds.Tables("Export").Rows
                         If dr("Cmb1Code") = "SGA" Then
                             SusRemark = Trim(dr("Remark") & "")
@@ -324,7 +327,8 @@ Partial Public Class FrmReportPayroll
                             objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
                             TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                             OBJStreamWriter.WriteLine(TxtLine)
-                        ElseIf Mid(SusRemark, 1, 3) = "121" Then
+                        ElseIf Mid(SusRemark, 1, 3) = "121" AndAlso Not Person121Done Then
+                            Person121Done = True
                             sqlStr = " select  PNT_Person.Personcode , sum(amount*IncomeTypeNum) as amount "
                             sqlStr = sqlStr & " FROM PRM_CostCenterCode RIGHT OUTER JOIN "
                             sqlStr = sqlStr & "  PRM_CostCenter ON PRM_CostCenterCode.Cmb2ID = PRM_CostCenter.CostCenterID RIGHT OUTER JOIN"
@@ -440,7 +444,7 @@ Partial Public Class FrmReportPayroll
                                 objRange.Cells(4 + iRow2, 6).value = drN("CostCenterCode")
                                 TypValue = "1"
                                 DimValue = Trim(drN("CostCenterCode") & "")
-                            ElseIf Mid(SusRemark, 1, 1) = "2" Then
+                            Else
                                 objRange.Cells(4 + iRow2, 5).value = "0"
                                 objRange.Cells(4 + iRow2, 6).value = ""
                                 TypValue = "0"
@@ -590,7 +594,7 @@ Partial Public Class FrmReportPayroll
                                 objRange.Cells(4 + iRow2, 6).value = drI("CostCenterCode")
                                 TypValue = "1"
                                 DimValue = Trim(drI("CostCenterCode") & "")
-                            ElseIf Mid(SusRemark, 1, 1) = "2" Then
+                            Else
                                 objRange.Cells(4 + iRow2, 5).value = "0"
                                 objRange.Cells(4 + iRow2, 6).value = ""
                                 TypValue = "0"
@@ -635,7 +639,9 @@ Partial Public Class FrmReportPayroll
                     XtraProgressBar1.BarPerformStep(False)
                 End If
             Next
+            Finally
             OBJStreamWriter.Close()
+            End Try
             XtraProgressBar1.Visible = False
             objExcel.Columns.AutoFit()
             objExcel.Visible = True
