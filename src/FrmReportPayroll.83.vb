@@ -32,6 +32,8 @@ Partial Public Class FrmReportPayroll
         Dim SSFEm, SSFPTT, TaxEm, TaxTELROMEX As Double
         Dim PFCEm, PFCPTT, PFEm, PFPTT, PFSEm, PFSPTT As Double
 
+        Try
+
         myworkbook = Objxls.Workbooks.Add
         ' The new workbook's first sheet must be named sheet1 for this lookup to succeed.
         myworksheet = myworkbook.Worksheets("sheet1")
@@ -449,9 +451,9 @@ Partial Public Class FrmReportPayroll
 
             da.GetDataset(ds, sqlStr, "SSF")
 
-            ' At least one E7 row must exist for the period, because row 0 is read without a
-            ' row-count check. The same holds for the Tax, PFC, PF and PFS totals below and for
-            ' the totals row, which reads them again.
+            ' When no E7 row exists for the period, this line is left empty and the totals row
+            ' counts it as 0. The same holds for the Tax, PFC, PF and PFS lines below.
+            If ds.Tables("SSF").Rows.Count <> 0 Then
             .Cells(3 + o + 2, 2).value = "'0001"
             .Cells(3 + o + 2, 3).value = "G"
             .Cells(3 + o + 2, 4).value = "50"
@@ -461,6 +463,7 @@ Partial Public Class FrmReportPayroll
             .Cells(3 + o + 2, 6).value = (Val(ds.Tables("SSF").Rows(0)("amount")) * 2) & ""
             .Cells(3 + o + 2, 7).value = (Val(ds.Tables("SSF").Rows(0)("amount")) * 2) & ""
             .Cells(3 + o + 2, 22).value = "'" & ds.Tables("SSF").Rows(0)("Remark") & ""
+            End If
 
 
             'กันสะไน พนักงานไม่รวม  TELROMEX
@@ -570,6 +573,7 @@ Partial Public Class FrmReportPayroll
 
             da.GetDataset(ds, sqlStr, "Tax")
 
+            If ds.Tables("Tax").Rows.Count <> 0 Then
             .Cells(3 + o + 3, 2).value = "'0001"
             .Cells(3 + o + 3, 3).value = "G"
             .Cells(3 + o + 3, 4).value = "50"
@@ -577,6 +581,7 @@ Partial Public Class FrmReportPayroll
             .Cells(3 + o + 3, 6).value = ds.Tables("Tax").Rows(0)("amount") & ""
             .Cells(3 + o + 3, 7).value = ds.Tables("Tax").Rows(0)("amount") & ""
             .Cells(3 + o + 3, 22).value = "'" & ds.Tables("Tax").Rows(0)("Remark") & ""
+            End If
 
             'ภาษี TELROMEX Employee Expat Local
             sqlStr = "  select sum(amount) as amount, PRM_DetailPaymentUttc.MatGroup , PRM_DetailPaymentUttc.Remark "
@@ -684,6 +689,7 @@ Partial Public Class FrmReportPayroll
             ' Fund lines use a different layout from G lines: the amount goes in columns 22 and
             ' 23, "12" in column 26 and a code or remark in column 38. The row 2 captions do not
             ' describe these columns.
+            If ds.Tables("PFC").Rows.Count <> 0 Then
             .Cells(3 + o + 6, 2).value = "'0001"
             .Cells(3 + o + 6, 3).value = "V"
             .Cells(3 + o + 6, 4).value = "31"
@@ -694,6 +700,7 @@ Partial Public Class FrmReportPayroll
             ' This line carries a fixed value in column 38, where the PF and PFS lines put their
             ' Remark instead.
             .Cells(3 + o + 6, 38).value = "10000058"
+            End If
 
             'TELROMEX+-
             sqlStr = "  select sum(amount) as amount, PRM_DetailPaymentUttc.MatGroup , PRM_DetailPaymentUttc.Remark "
@@ -798,6 +805,7 @@ Partial Public Class FrmReportPayroll
 
             da.GetDataset(ds, sqlStr, "PF")
 
+            If ds.Tables("PF").Rows.Count <> 0 Then
             .Cells(3 + o + 7, 2).value = "'0001"
             .Cells(3 + o + 7, 3).value = "V"
             .Cells(3 + o + 7, 4).value = "31"
@@ -806,6 +814,7 @@ Partial Public Class FrmReportPayroll
             .Cells(3 + o + 7, 23).value = ds.Tables("PF").Rows(0)("amount") & ""
             .Cells(3 + o + 7, 26).value = "12"
             .Cells(3 + o + 7, 38).value = "'" & ds.Tables("PF").Rows(0)("Remark") & ""
+            End If
 
             sqlStr = "  select sum(amount) as amount, PRM_DetailPaymentUttc.MatGroup , PRM_DetailPaymentUttc.Remark "
             sqlStr = sqlStr + " FROM PRT_DataPay "
@@ -912,6 +921,7 @@ Partial Public Class FrmReportPayroll
 
             da.GetDataset(ds, sqlStr, "PFS")
 
+            If ds.Tables("PFS").Rows.Count <> 0 Then
             .Cells(3 + o + 8, 2).value = "'0001"
             .Cells(3 + o + 8, 3).value = "V"
             .Cells(3 + o + 8, 4).value = "31"
@@ -920,6 +930,7 @@ Partial Public Class FrmReportPayroll
             .Cells(3 + o + 8, 23).value = ds.Tables("PFS").Rows(0)("amount") & ""
             .Cells(3 + o + 8, 26).value = "12"
             .Cells(3 + o + 8, 38).value = "'" & ds.Tables("PFS").Rows(0)("Remark") & ""
+            End If
 
             sqlStr = "  select sum(amount) as amount, PRM_DetailPaymentUttc.MatGroup , PRM_DetailPaymentUttc.Remark "
             sqlStr = sqlStr + " FROM PRT_DataPay "
@@ -1043,13 +1054,13 @@ Partial Public Class FrmReportPayroll
 
             'sum total
             .Cells(3 + o + 10, 1).value = sumNet & ""
-            .Cells(3 + o + 10, 2).value = Val(ds.Tables("SSF").Rows(0)("amount")) * 2
-            .Cells(3 + o + 10, 3).value = Val(ds.Tables("Tax").Rows(0)("amount") & "")
-            .Cells(3 + o + 10, 4).value = Val(ds.Tables("PF").Rows(0)("amount") & "")
-            .Cells(3 + o + 10, 5).value = Val(ds.Tables("PFC").Rows(0)("amount") & "")
-            .Cells(3 + o + 10, 6).value = Val(ds.Tables("PFS").Rows(0)("amount") & "")
+            .Cells(3 + o + 10, 2).value = FirstAmount("SSF") * 2
+            .Cells(3 + o + 10, 3).value = FirstAmount("Tax")
+            .Cells(3 + o + 10, 4).value = FirstAmount("PF")
+            .Cells(3 + o + 10, 5).value = FirstAmount("PFC")
+            .Cells(3 + o + 10, 6).value = FirstAmount("PFS")
 
-            sumNet = sumNet - Val(ds.Tables("SSF").Rows(0)("amount")) * 2 - Val(ds.Tables("Tax").Rows(0)("amount") & "") - Val(ds.Tables("PF").Rows(0)("amount") & "") - Val(ds.Tables("PFC").Rows(0)("amount") & "") - Val(ds.Tables("PFS").Rows(0)("amount") & "")
+            sumNet = sumNet - FirstAmount("SSF") * 2 - FirstAmount("Tax") - FirstAmount("PF") - FirstAmount("PFC") - FirstAmount("PFS")
 
             .Cells(3 + o + 10, 7).value = sumNet & ""
 
@@ -1062,7 +1073,17 @@ Partial Public Class FrmReportPayroll
         ' Excel stays hidden while the sheet is filled and is shown only once the export is
         ' complete.
         Objxls.Visible = True
+        Catch
+            Objxls.DisplayAlerts = False
+            Objxls.Quit()
+            Throw
+        End Try
 
     End Sub
+
+    Private Function FirstAmount(ByVal tableName As String) As Double
+        If ds.Tables(tableName).Rows.Count = 0 Then Return 0
+        Return Val(ds.Tables(tableName).Rows(0)("amount") & "")
+    End Function
 
 End Class
