@@ -25,6 +25,7 @@ Partial Public Class FrmReportPayroll
         ' GetTempFileName creates an empty .tmp file. The .pdf path is a separate file created by
         ' FileMode.Create.
         strFilename = My.Computer.FileSystem.GetTempFileName
+        File.Delete(strFilename)
         strFilename = System.IO.Path.ChangeExtension(strFilename, ".pdf")
 
         writer = iTextSharp.text.pdf.PdfWriter.GetInstance(doc, New FileStream(strFilename, FileMode.Create))
@@ -101,6 +102,7 @@ Partial Public Class FrmReportPayroll
 
         Dim i As Integer
         Dim Seq As Integer = 0
+        Dim SeqStart As Integer = 0
         Dim summ As Integer = 0
         Dim FoundData As String
         Dim Ichk As Integer
@@ -116,6 +118,7 @@ Partial Public Class FrmReportPayroll
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         For Each dr As DataRow In ds.Tables("PRM_CostCenterCode").Rows
+            SeqStart = Seq
             ' Two-digit sequence per cost center, e.g. 3 gives "03".
             Ichk = Ichk + 1
             If Ichk.ToString.Length < 2 Then
@@ -269,10 +272,9 @@ Partial Public Class FrmReportPayroll
                 End If
             Next
 
-            ' Gives the number back to the next cost center when nothing was found. FoundData only
-            ' reflects the query for the last income group, because each group's result overwrites
-            ' it.
-            If FoundData = "N" Then
+            ' Gives the number back to the next cost center when none of its income groups wrote a
+            ' row.
+            If Seq = SeqStart Then
                 Ichk -= 1
             End If
             ' Lets the progress bar repaint during the long loop.
@@ -293,7 +295,7 @@ Partial Public Class FrmReportPayroll
         System.Diagnostics.Process.Start(strFilename)
         XtraProgressBar1.Visible = False
         myexcel.Columns.AutoFit()
-        myexcel.Visible = False
+        myexcel.Quit()
 
     End Sub
 
