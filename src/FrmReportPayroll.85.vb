@@ -98,6 +98,7 @@ Partial Public Class FrmReportPayroll
                 Tmp = CStr(iCol)
             End If
 
+            GG = False
             For iIncome = 1 To Me.IncomeList.Count
 
                 ' h is placed inside IN (...), so each entry must be a comma-separated list of
@@ -197,9 +198,9 @@ Partial Public Class FrmReportPayroll
                         ' dv(0) is the first config row for this income list. Its Status and
                         ' MatGroup set the account code for every row of the group.
                         dv.RowFilter = " incomeauto in (" & h & ")"
-                        ' Replace removes every "20" in the year, so 2024 becomes "24". With
+                        ' The last two digits of the year are kept, so 2024 becomes "24". With
                         ' voucher "PV", month 03 and counter 05, this gives "PV240305".
-                        R1.Cells(1 + i2, 1).value = txtvoucher.Text & iYear.ToString.Replace(20, "") & Mmm & Tmp
+                        R1.Cells(1 + i2, 1).value = txtvoucher.Text & (iYear Mod 100).ToString("00") & Mmm & Tmp
                         ' The leading apostrophe makes Excel keep the value as text rather than
                         ' converting it to a date.
                         R1.Cells(1 + i2, 2).value = "'" & Format(calenPayDate.Value, "dd") & "/" & Mmm & "/" & iYear
@@ -237,6 +238,7 @@ Partial Public Class FrmReportPayroll
                         R1.Cells(1 + i2, 5).value = "(" & "Payroll System Month " & Mmm & "/" & iYear & " " & "Group:" & mdr1("Costcentercode") & ")"
 
                         Checkdata = "Y"
+                        GG = True
 
 
                     Next
@@ -244,10 +246,10 @@ Partial Public Class FrmReportPayroll
 
             Next
 
-            ' Checkdata holds the result of the last income group queried for this cost center.
-            ' The counter is reused by the next cost center only when that last query returned no
+            ' GG records whether any income group wrote rows for this cost center.
+            ' The counter is reused by the next cost center only when none of them returned
             ' rows.
-            If Checkdata = "N" Then
+            If Not GG Then
                 iCol = iCol - 1
             End If
             ' DoEvents lets the progress bar repaint during the long loop.
