@@ -108,6 +108,7 @@ Partial Public Class FrmReportPayroll
         ' Any existing file at this path is overwritten. Encoding.UTF8 makes the file start with a
         ' byte-order mark. An empty path in txtPayer throws here, before any query runs.
         sync = New System.IO.StreamWriter(MyFilelOCAL, False, System.Text.Encoding.UTF8)
+        Try
 
         Dim account As String = ""
         Dim account1 As String = ""
@@ -232,7 +233,7 @@ Partial Public Class FrmReportPayroll
                         account = "Salary Accrual"
 
                         ' Once set, account1 stays "Pay Sal" until the next cost centre. Every
-                        ' later row of this cost centre, whatever its income group, is then
+                        ' later row of this cost centre, other than SSO and PVD rows, is then
                         ' written as a credit by the branch below.
                         account1 = "Pay Sal"
 
@@ -309,7 +310,7 @@ Partial Public Class FrmReportPayroll
                     xlSheet1.Cell(CellNum, 17).SetValue("00")
                     xlSheet1.Cell(CellNum, 18).SetValue("000")
 
-                    If account1 = "Pay Sal" Then
+                    If account1 = "Pay Sal" AndAlso account <> "SSO Accrual" AndAlso account <> "PVD Accrual" Then
                         xlSheet1.Cell(CellNum, 20).SetValue(Val(row1("amount") & ""))
                         xlSheet1.Cell(CellNum, 22).SetValue(Val(row1("amount") & ""))
                         m = Val(row1("amount") & "")
@@ -609,10 +610,9 @@ le:
                 xlSheet1.Cell(CellNum, 22).SetValue(m)
 
 
-                ' Only the first row of Export_B is read, and at least one row is needed: with
-                ' none, Rows(0) throws and the export stops here. m becomes the part of the salary
-                ' paid under pay type B.
-                m = CDbl(ds.Tables("Export_B").Rows(0)("Amount"))
+                ' Only the first row of Export_B is read; with none, the B amount is 0. m becomes
+                ' the part of the salary paid under pay type B.
+                m = If(ds.Tables("Export_B").Rows.Count > 0, CDbl(ds.Tables("Export_B").Rows(0)("Amount")), 0)
                 N = 0
 
                 xlSheet1.Cell(CellNum + 1, 20).SetValue(m)
@@ -688,7 +688,9 @@ le:
 
         Next
 
-        sync.Close()
+        Finally
+            sync.Close()
+        End Try
         XtraProgressBar1.Visible = False
 
         ' The name changes every second, so a workbook still open from an earlier run blocks the
