@@ -98,6 +98,7 @@ Partial Public Class FrmReportPayroll
         ' False overwrites any existing file at this path. Encoding.UTF8 also writes a byte order
         ' mark at the start.
         Sr = New IO.StreamWriter(PathSave, False, System.Text.Encoding.UTF8)
+        Try
 
         Dim usCulture As CultureInfo = New CultureInfo("th-TH")
         Dim PaymentDate As Date = Convert.ToDateTime(calenPayDate.Value, usCulture)
@@ -401,7 +402,9 @@ Partial Public Class FrmReportPayroll
         Next
 
         ' The text file is closed before the workbook is saved or opened.
-        Sr.Close()
+        Finally
+            Sr.Close()
+        End Try
         XtraProgressBar1.Visible = False
         Dim tmp As String
         Dim PathExcel As String
