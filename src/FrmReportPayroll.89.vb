@@ -90,6 +90,7 @@ Partial Public Class FrmReportPayroll
         MsgCnt = 0
         TmpFilename = Trim(txtPayer.Text & "")
         sr = New System.IO.StreamWriter(TmpFilename, False, System.Text.Encoding.UTF8)
+        Try
 
         Dim buddhistCalendar As New CultureInfo("th-TH")
         Thdate = Convert.ToDateTime(Me.calenPayDate.Value, buddhistCalendar)
@@ -439,7 +440,7 @@ nextlist1:
 
                             Tmpheader = Tmpheader + 1
                             TmpTotalCredit = TmpTotalCredit + 1
-                            TmpFilename = "D|" & TmpPostKey & "|" & Tmpaccount2 & "||" & TmpCostOfSale & "||NV||" & dr3("Description") & "||" & dr3("Description") & "|||"
+                            TmpFilename = "D|" & TmpPostKey & "|" & Tmpaccount2 & "||" & TmpCostOfSale & "||NV||" & dr3("Description") & "||" & dr3("Description") & "|"
                             sr.WriteLine(TmpFilename)
                         Else
                             ws.Cell(Tmpheader, 1).SetValue(Of String)("D")
@@ -512,7 +513,7 @@ nextlist1:
 
                             If Tmpaccount2 = "220099" Then
 
-                                TmpFilename = "D|" & TmpPostKey & "|" & Tmpaccount2 & "||" & TmpCostOfSale & "||NV||" & dr3("Description") & "|||"
+                                TmpFilename = "D|" & TmpPostKey & "|" & Tmpaccount2 & "||" & TmpCostOfSale & "||NV||" & Me.lblThai.Text & "|||"
                             Else
                                 TmpFilename = "D|" & TmpPostKey & "|" & Tmpaccount2 & "||" & TmpCostOfSale & "||NV||" & dr3("Description") & "||" & dr3("Description") & "|"
                             End If
@@ -924,7 +925,10 @@ nextcostcenter:
 
 
             If ds.Tables("Pattern4_Other").Rows.Count <> 0 Then
-                TmpPattern3DrAmount = ds.Tables("Pattern4_NET").Rows(0).Item("amount") + ds.Tables("Pattern4_Other").Rows(0).Item("amount")
+                TmpPattern3DrAmount = ds.Tables("Pattern4_NET").Rows(0).Item("amount")
+                For Each drOther As DataRow In ds.Tables("Pattern4_Other").Rows
+                    TmpPattern3DrAmount = TmpPattern3DrAmount + drOther.Item("amount")
+                Next
             Else
                 TmpPattern3DrAmount = ds.Tables("Pattern4_NET").Rows(0).Item("amount")
             End If
@@ -950,15 +954,15 @@ nextcostcenter:
             TmpTotalDebit = TmpTotalDebit + 1
             TmpTotalAmount = TmpTotalAmount + TmpPattern3DrAmount
 
-            If ds.Tables("Pattern4_Other").Rows.Count <> 0 Then
-                TmpFilename = "D|50|" & Trim(ds.Tables("Pattern4_Other").Rows(0).Item("Account_1") & "") & "||" & Val(ds.Tables("Pattern4_Other").Rows(0).Item("amount") & "") & "|||" & Format(Me.calenPayDate.Value, "ddMMyyyy") & "|" & Me.lblThai.Text & "|||"
+            For Each drOther As DataRow In ds.Tables("Pattern4_Other").Rows
+                TmpFilename = "D|50|" & Trim(drOther.Item("Account_1") & "") & "||" & Val(drOther.Item("amount") & "") & "|||" & Format(Me.calenPayDate.Value, "ddMMyyyy") & "|" & Me.lblThai.Text & "|||"
                 sr.WriteLine(TmpFilename)
 
                 ws.Cell(Tmpheader, 1).SetValue(Of String)("D")
                 ws.Cell(Tmpheader, 2).SetValue(Of String)("50")
-                ws.Cell(Tmpheader, 3).SetValue(Of String)(Trim(ds.Tables("Pattern4_Other").Rows(0).Item("Account_1") & ""))
+                ws.Cell(Tmpheader, 3).SetValue(Of String)(Trim(drOther.Item("Account_1") & ""))
                 ws.Cell(Tmpheader, 4).SetValue(Of String)("")
-                ws.Cell(Tmpheader, 5).SetValue(Of Double)(Val(ds.Tables("Pattern4_Other").Rows(0).Item("amount") & ""))
+                ws.Cell(Tmpheader, 5).SetValue(Of Double)(Val(drOther.Item("amount") & ""))
                 ws.Cell(Tmpheader, 6).SetValue(Of String)("")
                 ws.Cell(Tmpheader, 7).SetValue(Of String)("")
                 ws.Cell(Tmpheader, 8).SetValue(Of String)(Format(Me.calenPayDate.Value, "ddMMyyyy"))
@@ -967,7 +971,7 @@ nextcostcenter:
                 ws.Cell(Tmpheader, 11).SetValue(Of String)("")
                 Tmpheader = Tmpheader + 1
                 TmpTotalCredit = TmpTotalCredit + 1
-            End If
+            Next
 
             TmpFilename = "D|40|220099||" & TmpPattern3DrAmount & "|||" & Format(Me.calenPayDate.Value, "ddMMyyyy") & "|" & Me.lblThai.Text & "|||"
             sr.WriteLine(TmpFilename)
@@ -1018,7 +1022,7 @@ nextcostcenter:
             da.GetDataset(ds, sqlStr, "Export_Pattern4")
 
             If ds.Tables("Export_Pattern4").Rows.Count = 0 Then
-                Continue For
+                GoTo nextpattern4a0
             End If
 
 
@@ -1051,6 +1055,7 @@ nextcostcenter:
                 sr.WriteLine(TmpFilename)
             Next
 
+nextpattern4a0:
             'a0
             sqlStr = "  SELECT  SUM(PRT_Payment.Amount * PR_ConfigIncome.IncomeTypeNum) AS amount , PRM_DetailPaymentSeltalix.Account_1 "
             sqlStr &= " FROM PRT_DataPay "
@@ -1124,7 +1129,9 @@ nextcostcenter:
         ws.Cell(Tmpheader, 5).SetValue(Of Double)(TmpTotalAmount)
         TmpFilename = "E|" & TmpTotalDebit & "|" & TmpTotalCredit & "|" & TmpTotalAmount & "|" & TmpTotalAmount
         sr.WriteLine(TmpFilename)
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
         XtraProgressBar1.Visible = False
 
         ' Export Excel
