@@ -169,7 +169,7 @@ Partial Public Class FrmReportPayroll
                              " FROM   PRT_Payment INNER JOIN      PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto LEFT OUTER JOIN      PRT_AmountFix ON PRT_Payment.IncomeAuto = PRT_AmountFix.IncomeAuto AND PRT_Payment.PersonID = PRT_AmountFix.PersonID LEFT OUTER JOIN  PRM_PayrollReportCodeCom ON PR_ConfigIncome.ReportCodeCom = PRM_PayrollReportCodeCom.ReportCodeCom " & _
                              " WHERE   (PRT_Payment.NoTawi50 = 0 OR  PRT_Payment.NoTawi50 IS NULL) AND (PRT_Payment.PayYear = '" & ccmYear.Value.Year & _
                              "'  and  Prt_payment.PayMonth = '" & Trim(mccMonth.Value).PadLeft(2, "0") & _
-                             "'  and  Prt_payment.PayPeriod <> '11' and  Prt_payment.PayPeriod in ('01','03') )    AND  PR_ConfigIncome.ID_Company = " & ds.Tables("FindP").Rows(0)("companyID") & "And (PRT_Payment.PersonID = ? ) AND (PRT_Payment.Amount <> 0)  group by  PRT_Payment.personid ,ID_company,PayYear,PayMonth ;"
+                             "'  and  Prt_payment.PayPeriod <> '11' and  Prt_payment.PayPeriod in ('01','03') )    AND  PR_ConfigIncome.ID_Company = (SELECT PNT_Person.companyID FROM PNT_Person WHERE PNT_Person.PersonID = PRT_Payment.PersonID) And (PRT_Payment.PersonID = ? ) AND (PRT_Payment.Amount <> 0)  group by  PRT_Payment.personid ,ID_company,PayYear,PayMonth ;"
                 cmd.cmdConnection()
 
                 cExecute = New connExecute("")
@@ -766,7 +766,7 @@ Partial Public Class FrmReportPayroll
                 Next
             Else
                 For Each dr In ds.Tables("company").Rows
-                    sqlStr = " Select Distinct PNT_Person.PersonID,PayYear,PayMonth, PayPeriod "
+                    sqlStr = " Select Distinct PNT_Person.PersonID,PayYear,PayMonth "
                     sqlStr &= " From PRT_DataPay INNER JOIN   PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID LEFT OUTER JOIN  PRT_Payment ON PRT_DataPay.PersonID = PRT_Payment.PersonID LEFT OUTER JOIN     PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN      PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN     PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN      PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN       PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID LEFT OUTER JOIN  PRM_BankName ON PRT_DataPay.BankNameID = PRM_BankName.BankNameID LEFT OUTER JOIN     PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN    PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID  "
 
                     sqlStr &= " Where " & WhereUser & " " & _
@@ -784,7 +784,7 @@ Partial Public Class FrmReportPayroll
 
                     Dim cmd As New connExecute("")
 
-                    cmd.sqlStr = " SELECT      personid,'" & ComName & "' as ComName ,ID_company,PayYear,PayMonth ,PayPeriod, " & _
+                    cmd.sqlStr = " SELECT      personid,'" & ComName & "' as ComName ,ID_company,PayYear,PayMonth , " & _
                                  " sum((case incometax  when '0' then 0  when 1 " & _
                                  " then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount  End ) ) as YTDIncTax," & _
                                  " sum((case PRT_Payment.IncomeAuto when 'E5'  " & _
@@ -885,7 +885,7 @@ Partial Public Class FrmReportPayroll
                                  " FROM    PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto LEFT OUTER JOIN     PRM_PayrollReportCodeCom ON PR_ConfigIncome.ReportCodeCom = PRM_PayrollReportCodeCom.ReportCodeCom " & _
                                  " WHERE   (PRT_Payment.NoTawi50 = 0 OR  PRT_Payment.NoTawi50 IS NULL) AND (PRT_Payment.PayYear = '" & ccmYear.Value.Year & _
                                  "'  and  Prt_payment.PayMonth = '" & Trim(mccMonth.Value).PadLeft(2, "0") & _
-                                 "'  and  Prt_payment.PayPeriod <> '11'  )   AND (PR_ConfigIncome.ID_Company = " & dr("ID_Company") & ") AND " & "(PRT_Payment.PersonID = ? ) AND (PRT_Payment.Amount <> 0)  group by personid ,ID_company,PayYear,PayMonth ,PayPeriod;"
+                                 "'  and  Prt_payment.PayPeriod <> '11'  )   AND (PR_ConfigIncome.ID_Company = " & dr("ID_Company") & ") AND " & "(PRT_Payment.PersonID = ? ) AND (PRT_Payment.Amount <> 0)  group by personid ,ID_company,PayYear,PayMonth ;"
                     cmd.cmdConnection()
 
                     cExecute = New connExecute("")
