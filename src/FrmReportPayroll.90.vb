@@ -80,13 +80,15 @@ Partial Public Class FrmReportPayroll
             cExecute.sqlParameter_Value("@p2", "NV", Trim(CStr(mccMonth.Value)).PadLeft(2, "0"))
             cExecute.sqlParameter_Value("@p3", "NV", Trim(ccmPeriod.Text).PadLeft(2, "0"))
             cExecute.ExecuteNonQuery("")
-            ' The delete commits on its own. If it fails, the message is shown and the inserts
-            ' below still run.
+            ' The delete commits on its own. If it fails, the message is shown and no inserts
+            ' are run.
             cExecute.Commit()
 
         Catch ex As Exception
             Windows.Forms.MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            XtraProgressBar1.Visible = False
+            Exit Sub
         End Try
         Dim cConn As New connExecute("")
         cConn.cmdConnection()
@@ -100,6 +102,7 @@ Partial Public Class FrmReportPayroll
 
         ' All inserts share one transaction and one command, committed after the loop. Parameters
         ' are set again by name before each ExecuteNonQuery.
+        Try
         cExecute.BeginTransaction()
         cExecute.cmdConnection()
         cExecute.Transaction()
@@ -250,6 +253,11 @@ Partial Public Class FrmReportPayroll
         Next
 
         cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+            XtraProgressBar1.Visible = False
+            Throw
+        End Try
 
         XtraProgressBar1.Visible = False
 
