@@ -42,7 +42,7 @@ Partial Public Class FrmReportPayroll
         End Try
 
         da.GetDataset(ds, ModulClass.sqlStr, "Export")
-        PgBar(0) = ds.Tables("CostCenterCode").Rows.Count
+        PgBar(0) = ds.Tables("NameHeadColumnT").Rows.Count
         PgBar(1) = 0
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
@@ -69,6 +69,7 @@ Partial Public Class FrmReportPayroll
             If ds.Tables("Export").Rows.Count = 0 Then
             Else
 
+                CostCenterCodeOld = ""
                 For Each foo In ds.Tables("CostCenterCode").Rows
                     CostCenterCode = foo("Description")
 
