@@ -139,9 +139,9 @@ Partial Public Class FrmReportPayroll
         Catch ex As Exception
 
         End Try
-        ' Any row with Group1 '1' counts here, including the two-level '1','2' row checked further
-        ' down. If only that row exists, the single-level '1' row is not added.
-        sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and  ID_Company=" & CompanyID
+        ' Only a single-level row with Group1 '1' and an empty Group2 counts here. The two-level
+        ' '1','2' row is checked further down.
+        sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and isnull(Group2,'')='' and  ID_Company=" & CompanyID
         da_Table.GetDataset(ds_Table, sqlStr, "ckPRM_GroupReport")
         ' The insert happens only when no matching row exists, so repeated calls do not add
         ' duplicate groups for the same company.
