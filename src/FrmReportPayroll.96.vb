@@ -98,6 +98,7 @@ Partial Public Class FrmReportPayroll
                             Try
                                 cExecute.ExecuteNonQuery("")
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message)
 
                             End Try
 
@@ -253,6 +254,7 @@ Partial Public Class FrmReportPayroll
                             Try
                                 cExecute.ExecuteNonQuery("")
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message)
 
                             End Try
 
