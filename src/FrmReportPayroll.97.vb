@@ -36,7 +36,7 @@ Partial Public Class FrmReportPayroll
         ' them, e.g. "09" < "10".
         SqlStr = SqlStr & " AND ((PRT_TimeSheet.TSYear = '" & ccmYear.Value.Year & "'  and  " & _
                    "PRT_TimeSheet.TSMonth < '" & Trim(mccMonth.Value).PadLeft(2, "0").Replace("'", "''") & "') or " & _
-                   Tmp1 & ") "
+                   Tmp1 & ") ORDER BY PNT_Person.PersonID "
 
         Try
             ' The table may not exist on the first call, so a failure here is ignored.
@@ -101,6 +101,10 @@ Partial Public Class FrmReportPayroll
                 Next
                 TmpOne = row.Item("PersonID")
             End If
+            For i = 0 To 19
+                hh(i) += MM(i) \ 60
+                MM(i) = MM(i) Mod 60
+            Next
             ' Carries hours into days at 8 hours per day and minutes into hours at 60. For
             ' example, dd=2, hh=11, MM=130 gives "3-5:10".
             ALL(0) = dd(0) + (hh(0) \ 8) & "-" & hh(0) Mod 8 + (MM(0) \ 60) & ":" & (MM(0) Mod 60)
@@ -139,9 +143,9 @@ Partial Public Class FrmReportPayroll
                     + MM(12) + MM(13) + MM(14) + MM(15) + MM(16) + MM(17) + MM(18) + MM(19)) Mod 60
 
             ' Whole days from the summed hours are added to the summed days. Whole hours from the
-            ' summed minutes are added to the remaining hours.
+            ' summed minutes are added to the remaining hours, carrying any full day.
             ALL(20) = dd(3) + dd(4) + dd(5) + dd(6) + dd(7) + dd(8) + dd(9) + dd(10) + dd(11) + dd(12) + dd(13) + dd(14) + dd(15) + dd(16) + dd(17) + dd(18) + _
-                        dd(19) + OneD & "-" & OneH + ii & ":" & OneM
+                        dd(19) + OneD + (OneH + ii) \ 8 & "-" & (OneH + ii) Mod 8 & ":" & OneM
             Try
                 ' Runs after every row, not once per person. Each row overwrites the person's
                 ' totals, so the last row of a run leaves the complete figures. Only an existing
