@@ -102,6 +102,11 @@ Partial Public Class FrmReportPayroll1
             ' Nothing, which concatenates as an empty string.
             WhMZero = " and PRT_Payment.Personid in ( select Personid From Prt_payment where IncomeAuto = 'A0' and Amount = 0 " & WhMonth & " ) "
         End If
+        If rdoTorE.Checked Then
+            Tp = "T"
+        Else
+            Tp = "E"
+        End If
 
         If Tp = "E" Then
             ' DISTINCT collapses the one-row-per-payment join with PRT_Payment down to one row per
@@ -227,7 +232,11 @@ Partial Public Class FrmReportPayroll1
         For Each DR In dsPersonCode.Tables("PersonCode").Rows
             W += 1
             oRange.Cells(W, 1).value = DR.Item("PersonCode")
-            oRange.Cells(W, 2).value = DR.Item("FnameT") & " " & DR.Item("LnameT")
+            If Tp = "E" Then
+                oRange.Cells(W, 2).value = DR.Item("FnameE") & " " & DR.Item("LnameE")
+            Else
+                oRange.Cells(W, 2).value = DR.Item("FnameT") & " " & DR.Item("LnameT")
+            End If
             For i = 1 To 19
                 A += 1
                 c += 1
