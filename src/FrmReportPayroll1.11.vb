@@ -29,6 +29,7 @@ Partial Public Class FrmReportPayroll1
         Dim Sum_Amount As Double
         Dim sWhere, sWhere1, sMCode, sAmt As String
         Dim GO As String
+        Try
         GroupOrderby(1) = _getGroupOrderby(CType(mcc_GroupReport.DropDownList, GridEX).GetValue("Group1"))
         GroupOrderby(2) = _getGroupOrderby(CType(mcc_GroupReport.DropDownList, GridEX).GetValue("Group2"))
         GroupOrderby(3) = _getGroupOrderby(CType(mcc_GroupReport.DropDownList, GridEX).GetValue("Group3"))
@@ -185,9 +186,9 @@ Partial Public Class FrmReportPayroll1
 
                     ' & "" turns a DBNull total into an empty string, and Val("") gives 0.
                     Sum_Amount = Val(dv_Excel.Item(0).Row("SumAmount") & "")
-                    ' Only positive totals are written. Zero or negative totals leave the cell
+                    ' Only nonzero totals are written. Zero totals leave the cell
                     ' blank.
-                    If Sum_Amount > 0 Then
+                    If Sum_Amount <> 0 Then
                         rng.Cells(All_Column, r).Value = Sum_Amount
                     End If
                 End If
@@ -199,6 +200,11 @@ Partial Public Class FrmReportPayroll1
         XtraProgressBar1.Visible = False
         ' The workbook is left open and unsaved for the user.
         ObjApp.Visible = True
+        Catch exOuter As Exception
+            ObjApp.DisplayAlerts = False
+            ObjApp.Quit()
+            Throw
+        End Try
 
     End Sub
 
