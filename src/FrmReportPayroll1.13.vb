@@ -109,7 +109,7 @@ Partial Public Class FrmReportPayroll1
             rpt.RecordSelectionFormula = MM
             ' A fresh temp name for each person, so exported PDFs never overwrite each other while
             ' attached.
-            P = System.IO.Path.ChangeExtension(System.IO.Path.GetTempFileName, "pdf")
+            P = System.IO.Path.Combine(System.IO.Path.GetTempPath, System.Guid.NewGuid().ToString() & ".pdf")
             rpt.ExportToDisk(ExportFormatType.PortableDocFormat, P)
 
             Dim sBuilder As New System.Text.StringBuilder()
@@ -129,8 +129,7 @@ Partial Public Class FrmReportPayroll1
 
             ' Instantiate the MailMessage.
             Try
-                Dim mMailMessage As New MailMessage()
-                Dim smtpClient As New System.Net.Mail.SmtpClient()
+                Using mMailMessage As New MailMessage(), smtpClient As New System.Net.Mail.SmtpClient()
                 ' Set the recepient address of the mail message
                 mMailMessage.BodyEncoding = System.Text.Encoding.GetEncoding(874)
                 mMailMessage.IsBodyHtml = False
@@ -149,6 +148,7 @@ Partial Public Class FrmReportPayroll1
                 smtpClient.Credentials = New System.Net.NetworkCredential(Login_Mail, PassWord_mail)
                 smtpClient.Port = port_mail
                 smtpClient.Send(mMailMessage)
+                End Using
 
             Catch ex As Exception
                 ' The message text decides the case. A timeout is taken as a mail settings problem
@@ -158,6 +158,7 @@ Partial Public Class FrmReportPayroll1
                     ' When Lang is "E", the English message shows first and then the Thai one.
                     If Lang = "E" Then MessageBox.Show("You check setting email please")
                     MessageBox.Show("กรุณาตรวจสอบที่การตั้งค่าเมลอีกครั้ง")
+                    If e IsNot Nothing Then e.Cancel = True
                     Exit Function
                 End If
                 If Lang = "E" Then MessageBox.Show("Your email " & Personcode & " has not successfully sent! You check email again please")
