@@ -125,6 +125,7 @@ Partial Public Class FrmReportPayroll1
 
         Dim dvResult As DataView = New DataView(dsresult.Tables("Excel"))
         If dvResult.Count <= 0 Then
+            xlapp.Quit()
             MsgBox("ไม่มีข้อมูล", MsgBoxStyle.OkOnly, "") : Exit Sub
         End If
 
@@ -134,7 +135,7 @@ Partial Public Class FrmReportPayroll1
 
         Sheet = dsDay.Tables("PersonCode").Rows.Count
 
-        If Sheet = 0 Then MsgBox("ไม่มีข้อมูลส่งออก") : Exit Sub
+        If Sheet = 0 Then xlBook.Close(False) : xlapp.Quit() : MsgBox("ไม่มีข้อมูลส่งออก") : Exit Sub
 
         ' Cells are indexed from A1, so Cells(row, col) maps directly to sheet rows and columns.
         xlRange = xlSheet.Range("A1", "AZ" & CType(Sheet, String))
