@@ -246,10 +246,10 @@ Partial Public Class FrmReportPayroll1
         Else
             If dr("Select2") & "" = "" Then
                 Ckcol = " = " & S_W(dr("col"), 2) & LiteralText(dr("Begin"), S_W(dr("col"), 2)) & S_W(dr("col"), 2)
-                CkGroup = dr("Begin")
+                CkGroup = dr("Begin") & ""
             Else
                 Ckcol = dr("Select2") & " " & S_W(dr("col"), 2) & LiteralText(dr("Begin"), S_W(dr("col"), 2)) & S_W(dr("col"), 2)
-                CkGroup = dr("Begin")
+                CkGroup = dr("Begin") & ""
             End If
         End If
     End Function
