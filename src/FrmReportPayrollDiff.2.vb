@@ -190,11 +190,11 @@ Partial Public Class FrmReportPayrollDiff
 
     Function Ckcol(ByVal dr As DataRow) As String
         If (dr("Begin") & "") <> "" And (dr("End") & "") <> "" Then
-            Return " Between " & S_W(dr("col"), 2) & dr("Begin") & S_W(dr("col"), 2) & " And  " & S_W(dr("col"), 2) & dr("End") & S_W(dr("col"), 2)
+            Return " Between " & S_W(dr("col"), 2) & Replace(dr("Begin") & "", "'", "''") & S_W(dr("col"), 2) & " And  " & S_W(dr("col"), 2) & Replace(dr("End") & "", "'", "''") & S_W(dr("col"), 2)
         ElseIf (dr("Select2") & "") = "" Then
-            Return " = " & S_W(dr("col"), 2) & dr("Begin") & S_W(dr("col"), 2)
+            Return " = " & S_W(dr("col"), 2) & Replace(dr("Begin") & "", "'", "''") & S_W(dr("col"), 2)
         Else
-            Return dr("Select2") & " " & S_W(dr("col"), 2) & dr("Begin") & S_W(dr("col"), 2)
+            Return dr("Select2") & " " & S_W(dr("col"), 2) & Replace(dr("Begin") & "", "'", "''") & S_W(dr("col"), 2)
         End If
 
 
@@ -364,7 +364,7 @@ Partial Public Class FrmReportPayrollDiff
                       "  PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN  " & _
                       "  PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " & _
                       "Where  " & WhereUser & WhereCompany & WhereChkDelete1 & " and PR_ConfigIncome.ID_Company = " & CompanyID & "    " & _
-                      TmpWh & TmpQueForYmp & GroupOrderby(1)
+                      TmpWh & TmpQueForYmp & sqlCkZero & GroupOrderby(1)
 
         End Select
 
