@@ -36,11 +36,12 @@ Partial Public Class FrmReportPayrollDiff
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
         Catch ex As Exception
             ' Errors are shown to the user and not rethrown, so the caller cannot tell the
             ' statement failed.
             MsgBox(ex.Message)
+        Finally
+            cExecute.close()
         End Try
     End Sub
 
