@@ -111,7 +111,7 @@ Partial Public Class FrmReportPayroll
 				.sqlParameter_Value("@p2", "NM", drw("PersonID"))
 			End With
 			If cExecuteYTD.ExecuteScalar <> "" Then
-				dtb = cExecuteYTD.ExecuteReader(CommandBehavior.SingleRow)
+				dtb = cExecuteYTD.ExecuteReader(CommandBehavior.Default)
 				Try
 					If dtb.Read Then
 						cExecute.sqlParameter_Value("@p1", "NM", Val(dtb("PersonID") & ""))
@@ -162,6 +162,19 @@ Partial Public Class FrmReportPayroll
 						cExecute.sqlParameter_Value("@p46", "I", Val(dtb("OT6H") & ""))
 						cExecute.sqlParameter_Value("@p47", "I", Val(dtb("OT6M") & ""))
 						cExecute.sqlParameter_Value("@p48", "DO", Val(dtb("OT6B") & ""))
+						Dim YTDCol() As String = {"SumYTDInc", "SumYTDTax", "SumYTDSSF", "SumYTDPF", "SumYTDPFCom", "SumYTDSSFCom", "SumYTDA1", "SumYTDTaxCom"}
+						Dim YTD(7) As Double
+						For r As Integer = 0 To 7
+							YTD(r) = Val(dtb(YTDCol(r)) & "")
+						Next
+						While dtb.Read
+							For r As Integer = 0 To 7
+								YTD(r) += Val(dtb(YTDCol(r)) & "")
+							Next
+						End While
+						For r As Integer = 0 To 7
+							cExecute.sqlParameter_Value("@p" & (r + 3), "DO", YTD(r))
+						Next
 						Try
 							cExecute.ExecuteNonQuery("")
 						Catch ex
