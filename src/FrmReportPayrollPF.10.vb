@@ -20,6 +20,7 @@ Partial Public Class FrmReportPayrollPF
         Dim oBook As Microsoft.Office.Interop.Excel.Workbook
         Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
         oExcel = New Microsoft.Office.Interop.Excel.Application
+        Try
 
         Dim X1 As Integer
         Dim _Count(2) As Long
@@ -151,6 +152,8 @@ Partial Public Class FrmReportPayrollPF
         ' If X1 = 0, ไม่มีข้อมูลข้าม
         If X1 = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            oBook.Close(False)
+            oExcel.Quit()
 
         Else
 
@@ -301,9 +304,9 @@ Partial Public Class FrmReportPayrollPF
 
                     dblAmount = 0
 
-                    ' A cell is written only when the sum is above zero. A null sum becomes "" and
-                    ' Val gives 0, so zero, null and negative sums leave the cell blank.
-                    If Val(r1("SumAmount") & "") > 0 Then
+                    ' A cell is written only when the sum is not zero. A null sum becomes "" and
+                    ' Val gives 0, so zero and null sums leave the cell blank.
+                    If Val(r1("SumAmount") & "") <> 0 Then
                         dblAmount = Val(r1("SumAmount") & "")
                         c.Cells(intRow, intCol).value = dblAmount
 
@@ -319,6 +322,11 @@ Partial Public Class FrmReportPayrollPF
             oExcel.Visible = True
 
         End If
+        Catch exExport As Exception
+            If oBook IsNot Nothing Then oBook.Close(False)
+            oExcel.Quit()
+            Throw
+        End Try
 
     End Sub
 
