@@ -182,14 +182,16 @@ Partial Public Class FrmReportPayrollPF
 
     Public Function Ckcol(ByVal dr As DataRow) As String
         Dim TmpWhere As String
+        Dim TmpVal As Object = dr("Begin")
+        If TmpVal & "" = "" Then TmpVal = dr("End")
         If dr("Begin") & "" <> "" And dr("End") & "" <> "" Then
             TmpWhere = " Between " & SqlLiteral(S_W(dr("col"), 2), dr("Begin")) & " And  " & SqlLiteral(S_W(dr("col"), 2), dr("End"))
         ElseIf dr("Select2") & "" = "" Then
-            TmpWhere = " = " & SqlLiteral(S_W(dr("col"), 2), dr("Begin"))
-            CkGroup = dr("Begin")
+            TmpWhere = " = " & SqlLiteral(S_W(dr("col"), 2), TmpVal)
+            CkGroup = TmpVal & ""
         Else
-            TmpWhere = dr("Select2") & " " & SqlLiteral(S_W(dr("col"), 2), dr("Begin"))
-            CkGroup = dr("Begin")
+            TmpWhere = dr("Select2") & " " & SqlLiteral(S_W(dr("col"), 2), TmpVal)
+            CkGroup = TmpVal & ""
         End If
         Return TmpWhere
     End Function
