@@ -280,7 +280,7 @@ Partial Public Class FrmReportPayrollPF
             Case Report_Name.รายงานสิทธิการเปลี่ยนแปลงอัตราสะสมกองทุนสำรองเลี้ยงชีพ
                 TmpAge = " and (datediff(dd,PNT_Person.Birthdate,getdate())/365 >= " & Val(txtAge.Text) & " ) "
                 If Not dtpOut1.Text = "" And Not dtpOut2.Text = "" And ChkOut.Checked = True Then
-                    TmpSearchMonth = "and PRT_Payment.Personid In ( select PersonID From PNT_Resign where  ResignDate >= '" & Module1.ConvertDate(CDate(dtpOut1.Text)) & "'  and ResignDate <= '" & Module1.ConvertDate(CDate(dtpOut2.Text)) & "')  "
+                    TmpSearchMonth = "and PNT_Person.Personid In ( select PersonID From PNT_Resign where  ResignDate >= '" & Module1.ConvertDate(CDate(dtpOut1.Text)) & "'  and ResignDate <= '" & Module1.ConvertDate(CDate(dtpOut2.Text)) & "')  "
                 Else
                     TmpSearchMonth = ""
                 End If
@@ -300,7 +300,7 @@ Partial Public Class FrmReportPayrollPF
                      " PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID  " & _
                      " Where   " & WhereUser & WhereCompany & TmpAge & WherePersonStatus1 & _
                      "  and PRT_DataPay.chkpf = 1   " & _
-                                          TmpWh & GroupOrderby(1)
+                                          TmpWh & TmpSearchMonth & GroupOrderby(1)
             Case Report_Name.รายงานนำจ่ายค่าคอมมิชชั่น, Report_Name.รายงานเงินจ่ายล่วงหน้า
                 sQuery = " FROM         PRT_DataPay INNER JOIN " & _
                          " PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN " & _
