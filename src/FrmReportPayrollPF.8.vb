@@ -104,6 +104,8 @@ Partial Public Class FrmReportPayrollPF
         PersonCount = DsPerson.Tables("PersonCode").Rows.Count
         If PersonCount = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlWorkBook.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
         xlRange = xlWorkSheet.Range("A1", "AZ" & PersonCount)
@@ -220,7 +222,7 @@ Partial Public Class FrmReportPayrollPF
             For Each objInstance In dsExcel.Tables("Excel").Rows
                 c = c + 1
                 Dim Sum As Double = 0
-                If Val(objInstance("SumAmount") & "") > 0 Then
+                If Val(objInstance("SumAmount") & "") <> 0 Then
                     Sum = Val(objInstance("SumAmount") & "")
                     xlRange.Cells(r, c).Value = Sum
                 End If
@@ -249,7 +251,7 @@ Partial Public Class FrmReportPayrollPF
                      "                      SUM(OT5H) AS OT5H, SUM(OT5M) AS OT5M, SUM(OT5B) AS OT5B, SUM(OT6H) AS OT6H, SUM(OT6M) AS OT6M, SUM(OT6B) AS OT6B, " & _
                      "                      SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M, " & _
                      "                      (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, (SUM(OT1H) * 60) + (SUM(OT1M)) AS OT1, (SUM(OT2H) * 60) + (SUM(OT2M)) AS OT2, " & _
-                     "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID, TSYear,             TSMonth , TSPeriod    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & objInstance2("PersonID") & " " & Wherestdate & "  GROUP BY PersonID, TSYear, TSMonth, TSPeriod "
+                     "                      (SUM(OT3H) * 60) + (SUM(OT3M)) AS OT3, (SUM(OT4H) * 60) + (SUM(OT4M)) AS OT4, (SUM(OT5H) * 60) + (SUM(OT5M)) AS OT5, PersonID    FROM  PRT_TimeSheet  Where PRT_TimeSheet.PersonID =  " & objInstance2("PersonID") & " " & Wherestdate & "  GROUP BY PersonID "
 
             Try
                 dsTimesheet.Tables("TS").Clear()
