@@ -171,6 +171,8 @@ Partial Public Class FrmReportPayrollPF
         ' With no employees, nothing is written to the sheet.
         If a = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlbook.Close(False)
+            xlapp.Quit()
             Exit Sub
         End If
         Dim xlrange As Excel.Range
