@@ -19,8 +19,8 @@ Partial Public Class FrmReportPayrollPerInout
     ''' <summary>
     ''' Loads the layout row for the report chosen in MccConfigReport, picks the slip template from
     ''' PaperSize and NColumn, and writes the 80 caption formulas into rpt. An exception from
-    ''' template choice onward ends at the empty Catch, so the method returns without any sign to
-    ''' the caller.
+    ''' template choice onward is thrown on to the caller, so a failed setup is not left
+    ''' unnoticed.
     ''' </summary>
     Private Sub GetCol1_0_Mail()
         ' Clears the rows of every table in the dataset, so no row from an earlier report can be
@@ -194,6 +194,7 @@ Partial Public Class FrmReportPayrollPerInout
 
 
         Catch ex As Exception
+            Throw
         End Try
 
     End Sub
