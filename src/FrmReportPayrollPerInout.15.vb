@@ -42,6 +42,7 @@ Partial Public Class FrmReportPayrollPerInout
     End Sub
     Private Sub btnSendMail_Click(sender As System.Object, e As System.EventArgs)
         Dim _Wage As Integer
+        If BackgroundWorker1.IsBusy Then Return
 
         If MessageBox.Show("ต้องการส่งเมลตามเงื่อนไขนี้ใช่หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = System.Windows.Forms.DialogResult.No Then Return
         ProgressBar1.Visible = True
@@ -301,7 +302,9 @@ Partial Public Class FrmReportPayrollPerInout
                                           "    and  {prt_payment.amount} <>  0 and {PRT_Payment.Payyear}  = '" & TYY & "' "
             rpt.Refresh()
 
-            P = System.IO.Path.ChangeExtension(System.IO.Path.GetTempFileName(), "pdf")
+            Dim TmpName As String = System.IO.Path.GetTempFileName()
+            P = System.IO.Path.ChangeExtension(TmpName, "pdf")
+            Try : File.Delete(TmpName) : Catch ex As Exception : End Try
             rpt.ExportToDisk(ExportFormatType.PortableDocFormat, P)
             'Setup the message
             Dim sb As New System.Text.StringBuilder
@@ -316,8 +319,8 @@ Partial Public Class FrmReportPayrollPerInout
             sb.Append(Trim("44"))
             sb.Append(vbCrLf)
             '2. ส่งเมล
+            Dim mMailMessage As New System.Net.Mail.MailMessage
             Try
-                Dim mMailMessage As New System.Net.Mail.MailMessage
                 Dim SmtpMail As New System.Net.Mail.SmtpClient
                 mMailMessage.BodyEncoding = System.Text.Encoding.GetEncoding(874)
                 mMailMessage.IsBodyHtml = False
@@ -347,6 +350,8 @@ Partial Public Class FrmReportPayrollPerInout
                 Else : WB = "( การส่งผิดพลาด !! )"
                 End If
                 i = i - 1
+            Finally
+                mMailMessage.Dispose()
             End Try
             If File1 = "" Then
                 File1 = P + ""
@@ -355,7 +360,7 @@ Partial Public Class FrmReportPayrollPerInout
             file_path = Split(File1, ",")
             rpt.Refresh()
 
-            AddLabel("รายการที่ส่งทั้งหมด   " & i & " คน")
+            AddLabel("รายการที่ส่งทั้งหมด   " & i & " คน " & WB)
             i = i + 1
             If BackgroundWorker1.CancellationPending Then
                 Threading.Thread.Sleep(500)
