@@ -53,9 +53,8 @@ Partial Public Class FrmReportPayrollPerInout
         End Try
 
         da.GetDataset(ds, ModulClass.sqlStr, "Period")
-        ' Expects at least one matching row; with none, Rows(0) throws. A null pay date leaves the
-        ' previous date shown.
-        If Not IsDBNull(ds.Tables("Period").Rows(0).Item("SetPeriodDatePay")) Then
+        ' With no matching row, or with a null pay date, the previous date stays shown.
+        If ds.Tables("Period").Rows.Count > 0 AndAlso Not IsDBNull(ds.Tables("Period").Rows(0).Item("SetPeriodDatePay")) Then
             calenPayDate.Value = ds.Tables("Period").Rows(0).Item("SetPeriodDatePay")
         End If
 
@@ -64,7 +63,7 @@ Partial Public Class FrmReportPayrollPerInout
     Private Sub ccmPeriod_SelectedValueChanged(sender As Object, e As EventArgs) Handles ccmPeriod.SelectedValueChanged
         ' Option Compare Text makes this check case-insensitive.
         If ChkCust = "quavibex" Then
-            If ccbYear.Text <> "" And mccMonth.Text <> "" And ccmPeriod.Text <> "" Then
+            If ccmYear.Text <> "" And mccMonth.Text <> "" And ccmPeriod.Text <> "" Then
                 Get_Period()
             End If
             ' A chosen period disables the second month, and a chosen second month disables the
