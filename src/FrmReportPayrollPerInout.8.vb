@@ -30,6 +30,7 @@ Partial Public Class FrmReportPayrollPerInout
         ' Encoding.Default writes in the system ANSI code page. An existing file with this name is
         ' overwritten.
         Dim mysw As New StreamWriter(myOutPut, False, System.Text.Encoding.Default) ' True to append data to the file; false to overwrite the file
+        Try
         Dim strLine As String
 
 
@@ -174,7 +175,9 @@ Partial Public Class FrmReportPayrollPerInout
 
 
         End If
-        mysw.Close()
+        Finally
+            mysw.Close()
+        End Try
         XtraProgressBar1.Visible = False
     End Sub
 End Class
