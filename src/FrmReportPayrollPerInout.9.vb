@@ -55,7 +55,7 @@ Partial Public Class FrmReportPayrollPerInout
         ds2 = New DataSet
         da2 = New Mydata(ModulClass.adoConn)
 
-        Dim oExcel As New Excel.ApplicationClass
+        Dim oExcel As Excel.ApplicationClass
         Dim oBook As Excel.Workbook
         Dim oSheet As Excel.Worksheet
         Dim oRng As Excel.Range
@@ -201,6 +201,7 @@ Partial Public Class FrmReportPayrollPerInout
 
             da2.GetDataset(ds2, sqlStr, "IncomeConfig")
 
+            oExcel = New Excel.ApplicationClass
             oBook = oExcel.Workbooks.Add
             oSheet = oBook.Worksheets("sheet1")
 
@@ -211,6 +212,8 @@ Partial Public Class FrmReportPayrollPerInout
             If NCount = 0 Then
 
                 MsgBox("ไม่มีข้อมูลส่งออก")
+                oBook.Close(False)
+                oExcel.Quit()
 
             Else
 
@@ -218,7 +221,7 @@ Partial Public Class FrmReportPayrollPerInout
 
                 ' j is the current sheet row. Row 1 holds the headings.
                 j = 1
-                If fName = "E" Then
+                If fName = "E" Or _TorE = "E" Then
                     oRng.Cells(1, 1).value = "Employee Code"
                     oRng.Cells(1, 2).value = "Name-SurName"
                 Else
@@ -240,7 +243,7 @@ Partial Public Class FrmReportPayrollPerInout
                     k = k + 1
 
                     ' The heading language follows rdoTorE. The code and name headings above
-                    ' follow fName instead.
+                    ' follow fName and _TorE instead.
                     If rdoTorE.Checked Then
                         oRng.Cells(j, k).value = drConfigReportPR("Column" & t & g & "NameT")
                     Else
@@ -279,7 +282,11 @@ Partial Public Class FrmReportPayrollPerInout
                     ' layout, every person takes two rows.
                     j = j + 1
                     oRng.Cells(j, 1).value = dr("PersonCode")
-                    oRng.Cells(j, 2).value = dr("FnameT") & " " & dr("LnameT")
+                    If fName = "E" Or _TorE = "E" Then
+                        oRng.Cells(j, 2).value = dr("FnameE") & " " & dr("LnameE")
+                    Else
+                        oRng.Cells(j, 2).value = dr("FnameT") & " " & dr("LnameT")
+                    End If
 
                     For nCol = 1 To 19
 
