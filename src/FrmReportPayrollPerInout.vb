@@ -202,14 +202,16 @@ Partial Public Class FrmReportPayrollPerInout
     Public Function Ckcol(ByVal dr As DataRow) As String
         Dim ck As String
         If ((dr("Begin") & "") <> "" And (dr("End") & "") <> "") Then
-            ck = " Between " & S_W(dr("col"), 2) & dr("Begin") & S_W(dr("col"), 2) & " And  " & S_W(dr("col"), 2) & dr("End") & S_W(dr("col"), 2)
+            ck = " Between " & S_W(dr("col"), 2) & (dr("Begin") & "").Replace("'", "''") & S_W(dr("col"), 2) & " And  " & S_W(dr("col"), 2) & (dr("End") & "").Replace("'", "''") & S_W(dr("col"), 2)
         Else
+            Dim v As String = dr("Begin") & ""
+            If v = "" Then v = dr("End") & ""
             If (dr("Select2") & "") = "" Then
-                ck = " = " + S_W(dr("col"), 2) & dr("Begin") & S_W(dr("col"), 2)
-                CkGroup = dr("Begin")
+                ck = " = " + S_W(dr("col"), 2) & v.Replace("'", "''") & S_W(dr("col"), 2)
+                CkGroup = v
             Else
-                ck = dr("Select2") & " " & S_W(dr("col"), 2) & dr("Begin") & S_W(dr("col"), 2)
-                CkGroup = dr("Begin")
+                ck = dr("Select2") & " " & S_W(dr("col"), 2) & v.Replace("'", "''") & S_W(dr("col"), 2)
+                CkGroup = v
             End If
         End If
         Return ck
