@@ -193,7 +193,7 @@ Partial Public Class FrmReportPayroll
                 Else
 
 
-                    ' nLine numbers the rows of the current document and is set back to 0 after an
+                    ' nLine numbers the rows of the current document and restarts at 1 with each
                     ' extra special-income document.
                     For Each dc As DataRow In ds.Tables("Export").Rows
                         nLine += 1
@@ -365,8 +365,8 @@ Partial Public Class FrmReportPayroll
                                 intNum += 1
                                 sheet1.Cell(iRow, 1).SetValue(intNum)
 
-                                nLine = 0
-                                sheet1.Cell(iRow, 2).SetValue(nLine + 1)
+                                nLine = 1
+                                sheet1.Cell(iRow, 2).SetValue(nLine)
 
                                 ' The 'A22' setting supplies both lines of the extra document. Its
                                 ' codes are split on "-": the part before the dash goes on the
@@ -425,8 +425,9 @@ Partial Public Class FrmReportPayroll
 
                                 cExecute.sqlParameter_Value("@p4", "NM", intNum)
                                 sheet1.Cell(iRow, 1).SetValue(intNum)
-                                cExecute.sqlParameter_Value("@p5", "NM", nLine + 1)
-                                sheet1.Cell(iRow, 2).SetValue(nLine + 1)
+                                nLine += 1
+                                cExecute.sqlParameter_Value("@p5", "NM", nLine)
+                                sheet1.Cell(iRow, 2).SetValue(nLine)
                                 If str_R = "True" Then
                                     Try
                                         RemarkR = RemarkSte2(1)
