@@ -160,6 +160,7 @@ Partial Public Class FrmReportPayrollnew
         dafi = New DataView(dsEx.Tables("Excel"))
         If dafi.Count <= 0 Then
             MsgBox("ไม่มีข้อมูล", MsgBoxStyle.OkOnly, "")
+            xlApp.Quit()
             Exit Sub
         End If
 
@@ -170,6 +171,8 @@ Partial Public Class FrmReportPayrollnew
 
         If Amount = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlDoc.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
 
