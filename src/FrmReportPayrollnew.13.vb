@@ -75,6 +75,7 @@ Partial Public Class FrmReportPayrollnew
 
         If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
             MsgBox("ตั้งค่ารายงานก่อน", 0)
+            xlApp.Quit()
             Exit Sub
         End If
         drConfigReportPR = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
@@ -201,6 +202,8 @@ Partial Public Class FrmReportPayrollnew
         NPerson = dsPhP.Tables("PersonCode").Rows.Count
         If NPerson = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก", 0)
+            xlWbk.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
         xlRg = xlWsh.Range("A1", "AZ" & CType(NPerson, String))
