@@ -182,6 +182,8 @@ Partial Public Class FrmReportPayrollnew
         ' Shows a message and leaves the sub when no person matches.
         If rowCount = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xBook.Close(False)
+            App.Quit()
             Exit Sub
         End If
 
