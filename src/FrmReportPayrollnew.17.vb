@@ -208,7 +208,7 @@ Partial Public Class FrmReportPayrollnew
             rpt.DataDefinition.FormulaFields("FCol220E").Text = """" & GetFCol1(drConfigReportPR("Column220fieldE") & "") & """"
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
