@@ -106,8 +106,8 @@ Partial Public Class FrmReportPayrollnew
 
                 Try
                     ' Create the Mail Message, Client, and Attachment.
-                    Dim MailMsg As New MailMessage
-                    Dim MailClient As New SmtpClient
+                    Using MailMsg As New MailMessage
+                    Using MailClient As New SmtpClient
                     With MailMsg
                         .BodyEncoding = System.Text.Encoding.GetEncoding(874)
                         .IsBodyHtml = False
@@ -130,6 +130,8 @@ Partial Public Class FrmReportPayrollnew
                         .Port = CInt(port_mail)
                     End With
                     MailClient.Send(MailMsg)
+                    End Using
+                    End Using
                 Catch ex As Exception
                     ' A timeout is detected by its message text, compared case-insensitively under
                     ' Option Compare Text. It ends the whole run, so the remaining employees are
@@ -227,6 +229,17 @@ Partial Public Class FrmReportPayrollnew
     End Function
 
 
+
+    Private Sub FrmReportPayrollnew_DeleteTempFiles(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If file_path Is Nothing Then Exit Sub
+        For Each pathItem As String In file_path
+            Try
+                System.IO.File.Delete(pathItem)
+                System.IO.File.Delete(System.IO.Path.ChangeExtension(pathItem, "tmp"))
+            Catch ex As Exception
+            End Try
+        Next
+    End Sub
 
     Private Sub chkEval_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkEval.CheckedChanged
         If chkEval.Checked = True Then
