@@ -30,6 +30,7 @@ Partial Public Class FrmReportPayrollnew
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
+            Exit Sub
         End Try
 
 
@@ -104,7 +105,7 @@ Partial Public Class FrmReportPayrollnew
                             Try
                                 cExecute.ExecuteNonQuery()
                             Catch ex As Exception
-
+                                MessageBox.Show(ex.Message)
                             End Try
                         End If
                     End Using
