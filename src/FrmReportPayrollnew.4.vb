@@ -13,9 +13,9 @@ Partial Public Class FrmReportPayrollnew
     ''' </summary>
     Private Sub GetCol1_0()
         dsConfigReportPR.Clear()
-        ' ReportID is appended without quotes, so an empty selection leaves the WHERE clause with
-        ' no value and the SQL is invalid.
-        ModulClass.sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & MccConfigReport.Value & "  "
+        ' ReportID is appended as a number, so an empty selection (Val gives 0) simply finds no
+        ' saved layout.
+        ModulClass.sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & Val(MccConfigReport.Value & "") & "  "
         Try
             ' On the first call the named table may not exist yet, so Tables() returns Nothing and
             ' Clear throws; the empty Catch lets that pass.
