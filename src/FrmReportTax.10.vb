@@ -92,10 +92,12 @@ Partial Public Class FrmReportTax
         & "Where  PRT_Datapay.ChkTax = 1   and (TaxEmp3  = 0 or TaxEmp3 is null ) and  " _
         & WhereUser & WhereCompany & Wh & [cStr] & " ) "
 
-        If cmbOrd.Text <> "" Then
+        ' With no order chosen (index -1) the person-code order is used: Ord, which the branch
+        ' below reads, is set nowhere in this source, so that branch would build no income query.
+        If cmbOrd.Text <> "" Or Ord = 0 Then
 
             Select Case cmbOrd.SelectedIndex
-                Case 0
+                Case 0, -1
                     groupGroup = " Group by  PNT_Person.PersonCode  , PR_ConfigIncome.ReportCode1 , PNT_Person.PersonID  "
                     addSql = " sum(Amount * IncomeTypeNum) as AmountA ,PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1 , PNT_Person.PersonID "
                     SQLTmpOrderCompare = " Order by PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1 , PNT_Person.PersonID  "
@@ -328,7 +330,7 @@ Partial Public Class FrmReportTax
         IDAllwType(0) = 0
         IDAllwType(1) = 0
         IDAllwType(2) = 0
-        IDAllwType(0) = incomeTDataSet.Tables("PaymentTaxA").Rows.Count
+        IDAllwType(0) = PersonCodeTaxDataSet.Tables("PersonCodeTax").Rows.Count
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         For Each dataRepPrint In PersonCodeTaxDataSet.Tables("PersonCodeTax").Rows
@@ -431,7 +433,8 @@ Partial Public Class FrmReportTax
                         cExecute.Commit()
                     Catch
                         cExecute.Rollback()
-                        Exit Sub
+                        XtraProgressBar1.Visible = False
+                        Throw
                     End Try
                 End If
             Else
@@ -461,7 +464,8 @@ Partial Public Class FrmReportTax
                         cExecute.Commit()
                     Catch
                         cExecute.Rollback()
-                        Exit Sub
+                        XtraProgressBar1.Visible = False
+                        Throw
                     End Try
                 End If
             End If
