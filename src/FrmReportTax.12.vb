@@ -645,11 +645,11 @@ Partial Public Class FrmReportTax
             If Val(PayANC) > 0.0 Or Val(PayConfined) > 0.0 Then
                 If Val(PayANC) + Val(PayConfined) > 60000.0 Then
                     If PayConfined > 60000.0 Then
-                        PayConfined = Val(PayConfined)
+                        PayConfined = 60000.0
                         PayANC = 0.0
                     ElseIf PayANC > 60000.0 Then
                         PayConfined = 0.0
-                        PayANC = Val(PayANC)
+                        PayANC = 60000.0
                     Else
                         PayConfined = Val(PayConfined)
                         PayANC = 60000.0 - Val(PayConfined)
