@@ -116,6 +116,11 @@ Partial Public Class FrmReportTax
             End Select
 
         Else
+            TGroup = " Group by  PNT_Person.PersonCode , IDAllwSect , Pnt_Person.PersonID "
+            TAllw = " sum(Amount) as AmountA ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  "
+            Tcmb = " IDAllwSect,PNT_Person.PersonCode ,  PNT_Person.PersonID  "
+            TOrder = " Order by IDAllwSect , PNT_Person.PersonCode , Pnt_Person.PersonID "
+            TTable = "  "
             Select Case Ord
                 Case 1
                     sqlStr = " SELECT sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code , PNM_Cmb2.Cmb2Code," & _
@@ -344,7 +349,7 @@ Partial Public Class FrmReportTax
             dIDSalForUse(0) = 0
             dIDSalForUse(1) = 0
             dIDSalForUse(2) = 0
-            dIDSalForUse(0) = DtRpAllwA.Tables("PaymentTaxA").Rows.Count
+            dIDSalForUse(0) = SalaryA.Tables("P").Rows.Count
             XtraProgressBar1.Visible = True
             XtraProgressBar1.BarValue = 0
             For Each DtRecd01 As DataRow In SalaryA.Tables("P").Rows
@@ -513,7 +518,7 @@ Partial Public Class FrmReportTax
 
                 cExecute = New connExecute("")
                 cExecute.BeginTransaction()
-                cmdsqlStr = "delete From PRT_TmpReportTax  where AllwType1A =0 and IncTax = 0"
+                cmdsqlStr = "delete From PRT_TmpReportTax  where AllwType1A =0 and IncTax = 0 and personid in (select personid from PNT_Person where companyid = " & CompanyID & ") "
                 cExecute.sqlStr = cmdsqlStr
                 cExecute.cmdConnection()
                 cExecute.Transaction()
