@@ -52,6 +52,7 @@ Partial Public Class FrmReportTax
         Dim Con, Con2 As String
         Dim tmpOrderBy, tmpOrderSql, tmpSelectSect, TmpAllwSect2, TmppReportTax As String
         Dim tmpCmb1 As String
+        Dim tmpIdentPerson As String = " (select min(P2.PersonID) from PNT_Person P2 where P2.IdentityID = PNT_Person.IdentityID and P2.CompanyID = PNT_Person.CompanyID and P2.PersonID in (select PersonID from PRT_TmpPayment)) as PersonID "
         Dim WPerson As String = ""
         Dim WhPerson As String = ""
         cExecute = New connExecute("")
@@ -130,52 +131,52 @@ Partial Public Class FrmReportTax
                         ' The loops read IDAllwSect and PersonID from these result columns. The
                         ' progress text reads IdentityID when chkIdentity is ticked, and
                         ' PersonCode otherwise.
-                        tmpSelectSect = " sum(Amount) as AmountA ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  "
-                        TmpAllwSect2 = " IDAllwSect,IdentityID  "
-                        tmpOrderSql = " Order by IDAllwSect , PNT_Person.PersonCode , Pnt_Person.PersonID "
+                        tmpSelectSect = " sum(Amount) as AmountA ,IdentityID ,IDAllwSect  "
+                        TmpAllwSect2 = " IDAllwSect,IdentityID , " & tmpIdentPerson
+                        tmpOrderSql = " Order by IDAllwSect , IdentityID "
                         TmppReportTax = "  "
                     Case 1
                         tmpOrderBy = " Group by  IdentityID , IDAllwSect   "
-                        tmpSelectSect = " sum(Amount) as AmountA  ,IdentityID  "
-                        TmpAllwSect2 = " IDAllwSect,IdentityID  "
+                        tmpSelectSect = " sum(Amount) as AmountA  ,IdentityID ,IDAllwSect  "
+                        TmpAllwSect2 = " IDAllwSect,IdentityID , " & tmpIdentPerson
                         tmpOrderSql = " Order by  IDAllwSect , IdentityID  "
                         TmppReportTax = "  "
                     Case 2
                         tmpOrderBy = " Group by  PNM_Cmb1.Cmb1Code,  IdentityID , IDAllwSect  "
-                        tmpSelectSect = "sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpAllwSect2 = " IDAllwSect ,PNM_Cmb1.Cmb1Code ,IdentityID "
+                        tmpSelectSect = "sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code ,IdentityID ,IDAllwSect "
+                        TmpAllwSect2 = " IDAllwSect ,PNM_Cmb1.Cmb1Code ,IdentityID , " & tmpIdentPerson
                         tmpOrderSql = " Order by   IDAllwSect ,PNM_Cmb1.Cmb1Code, IdentityID "
                         TmppReportTax = "   LEFT OUTER JOIN   PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID  "
                     Case 3
                         tmpOrderBy = " Group by  PNM_Cmb2.Cmb2Code, IdentityID , IDAllwSect  "
-                        tmpSelectSect = "sum(Amount) as AmountA  , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpAllwSect2 = " IDAllwSect , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode , PNT_Person.PersonID "
+                        tmpSelectSect = "sum(Amount) as AmountA  , PNM_Cmb2.Cmb2Code,IdentityID ,IDAllwSect "
+                        TmpAllwSect2 = " IDAllwSect , PNM_Cmb2.Cmb2Code,IdentityID , " & tmpIdentPerson
                         tmpOrderSql = " Order by  IDAllwSect ,PNM_Cmb2.Cmb2Code,  IdentityID "
 
                         TmppReportTax = "   LEFT OUTER JOIN   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID  "
 
                     Case 4
                         tmpOrderBy = " Group by  PNM_Cmb3.Cmb3Code,IdentityID  , IDAllwSect  "
-                        tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb3.Cmb3Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpAllwSect2 = "  IDAllwSect ,PNM_Cmb3.Cmb3Code, IdentityID  "
+                        tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb3.Cmb3Code,IdentityID ,IDAllwSect "
+                        TmpAllwSect2 = "  IDAllwSect ,PNM_Cmb3.Cmb3Code, IdentityID , " & tmpIdentPerson
                         tmpOrderSql = " Order by   IDAllwSect ,PNM_Cmb3.Cmb3Code, IdentityID "
                         TmppReportTax = "   LEFT OUTER JOIN   PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID  "
                     Case 5
                         tmpOrderBy = " Group by  PNM_Cmb4.Cmb4Code,  IdentityID, IDAllwSect  "
-                        tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb4.Cmb4Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpAllwSect2 = "  IDAllwSect ,PNM_Cmb4.Cmb4Code,IdentityID  "
+                        tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb4.Cmb4Code,IdentityID ,IDAllwSect "
+                        TmpAllwSect2 = "  IDAllwSect ,PNM_Cmb4.Cmb4Code,IdentityID , " & tmpIdentPerson
                         tmpOrderSql = " Order by  IDAllwSect , PNM_Cmb4.Cmb4Code,  IdentityID  "
                         TmppReportTax = "   LEFT OUTER JOIN   PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID  "
                     Case 6
                         tmpOrderBy = " Group by  PNM_Cmb5.Cmb5Code,  IdentityID , IDAllwSect  "
                         tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb5.Cmb5Code,IdentityID  ,IDAllwSect  "
-                        TmpAllwSect2 = "  IDAllwSect , PNM_Cmb5.Cmb5Code, IdentityID  "
-                        tmpOrderSql = " Order  by   IDAllwSect , PNM_Cmb5.Cmb5Code,  PNT_Person.PersonCode ,Pnt_Person.PersonID "
+                        TmpAllwSect2 = "  IDAllwSect , PNM_Cmb5.Cmb5Code, IdentityID , " & tmpIdentPerson
+                        tmpOrderSql = " Order  by   IDAllwSect , PNM_Cmb5.Cmb5Code,  IdentityID "
                         TmppReportTax = "   LEFT OUTER JOIN   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID  "
                     Case 7
                         tmpOrderBy = " Group by  PNM_Cmb6.Cmb6Code,   IdentityID , IDAllwSect  "
-                        tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb6.Cmb6Code, PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpAllwSect2 = "  IDAllwSect ,PNM_Cmb6.Cmb6Code, IdentityID "
+                        tmpSelectSect = " sum(Amount) as AmountA  , PNM_Cmb6.Cmb6Code, IdentityID ,IDAllwSect "
+                        TmpAllwSect2 = "  IDAllwSect ,PNM_Cmb6.Cmb6Code, IdentityID , " & tmpIdentPerson
                         tmpOrderSql = " Order by  IDAllwSect , PNM_Cmb6.Cmb6Code,  IdentityID  "
                         TmppReportTax = "   LEFT OUTER JOIN   PNM_Cmb6 ON PNT_Person.Cmb6ID = PNM_Cmb6.Cmb6ID  "
                 End Select
@@ -424,7 +425,7 @@ Partial Public Class FrmReportTax
         arrlng(2) = 0
 
         ' Appending "" and applying Val keeps the count numeric.
-        arrlng(0) = Val(dsA.Tables("PaymentTaxA").Rows.Count() & "")
+        arrlng(0) = Val(ds1.Tables("P").Rows.Count() & "")
 
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
@@ -452,9 +453,8 @@ Partial Public Class FrmReportTax
             If chkIdentity.Checked = True Then
 
 
-                ' In identity mode only the section is filtered. The first row for that section is
-                ' used.
-                dvA.RowFilter = "IDAllwSect = '" & drA.Item("IDAllwSect") & "'  "
+                ' In identity mode the section and the identity are filtered.
+                dvA.RowFilter = "IDAllwSect = '" & drA.Item("IDAllwSect") & "' and IdentityID = '" & (drA.Item("IdentityID") & "").Replace("'", "''") & "'  "
             Else
                 dvA.RowFilter = "IDAllwSect = '" & drA.Item("IDAllwSect") & "' and Personid = " & drA.Item("PersonID") & "  "
 
