@@ -80,9 +80,9 @@ Partial Public Class FrmReportTax
                 Select Case cmbOrd.SelectedIndex
                     Case 0
                         strTmpAllw = " Group by  IdentityID , IDAllwSect  "
-                        strTmp1 = " sum(Amount) as AmountA ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  "
+                        strTmp1 = " sum(Amount) as AmountA ,IdentityID ,IDAllwSect  "
                         strTmp2 = " IDAllwSect,IdentityID  "
-                        strLast = " Order by IDAllwSect , PNT_Person.PersonCode , Pnt_Person.PersonID "
+                        strLast = " Order by IDAllwSect , IdentityID "
                         strTmp4 = "  "
                     Case 1
                         strTmpAllw = " Group by  IdentityID , IDAllwSect   "
@@ -99,7 +99,7 @@ Partial Public Class FrmReportTax
                     Case 3
                         strTmpAllw = " Group by  PNM_Cmb2.Cmb2Code, IdentityID , IDAllwSect  "
                         strTmp1 = "sum(Amount) as AmountA  , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        strTmp2 = " IDAllwSect , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode , PNT_Person.PersonID "
+                        strTmp2 = " IDAllwSect , PNM_Cmb2.Cmb2Code, IdentityID "
                         strLast = " Order by  IDAllwSect ,PNM_Cmb2.Cmb2Code,  IdentityID "
                         strTmp4 = "   LEFT OUTER JOIN   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID  "
                     Case 4
@@ -308,7 +308,7 @@ Partial Public Class FrmReportTax
 
             If chkIdentity.Checked = True Then
                 If chkTaxAll.Checked = True Then
-                    TmpPerson = " And PRT_Payment.PersonID = " & dtrow("PersonID") & "   "
+                    TmpPerson = " And PRT_Payment.PersonID in ( select PersonID from PNT_Person where  PNT_Person.IdentityID  = '" & Replace(dtrow("IdentityID") & "", "'", "''") & "'  )  "
                     sqlStr = " SELECT SUM(Amount) AS IncTax, IdentityID, IDAllwSect   FROM    PRT_Payment INNER JOIN     PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto INNER JOIN    PNT_Person ON PRT_Payment.PersonID = PNT_Person.PersonID   " _
                         & strTmp4 & "             where PR_ConfigIncome.ID_Company = " & CompanyID & TmpPayp & " and PRT_payment.PayMonth  = '" & TMM & "'      and PRT_payment.PayYear = '" & TYY & "'    and (NoTawi50 = 0 or NoTawi50 is null ) and   PRT_Payment.IncomeAuto = 'E5' " _
                         & TmpPerson & strTmpAllw1 & Payped & strTmpAllw & strLast
@@ -351,7 +351,10 @@ Partial Public Class FrmReportTax
         MyLog(0) = Val((ds2.Tables("PaymentTaxA").Rows.Count) & "")
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
-        If ds2.Tables("PaymentTaxA").Rows.Count = 0 Then Exit Sub
+        If ds2.Tables("PaymentTaxA").Rows.Count = 0 Then
+            XtraProgressBar1.Visible = False
+            Exit Sub
+        End If
 
         If chkNo402.Checked = True Then
             For Each dtrow As DataRow In ds2.Tables("PaymentTaxA").Rows
@@ -596,11 +599,11 @@ Partial Public Class FrmReportTax
         Catch ex As Exception
 
         End Try
-        sqlStr = "select * from PRT_TmpReportTax Order by Personid ,idAllwsect "
+        sqlStr = "select * from PRT_TmpReportTax Order by Personid , IdentityID ,idAllwsect "
         mydata11.GetDataset(dt, sqlStr, "TmpReportTax")
         Dim row8 As DataRow
         Dim Emp As Boolean
-        Dim pid As Integer
+        Dim pid As String = ""
         Dim cTax As Double
         For Each row8 In dt.Tables("TmpReportTax").Rows
 
@@ -610,7 +613,7 @@ Partial Public Class FrmReportTax
                 Call cmdExecute(sqlStr)
                 Emp = True
             Else
-                If pid = row8("Personid") And cTax = row8("IncTax") Then
+                If pid = (row8("Personid") & "|" & row8("IdentityID")) And cTax = row8("IncTax") Then
 
                     If Not Emp Then
                         If ChkCust = "ktyfood" And row8("IDAllwSect") = "4012" Then
@@ -626,7 +629,7 @@ Partial Public Class FrmReportTax
                 End If
             End If
 
-            pid = row8("Personid")
+            pid = row8("Personid") & "|" & row8("IdentityID")
             cTax = row8("IncTax")
         Next
         If ChkCust = "ufc" Then
@@ -688,7 +691,7 @@ Partial Public Class FrmReportTax
             Next
             cExecute = New connExecute("")
             cExecute.BeginTransaction()
-            cmdsqlStr = "delete From PRT_TmpReportTax  where AllwType1A =0 and IncTax = 0"
+            cmdsqlStr = "delete From PRT_TmpReportTax  where AllwType1A =0 and IncTax = 0 and (personid in (select personid from PNT_Person where companyid = " & CompanyID & ") or identityID in (select identityID from PNT_Person where companyid = " & CompanyID & ")) "
             cExecute.sqlStr = cmdsqlStr
             cExecute.cmdConnection()
             cExecute.Transaction()
