@@ -53,6 +53,8 @@ Partial Public Class FrmReportTax
         Dim TmpChkE6 As Boolean
         Dim MonthText As String = SqlLiteralText(TMM)
         Dim YearText As String = SqlLiteralText(TYY)
+        ' In identity mode, one listed person of each identity stands for it in the reference rows.
+        Dim TmpIdentityPerson As String = " (select min(P2.PersonID) from PNT_Person P2 where P2.IdentityID = PNT_Person.IdentityID and P2.CompanyID = PNT_Person.CompanyID and P2.PersonID in (select personid from PRT_TmpPayment)) as PersonID "
         If Trim(TPP) <> "" Then
             ' Pay periods are stored as two characters, so "3" becomes "03". PRT_Payment names the
             ' column PayPeriod, while PRT_ChkPayment names it PPeriod, which is why there are two
@@ -92,52 +94,52 @@ Partial Public Class FrmReportTax
                 Select Case cmbOrd.SelectedIndex
                     Case 0
                         TmpOrderGroup3 = " Group by  IdentityID , IDAllwSect  "
-                        TmpSelect = " sum(Amount) as AmountA ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  "
-                        TmpDistinct = " IDAllwSect,IdentityID  "
-                        TmpOrderBy = " Order by IDAllwSect , PNT_Person.PersonCode , Pnt_Person.PersonID "
+                        TmpSelect = " sum(Amount) as AmountA ,IdentityID ,IDAllwSect  "
+                        TmpDistinct = " IDAllwSect,IdentityID , " & TmpIdentityPerson
+                        TmpOrderBy = " Order by IDAllwSect , IdentityID "
                         CmbIncomeTax = "  "
                     Case 1
                         TmpOrderGroup3 = " Group by  IdentityID , IDAllwSect   "
-                        TmpSelect = " sum(Amount) as AmountA  ,IdentityID  "
-                        TmpDistinct = " IDAllwSect,IdentityID  "
+                        TmpSelect = " sum(Amount) as AmountA  ,IdentityID  ,IDAllwSect  "
+                        TmpDistinct = " IDAllwSect,IdentityID , " & TmpIdentityPerson
                         TmpOrderBy = " Order by  IDAllwSect , IdentityID  "
                         CmbIncomeTax = "  "
                     Case 2
                         TmpOrderGroup3 = " Group by  PNM_Cmb1.Cmb1Code,  IdentityID , IDAllwSect  "
-                        TmpSelect = "sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpDistinct = " IDAllwSect ,PNM_Cmb1.Cmb1Code ,IdentityID "
+                        TmpSelect = "sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code ,IdentityID ,IDAllwSect "
+                        TmpDistinct = " IDAllwSect ,PNM_Cmb1.Cmb1Code ,IdentityID , " & TmpIdentityPerson
                         TmpOrderBy = " Order by   IDAllwSect ,PNM_Cmb1.Cmb1Code, IdentityID "
                         ' The join is needed so the Cmb1Code column used in the select, group and
                         ' order parts can be resolved. Cases 0 and 1 use no code table.
                         CmbIncomeTax = "   LEFT OUTER JOIN   PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID  "
                     Case 3
                         TmpOrderGroup3 = " Group by  PNM_Cmb2.Cmb2Code, IdentityID , IDAllwSect  "
-                        TmpSelect = "sum(Amount) as AmountA  , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpDistinct = " IDAllwSect , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode , PNT_Person.PersonID "
+                        TmpSelect = "sum(Amount) as AmountA  , PNM_Cmb2.Cmb2Code,IdentityID ,IDAllwSect "
+                        TmpDistinct = " IDAllwSect , PNM_Cmb2.Cmb2Code,IdentityID , " & TmpIdentityPerson
                         TmpOrderBy = " Order by  IDAllwSect ,PNM_Cmb2.Cmb2Code,  IdentityID "
                         CmbIncomeTax = "   LEFT OUTER JOIN   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID  "
                     Case 4
                         TmpOrderGroup3 = " Group by  PNM_Cmb3.Cmb3Code,IdentityID  , IDAllwSect  "
-                        TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb3.Cmb3Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpDistinct = "  IDAllwSect ,PNM_Cmb3.Cmb3Code, IdentityID  "
+                        TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb3.Cmb3Code,IdentityID ,IDAllwSect "
+                        TmpDistinct = "  IDAllwSect ,PNM_Cmb3.Cmb3Code, IdentityID , " & TmpIdentityPerson
                         TmpOrderBy = " Order by   IDAllwSect ,PNM_Cmb3.Cmb3Code, IdentityID "
                         CmbIncomeTax = "   LEFT OUTER JOIN   PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID  "
                     Case 5
                         TmpOrderGroup3 = " Group by  PNM_Cmb4.Cmb4Code,  IdentityID, IDAllwSect  "
-                        TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb4.Cmb4Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpDistinct = "  IDAllwSect ,PNM_Cmb4.Cmb4Code,IdentityID  "
+                        TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb4.Cmb4Code,IdentityID ,IDAllwSect "
+                        TmpDistinct = "  IDAllwSect ,PNM_Cmb4.Cmb4Code,IdentityID , " & TmpIdentityPerson
                         TmpOrderBy = " Order by  IDAllwSect , PNM_Cmb4.Cmb4Code,  IdentityID  "
                         CmbIncomeTax = "   LEFT OUTER JOIN   PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID  "
                     Case 6
                         TmpOrderGroup3 = " Group by  PNM_Cmb5.Cmb5Code,  IdentityID , IDAllwSect  "
                         TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb5.Cmb5Code,IdentityID  ,IDAllwSect  "
-                        TmpDistinct = "  IDAllwSect , PNM_Cmb5.Cmb5Code, IdentityID  "
-                        TmpOrderBy = " Order  by   IDAllwSect , PNM_Cmb5.Cmb5Code,  PNT_Person.PersonCode ,Pnt_Person.PersonID "
+                        TmpDistinct = "  IDAllwSect , PNM_Cmb5.Cmb5Code, IdentityID , " & TmpIdentityPerson
+                        TmpOrderBy = " Order  by   IDAllwSect , PNM_Cmb5.Cmb5Code,  IdentityID "
                         CmbIncomeTax = "   LEFT OUTER JOIN   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID  "
                     Case 7
                         TmpOrderGroup3 = " Group by  PNM_Cmb6.Cmb6Code,   IdentityID , IDAllwSect  "
-                        TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb6.Cmb6Code, PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID "
-                        TmpDistinct = "  IDAllwSect ,PNM_Cmb6.Cmb6Code, IdentityID "
+                        TmpSelect = " sum(Amount) as AmountA  , PNM_Cmb6.Cmb6Code, IdentityID ,IDAllwSect "
+                        TmpDistinct = "  IDAllwSect ,PNM_Cmb6.Cmb6Code, IdentityID , " & TmpIdentityPerson
                         TmpOrderBy = " Order by  IDAllwSect , PNM_Cmb6.Cmb6Code,  IdentityID  "
                         CmbIncomeTax = "   LEFT OUTER JOIN   PNM_Cmb6 ON PNT_Person.Cmb6ID = PNM_Cmb6.Cmb6ID  "
                 End Select
@@ -195,6 +197,17 @@ Partial Public Class FrmReportTax
                 End Select
             End If
         Else
+            If chkIdentity.Checked = True Then
+                TmpOrderGroup3 = " Group by  IdentityID , IDAllwSect  "
+                TmpSelect = " sum(Amount) as AmountA ,IdentityID ,IDAllwSect  "
+                TmpDistinct = " IDAllwSect,IdentityID , " & TmpIdentityPerson
+                TmpOrderBy = " Order by IDAllwSect , IdentityID "
+            Else
+                TmpOrderGroup3 = " Group by  PNT_Person.PersonCode , IDAllwSect , Pnt_Person.PersonID "
+                TmpSelect = " sum(Amount) as AmountA ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  "
+                TmpDistinct = " IDAllwSect,PNT_Person.PersonCode ,  PNT_Person.PersonID  "
+                TmpOrderBy = " Order by IDAllwSect , PNT_Person.PersonCode , Pnt_Person.PersonID "
+            End If
             Select Case Ord
                 Case 1
                     sqlStr = " SELECT sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  FROM         PRT_Payment INNER JOIN         PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto INNER JOIN   PNT_Person ON PRT_Payment.PersonID = PNT_Person.PersonID INNER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID INNER JOIN   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID   where PR_ConfigIncome.ID_Company = " & CompanyID & " and PRT_payment.PayMonth  = '" & MonthText & "'      and PRT_payment.PayYear = '" & YearText & "' and (NoTawi50 = 0 or NoTawi50 is null ) and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  ))  and IncomeType = 'A'  " & CmbIncomeTaxE6 & WhereCompany & CmbIncomeTaxMinus & "   Group by  PNM_Cmb1.Cmb1Code ,PNM_Cmb2.Cmb2Code, PNT_Person.PersonCode , IDAllwSect , Pnt_Person.PersonID   " & TmpOrder
@@ -234,7 +247,7 @@ Partial Public Class FrmReportTax
         Dim CompareChkTax As String
         CompareChkTaxE6 = "   PNT_Person.PersonID  not In (Select Personid from PRT_ChkPayment   where    PMonth = '" & MonthText & "' and PYear = '" & YearText & "' and ChkTax = 1)  and "
 
-        CompareChkTax = " and   PRT_Payment.PersonID  not In (Select Personid from PRT_ChkPayment   where    PMonth = '" & MonthText & "' and PYear = '" & YearText & "' and ChkTax = 1 " & TmpWhere & " )   "
+        CompareChkTax = " and   PRT_Payment.PersonID  not In (Select Personid from PRT_ChkPayment   where    PMonth = '" & MonthText & "' and PYear = '" & YearText & "' and ChkTax = 1 " & TmpWhere1 & " )   "
         ' PRT_TmpPayment is emptied for every company, not only this one, and then refilled below.
         sqlStr = " delete PRT_TmpPayment "
 
@@ -387,9 +400,8 @@ Partial Public Class FrmReportTax
                 End If
                 cmbIncomeTaxAll = 0
                 If chkIdentity.Checked = True Then
-                    ' In identity mode, only the section is matched, and the first matching income
-                    ' row is taken.
-                    dtView_A.RowFilter = "IDAllwSect = '" & Mrow1("IDAllwSect") & "'  "
+                    ' In identity mode, the section and the identity are matched.
+                    dtView_A.RowFilter = "IDAllwSect = '" & Mrow1("IDAllwSect") & "' and IdentityID = '" & SqlLiteralText(Mrow1("IdentityID")) & "'  "
                 Else
                     dtView_A.RowFilter = "IDAllwSect = '" & Mrow1("IDAllwSect") & "' and Personid = " & Mrow1("PersonID") & "  "
                 End If
@@ -476,7 +488,7 @@ NextReport:
                 End If
                 cmbIncomeTaxAll = 0
                 If chkIdentity.Checked = True Then
-                    dtView_A.RowFilter = "IDAllwSect = '" & Mrow1("IDAllwSect") & "'  "
+                    dtView_A.RowFilter = "IDAllwSect = '" & Mrow1("IDAllwSect") & "' and IdentityID = '" & SqlLiteralText(Mrow1("IdentityID")) & "'  "
                 Else
                     dtView_A.RowFilter = "IDAllwSect = '" & Mrow1("IDAllwSect") & "' and Personid = " & Mrow1("PersonID") & "  "
                 End If
