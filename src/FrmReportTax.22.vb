@@ -360,7 +360,8 @@ Partial Public Class FrmReportTax
 
                     Catch ex As Exception
                         .Rollback()
-                        Exit Sub
+                        XtraProgressBar1.Visible = False
+                        Throw
                     End Try
                 End With
 
