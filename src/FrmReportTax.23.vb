@@ -243,6 +243,8 @@ Partial Public Class FrmReportTax
                 cExecute.Commit()
             Catch ex As Exception
                 cExecute.Rollback()
+                XtraProgressBar1.Visible = False
+                MsgBox(ex.Message)
                 Exit Sub
             End Try
             Tot1 = 0
