@@ -197,7 +197,7 @@ Partial Public Class FrmReportTax
                 If rd("IDAllwSect") = "4010" Then
 
                     sqlStr = "SELECT sum(Amount) as AmountComTax ,PersonID ,IDAllwSect " & _
-                                               " FROM PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto where PR_ConfigIncome.ID_Company = " & CompanyID & " and (NoTawi50 = 0 or NoTawi50 is null )  and PRT_Payment.IncomeAuto = 'A20' and PRT_Payment.PersonID = " & rd("PersonID") & SearchPerson & " Group by  PRT_Payment.PersonId , IDAllwSect  order by PRT_Payment.PersonId "
+                                               " FROM PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto where PR_ConfigIncome.ID_Company = " & CompanyID & " and  PRT_payment.PayYear = '" & TYY & "' and (NoTawi50 = 0 or NoTawi50 is null )  and PRT_Payment.IncomeAuto = 'A20' and PRT_Payment.PersonID = " & rd("PersonID") & SearchPerson & " Group by  PRT_Payment.PersonId , IDAllwSect  order by PRT_Payment.PersonId "
 
                     Try
                         dsAmounComTax.Tables("AmountComTax").Clear()
@@ -257,7 +257,8 @@ Partial Public Class FrmReportTax
                     cExecute.Commit()
                 Catch ex As Exception
                     cExecute.Rollback()
-                    Exit Sub
+                    .Visible = False
+                    Throw
                 End Try
 
                 AmountE = 0
