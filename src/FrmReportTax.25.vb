@@ -158,6 +158,8 @@ Partial Public Class FrmReportTax
 
             End Select
         Else
+            tt = " PNT_Person.PersonCode ,PNT_Person.PersonID  "
+            TmpOrderbody = " Order by PNT_Person.PersonCode ,  Pnt_Person.PersonID "
             Select Case Ord
                 Case 1
                     sqlStr = "SELECT sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code , PNM_Cmb2.Cmb2Code, PNT_Person.PersonCode ,PNT_Person.PersonID " &
@@ -437,7 +439,8 @@ Partial Public Class FrmReportTax
 
                 Catch ex As Exception
                     cExecute.Rollback()
-                    Exit Sub
+                    XtraProgressBar1.Visible = False
+                    Throw
                 End Try
             End If
 
