@@ -27,6 +27,7 @@ Partial Public Class FrmReportTax
             ' Only th-TH is switched to en-US for the export. Other cultures run unchanged.
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
         End If
+        Try
         Select Case (rpt_Name)
             Case Report_Name.รายงานภงด1
                 Dim ERR As Boolean = False
@@ -49,9 +50,11 @@ Partial Public Class FrmReportTax
         End Select
 
         
-        ' This restores the culture read on entry. It is reached only when the export returns
-        ' normally.
+        Finally
+        ' This restores the culture read on entry. It is reached whether the export returns
+        ' normally or throws.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(oldCulture)
+        End Try
     End Sub
     Private Sub ExportExcelTax91()
         Dim iCount As Integer
@@ -98,6 +101,8 @@ Partial Public Class FrmReportTax
         ' With no rows, the user is told and nothing is filled or shown.
         If iCount = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlBook.Close(False)
+            xlsApp.Quit()
             Exit Sub
         End If
 
