@@ -81,12 +81,16 @@ Partial Public Class FrmReportTax
             xlSheet = xlBook.Worksheets("sheet1")
 
 
-            ' No rows means only a message box is shown. Excel stays hidden with its new workbook.
+            ' No rows means only a message box is shown, then Excel is closed and the culture put back.
             TotalEmail = rsData.Tables("PersonCode").Rows.Count
             If TotalEmail = 0 Then
                 MsgBox("ไม่มีข้อมูลส่งออก", MsgBoxStyle.OkOnly)
+                xlBook.Close(False)
+                xlApp.Quit()
+                System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(MyCultureInfo)
 
             Else
+                Try
                 ' Cells is indexed relative to A1. The header is row 1 and employee N lands on row
                 ' N + 1, which can be one row past the end of this range.
                 rg = xlSheet.Range("A1", "AZ" & TotalEmail)
@@ -300,6 +304,11 @@ Partial Public Class FrmReportTax
                 xlApp.Visible = True
                 ' Puts back the culture saved before the export.
                 System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(MyCultureInfo)
+                Catch exExport As Exception
+                    xlBook.Close(False)
+                    xlApp.Quit()
+                    Throw
+                End Try
             End If
 
         Else  ''case no 
@@ -333,8 +342,12 @@ Partial Public Class FrmReportTax
             TotalEmail = rsData.Tables("PersonCode").Rows.Count
             If TotalEmail = 0 Then
                 MsgBox("ไม่มีข้อมูลส่งออก", MsgBoxStyle.OkOnly)
+                xlBook.Close(False)
+                xlApp.Quit()
+                System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(MyCultureInfo)
 
             Else
+                Try
                 rg = xlSheet.Range("A1", "AZ" & TotalEmail)
 
                 NumRow = 1
@@ -482,15 +495,15 @@ Partial Public Class FrmReportTax
 
                         Else
                             If Val(row("AllwType1A") & "") <> 0 And (Trim(row("IDAllwSect") & "") = "4020" Or Trim(row("IDAllwSect") & "") = "4021") Then
-                                ' Rows sharing this IdentityID are collected. Every pass of the
-                                ' loop below writes the same tax cell, so the value that stays is
-                                ' the one set for the last row in drIdentity. The tax is shown
+                                ' Rows sharing this IdentityID are collected. Only the pass for
+                                ' the current row writes the tax cell. The tax is shown
                                 ' only when that row is section 4020 and the row before it is
                                 ' section 4010 with a zero AllwType1A.
                                 Dim drIdentity() As DataRow = rsData.Tables("PersonCode").Select("IdentityID='" & row("IdentityID") & "'")
                                 If drIdentity.Length > 1 Then
                                     For k As Integer = 0 To drIdentity.Length - 1
-                                        If drIdentity(k)("IDAllwSect") = "4020" Then
+                                        If drIdentity(k) IsNot row Then Continue For
+                                        If k > 0 AndAlso drIdentity(k)("IDAllwSect") = "4020" Then
                                             If drIdentity(k - 1)("IDAllwSect") = "4010" And drIdentity(k - 1)("AllwType1A") = 0 Then
                                                 rg.Cells(NumRow, iRow).value = Val(row("IncTax") & "")
                                             Else
@@ -519,6 +532,11 @@ Partial Public Class FrmReportTax
                 XtraProgressBar1.Visible = False
                 xlApp.Visible = True
                 System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(MyCultureInfo)
+                Catch exExport As Exception
+                    xlBook.Close(False)
+                    xlApp.Quit()
+                    Throw
+                End Try
             End If
 
         End If
