@@ -161,13 +161,17 @@ Partial Public Class FrmReportTax
         With OpenFileDialog1
             .InitialDirectory = "C:\" 'ระบุ Path เริ่มต้น
             .FilterIndex = 1
-            ' FilterIndex 1 preselects "All Files", so any file type can be picked, and FromFile
-            ' throws if it is not an image.
+            ' FilterIndex 1 preselects "All Files", so any file type can be picked. A file that is
+            ' not an image makes FromFile throw, and the picture is then left as it was.
             .Filter = "All Files|*.*|Bitmap|*.bmp|GIF|*.gif|JPEG|*.jpg"
         End With
         Dim im As Bitmap
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            PictureBox1.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            Try
+                PictureBox1.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            Catch ex As Exception
+                Exit Sub
+            End Try
             PicPath = OpenFileDialog1.FileName
         Else
             ' When the dialog is cancelled, only the listed ChkCust values clear the picture and
@@ -189,8 +193,9 @@ Partial Public Class FrmReportTax
         If im.Size.Width > 200 Then
             im1_ = New Bitmap(im, 200, 300)
         Else
-            im1_ = im
+            im1_ = New Bitmap(im)
         End If
+        im.Dispose()
 
         Dim ms As MemoryStream = New MemoryStream()
         ' The bytes come from the picture box image in its original format, not from the resized
@@ -280,7 +285,7 @@ Partial Public Class FrmReportTax
 
         ' The flag is set back to "Y" only after the save has been attempted. A cancel for these
         ' values leaves it at "N".
-        If ChkCust = "isuzuoperation" Or ChkCust = "dorridor" Then
+        If ChkCust = "isuzuoperation" Or ChkCust = "dorridor" Or ChkCust = "valrinia" Then
             chs_Selmedor = "Y"
         End If
 
@@ -484,8 +489,9 @@ Partial Public Class FrmReportTax
         If im.Size.Width > 200 Then
             im11_ = New Bitmap(im, 200, 300)
         Else
-            im11_ = im
+            im11_ = New Bitmap(im)
         End If
+        im.Dispose()
 
         Dim ms As MemoryStream = New MemoryStream()
         PictureBox2.Image.Save(ms, PictureBox2.Image.RawFormat)
