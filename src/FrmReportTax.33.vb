@@ -159,12 +159,12 @@ Partial Public Class FrmReportTax
                                 .sqlParameter_Value("@p11", "DO", Val(ObjRd("tmpSalary_SSF_SalarySSF") & ""))
                                 .sqlParameter_Value("@p12", "NV", UserName)
                                 .sqlParameter_Value("@p13", "D", Now)
-                                ' A failed insert skips this person without a message, and the
-                                ' loop continues.
+                                ' A failed insert shows its message, and the loop continues with
+                                ' the next person.
                                 Try
                                     .ExecuteNonQuery("")
                                 Catch ex As Exception
-
+                                    MessageBox.Show(ex.Message)
                                 End Try
                             End With
 
@@ -312,7 +312,7 @@ Partial Public Class FrmReportTax
                                 Try
                                     .ExecuteNonQuery("")
                                 Catch ex As Exception
-
+                                    MessageBox.Show(ex.Message)
                                 End Try
                             End With
 
