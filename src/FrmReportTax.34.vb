@@ -100,15 +100,15 @@ Partial Public Class FrmReportTax
 
             For Each row As DataRow In ds.Tables("Export").Rows
                 foundcmb1Code = ds.Tables("CMB1").Select("CMB1Code='" & row!tmpSalary_SSF_cmb1_Code & "'")
-                ws.Cell(idxrow, 1).SetValue(row!tmpSalary_SSF_cmb1_Code & "/" & foundcmb1Code(0)!CMB1NameT)
+                ws.Cell(idxrow, 1).SetValue(row!tmpSalary_SSF_cmb1_Code & "/" & If(foundcmb1Code.Length > 0, foundcmb1Code(0)!CMB1NameT, ""))
 
                 ' Column 2 (cost centre) comes from CMB3 and column 3 (department) from CMB2,
                 ' matching the two header rows above.
                 foundcmb3Code = ds.Tables("CMB3").Select("CMB3Code='" & row!tmpSalary_SSF_cmb3_Code & "'")
-                ws.Cell(idxrow, 2).SetValue(row!tmpSalary_SSF_cmb3_Code & "/" & foundcmb3Code(0)!CMB3NameT)
+                ws.Cell(idxrow, 2).SetValue(row!tmpSalary_SSF_cmb3_Code & "/" & If(foundcmb3Code.Length > 0, foundcmb3Code(0)!CMB3NameT, ""))
 
                 foundcmb2Code = ds.Tables("CMB2").Select("CMB2Code='" & row!tmpSalary_SSF_cmb2_Code & "'")
-                ws.Cell(idxrow, 3).SetValue(row!tmpSalary_SSF_cmb2_Code & "/" & foundcmb2Code(0)!CMB2NameT)
+                ws.Cell(idxrow, 3).SetValue(row!tmpSalary_SSF_cmb2_Code & "/" & If(foundcmb2Code.Length > 0, foundcmb2Code(0)!CMB2NameT, ""))
 
                 ws.Cell(idxrow, 4).SetValue(row!NumPerson)
                 ws.Cell(idxrow, 5).SetValue(row!sumSalarySSF)
