@@ -52,7 +52,11 @@ Partial Public Class FrmReportTax
         ' FileMode.CreateNew throws an IOException when outputFile already exists, so any earlier
         ' copy must be removed first. True selects 128-bit encryption, and password becomes the
         ' user password needed to open the file.
-        iTextSharp.text.pdf.PdfEncryptor.Encrypt(reader, New FileStream(outputFile, FileMode.CreateNew), True, password, Nothing, 2052)
+        Try
+            iTextSharp.text.pdf.PdfEncryptor.Encrypt(reader, New FileStream(outputFile, FileMode.CreateNew), True, password, Nothing, 2052)
+        Finally
+            reader.Close()
+        End Try
     End Sub
 
     Function SavePicture_1() As Object
