@@ -398,4 +398,31 @@ Public Class PayrollReportTests
         End Using
     End Sub
 
+    ' Job: the bank reconciliation (MenuItem432) fills the pay and period dates from the set period when the period is
+    ' picked. A period the company has not set up (January 2025: the seed sets 2026 and 2027) leaves the dates as they are.
+    <Fact>
+    Public Sub Bank_reconciliation_takes_a_period_that_is_not_set_up()
+        Dim start As Date, shown As Date
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportPayroll)(Sub(f)
+                                                                  Try
+                                                                      start = f.ccbstartPeriod.Value
+                                                                      f.ccmYear.Value = New Date(2025, 1, 1)
+                                                                      f.mccMonth.Value = 1
+                                                                      f.ccmPeriod.Text = "01"
+                                                                      shown = f.ccbstartPeriod.Value
+                                                                  Finally
+                                                                      f.Close()
+                                                                  End Try
+                                                              End Sub)
+                               Dim item As ToolStripItem = DirectCast(FMain, frmMainCyber).MenuItem432
+                               item.Enabled = True
+                               item.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Equal(start, shown)
+    End Sub
+
 End Class
