@@ -109,7 +109,7 @@ Partial Public Class FrmReportPayroll
         XtraProgressBar1.BarValue = 0
         For Each tdr In ds.Tables("PRM_CostCenterCode").Rows
             CostCenterCode = tdr.Item("CostCenterCode") & ""
-            CostCenterCode = Mid(CostCenterCode, CostCenterCode.Length - 2, CostCenterCode.Length)
+            CostCenterCode = Mid(CostCenterCode, Math.Max(1, CostCenterCode.Length - 2))
             Dim costcode As Object = CostCenterCode
             For ii = 1 To IncomeList.Count
                 Search = incomenot.Item(ii)
