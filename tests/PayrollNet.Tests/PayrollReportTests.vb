@@ -425,4 +425,51 @@ Public Class PayrollReportTests
         Assert.Equal(start, shown)
     End Sub
 
+    ' Job 34's payment report (MenuItem409) after two accidents of E001 under the same code (OB1) with other cars, 3,000 then
+    ' 2,000 at 1,000 a period: the second accident's first line shows its own car, not blanks.
+    <Fact>
+    Public Sub Accident_payment_report_shows_a_second_accident_under_the_same_code()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       SeedEmployee("E001", 20000)
+                       Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                       Checked(Sub()
+                                   For Each accident In {New Object() {10, "1กข 1234", 3000}, New Object() {12, "2ขค 5678", 2000}}
+                                       m.MenuItem407.PerformClick()
+                                       Dim a As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                                       EmployeeTests.ClickToolbar(a.tlbMenubar, 0)
+                                       a.txtPersonCode.Text = "E001"
+                                       GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(a.txtPersonCode, {New KeyEventArgs(Keys.Enter)})
+                                       a.ccbAccident.Value = New Date(2026, 3, CInt(accident(0)))
+                                       a.ccbSavedate.Value = New Date(2026, 3, 15)
+                                       a.txtOrbor.Text = "OB1"
+                                       a.txtCarcode.Text = CStr(accident(1))
+                                       a.A.Value = accident(2)
+                                       a.Button3.PerformClick()
+                                       EmployeeTests.ClickToolbar(a.tlbMenubar, 3)
+                                       a.Close()
+                                   Next
+                                   WhenShown(Of FrmReportPayroll)(Sub(f)
+                                                                      f.ccbstartPeriod.Value = New Date(2026, 3, 1)
+                                                                      f.ccbendPeriod.Value = New Date(2026, 3, 31)
+                                                                      f.Button5.PerformClick()
+                                                                      f.Close()
+                                                                  End Sub)
+                                   m.MenuItem409.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Dim books As String() = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(books.Length = 1, "workbooks: " & books.Length & "; messages: " & String.Join(" / ", Messages))
+        Using paid As New ClosedXML.Excel.XLWorkbook(books(0))
+            Dim sheet = paid.Worksheet(1)
+            Assert.Equal({"1กข 1234", "", "", "2ขค 5678", ""}, Enumerable.Range(8, 5).Select(Function(r) sheet.Cell(r, 5).GetString().TrimStart("'"c)).ToArray())
+        End Using
+    End Sub
+
 End Class
