@@ -49,7 +49,7 @@ Partial Public Class FrmReportPayroll1
         GetConfigReport()
 
         ' Any exception here, such as a missing template file or an unknown formula name, ends the
-        ' remaining assignments with no message to the user.
+        ' remaining assignments and its message is shown to the user.
         Try
             Dim fs As String
             ' The template is read from a folder under the application's startup directory, so it
@@ -147,6 +147,7 @@ Partial Public Class FrmReportPayroll1
             rpt.DataDefinition.FormulaFields("FCol220E").Text = """" & GetFCol1(drConfigReportPR("Column220fieldE")) & """"
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
