@@ -249,6 +249,7 @@ Partial Public Class FrmReportPayroll1
         ' False overwrites any existing file. Encoding.Default writes in the machine's ANSI code
         ' page, so Thai section and account names depend on that code page.
         fw = New StreamWriter(TmpFilename, False, System.Text.Encoding.Default)
+        Try
 
         ' The month is padded to two digits, for example 3 becomes "03", because PayMonth is
         ' compared as text.
@@ -332,9 +333,11 @@ Partial Public Class FrmReportPayroll1
         End If
 
 
-        ' Closing flushes the file. When the query returns no rows, the file is still created,
-        ' with no lines.
-        fw.Close()
+        Finally
+            ' Closing flushes the file, also when the query or a row fails. When the query returns
+            ' no rows, the file is still created, with no lines.
+            fw.Close()
+        End Try
         XtraProgressBar1.Visible = False
 
     End Sub
