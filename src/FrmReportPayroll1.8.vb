@@ -23,6 +23,7 @@ Partial Public Class FrmReportPayroll1
         FName = InputBox("FileName", "FileName")
         If Trim(FName) = "" Then Exit Sub
         sw = New StreamWriter(FName, False, System.Text.Encoding.Default)
+        Try
         TMM = Trim(mccMonth.Value).PadLeft(2, "0")
         TYY = ccmYear.Value.Year
         TPP = ccmPeriod.Text
@@ -115,7 +116,9 @@ Partial Public Class FrmReportPayroll1
 
             Next
         End If
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         Me.XtraProgressBar1.Visible = False
     End Sub
 
