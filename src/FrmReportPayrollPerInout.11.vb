@@ -172,7 +172,7 @@ Partial Public Class FrmReportPayrollPerInout
                 Sal = 0
                 If dvIncome.Count > 0 Then
                     Sal = Val((dvIncome(0).Row("SumAmount") & ""))
-                    If Sal > 0 Then oRange.Cells(RowC, Cont2).value = (Sal)
+                    If Sal <> 0 Then oRange.Cells(RowC, Cont2).value = (Sal)
                 End If
 
             Next
