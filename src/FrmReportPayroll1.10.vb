@@ -178,9 +178,11 @@ Partial Public Class FrmReportPayroll1
         objBook = objExcel.Workbooks.Add
         objSheet = CType(objBook.Worksheets.Item("sheet1"), Microsoft.Office.Interop.Excel.Worksheet)
 
-        ' With no people to list, the user gets a message and nothing is written to the sheet.
+        ' With no people to list, the user gets a message and Excel is quit unsaved.
         rows = dsPersonCode.Tables("PersonCode").Rows.Count
         If rows = 0 Then
+            objBook.Close(False)
+            objExcel.Quit()
             MsgBox("ไม่มีข้อมูลส่งออก")
             Exit Sub
         End If
