@@ -568,8 +568,10 @@ Partial Public Class FrmReportPayroll1
         worksheets = workbooks.Worksheets("sheet1")
 
         Dim RowDs As Integer = DsTemp.Tables("PersonCode").Rows.Count
-        ' Stops with a message when no employee matches the filters.
+        ' Stops with a message when no employee matches the filters, and quits Excel unsaved.
         If RowDs = 0 Then
+            workbooks.Close(False)
+            MyApp.Quit()
             MsgBox("ไม่มีข้อมูลส่งออก")
             Exit Sub
         End If
