@@ -156,11 +156,12 @@ Partial Public Class FrmReportPayroll
                         cExecute.sqlParameter_Value("@p47", "I", Val(myReader("OT6M") & ""))
                         cExecute.sqlParameter_Value("@p48", "DO", Val(myReader("OT6B") & ""))
 
-                        ' If one person's insert fails, the error is ignored and the loop moves on
+                        ' If one person's insert fails, its message is shown and the loop moves on
                         ' to the next person.
                         Try
                             cExecute.ExecuteNonQuery("")
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message)
 
                         End Try
 
