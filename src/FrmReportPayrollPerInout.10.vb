@@ -51,6 +51,7 @@ Partial Public Class FrmReportPayrollPerInout
 
         Dim NameCheck As String
 
+        Try
         ' RadioButton2 selects English names and headings. Anything else gives Thai.
         if RadioButton2.Checked = True Then
             NameCheck = "E"
@@ -198,6 +199,8 @@ Partial Public Class FrmReportPayrollPerInout
         If RowCountDatasource = 0 Then
 
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlWorkBook.Close(False)
+            xlApp.Quit()
         Else
 
             ' Cells on this range are addressed relative to A1, so Cells(r, c) is sheet row r,
@@ -524,6 +527,11 @@ Partial Public Class FrmReportPayrollPerInout
             ' The filled workbook is handed to the user in a visible Excel window.
             xlApp.Visible = True
         End If
+        Catch ex As Exception
+            xlApp.DisplayAlerts = False
+            xlApp.Quit()
+            Throw
+        End Try
 
     End Sub
 
