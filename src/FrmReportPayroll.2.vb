@@ -329,11 +329,11 @@ Partial Public Class FrmReportPayroll
             If dr("Select2") & "" = "" Then
                 _Str = " = " & QuoteValue(dr, dr("Begin"))
                 chkvan = chkvan & dr("Begin")
-                CkGroup = dr("Begin")
+                CkGroup = dr("Begin") & ""
             Else
                 _Str = dr("Select2") & " " & QuoteValue(dr, dr("Begin"))
                 chkvan = chkvan & dr("Begin")
-                CkGroup = dr("Begin")
+                CkGroup = dr("Begin") & ""
             End If
         End If
         Ckcol = _Str
