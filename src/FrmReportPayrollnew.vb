@@ -194,12 +194,12 @@ Partial Public Class FrmReportPayrollnew
 
             If ck Then
                 re = " = " & S_W(dr("col"), 2) & QuoteText(dr("Begin")) & S_W(dr("col"), 2)
-                CkGroup = dr("Begin")
+                CkGroup = dr("Begin") & ""
 
             Else
                 re = dr("Select2") & " " & S_W(dr("col"), 2) & QuoteText(dr("Begin")) & S_W(dr("col"), 2)
 
-                CkGroup = dr("Begin")
+                CkGroup = dr("Begin") & ""
 
             End If
 
