@@ -251,7 +251,7 @@ Partial Public Class FrmReportPayroll
 
         Startdate = ds.Tables("Period").Rows(0).Item("SetPeriodDateStart")
 
-        Enddate = ds.Tables("Period").Rows(1).Item("SetPeriodDateEnd")
+        Enddate = ds.Tables("Period").Rows(ds.Tables("Period").Rows.Count - 1).Item("SetPeriodDateEnd")
 
     End Sub
 
