@@ -472,4 +472,16 @@ Public Class PayrollReportTests
         End Using
     End Sub
 
+    ' The payslip (MenuItem27) with a line of the screen's filter grid whose column (employee code) is chosen and whose value is
+    ' left blank: the preview runs (the blank value threw "Conversion from type 'DBNull' to type 'String'" in Ckcol).
+    <Fact>
+    Public Sub Payslip_runs_with_a_filter_line_left_without_a_value()
+        Dim rows As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False)
+                   rows = FromMenu(DirectCast(FMain, frmMainCyber).MenuItem27, Sub(f) f.ds_.Tables("TmpSelect").Rows.Add(Nothing, 1))
+               End Sub)
+        Assert.True(rows IsNot Nothing, "no report; messages: " & String.Join(" / ", Messages))
+    End Sub
+
 End Class
