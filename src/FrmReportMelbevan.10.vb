@@ -164,6 +164,8 @@ Partial Public Class FrmReportMelbevan
 
         If g = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            WorkBk.Close(False)
+            ObjEx.Quit()
             Exit Sub
         End If
 
