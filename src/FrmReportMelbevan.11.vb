@@ -127,6 +127,8 @@ Partial  Public Class FrmReportMelbevan
         count = Ds.Tables("PersonCode").Rows.Count
         If count = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก", MsgBoxStyle.OkOnly)
+            xlWB.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
         Rng = xlWS.Range("A1", "AZ" & count)
