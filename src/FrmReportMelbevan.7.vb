@@ -163,6 +163,8 @@ Partial Public Class FrmReportMelbevan
 
         If TCount = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก", , Nothing)
+            oBook.Close(False)
+            oApp.Quit()
             Exit Sub
         End If
 
