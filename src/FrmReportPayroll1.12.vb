@@ -134,6 +134,8 @@ Partial Public Class FrmReportPayroll1
 
         If lcol = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            workBk.Close(False)
+            ExcelApp.Quit()
             Exit Sub
         End If
 
