@@ -155,6 +155,8 @@ Partial Public Class FrmReportPayrollPF
         _CntR = DatasetPerson.Tables("PersonCode").Rows.Count
         If _CntR = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlBook.Close(False)
+            xlApp.Quit()
             Return
         End If
         _rng = xlSheet.Range("A1", "AZ" & _CntR)
