@@ -122,6 +122,8 @@ Partial Public Class FrmReportPayrollPerInout
         Dim rws As Int32 = ds.Tables("PersonCode").Rows.Count
         If rws = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            oBook.Close(False)
+            oApp.Quit()
             Exit Sub
         Else
             oRange = oSheet.Range("A1", "AZ" & rws)
