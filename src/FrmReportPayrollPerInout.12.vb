@@ -137,6 +137,8 @@ Partial Public Class FrmReportPayrollPerInout
         ' When no person matches, the method exits before any row is written.
         If NumberRow = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlWorkbook.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
         With xlWorksheet
