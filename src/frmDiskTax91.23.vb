@@ -77,6 +77,8 @@ Partial Public Class frmDiskTax91
         ' nothing to export.
         If rowCount = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            xlWorkBook.Close(False)
+            xlApp.Quit()
             Exit Sub
         End If
 
