@@ -228,9 +228,9 @@ Partial  Public Class FrmReportMelbevan
             For Each Dr1 In DsIncomeP.Tables("Excel").Rows
                 J += 1
                 Amount = 0
-                ' Only positive sums are written. Zero, negative or null sums (Val of "" is 0)
-                ' leave the cell empty.
-                If Val(Dr1!SumAmount & "") > 0 Then
+                ' Only non-zero sums are written. Zero or null sums (Val of "" is 0) leave the
+                ' cell empty.
+                If Val(Dr1!SumAmount & "") <> 0 Then
                     Amount = Val(Dr1!SumAmount & "")
                     Rng.Cells(K, J).value = Amount
                 End If
