@@ -220,9 +220,8 @@ Partial Public Class FrmReportPayroll
 
                     ' Appending "" turns a null sum into an empty string, which Val reads as 0.
                     SumAmount = Val(ds(0).Row("SumAmount") & "")
-                    ' Only positive totals are written. Zero and negative totals leave the cell
-                    ' blank.
-                    If SumAmount > 0 Then
+                    ' Only non-zero totals are written. Zero totals leave the cell blank.
+                    If SumAmount <> 0 Then
                         xlrang.Cells(Row, ColID).value = SumAmount
                     End If
                 End If
