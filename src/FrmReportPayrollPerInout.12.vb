@@ -238,9 +238,9 @@ Partial Public Class FrmReportPayrollPerInout
                     J = J + 1
                     Mulriple = 0
                     ' Appending "" turns a null sum into an empty string, which Val reads as 0.
-                    ' Only positive totals are written, so zero, negative and missing amounts
-                    ' leave the cell blank.
-                    If Val(Dr_Excel("SumAmount") & "") > 0 Then
+                    ' Only non-zero totals are written, so zero and missing amounts leave the
+                    ' cell blank.
+                    If Val(Dr_Excel("SumAmount") & "") <> 0 Then
                         Mulriple = Val(Dr_Excel("SumAmount") & "")
                         Dat.Cells(I, J).value = Mulriple
                     End If
