@@ -252,6 +252,7 @@ Partial Public Class FrmReportPayrollPerInout
 
             ' The bar starts again at zero for the second pass.
             XtraProgressBar1.BarValue = 0
+            sumRecord(1) = 0
 
             ' This is the same query as the present pass, filtered on the second period, and its
             ' amounts go into Before.
@@ -375,7 +376,7 @@ Partial Public Class FrmReportPayrollPerInout
             ' Formula values are wrapped in single quotes so Crystal Reports reads them as string
             ' literals.
             rptDocument.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(TmpCompanyName & "", "'", "''") & "'"
-            rptDocument.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & TopicReport & "'"
+            rptDocument.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & Replace(TopicReport, "'", "''") & "'"
             rptDocument.DataDefinition.FormulaFields("Lang").Text = "'" & _TorE & "'"
             rptDocument.DataDefinition.FormulaFields("p").Text = "'" & TmpPeriod & "'"
             _GGroupView()
@@ -398,6 +399,7 @@ Partial Public Class FrmReportPayrollPerInout
             fr.CrystalReportViewer1.ReportSource = rptDocument
             ' ShowDialog blocks until the viewer is closed, and only then is Lang restored.
             fr.ShowDialog()
+            fr.Dispose()
             Lang = tmpLang
         Catch ex As Exception
             ' Any failure while building or showing the report ends here, with the message shown
