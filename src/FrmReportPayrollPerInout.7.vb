@@ -153,6 +153,7 @@ Partial Public Class FrmReportPayrollPerInout
         ' Append is False, so an existing file of that name is overwritten. Encoding.Default
         ' writes in the system ANSI code page.
         Dim sw As New StreamWriter(SelectFileName, False, System.Text.Encoding.Default)
+        Try
 
         ' Pads the month to two digits, so "3" becomes "03" before it is compared with PayMonth.
         TMM = Trim(mccMonth.Value).PadLeft(2, "0"c)
@@ -229,7 +230,9 @@ Partial Public Class FrmReportPayrollPerInout
             Next
 
         End If
-        sw.Close()
+        Finally
+            sw.Close()
+        End Try
         XtraProgressBar1.Visible = False
     End Sub
 
