@@ -35,9 +35,10 @@ Partial Public Class FrmReportPayrollnew
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If cExecute IsNot Nothing Then cExecute.close()
         End Try
     End Sub
 
@@ -168,12 +169,13 @@ Partial Public Class FrmReportPayrollnew
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' The culture is switched from th-TH to en-US for the export and restored at the end. The
-        ' restore is not in a Finally block, so an export that throws leaves en-US in place.
+        ' restore is in a Finally block, so it also runs when an export throws.
         Dim CTM As String = Globalization.CultureInfo.CurrentCulture.Name
         If CTM = "th-TH" Then
             Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
         End If
 
+        Try
         If rpt_Name = Report_Name.รายงานนำส่งธนาคาร Then
             ExportExcel_NetPay()
         ElseIf rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่ Then
@@ -186,7 +188,9 @@ Partial Public Class FrmReportPayrollnew
             ExportExcel_PayrollReport3()
         End If
 
-        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(CTM)
+        Finally
+            Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(CTM)
+        End Try
     End Sub
     Private Sub ExportCSVSection()
 
@@ -210,6 +214,7 @@ Partial Public Class FrmReportPayrollnew
         ' The file is overwritten and opened before the query runs, so an existing file is emptied
         ' even when no rows match. The system ANSI code page is used for the Thai section names.
         swCSV = New StreamWriter(CSVFile, False, System.Text.Encoding.Default)
+        Try
 
         ' Two digits to match PayMonth as text, e.g. "3" becomes "03".
         TMM = Trim(mccMonth.Value).PadLeft(2, "0")
@@ -270,7 +275,9 @@ Partial Public Class FrmReportPayrollnew
             Next
         End If
 
-        swCSV.Close()
+        Finally
+            swCSV.Close()
+        End Try
         XtraProgressBar1.Visible = False
     End Sub
 
