@@ -28,6 +28,7 @@ Partial Public Class FrmReportPayroll
         ' False overwrites any existing file; Encoding.Default writes in the machine's ANSI code
         ' page, not UTF-8.
         file = New System.IO.StreamWriter(sb, False, System.Text.Encoding.Default)
+        Try
 
 
         ' Month 3 becomes "03" before it is compared with PayMonth.
@@ -152,7 +153,9 @@ Partial Public Class FrmReportPayroll
 
         End If
 
-        file.Close()
+        Finally
+            file.Close()
+        End Try
 
         XtraProgressBar1.Visible = False
     End Sub
