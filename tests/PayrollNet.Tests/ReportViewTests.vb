@@ -135,6 +135,53 @@ Public Class ReportViewTests
         Assert.Equal({36000.0, 30000.0, 6000.0}, {"present", "Before", "Diff"}.Select(Function(n) Val(row(Array.IndexOf(head, n)))).ToArray())
     End Sub
 
+    ' The same report with a row in the screen's filter grid on the employee code that holds only its
+    ' second value (E001, the first cell left empty): the report holds E001 and leaves out E002.
+    <Fact>
+    Public Sub Period_comparison_report_filters_on_a_grid_row_with_only_its_end_value()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   SeedEmployee("E002", 20000)
+                   RunPayroll("2026", 1, "01")
+                   Insert("PRM_GroupReport", "Group1", "8", "Group2", "", "Group3", "", "ID_Company", 1)
+                   Checked(Sub()
+                               WhenShown(Of FrmReportPayrollPerInout)(
+                                   Sub(f)
+                                       f.ccmYear.Value = New Date(2026, 1, 1) : f.mccMonth.Value = 1 : f.ccmPeriod.Text = "01"
+                                       f.ccmYear2.Value = New Date(2026, 1, 1) : f.MccMonth2.Value = 1 : f.cmbPeriod2.Text = "01"
+                                       Dim groups As DataTable = CType(f.mcc_GroupReport.DataSource, DataSet).Tables("PRM_GroupReport")
+                                       f.mcc_GroupReport.Text = groups.Rows(0)("P_Name") & ""
+                                       f.MultiColumnCombo2.Value = "A1"
+                                       f.ChkResing.Checked = False
+                                       ' The row typed into the filter grid (column 1, รหัสพนักงาน).
+                                       Dim row As DataRow = f.ds_.Tables("TmpSelect").NewRow()
+                                       row("Col") = 1 : row("End") = "E001"
+                                       f.ds_.Tables("TmpSelect").Rows.Add(row)
+                                       WhenShown(Of frmPrint)(
+                                           Sub(w)
+                                               Try
+                                                   Dim doc = CType(w.CrystalReportViewer1.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+                                                   lines = New IO.StreamReader(doc.ExportToStream(CrystalDecisions.Shared.ExportFormatType.Excel)).ReadToEnd().Split({vbCrLf}, StringSplitOptions.None)
+                                               Finally
+                                                   w.Close()
+                                               End Try
+                                           End Sub)
+                                       f.Button1.PerformClick()
+                                       f.Close()
+                                   End Sub)
+                               DirectCast(FMain, frmMainCyber).MenuItem319.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem319.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(lines IsNot Nothing, "no report window; messages: " & String.Join(" / ", Messages))
+        Dim head As String() = lines(Array.IndexOf(lines, "[GetData]") + 1).Split(vbTab)
+        Dim codes = lines.Select(Function(l) l.Split(vbTab)).Where(Function(c) c.Length = head.Length).Select(Function(c) c(Array.IndexOf(head, "PersonCode"))).ToList()
+        Assert.Contains("E001", codes)
+        Assert.DoesNotContain("E002", codes)
+    End Sub
+
     ' Job 66: the provident fund file for TMB (menu รายงานนำส่งกองทุนสำรองเลี้ยงชีพ → ธนาคารทหารไทย): month, year and period, OK; Excel
     ' opens a sheet with a line per member: company code, employee code, name, the employee's
     ' contribution (E8) and the company's (A22) of the month.
