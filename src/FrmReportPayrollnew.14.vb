@@ -217,6 +217,8 @@ Partial Public Class FrmReportPayrollnew
         ' Stops with a message when no employee matches the filters.
         If RowDs = 0 Then
             MsgBox("ไม่มีข้อมูลส่งออก")
+            workbooks.Close(False)
+            MyApp.Quit()
             Exit Sub
         End If
         ' Cells is indexed from A1. Excel lets Cells address beyond the range's bounds, so rows
