@@ -702,11 +702,11 @@ Partial Public Class frmDiskTax91
                     If (Val(PayANC) + Val(PayConfined)) > 60000 Then
 
                         If PayConfined > 60000 Then
-                            PayConfined = Val(PayConfined)
+                            PayConfined = 60000
                             PayANC = 0
                         ElseIf PayANC > 60000 Then
                             PayConfined = 0
-                            PayANC = Val(PayANC)
+                            PayANC = 60000
                         Else
                             PayConfined = Val(PayConfined)
                             PayANC = 60000 - Val(PayConfined)
