@@ -151,6 +151,20 @@ Public Class TaxReportTests
         Assert.Equal({"E001/30000/" & -tax, "E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
     End Sub
 
+    ' PND.91 (MenuItem59): antenatal and childbirth costs (ANC, Confined) are deducted up to 60,000
+    ' together; E001's 70,000 of childbirth costs in his pay data count 60,000.
+    <Fact>
+    Public Sub PND91_print_caps_the_childbirth_deductions_at_60000()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET Confined = 70000 WHERE PersonID = @p", "@p", Ids(0))
+                   rows = Preview(Main.MenuItem59, Sub(f)
+                                                    End Sub, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
+               End Sub)
+        Assert.Equal({"E001/0/60000", "E002/0/0"}, Lines(rows, "PersonCode", "ANC", "Confined"))
+    End Sub
+
     ' SSO 1-10 (MenuItem43), attachment layout: each employee's wage and 5 % contribution.
     <Fact>
     Public Sub SSO_print_lists_each_employees_wage_and_contribution()
