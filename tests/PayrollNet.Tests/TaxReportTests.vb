@@ -90,6 +90,18 @@ Public Class TaxReportTests
         Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
     End Sub
 
+    ' PND.1A (MenuItem56) with no sort order chosen (the screen opens so): listed by employee code.
+    <Fact>
+    Public Sub PND1A_print_without_a_sort_order_lists_the_years_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem56, Sub(f) f.cmbOrd.SelectedIndex = -1, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/" & tax, "E002/20000/0"}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
     ' PND.3 (MenuItem105): E002 is paid as a PND.3 payee (TaxEmp3); only E002 is listed.
     <Fact>
     Public Sub PND3_print_lists_the_payee_income_and_tax()
