@@ -177,6 +177,18 @@ Public Class TaxReportTests
         Assert.Equal({"E001/0/60000", "E002/0/0"}, Lines(rows, "PersonCode", "ANC", "Confined"))
     End Sub
 
+    ' PND.91 (MenuItem59) with no sort order chosen (the screen opens so): the same year's figures.
+    <Fact>
+    Public Sub PND91_print_without_a_sort_order_lists_the_years_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem59, Sub(f) f.cmbOrd.SelectedIndex = -1, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/" & -tax, "E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
+    End Sub
+
     ' SSO 1-10 (MenuItem43), attachment layout: each employee's wage and 5 % contribution.
     <Fact>
     Public Sub SSO_print_lists_each_employees_wage_and_contribution()
