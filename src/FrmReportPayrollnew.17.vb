@@ -15,9 +15,9 @@ Partial Public Class FrmReportPayrollnew
         ' Clearing the whole DataSet first means no row from an earlier report can remain when the
         ' selected ReportID is loaded.
         dsConfigReportPR.Clear()
-        ' ReportID is matched against the combo's Value as a bare number, without quotes, so the
-        ' selected value must be a numeric ID.
-        sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & MccConfigReport.Value & "   "
+        ' ReportID is matched against the combo's Value as a number, so an empty selection (Val
+        ' gives 0) finds no saved layout.
+        sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & Val(MccConfigReport.Value & "") & "   "
 
 
         Try
