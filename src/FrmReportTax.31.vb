@@ -475,7 +475,11 @@ Partial Public Class FrmReportTax
         End With
         Dim im As Bitmap
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            PictureBox2.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            Try
+                PictureBox2.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            Catch ex As Exception
+                Exit Sub
+            End Try
             PicPath = OpenFileDialog1.FileName
         Else
             If ChkCust = "dalvavan" Or ChkCust = "alnovio" Then
