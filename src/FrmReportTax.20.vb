@@ -180,6 +180,11 @@ Partial Public Class FrmReportTax
                 End Select
             End If
         Else
+            strTmpAllw = " Group by  PNT_Person.PersonCode , IDAllwSect , Pnt_Person.PersonID "
+            strTmp1 = " sum(Amount) as AmountA ,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  "
+            strTmp2 = " IDAllwSect,PNT_Person.PersonCode ,  PNT_Person.PersonID  "
+            strLast = " Order by IDAllwSect , PNT_Person.PersonCode , Pnt_Person.PersonID "
+            strTmp4 = "  "
             Select Case Ord
                 Case 1
                     sqlStr = " SELECT sum(Amount) as AmountA  ,PNM_Cmb1.Cmb1Code , PNM_Cmb2.Cmb2Code,PNT_Person.PersonCode ,IDAllwSect , PNT_Person.PersonID  FROM         PRT_Payment INNER JOIN         PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto INNER JOIN   PNT_Person ON PRT_Payment.PersonID = PNT_Person.PersonID INNER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID INNER JOIN   PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID   where PR_ConfigIncome.ID_Company = " _
