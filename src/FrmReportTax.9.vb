@@ -78,10 +78,11 @@ Partial Public Class FrmReportTax
         Dim CondTaxPerson, TmpOrder2, TmpOrder3 As String
         CondTaxPerson = " And PRT_Payment.PersonID  in  (SELECT DISTINCT PNT_Person.PersonID FROM         PRT_DataPay INNER JOIN   PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN    PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID INNER JOIN  COM_Company ON PNT_Person.CompanyID = COM_Company.ID_Company LEFT OUTER JOIN     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT OUTER JOIN   PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN        PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID LEFT OUTER JOIN  PRM_BankName ON PRT_DataPay.BankNameID = PRM_BankName.BankNameID LEFT OUTER JOIN  PRM_BranchBank ON PRT_DataPay.BranchBankID = PRM_BranchBank.BranchBankID LEFT OUTER JOIN     PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN     PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN   PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID Where  PRT_Datapay.ChkTax = 1 and TaxEmp3 = 1  and  " & WhereUser & WhereCompany & Wh & Str1 & " ) "
         Dim TmpIncome, TmpGroup, TmpOrder4 As String
-        If cmbOrd.Text <> "" Then
+        If cmbOrd.Text <> "" Or Ord = 0 Then
+            ' An empty order box sorts by person code, its first choice.
 
             Select Case cmbOrd.SelectedIndex
-                Case 0
+                Case 0, -1
                     TmpGroup = " Group by  PNT_Person.PersonCode  , PR_ConfigIncome.ReportCode1 , PNT_Person.PersonID  "
                     TmpIncome = " sum(Amount * IncomeTypeNum) as AmountA ,PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1 , PNT_Person.PersonID "
                     TmpOrder2 = " Order by PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1 , PNT_Person.PersonID  "
