@@ -94,9 +94,10 @@ Partial Public Class FrmReportTax
         ' Only indexes 0 to 7 set the five strings. In each case TmpGr, TmpSel1 and TmpOrderx must
         ' name the same columns, because every non-aggregated select column has to appear in the
         ' GROUP BY.
-        If cmbOrd.Text <> "" Then
+        If cmbOrd.Text <> "" Or Ord = 0 Then
+            ' An empty order box sorts by person code, its first choice.
             Select Case cmbOrd.SelectedIndex
-                Case 0
+                Case 0, -1
                     ' Every grouping ends in ReportCode1 and PersonID, so PaymentTaxA holds at
                     ' most one row per person and report code. The loop relies on this, since it
                     ' reads only the first matching row.
