@@ -78,9 +78,10 @@ Partial Public Class FrmReportTax
             Wh & _
             where & " ) "
 
-        If cmbOrd.Text <> "" Then
+        If cmbOrd.Text <> "" Or Ord = 0 Then
+            ' An empty order box sorts by person code, its first choice.
             Select Case cmbOrd.SelectedIndex
-                Case 0
+                Case 0, -1
                     SubWhere = " Group by " & _
                                      " PNT_Person.PersonCode " & _
                                      " , PR_ConfigIncome.ReportCode1" & _
