@@ -218,6 +218,64 @@ Public Class TaxReportTests
         Assert.Contains("E002/A1/20000", got)
     End Sub
 
+    ' The order box opens empty; a print run so is listed by person code, as with its first choice.
+    <Fact>
+    Public Sub PND1_print_with_no_order_chosen_lists_each_employees_income_and_tax()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As New List(Of Double)
+        Ui.Run(Sub()
+                   Processed()
+                   tax.AddRange(Ids.Select(Function(id) Payment(id, "2026", "01", "01")("E5")))
+                   rows = Preview(Main.MenuItem36, Sub(f)
+                                                    f.mccMonth.Value = 1
+                                                    f.cmbOrd.SelectedIndex = -1
+                                                End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
+    <Fact>
+    Public Sub PND3_print_with_no_order_chosen_lists_the_payee()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                   rows = Preview(Main.MenuItem105, Sub(f)
+                                                     f.mccMonth.Value = 1
+                                                     f.cmbOrd.SelectedIndex = -1
+                                                 End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/" & tax}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
+    End Sub
+
+    ' PND.1 additional filing (MenuItem111): the month's pay was all taxed in its run, so nothing is listed.
+    <Fact>
+    Public Sub PND1_additional_print_with_no_order_chosen_is_worked_out()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   rows = Preview(Main.MenuItem111, Sub(f)
+                                                     f.mccMonth.Value = 1
+                                                     f.cmbOrd.SelectedIndex = -1
+                                                 End Sub, "PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal(0, rows.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub SSO_print_with_no_order_chosen_lists_each_employees_wage_and_contribution()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   rows = Preview(Main.MenuItem43, Sub(f)
+                                                    f.mccMonth.Value = 1
+                                                    f.rb2.Checked = True
+                                                    f.cmbOrd.SelectedIndex = -1
+                                                End Sub, "PNT_Person.PersonCode, PRT_TmpReportSSF.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000/750/750", "E002/20000/750/750"}, Lines(rows, "PersonCode", "IncomeSSF", "IncSSF", "IncSSFCom"))
+    End Sub
+
     ''' <summary>Opens the file screen of T from its menu item, lets fill set it and press its button, and returns the file's lines.</summary>
     Private Shared Function FileLines(Of T As Form)(ByVal item As ToolStripMenuItem, ByVal fill As Action(Of T, String)) As String()
         Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
