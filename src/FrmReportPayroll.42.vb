@@ -131,7 +131,7 @@ Partial Public Class FrmReportPayroll
         If rpt_Name <> Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ Then
             If ChkCust = "quavibex" Then
                 ' Loads the period only when year, month and period are all filled.
-                checkOT = ccbYear.Text <> "" And mccMonth.Text <> "" And ccmPeriod.Text <> ""
+                checkOT = ccmYear.Text <> "" And mccMonth.Text <> "" And ccmPeriod.Text <> ""
                 If checkOT = True Then
                     Get_Period()
                 End If
