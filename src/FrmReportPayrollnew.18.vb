@@ -319,7 +319,7 @@ Partial Public Class FrmReportPayrollnew
             Catch ex As Exception
             Finally
             End Try
-            sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and  ID_Company=" & CompanyID
+            sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and isnull(Group2,'')='' and  ID_Company=" & CompanyID
             da_Table.GetDataset(ds_Table, sqlStr, "ckPRM_GroupReport")
             If ds_Table.Tables("ckPRM_GroupReport").Rows.Count() > 0 Then
             Else
