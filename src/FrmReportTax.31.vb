@@ -319,7 +319,7 @@ Partial Public Class FrmReportTax
 
         ' Each insert runs only when its group is missing, so repeated calls add no duplicate rows
         ' for the company.
-        sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and  ID_Company=" & CompanyID
+        sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and isnull(Group2,'')='' and  ID_Company=" & CompanyID
         da_Table.GetDataset(ds_Table, sqlStr, "ckPRM_GroupReport")
         If ds_Table.Tables("ckPRM_GroupReport").Rows.Count > 0 Then
 
@@ -381,9 +381,9 @@ Partial Public Class FrmReportTax
         Catch ExChk1
         End Try
 
-        ' Any row with Group1='1' passes this check, including the Group1='1', Group2='2' row
-        ' added below. After that row exists, a missing '1','','' row is not re-created.
-        sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and  ID_Company=" & CompanyID
+        ' Only the single-level '1','','' row passes this check; the Group1='1', Group2='2' row is
+        ' checked below.
+        sqlStr = " SELECT  * FROM PRM_GroupReport  Where Group1='1' and isnull(Group2,'')='' and  ID_Company=" & CompanyID
         da_Table.GetDataset(ds_Table, sqlStr, "ckPRM_GroupReport")
         If ds_Table.Tables("ckPRM_GroupReport").Rows.Count > 0 Then
 
