@@ -87,7 +87,7 @@ Partial Public Class FrmReportPayrollnew
 
                 ' Each employee gets a fresh temp path, so attachments are not overwritten by the
                 ' next export.
-                P = System.IO.Path.ChangeExtension(System.IO.Path.GetTempFileName, "pdf")
+                P = System.IO.Path.Combine(System.IO.Path.GetTempPath, System.Guid.NewGuid().ToString() & ".pdf")
                 rpt.ExportToDisk(ExportFormatType.PortableDocFormat, P)
 
                 ' Insert code to create and send mail.
