@@ -130,7 +130,7 @@ Partial Public Class FrmReportTax
                 End If
 
 
-                P = IO.Path.ChangeExtension(IO.Path.GetTempFileName(), "pdf")
+                P = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid().ToString() & ".pdf")
                 rpt.ExportToDisk(ExportFormatType.PortableDocFormat, P)
 
                 ShortFilesDots = P
