@@ -1155,9 +1155,9 @@ Partial Public Class FrmReportPayroll
 
                             CurrGroup = Trim(row("CostcenterNameT") & "").ToString()
 
-                            CurrGroupFaculty = Trim(row("CostcenterCode") & "").ToString.Substring(0, 1)
+                            CurrGroupFaculty = Trim(row("CostcenterCode") & "").ToString.PadRight(2).Substring(0, 1)
 
-                            CurrGroupDept = Trim(row("CostcenterCode") & "").ToString.Substring(1, 1)
+                            CurrGroupDept = Trim(row("CostcenterCode") & "").ToString.PadRight(2).Substring(1, 1)
 
                             CurrGroupCC = Trim(row("CostcenterCode") & "").ToString
 
