@@ -178,6 +178,7 @@ Partial Public Class FrmReportPayroll
 						Try
 							cExecute.ExecuteNonQuery("")
 						Catch ex
+							MessageBox.Show(ex.Message)
 						End Try
 					End If
 				Finally
