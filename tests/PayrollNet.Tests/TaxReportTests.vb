@@ -90,18 +90,6 @@ Public Class TaxReportTests
         Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
     End Sub
 
-    ' PND.1A (MenuItem56) with no sort order chosen (the screen opens so): listed by employee code.
-    <Fact>
-    Public Sub PND1A_print_without_a_sort_order_lists_the_years_income_and_tax()
-        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
-        Ui.Run(Sub()
-                   Processed()
-                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
-                   rows = Preview(Main.MenuItem56, Sub(f) f.cmbOrd.SelectedIndex = -1, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
-               End Sub)
-        Assert.Equal({"E001/30000/" & tax, "E002/20000/0"}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
-    End Sub
-
     ' PND.3 (MenuItem105): E002 is paid as a PND.3 payee (TaxEmp3); only E002 is listed.
     <Fact>
     Public Sub PND3_print_lists_the_payee_income_and_tax()
@@ -177,18 +165,6 @@ Public Class TaxReportTests
         Assert.Equal({"E001/0/60000", "E002/0/0"}, Lines(rows, "PersonCode", "ANC", "Confined"))
     End Sub
 
-    ' PND.91 (MenuItem59) with no sort order chosen (the screen opens so): the same year's figures.
-    <Fact>
-    Public Sub PND91_print_without_a_sort_order_lists_the_years_income_and_tax()
-        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
-        Ui.Run(Sub()
-                   Processed()
-                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
-                   rows = Preview(Main.MenuItem59, Sub(f) f.cmbOrd.SelectedIndex = -1, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
-               End Sub)
-        Assert.Equal({"E001/30000/" & -tax, "E002/20000/0"}, Lines(rows, "PersonCode", "TaxSum", "TaxAll"))
-    End Sub
-
     ' SSO 1-10 (MenuItem43), attachment layout: each employee's wage and 5 % contribution.
     <Fact>
     Public Sub SSO_print_lists_each_employees_wage_and_contribution()
@@ -218,62 +194,37 @@ Public Class TaxReportTests
         Assert.Contains("E002/A1/20000", got)
     End Sub
 
-    ' The order box opens empty; a print run so is listed by person code, as with its first choice.
+    ' The screen opens with its order box empty: each print run so lists by employee code, as with the first order
+    ' (PND.1, PND.1A, PND.91, SSO, the PND.1 additional filing, and PND.3 once E001 is paid as a payee).
     <Fact>
-    Public Sub PND1_print_with_no_order_chosen_lists_each_employees_income_and_tax()
-        Dim rows As DataTable = Nothing, file As String = Nothing, tax As New List(Of Double)
+    Public Sub Tax_prints_with_no_order_chosen_list_by_employee_code()
+        Dim rows As New Dictionary(Of String, DataTable), file As String = Nothing, tax As New List(Of Double)
+        Dim noOrder As Action(Of FrmReportTax) = Sub(f) f.cmbOrd.SelectedIndex = -1
+        Dim january As Action(Of FrmReportTax) = Sub(f)
+                                                     f.mccMonth.Value = 1
+                                                     f.cmbOrd.SelectedIndex = -1
+                                                 End Sub
         Ui.Run(Sub()
                    Processed()
                    tax.AddRange(Ids.Select(Function(id) Payment(id, "2026", "01", "01")("E5")))
-                   rows = Preview(Main.MenuItem36, Sub(f)
-                                                    f.mccMonth.Value = 1
-                                                    f.cmbOrd.SelectedIndex = -1
-                                                End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
-               End Sub)
-        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
-    End Sub
-
-    <Fact>
-    Public Sub PND3_print_with_no_order_chosen_lists_the_payee()
-        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
-        Ui.Run(Sub()
-                   Processed()
+                   rows("1") = Preview(Main.MenuItem36, january, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+                   rows("1A") = Preview(Main.MenuItem56, noOrder, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+                   rows("91") = Preview(Main.MenuItem59, noOrder, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
+                   rows("SSO") = Preview(Main.MenuItem43, Sub(f)
+                                                              f.rb2.Checked = True
+                                                              january(f)
+                                                          End Sub, "PNT_Person.PersonCode, PRT_TmpReportSSF.*", file)
+                   rows("1add") = Preview(Main.MenuItem111, january, "PRT_TmpReportTax.*", file)
                    Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
-                   tax = Payment(Ids(0), "2026", "01", "01")("E5")
-                   rows = Preview(Main.MenuItem105, Sub(f)
-                                                     f.mccMonth.Value = 1
-                                                     f.cmbOrd.SelectedIndex = -1
-                                                 End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+                   rows("3") = Preview(Main.MenuItem105, january, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
                End Sub)
-        Assert.Equal({"E001/30000/" & tax}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
-    End Sub
-
-    ' PND.1 additional filing (MenuItem111): the month's pay was all taxed in its run, so nothing is listed.
-    <Fact>
-    Public Sub PND1_additional_print_with_no_order_chosen_is_worked_out()
-        Dim rows As DataTable = Nothing, file As String = Nothing
-        Ui.Run(Sub()
-                   Processed()
-                   rows = Preview(Main.MenuItem111, Sub(f)
-                                                     f.mccMonth.Value = 1
-                                                     f.cmbOrd.SelectedIndex = -1
-                                                 End Sub, "PRT_TmpReportTax.*", file)
-               End Sub)
-        Assert.Equal(0, rows.Rows.Count)
-    End Sub
-
-    <Fact>
-    Public Sub SSO_print_with_no_order_chosen_lists_each_employees_wage_and_contribution()
-        Dim rows As DataTable = Nothing, file As String = Nothing
-        Ui.Run(Sub()
-                   Processed()
-                   rows = Preview(Main.MenuItem43, Sub(f)
-                                                    f.mccMonth.Value = 1
-                                                    f.rb2.Checked = True
-                                                    f.cmbOrd.SelectedIndex = -1
-                                                End Sub, "PNT_Person.PersonCode, PRT_TmpReportSSF.*", file)
-               End Sub)
-        Assert.Equal({"E001/30000/750/750", "E002/20000/750/750"}, Lines(rows, "PersonCode", "IncomeSSF", "IncSSF", "IncSSFCom"))
+        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows("1"), "PersonCode", "AllwType1A", "IncTax"))
+        Assert.Equal({"E001/30000/" & tax(0), "E002/20000/" & tax(1)}, Lines(rows("1A"), "PersonCode", "AllwType1A", "IncTax"))
+        Assert.Equal({"E001/30000/" & -tax(0), "E002/20000/0"}, Lines(rows("91"), "PersonCode", "TaxSum", "TaxAll"))
+        Assert.Equal({"E001/30000/750/750", "E002/20000/750/750"}, Lines(rows("SSO"), "PersonCode", "IncomeSSF", "IncSSF", "IncSSFCom"))
+        ' The month's pay was all taxed in its run, so the additional filing lists nothing.
+        Assert.Equal(0, rows("1add").Rows.Count)
+        Assert.Equal({"E001/30000/" & tax(0)}, Lines(rows("3"), "PersonCode", "AllwType1A", "IncTax"))
     End Sub
 
     ''' <summary>Opens the file screen of T from its menu item, lets fill set it and press its button, and returns the file's lines.</summary>
