@@ -349,9 +349,10 @@ Public Class PayrollReportTests
         Assert.Equal("ตั้งค่ารายงานก่อน", Messages.Last())
     End Sub
 
-    ' Job 34's reports: an accident of E001 recorded on its screen (MenuItem407: 3,000 of repairs, 1,000 a period), then
-    ' the accident calculation (MenuItem408) and payment (MenuItem409) reports over March 2026, ส่งออก Excel (Button5):
-    ' the calculation lists E001's accident and its repairs, the payment its three deductions.
+    ' Job 34's reports: two accidents of E001 recorded on its screen under one code with other cars (MenuItem407: 3,000
+    ' and 2,000 of repairs, 1,000 a period), then the accident calculation (MenuItem408) and payment (MenuItem409)
+    ' reports over March 2026, ส่งออก Excel (Button5): the calculation lists the first accident and its repairs, the
+    ' payment the first accident's three deductions, then the second's.
     <Fact>
     Public Sub Accident_reports_list_the_recorded_accident()
         Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
@@ -362,19 +363,21 @@ Public Class PayrollReportTests
                        SeedEmployee("E001", 20000)
                        Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
                        Checked(Sub()
-                                   m.MenuItem407.PerformClick()
-                                   Dim a As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
-                                   EmployeeTests.ClickToolbar(a.tlbMenubar, 0)
-                                   a.txtPersonCode.Text = "E001"
-                                   GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(a.txtPersonCode, {New KeyEventArgs(Keys.Enter)})
-                                   a.ccbAccident.Value = New Date(2026, 3, 10)
-                                   a.ccbSavedate.Value = New Date(2026, 3, 15)
-                                   a.txtOrbor.Text = "OB1"
-                                   a.txtCarcode.Text = "1กข 1234"
-                                   a.A.Value = 3000
-                                   a.Button3.PerformClick()
-                                   EmployeeTests.ClickToolbar(a.tlbMenubar, 3)
-                                   a.Close()
+                                   For Each accident In {New Object() {10, "1กข 1234", 3000}, New Object() {12, "2ขค 5678", 2000}}
+                                       m.MenuItem407.PerformClick()
+                                       Dim a As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                                       EmployeeTests.ClickToolbar(a.tlbMenubar, 0)
+                                       a.txtPersonCode.Text = "E001"
+                                       GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(a.txtPersonCode, {New KeyEventArgs(Keys.Enter)})
+                                       a.ccbAccident.Value = New Date(2026, 3, CInt(accident(0)))
+                                       a.ccbSavedate.Value = New Date(2026, 3, 15)
+                                       a.txtOrbor.Text = "OB1"
+                                       a.txtCarcode.Text = CStr(accident(1))
+                                       a.A.Value = accident(2)
+                                       a.Button3.PerformClick()
+                                       EmployeeTests.ClickToolbar(a.tlbMenubar, 3)
+                                       a.Close()
+                                   Next
                                    For Each item In {m.MenuItem408, m.MenuItem409}
                                        WhenShown(Of FrmReportPayroll)(Sub(f)
                                                                           f.ccbstartPeriod.Value = New Date(2026, 3, 1)
@@ -395,6 +398,8 @@ Public Class PayrollReportTests
         Using calc As New ClosedXML.Excel.XLWorkbook(books(0)), paid As New ClosedXML.Excel.XLWorkbook(books(1))
             Assert.Equal("E001|1กข 1234|3000", text(calc.Worksheet(1), 4, 2) & "|" & text(calc.Worksheet(1), 9, 5) & "|" & text(calc.Worksheet(1), 9, 11))
             Assert.Equal({"01/04/2026=1000", "01/05/2026=1000", "01/06/2026=1000"}, Enumerable.Range(8, 3).Select(Function(r) text(paid.Worksheet(1), r, 7) & "=" & text(paid.Worksheet(1), r, 11)).ToArray())
+            ' The second accident under the same code, with another car, begins with its own car, not blanks.
+            Assert.Equal({"1กข 1234", "", "", "2ขค 5678", ""}, Enumerable.Range(8, 5).Select(Function(r) text(paid.Worksheet(1), r, 5)).ToArray())
         End Using
     End Sub
 
@@ -423,53 +428,6 @@ Public Class PayrollReportTests
                            End Sub)
                End Sub)
         Assert.Equal(start, shown)
-    End Sub
-
-    ' Job 34's payment report (MenuItem409) after two accidents of E001 under the same code (OB1) with other cars, 3,000 then
-    ' 2,000 at 1,000 a period: the second accident's first line shows its own car, not blanks.
-    <Fact>
-    Public Sub Accident_payment_report_shows_a_second_accident_under_the_same_code()
-        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
-        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
-        Try
-            Ui.Run(Sub()
-                       Dim m As frmMainCyber = StartBehindLicence(1)
-                       SeedEmployee("E001", 20000)
-                       Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
-                       Checked(Sub()
-                                   For Each accident In {New Object() {10, "1กข 1234", 3000}, New Object() {12, "2ขค 5678", 2000}}
-                                       m.MenuItem407.PerformClick()
-                                       Dim a As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
-                                       EmployeeTests.ClickToolbar(a.tlbMenubar, 0)
-                                       a.txtPersonCode.Text = "E001"
-                                       GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(a.txtPersonCode, {New KeyEventArgs(Keys.Enter)})
-                                       a.ccbAccident.Value = New Date(2026, 3, CInt(accident(0)))
-                                       a.ccbSavedate.Value = New Date(2026, 3, 15)
-                                       a.txtOrbor.Text = "OB1"
-                                       a.txtCarcode.Text = CStr(accident(1))
-                                       a.A.Value = accident(2)
-                                       a.Button3.PerformClick()
-                                       EmployeeTests.ClickToolbar(a.tlbMenubar, 3)
-                                       a.Close()
-                                   Next
-                                   WhenShown(Of FrmReportPayroll)(Sub(f)
-                                                                      f.ccbstartPeriod.Value = New Date(2026, 3, 1)
-                                                                      f.ccbendPeriod.Value = New Date(2026, 3, 31)
-                                                                      f.Button5.PerformClick()
-                                                                      f.Close()
-                                                                  End Sub)
-                                   m.MenuItem409.PerformClick()
-                               End Sub)
-                   End Sub)
-        Finally
-            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
-        End Try
-        Dim books As String() = If(IO.Directory.Exists(dir), IO.Directory.GetFiles(dir, "*.xlsx"), New String() {})
-        Assert.True(books.Length = 1, "workbooks: " & books.Length & "; messages: " & String.Join(" / ", Messages))
-        Using paid As New ClosedXML.Excel.XLWorkbook(books(0))
-            Dim sheet = paid.Worksheet(1)
-            Assert.Equal({"1กข 1234", "", "", "2ขค 5678", ""}, Enumerable.Range(8, 5).Select(Function(r) sheet.Cell(r, 5).GetString().TrimStart("'"c)).ToArray())
-        End Using
     End Sub
 
     ' The payslip (MenuItem27) with a line of the screen's filter grid whose column (employee code) is chosen and whose value is
