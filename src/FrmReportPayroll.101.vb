@@ -212,7 +212,7 @@ Partial Public Class FrmReportPayroll
         End If
 
         rpt.Load(pn)
-        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
         rpt.DataDefinition.FormulaFields("MM").Text = "'" & TMM & "'"
         rpt.DataDefinition.FormulaFields("YYY").Text = "'" & TYY & "'"
         rpt.DataDefinition.FormulaFields("PP").Text = "'" & TPP & "'"

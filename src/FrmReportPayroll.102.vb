@@ -97,7 +97,7 @@ Partial Public Class FrmReportPayroll
         Dim report As New ReportClass
         Dim paths As String = Application.StartupPath & "\ReportPayroll\ReportSliptype3\slip" & ".rpt"
         report.Load(paths)
-        report.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+        report.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
         report.DataDefinition.FormulaFields("MM").Text = "'" & TMM & "'"
         report.DataDefinition.FormulaFields("YYY").Text = "'" & TYY & "'"
         report.DataDefinition.FormulaFields("PP").Text = "'" & TPP & "'"
@@ -217,7 +217,7 @@ Partial Public Class FrmReportPayroll
         Dim report As New ReportClass
         Dim paths As String = Application.StartupPath & "\ReportPayroll\ReportSliptype3\slip" & ".rpt"
         report.Load(paths)
-        report.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+        report.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
         report.DataDefinition.FormulaFields("MM").Text = "'" & TMM & "'"
         report.DataDefinition.FormulaFields("YYY").Text = "'" & TYY & "'"
         report.DataDefinition.FormulaFields("PP").Text = "'" & TPP & "'"

@@ -108,7 +108,7 @@ Partial Public Class FrmReportPayroll
         fpath = Application.StartupPath & "\ReportPayroll\PayrollReportLE1L_Soldato.rpt"
         pCrystalViewer.Load(fpath)
 
-        pCrystalViewer.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+        pCrystalViewer.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
         pCrystalViewer.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" + Trim(ds.Tables("ReportKman").Rows(0)("ReportNameO") & "") + "'"
         pCrystalViewer.DataDefinition.FormulaFields("ShowPeriod").Text = "'កាលកំណត់ " + calenPayDate.Text + "'"
         pCrystalViewer.DataDefinition.FormulaFields("Rank").Text = "'លំដាប់'"

@@ -53,7 +53,7 @@ Partial Public Class FrmReportPayroll
             strHead = "Receive Payment Report   " & ChangeMonthName(mccMonth.Value) & "  " & Year(ccmYear.Value) & "  ( PayDate  " & Format(calenPayDate.Value, "dd/MMM/yyyy") & ")"
 
             Dim strShowreesign1 As String
-            rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+            rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
             rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & strHead & "'"
 
             If chkshowresign.Checked = True Then
@@ -97,7 +97,7 @@ Partial Public Class FrmReportPayroll
         Else
             rpt_Source = Application.StartupPath & "\ReportPayroll\PayrollReport_Soldato.rpt"
             rpt.Load(rpt_Source)
-            rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+            rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
             rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'របាយការណ៍ប្រចាំថ្ងៃ'"
 
 

@@ -67,9 +67,9 @@ Partial Public Class FrmReportPayroll
                 If RadioButton2.Checked = True Then
                     ' The formula text is a Crystal string literal in single quotes, so the value
                     ' must not contain a single quote or the formula stops parsing.
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
                 Else
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(TmpCompanyName & "", "'", "''") & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(TmpCompanyName) & "'"
                 End If
 
                 rp.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & TitleText & "'"
@@ -487,9 +487,9 @@ Partial Public Class FrmReportPayroll
                     End If
                 End If
                 If Lang = "E" Or _TorE = "E" Then
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
                 Else
-                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+                    rp.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
                 End If
                 ' The date range is added only when the start and end period texts differ. When
                 ' they match, the title ends with the month text.
@@ -505,9 +505,9 @@ Partial Public Class FrmReportPayroll
                     rp.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & ReportNameT & "' "
                 End If
                 rp.DataDefinition.FormulaFields("YMP").Text = "'" & MSG2 & "'"
-                rp.DataDefinition.FormulaFields("HR1").Text = "'" & Replace(NameSP1 & "", "'", "''") & "'"
-                rp.DataDefinition.FormulaFields("HR2").Text = "'" & Replace(NameSP2 & "", "'", "''") & "'"
-                rp.DataDefinition.FormulaFields("HR3").Text = "'" & Replace(NameSP3 & "", "'", "''") & "'"
+                rp.DataDefinition.FormulaFields("HR1").Text = "'" & FormulaText(NameSP1) & "'"
+                rp.DataDefinition.FormulaFields("HR2").Text = "'" & FormulaText(NameSP2) & "'"
+                rp.DataDefinition.FormulaFields("HR3").Text = "'" & FormulaText(NameSP3) & "'"
                 rp.DataDefinition.FormulaFields("Lang").Text = "'" & _TorE & "'"
                 If chkWork.Checked = True Then
                     rp.DataDefinition.FormulaFields("CKWork").Text = "'S'"

@@ -185,13 +185,13 @@ Partial Public Class FrmReportPayroll
             End If
         End If
         frmShow._ReportFile.SetlogDatabase()
-        frmShow._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & Replace(ReportNameT & "", "'", "''") & "'"
+        frmShow._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & FormulaText(ReportNameT) & "'"
         ' Option Compare Text makes these string comparisons case-insensitive, so "e" also picks
         ' the English company name. The same applies to the ChkCust and rpt_Name checks.
         If Lang = "E" Or _TorE = "E" Then
-            frmShow._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+            frmShow._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
         Else
-            frmShow._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+            frmShow._ReportFile.DataDefinition.FormulaFields.Item("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
         End If
         If ChkCust = "bellerio" Then
             If rpt_Name = "Submission of Social Security (Laos) Reports" Then
@@ -211,9 +211,9 @@ Partial Public Class FrmReportPayroll
         ' Each text is wrapped in single quotes so the formula field evaluates to a string
         ' literal.
         frmShow._ReportFile.DataDefinition.FormulaFields.Item("YMP").Text = "'" & YMP & "'"
-        frmShow._ReportFile.DataDefinition.FormulaFields.Item("HR1").Text = "'" & Replace(NameSP1 & "", "'", "''") & "'"
-        frmShow._ReportFile.DataDefinition.FormulaFields.Item("HR2").Text = "'" & Replace(NameSP2 & "", "'", "''") & "'"
-        frmShow._ReportFile.DataDefinition.FormulaFields.Item("HR3").Text = "'" & Replace(NameSP3 & "", "'", "''") & "'"
+        frmShow._ReportFile.DataDefinition.FormulaFields.Item("HR1").Text = "'" & FormulaText(NameSP1) & "'"
+        frmShow._ReportFile.DataDefinition.FormulaFields.Item("HR2").Text = "'" & FormulaText(NameSP2) & "'"
+        frmShow._ReportFile.DataDefinition.FormulaFields.Item("HR3").Text = "'" & FormulaText(NameSP3) & "'"
         frmShow._ReportFile.DataDefinition.FormulaFields.Item("Lang").Text = "'" & _TorE & "'"
         frmShow._ReportFile.DataDefinition.FormulaFields.Item("CKWork").Text = "''"
         frmShow._ReportFile.DataDefinition.FormulaFields.Item("TigerNo").Text = "''"

@@ -288,12 +288,12 @@ Partial Public Class FrmReportPayroll
                     End If
 
                     ReportNameT = ReportNameT & " " & ReportNaemFM
-                    rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & Replace(ReportNameT & "", "'", "''") & "' "
+                    rpt.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & FormulaText(ReportNameT) & "' "
 
                     If [ModulClass].Lang = "T" Or _TorE = "T" Then
-                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
                     Else
-                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameE & "", "'", "''") & "'"
+                        rpt.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameE) & "'"
                     End If
 
                     rpt.DataDefinition.FormulaFields("YMP").Text = "'" & ynp & "'"

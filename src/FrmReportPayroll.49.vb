@@ -39,7 +39,7 @@ Partial Public Class FrmReportPayroll
             Period = " เดือน " & ChangeMonthName(mccMonth.Value) & "   -  " & ChangeMonthName(MccMonth2.Value) & "  " & Year(ccmYear.Value) & "  ( วันที่จ่าย  " & Format(calenPayDate.Value, "dd/MMM/yyyy") & " ) "
         End If
         '*******Set Header field**************
-        crd.DataDefinition.FormulaFields("TXT_Company").Text = "'" & Replace(CompanyNameT & "", "'", "''") & "'"
+        crd.DataDefinition.FormulaFields("TXT_Company").Text = "'" & FormulaText(CompanyNameT) & "'"
         crd.DataDefinition.FormulaFields("TXT_Period").Text = "'" & Period & "'"
         crd.DataDefinition.FormulaFields("TXT_ReportName").Text = "'" & ReportNameT & "'"
 

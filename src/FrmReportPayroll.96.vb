@@ -18,7 +18,7 @@ Partial Public Class FrmReportPayroll
         cExecute = New connExecute("")
         Try
             cExecute.BeginTransaction()
-            sql = "delete from tmpsumYTD where  ComName = '" & Replace(ComName, "'", "''") & "'"
+            sql = "delete from tmpsumYTD where  ComName = '" & SqlText(ComName) & "'"
             cExecute.sqlStr = sql
             cExecute.cmdConnection()
             cExecute.Transaction()
@@ -42,7 +42,7 @@ Partial Public Class FrmReportPayroll
 
         Dim cn As New connExecute("")
         With cn
-            .sqlStr = " SELECT      personid,'" & Replace(ComName, "'", "''") & "' as ComName , " & _
+            .sqlStr = " SELECT      personid,'" & SqlText(ComName) & "' as ComName , " & _
                 " sum((case incometax  when '0' then 0  when 1 then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount  End ) ) as" & _
                 " SumYTDInc, sum((case PRT_Payment.IncomeAuto when 'E5' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1" & _
                 " when 'E6' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1" & _
@@ -164,7 +164,7 @@ Partial Public Class FrmReportPayroll
         cExecute = New connExecute("")
         Try
             cExecute.BeginTransaction()
-            sql = "delete from tmpsumYTD where  ComName = '" & Replace(ComName, "'", "''") & "'"
+            sql = "delete from tmpsumYTD where  ComName = '" & SqlText(ComName) & "'"
             cExecute.sqlStr = sql
             cExecute.cmdConnection()
             cExecute.Transaction()
@@ -188,7 +188,7 @@ Partial Public Class FrmReportPayroll
 
         Dim cn As New connExecute("")
         With cn
-            .sqlStr = " SELECT      personid,'" & Replace(ComName, "'", "''") & "' as ComName , " & _
+            .sqlStr = " SELECT      personid,'" & SqlText(ComName) & "' as ComName , " & _
                 " sum((case incometax  when '0' then 0  when 1 then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount  End ) ) as" & _
                 " SumYTDInc, sum((case PRT_Payment.IncomeAuto when 'E5' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1" & _
                 " when 'E6' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1" & _

@@ -37,7 +37,7 @@ Partial Public Class FrmReportPayroll
         For Each drpy In ds.Tables("FindP").Rows
             If Trim(drpy("Payyear") & "") = "" And Trim(drpy("Paymonth") & "") = "" Then
                 With SqlRead
-                    .sqlStr = " SELECT      personid,'" & Replace(ComName, "'", "''") & "' as ComName , " _
+                    .sqlStr = " SELECT      personid,'" & SqlText(ComName) & "' as ComName , " _
                             & "  sum((case PRT_Payment.IncomeAuto when '112' then PRT_Payment.Amount when '111' then PRT_Payment.Amount End  ) )as SumShare " _
                             & " FROM    PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto  " _
                             & " WHERE   (PRT_Payment.NoTawi50 = 0 OR  PRT_Payment.NoTawi50 IS NULL) AND ((PRT_Payment.PayYear = '" & ccmYear.Value.Year & "'  and  Prt_payment.PayMonth < '" & Trim(mccMonth.Value).PadLeft(2, "0"c) & "') or (PRT_Payment.PayYear = '" & ccmYear.Value.Year & "'  and  Prt_payment.PayMonth = '" & Trim(mccMonth.Value).PadLeft(2, "0"c) & "' and  Prt_payment.PayPeriod <= '" & Trim(ccmPeriod.Text).PadLeft(2, "0"c) & "'))  AND (PR_ConfigIncome.ID_Company = " & CompanyID & ") AND " _
@@ -49,7 +49,7 @@ Partial Public Class FrmReportPayroll
 
             ElseIf Trim(mccMonth.Value).PadLeft(2, "0"c) <= drpy("Paymonth") & "" Then
                 With SqlRead
-                    .sqlStr = " SELECT      personid,'" & Replace(ComName, "'", "''") & "' as ComName , " _
+                    .sqlStr = " SELECT      personid,'" & SqlText(ComName) & "' as ComName , " _
                         & "  sum((case PRT_Payment.IncomeAuto when '112' then PRT_Payment.Amount when '111' then PRT_Payment.Amount End  ) )as SumShare " _
                         & " FROM    PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto  " _
                         & " WHERE   (PRT_Payment.NoTawi50 = 0 OR  PRT_Payment.NoTawi50 IS NULL)  AND ((PRT_Payment.PayYear = '" & ccmYear.Value.Year & "'  and  Prt_payment.PayMonth < '" & Trim(mccMonth.Value).PadLeft(2, "0"c) & "') or (PRT_Payment.PayYear = '" & ccmYear.Value.Year & "'  and  Prt_payment.PayMonth = '" & Trim(mccMonth.Value).PadLeft(2, "0"c) & "' and  Prt_payment.PayPeriod <= '" & Trim(ccmPeriod.Text).PadLeft(2, "0"c) & "')) AND (PR_ConfigIncome.ID_Company = " & CompanyID & ") AND " _
@@ -58,7 +58,7 @@ Partial Public Class FrmReportPayroll
                 End With
             Else
                 With SqlRead
-                    .sqlStr = " SELECT      personid,'" & Replace(ComName, "'", "''") & "' as ComName , " _
+                    .sqlStr = " SELECT      personid,'" & SqlText(ComName) & "' as ComName , " _
                             & "  sum((case PRT_Payment.IncomeAuto when '112' then PRT_Payment.Amount when '111' then PRT_Payment.Amount End  ) )as SumShare " _
                             & " FROM    PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto  " _
                             & " WHERE   (PRT_Payment.NoTawi50 = 0 OR  PRT_Payment.NoTawi50 IS NULL) AND ((PRT_Payment.PayYear ='" & drpy("Payyear") & "'  and  Prt_payment.PayMonth > '" & drpy("Paymonth") & "' ) " _
@@ -126,7 +126,7 @@ Partial Public Class FrmReportPayroll
 
         Dim SqlRead As New connExecute("")
         With SqlRead
-            .sqlStr = " SELECT      personid,'" & Replace(ComName, "'", "''") & "' as ComName , " _
+            .sqlStr = " SELECT      personid,'" & SqlText(ComName) & "' as ComName , " _
                         & " sum((case incometax  when '0' then 0  when 1 then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount  End ) ) as SumYTDInc, " _
                         & " sum((case PRT_Payment.IncomeAuto when 'E5' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1 when 'E6' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1 End  ) )as SumYTDTax, " _
                         & " sum((case PRT_Payment.IncomeAuto when 'E7' then PR_ConfigIncome.IncomeTypeNum * PRT_Payment.Amount *-1 End  )) as SumYTDSSF, " _
