@@ -616,9 +616,9 @@ Partial Public Class FrmReportTax
                     tm01TS = tm01TS + tm01T
                         ' February to December repeat the January steps with their own month code
                         ' and totals.
-                        tm02M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='02' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm02D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='02' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm02 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='02' and incomeauto<>'a1' ")
+                        tm02M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='02' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm02D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='02' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm02 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='02' and incomeauto<>'a1' ") & "")
                         tmppre = tm02M + tm02D + tm02
                         If tmppre > 20000 Then
                             tm02T = tmppre - 20000
@@ -630,9 +630,9 @@ Partial Public Class FrmReportTax
                         tm02S = tm02S + tm02
                         tm02TS = tm02TS + tm02T
 
-                        tm03M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='03' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm03D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='03' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm03 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='03' and incomeauto<>'a1' ")
+                        tm03M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='03' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm03D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='03' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm03 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='03' and incomeauto<>'a1' ") & "")
                         tmppre = tm03M + tm03D + tm03
                         If tmppre > 20000 Then
                             tm03T = tmppre - 20000
@@ -644,9 +644,9 @@ Partial Public Class FrmReportTax
                         tm03S = tm03S + tm03
                         tm03TS = tm03TS + tm03T
 
-                        tm04M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='04' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm04D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='04' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm04 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='04' and incomeauto<>'a1' ")
+                        tm04M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='04' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm04D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='04' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm04 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='04' and incomeauto<>'a1' ") & "")
                         tmppre = tm04M + tm04D + tm04
                         If tmppre > 20000 Then
                             tm04T = tmppre - 20000
@@ -658,9 +658,9 @@ Partial Public Class FrmReportTax
                         tm04S = tm04S + tm04
                         tm04TS = tm04TS + tm04T
 
-                        tm05M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='05' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm05D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='05' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm05 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='05' and incomeauto<>'a1' ")
+                        tm05M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='05' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm05D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='05' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm05 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='05' and incomeauto<>'a1' ") & "")
                         tmppre = tm05M + tm05D + tm05
                         If tmppre > 20000 Then
                             tm05T = tmppre - 20000
@@ -672,9 +672,9 @@ Partial Public Class FrmReportTax
                         tm05S = tm05S + tm05
                         tm05TS = tm05TS + tm05T
 
-                        tm06M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='06' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm06D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='06' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm06 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='06' and incomeauto<>'a1' ")
+                        tm06M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='06' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm06D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='06' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm06 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='06' and incomeauto<>'a1' ") & "")
                         tmppre = tm06M + tm06D + tm06
                         If tmppre > 20000 Then
                             tm06T = tmppre - 20000
@@ -686,9 +686,9 @@ Partial Public Class FrmReportTax
                         tm06S = tm06S + tm06
                         tm06TS = tm06TS + tm06T
 
-                        tm07M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='07' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm07D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='07' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm07 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='07' and incomeauto<>'a1' ")
+                        tm07M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='07' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm07D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='07' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm07 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='07' and incomeauto<>'a1' ") & "")
                         tmppre = tm07M + tm07D + tm07
                         If tmppre > 20000 Then
                             tm07T = tmppre - 20000
@@ -700,9 +700,9 @@ Partial Public Class FrmReportTax
                         tm07S = tm07S + tm07
                         tm07TS = tm07TS + tm07T
 
-                        tm08M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='08' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm08D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='08' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm08 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='08' and incomeauto<>'a1' ")
+                        tm08M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='08' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm08D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='08' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm08 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='08' and incomeauto<>'a1' ") & "")
                         tmppre = tm08M + tm08D + tm08
                         If tmppre > 20000 Then
                             tm08T = tmppre - 20000
@@ -714,9 +714,9 @@ Partial Public Class FrmReportTax
                         tm08S = tm08S + tm08
                         tm08TS = tm08TS + tm08T
 
-                        tm09M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='09' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm09D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='09' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm09 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='09' and incomeauto<>'a1' ")
+                        tm09M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='09' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm09D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='09' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm09 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='09' and incomeauto<>'a1' ") & "")
                         tmppre = tm09M + tm09D + tm09
                         If tmppre > 20000 Then
                             tm09T = tmppre - 20000
@@ -728,9 +728,9 @@ Partial Public Class FrmReportTax
                         tm09S = tm09S + tm09
                         tm09TS = tm09TS + tm09T
 
-                        tm10M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='10' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm10D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='10' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm10 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='10' and incomeauto<>'a1' ")
+                        tm10M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='10' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm10D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='10' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm10 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='10' and incomeauto<>'a1' ") & "")
                         tmppre = tm10M + tm10D + tm10
                         If tmppre > 20000 Then
                             tm10T = tmppre - 20000
@@ -741,9 +741,9 @@ Partial Public Class FrmReportTax
                         tm10DS = tm10DS + tm10D
                         tm10S = tm10S + tm10
                         tm10TS = tm10TS + tm10T
-                        tm11M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='11' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm11D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='11' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm11 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='11' and incomeauto<>'a1' ")
+                        tm11M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='11' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm11D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='11' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm11 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='11' and incomeauto<>'a1' ") & "")
                         tmppre = tm11M + tm11D + tm11
                         If tmppre > 20000 Then
                             tm11T = tmppre - 20000
@@ -755,9 +755,9 @@ Partial Public Class FrmReportTax
                         tm11S = tm11S + tm11
                         tm11TS = tm11TS + tm11T
 
-                        tm12M = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='12' and incomeauto='a1' and typeprocessSalary='M'")
-                        tm12D = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='12' and incomeauto='a1' and typeprocessSalary='D'")
-                        tm12 = ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='12' and incomeauto<>'a1' ")
+                        tm12M = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='12' and incomeauto='a1' and typeprocessSalary='M'") & "")
+                        tm12D = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='12' and incomeauto='a1' and typeprocessSalary='D'") & "")
+                        tm12 = Val(ds.Tables("PersonM").Compute("sum(PersonM)", "personcode='" & PersonCodeFilter & "' and PayMonth='12' and incomeauto<>'a1' ") & "")
                         tmppre = tm12M + tm12D + tm12
                         If tmppre > 20000 Then
                             tm12T = tmppre - 20000
