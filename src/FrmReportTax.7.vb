@@ -62,6 +62,7 @@ Partial Public Class FrmReportTax
         cExecute.Commit()
 
         TmpTax = ""
+        TmpSel3 = "SELECT DISTINCT PNT_Person.PersonID ,PersonCode "
         ' An empty branch field adds no branch condition. Single quotes are doubled so the text
         ' stays inside the SQL literal.
         If mccTax.Text <> "" Then
@@ -370,11 +371,11 @@ Partial Public Class FrmReportTax
         Record(0) = 0
         Record(1) = 0
         Record(2) = 0
-        ' Record(0) counts PaymentTaxA rows, one per person and report code, while Record(1)
-        ' counts persons. Dividing two Long values with / gives a Double, so nothing is cut off
+        ' Record(0) counts persons in the PersonCodeTax list, while Record(1) counts persons
+        ' done so far. Dividing two Long values with / gives a Double, so nothing is cut off
         ' before the * 100. For example, the 50th person with Record(0) = 200 shows Int(50 / 200 *
         ' 100) = 25.
-        Record(0) = dt2.Tables("PaymentTaxA").Rows.Count()
+        Record(0) = dtPersonCodeTax.Tables("PersonCodeTax").Rows.Count()
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         For Each dtTmp In dtPersonCodeTax.Tables("PersonCodeTax").Rows
