@@ -236,6 +236,8 @@ Partial Public Class FrmReportTax
                                   SubWhere & _
                                   SubOrder
         Else
+            SubTmpNation = "SELECT DISTINCT PNT_Person.PersonID ,PersonCode "
+            SubTmpOrder = " Order by PNT_Person.PersonCode , PNT_Person.PersonID  "
             Select Case Ord
                 Case 1
                     sqlStr = " SELECT sum(Amount) as AmountA " & _
@@ -476,7 +478,7 @@ Partial Public Class FrmReportTax
         MG(0) = 0
         MG(1) = 0
         MG(2) = 0
-        MG(0) = rsIncomeP.Tables("PaymentTaxA").Rows.Count
+        MG(0) = rsPayRMTT.Tables("PersonCodeTax").Rows.Count
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         For Each rdoPer In rsPayRMTT.Tables("PersonCodeTax").Rows
@@ -579,7 +581,8 @@ Partial Public Class FrmReportTax
                         cExecute.Commit()
                     Catch ex1 As Exception
                         cExecute.Rollback()
-                        Exit Sub
+                        XtraProgressBar1.Visible = False
+                        Throw
                     End Try
                 End If
             Else
@@ -605,7 +608,8 @@ Partial Public Class FrmReportTax
                         cExecute.Commit()
                     Catch ex1 As Exception
                         cExecute.Rollback()
-                        Exit Sub
+                        XtraProgressBar1.Visible = False
+                        Throw
                     End Try
 
                 End If
