@@ -150,6 +150,7 @@ Partial Public Class FrmReportTax
                   "      and PRT_payment.PayYear = '" & TYY & "'  and (NoTawi50 = 0 or NoTawi50 is null )   and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  ))   " & CondTaxPerson & WhereCompany & CondNoPayCommon & TmpGroup & TmpOrder2
 
         Else
+            TmpOrder4 = "SELECT DISTINCT PNT_Person.PersonID ,PersonCode "
 
             Select Case Ord
                 Case 1
@@ -245,7 +246,7 @@ Partial Public Class FrmReportTax
         cnt(1) = 0
         cnt(2) = 0
 
-        cnt(0) = dsPersonCode.Tables("PaymentTaxA").Rows.Count
+        cnt(0) = ds1.Tables("PersonCodeTax").Rows.Count
 
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
@@ -332,7 +333,8 @@ Partial Public Class FrmReportTax
                     Catch ex As Exception
 
                         cExecute.Rollback()
-                        Return
+                        XtraProgressBar1.Visible = False
+                        Throw
 
                     End Try
 
@@ -366,7 +368,8 @@ Partial Public Class FrmReportTax
                 Catch ex As Exception
 
                     cExecute.Rollback()
-                    Return
+                    XtraProgressBar1.Visible = False
+                    Throw
 
                 End Try
 
