@@ -234,6 +234,7 @@ Partial Public Class FrmReportTax
             txtArea.Text = tmpReader.ReadLine & ""
         End If
         tmpReader.Close()
+        Exit Sub
 ErrLavel:
         Call SaveTxt2()
         Resume Next
