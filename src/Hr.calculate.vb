@@ -43,6 +43,7 @@ Public Class Cls_HRAke
             Str_SqlQuery += " And PayPeriod = " & dr("P_")
             Str_SqlQuery += " And PayMonth = " & dr("M_")
             Str_SqlQuery += " And PayYear = " & dr("Y_")
+            If ds.Tables.Contains("Dt_PayrollincomeDeduct") Then ds.Tables("Dt_PayrollincomeDeduct").Clear()
             ds = da.GetDataset(ds, Str_SqlQuery, "Dt_PayrollincomeDeduct")
             For Each dr1 As DataRow In ds.Tables("Dt_PayrollincomeDeduct").Rows
                 dr_Resaults = ds.Tables("Dt_PayrollResault").Select("Personid = " & dr("Personid") & " ")
@@ -65,8 +66,8 @@ Public Class Cls_HRAke
         Wh_Period = Replace(Wh_Period, "'", "''")
         Wh_Month = Replace(Wh_Month, "'", "''")
         Wh_Year = Replace(Wh_Year, "'", "''")
-        ' Only this query is limited to persons of the current CompanyID. The delete and the 100%
-        ' copy that follow cover every person in the period.
+        ' This query is limited to persons of the current CompanyID. The delete and the 100%
+        ' copy that follow use the same person filter.
         sqlStr = "SELECT     TAP_TotalCost.Y_, TAP_TotalCost.M_, TAP_TotalCost.P_, TAP_TotalCost.personID, TAP_TotalCost.CMDID, TAP_TotalCost.TimeTotal, TAP_TotalCost.WorkH, TAP_TotalCost.WorkR, TAP_TotalCost.TotalOT1, TAP_TotalCost.OT1, TAP_TotalCost.POT1, TAP_TotalCost.TotalOT2," & _
                  "     TAP_TotalCost.OT2, TAP_TotalCost.POT2, TAP_TotalCost.TotalOT3, TAP_TotalCost.OT3, TAP_TotalCost.POT3, TAP_TotalCost.TotalOT4," & _
                  "     TAP_TotalCost.OT4, TAP_TotalCost.POT4, TAP_TotalCost.TotalOT5, TAP_TotalCost.OT5, TAP_TotalCost.POT5, TAP_TotalCost.TotalOT6," & _
@@ -83,8 +84,8 @@ Public Class Cls_HRAke
 
         End Try
         da.GetDataset(ds, sqlStr, "Percent")
-        ' Removes the whole period first, so rerunning the step does not stack rows.
-        cmdExecute(" Delete PRT_PaymentCostcenter Where  PayPeriod = '" & Wh_Period & "' and PayMonth = '" & Wh_Month & "'  and PayYear = '" & Wh_Year & "'  ")
+        ' Removes this company's rows for the period first, so rerunning the step does not stack rows.
+        cmdExecute(" Delete PRT_PaymentCostcenter Where  PayPeriod = '" & Wh_Period & "' and PayMonth = '" & Wh_Month & "'  and PayYear = '" & Wh_Year & "'  and Personid in (Select Personid from Pnt_Person Where CompanyId = " & CompanyID & " ) ")
 
         ' Copies every payment row unchanged with Per = 100. Persons and items not re-split below
         ' keep this row.
@@ -92,12 +93,16 @@ Public Class Cls_HRAke
                 "(PersonID, PayPeriod, PayYear, PayMonth, IncomeAuto, Amount, Cmb1ID, Cmb2ID, Cmb3ID, Cmb1NameT, Cmb2NameT, Cmb3NameT, Cmb1Code,    " & _
                 " Cmb2Code, Cmb3Code, Per)  " & _
                 " SELECT     PersonID, PayPeriod, PayYear, PayMonth, IncomeAuto, Amount, Cmb1ID, Cmb2ID, Cmb3ID, Cmb1NameT, Cmb2NameT, Cmb3NameT, Cmb1Code, Cmb2Code, Cmb3Code, 100 AS Per " & _
-                " FROM         PRT_Payment Where PayPeriod = '" & Wh_Period & "' and PayMonth = '" & Wh_Month & "'  and PayYear = '" & Wh_Year & "' "
+                " FROM         PRT_Payment Where PayPeriod = '" & Wh_Period & "' and PayMonth = '" & Wh_Month & "'  and PayYear = '" & Wh_Year & "' and Personid in (Select Personid from Pnt_Person Where CompanyId = " & CompanyID & " ) "
         cmdExecute(sqlStr)
+        Dim Last_PersonID As Object = Nothing
         For Each Dr_Hr As DataRow In ds.Tables("Percent").Rows
             ' Drops the 100% rows for A1 to A7 that were just copied for this person, so only the
             ' split rows remain for those items. This must run after the copy above.
-            cmdExecute(" Delete PRT_PaymentCostcenter Where  PayPeriod = '" & Wh_Period & "' and PayMonth = '" & Wh_Month & "'  and PayYear = '" & Wh_Year & "'  and PersonID = " & Dr_Hr("PersonID") & "   and IncomeAuto in ('A1','A2','A3','A4','A5','A6','A7') ")
+            If Not Dr_Hr("PersonID").Equals(Last_PersonID) Then
+                cmdExecute(" Delete PRT_PaymentCostcenter Where  PayPeriod = '" & Wh_Period & "' and PayMonth = '" & Wh_Month & "'  and PayYear = '" & Wh_Year & "'  and PersonID = " & Dr_Hr("PersonID") & "   and IncomeAuto in ('A1','A2','A3','A4','A5','A6','A7') ")
+                Last_PersonID = Dr_Hr("PersonID")
+            End If
             ' A1 is split by TimeTotal; A2 to A7 use POT1 to POT6 in the same way. These are
             ' percentages: TimeTotal 40 on Amount 1000 gives Amount 400 and Per 40. Cmb2ID is
             ' replaced by this row's CMDID.
