@@ -170,7 +170,7 @@ Public Class LangPublicForm
         arr.Add("ยกเลิกการประมวลผล", "Cancel process")
 
         arr.Add("เครื่องมือ", "Tools")
-        arr.Add("ส่งออกข้อมูล Excel", "Import excel file")
+        arr.Add("ส่งออกข้อมูล Excel", "Export excel file")
         arr.Add("การติดตั้งค่า", "Setting")
         arr.Add("บันทึก รายได้สะสมเดิม", "Save original accumulated income")
         arr.Add("Import รายได้สะสมเดิม", "Import original accumulated income")
@@ -290,8 +290,8 @@ Public Class LangPublicForm
         arr.Add("จำนวน ชม.วันทำงาน", "No. of working hours")
         arr.Add("ชม. / วัน", "Hour / day")
         arr.Add("ตั้งค่ารายงาน", "Report setting")
-        arr.Add("รายการที่บริษัท จ่ายภาษีให้", " Items tax paid by employment")
-        arr.Add("รายการที่พนักงานจ่ายภาษีเอง", " Items tax paid by company")
+        arr.Add("รายการที่บริษัท จ่ายภาษีให้", " Items tax paid by company")
+        arr.Add("รายการที่พนักงานจ่ายภาษีเอง", " Items tax paid by employee")
         arr.Add("ตั้งค่า(บ.จ่าย)", "Config (Com. Paid)")
         arr.Add("ลำดับสาขาประกันสังคม", "Social security sequence no.")
         arr.Add("ที่อยู่", "Address")
@@ -537,7 +537,7 @@ Public Class LangPublicForm
         arr.Add("หย่า", "Divorced")
 
         arr.Add("สถานะทำงานคู่สมรส", "Working status of spouse")
-        arr.Add("วิธีคำนวณภาษีคู่สมรส", "Calculation method provident fund of spouse")
+        arr.Add("วิธีคำนวณภาษีคู่สมรส", "Calculation method tax of spouse")
 
 
         arr.Add("เบี้ยประกันชีวิต(คู่สมรส)", "Life insurance premium (spouse)")
@@ -786,7 +786,7 @@ Public Class LangPublicForm
         arr.Add("ประเภทการคิดเงินเดือน ใหม่", "New Salary Calculation Method")
         arr.Add("Format Text File :: รหัสพนักงาน,เงินเดือนใหม่", "Format Text File :: Person Code,New Salary")
         arr.Add("ส่งออกข้อมูลรายได้/รายหัก", "Export income/deduction")
-        arr.Add("นำข้อมูล รายได้ / รายหัก เข้าระบบ", "Export income/deduction")
+        arr.Add("นำข้อมูล รายได้ / รายหัก เข้าระบบ", "Import income/deduction")
         arr.Add("ระบุ ปี เดือน วัน", "Add Year Month Date")
         arr.Add("แก้ไข", "Edit")
         arr.Add("เพิ่ม", "Add")
@@ -817,7 +817,7 @@ Public Class LangPublicForm
         arr.Add("วันที่ตัดรอบ", "Date Process")
         arr.Add("รายการที่ตั้งค่า", "Record setting")
         arr.Add("ส่งรายการได้ พร้อมเก็บประวัติการจ่ายโบนัส", "Send Record and Save Bonus History")
-        arr.Add("อัตรา", "Time")
+        arr.Add("อัตรา", "Rate")
         arr.Add("พนักงานรายวัน จำนวนวันต่อเดือน", "Daily Employee Day/month")
         arr.Add("กำหนดหน่วยที่ได้รับโบนัส", "Set unit of Accept Bonus")
         arr.Add("ชื่อการคำนวณ", "Process Name")
@@ -969,8 +969,8 @@ Public Class LangPublicForm
         arr.Add("5. ค่าใช้จ่ายส่วนที่2(ร้อยละ50ของ 4.)", "The cost of the second (50 percent of 4)")
         arr.Add("6. รวมค่าใช้จ่าย (3. + 5.)", "6. Expenses(3.+5.)")
 
-        arr.Add("1. เงินได้พึงประเมิน (ยกมาจาก ก.9)", "Baht/(%)")
-        arr.Add("2. หัก ค่าใช้จ่าย (ยกมาจาก ข.6)", "Baht/(%)")
+        arr.Add("1. เงินได้พึงประเมิน (ยกมาจาก ก.9)", "1.Assessable income (from a.9)")
+        arr.Add("2. หัก ค่าใช้จ่าย (ยกมาจาก ข.6)", "2.Less expenses (from b.6)")
         arr.Add("3. เงินได้สุทธิ (1. - 2.)", "3.Net income(1.-2.)")
         arr.Add("4. ภาษีที่คำนวณได้", "The calculated tax has")
 
@@ -1012,7 +1012,7 @@ Public Class LangPublicForm
         arr.Add("99 สตางค์  =  0.99", "99 Satang  =  0.99")
 
         arr.Add("Clear ข้อมูล", "Clear Data")
-        arr.Add("Copy Period  (คศ. 4 หลัก)", "Copy Period (BC.4 digits)")
+        arr.Add("Copy Period  (คศ. 4 หลัก)", "Copy Period (A.D.4 digits)")
         arr.Add("เงินต้น รวมดอกเบี้ย", "Principle Total Interest")
         arr.Add("เงินต้นคงเหลือ", "Principle Remain")
         arr.Add("เงินกู้สุทธิไม่แยกดอกเบี้ย", "Net loan don't split interest")
@@ -1045,8 +1045,8 @@ Public Class LangPublicForm
         arr.Add("ไปปี", "To Year")
 
 
-        arr.Add("กดบันทึกก่อนจึงจะสามารถส่งรายการได้", "Baht/(%)")
-        arr.Add("กลุ่ม admin เท่านั้นที่สามารถลบข้อมูลการปรับเงินเดือนได้", "Baht/(%)")
+        arr.Add("กดบันทึกก่อนจึงจะสามารถส่งรายการได้", "Save first before sending items")
+        arr.Add("กลุ่ม admin เท่านั้นที่สามารถลบข้อมูลการปรับเงินเดือนได้", "Only the admin group can delete salary adjustment data")
 
         ' These three map each key to itself, which gives the same result as leaving them out. The
         ' keys are still taken, though, so adding them again throws.
@@ -1131,7 +1131,7 @@ Public Class LangPublicForm
 
         arr.Add("สถานะการจ่าย", "Payment status")
         arr.Add("สำหรับ Format ตัวอย่างในการ Import อยู่ที่ CyberPayroll\ตัวอย่าง Excel  วันทำงาน.xls", "Baht/(%)")
-        arr.Add("สำหรับรายวัน คิดจำนวนวัน ต่อ เดือน ", "//")
+        arr.Add("สำหรับรายวัน คิดจำนวนวัน ต่อ เดือน ", "For daily, number of days per month")
         arr.Add("หมายเหตุ :: สีน้ำเงินคือชำระเงินเรียบร้อยแล้ว", "Baht/(%)")
         arr.Add("อัตราดอกเบี้ย (%)", "Interest rate(%)")
         arr.Add("อายุงาน(ปี/เดือน/วัน)", "Working experience (year/Month/Day)")
@@ -1295,7 +1295,7 @@ Public Class LangPublicForm
         arr.Add("(ค่าซื้อฯ ไม่เกิน 3,000,000  * 20%  / 5 ปี )", "(For purchase up to 3,000,000 * 20% / 5 years)")
         arr.Add("สงกรานต์ 59", "Songkran festival 59")
         arr.Add("ค่าซื้อสินค้า OTOP", "OTOP 59")
-        arr.Add("ค่าท่องเที่ยวเดือนธันวาคม 2559", "Travel December 2019")
+        arr.Add("ค่าท่องเที่ยวเดือนธันวาคม 2559", "Travel December 2016")
         arr.Add("ค่าซื้อสินค้าหรือบริการในประเทศ", "Purchase of goods or services in Thailand 2019")
         arr.Add("แสดงเงินชดเชย1 /ภาษีเงินชดเชย", "Show compensation payment1/Tax of compensation payment")
         arr.Add("แสดงข้อมูลที่ยืนยันแล้ว", "Show verified Data")
@@ -1398,7 +1398,7 @@ Public Class LangPublicForm
         arr.Add("บันทึกลงแฟ้ม (พนักงานใหม่)", "Save to file (New Employee)")
         arr.Add("บันทึกลงแฟ้ม (พนักงานปกติ)", "Save to file (Regular Employee)")
         arr.Add("รหัสนโยบาย", "Policy ID")
-        arr.Add("Text ใหม่", "Policy ID")
+        arr.Add("Text ใหม่", "New Text")
         arr.Add("Excel รูปแบบใหม่", "Excel New format")
         arr.Add("เพิ่มสถานะ", "Add Status")
         arr.Add("รายงานแจ้งสมาชิกลาออก", "Resignation Member Report")
