@@ -52,6 +52,7 @@ Public Class LogSave
             ModulClass.cExecute.Commit()
         Catch ex As Exception
             ModulClass.cExecute.Rollback()
+            Throw
         End Try
     End Sub
 
