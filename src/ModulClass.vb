@@ -203,6 +203,8 @@ Module ModulClass
             fs.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+            sr.Close()
+            fs.Close()
         End Try
     End Sub
 
@@ -213,7 +215,7 @@ Module ModulClass
         Dim Field() As String
         Dim sr As New StreamReader(fs, Encoding.Default)
         Try
-            sqlStr = "Delete From ADM_Report  Where Menu_Prog = 'PR' and  "
+            sqlStr = "Delete From ADM_Report  Where Report_Prog = 'PR'  "
             cmdExecute(sqlStr)
             While sr.Peek() > -1
                 Dim TmpLine As String = sr.ReadLine()
@@ -225,6 +227,8 @@ Module ModulClass
             fs.Close()
         Catch ex As Exception
             MsgBox(Err.Description)
+            sr.Close()
+            fs.Close()
         End Try
     End Sub
 
@@ -348,7 +352,7 @@ Module ModulClass
                         TmpStr = " {PRM_CostCenter.CostCenterCode} & ' :  CostCenter : ' & {PRM_CostCenter.CostCenterNameE}"
 
                     Case "10"
-                        TmpStr = " {PNM_Position.PositionCode} & ' : ตำแหน่ง  : ' & {PNM_Position.PositionNameT}"
+                        TmpStr = " {PNM_Position.PositionCode} & ' : Position : ' & {PNM_Position.PositionNameE}"
                     Case Else
                         TmpStr = ""
                 End Select
@@ -1259,7 +1263,7 @@ Module ModulClass
 
             If Str = "" Then
                 Str = TmpStr
-            Else
+            ElseIf TmpStr <> "" Then
                 Str = Str & "," & TmpStr
             End If
         Next
@@ -1425,7 +1429,7 @@ L0:
 
                     If CalWorkOld = True Then
                         Result.L_Credit = dsChkLoan.Tables("chkCredit").Rows(0).Item("Salary") * (Val(dsChkLoan.Tables("chkCredit").Rows(0).Item("WorkMStart") & "") * 0.5 / 12)
-                    ElseIf CalWorkOld = True Then
+                    Else
                         Result.L_Credit = dsChkLoan.Tables("chkCredit").Rows(0).Item("Salary") * (Val(dsChkLoan.Tables("chkCredit").Rows(0).Item("WorkMPass") & "") * 0.5 / 12)
                     End If
                     If Not dsChkLoan.Tables("Request").Rows.Count = 0 Then
