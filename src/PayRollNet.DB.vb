@@ -47,7 +47,7 @@ Public Class GetMaster
         ' "Staff" give "A01 Staff". A NULL code gives " Staff" with a leading space. Under SQL
         ' Server's default null handling, a NULL name makes the whole value NULL.
         sql = "select emptypeid , isnull(emptypecode,'') + ' ' + emptypenamet as emptypenamet from PNM_emptype Order By emptypeCode"
-        daName.getDataset(dsName, sql, "Position_Code")
+        daName.getDataset(dsName, sql, "Emp_Code")
         Return dsName
     End Function
     Shared Function GetCostCenter(ByVal dsName As DataSet, ByVal daName As Object) As DataSet
