@@ -47,6 +47,7 @@ Public Class ReportClass
                 If str(i).Trim = "" Then
                     Exit Sub
                 End If
+                str(i) = str(i).Trim
                 ModulClass.sqlStr = " SELECT  " & str(i) & ".* FROM " & str(i)
                 da_Table.GetDataset(ds_Table, ModulClass.sqlStr, str(i))
                 Me.Database.Tables(str(i)).SetDataSource(ds_Table.Tables(str(i)))
