@@ -108,7 +108,9 @@ Public Class TorClass
         If DaList.ContainsKey(tbname) Then
             ' Option Compare Text makes this comparison case-insensitive. A clashing name only
             ' shows a message, and the first adapter is kept.
-            If DaList(tbname).SelectCommand.CommandText <> strsql Then
+            Dim cmpsql As String = strsql
+            sqlStrFormat(cmpsql)
+            If DaList(tbname).SelectCommand.CommandText <> cmpsql Then
                 MsgBox(" CreateAdapter ซ้ำ", MsgBoxStyle.Critical)
             End If
             Exit Sub
@@ -394,7 +396,9 @@ Public Class TorClass
                     End If
 
 
-                    Return sldcmp.ExecuteScalar
+                    Dim scalarVal As Object = sldcmp.ExecuteScalar
+                    If scalarVal Is DBNull.Value Then Return Nothing
+                    Return scalarVal
 
                 Catch ex As SqlException
                     Throw ex
@@ -410,6 +414,7 @@ Public Class TorClass
     End Function
 
     Public Function ExecuteReader(ByVal tbname As String) As Object
+        Dim rdOpen As Boolean = False
         Select Case adoConn
             ' SqlServer
             Case Enm_Db.SqlServer
@@ -419,14 +424,15 @@ Public Class TorClass
                         conn.Open()
                     End If
 
-                    Dim dataRd As SqlDataReader = sldcmp.ExecuteReader
+                    Dim dataRd As SqlDataReader = sldcmp.ExecuteReader(CommandBehavior.CloseConnection)
+                    rdOpen = True
                     sldcmp = Nothing
                     Return dataRd
 
                 Catch ex As SqlException
                     Throw ex
                 Finally
-                    If conn.State = ConnectionState.Open Then
+                    If conn.State = ConnectionState.Open AndAlso Not rdOpen Then
                         conn.Close()
                     End If
                 End Try
@@ -503,8 +509,10 @@ Public Class TorClass
             ' SqlServer
             Case Enm_Db.SqlServer
 
+                Dim inTran As Boolean = CTR IsNot Nothing AndAlso CTR.Connection IsNot Nothing
                 Try
                     Dim sqlcm As New SqlCommand(_sqlStr, conn)
+                    If inTran Then sqlcm.Transaction = CTR
 
                     If conn.State = ConnectionState.Closed Then
                         conn.Open()
@@ -516,7 +524,9 @@ Public Class TorClass
                 Catch ex As SqlException
                     Throw ex
                 Finally
-                    conn.Close()
+                    If Not inTran Then
+                        conn.Close()
+                    End If
 
                 End Try
 
