@@ -210,6 +210,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.cmdConnection()
                     cExecute.ExecuteNonQuery("")
                 Catch exsql As Exception
+                    sqlcon = mysqlcon
                     Exit Sub
                 End Try
             End Try
