@@ -330,7 +330,7 @@ Partial Public Module UpdateDatabaseModul
                                    & " Select [BranchTaxID] " _
                                        & " ,[BranchTaxNameT] " _
                                        & " ,[BranchTaxNameE] " _
-                                       & " ,[CompanyID] FROM SyriLio.dbo.PRM_BranchTax "
+                                       & " ,[CompanyID] FROM SyriLio.dbo.PRM_BranchTax WHERE NOT EXISTS (SELECT * FROM SyriLio.dbo.PRM_BranchTaxadd WHERE PRM_BranchTaxadd.BranchTaxaddID = PRM_BranchTax.BranchTaxID AND PRM_BranchTaxadd.CompanyID = PRM_BranchTax.CompanyID) "
                 cmdExecute(sqlStr)
             End If
         End If
