@@ -152,7 +152,7 @@ Partial Public Module UpdateDatabaseModul
                     Dim CID As Integer = row("ID_Company")
                     sql = "select Yr from PRT_ClosePeriod where Yr ='" & YP & "' and MM = '" & MM & "' and PP = '" & PP & "' and CompanyID ='" & CID & "'"
                     Try
-                        ds.Tables("chk ").Clear()
+                        ds.Tables("chk").Clear()
                     Catch ex As Exception
 
                     End Try
