@@ -7,6 +7,7 @@ Partial Public Module UpdateDatabaseModul
     ''' their dependencies.
     ''' </summary>
     Private Sub Update1()
+        Dim vwTimeSheetSql As String = ""
 
         ' The whole step runs only while the recorded update level is at most 1. Anything added
         ' inside this block is applied once per database, not on every start.
@@ -52,13 +53,12 @@ Partial Public Module UpdateDatabaseModul
 
 
                 ' CREATE VIEW fails when the name is already taken, so the old view is dropped
-                ' first. Between the two statements no vWTimeSheet exists.
-                cmdExecute("drop view vwtimesheet")
+                ' first. Both run later in this step, once the columns the view reads exist.
                 ' One row per PersonID, TSYear, TSMonth and TSPeriod, summing every timesheet
                 ' measure. The L1–L20 columns are text, so MAX keeps the value that sorts last in
                 ' the collation, not a total. The view needs PRT_TimeSheet to have L1–L20 and the
                 ' OTTDK_03/05 columns at the moment it is created.
-                cmdExecute(" CREATE VIEW vWTimeSheet AS SELECT     SUM(WorkD) AS Workd, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, SUM(WorkB) AS WorkB, SUM(WorkHoliday) AS WorkHoliday, " & _
+                vwTimeSheetSql = " CREATE VIEW vWTimeSheet AS SELECT     SUM(WorkD) AS Workd, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, SUM(WorkB) AS WorkB, SUM(WorkHoliday) AS WorkHoliday, " & _
                                       "                      SUM(HolidayPay) AS HolidayPay, SUM(HolidayNoPay) AS HolidayNoPay, SUM(AbsentD) AS AbsentD, SUM(AbsentH) AS AbsentH, SUM(AbsentM) " & _
                                       "                      AS AbsentM, SUM(AbsentB) AS AbsentB, SUM(WorkDec) AS WorkDec, SUM(LeaveDD) AS LeaveDD, SUM(LeaveDH) AS LeaveDH, SUM(LeaveDM) " & _
                                       "                      AS LeaveDM, SUM(LeaveDB) AS LeaveDB, SUM(LeaveID) AS LeaveID, SUM(LeaveIH) AS LeaveIH, SUM(LeaveIM) AS LeaveIM, SUM(LeaveIB) " & _
@@ -82,7 +82,7 @@ Partial Public Module UpdateDatabaseModul
                                       "                      SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M, MAX(L1)  AS L1   , " & _
                                       "MAX(L2)  AS L2 , MAX(L3)  AS L3, MAX(L4)  AS L4, MAX(L5)  AS L5 , MAX(L6)  AS L6 , MAX(L7)  AS L7 , MAX(L8)  AS L8, MAX(L9)  AS L9 , MAX(L10)  AS L10 , MAX(L11)  AS L11, MAX(L12)  AS L12 , MAX(L13)  AS L13 , MAX(L14)  AS L14 , MAX(L15)  AS L15 , MAX(L16)  AS L16 , MAX(L17)  AS L17 , MAX(L18)  AS L18  , MAX(L19)  AS L19 , MAX(L20)  AS L20   , " & _
                                       "    (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, SUM(OT1H) + (SUM(OT1M) / 60) AS OT1, SUM(OT2H) + (SUM(OT2M) / 60) AS OT2,  " & _
-                                      " SUM(OT3H) + (SUM(OT3M) / 60) AS OT3, SUM(OT4H) + (SUM(OT4M) / 60) AS OT4, SUM(OT5H) + (SUM(OT5M) / 60) AS OT5,                                                PersonID, TSYear, TSMonth, TSPeriod FROM        PRT_TimeSheet GROUP BY PersonID, TSYear, TSMonth, TSPeriod  ")
+                                      " SUM(OT3H) + (SUM(OT3M) / 60) AS OT3, SUM(OT4H) + (SUM(OT4M) / 60) AS OT4, SUM(OT5H) + (SUM(OT5M) / 60) AS OT5,                                                PersonID, TSYear, TSMonth, TSPeriod FROM        PRT_TimeSheet GROUP BY PersonID, TSYear, TSMonth, TSPeriod  "
 
                 cmdExecute(" ALTER TABLE PR_ConfigIncome   ADD  IncomeCode2   varchar(20)  NULL")
 
@@ -243,8 +243,7 @@ Partial Public Module UpdateDatabaseModul
                 ' The view text must stay character-for-character in step with the SQL Server
                 ' branch above. Code that reads vWTimeSheet expects the same column list on both
                 ' engines.
-                cmdExecute("drop view vwtimesheet")
-                cmdExecute(" CREATE VIEW vWTimeSheet AS SELECT     SUM(WorkD) AS Workd, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, SUM(WorkB) AS WorkB, SUM(WorkHoliday) AS WorkHoliday, " & _
+                vwTimeSheetSql = " CREATE VIEW vWTimeSheet AS SELECT     SUM(WorkD) AS Workd, SUM(WorkH) AS WorkH, SUM(WorkM) AS WorkM, SUM(WorkB) AS WorkB, SUM(WorkHoliday) AS WorkHoliday, " & _
                                       "                      SUM(HolidayPay) AS HolidayPay, SUM(HolidayNoPay) AS HolidayNoPay, SUM(AbsentD) AS AbsentD, SUM(AbsentH) AS AbsentH, SUM(AbsentM) " & _
                                       "                      AS AbsentM, SUM(AbsentB) AS AbsentB, SUM(WorkDec) AS WorkDec, SUM(LeaveDD) AS LeaveDD, SUM(LeaveDH) AS LeaveDH, SUM(LeaveDM) " & _
                                       "                      AS LeaveDM, SUM(LeaveDB) AS LeaveDB, SUM(LeaveID) AS LeaveID, SUM(LeaveIH) AS LeaveIH, SUM(LeaveIM) AS LeaveIM, SUM(LeaveIB) " & _
@@ -268,7 +267,7 @@ Partial Public Module UpdateDatabaseModul
                                       "                      SUM(OTTDK_03H) AS OTTDK_03H, SUM(OTTDK_03M) AS OTTDK_03M, SUM(OTTDK_05H) AS OTTDK_05H, SUM(OTTDK_05M) AS OTTDK_05M, MAX(L1)  AS L1   , " & _
                                       "MAX(L2)  AS L2 , MAX(L3)  AS L3, MAX(L4)  AS L4, MAX(L5)  AS L5 , MAX(L6)  AS L6 , MAX(L7)  AS L7 , MAX(L8)  AS L8, MAX(L9)  AS L9 , MAX(L10)  AS L10 , MAX(L11)  AS L11, MAX(L12)  AS L12 , MAX(L13)  AS L13 , MAX(L14)  AS L14 , MAX(L15)  AS L15 , MAX(L16)  AS L16 , MAX(L17)  AS L17 , MAX(L18)  AS L18  , MAX(L19)  AS L19 , MAX(L20)  AS L20   , " & _
                                       "    (SUM(WorkD) * 60) + SUM(WorkH) + (SUM(WorkM) / 60) AS WORK, SUM(OT1H) + (SUM(OT1M) / 60) AS OT1, SUM(OT2H) + (SUM(OT2M) / 60) AS OT2,  " & _
-                                      " SUM(OT3H) + (SUM(OT3M) / 60) AS OT3, SUM(OT4H) + (SUM(OT4M) / 60) AS OT4, SUM(OT5H) + (SUM(OT5M) / 60) AS OT5,                                                PersonID, TSYear, TSMonth, TSPeriod FROM        PRT_TimeSheet GROUP BY PersonID, TSYear, TSMonth, TSPeriod  ")
+                                      " SUM(OT3H) + (SUM(OT3M) / 60) AS OT3, SUM(OT4H) + (SUM(OT4M) / 60) AS OT4, SUM(OT5H) + (SUM(OT5M) / 60) AS OT5,                                                PersonID, TSYear, TSMonth, TSPeriod FROM        PRT_TimeSheet GROUP BY PersonID, TSYear, TSMonth, TSPeriod  "
 
             End If
             ' Runs on both engines. It adds the allowance section with ID '6000' and a Thai label.
@@ -548,6 +547,13 @@ Partial Public Module UpdateDatabaseModul
                 "	[RComm1] [float] NULL ," & _
                 "	[RComm2] [float] NULL ," & _
                 "	[PYTDCenter] [float] NULL ," & _
+                "	[GCenter] [float] NULL ," & _
+                "	[RCenter] [float] NULL ," & _
+                "	[TaxCommission] [float] NULL ," & _
+                "	[AdvP] [float] NULL ," & _
+                "	[AdvM] [float] NULL ," & _
+                "	[RYTDCenter] [float] NULL ," & _
+                "	[CenterAcc] [float] NULL ," & _
                 "	CONSTRAINT [PK_PRT_TYTCommission] PRIMARY KEY  CLUSTERED " & _
                 "	(" & _
                 "            [CommID]" & _
@@ -885,7 +891,7 @@ Partial Public Module UpdateDatabaseModul
                 ' This branch does not drop the table first, so the CREATE succeeds only where
                 ' PRT_OutPF does not exist yet.
                 cmdExecute(" CREATE TABLE PRT_OutPF (" & _
-                "	OutPFID numeric(1,0) NOT NULL DEFAULT autoincrement," & _
+                "	OutPFID numeric(30,6) NOT NULL DEFAULT autoincrement," & _
                 "	PersonID numeric(30,6) NULL," & _
                 "	PStatus  varchar(2) NULL," & _
                 "	PType varchar(250) NULL,            " & _
@@ -927,6 +933,8 @@ Partial Public Module UpdateDatabaseModul
                 "	CompanyID numeric(30,6) NOT NULL,            PRIMARY KEY(IncomeAuto, CompanyID)) ")
 
             End If
+            cmdExecute(" ALTER TABLE PR_ConfigLoan  ADD  TypePay   varchar(2) NULL")
+            cmdExecute(" ALTER TABLE PR_ConfigLoan  ADD  IncomeAutoInt   varchar(50) NULL")
 
             If adoConn = 1 Then
 
@@ -1050,6 +1058,10 @@ Partial Public Module UpdateDatabaseModul
             cmdExecute(" ALTER TABLE PRT_TimeSheet ADD OTTDK_03M integer NULL")
             cmdExecute(" ALTER TABLE PRT_TimeSheet ADD OTTDK_05H integer NULL")
             cmdExecute(" ALTER TABLE PRT_TimeSheet  ADD OTTDK_05M  integer NULL")
+
+            ' The timesheet view is recreated here, after every column it reads has been added.
+            cmdExecute("drop view vwtimesheet")
+            cmdExecute(vwTimeSheetSql)
 
             If adoConn = 1 Then
 
@@ -1213,11 +1225,11 @@ Partial Public Module UpdateDatabaseModul
                 cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN LeaveIB float ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN EarlyB float ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT1N_B float ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT2H_B float ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT3H_B float ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT4H_B float ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT5H_B float ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT6H_B float ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT2N_B float ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT3N_B float ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT4N_B float ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT5N_B float ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT6N_B float ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT1WH_B float ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT2WH_B float ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  ALTER COLUMN OT3WH_B float ")
@@ -1258,11 +1270,11 @@ Partial Public Module UpdateDatabaseModul
                 cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY LeaveIB double ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY EarlyB double ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT1N_B double ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT2H_B double ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT3H_B double ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT4H_B double ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT5H_B double ")
-                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT6H_B double ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT2N_B double ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT3N_B double ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT4N_B double ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT5N_B double ")
+                cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT6N_B double ")
 
                 cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT1WH_B double ")
                 cmdExecute("ALTER TABLE PRT_TimeSheet  MODIFY OT2WH_B double ")
@@ -1549,6 +1561,9 @@ Partial Public Module UpdateDatabaseModul
                 "PRIMARY KEY(PersonID, PayYear)) COMMENT ON TABLE PRT_TmpTax91 IS 'บันทึกข้อมูล เพื่อออกรายงานวิธีคิดภาษี'")
 
             End If
+            cmdExecute("ALTER TABLE PRT_TmpTax91 ADD OvrAge  float  NULL ")
+            cmdExecute("ALTER TABLE PRT_TmpTax91 ADD OvrAgeSW  float  NULL ")
+            cmdExecute("ALTER TABLE PRT_TmpTax91 ADD InsParent  float  NULL ")
             ' Runs on both engines without a branch. The syntax is accepted by both.
             cmdExecute("ALTER TABLE  PNT_ChangeSalary  Add CmbT  varchar (200)  NULL ")
             cmdExecute("ALTER TABLE  PNT_ChangeSalary  Add CmbE  varchar (200)  NULL ")
@@ -1810,6 +1825,7 @@ Partial Public Module UpdateDatabaseModul
                "	PayAmount double NULL," & _
                "	PayRecieve double NULL,   PRIMARY KEY(PersonID, LYear, LMonth, LPeriod))")
             End If
+            cmdExecute(" ALTER TABLE PRT_TmpLoan  ADD  IncomeAutoInt   varchar(50) NULL")
 
         End If
 
