@@ -55,6 +55,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
+                    MsgBox("A10: " & ex.Message)
                 End Try
             End If
 
@@ -89,6 +90,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
+                    MsgBox("A13: " & ex.Message)
                 End Try
             End If
 
@@ -125,6 +127,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
+                    MsgBox("A14: " & ex.Message)
                 End Try
             End If
 
@@ -158,6 +161,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
+                    MsgBox("A16: " & ex.Message)
                 End Try
             End If
 
@@ -192,6 +196,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
+                    MsgBox("A17: " & ex.Message)
                 End Try
             End If
 
