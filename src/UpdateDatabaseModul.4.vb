@@ -345,9 +345,9 @@ Partial Public Module UpdateDatabaseModul
                 ' first. Otherwise rows left over from another check would make Rows.Count
                 ' nonzero. The Try covers the first call, when ds has no "ckMenu" table yet.
                 If ds.Tables("ckMenu").Rows.Count = 0 And ChkCust = "foodproject" Then
-                    ' VB's And evaluates both sides, and it is not short-circuited. The Else below
-                    ' is therefore taken for every case this test rejects: mittraphap with or
-                    ' without an existing row, and foodproject when RPTALLCOM is already present.
+                    ' VB's And evaluates both sides, and it is not short-circuited. The ElseIf below
+                    ' therefore inserts only for mittraphap, and only when RPTALLCOM is not yet
+                    ' present.
                     Try
                         sqlStr = " insert into  ADM_Program(ProCode,ProName,ProName_E) " & _
                         "values('RPTALLCOM','(Payroll Module) รายงานการนำส่งเงินหน่วยงานภายนอกของทุกบริษัทในเครือ','Payroll Report for Affiliated Company')   "
@@ -364,7 +364,7 @@ Partial Public Module UpdateDatabaseModul
 
                     End Try
 
-                Else
+                ElseIf ds.Tables("ckMenu").Rows.Count = 0 Then
                     Try
                         sqlStr = " insert into  ADM_Program(ProCode,ProName,ProName_E) " & _
                        "values('RPTALLCOM','(Payroll Module) รายงานสรุปการจ่ายเงินเดือนจากข้อมูลของทุกบริษัทในเครือ','Payroll Report for Affiliated Company')   "
