@@ -28,7 +28,7 @@ Partial Public Module UpdateDatabaseModul
             ' Insert only when no row maps PRT_DataPay.Branchtaxid yet, so the column appears once
             ' in the export list.
             If ds.Tables("ADM_Excel").Rows.Count = 0 Then
-                ' Any failure while connecting, executing or committing is swallowed, so the
+                ' Any failure while connecting, executing or committing is reported, and the
                 ' upgrade carries on without this row.
                 Try
                     sqlStr = "Insert into ADM_Excel (Code_L, Type_Columns, Columns_Excel, Columns_T, Columns_E, PR) values ( 0 , 'NV','PRT_DataPay.Branchtaxid','ลำดับสาขาภาษี' , 'Tax sequence no.' , 1 ) "
@@ -38,6 +38,7 @@ Partial Public Module UpdateDatabaseModul
                     cExecute.ExecuteNonQuery("")
                     cExecute.Commit()
                 Catch ex As Exception
+                    MsgBox("Update257: " & ex.Message, MsgBoxStyle.Exclamation)
                 End Try
             End If
         End If
