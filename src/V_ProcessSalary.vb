@@ -1123,7 +1123,7 @@ Public Class V_ProcessSalary
                 If ck_type_text = "IncomeFix" Then
                     result = Val(result & "") + Val(r("AmountTotal") & "")
                 Else
-                    result = Val(result & "") + Val(r("AmountSum") & "")
+                    result = Val(result & "") + Val(r("AmountMoney") & "")
                 End If
             Else
                 If r(ck_type_text) = Chk Then
