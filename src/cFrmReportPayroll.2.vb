@@ -267,6 +267,7 @@ Partial Public Class cFrmReportPayroll
                     cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\PayrollReport.rpt "
                     cry1.SQLQuery = GetQuery(rpt_Name, Wh)
                     _GGroup()
+                    cry1.Action = 1
                 Case Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง
                     InsertPayrollReport1()
                     FmPayrollReport._ReportFile.Load(Application.StartupPath & "\ReportPayroll\PayrollReportA41L.rpt")
@@ -282,6 +283,9 @@ Partial Public Class cFrmReportPayroll
                     FmPayrollReport._ReportFile.Database.Tables("PRT_TmpReportPayroll").SetDataSource(dsPayment.Tables("PRT_TmpReportPayroll"))
                     FmPayrollReport._ReportFile.Refresh()
                     FmPayrollReport.ShowDialog()
+                    FmPayrollReport._ReportFile.Close()
+                    FmPayrollReport._ReportFile.Dispose()
+                    FmPayrollReport.Dispose()
                 Case Report_Name.รายงานนำส่งธนาคาร
                     cry1.Formulas(1) = "TXT_ReportName = '" & Report_Name.รายงานนำส่งธนาคาร & "'"
                     cry1.Formulas(2) = "TXT_Company = '" & CompanyNameT & "'"
