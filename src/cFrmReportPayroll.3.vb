@@ -71,9 +71,9 @@ Partial Public Class cFrmReportPayroll
                     End If
                 Else
                     If rdbTaxX.Checked = True Then
-                        cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\PayrollReportA42P.rpt "
-                    Else
                         cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\FPayrollReportA42P.rpt "
+                    Else
+                        cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\PayrollReportA42P.rpt "
                     End If
                 End If
 
@@ -282,7 +282,7 @@ Partial Public Class cFrmReportPayroll
                   "INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _
                   "where PersonID = " & TmpPersonID & " and  PR_ConfigIncome.ID_Company = " & CompanyID & "  and PRT_Payment.IncomeAuto  IN(" & TmpIncome & ")  " & WhYMPPayment
             Mydata.GetDataset(mDs, sqlStr, "TAmount")
-            If mDs.Tables("TAmount").Rows.Count > 0 Then
+            If mDs.Tables("TAmount").Rows.Count > 0 AndAlso Not IsDBNull(mDs.Tables("TAmount").Rows(0)!Amount) Then
                 GetAmount = mDs.Tables("TAmount").Rows(0)!Amount
             Else
                 GetAmount = 0
