@@ -279,6 +279,7 @@ Partial Public Class frmaccident
         ModulClass.SearchForm = "Person"
         Dim itemdia As New frmSearchPerson2()
         itemdia.ShowDialog()
+        itemdia.Dispose()
         ' The search dialog returns the chosen code through ModulClass.PersonCode, and an empty
         ' value means nothing was picked.
         If ModulClass.PersonCode <> "" Then
