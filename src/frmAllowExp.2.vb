@@ -38,6 +38,7 @@ Partial Public Class frmAllowExp
         Dim TotalMoney As Double
 
         num = 0
+        ckCount = 0
         PerSId = Nothing
         xOld = Nothing
         xNew = Nothing
@@ -219,6 +220,10 @@ Partial Public Class frmAllowExp
 
         Catch ex As Exception
             MsgBox(Err.Description)
+            If Not W1 Is Nothing Then
+                W1.Close()
+                W1 = Nothing
+            End If
             cExecute.Rollback()
             Exit Sub
         End Try
