@@ -21,6 +21,7 @@ Partial Public Class frmAllowExp
         If e.Column.Index = 5 Then 'Call New rate screen
             Dim ObjRate As New FormRate
             ObjRate.ShowDialog()
+            ObjRate.Dispose()
             ' ShowDialog blocks, so currencies reload only after the rate screen closes.
             GetCurrency()
         End If
