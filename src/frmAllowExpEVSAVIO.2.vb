@@ -232,6 +232,7 @@ Partial Public Class frmAllowExpEVSAVIO
 
         Dim mcurrawProcess(2) As Long
         Dim p As String
+        Dim saveFailed As Boolean = False
 
         p = CType(cmbMonth.SelectedIndex + 1, String)
         Me.XtraProgressBar1.BarValue = 0
@@ -260,9 +261,9 @@ Partial Public Class frmAllowExpEVSAVIO
                 ' stored for that income.
                 If Not IsDBNull(Dr1.Item(Dr2("incomenameT"))) Then
                     ' Resolves the employee code to an active, undeleted PersonID in the current
-                    ' company. A code with no match gives 0, and the amount is then looked up and
-                    ' saved under 0.
+                    ' company. A code with no match gives 0, and that amount is then skipped.
                     PersonID = ckPerson(Dr1("รหัสพนักงาน"))
+                    If Val(PersonID & "") = 0 Then Continue For
                     Try
                         ds.Tables("ckPRT_Amount").Clear()
                     Catch ex As Exception
@@ -287,7 +288,7 @@ Partial Public Class frmAllowExpEVSAVIO
                             cExecute.sqlStr = cmdsqlStr
                             cExecute.cmdConnection()
                             cExecute.sqlParameter_Value("@p1", "NM", PersonID)
-                            cExecute.sqlParameter_Value("@p2", "NV", cmbPeriod.Text)
+                            cExecute.sqlParameter_Value("@p2", "NV", Trim(cmbPeriod.Text).PadLeft(2, "0"))
                             cExecute.sqlParameter_Value("@p3", "NV", Trim(CType(cmbMonth.SelectedIndex + 1, String)).PadLeft(2, "0"))
                             cExecute.sqlParameter_Value("@p4", "NV", cmbYear.Text)
                             cExecute.sqlParameter_Value("@p5", "NV", Dr2("incomeauto"))
@@ -298,6 +299,7 @@ Partial Public Class frmAllowExpEVSAVIO
 
                         Catch ex As Exception
                             cExecute.Rollback()
+                            saveFailed = True
                         End Try
                     Else
                         ' Compares against the stored value as originally loaded and goes through
@@ -315,7 +317,7 @@ Partial Public Class frmAllowExpEVSAVIO
                                 cExecute.sqlStr = cmdsqlStr
                                 cExecute.cmdConnection()
                                 cExecute.sqlParameter_Value("@p1", "NM", PersonID)
-                                cExecute.sqlParameter_Value("@p2", "NV", cmbPeriod.Text)
+                                cExecute.sqlParameter_Value("@p2", "NV", Trim(cmbPeriod.Text).PadLeft(2, "0"))
                                 cExecute.sqlParameter_Value("@p3", "NV", Trim(CType(cmbMonth.SelectedIndex + 1, String)).PadLeft(2, "0"))
                                 cExecute.sqlParameter_Value("@p4", "NV", cmbYear.Text)
                                 cExecute.sqlParameter_Value("@p5", "NV", Dr2("incomeauto"))
@@ -325,6 +327,7 @@ Partial Public Class frmAllowExpEVSAVIO
                                 cExecute.Commit()
                             Catch ex As Exception
                                 cExecute.Rollback()
+                                saveFailed = True
                             End Try
                         End If
                     End If
@@ -348,8 +351,12 @@ Partial Public Class frmAllowExpEVSAVIO
         Next
         xgp1.Visible = False
         xgp2.Visible = False
-        ' Shown after the loops regardless of how many inserts or updates were rolled back.
-        MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        ' Shown after the loops. Success is reported only when no insert or update was rolled back.
+        If saveFailed Then
+            MessageBox.Show("บันทึกข้อมูลไม่สำเร็จบางรายการ", "ข้อความ")
+        Else
+            MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        End If
 
     End Sub
 
