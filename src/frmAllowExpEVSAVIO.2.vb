@@ -21,7 +21,7 @@ Partial Public Class frmAllowExpEVSAVIO
             col1.FormatStyle.BackColor = Color.PapayaWhip
             gexBeforeProcess.RootTable.FormatConditions.Add(col1)
 
-            col1 = New GridEXFormatCondition(gexBeforeProcess.RootTable.Columns("Resign status"), ConditionOperator.Equal, "Resign status")
+            col1 = New GridEXFormatCondition(gexBeforeProcess.RootTable.Columns("Resign status"), ConditionOperator.Equal, "Resign")
             col1.FormatStyle.BackColor = Color.YellowGreen
             gexBeforeProcess.RootTable.FormatConditions.Add(col1)
         Else

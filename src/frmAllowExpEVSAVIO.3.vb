@@ -164,6 +164,7 @@ Partial Public Class frmAllowExpEVSAVIO
             Else
                 str += " and  PRT_Amount.AmountPeriod ='" & SqlText(TPP) & "' AND PRT_Amount.AmountMonth ='" & TMM & "' AND PRT_Amount.AmountYear = '" & SqlText(TYY) & "' and incometype in('A','E') and incomecodefix='1'  and  incomeshow='1' " & WhGroup & " And PNT_Person.PersonID  in  (SELECT DISTINCT PNT_Person.PersonID FROM   PRT_DataPay INNER JOIN  PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN    PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID INNER JOIN  COM_Company ON PNT_Person.CompanyID = COM_Company.ID_Company LEFT OUTER JOIN     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT OUTER JOIN   PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN        PNM_EmpType ON PNT_Person.EmpTypeID = PNM_EmpType.EmpTypeID LEFT OUTER JOIN  PRM_BankName ON PRT_DataPay.BankNameID = PRM_BankName.BankNameID LEFT OUTER JOIN  PRM_BranchBank ON PRT_DataPay.BranchBankID = PRM_BranchBank.BranchBankID LEFT OUTER JOIN     PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID LEFT OUTER JOIN  PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID LEFT OUTER JOIN     PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID LEFT OUTER JOIN   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN   PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID "
             End If
+            str += " LEFT OUTER JOIN PNM_Contract ON PNT_Person.ContractID = PNM_Contract.ContractID LEFT OUTER JOIN PNM_TypeProcessSalary ON PNT_Person.TypeProcessSalary = PNM_TypeProcessSalary.TypeProcessSalaryName LEFT OUTER JOIN PNM_Level ON PNT_Person.LevelID = PNM_Level.LevelID "
             ' Both branches close the IN subquery opened above, so the parenthesis must stay in
             ' each.
             If str21 = "" Then
@@ -310,6 +311,7 @@ Partial Public Class frmAllowExpEVSAVIO
                 sqlStr += " inner join PR_ConfigIncome on PR_ConfigIncome.incomeAuto = PRT_Amount.incomeAuto "
                 sqlStr += " inner join PNT_Person on PNT_Person.PersonID = PRT_Amount.PersonID AND PR_ConfigIncome.ID_Company = PNT_Person.CompanyID "
 
+                sqlStr += " Left JOIN  PNM_Position ON  PNT_Person.PositionID =  PNM_Position.PositionID "
                 sqlStr += " Left JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID "
                 sqlStr += " Left JOIN PNM_Cmb2 ON  PNT_Person.Cmb2ID =  PNM_Cmb2.Cmb2ID "
                 sqlStr += " Left JOIN PNM_Cmb3 ON  PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID "
@@ -318,7 +320,7 @@ Partial Public Class frmAllowExpEVSAVIO
                 sqlStr += " Left JOIN PNM_Cmb6 ON PNT_Person.cmb6ID =PNM_Cmb6.cmb6ID "
 
                 sqlStr += " where " & WhereUser & WhereCompany & WherePersonStatus1 & " "
-                sqlStr += " and AmountYear = '" & SqlText(TYY) & "' and AmountMonth = '" & TMM & "' and AmountPeriod = '" & SqlText(TPP) & "' and incometype in('A','E') and (IncomeCodeFix='1' or IncomeCodeFix = 'Contri1' or IncomeCodeFix = 'Contri2' or IncomeCodeFix = 'TaxContri')  and  incomeshow='1' and AmountMoney <> 0 and PRT_Amount.incomeAuto = '" & SqlText(MultiColumnCombo1.DropDownList.GetValue("incomeAuto")) & "' "
+                sqlStr += " and AmountYear = '" & SqlText(TYY2) & "' and AmountMonth = '" & TMM2 & "' and AmountPeriod = '" & SqlText(TPP2) & "' and incometype in('A','E') and (IncomeCodeFix='1' or IncomeCodeFix = 'Contri1' or IncomeCodeFix = 'Contri2' or IncomeCodeFix = 'TaxContri')  and  incomeshow='1' and AmountMoney <> 0 and PRT_Amount.incomeAuto = '" & SqlText(MultiColumnCombo1.DropDownList.GetValue("incomeAuto")) & "' "
             Else
                 sqlStr += " union "
                 sqlStr += "select distinct PNT_Person.resignstatus,PRT_Amount.PersonID,PersonCode,PNT_Person.FnameT,PNT_Person.Lnamet,PNT_Person.FnameE,PNT_Person.LnameE,AmountYear,AmountMonth,AmountPeriod,PRT_Amount.incomeAuto,PR_ConfigIncome.incomeNameT  ,PR_ConfigIncome.incomeNameE ,AmountMoney,incometype"
@@ -326,6 +328,7 @@ Partial Public Class frmAllowExpEVSAVIO
                 sqlStr += " inner join PR_ConfigIncome on PR_ConfigIncome.incomeAuto = PRT_Amount.incomeAuto "
                 sqlStr += " inner join PNT_Person on PNT_Person.PersonID = PRT_Amount.PersonID AND PR_ConfigIncome.ID_Company = PNT_Person.CompanyID "
 
+                sqlStr += " Left JOIN  PNM_Position ON  PNT_Person.PositionID =  PNM_Position.PositionID "
                 sqlStr += " Left JOIN  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID "
                 sqlStr += " Left JOIN PNM_Cmb2 ON  PNT_Person.Cmb2ID =  PNM_Cmb2.Cmb2ID "
                 sqlStr += " Left JOIN PNM_Cmb3 ON  PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID "
@@ -334,7 +337,7 @@ Partial Public Class frmAllowExpEVSAVIO
                 sqlStr += " Left JOIN PNM_Cmb6 ON PNT_Person.cmb6ID =PNM_Cmb6.cmb6ID "
 
                 sqlStr += " where " & WhereUser & WhereCompany & WherePersonStatus1 & " "
-                sqlStr += " and AmountYear = '" & SqlText(TYY) & "' and AmountMonth = '" & TMM & "' and AmountPeriod = '" & SqlText(TPP) & "' and incometype in('A','E') and incomecodefix='1'  and  incomeshow='1' and AmountMoney <> 0 and PRT_Amount.incomeAuto = '" & SqlText(MultiColumnCombo1.DropDownList.GetValue("incomeAuto")) & "' "
+                sqlStr += " and AmountYear = '" & SqlText(TYY2) & "' and AmountMonth = '" & TMM2 & "' and AmountPeriod = '" & SqlText(TPP2) & "' and incometype in('A','E') and incomecodefix='1'  and  incomeshow='1' and AmountMoney <> 0 and PRT_Amount.incomeAuto = '" & SqlText(MultiColumnCombo1.DropDownList.GetValue("incomeAuto")) & "' "
             End If
             ' Each half of the UNION needs its own WHERE, so the group and code filters are
             ' appended again after the second select.
@@ -427,7 +430,7 @@ Partial Public Class frmAllowExpEVSAVIO
                         If dr1("Resignstatus") = True Then
                             dr2("Resign status") = "Regular"
                         Else
-                            dr2("Resign status") = "Resign status"
+                            dr2("Resign status") = "Resign"
 
                         End If
                     Else
