@@ -39,6 +39,7 @@ Partial Public Class frmAllowExpEVSAVIO
             End If
             frmGraph.ShowDialog()
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -98,10 +99,10 @@ Partial Public Class frmAllowExpEVSAVIO
     ''' Must run after SetDataBinding, because the drop-down columns come from the bound table C.
     ''' </summary>
     Private Sub AddConditionalFormatting()
-        Dim condition As New Janus.Windows.GridEX.GridEXFormatCondition(MultiColumnCombo1.DropDownList.Columns(2), Janus.Windows.GridEX.ConditionOperator.Equal, "A")
+        Dim condition As New Janus.Windows.GridEX.GridEXFormatCondition(MultiColumnCombo1.DropDownList.Columns(1), Janus.Windows.GridEX.ConditionOperator.Equal, "A")
         condition.FormatStyle.BackColor = Color.AliceBlue
         MultiColumnCombo1.DropDownList.FormatConditions.Add(condition)
-        condition = New Janus.Windows.GridEX.GridEXFormatCondition(MultiColumnCombo1.DropDownList.Columns(2), Janus.Windows.GridEX.ConditionOperator.Equal, "E")
+        condition = New Janus.Windows.GridEX.GridEXFormatCondition(MultiColumnCombo1.DropDownList.Columns(1), Janus.Windows.GridEX.ConditionOperator.Equal, "E")
         condition.FormatStyle.BackColor = Color.LightGoldenrodYellow
         MultiColumnCombo1.DropDownList.FormatConditions.Add(condition)
     End Sub
