@@ -109,8 +109,9 @@ Partial Public Class frmAllowExpEVSAVIO
                 Tbitem.Columns.Add(New DataColumn("สุทธิ", GetType(Double)))
             End If
             Try
-                ' If ds already holds a table named "Export" from an earlier call, the add throws
-                ' and the earlier table stays bound. Tbitem is then not part of ds.
+                ' A table named "Export" left in ds from an earlier call is removed first, so
+                ' Tbitem always takes its place and is the table bound below.
+                If ds.Tables.Contains("Export") Then ds.Tables.Remove("Export")
                 ds.Tables.Add(Tbitem)
             Catch ex As Exception
 
