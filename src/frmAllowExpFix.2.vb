@@ -25,7 +25,7 @@ Partial Public Class frmAllowExpFix
         Dim IStr6 As String = ""
         Dim IStr7 As String = ""
         ' i is not declared here and serves as the loop index for both grids. It is reset again
-        ' before the expense grid, because that section reads row i = 0 before its loop starts.
+        ' before the expense grid.
         i = 0
         Dim ICountPeriod As Integer
         Dim wType As Integer
@@ -50,6 +50,7 @@ Partial Public Class frmAllowExpFix
                 Else
                     ' Reset for each row so the period count belongs to this row only.
                     ICountPeriod = 0
+                    IPeriodMax = 0
                     wType = 0
                     ' Trim gives text, and assigning it to a Boolean relies on late conversion.
                     ' "True"/"False" or a non-zero number counts as ticked, and zero or "False"
@@ -551,12 +552,12 @@ Partial Public Class frmAllowExpFix
                             ' Collects the code for the amount-change log, in the same way as the
                             ' update branch.
                             If ckCount = 0 Then
-                                IStr2 = Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
+                                IStr1 = Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
                                 ckCount = 1
                             Else
-                                IStr2 = IStr2 & "," & Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
+                                IStr1 = IStr1 & "," & Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
                             End If
-                            IncomeLang = Split(IStr2, ",")
+                            IncomeLang = Split(IStr1, ",")
                         Else
                             ' A zero amount with a non-zero PercentSalary still creates a record,
                             ' presumably for a percentage-based item. A row that is not stored and
@@ -700,19 +701,21 @@ Partial Public Class frmAllowExpFix
                                 cExecute.ExecuteNonQuery("")
                                 dvAllow(i).Item("ckh") = 1
                                 If ckCount = 0 Then
-                                    IStr3 = Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
+                                    IStr1 = Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
                                     ckCount = 1
                                 Else
-                                    IStr3 = IStr3 & "," & Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
+                                    IStr1 = IStr1 & "," & Trim(dvAllow(i).Item("IncomeAuto") & "") & ""
                                 End If
-                                IncomeLang = Split(IStr3, ",")
+                                IncomeLang = Split(IStr1, ",")
                             End If
                         End If
                     End If
                 End If
             Next i
+            ' Codes collected by the allowance grid, used by the amount-change log after the commit.
+            Dim AllowLang As String() = IncomeLang
             ' Shared state is reset before the expense grid. ckCount restarts the list of codes,
-            ' and i goes back to 0 for the first-row read below.
+            ' and i goes back to 0.
             ckCount = 0
             i = 0
             ICountPeriod = 0
@@ -723,8 +726,12 @@ Partial Public Class frmAllowExpFix
             Me.BindingContext(dsLoadExp, "LoadExp").EndCurrentEdit()
             dvExp.RowStateFilter = DataViewRowState.ModifiedCurrent
             dvExp.Table = dsLoadExp.Tables("LoadExp")
-            ' The Count check avoids indexing row 0 of an empty view, which would throw and roll
-            ' back the allowance work already done.
+            ' Each expense row gets its own period count and highest period, reset at the top of
+            ' the loop.
+            For i = 0 To dvExp.Count - 1
+                ICountPeriod = 0
+                IPeriodMax = 0
+                wType = 0
             If dvExp.Count > 0 Then
                 ' Uses the same period rules as the allowance loop: ascending checks, a count of
                 ' ticked periods, and the highest ticked period.
@@ -787,7 +794,6 @@ Partial Public Class frmAllowExpFix
 
             ' Processes the expense rows with the same delete, update and insert rules as the
             ' allowance rows. Log rows carry IncomeType "E".
-            For i = 0 To dvExp.Count - 1
                 ' Rows that are not Modified are skipped.
                 If dvExp(i).Row.RowState <> DataRowState.Modified Then
                 Else
@@ -1013,7 +1019,7 @@ Partial Public Class frmAllowExpFix
                             cExecute.sqlParameter_Value("@p11", "I", IPeriodMax)
                             cExecute.sqlParameter_Value("@p12", "I", ICountPeriod)
                             cExecute.sqlParameter_Value("@p13", "D", Now.Date)
-                            cExecute.sqlParameter_Value("@p14", "C", "I")
+                            cExecute.sqlParameter_Value("@p14", "C", "U")
                             cExecute.sqlParameter_Value("@p15", "C", "E")
                             cExecute.sqlParameter_Value("@p16", "NV", UserName)
                             cExecute.sqlParameter_Value("@p17", "NV", ComName)
@@ -1362,12 +1368,14 @@ Partial Public Class frmAllowExpFix
                     End If
                 End If
             Next i
+            ' The amount-change log below looks codes up in the allowance table only.
+            IncomeLang = AllowLang
 
             ' All PRT_AmountFix and PRT_AmountFix_Log changes from both grids become permanent
             ' here. The amount-change log below is written after this point.
             cExecute.Commit()
 
-            ' IncomeLang stays Nothing when no insert, update or logged expense delete ran, and
+            ' IncomeLang stays Nothing when no allowance insert or update ran, and
             ' then no amount-change log is written.
             If Not IncomeLang Is Nothing Then
                 For ii = 0 To IncomeLang.Length - 1
