@@ -49,7 +49,7 @@ Partial Public Class frmAllowExpFix
         ElseIf e.Row.RowType = Janus.Windows.GridEX.RowType.Record Then
 
             ' A SexID of 1 shows image 2. Any other value, including an empty one, shows image 4.
-            If e.Row.Cells("SexID").Value = 1 Then
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
