@@ -76,17 +76,17 @@ Partial Public Class frmAllowExpPrilato
         WhereYMP = " and  PRT_AmountTmpPrilato.AmountPeriod ='" & SqlText(TPP) & "' AND PRT_AmountTmpPrilato.AmountMonth ='" & SqlText(TMM) & "' AND PRT_AmountTmpPrilato.AmountYear = '" & SqlText(TYY) & "'"
 
         WhGroup = ""
-        ' This compares the unpadded text, so only exactly "01" to "05" select Period1 to Period5;
-        ' any other text, such as "1" or "SP", selects PeriodSP.
-        If cmbPeriod.Text = "01" Then
+        ' This compares the padded period, so "01" to "05" (or "1" to "5") select Period1 to Period5;
+        ' any other text, such as "SP", selects PeriodSP.
+        If TPP = "01" Then
             WhGroup = " and PRT_DataPay.Period1 = 1 "
-        ElseIf cmbPeriod.Text = "02" Then
+        ElseIf TPP = "02" Then
             WhGroup = " and PRT_DataPay.Period2 = 1 "
-        ElseIf cmbPeriod.Text = "03" Then
+        ElseIf TPP = "03" Then
             WhGroup = " and PRT_DataPay.Period3 = 1"
-        ElseIf cmbPeriod.Text = "04" Then
+        ElseIf TPP = "04" Then
             WhGroup = "and PRT_DataPay.Period4 = 1"
-        ElseIf cmbPeriod.Text = "05" Then
+        ElseIf TPP = "05" Then
             WhGroup = "and PRT_DataPay.Period5 = 1 "
         Else : WhGroup = "and PRT_DataPay.PeriodSP = 1 "
         End If
