@@ -151,7 +151,7 @@ Partial Public Class frmApprovePromotion
             ' Logs only a real change. For example, 15000 to 15500 is logged, but 15000 to 15000
             ' is not.
             If Val(ds.Tables("Old").Rows(0).Item("Salary") & "") <> NewSalary Then
-                SaveLogFile(ds.Tables("Old").Rows(0).Item("PersonCode"), 0, "ปรับเงินเดือพนักงาน จากการการประเมินประจำปี", Val(ds.Tables("Old").Rows(0).Item("Salary")), NewSalary, "สถานะแก้ไข - เงินเดือนใหม่")
+                SaveLogFile(ds.Tables("Old").Rows(0).Item("PersonCode"), 0, "ปรับเงินเดือพนักงาน จากการการประเมินประจำปี", Val(ds.Tables("Old").Rows(0).Item("Salary") & ""), NewSalary, "สถานะแก้ไข - เงินเดือนใหม่")
             End If
         Catch
         End Try
