@@ -7,6 +7,7 @@ Partial Public Class frmApprovePromotion
     Inherits System.Windows.Forms.Form
 
     Dim TNO As Integer
+    Dim ClearFailed As Boolean
 
     ''' <summary>
     ''' Reads the company's two evaluation rounds and passes only their start and end months on.
@@ -176,7 +177,7 @@ Partial Public Class frmApprovePromotion
                 ' The old rows are deleted before recalculating so the new results do not sit
                 ' beside the previous ones.
                 Call ClearApproveYear(WhereDeletePerson)
-                Call C_CalApprovePromotion(STMonth1, ENMonth1, STMonth2, ENMonth2)
+                If Not ClearFailed Then Call C_CalApprovePromotion(STMonth1, ENMonth1, STMonth2, ENMonth2)
 
             End If
         Else
@@ -185,17 +186,22 @@ Partial Public Class frmApprovePromotion
 
     End Sub
     ''' <summary>
-    ''' Deletes every approval row of the company for the selected year and round inside a
+    ''' Deletes the approval rows that match the given filter inside a
     ''' transaction. On error, the message is shown first and then the work is rolled back.
     ''' </summary>
     Public Sub ClearApproveYear(ByVal Whdelete As String)
         '''' ลบข้อมูล ประเมิน
+        ClearFailed = False
         cExecute = New connExecute("")
         Try
             cExecute.BeginTransaction()
-            ' Year and round are read again from the screen, so they must not change between the
-            ' select and this delete.
-            sql = "Delete from PRT_EvaApprove where CompanyID =" & CompanyID & " and EvaYear ='" & cmbYear.Text.Replace("'", "''") & "' and NumberEva =" & CInt(Trim(ComboBox1.Text))
+            ' Year, round and the other limits come from the filter built in GetPerson, so the
+            ' joins here must match those of its select.
+            sql = "Delete PRT_EvaApprove from PRT_EvaApprove Left JOIN PNT_Person on PNT_Person.PersonID = PRT_EvaApprove.PersonID " _
+                & " Left JOIN PNT_PersonDetail ON PNT_Person.PersonID = PNT_PersonDetail.PersonID Left JOIN PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID " _
+                & " Left JOIN PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID Left JOIN PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID Left JOIN PNM_Cmb3 ON PNT_Person.Cmb3ID = PNM_Cmb3.Cmb3ID " _
+                & " Left JOIN PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID Left JOIN PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID Left JOIN PNM_Cmb6 ON PNT_Person.cmb6ID = PNM_Cmb6.cmb6ID " _
+                & " Left JOIN PNM_Level ON PNT_Person.LevelID = PNM_Level.LevelID Left JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID " & Whdelete
             cExecute.sqlStr = sql
             cExecute.cmdConnection()
             cExecute.Transaction()
@@ -203,6 +209,7 @@ Partial Public Class frmApprovePromotion
             cExecute.Commit()
 
         Catch ex As Exception
+            ClearFailed = True
             MessageBox.Show(ex.Message)
             cExecute.Rollback()
             Exit Sub
