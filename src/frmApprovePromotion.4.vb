@@ -229,10 +229,9 @@ Partial Public Class frmApprovePromotion
                     rrEvaCheck = ds.Tables("EvaCheck_Promo").Select("Personid=" & DrowEnum("PersonID"))
                     DrowData = ds.Tables("EvaData").NewRow
                     Try
-                        ' A person with no EvaCheck row for TYY fails here. The Catch below then
-                        ' shows the message and leaves the whole method, so no later people are
-                        ' processed.
-                        DrowData("EvaluationCheck_ID") = rrEvaCheck(0)("EvaluationCheck_ID")
+                        ' A person with no EvaCheck row for TYY gets no ID here and, with no
+                        ' proposed level, is not added below.
+                        If rrEvaCheck.Length <> 0 Then DrowData("EvaluationCheck_ID") = rrEvaCheck(0)("EvaluationCheck_ID")
                         ' EvaYear comes from cmbYear's text, while every query uses TYY, so the
                         ' two must match for the saved year to agree with the data.
                         DrowData("EvaYear") = Trim(cmbYear.Text & "")
@@ -268,9 +267,9 @@ Partial Public Class frmApprovePromotion
                         ' 15345 * 0.1 = 1534.5, split gives 1534, and (1534 + 1) * 10 = 15350.
                         splt = DrowData("NewSalary").ToString().Split(".")
                         ' The last digit of the whole part is compared with True, so a nonzero
-                        ' digit takes the round-up branch. A value ending in 0, such as 15340.75,
-                        ' keeps its two decimals.
-                        If Strings.Right(splt(0), 1) = True Then
+                        ' digit takes the round-up branch, as does any value with nonzero
+                        ' decimals, such as 15340.75.
+                        If Strings.Right(splt(0), 1) = True Or splt.Length > 1 Then
                             Amount = splt(0) * 0.1
                             splt = Amount.ToString.Split(".")
                             Amount = (splt(0) + 1) * 10
@@ -287,11 +286,10 @@ Partial Public Class frmApprovePromotion
                             ' grid has only six slots, so the oldest row is dropped.
                             If rrGradeYear.Length > 6 Then j = 6 Else j = rrGradeYear.Length
                             For k As Integer = 0 To j - 1 Step 1
-                                ' Grades are ordered by GradeYear descending, so the newest row
-                                ' fills y6 and older rows move left. Slots follow row order, not
-                                ' the year, so a missing year shifts older grades one column
-                                ' right.
-                                DrowData("y" & 6 - k) = rrGradeYear(k)("Grade")
+                                ' Grades are ordered by GradeYear descending. Each grade goes to
+                                ' the slot for its year, so a missing year leaves its slot empty.
+                                Dim slot As Integer = CInt(Val(rrGradeYear(k)("GradeYear") & "") - TYY + 6)
+                                If slot >= 1 And slot <= 6 Then DrowData("y" & slot) = rrGradeYear(k)("Grade")
                             Next
                             PreGrade = CStr(rrGradeYear(0)("Grade"))
                         Else
