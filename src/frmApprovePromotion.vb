@@ -43,6 +43,7 @@ Partial Public Class frmApprovePromotion
         ' skipped.
         Dim xPerson As Integer
         Dim row(), rowValidate() As DataRow
+        Dim saveError As String = ""
         For i As Integer = 0 To GridEX1.RowCount - 1
             ' Column 0 is the per-row selection flag; it decides whether history is also written
             ' for new records.
@@ -58,6 +59,7 @@ Partial Public Class frmApprovePromotion
                 ' compared, so a repeat that is not adjacent is written again.
                 If xPerson <> GridEX1.GetValue("PersonID") Then
                     If row.Length = 0 Then
+                        Dim saved As Boolean = False
 
                         Try
                             ' A new connection and transaction is opened for every person, so each
@@ -114,16 +116,20 @@ Partial Public Class frmApprovePromotion
                             cExecute.ExecuteNonQuery("")
 
                             cExecute.Commit()
+                            saved = True
 
                         Catch ex As Exception
-                            ' The error is swallowed; the loop goes on with the next row and no
-                            ' message is shown.
+                            ' The error is recorded; the loop goes on with the next row and the
+                            ' message is shown at the end.
+                            saveError = ex.Message
                             cExecute.Rollback()
                         End Try
-                        ' The history calls run outside the try block and its transaction, so they
-                        ' run whether the insert committed or rolled back.
-                        InsertHistoryTranfer(rowValidate(0).Item("NewLevelID"), rowValidate(0).Item("PersonID"), rowValidate(0).Item("LevelID"))
-                        InsertHistoryChangeSalary(rowValidate(0).Item("NewSalaryRound"), rowValidate(0).Item("PersonID"))
+                        ' The history calls run outside the try block and its transaction, and only
+                        ' when the insert committed.
+                        If saved Then
+                            InsertHistoryTranfer(rowValidate(0).Item("NewLevelID"), rowValidate(0).Item("PersonID"), rowValidate(0).Item("LevelID"))
+                            InsertHistoryChangeSalary(rowValidate(0).Item("NewSalaryRound"), rowValidate(0).Item("PersonID"))
+                        End If
                         xPerson = rowValidate(0).Item("PersonID")
                     Else
                         Try
@@ -164,7 +170,7 @@ Partial Public Class frmApprovePromotion
                             cExecute.Commit()
 
                         Catch ex As Exception
-
+                            saveError = ex.Message
                             cExecute.Rollback()
                         End Try
 
@@ -225,6 +231,7 @@ Partial Public Class frmApprovePromotion
                             cExecute.Commit()
 
                         Catch ex As Exception
+                            saveError = ex.Message
                             cExecute.Rollback()
                         End Try
                         ' Unlike the checked branch, no history is written here.
@@ -263,6 +270,7 @@ Partial Public Class frmApprovePromotion
 
                         Catch ex As Exception
 
+                            saveError = ex.Message
                             cExecute.Rollback()
 
                         End Try
@@ -289,7 +297,11 @@ Partial Public Class frmApprovePromotion
         Next
         xgp1.Visible = False
         xgp2.Visible = False
-        ' Shown even when some rows failed and were rolled back.
-        MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        ' Shows the last error instead when some row failed and was rolled back.
+        If saveError = "" Then
+            MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        Else
+            MessageBox.Show(saveError, "ข้อความ")
+        End If
 	End Sub
 End Class
