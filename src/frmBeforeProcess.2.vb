@@ -366,6 +366,8 @@ Partial Public Class frmBeforeProcess
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
         ' Example: month index 2 becomes "03" and period "1" becomes "01". The result is the year
