@@ -197,11 +197,11 @@ Partial Public Class frmBeforeProcess
 
         ' Lists the company's payroll people who have no timesheet for the chosen year, month and
         ' period. The person filter is added when a code was entered.
-        sqlStr2 = "SELECT 0 as ckh, PNT_Person.Personcode,DISTINCT PNT_Person.PersonID,PNT_Person.FNameT,PNT_Person.LNameT " & _
+        sqlStr2 = "SELECT DISTINCT 0 as ckh, PNT_Person.Personcode,PNT_Person.PersonID,PNT_Person.FNameT,PNT_Person.LNameT " & _
         " FROM PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID =PRT_DataPay.PersonID  WHERE pnt_Person.companyID = " & _
                   CompanyID & " and (PRT_DataPay.PersonID NOT IN (select PNT_Person.PersonID from PNM_Initial Inner Join PNT_Person ON PNM_Initial.InitialID=PNT_Person.InitialID" & _
                   " Inner Join PRT_TimeSheet ON PRT_TimeSheet.PersonID=PNT_Person.PersonID where PRT_TimeSheet.TSYear='" & Trim(Me.cmbYear.Text).Replace("'", "''") & _
-                  "' and PRT_TimeSheet.TSMonth='" & Trim(Me.cmbMonth.SelectedIndex + 1) & "' and PRT_TimeSheet.TSPeriod='" & Trim(Me.cmbPeriod.Text).Replace("'", "''") & "' order by PNT_Person.PersonCode))" & WhGroup2
+                  "' and PRT_TimeSheet.TSMonth='" & Trim(Me.cmbMonth.SelectedIndex + 1) & "' and PRT_TimeSheet.TSPeriod='" & Trim(Me.cmbPeriod.Text).Replace("'", "''") & "'))" & WhGroup2
 
         daLoad.GetDataset(dsLoad, sqlStr2, "Load")
 
