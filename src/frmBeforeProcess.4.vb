@@ -152,8 +152,16 @@ Partial Public Class frmBeforeProcess
         daLoad.GetDataset(dsLoad, sqlStr, "Load")
 
         ' With no matching employees the method stops here. LoadData is not called, GridEX2 is not
-        ' rebound, and the titles and button states from the previous selection remain.
+        ' rebound, and the titles from the previous selection remain; a closed year or month still
+        ' disables the action buttons.
         If dsLoad.Tables("Load").Rows.Count = 0 Then
+            If ChkCloseYear() = True OrElse ChkCloseMonth() = True Then
+                tlbMenubar.Buttons(1).Enabled = False
+                btnProcess.Enabled = False
+                BtnDeleteAllow.Enabled = False
+                BtnExp.Enabled = False
+                Button2.Enabled = False
+            End If
             Return
         End If
 
