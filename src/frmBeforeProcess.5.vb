@@ -9,7 +9,7 @@ Partial Public Class frmBeforeProcess
     ''' normal (N) timesheet record, the prepared (P) timesheet record, the per-period incomes, then
     ''' the per-period deductions. Each part runs in its own transaction. A failure rolls back only
     ''' that part and leaves the sub, so parts already committed stay saved and later parts are not
-    ''' attempted. Timesheet failures return without a message, and the success message shows only
+    ''' attempted. Timesheet failures show the error and return, and the success message shows only
     ''' after all four parts.
     ''' </summary>
     Sub UpdateData()
@@ -41,6 +41,7 @@ Partial Public Class frmBeforeProcess
         Dim sId As String
         Dim id As String
         Dim OBj As String
+        Dim ckhOld() As Object
 
         ' ก่อนประมวลผล Process 
         ' SQL Update ก่อนประมวลผล
@@ -141,9 +142,10 @@ Partial Public Class frmBeforeProcess
                 ' Marks the normal record as existing so the next save takes the update path.
                 dvDataPerson.Item(0).Item("ckh") = 0
             Catch ex As Exception
-                ' A failed write rolls back and leaves without a message. The prepared record and
+                ' A failed write rolls back, shows the error and leaves. The prepared record and
                 ' the amounts are then not saved, and no log line is written.
                 cExecute.Rollback()
+                MsgBox(Err.Description)
                 Exit Sub
             End Try
 
@@ -296,6 +298,7 @@ Partial Public Class frmBeforeProcess
                 dvDataPerson.Item(0).Item("ckh") = 0
             Catch ex As Exception
                 cExecute.Rollback()
+                MsgBox(Err.Description)
                 Exit Sub
             End Try
         End If
@@ -382,65 +385,66 @@ Partial Public Class frmBeforeProcess
                 ' A failure here leaves the committed normal record in place. The amounts are then
                 ' not saved and no P log line is written.
                 cExecute.Rollback()
+                MsgBox(Err.Description)
                 Exit Sub
             End Try
 
             Try
-
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkD", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkD", DataRowVersion.Current), "WorkD")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkH", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkH", DataRowVersion.Current), "WorkH")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkM", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkM", DataRowVersion.Current), "WorkM")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkB", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkB", DataRowVersion.Current), "WorkB")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkHoliday", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkHoliday", DataRowVersion.Current), "WorkHoliday")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkDec", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("WorkDec", DataRowVersion.Current), "WorkDec")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("HoliDayNoPay", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("HoliDayNoPay", DataRowVersion.Current), "HoliDayNoPay")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("HoliDayPay", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("HoliDayPay", DataRowVersion.Current), "HoliDayPay")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentD", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentD", DataRowVersion.Current), "AbsentD")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentH", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentH", DataRowVersion.Current), "AbsentH")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentM", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentM", DataRowVersion.Current), "AbsentM")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentB", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("AbsentB", DataRowVersion.Current), "AbsentB")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveID", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveID", DataRowVersion.Current), "LeaveID")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveIH", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveIH", DataRowVersion.Current), "LeaveIH")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveIM", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveIM", DataRowVersion.Current), "LeaveIM")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveIB", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveIB", DataRowVersion.Current), "LeaveIB")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDD", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDD", DataRowVersion.Current), "LeaveDD")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDH", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDH", DataRowVersion.Current), "LeaveDH")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDM", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDM", DataRowVersion.Current), "LeaveDM")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDB", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LeaveDB", DataRowVersion.Current), "LeaveDB")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LateH", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LateH", DataRowVersion.Current), "LateH")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LateM", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LateM", DataRowVersion.Current), "LateM")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LateB", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("LateB", DataRowVersion.Current), "LateB")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("EarlyH", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("EarlyH", DataRowVersion.Current), "EarlyH")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("EarlyM", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("EarlyM", DataRowVersion.Current), "EarlyM")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("EarlyB", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("EarlyB", DataRowVersion.Current), "EarlyB")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT1M", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT1M", DataRowVersion.Current), "OT1M")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT1H", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT1H", DataRowVersion.Current), "OT1H")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT1B", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT1B", DataRowVersion.Current), "OT1B")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT2H", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT2H", DataRowVersion.Current), "OT2H")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT2M", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT2M", DataRowVersion.Current), "OT2M")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT2B", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT2B", DataRowVersion.Current), "OT2B")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT3H", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT3H", DataRowVersion.Current), "OT3H")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT3M", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT3M", DataRowVersion.Current), "OT3M")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT3B", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT3B", DataRowVersion.Current), "OT3B")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT4H", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT4H", DataRowVersion.Current), "OT4H")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT4M", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT4M", DataRowVersion.Current), "OT4M")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT4B", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT4B", DataRowVersion.Current), "OT4B")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT5H", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT5H", DataRowVersion.Current), "OT5H")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT5M", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT5M", DataRowVersion.Current), "OT5M")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT5B", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT5B", DataRowVersion.Current), "OT5B")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT6B", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT6B", DataRowVersion.Current), "OT6B")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("ShiftN", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("ShiftN", DataRowVersion.Current), "ShiftN")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("ShiftOT", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("ShiftOT", DataRowVersion.Current), "ShiftOT")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("ShiftOVOT", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("ShiftOVOT", DataRowVersion.Current), "ShiftOVOT")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("FoodN", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("FoodN", DataRowVersion.Current), "FoodN")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("FoodOT", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("FoodOT", DataRowVersion.Current), "FoodOT")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("FoodOVOT", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("FoodOVOT", DataRowVersion.Current), "FoodOVOT")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special1", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special1", DataRowVersion.Current), "Special1")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special2", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special2", DataRowVersion.Current), "Special2")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special3", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special3", DataRowVersion.Current), "Special3")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special4", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("Special4", DataRowVersion.Current), "Special4")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT6H", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT6H", DataRowVersion.Current), "OT6H")
-                OBj = OBj & CheckData(dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT6M", DataRowVersion.Original), dsDataPerson.Tables("DataPerson").Rows(Pr).Item("OT6M", DataRowVersion.Current), "OT6M")
+                OBj = ""
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkD", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkD", DataRowVersion.Current), "WorkD")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkH", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkH", DataRowVersion.Current), "WorkH")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkM", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkM", DataRowVersion.Current), "WorkM")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkB", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkB", DataRowVersion.Current), "WorkB")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkHoliday", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkHoliday", DataRowVersion.Current), "WorkHoliday")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkDec", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("WorkDec", DataRowVersion.Current), "WorkDec")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("HoliDayNoPay", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("HoliDayNoPay", DataRowVersion.Current), "HoliDayNoPay")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("HoliDayPay", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("HoliDayPay", DataRowVersion.Current), "HoliDayPay")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentD", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentD", DataRowVersion.Current), "AbsentD")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentH", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentH", DataRowVersion.Current), "AbsentH")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentM", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentM", DataRowVersion.Current), "AbsentM")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentB", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("AbsentB", DataRowVersion.Current), "AbsentB")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveID", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveID", DataRowVersion.Current), "LeaveID")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveIH", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveIH", DataRowVersion.Current), "LeaveIH")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveIM", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveIM", DataRowVersion.Current), "LeaveIM")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveIB", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveIB", DataRowVersion.Current), "LeaveIB")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDD", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDD", DataRowVersion.Current), "LeaveDD")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDH", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDH", DataRowVersion.Current), "LeaveDH")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDM", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDM", DataRowVersion.Current), "LeaveDM")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDB", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LeaveDB", DataRowVersion.Current), "LeaveDB")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LateH", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LateH", DataRowVersion.Current), "LateH")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LateM", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LateM", DataRowVersion.Current), "LateM")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LateB", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("LateB", DataRowVersion.Current), "LateB")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("EarlyH", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("EarlyH", DataRowVersion.Current), "EarlyH")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("EarlyM", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("EarlyM", DataRowVersion.Current), "EarlyM")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("EarlyB", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("EarlyB", DataRowVersion.Current), "EarlyB")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT1M", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT1M", DataRowVersion.Current), "OT1M")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT1H", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT1H", DataRowVersion.Current), "OT1H")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT1B", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT1B", DataRowVersion.Current), "OT1B")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT2H", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT2H", DataRowVersion.Current), "OT2H")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT2M", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT2M", DataRowVersion.Current), "OT2M")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT2B", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT2B", DataRowVersion.Current), "OT2B")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT3H", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT3H", DataRowVersion.Current), "OT3H")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT3M", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT3M", DataRowVersion.Current), "OT3M")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT3B", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT3B", DataRowVersion.Current), "OT3B")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT4H", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT4H", DataRowVersion.Current), "OT4H")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT4M", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT4M", DataRowVersion.Current), "OT4M")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT4B", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT4B", DataRowVersion.Current), "OT4B")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT5H", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT5H", DataRowVersion.Current), "OT5H")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT5M", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT5M", DataRowVersion.Current), "OT5M")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT5B", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT5B", DataRowVersion.Current), "OT5B")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT6B", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT6B", DataRowVersion.Current), "OT6B")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("ShiftN", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("ShiftN", DataRowVersion.Current), "ShiftN")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("ShiftOT", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("ShiftOT", DataRowVersion.Current), "ShiftOT")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("ShiftOVOT", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("ShiftOVOT", DataRowVersion.Current), "ShiftOVOT")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("FoodN", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("FoodN", DataRowVersion.Current), "FoodN")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("FoodOT", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("FoodOT", DataRowVersion.Current), "FoodOT")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("FoodOVOT", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("FoodOVOT", DataRowVersion.Current), "FoodOVOT")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special1", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special1", DataRowVersion.Current), "Special1")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special2", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special2", DataRowVersion.Current), "Special2")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special3", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special3", DataRowVersion.Current), "Special3")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special4", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("Special4", DataRowVersion.Current), "Special4")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT6H", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT6H", DataRowVersion.Current), "OT6H")
+                OBj = OBj & CheckData(dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT6M", DataRowVersion.Original), dsDataPersonBe.Tables("DataPersonBe").Rows(Pr).Item("OT6M", DataRowVersion.Current), "OT6M")
             Catch ex As Exception
 
             End Try
@@ -522,6 +526,7 @@ Partial Public Class frmBeforeProcess
                 dvDataPersonBe.Item(0).Item("ckh") = 0
             Catch ex As Exception
                 cExecute.Rollback()
+                MsgBox(Err.Description)
                 Exit Sub
             End Try
         End If
@@ -546,6 +551,10 @@ Partial Public Class frmBeforeProcess
         ' ModifiedCurrent lists only rows in the Modified state. Untouched rows are skipped, and
         ' so are rows in the Added or Deleted state, so only edited existing rows reach the loop.
         MyDv.Table = dsInDe.Tables("Inde")
+        ReDim ckhOld(MyDv.Count - 1)
+        For inc = ou To MyDv.Count - 1
+            ckhOld(inc) = MyDv(inc)("ckh")
+        Next
         cExecute = New connExecute("")
         ' One transaction covers every income row. Any failing statement rolls back all income
         ' changes from this loop, shows the error and leaves the sub, so deductions are then not
@@ -636,6 +645,9 @@ Partial Public Class frmBeforeProcess
         Catch ex As Exception
             cExecute.Rollback()
             MsgBox(Err.Description)
+            For inc = ou To UBound(ckhOld)
+                MyDv(inc)("ckh") = ckhOld(inc)
+            Next
             Exit Sub
         End Try
         ' Deductions follow the same rules and the same ckh meaning as incomes, read from the
@@ -646,6 +658,10 @@ Partial Public Class frmBeforeProcess
         ' update one row
         MyDv.RowStateFilter = DataViewRowState.ModifiedCurrent
         MyDv.Table = dsDe.Tables("Inde")
+        ReDim ckhOld(MyDv.Count - 1)
+        For inc = ou To MyDv.Count - 1
+            ckhOld(inc) = MyDv(inc)("ckh")
+        Next
         cExecute = New connExecute("")
         ' Separate transaction for deductions; a failure rolls back only the deduction rows of
         ' this save.
@@ -719,6 +735,9 @@ Partial Public Class frmBeforeProcess
         Catch ex As Exception
             cExecute.Rollback()
             MsgBox(Err.Description)
+            For inc = ou To UBound(ckhOld)
+                MyDv(inc)("ckh") = ckhOld(inc)
+            Next
             Exit Sub
         End Try
 
