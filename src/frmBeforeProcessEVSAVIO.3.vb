@@ -20,6 +20,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
         chkMonth = cmbMonth.SelectedIndex + 1
         XtraProgressBar1.BarValue = 0
         Dim NoCount(2) As Long
+        Dim saveError As String = ""
         NoCount(0) = 0
         NoCount(1) = 0
         NoCount(2) = 0
@@ -104,6 +105,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                             cExecute.Commit()
 
                         Catch ex As Exception
+                            saveError = ex.Message
                             cExecute.Rollback()
                         End Try
                     Else
@@ -138,6 +140,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                                 cExecute.ExecuteNonQuery("")
                                 cExecute.Commit()
                             Catch ex As Exception
+                                saveError = ex.Message
                                 cExecute.Rollback()
                             End Try
 
@@ -146,8 +149,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                     End If
 
                 End If
-                ' Keeps the form and the progress bar repainting during a long save. It also lets
-                ' toolbar clicks run before the save finishes.
+                ' Keeps the form and the progress bar repainting during a long save.
                 Application.DoEvents()
             Next
             Application.DoEvents()
@@ -166,7 +168,11 @@ Partial Public Class frmBeforeProcessEVSAVIO
         xgp1.Visible = False
         xgp2.Visible = False
 
-        MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        If saveError = "" Then
+            MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        Else
+            MessageBox.Show(saveError, "ข้อความ")
+        End If
 
     End Sub
 
@@ -228,7 +234,12 @@ Partial Public Class frmBeforeProcessEVSAVIO
                 End If
 
             Case 4
-                SaveData()
+                tlbMenubar.Enabled = False
+                Try
+                    SaveData()
+                Finally
+                    tlbMenubar.Enabled = True
+                End Try
             Case 5
                 If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
                     ToolsBarADEEco(tlbMenubar, mDBType.EditOnly_NoData)
