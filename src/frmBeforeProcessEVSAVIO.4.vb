@@ -81,7 +81,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
 
         ' With the same period twice, the two halves of the union would be identical and merge
         ' into one set of rows, leaving nothing to compare.
-        If TYY = TYY2 And TMM = TMM2 And TPP = TPP2 Then
+        If RadioButton1.Checked = False And TYY = TYY2 And TMM = TMM2 And TPP = TPP2 Then
             MessageBox.Show("คุณเลือก ปี เดือน งวด ซ้ำกัน", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
