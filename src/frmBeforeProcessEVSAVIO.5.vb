@@ -161,6 +161,12 @@ Partial Public Class frmBeforeProcessEVSAVIO
             xgp1.Visible = False
             xgp2.Visible = False
         Catch ex As Exception
+            Try
+                myExcel.DisplayAlerts = False
+                myExcel.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(myExcel)
+            Catch
+            End Try
             Call ExportExcel_NEW()
 
         End Try
@@ -340,8 +346,9 @@ Partial Public Class frmBeforeProcessEVSAVIO
                 ng.Chart1.Series(0)("PointWidth") = 0.7
             End If
             ng.ShowDialog()
+            ng.Dispose()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
