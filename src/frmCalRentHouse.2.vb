@@ -20,6 +20,7 @@ Partial Public Class frmCalRentHouse
 
             Dim pData() As DataRow
             Dim Period As String
+            Dim hasError As Boolean = False
             cmd = New connExecute("")
 
             GetamountFix()
@@ -59,6 +60,12 @@ Partial Public Class frmCalRentHouse
                 Period = "4"
             ElseIf ChkPeriod5.Checked = True Then
                 Period = "5"
+            End If
+            If Period Is Nothing Then
+                xgp1.Visible = False
+                xgp2.Visible = False
+                MessageBox.Show("กรุณาเลือกงวด", "ข้อความ")
+                Exit Sub
             End If
 
             For Each row As DataRow In ds.Tables("TranferRentHouse").Rows
@@ -136,6 +143,7 @@ Partial Public Class frmCalRentHouse
                             Updatestatus(row("PersonID"), row("DateSave"))
                             InsertHistoryAllwance(row("PersonID"), row("Amountmoney"), Period)
                         Catch ex As Exception
+                            hasError = True
                             cExecute.Rollback()
                         End Try
                     Else
@@ -206,6 +214,7 @@ Partial Public Class frmCalRentHouse
                             Updatestatus(row("PersonID"), row("DateSave"))
                             InsertHistoryAllwance(row("PersonID"), row("Amountmoney"), Period)
                         Catch ex As Exception
+                            hasError = True
                             cExecute.Rollback()
                         End Try
                     End If
@@ -223,7 +232,11 @@ Partial Public Class frmCalRentHouse
                 End If
             Next
 
-            MessageBox.Show("โอนค่าเช่าบ้านเข้ารายการได้ประจำเรียบร้อย", "ข้อความ")
+            If hasError Then
+                MessageBox.Show("โอนค่าเช่าบ้านไม่สำเร็จบางรายการ", "ข้อความ")
+            Else
+                MessageBox.Show("โอนค่าเช่าบ้านเข้ารายการได้ประจำเรียบร้อย", "ข้อความ")
+            End If
             xgp1.Visible = False
             xgp2.Visible = False
         Else
