@@ -117,11 +117,18 @@ Partial Public Class frmCalRentHouse
 
             ' An empty scalar sends the person to insert. Any other result means a row already
             ' holds this period flag inside the range, so that row is updated instead.
-            If CExec.ExecuteScalar = "" Then
-                Call insert(CInt(dr!PersonID), sumAmountRentH, PeriodRun, CDate(dr!ChangeDate))
-            Else
-                Call update(CInt(dr!PersonID), sumAmountRentH, PeriodRun, CDate(dr!ChangeDate))
-            End If
+            Try
+                If CExec.ExecuteScalar = "" Then
+                    Call insert(CInt(dr!PersonID), sumAmountRentH, PeriodRun, CDate(dr!ChangeDate))
+                Else
+                    Call update(CInt(dr!PersonID), sumAmountRentH, PeriodRun, CDate(dr!ChangeDate))
+                End If
+            Catch ex As Exception
+                xgp1.Visible = False
+                xgp2.Visible = False
+                MsgBox(Err.Description)
+                Exit Sub
+            End Try
 
             ' This lets the form repaint the progress bar between people while the loop runs on
             ' the UI thread.
@@ -259,6 +266,7 @@ Partial Public Class frmCalRentHouse
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Sub
 #End Region
@@ -322,9 +330,9 @@ Partial Public Class frmCalRentHouse
             cExecute.Commit()
 
         Catch ex As Exception
-            ' A failed update is rolled back and not reported, so the loop goes on to the next
-            ' person.
+            ' A failed update is rolled back and the error is passed on to the caller.
             cExecute.Rollback()
+            Throw
         End Try
     End Sub
 
