@@ -164,7 +164,7 @@ Partial Public Class frmChangeAllw
         ccbSDOld.IsNullDate = True
         ccbEDOld.IsNullDate = True
 
-        sqlStr = " Select * from PRT_AmountFix Where Personid  = " & txtPersonID.Text &
+        sqlStr = " Select * from PRT_AmountFix Where Personid  = '" & txtPersonID.Text.Replace("'", "''") & "'" &
         " and incomeauto = '" & cmbDetailName.Value & "' "
         Try
             dsAmountFix.Tables("AmountFix").Clear()
