@@ -346,7 +346,7 @@ Partial Public Class frmChangeAllw
 
         da.GetDataset(ds, sql, "PersonDetail")
 
-        ndr = ds.Tables("PersonDetail").Select("PersonCode='" & PersonCode & "'")
+        ndr = ds.Tables("PersonDetail").Select("PersonCode='" & Replace(PersonCode, "'", "''") & "'")
         If ndr.Length = 0 Then
             Exit Sub
         End If
@@ -408,7 +408,7 @@ Partial Public Class frmChangeAllw
             dv.Sort = ("PersonID")
             Indx = dv.Find(col)
             If Indx >= 0 Then
-                Me.BindingContext(dsGrid, "ShowGrid").Position = Indx
+                Me.BindingContext(dsGrid, "ShowGrid").Position = dsGrid.Tables("ShowGrid").Rows.IndexOf(dv(CInt(Indx)).Row)
             End If
         End If
 
