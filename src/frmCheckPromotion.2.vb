@@ -353,7 +353,7 @@ Partial Public Class frmCheckPromotion
         End Select
     End Sub
     ''' <summary>
-    ''' Level S4 version. Every LevelE other than S4 goes through Case 4, which reads ndr, not ndrA.
+    ''' Level S4 version. Every LevelE other than S4 goes through Case 2, which averages grades from ndrA.
     ''' </summary>
     Public Sub checkS4(ByVal LevelE As String, ByVal LevelEST As String, ByVal numberYear As Integer, ByVal ndr() As DataRow, ByVal ndrA() As DataRow, ByVal ForPromotion As String, ByRef Detail As String, ByRef Group As String, ByRef YearLevel As Integer)
         Dim a() As DataRow
@@ -365,9 +365,8 @@ Partial Public Class frmCheckPromotion
         If LevelE = "S4" Then
             numberYear = numberYear
         Else
-            ' Away from S4, this forces Case 4, which reads ndr(2) to ndr(4), so ndr needs at
-            ' least five rows.
-            numberYear = 5
+            ' Away from S4, this forces Case 2, the path that averages grades from ndrA.
+            numberYear = 3
         End If
         Select Case numberYear - 1
             Case 0
