@@ -278,7 +278,7 @@ Partial Public Class frmCheckPromotion
                             point += setA(0)("Score")
                         Next
                     End If
-                    point = point / 2
+                    point = point / If(LevelEST = "O1" AndAlso Group = "F", 2 + numberYear, numberYear)
                     If point >= 1 Then
                         Group = "F"
                     ElseIf point < 0 Then
@@ -381,9 +381,8 @@ Partial Public Class frmCheckPromotion
         If LevelE = "O4" Then
             numberYear = numberYear
         Else
-            ' Any level other than O4 is forced into Case 5, which scores ndr(2) to ndr(4), so ndr
-            ' needs at least five rows.
-            numberYear = 5
+            ' Levels other than O4 are forced to 2, so only Case 2 runs and reads from ndrA.
+            numberYear = 2
         End If
 
 
@@ -426,7 +425,7 @@ Partial Public Class frmCheckPromotion
                             point += setA(0)("Score")
                         Next
                     End If
-                    point = point / 2
+                    point = point / If(LevelEST = "O1" AndAlso Group = "F", 2 + numberYear, numberYear)
                     If point >= 1 Then
                         Group = "F"
                     ElseIf point < 0 Then
