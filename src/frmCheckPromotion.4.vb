@@ -98,7 +98,8 @@ Partial Public Class frmCheckPromotion
             If lEvaCheck.Length = 0 Then
 
                 ' Each person is saved in a separate transaction. A failure rolls back only that
-                ' person, the loop carries on, and the success message is still shown at the end.
+                ' person, its error is shown, the loop carries on, and the success message is shown
+                ' at the end only when no person failed.
                 Try
                     cExecute = New connExecute("")
                     cExecute.BeginTransaction()
@@ -146,6 +147,8 @@ Partial Public Class frmCheckPromotion
 
                 Catch ex As Exception
                     cExecute.Rollback()
+                    cnt(2) += 1
+                    MessageBox.Show(ex.Message, "ข้อความ")
                 End Try
 
             Else
@@ -183,6 +186,8 @@ Partial Public Class frmCheckPromotion
 
                 Catch e As Exception
                     cExecute.Rollback()
+                    cnt(2) += 1
+                    MessageBox.Show(e.Message, "ข้อความ")
                 End Try
             End If
 
@@ -190,9 +195,9 @@ Partial Public Class frmCheckPromotion
             Application.DoEvents()
             cnt(1) += 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                ' The divisor is the grid row count, while the loop walks the EvaData rows. For
+                ' The divisor is the EvaData row count, the same rows the loop walks. For
                 ' example, 3 rows done of 8 gives Int(37.5) = 37.
-                XtraProgressBar1.BarValue = Int((cnt(1) / cnt(0)) * 100)
+                XtraProgressBar1.BarValue = Int((cnt(1) / ds.Tables("EvaData").Rows.Count) * 100)
                 XtraProgressBar1.TextBegin = "กำลังบันทึกข้อมูล...  "
 
                 XtraProgressBar1.BarPerformStep(False)
@@ -203,7 +208,9 @@ Partial Public Class frmCheckPromotion
 
         xgp1.Visible = False
         xgp2.Visible = False
-        MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        If cnt(2) = 0 Then
+            MessageBox.Show("บันทึกสำเร็จ", "ข้อความ")
+        End If
     End Sub
 
     Public Sub GetEvacheck()
