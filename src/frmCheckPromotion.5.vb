@@ -131,6 +131,8 @@ ifx1:
         Catch ex As Exception
 
             MsgBox(Err.Description)
+            objAp.DisplayAlerts = False
+            objAp.Quit()
         End Try
     End Sub
 
