@@ -447,14 +447,14 @@ Partial Public Class frmComfigPersonData
                     Case 0 'Y
                         TmpWhere = TmpType & " = 'Y'"
                     Case 1 'N
-                        TmpWhere = TmpType & " = 'E'"
+                        TmpWhere = TmpType & " = 'N'"
                 End Select
             Case 5 ' ประกาศนียบัตรก๊าซ
                 Select Case cbbTypeSelect.SelectedIndex
                     Case 0 'Y
                         TmpWhere = TmpType & " = 'Y'"
                     Case 1 'N
-                        TmpWhere = TmpType & " = 'E'"
+                        TmpWhere = TmpType & " = 'N'"
                 End Select
             Case 6 ' ค่าตอบแทนวิชาการ
                 ' Val reads the leading number and ignores the rest. "12abc" gives 12, and empty
