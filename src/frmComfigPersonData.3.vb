@@ -274,6 +274,7 @@ Partial Public Class frmComfigPersonData
             ndr = ds.Tables("Write").Select("PersonID='" & GridEX1.GetValue("PersonID") & "'")
             If ndr.Length <> 0 Then
                 MessageBox.Show("พนักงานรหัส " & GridEX1.GetValue("PersonCOde") & "ได้ถูกเลือกแล้ว", "ผลการทำงาน")
+                GridEX1.MoveNext()
             Else
                 ' Only PersonID, PersonCode, FnameT and LnameT are carried into the selected
                 ' table.
@@ -286,7 +287,6 @@ Partial Public Class frmComfigPersonData
                 ds.Tables("Write").Rows.Add(dr)
                 GridEX1.Delete()
             End If
-            GridEX1.MoveNext()
         Next i
 
     End Sub
@@ -318,7 +318,6 @@ Partial Public Class frmComfigPersonData
 
             End If
 
-            GridEX2.MoveNext()
         Next i
     End Sub
     ''' <summary>
