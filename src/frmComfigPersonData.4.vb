@@ -340,7 +340,7 @@ Partial Public Class frmComfigPersonData
         Dim cnt As Integer = 0
         Dim PList As New ArrayList
 
-        If GridEX2.RowCount = 1 Then
+        If GridEX2.RowCount = 0 Then
             MsgBox("กรุณาเลือกพนักงาน")
             Exit Sub
         End If
