@@ -24,6 +24,7 @@ Partial Public Class frmCompensate
 
 #Region "Var Normal"
     Dim ChkAlert As String
+    Dim SaveOK As Boolean
 #End Region
 
 #Region "ConfigCPS"
@@ -87,7 +88,9 @@ Partial Public Class frmCompensate
 
         Try
             da.Update(ds, "Compensate")
+            SaveOK = True
         Catch ex As Exception
+            SaveOK = False
             msgBoxNew.msgSaveUnComplete()
         End Try
         ' Each value is rounded to two decimals before it is kept, e.g. 1234.567 becomes 1234.57.
@@ -315,20 +318,22 @@ Partial Public Class frmCompensate
 
         ' Both add and edit save through SaveData, and only when ClickSave is set.
         If ClickSave = True Then
-
+            SaveOK = False
             Select Case ChkCommand
                 Case "A"
                     SaveData()
                 Case "E"
                     SaveData()
             End Select
-            MsgBox("บันทึกเรียบร้อย")
+            If SaveOK Then MsgBox("บันทึกเรียบร้อย")
         End If
 
     End Sub
 
     Private Sub InsertEMP()
-        ' A non-numeric ID is inserted as 0.
+        ' A blank or non-numeric ID is skipped; a person who already has a row keeps it, as
+        ' PersonID is the table's key.
+        If Val(txtPersonID.Text) = 0 Then Exit Sub
         sqlStr = "insert into PRT_Compensate (Personid) values (" & Val(txtPersonID.Text) & " )"
         cmdExecute(sqlStr)
     End Sub
