@@ -125,6 +125,7 @@ Partial Public Class frmCompensate
         SearchForm = "Person"
         Dim f As New frmSearchPerson2
         f.ShowDialog()
+        f.Dispose()
         txtPersonCode.Text = PersonCode
         ChkAlert = "N"
         ' ChkAlert is set before the lookup. When ChkCommand comes back as "A", the details are
