@@ -388,11 +388,12 @@ Partial Public Class frmCompensate
                 '---------------------------------------------------------------------- save button   4
             Case 4
 
+                Dim PrevClickSave As Boolean = ClickSave
                 ClickSave = True
                 If txtPersonCode.Text = "" Then
                     ' A blank person code asks the user first. Declining leaves without saving,
-                    ' but ClickSave is already True.
-                    If msgBoxNew.msgChkData("รหัสพนักงาน") = False Then Exit Sub
+                    ' and ClickSave keeps its earlier value.
+                    If msgBoxNew.msgChkData("รหัสพนักงาน") = False Then ClickSave = PrevClickSave : Exit Sub
                 End If
                 Select Case ChkCommand
                     Case "A"
