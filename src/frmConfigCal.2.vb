@@ -348,13 +348,13 @@ Partial Public Class frmConfigCal
 
                         End Try
                         ' The current company is excluded, so it never appears as a target for
-                        ' copy or remove. If loading fails, End terminates the whole application.
+                        ' copy or remove. If loading fails, the error message is shown.
                         sqlStr = "SELECT ID_Company,Company_Code, Company_NameT, Company_NameE  FROM COM_Company " & _
                                     " where id_company <> " & CompanyID & " "
                         da_conFig.GetDataset(ds_conFig, sqlStr, "COM_Company")
                         GridEX4.DataSource = ds_conFig.Tables("COM_Company")
                     Catch tbErr As Exception
-                        End
+                        MsgBox(tbErr.Message)
                     End Try
                 End If
         End Select
@@ -393,6 +393,7 @@ Partial Public Class frmConfigCal
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         Dim i As Integer
         Dim rowOrigin As DataRow
+        Dim rowNew As DataRow
 
         Dim dataconFig As New Mydata(adoConn)
         Dim ds_ConFigO As New DataSet
@@ -458,16 +459,18 @@ Partial Public Class frmConfigCal
                 Catch tbErr As Exception
 
                 End Try
+                sqlStr = "delete from PR_ConfigPayroll where id_company = " & rowQuery(0).Item("ID_Company") & " "
+                cmdExecute(sqlStr)
                 sqlStr = " SELECT   *    FROM PR_ConfigPayroll where id_company = " & rowQuery(0).Item("ID_Company") & " "
                 dataUpdate.GetDataset(ds_Updaetcom, sqlStr, "New")
                 rowView = New DataView(ds_Updaetcom.Tables("New"))
 
                 For Each rowOrigin In ds_ConFigO.Tables("Origin").Rows
                     ' Passing False leaves the loaded row pending, so the update below writes it.
-                    ' The row still carries the source company's ID_Company, so the last row's
+                    ' The row still carries the source company's ID_Company, so the loaded row's
                     ' ID_Company is replaced with the target's before saving.
-                    ds_Updaetcom.Tables("New").LoadDataRow(rowOrigin.ItemArray, False)
-                    ds_Updaetcom.Tables("New").Rows(ds_Updaetcom.Tables("New").Rows.Count - 1).Item("ID_Company") = rowQuery(0).Item("ID_Company")
+                    rowNew = ds_Updaetcom.Tables("New").LoadDataRow(rowOrigin.ItemArray, False)
+                    rowNew.Item("ID_Company") = rowQuery(0).Item("ID_Company")
 
                     ' Each copied row is saved as soon as it is loaded, one update per source row.
                     dataUpdate.UpdateNoTry(ds_Updaetcom, "New")
