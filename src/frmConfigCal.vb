@@ -80,6 +80,11 @@ Partial Public Class frmConfigCal
             Label1.Text = "Comp. contribution"
         End If
 
+        ' SSFYKK is the column txtykk is bound to. The text box is only made visible for one
+        ' customer below.
+        sqlStr = " ALTER TABLE PR_ConfigPayroll ADD SSFYKK float(53) NULL "
+        Call cmdExecute(sqlStr)
+
         LoadNavigation()
         ' An empty Load table means this company has no PR_ConfigPayroll row, because the inner
         ' join in LoadNavigation drops companies without one. Defaults are inserted and the query
@@ -115,11 +120,6 @@ Partial Public Class frmConfigCal
             GBOTR.Visible = False
             GBnisin.Visible = True
         End If
-        ' SSFYKK is the column txtykk is bound to. The text box is only made visible for one
-        ' customer below.
-        sqlStr = " ALTER TABLE PR_ConfigPayroll ADD SSFYKK float(53) NULL "
-        Call cmdExecute(sqlStr)
-
         If ChkCust = "zenvavio" Then
             Label24.Visible = True
             Label23.Visible = True
@@ -336,7 +336,8 @@ Partial Public Class frmConfigCal
         End If
         ' Chk30 is tested against True instead of "Y" because it is stored as a boolean column,
         ' not a Y/N text flag.
-        If daLoad.DS_GetColum(Me, dsLoad, "Chk30", "Load") & "" = True Then
+        ValueCked = daLoad.DS_GetColum(Me, dsLoad, "Chk30", "Load") & ""
+        If ValueCked <> "" AndAlso CBool(ValueCked) Then
             chk30.Checked = True
         Else
             chk30.Checked = False
