@@ -179,10 +179,10 @@ Partial Public Class frmConfigPayrollReport
         IncomeAuto = ""
         IncomeAutoE = ""
         If GridEX2.RowCount = 0 Then Exit Sub
-        If GridEX2.GetValue(0) = "" Then Exit Sub
         ' GetValue reads the current row, so the walk must start from the first row and advance
         ' once per pass.
         GridEX2.MoveFirst()
+        If GridEX2.GetValue(0) = "" Then Exit Sub
         For i = 0 To GridEX2.RowCount - 1
             If GridEX2.GetValue(2) = "E" Then
                 IncomeAutoE = IncomeAutoE & "," & "'" & GridEX2.GetValue(0) & "'"
