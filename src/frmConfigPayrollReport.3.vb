@@ -281,6 +281,9 @@ Partial Public Class frmConfigPayrollReport
         End If
 
         ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
+        If ndr.Length = 0 Then
+            Exit Sub
+        End If
         Dim frm1 As New frmConfigTotalIncome
         frm1.Reportid = CInt(ndr(0)(1))
         frm1.Reportcode = CStr(ndr(0)(2))
