@@ -139,6 +139,7 @@ Partial Public Class FrmReportTax
                     Email_Nonasurn = dr("Email") & ""
                     Emp_name = dr("FnameT") & " " & dr("LnameT") & ""
                     Datecurrent = System.Globalization.CultureInfo.CurrentCulture.Name  ' เช็คภาษาเครื่อง
+                    Dim origCulture As CultureInfo = Thread.CurrentThread.CurrentCulture
                     If ChkCust = "dorridor" Then
                         PaySlit_path_allFolder = Application.StartupPath & "\SendMail\" & dr("Personcode") & "_50Tawi_" & TYY & "_" & k & "_" & Format(Now, "ddMMyyyy HHmmss") & ".pdf"
                         If System.IO.File.Exists(PaySlit_path_allFolder) = True Then
@@ -212,6 +213,7 @@ Partial Public Class FrmReportTax
                     End If
 
 
+                    Thread.CurrentThread.CurrentCulture = origCulture
                     AddPasswordToPDF(ShortFilesDots, PaySlit_path_allFolder, Fax_page)
                     j = j + 1
 
@@ -242,11 +244,11 @@ Partial Public Class FrmReportTax
 
                     '#### ส่งอีเมล์ ####
 
+                    Dim mail As MailMessage = Nothing
+                    Dim SmtpServer As New SmtpClient()
                     Try
 
-                        Dim mail As MailMessage
                         mail = New MailMessage()
-                        Dim SmtpServer As New SmtpClient()
 
                         mail.BodyEncoding = System.Text.Encoding.GetEncoding(874)
                         mail.IsBodyHtml = False
@@ -286,6 +288,9 @@ Partial Public Class FrmReportTax
 
                         End If
                         i = i - 1
+                    Finally
+                        If mail IsNot Nothing Then mail.Dispose()
+                        SmtpServer.Dispose()
                     End Try
 
                     If File1_TaWi = "" Then
@@ -322,6 +327,7 @@ Partial Public Class FrmReportTax
                     PaySlit_path_allFolder = directorypath & "\50Tavi\" & dr("Personcode") & "_50BIS_" & TYY & "_" & k & ".pdf"
 
                     AddPasswordToPDF(ShortFilesDots, PaySlit_path_allFolder, Fax_page)
+                    IO.File.Delete(P)
 
                 End If
             Else
@@ -331,7 +337,7 @@ Partial Public Class FrmReportTax
                 rpt.RecordSelectionFormula = "    {pnt_person.personcode}  = '" & dr("Personcode") & "'  and {PNT_Person.CompanyID}  = " & ModulClass.CompanyID & "   and {PRT_TmpTax91.Payyear}  = '" & TYY & "' "
                 rpt.Refresh()
 
-                P = IO.Path.ChangeExtension(IO.Path.GetTempFileName(), "pdf")
+                P = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid().ToString() & ".pdf")
                 rpt.ExportToDisk(ExportFormatType.PortableDocFormat, P)
 
                 ShortFilesDots = P
@@ -344,6 +350,7 @@ Partial Public Class FrmReportTax
                 PaySlit_path_allFolder = directorypath & "\91\" & dr("Personcode") & "_PND91_" & TYY & "_" & k & ".pdf"
 
                 AddPasswordToPDF(ShortFilesDots, PaySlit_path_allFolder, Fax_page)
+                IO.File.Delete(P)
 
             End If
         Next
