@@ -63,9 +63,8 @@ Partial Public Class FrmReportTax
         Dim p() As Byte
         Dim mstream As New System.IO.MemoryStream
         im11_.Save(mstream, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ' GetBuffer returns the stream's whole internal array, which can be longer than the bytes
-        ' written. Stream.Length gives the real JPEG size.
-        p = mstream.GetBuffer()
+        ' ToArray gives only the bytes written, the real JPEG size.
+        p = mstream.ToArray()
         mstream.Close()
         Return p
     End Function
@@ -75,7 +74,7 @@ Partial Public Class FrmReportTax
         Dim p() As Byte
         Dim mstream As New System.IO.MemoryStream
         im1_.Save(mstream, System.Drawing.Imaging.ImageFormat.Jpeg)
-        p = mstream.GetBuffer()
+        p = mstream.ToArray()
         mstream.Close()
         Return p
     End Function
@@ -104,14 +103,17 @@ Partial Public Class FrmReportTax
                 ' Width is scaled by the same factor as height to keep the aspect ratio. For
                 ' example, 600x300 becomes 300x150.
                 Dim w As Double = (150 * myimage.Width) / myimage.Height
-                Dim imInput As Bitmap = New Bitmap(System.Drawing.Image.FromStream(mstream), _
-                                                   CInt(w), 150)
-                imInput.Save(mstream2, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Using srcImage As System.Drawing.Image = System.Drawing.Image.FromStream(mstream)
+                    Using imInput As Bitmap = New Bitmap(srcImage, CInt(w), 150)
+                        imInput.Save(mstream2, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    End Using
+                End Using
             Else
                 ' Images at or under the height limit are only re-encoded as JPEG, not resized.
                 myimage.Save(mstream2, System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
-            b = mstream2.GetBuffer()
+            myimage.Dispose()
+            b = mstream2.ToArray()
             mstream2.Close()
         Catch ex As Exception
             Return System.DBNull.Value
@@ -141,13 +143,16 @@ Partial Public Class FrmReportTax
                 ' Same aspect-ratio scaling to a 50-pixel height. For example, 400x200 becomes
                 ' 100x50.
                 Dim w As Double = (50 * myimage.Width) / myimage.Height
-                Dim imInput As Bitmap = New Bitmap(System.Drawing.Image.FromStream(mstream), _
-                                                   CInt(w), 50)
-                imInput.Save(mstream2, System.Drawing.Imaging.ImageFormat.Jpeg)
+                Using srcImage As System.Drawing.Image = System.Drawing.Image.FromStream(mstream)
+                    Using imInput As Bitmap = New Bitmap(srcImage, CInt(w), 50)
+                        imInput.Save(mstream2, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    End Using
+                End Using
             Else
                 myimage.Save(mstream2, System.Drawing.Imaging.ImageFormat.Jpeg)
             End If
-            b = mstream2.GetBuffer()
+            myimage.Dispose()
+            b = mstream2.ToArray()
             mstream2.Close()
         Catch ex As Exception
             Return System.DBNull.Value
@@ -363,8 +368,10 @@ Partial Public Class FrmReportTax
                 Select Case rpt_Name
                     Case "รายงานสปส.1-10"
                         MessageBox.Show("ไม่สามารถลบข้อมูลได้ เนื่องจากมีการอนุมัติเอกสาร 1-10 ในงวดนี้เรียบร้อยแล้ว", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                        Exit Sub
                     Case "รายงานภงด. 1"
                         MessageBox.Show("ไม่สามารถลบข้อมูลได้ เนื่องจากมีการอนุมัติเอกสาร ภงด. 1 ในงวดนี้เรียบร้อยแล้ว", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Hand)
+                        Exit Sub
                 End Select
             End If
             GetPDF_New()
