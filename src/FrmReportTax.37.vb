@@ -147,7 +147,7 @@ Partial Public Class FrmReportTax
                         Else
                             x.DataDefinition.FormulaFields("PMonth").Text = "'" & ConvM(calen1.Value.Month, " ") & "'"    'เดือนจ่าย
                             x.DataDefinition.FormulaFields("Pyear").Text = "'" & calen1.Value.ToString("yyyy", cIth) & "'"         'ปีพศ.จ่าย
-                            If Pyear < 2500 Then
+                            If Pyear >= 2500 Then
                                 Pyear = Val(Pyear) - 543
                             End If
                             x.DataDefinition.FormulaFields("Syear").Text = "'" & Pyear & "'"          'ปี พศงวด
@@ -179,7 +179,6 @@ Partial Public Class FrmReportTax
                 If rb1.Checked = True Then
                     Dim TxtBranchTaxID As String
                     Dim TxtBrTaxName As String
-                    Dim TxtBranchID As String
                     Dim TxtTaxAdd As String
                     Dim TxtTaxSoi As String
                     Dim TxtTaxRoad As String
@@ -201,7 +200,6 @@ Partial Public Class FrmReportTax
                     End If
                     x.DataDefinition.FormulaFields("TM").Text = "" & Val(TMM) & ""
 
-                    x.Load(Application.StartupPath & "\ReportPayroll\FTax1.rpt ")
                     x.Refresh()
                     ChkResign.Visible = True
                     ChkResign.AutoSize = True
@@ -236,7 +234,7 @@ Partial Public Class FrmReportTax
                         getAddressTaxmain(TxtBranchTaxID, TxtBrTaxName, TxtTaxAdd, TxtTaxSoi, TxtTaxRoad, TxtTaxDistrict, _
                                              TxtTaxAmphur, TxtTaxProv, TxtCotel, TxtTaxZipcode)
 
-                        x.DataDefinition.FormulaFields("BranchID").Text = "'" & TxtBranchID & "'"
+                        x.DataDefinition.FormulaFields("BranchTaxID").Text = "'" & TxtBranchTaxID & "'"
                         x.DataDefinition.FormulaFields("BranchTaxaddName").Text = "'" & TxtBrTaxName & "'"
                         x.DataDefinition.FormulaFields("BranchAdd").Text = "'" & TxtTaxAdd & "'"
                         x.DataDefinition.FormulaFields("Branchsoi").Text = "'" & TxtTaxSoi & "'"
@@ -366,9 +364,10 @@ Partial Public Class FrmReportTax
             request.KeepAlive = False
             request.Method = "STOR"
 
-            Dim PStream As Stream = request.GetRequestStream
-            PStream.Write(item, 0, item.Length)
-            PStream.Close()
+            Using PStream As Stream = request.GetRequestStream
+                PStream.Write(item, 0, item.Length)
+                PStream.Close()
+            End Using
             ' GetResponse waits for the server to confirm the transfer, so
             ' SaveTMP_PayrollWorkplaze and the success message run only after the upload completed
             ' without an exception.
@@ -382,6 +381,8 @@ Partial Public Class FrmReportTax
             MessageBox.Show("ไม่สามารถส่งไฟล์ไปยัง ftp ได้", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
+        x.Close()
+        x.Dispose()
     End Sub
 #End Region
 
