@@ -62,9 +62,9 @@ Partial Public Class frmDiskBank
             mailer.Append(Trim("44"))
             mailer.Append(ControlChars.NewLine)
 
+            Dim MyMailMessage As New MailMessage
+            Dim SMTP As New SmtpClient
             Try
-                Dim MyMailMessage As New MailMessage
-                Dim SMTP As New SmtpClient
 
                 ' The two branches differ only in credentials. In the "interface" branch no
                 ' NetworkCredential is set before sending.
@@ -138,6 +138,9 @@ Partial Public Class frmDiskBank
 
                 End If
 
+            Finally
+                MyMailMessage.Dispose()
+                SMTP.Dispose()
             End Try
             AddListBox(CheckPh1 & "  " & Namee & " " & StatusSend & " ")
             AddLabel("รายการที่ส่งทั้งหมด   " & ThreadNo & " คน")
