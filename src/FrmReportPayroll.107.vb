@@ -628,9 +628,10 @@ Partial Public Class FrmReportPayroll
             request3.KeepAlive = False
             request3.Method = WebRequestMethods.Ftp.UploadFile
 
-            Dim stm_w As Stream = request3.GetRequestStream()
-            stm_w.Write(FilePath, 0, FilePath.Length)
-            stm_w.Close()
+            Using stm_w As Stream = request3.GetRequestStream()
+                stm_w.Write(FilePath, 0, FilePath.Length)
+                stm_w.Close()
+            End Using
             ' GetResponse completes the transfer and throws on an FTP error. So
             ' SaveTMP_PayrollWorkplaze records the upload only after the server has accepted the
             ' file.
