@@ -232,9 +232,10 @@ Partial Public Class frmDiskBank
             ftpRequest.UsePassive = False
             ftpRequest.KeepAlive = False
             ftpRequest.Method = WebRequestMethods.Ftp.UploadFile 'If ftp supports uploadfile method use uploadfile instead of append file
-            Dim ftpStream As Stream = ftpRequest.GetRequestStream()
-            ftpStream.Write(bytesinfile, 0, bytesinfile.Length)
-            ftpStream.Close()
+            Using ftpStream As Stream = ftpRequest.GetRequestStream()
+                ftpStream.Write(bytesinfile, 0, bytesinfile.Length)
+                ftpStream.Close()
+            End Using
             Dim response As FtpWebResponse = CType(ftpRequest.GetResponse(), FtpWebResponse)
             response.Close()
             If mccBankName.DropDownList.GetValue("Column4") & "" = "SAPH2H" Then
@@ -251,9 +252,10 @@ Partial Public Class frmDiskBank
                 ftpRequest_B.UsePassive = False
                 ftpRequest_B.KeepAlive = False
                 ftpRequest_B.Method = WebRequestMethods.Ftp.UploadFile 'If ftp supports uploadfile method use uploadfile instead of append file
-                Dim ftpStream_B As Stream = ftpRequest_B.GetRequestStream()
-                ftpStream_B.Write(bytesinfile_B, 0, bytesinfile_B.Length)
-                ftpStream_B.Close()
+                Using ftpStream_B As Stream = ftpRequest_B.GetRequestStream()
+                    ftpStream_B.Write(bytesinfile_B, 0, bytesinfile_B.Length)
+                    ftpStream_B.Close()
+                End Using
                 Dim response_B As FtpWebResponse = CType(ftpRequest_B.GetResponse(), FtpWebResponse)
                 response_B.Close()
             Else
