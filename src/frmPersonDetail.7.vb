@@ -569,7 +569,7 @@ Partial Public Class frmPersonDetail
 
         ' RawFormat keeps the image in the format it was loaded from.
         PictureBox1.Image.Save(strmBLOBData, PictureBox1.Image.RawFormat)
-        Dim arrImage() As Byte = strmBLOBData.GetBuffer
+        Dim arrImage() As Byte = strmBLOBData.ToArray
         strmBLOBData.Close()
         ' The bytes go into the current "Load" row and reach the database only when the record is
         ' saved.
