@@ -239,7 +239,7 @@ Partial Public Class frmPersonDetailOut
 
         PictureBox1.Image.Save(ms, PictureBox1.Image.RawFormat)
 
-        Dim bytPicture As Byte() = ms.GetBuffer
+        Dim bytPicture As Byte() = ms.ToArray
         ms.Close()
 
         ' The bytes go into PersonPic on the current Load row only and are stored with that row's
