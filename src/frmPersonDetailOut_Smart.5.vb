@@ -104,7 +104,7 @@ Partial Public Class frmPersonDetailOut_Smart
         Dim s1 As New IO.MemoryStream
         ' RawFormat keeps the encoding of the loaded file; a JPEG is stored as JPEG.
         PictureBox1.Image.Save(s1, PictureBox1.Image.RawFormat)
-        Dim b1() As Byte = s1.GetBuffer
+        Dim b1() As Byte = s1.ToArray
         s1.Close()
         ' The bytes go only into the current Load row in memory; no database write happens here.
         dsLoad.Tables("Load").Rows(Me.BindingContext(dsLoad, "Load").Position)("PersonPic") = b1
