@@ -475,7 +475,8 @@ Partial Public Class FrmReportTax
                     cExecute.Commit()
                 Catch ex As Exception
                     cExecute.Rollback()
-                    Exit Sub
+                    XtraProgressBar1.Visible = False
+                    Throw
                 End Try
 next_move:
             Else
@@ -500,14 +501,14 @@ next_move:
                     cExecute.Commit()
                 Catch ex As Exception
                     cExecute.Rollback()
-                    Exit Sub
+                    XtraProgressBar1.Visible = False
+                    Throw
                 End Try
             End If
             Days = 0
         Next
 
-        ' Reached only when every person was inserted. An early exit skips it, and the bar stays
-        ' shown.
+        ' Reached only when every person was inserted.
         XtraProgressBar1.Visible = False
     End Sub
 
