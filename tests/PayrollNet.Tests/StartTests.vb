@@ -33,6 +33,24 @@ Public Class StartTests
         Assert.NotNull(ds.Tables("last"))
     End Sub
 
+    ' A database at level 71 with January and February 2026 closed by month, January's period already closed:
+    ' the update closes February's period too (it skipped every period after the first one it found closed).
+    <Fact>
+    Public Sub Schema_update_closes_the_period_of_each_closed_month()
+        NewDatabase()
+        Ui.Run(Sub()
+                   Login("admin", "admin")
+                   OpenMainWindow()
+               End Sub)
+        For Each m As Integer In {1, 2}
+            Insert("PRT_CloseMonth", "Yr", "2026", "MM", m.ToString("00"), "CloseM", True, "CompanyID", 1, "UID", "admin", "DT", New Date(2026, m, 28))
+        Next
+        Insert("PRT_ClosePeriod", "Yr", "2026", "MM", "01", "PP", "01", "CloseM", True, "CompanyID", 1, "UID", "admin", "DT", New Date(2026, 1, 28))
+        Execute("UPDATE ADM_UpdateDatabase SET LastUpdate = 71")
+        Ui.Run(Sub() OpenMainWindow())
+        Assert.Equal({"01", "02"}, Query("SELECT MM FROM PRT_ClosePeriod WHERE Yr = '2026' AND PP = '01' ORDER BY MM").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "").ToArray())
+    End Sub
+
     <Fact>
     Public Sub Seat_check_finds_no_licensed_seat_in_a_database_without_a_licence_key()
         NewDatabase()
