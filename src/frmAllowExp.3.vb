@@ -20,6 +20,7 @@ Partial Public Class frmAllowExp
         Dim a, c As String
         Dim i As Integer = 0
 
+        ckCount = 0
         GridEX2.UpdateData()
         Me.BindingContext(dsPerson, "Person").EndCurrentEdit()
         dvPerson.Table = dsPerson.Tables("Person")
@@ -197,6 +198,10 @@ Partial Public Class frmAllowExp
         Catch ex As Exception
             cExecute.Rollback()
             MsgBox(Err.Description)
+            If Not W1 Is Nothing Then
+                W1.Close()
+                W1 = Nothing
+            End If
             Exit Sub
         End Try
         If Not W1 Is Nothing Then
