@@ -221,6 +221,8 @@ Partial Public Class frmApprovePromotion
             xgp2.Visible = False
         Catch ex As Exception
             MsgBox(Err.Description)
+            app.DisplayAlerts = False
+            app.Quit()
         End Try
     End Sub
     Private Sub ExportExcel_NEW()
