@@ -612,7 +612,7 @@ Partial Public Class frmChangeAllw
         ElseIf e.Row.RowType = RowType.Record Then
 
 
-            If e.Row.Cells("SexID").Value = 1 Then  'Person1 - ชาย
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then  'Person1 - ชาย
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
