@@ -314,7 +314,7 @@ Partial Public Class frmGuarantee
             e.Row.GroupCaption = e.Row.GroupCaption & " (" & e.Row.GetRecordCount(e.Row.Table) & " คน)"
         ElseIf e.Row.RowType = RowType.Record Then
             ' SexID 1 shows image 2. Every other value shows image 4.
-            If e.Row.Cells("SexID").Value = 1 Then 'หญิง
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then 'หญิง
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
