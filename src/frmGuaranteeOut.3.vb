@@ -195,7 +195,7 @@ Partial Public Class frmGuaranteeOut
 
         ElseIf e.Row.RowType = Janus.Windows.GridEX.RowType.Record Then
             ' SexID 1 shows image 2, and any other number shows image 4.
-            If e.Row.Cells("SexID").Value = 1 Then
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
