@@ -276,7 +276,7 @@ Partial Public Class frmPersonBeforeProcess
                 e.Row.GroupCaption &= " (" & e.Row.GetRecordCount(e.Row.Table) & " คน)"
             End If
         ElseIf e.Row.RowType = Janus.Windows.GridEX.RowType.Record Then
-            If e.Row.Cells("SexID").Value = 1 Then
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
