@@ -361,7 +361,7 @@ Partial Public Class frmPersonDetailOut
             ' for persons.
             e.Row.GroupCaption = e.Row.GroupCaption & " (" & e.Row.GetRecordCount(e.Row.Table) & " คน)"
         ElseIf e.Row.RowType = Janus.Windows.GridEX.RowType.Record Then
-            If e.Row.Cells("SexID").Value = 1 Then
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
