@@ -198,7 +198,7 @@ Partial Public Class frmPersonDetailOut_Smart
             End With
         ElseIf e.Row.RowType = RowType.Record Then
             ' SexID 1 gets image 2; every other value gets image 4.
-            If e.Row.Cells("SexID").Value = 1 Then
+            If Val(e.Row.Cells("SexID").Value & "") = 1 Then
                 e.Row.Cells("Icon").ImageIndex = 2
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
