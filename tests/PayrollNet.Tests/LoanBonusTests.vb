@@ -742,6 +742,43 @@ Public Class LoanBonusTests
                      t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("yyyy-MM-dd"), v.ToString()))).ToArray())
     End Sub
 
+    ' Job 24, approval rebuilt for one person: E001's and E002's approvals saved, then แสดง again for E001 only and
+    ' the rebuild confirmed, บันทึก: E001's approval is made anew and E002's stays.
+    <Fact>
+    Public Sub Promotion_approval_rebuilt_for_one_person_keeps_the_others()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
+                   Insert("PNM_Level", "LevelCode", "S2", "LevelE", "S2", "LevelT", "S2")
+                   For Each code In {"E001", "E002"}
+                       Dim id As Integer = SeedEmployee(code, 20000)
+                       Insert("PRT_Gradekubota", "PersonID", id, "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
+                       Insert("PRT_EvaCheck", "EvaYear", "2026", "NumberEva", 1, "PersonID", id, "LevelName", "S1", "CompanyID", 1, "Group_", "F",
+                              "ForPromotion", "Consider level up at Feb-2026 , if this year B or BA or A")
+                   Next
+                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level WHERE LevelE = 'S1')")
+                   Checked(Sub()
+                               m.MenuItem417.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmApprovePromotion = m.MdiChildren.OfType(Of frmApprovePromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.ComboBox1.SelectedIndex = 1
+                               For Each person In {"", "E001"}
+                                   f.cmbPerson11.Text = person
+                                   Ui.Answer = DialogResult.Yes
+                                   Try
+                                       f.btnShow.PerformClick()
+                                   Finally
+                                       Ui.Answer = DialogResult.OK
+                                   End Try
+                                   EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               Next
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("E001,E002", EmployeeTests.Values("SELECT PersonCode FROM PRT_EvaApprove a JOIN PNT_Person p ON p.PersonID = a.PersonID ORDER BY PersonCode"))
+    End Sub
+
     ' Job 33, a deposit looked up: deposits of 2,000 for E002, then 3,000 and 5,000 for E001 entered
     ' (MenuItem246); the screen opened again (or, once both have resigned, MenuItem273), E001 typed
     ' with Enter, a click on each of his deposits shows its amount.
