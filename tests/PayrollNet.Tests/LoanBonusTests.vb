@@ -779,6 +779,37 @@ Public Class LoanBonusTests
         Assert.Equal("E001,E002", EmployeeTests.Values("SELECT PersonCode FROM PRT_EvaApprove a JOIN PNT_Person p ON p.PersonID = a.PersonID ORDER BY PersonCode"))
     End Sub
 
+    ' Job 24, approval of E001, graded B for 2026 but not in the 2026 check, and E002 (salary 13,955, grades A for 2024
+    ' and B for 2026, none for 2025): แสดง, บันทึก: E002 is proposed with 15,360 (110 % = 15,350.50, up to the next ten)
+    ' and his grades under 2024 and 2026; E001 has no approval.
+    <Fact>
+    Public Sub Promotion_approval_passes_over_a_person_with_no_check_and_places_grades_by_year()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("PNM_Level", "LevelCode", "S1", "LevelE", "S1", "LevelT", "S1")
+                   Insert("PNM_Level", "LevelCode", "S2", "LevelE", "S2", "LevelT", "S2")
+                   Insert("PRT_Gradekubota", "PersonID", SeedEmployee("E001", 20000), "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
+                   Dim id As Integer = SeedEmployee("E002", 13955)
+                   Insert("PRT_Gradekubota", "PersonID", id, "Grade", "A", "GradeYear", "2024", "CompanyID", 1)
+                   Insert("PRT_Gradekubota", "PersonID", id, "Grade", "B", "GradeYear", "2026", "CompanyID", 1)
+                   Insert("PRT_EvaCheck", "EvaYear", "2026", "NumberEva", 1, "PersonID", id, "LevelName", "S1", "CompanyID", 1, "Group_", "F",
+                          "ForPromotion", "Consider level up at Feb-2026 , if this year B or BA or A")
+                   Execute("UPDATE PNT_Person SET LevelID = (SELECT LevelID FROM PNM_Level WHERE LevelE = 'S1')")
+                   Checked(Sub()
+                               m.MenuItem417.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmApprovePromotion = m.MdiChildren.OfType(Of frmApprovePromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.ComboBox1.SelectedIndex = 1
+                               f.btnShow.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim t As DataTable = Query("SELECT PersonCode, NewSalaryRound, y4, y5, y6 FROM PRT_EvaApprove a JOIN PNT_Person p ON p.PersonID = a.PersonID")
+        Assert.Equal({"E002", "15360", "A", "", "B"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
+    End Sub
+
     ' Job 33, a deposit looked up: deposits of 2,000 for E002, then 3,000 and 5,000 for E001 entered
     ' (MenuItem246); the screen opened again (or, once both have resigned, MenuItem273), E001 typed
     ' with Enter, a click on each of his deposits shows its amount.
