@@ -280,10 +280,11 @@ Partial Public Class frmCheckPromotion
             If GradekubotaRows.Length <> 0 Then
                 For i As Integer = 0 To GradekubotaRows.Length - 1
                     ' Grades are written only when the person has at most five rows. Otherwise
-                    ' y1..y5 all stay unset. Because rows come newest first, row 0 goes to y5.
-                    ' With three rows, y5, y4 and y3 are filled and y1 and y2 stay DBNull.
+                    ' y1..y5 all stay unset. Each grade goes to the column of its year (y5 is
+                    ' TYY - 1), so a missing year leaves its column empty.
                     If GradekubotaRows.Length - 1 < 5 Then
-                        DataDR("y" & CStr(5 - i)) = GradekubotaRows(i).Item("Grade")
+                        Dim slot As Integer = CInt(Val(GradekubotaRows(i).Item("GradeYear") & "") - CDbl(TYY) + 6)
+                        If slot >= 1 And slot <= 5 Then DataDR("y" & CStr(slot)) = GradekubotaRows(i).Item("Grade")
                     End If
                 Next
             Else
