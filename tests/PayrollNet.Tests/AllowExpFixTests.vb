@@ -66,35 +66,37 @@ Public Class AllowExpFixTests
         Assert.Equal("I,D", EmployeeTests.Values("SELECT Status FROM PRT_AmountFix_Log WHERE PersonID = @p0 ORDER BY AmountMoney DESC", id))
     End Sub
 
-    ' Two recurring deductions saved at once, the first for periods 1 and 2, the second for period 3: each
-    ' PRT_AmountFix row keeps its own count of periods and highest period (the payroll divides by the count).
+    ' Two recurring allowances (the first for period 2, the second for no period) and two recurring deductions (the
+    ' first for periods 1 and 2, the second for period 3) saved at once: each PRT_AmountFix row keeps its own count
+    ' of periods and highest period (the payroll divides by the count).
     <Fact>
-    Public Sub Each_recurring_deduction_keeps_its_own_periods()
+    Public Sub Each_recurring_item_keeps_its_own_periods()
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = EmployeeTests.AddEmployee("E001", "สมชาย")
-                   For Each code In {"E01", "E02"}
-                       PayrollData.Insert("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", code, "IncomeID", CInt(code.Substring(1)), "IncomeNameT", "หัก" & code,
-                                          "IncomeType", "E", "IncomeCodeFix", "1", "IncomeShow", 1, "IncomeFix", 1)
+                   For Each code In {"A01", "A02", "E01", "E02"}
+                       PayrollData.Insert("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", code, "IncomeID", CInt(code.Substring(1)), "IncomeNameT", "รายการ" & code,
+                                          "IncomeType", code.Substring(0, 1), "IncomeCodeFix", "1", "IncomeShow", 1, "IncomeFix", 1)
                    Next
                    m.MenuItem15.PerformClick()
                    Application.DoEvents()
                    Dim f As frmAllowExpFix = m.MdiChildren.OfType(Of frmAllowExpFix)().Single()
                    EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
-                   For Each ticked In New String()() {New String() {"E01", "Period1", "Period2"}, New String() {"E02", "Period3"}}
-                       Assert.Equal(ticked(0), f.grpExp.GetValue("IncomeAuto"))
-                       f.grpExp.SetValue("AmountMoney", 200)
+                   For Each ticked In New String()() {New String() {"A01", "Period2"}, New String() {"A02"}, New String() {"E01", "Period1", "Period2"}, New String() {"E02", "Period3"}}
+                       Dim g As Janus.Windows.GridEX.GridEX = If(ticked(0).StartsWith("A"), f.grpAllow, f.grpExp)
+                       Assert.Equal(ticked(0), g.GetValue("IncomeAuto"))
+                       g.SetValue("AmountMoney", 200)
                        For Each p In ticked.Skip(1)
-                           f.grpExp.SetValue(p, True)
+                           g.SetValue(p, True)
                        Next
-                       f.grpExp.MoveNext()
+                       g.MoveNext()
                    Next
                    EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                    f.Close()
                End Sub)
         Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
-        Assert.Equal("E01:2:2,E02:1:3", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(PeriodTotal AS varchar(9)) + ':' + CAST(PeriodMax AS varchar(9)) FROM PRT_AmountFix WHERE PersonID = @p0 ORDER BY IncomeAuto", id))
+        Assert.Equal("A01:1:2,A02:0:0,E01:2:2,E02:1:3", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(PeriodTotal AS varchar(9)) + ':' + CAST(PeriodMax AS varchar(9)) FROM PRT_AmountFix WHERE PersonID = @p0 ORDER BY IncomeAuto", id))
     End Sub
 
 End Class
