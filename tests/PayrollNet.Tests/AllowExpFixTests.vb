@@ -99,4 +99,24 @@ Public Class AllowExpFixTests
         Assert.Equal("A01:1:2,A02:0:0,E01:2:2,E02:1:3", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(PeriodTotal AS varchar(9)) + ':' + CAST(PeriodMax AS varchar(9)) FROM PRT_AmountFix WHERE PersonID = @p0 ORDER BY IncomeAuto", id))
     End Sub
 
+    ' An employee whose sex the HR program left empty is listed on the screen (with the icon for not male).
+    <Fact>
+    Public Sub Employee_with_no_sex_is_listed()
+        Dim shownName As String = ""
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   PayrollData.Execute("UPDATE PNT_Person SET SexID = NULL WHERE PersonID = @p", "@p", EmployeeTests.AddEmployee("E001", "สมชาย"))
+                   Checked(Sub()
+                               m.MenuItem15.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmAllowExpFix = m.MdiChildren.OfType(Of frmAllowExpFix)().Single()
+                               f.Refresh()
+                               Application.DoEvents()
+                               shownName = f.GridEX1.GetRows()(0).Cells("PersonCode").Text
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.StartsWith("E001", shownName)
+    End Sub
+
 End Class
