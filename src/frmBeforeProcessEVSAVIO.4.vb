@@ -304,9 +304,9 @@ Partial Public Class frmBeforeProcessEVSAVIO
 
                 Dim dv As New DataView(ds.Tables("Export"))
                 If ModulClass.Lang = "E" Then
-                    dv.RowFilter = " Personcode = '" & dr1("PersonCode") & "'  "
+                    dv.RowFilter = " Personcode = '" & Replace(dr1("PersonCode") & "", "'", "''") & "'  "
                 Else
-                    dv.RowFilter = " รหัสพนักงาน = '" & dr1("PersonCode") & "'  "
+                    dv.RowFilter = " รหัสพนักงาน = '" & Replace(dr1("PersonCode") & "", "'", "''") & "'  "
                 End If
 
                 ' dr2 is not reset between rows. When the person already has a row, dr2 still
@@ -388,7 +388,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
 
                 Dim dv As New DataView(dscom.Tables("Export"))
                 If ModulClass.Lang = "E" Then
-                    dv.RowFilter = " Personcode = '" & dr1("PersonCode") & "'  "
+                    dv.RowFilter = " Personcode = '" & Replace(dr1("PersonCode") & "", "'", "''") & "'  "
                     If dv.Count = 0 Then
                         dr2 = dscom.Tables("Export").NewRow
                         dr2("Personcode") = dr1("PersonCode") & ""
@@ -410,7 +410,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                     Dim drS As DataRow()
                     ' This counts how many periods the person has a row in. Two means both periods
                     ' exist; any other count takes the single-row branch.
-                    drS = ds.Tables("PRT_Payment").Select("PersonCode='" & dr1("PersonCode") & "'")
+                    drS = ds.Tables("PRT_Payment").Select("PersonCode='" & Replace(dr1("PersonCode") & "", "'", "''") & "'")
 
                     ' On the first row of a pair the other period's column is still empty and
                     ' counts as 0, so the result is provisional until the second row overwrites
@@ -443,7 +443,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                     End If
 
                 Else
-                    dv.RowFilter = " รหัสพนักงาน = '" & dr1("PersonCode") & "'  "
+                    dv.RowFilter = " รหัสพนักงาน = '" & Replace(dr1("PersonCode") & "", "'", "''") & "'  "
                     If dv.Count = 0 Then
                         dr2 = dscom.Tables("Export").NewRow
                         dr2("รหัสพนักงาน") = dr1("PersonCode") & ""
@@ -461,7 +461,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                     Dim item As String
                     item = dr1("incomeNameT") & "  " & dr1("Payyear") & "/" & dr1("PayMonth") & "/" & dr1("PayPeriod")
                     Dim drS As DataRow()
-                    drS = ds.Tables("PRT_Payment").Select("PersonCode='" & dr1("PersonCode") & "'")
+                    drS = ds.Tables("PRT_Payment").Select("PersonCode='" & Replace(dr1("PersonCode") & "", "'", "''") & "'")
 
                     ' This is the same pair rule as the English branch: the result is final only
                     ' after both rows are processed. The percent is taken against the second
