@@ -342,8 +342,9 @@ Partial Public Class frmPersonBeforeProcess
                 fg.Chart1.Series(0)("PointWidth") = 0.7
             End If
             fg.ShowDialog()
+            fg.Dispose()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 #End Region
@@ -364,9 +365,9 @@ Partial Public Class frmPersonBeforeProcess
                 fg.Chart1.Series(0)("PointWidth") = 0.7
             End If
             fg.ShowDialog()
-            
+            fg.Dispose()
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
