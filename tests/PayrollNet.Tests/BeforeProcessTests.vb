@@ -70,6 +70,26 @@ Public Class BeforeProcessTests
         Assert.Equal({"ประมวลผล>>เพิ่มรายได้ต่องวด>>รายได้อื่น", "-", "1500"}, log.Rows(0).ItemArray.Select(Function(v) v & "").ToArray())
     End Sub
 
+    ' The time system's normal (N) and prepared (P) time rows of E001; on the first tab OT1H of the P row changed
+    ' to 5 and saved: the P log line lists that change.
+    <Fact>
+    Public Sub A_prepared_time_row_saved_on_the_first_tab_logs_its_own_change()
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Dim id = SeedEmployee("E001", 30000)
+                   PayrollRuleTests.SeedTimeSheet(id, "E001", "OT1H", 0)
+                   Insert("PRT_TimeSheet", "PersonID", id, "PersonCode", "E001", "TSYear", "2026", "TSMonth", "01", "TSPeriod", "01", "StatusType", "P", "WorkD", 30, "OT1H", 0)
+                   Dim f = RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               f.TabControl1.SelectedIndex = 0
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.GridEX4.SetValue("OT1H", 5)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                           End Sub)
+               End Sub)
+        Assert.Equal("OT1H 0 -> 5, ", EmployeeTests.Values("SELECT Mem FROM PRT_LogFile WHERE PersonCode = 'E001' AND EditType LIKE @p0", "ก่อนประมวลผล(P)%"))
+    End Sub
+
     ' E001: 30,000 and OT1 20:40 (3,875) less social security 750 and tax 364.58 (PayrollRuleTests).
     <Fact>
     Public Sub The_after_run_tab_totals_the_income_and_the_deductions_of_the_employee()
