@@ -42,6 +42,36 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Equal(income - deduct, CDbl(cells("สุทธิ")), 2)
     End Sub
 
+    ' January picked as the second period of the compare option, then back to one period, January shown: the
+    ' hidden second period is no duplicate of it.
+    <Fact>
+    Public Sub Showing_one_period_ignores_the_period_picked_for_a_comparison()
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                               f.RadioButton2.PerformClick()
+                               f.cmbYear2.Text = "2026"
+                               f.cmbMonth2.SelectedIndex = 0
+                               f.cmbPeriod2.Text = "01"
+                               f.RadioButton1.PerformClick()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               Messages.Clear()
+                               f.btnShow.PerformClick()
+                               rows = f.gexBeforeProcess.RowCount
+                           End Sub)
+               End Sub)
+        Assert.Empty(Messages)
+        Assert.Equal(1, rows)
+    End Sub
+
     ' Its "ส่งออก Excel" (from MenuItem289) writes the grid shown to a workbook: under the captions of the second
     ' line a line per employee with his amounts, then the totals line.
     <Fact>
