@@ -395,6 +395,7 @@ Partial Public Class frmCompensate
                     ' and ClickSave keeps its earlier value.
                     If msgBoxNew.msgChkData("รหัสพนักงาน") = False Then ClickSave = PrevClickSave : Exit Sub
                 End If
+                SaveOK = False
                 Select Case ChkCommand
                     Case "A"
                         SaveData()
@@ -402,7 +403,7 @@ Partial Public Class frmCompensate
                         SaveData()
                 End Select
                 ClickSave = True
-                MsgBox("บันทึกเรียบร้อย")
+                If SaveOK Then MsgBox("บันทึกเรียบร้อย")
 
                 Button2.Enabled = True
                 btnsendtopayroll.Enabled = True
@@ -478,6 +479,7 @@ Partial Public Class frmCompensate
                 SearchForm = "Person"
                 Dim tmp = New frmSearchPerson2()
                 tmp.ShowDialog()
+                tmp.Dispose()
                 ' PersonCode is the shared value the search dialog leaves behind after it closes.
                 txtPersonCode.Text = PersonCode
                 FindPersonCode(txtPersonCode.Text, TmpFind)
