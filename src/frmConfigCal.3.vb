@@ -62,9 +62,10 @@ Partial Public Class frmConfigCal
             SaveLogFile("-", 0, "แก้ไขการนับวันทำงาน", TmpOldInfo, TmpNewInfo, "สถานะแก้ไข - หน้าตั้งค่าการคิดเงินเดือน")
         End If
 
-        ' The stored text is converted to Boolean here, so Chk30 must hold text that VB can
-        ' convert, such as "True" or "False". An empty or null column makes the conversion throw.
-        Dim TmpOldBoolean As Boolean = Trim((dsLoad.Tables("Load").Rows(0).Item("Chk30") & ""))
+        ' The stored text is converted to Boolean here, such as "True" or "False". An empty or
+        ' null column counts as False, as the check box shows it.
+        TmpOldString = Trim((dsLoad.Tables("Load").Rows(0).Item("Chk30") & ""))
+        Dim TmpOldBoolean As Boolean = TmpOldString <> "" AndAlso CBool(TmpOldString)
         ' TmpBoolean is always True, so these cases read as "stored False" and "stored True".
         Select Case TmpOldBoolean
             Case Not (TmpBoolean) : TmpOldInfo = "เข้าระหว่างงวด ( คิดนับหักจากฐานวันในแต่ละเดือน )"
