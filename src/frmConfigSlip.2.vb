@@ -258,10 +258,10 @@ Partial Public Class frmConfigSLip
         If GridEX2.RowCount = 0 Then Exit Sub
         ' An empty grid, or an empty code in the first row, leaves both lists as empty strings,
         ' and the save then writes those empty strings into the slot's Field and FieldE columns.
-        If GridEX2.GetValue(0) = "" Then Exit Sub
         ' GetValue reads the current row, so the loop walks from the first row with MoveNext and
         ' leaves the grid positioned at its end.
         GridEX2.MoveFirst()
+        If GridEX2.GetValue(0) = "" Then Exit Sub
         For n = 0 To GridEX2.RowCount - 1
             ' Option Compare Text makes this test case-insensitive, so "e" also counts as "E".
             If GridEX2.GetValue(2) = "E" Then
