@@ -391,6 +391,9 @@ Partial Public Class frmConfigPayrollReport_AllCom
         ' Reportid and Reportcode are taken by position, from columns 1 and 2 of the Config row.
         ' Changing the column order of Config changes what is passed.
         ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+        If ndr.Length = 0 Then
+            Exit Sub
+        End If
         Dim mainfrm As New frmConfigTotalIncome
         mainfrm.Reportid = ndr(0)(1)
         mainfrm.Reportcode = ndr(0)(2)
