@@ -524,7 +524,7 @@ Partial Public Class frmConfigTax
                         da_conFig.GetDataset(ds_conFig, sqlStr, "COM_Company")
                         Me.GridEX4.DataSource = ds_conFig.Tables("COM_Company")
                     Catch ex As Exception
-                        End
+                        MsgBox(ex.Message)
                     End Try
                 End If
 
