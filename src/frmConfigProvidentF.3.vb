@@ -148,7 +148,7 @@ Partial Public Class frmConfigProvidentF
                         da_conFig.GetDataset(ds_conFig, sqlStr, "COM_Company")
                         GridEX4.DataSource = ds_conFig.Tables("COM_Company")
                     Catch ex As Exception
-                        End
+                        MsgBox(ex.Message)
                     End Try
                 End If
         End Select
