@@ -27,6 +27,27 @@ Public Class ReportSettingsTests
         Assert.Equal("R01|รายงานทดสอบ|'A01'||ค่าตำแหน่ง||'E01'|ค่าประกัน", SavedLayout())
     End Sub
 
+    ' The totals button (shown by double-clicking its label) with no report chosen: the user is asked to
+    ' pick one, closes the picker without choosing, and the screen stays open (the empty lookup threw).
+    <Fact>
+    Public Sub Totals_button_with_no_report_chosen_leaves_the_screen_open()
+        ReportCode = ""
+        Ui.Run(Sub()
+                   Dim main As Form = StartBehindLicence(2)
+                   WhenShown(Of frmConfigPayrollReport)(Sub(f)
+                                                            Try
+                                                                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Label5, {EventArgs.Empty})
+                                                                WhenShown(Of frmReportCode)(Sub(picker) picker.Close())
+                                                                f.btnSettingTotal.PerformClick()
+                                                            Finally
+                                                                f.Close()
+                                                            End Try
+                                                        End Sub)
+                   Checked(Sub() CType(main, frmMainEco).PR4_11.PerformClick())
+               End Sub)
+        Assert.Equal({"กรุณาเลือกเลขที่รายงานก่อน"}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
+    End Sub
+
     ''' <summary>
     ''' On the Eco window with two income items (as their setting screen stores them), opens the screen
     ''' by click, and on it: code and name, the first item to column 1, Save, column 2, the other item,
