@@ -86,7 +86,7 @@ Partial Public Module UpdateDatabaseModul
             ' branch until it reaches this step.
             sql = "select BranchTaxID from PRM_BranchTax where BranchTaxID ='0000' and CompanyID =" & CompanyID
             Try
-                ds.Tables("BranchTaxID ").Clear()
+                ds.Tables("BranchTaxID").Clear()
             Catch ex As Exception
 
             End Try
@@ -131,7 +131,7 @@ Partial Public Module UpdateDatabaseModul
             ' With no closed months the join below cannot match anything, so it is skipped.
             If ds.Tables("PRT_CloseMonth").Rows.Count <> 0 Then
                 Try
-                    ds.Tables("Period ").Clear()
+                    ds.Tables("Period").Clear()
                 Catch ex As Exception
 
                 End Try
