@@ -23,9 +23,9 @@ Partial Public Class frmConfigPayrollReport
         Dim k As Integer
         Dim l As Integer
         Dim m As Integer
-        ' The new code, the column name text and the target company must all be filled in before
+        ' The new code, the new report name and the target company must all be filled in before
         ' anything is queried.
-        If txtReportCodeN.Text = "" Or txtColumnNameT.Text = "" Or mcc_Company.Text = "" Then
+        If txtReportCodeN.Text = "" Or txtReportNameTN.Text = "" Or mcc_Company.Text = "" Then
             MsgBox("กรุณาระบุข้อมูลให้ครบ")
         Else
             ' Clear throws when the table does not exist yet, and the empty Catch lets the first
@@ -47,7 +47,7 @@ Partial Public Class frmConfigPayrollReport
                 ' The source layout is the first row in the Config table whose ReportCode matches
                 ' txtReportCode. If none matches, the handler returns without any message and
                 ' saves nothing.
-                ndr1 = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+                ndr1 = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
                 If ndr1.Length = 0 Then
                     Exit Sub
                 End If
@@ -120,7 +120,7 @@ Partial Public Class frmConfigPayrollReport
                                 strID = strID & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "Field") = strID
+                        dr("Column" & i & "Field") = String.Join(",", strID.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                         IncomeAuto = ""
                         strIDEng1 = ""
@@ -152,7 +152,7 @@ Partial Public Class frmConfigPayrollReport
                                 strIDEng1 = strIDEng1 & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "FieldE") = strIDEng1
+                        dr("Column" & i & "FieldE") = String.Join(",", strIDEng1.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
 
                     Next
@@ -188,7 +188,7 @@ Partial Public Class frmConfigPayrollReport
                                 strID = strID & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "Field") = strID
+                        dr("Column" & i & "Field") = String.Join(",", strID.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                         IncomeAuto = ""
                         strIDEng1 = ""
@@ -218,7 +218,7 @@ Partial Public Class frmConfigPayrollReport
                                 strIDEng1 = strIDEng1 & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "FieldE") = strIDEng1
+                        dr("Column" & i & "FieldE") = String.Join(",", strIDEng1.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                     Next
 
@@ -253,7 +253,7 @@ Partial Public Class frmConfigPayrollReport
                                 strID = strID & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "Field") = strID
+                        dr("Column" & i & "Field") = String.Join(",", strID.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                         IncomeAuto = ""
                         strIDEng1 = ""
@@ -283,7 +283,7 @@ Partial Public Class frmConfigPayrollReport
                                 strIDEng1 = strIDEng1 & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "FieldE") = strIDEng1
+                        dr("Column" & i & "FieldE") = String.Join(",", strIDEng1.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                     Next
 
@@ -318,7 +318,7 @@ Partial Public Class frmConfigPayrollReport
                                 strID = strID & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "Field") = strID
+                        dr("Column" & i & "Field") = String.Join(",", strID.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                         IncomeAuto = ""
                         strIDEng1 = ""
@@ -348,7 +348,7 @@ Partial Public Class frmConfigPayrollReport
                                 strIDEng1 = strIDEng1 & "'" & ndrNew(0).Item("IncomeAuto") & "'"
                             End If
                         Next
-                        dr("Column" & i & "FieldE") = strIDEng1
+                        dr("Column" & i & "FieldE") = String.Join(",", strIDEng1.Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries))
 
                     Next
 
