@@ -180,9 +180,8 @@ Partial Public Class frmConfigPayrollReport
                 ' ComboBox3 together skips the limit entirely.
                 If Module1.ChkCust = "calvavik" And Me.ComboBox2.Text = "Legel - Landscape" And Me.ComboBox3.Text = "2" Then
 
-                ElseIf CountList > 32 Then
+                ElseIf CountList >= 32 Then
                     MsgBox("List Over 32")
-                    CountList -= 1
                     Return
                 End If
 
@@ -194,9 +193,8 @@ Partial Public Class frmConfigPayrollReport
 
                 If Module1.ChkCust = "calvavik" And Me.ComboBox2.Text = "Legel - Landscape" And Me.ComboBox3.Text = "2" Then
 
-                ElseIf CountList > 32 Then
+                ElseIf CountList >= 32 Then
                     MsgBox("จำนวนรายการเกิน 32 รายการ")
-                    CountList -= 1
                     Return
                 End If
             End If
@@ -273,6 +271,7 @@ Partial Public Class frmConfigPayrollReport
             ndr = ds.Tables("Write").Select("IncomeAuto='" & GridEX1.GetValue(0) & "'")
             If ndr.Length <> 0 Then
                 MessageBox.Show("รายการนี้ได้ถูกเลือกแล้ว", "ผลการทำงาน")
+                CountList -= GridEX1.RowCount
                 Return
             End If
 
@@ -284,7 +283,7 @@ Partial Public Class frmConfigPayrollReport
                 dr("IncomeNameO") = GridEX1.GetValue(4)
             ElseIf Lang = "E" Then
                 dr("IncomeAuto") = GridEX1.GetValue(0)
-                dr("IncomeNameE") = GridEX1.GetValue(1)
+                dr("IncomeNameE") = GridEX1.GetValue(3)
                 dr("IncomeType") = GridEX1.GetValue(2)
             Else
                 dr("IncomeAuto") = GridEX1.GetValue(0)
