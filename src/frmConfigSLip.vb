@@ -41,6 +41,7 @@ Partial Public Class frmConfigSLip
                 dt.Columns.Add(New DataColumn("IncomeAuto", GetType(String)))
                 dt.Columns.Add(New DataColumn("IncomeNameT", GetType(String)))
                 dt.Columns.Add(New DataColumn("IncomeNameO", GetType(String)))
+                If Lang = "E" Then dt.Columns.Add(New DataColumn("IncomeNameE", GetType(String)))
                 dt.Columns.Add(New DataColumn("IncomeType", GetType(String)))
                 ' If ds already holds a table named Write, Add throws and the catch swallows it.
                 ' The existing table and its columns then stay in use.
