@@ -20,6 +20,7 @@ Partial Public Class frmDBF_Word
         ' earlier lines.
         file1 = New FileStream("C:\Lanvavia\Emp.CSV", FileMode.Append, FileAccess.Write, FileShare.Write)
         W1 = New StreamWriter(file1)
+        Try
 
         ' With S_ckMoney off, both salary columns are still written, only empty, so the column
         ' count does not change.
@@ -105,6 +106,7 @@ Partial Public Class frmDBF_Word
             TMM = (cmbMonth.SelectedIndex + 1)
             If CheckBox2.Checked Then
                 SumSalary(CInt(ds_Navigation.Tables("Navigation").Rows(i).Item("PersonID")))
+                AllowFix = 0
                 Try
                     ' Any error reading SumSalary leaves fixed allowances at 0 rather than
                     ' stopping the export.
@@ -143,15 +145,20 @@ Partial Public Class frmDBF_Word
                     ' TMM is reset for every row, so each row's scan starts again from the
                     ' selected month.
                     TMM = (cmbMonth.SelectedIndex + 1)
+                    TYY = Trim(cmbYear.Text)
                     ' Months are scanned backwards from the selected one for up to TextBox2
-                    ' months, always compared against the year TYY. Each row contributes at most
-                    ' its first matching month.
+                    ' months, stepping back into the previous year TYY when needed. Each row
+                    ' contributes at most its first matching month.
                     For J As Integer = 1 To TextBox2.Text
                         If (dr("PayMonth") = TMM.PadLeft(2, "0")) And (dr("PayYear") = TYY) Then
                             OtherWelfare += Microsoft.VisualBasic.Val(dr("Amount") & "")
                             GoTo Skip1
                         Else
                             TMM -= 1
+                            If Microsoft.VisualBasic.Val(TMM) < 1 Then
+                                TMM = 12
+                                TYY = CStr(Microsoft.VisualBasic.Val(TYY) - 1)
+                            End If
                         End If
                     Next
 Skip1:
@@ -192,9 +199,11 @@ Skip1:
         Else
             W1.WriteLine(ds_Navigation.Tables("Navigation").Rows(i).Item("InitialT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("PositionNameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("Cmb1NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("Cmb2NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("Cmb3NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("Cmb4NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("Cmb5NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("Cmb6NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("PersonCardID") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("FnameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("LnameT") & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("PersonCode") & "," & _salary & "," & _salaryText & "," & str & InitialE & "," & ds_Navigation.Tables("Navigation").Rows(i).Item("TypeProcessSalary") & "," & ModulClass.CompanyNameT & "," & ModulClass.CompanyNameE)
         End If
+        Finally
         ' Closing after each line releases the file between clicks.
         W1.Close()
         file1.Close()
+        End Try
         ' Moving to the next record lets repeated clicks add consecutive employees.
         grd_Detail.MoveNext()
 
