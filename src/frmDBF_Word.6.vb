@@ -157,7 +157,7 @@ Partial Public Class frmDBF_Word
 
             Catch ex As Exception
                 cExecute.Rollback()
-
+                MessageBox.Show(ex.Message)
             End Try
             ' The grid reloads even after a rollback, so it shows what the database actually
             ' holds.
@@ -205,13 +205,15 @@ Partial Public Class frmDBF_Word
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
 
 
         XpGradientPanel2.Visible = False
 
         Try
-            ' The temporary document is deleted whether the insert committed or rolled back.
+            ' The temporary document is deleted once the insert has committed.
             File.Delete("C:\Lanvavia\tmp.doc")
 
         Catch ex As Exception
