@@ -108,6 +108,7 @@ Partial Public Class frmDiskBank
             End Try
         Next
         book.SaveAs(appPath & "\tmpExcel\" & sFilename)
+        book.Dispose()
         Try
             Process.Start(appPath & "\tmpExcel\" & sFilename)
         Catch ex As Exception
@@ -198,6 +199,12 @@ Partial Public Class frmDiskBank
 
         objExcel.Columns.AutoFit()
         objExcel.Visible = True
+        If Marshal.IsComObject(objExcel) Then
+            Marshal.ReleaseComObject(xlsRange)
+            Marshal.ReleaseComObject(objSheet)
+            Marshal.ReleaseComObject(objBook1)
+            Marshal.ReleaseComObject(objExcel)
+        End If
 
     End Sub
 #End Region
@@ -211,6 +218,7 @@ Partial Public Class frmDiskBank
         TP = ""
         nfile = Trim(txtDrive.Text) & "\เลขที่บัญชีซ้ำ.txt"
         W1 = New StreamWriter(nfile, False, System.Text.Encoding.Default) ' ให้เขียนไฟล์
+        Try
         sqlStr = "select PNT_Person.personcode ,accountno FROM PNT_Person INNER JOIN PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID " _
                  & " where (PNT_Person.ChkDeletePerson = 1)  And CompanyID = " & CompanyID _
                 & "  And ResignStatus  = 1  and  AccountNO in " _
@@ -230,7 +238,9 @@ Partial Public Class frmDiskBank
             TP = "รหัส " & r("PersonCode") & " เลขที่บัญชี " & r("accountno")
             Call File_WriteLine(TP)
         Next
-        W1.Close()
+        Finally
+            W1.Close()
+        End Try
         If dsAcc.Tables("Acc").Rows.Count <> 0 Then
             Process.Start("notepad.exe", nfile)
         End If
@@ -261,6 +271,7 @@ Partial Public Class frmDiskBank
         TP = ""
         nfile = Trim(txtDrive.Text) & "\แจ้งเตือนเมื่อมียอดน้อยกว่าเท่ากับ 0.txt"
         W1 = New StreamWriter(nfile, False, System.Text.Encoding.Default) ' ให้เขียนไฟล์
+        Try
         sqlRecord = " select Pnt_Person.PersonID , Pnt_Person.PersonCode ,Pnt_Person.FNameT , Pnt_Person.LNameT , " _
                      & "   PRt_Payment.Amount  ,Com_Company.Company_NameE , PNM_Initial.InitialT , PNM_Initial.InitialE , " _
                      & " IncomeAuto,Pr_ConfigCompany.AccountCom ,Com_Company.Company_NameT , " _
@@ -288,7 +299,9 @@ Partial Public Class frmDiskBank
             TP = "รหัส " & r("PersonCode") & " ยอดเงิน " & r("Amount")
             Call File_WriteLine(TP)
         Next
-        W1.Close()
+        Finally
+            W1.Close()
+        End Try
         If dsRecordBank.Tables("TRecordBank0").Rows.Count <> 0 Then
             Process.Start("notepad.exe", nfile)
         End If
