@@ -166,14 +166,14 @@ Partial Public Class frmDiskBank
         da.GetDataset(ds, sqlStr, "ConfigCompany")
     End Sub
     ''' <summary>
-    ''' Errors are swallowed here, so dsL may lack the MccReport table afterwards.
+    ''' Errors are shown to the user here, and dsL may then lack the MccReport table.
     ''' </summary>
     Sub loadDri()
         Try
             sqlStr = "Select BankPath,BankShow,BankEdit From  COM_Company  where  ID_Company =" & CompanyID
             daL.GetDataset(dsL, sqlStr, "MccReport")
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
     Sub GetBranch()
