@@ -86,6 +86,9 @@ Partial Public Class frmDiskBank
                 MsgBox("บันทึกเรียบร้อย", , "")
             Catch ex As Exception
                 MsgBox(Err.Description)
+            Finally
+                Sr.Close()
+                Fs.Close()
             End Try
 
         End If
@@ -279,6 +282,9 @@ Partial Public Class frmDiskBank
 
             Catch ex As Exception
                 MsgBox(Err.Description)
+            Finally
+                Sr.Close()
+                Fs.Close()
             End Try
 
         End If
@@ -323,7 +329,7 @@ Partial Public Class frmDiskBank
         Dim ckDistricNull As Integer
         Dim MyNum As Integer = 37
         Dim ConsumerName As String
-        Dim Lang As String
+        Dim Lang As String = ModulClass.Lang
         If MessageBox.Show("ต้องการส่งเมลตามเงื่อนไขนี้ใช่หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.No Then
             Exit Sub
         End If
@@ -389,7 +395,8 @@ Partial Public Class frmDiskBank
 
         If ds.Tables("SendMail_Person").Rows.Count = 0 Then
             MessageBox.Show("ไม่พบรายการที่ต้องการส่ง")
-            GroupBox9.Visible = False
+            GroupBox1.Visible = False
+            Panel1.Visible = False
             ProgressBar1.Visible = False
             Exit Sub
         End If
