@@ -23,17 +23,17 @@ Partial Public Class frmDiskBank
                 ' TRTmpBankAmt match throws and the catch rolls back the whole batch.
                 ndrLogB = dsLb.Tables("TmpBank").Select("PersonID = " & drLog("PersonID"))
 
-                ' Exactly one existing log row for this person deletes every entry for the period
-                ' and company, not only this person's, and inserts nothing for this row.
+                ' Exactly one existing log row for this person deletes that person's entry for the
+                ' period and company before the new row is inserted.
                 If ndrLog.Length = 1 Then
-                    cmdsqlStr = "Delete PRT_TmpSendBank  where  PayYear = '" & SqlText(TY) & "' and  PayMonth ='" & SqlText(TM) & "' and  PayPeriod ='" & SqlText(TP) & "' and CompanyID=" & CompanyID
+                    cmdsqlStr = "Delete PRT_TmpSendBank  where  PayYear = '" & SqlText(TY) & "' and  PayMonth ='" & SqlText(TM) & "' and  PayPeriod ='" & SqlText(TP) & "' and CompanyID=" & CompanyID & " and PersonID = " & drLog("PersonID")
 
                     cExecute.sqlStr = cmdsqlStr
                     cExecute.cmdConnection()
                     cExecute.Transaction()
                     cExecute.ExecuteNonQuery("")
 
-                Else
+                End If
                     'Insert
                     cmdsqlStr = "Insert Into PRT_TmpSendBank (PersonID,PayPeriod,PayMonth,PayYear,PersonCode,InitialT,InitialE," & _
                                 "FnameT,LnameT,FnameE,LnameE,PayTypeID,BankNameID,BankNameCode,BankName,BankNameT,BankNameE," & _
@@ -74,7 +74,6 @@ Partial Public Class frmDiskBank
                     cExecute.cmdConnection()
                     cExecute.Transaction()
                     cExecute.ExecuteNonQuery("")
-                End If
             Next
             cExecute.Commit()
             MessageBox.Show(Msg(3), Msg(11), MessageBoxButtons.OK)
