@@ -135,8 +135,8 @@ Partial Public Class frmDiskBank
             If drRecordBank("DataVar") <> "-" Then
                 Select Case daFormatBank.DS_GetColum(Me, dsFormatBank, "DataVar", "TFormatBank")
                     Case "DateNow"
-                        ' Uses whatever culture is current, including one left by an earlier
-                        ' field. Under th-TH the year is Buddhist, so 2024 gives "67", not "24".
+                        ' Uses whatever culture is current. Under th-TH the year is Buddhist, so
+                        ' 2024 gives "67", not "24".
                         tmp = Format(Now, "yyMMdd")
                     Case "DateNow/"
                         tmp = Format(Now, "yyy/MM/dd")
@@ -145,12 +145,11 @@ Partial Public Class frmDiskBank
                     Case "DateNowYYMM"
                         Dim FullCur As String = CultureInfo.CurrentCulture.Name()
                         If FullCur = "th-TH" Then
-                            ' The culture is not restored in this case, so later date fields in
-                            ' this line and in later calls are formatted with en-US and Gregorian
-                            ' years.
+                            ' The culture read above is restored once the year is formatted.
                             Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                         End If
                         tmp = Format(Now, "yyyyMM")
+                        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(FullCur)
                     Case "TimeNow"
                         tmp = Format(Now, "HHmmss")
                     Case "TimeNow:"
@@ -309,10 +308,10 @@ Partial Public Class frmDiskBank
                                         tmp = "999" & Mid(drRecord("AccountNo2"), 1, 1)
                                     End If
                                     If drRecord("BankNameCode") = "022" Then
-                                        tmp = "0" & Mid(drRecord("AccountNo2"), 3, 5)
+                                        tmp = "0" & Mid(drRecord("AccountNo2"), 3, 3)
                                     End If
                                     If drRecord("BankNameCode") = "067" Then
-                                        tmp = Mid(drRecord("AccountNo"), 1, 4)
+                                        tmp = Mid(drRecord("AccountNo2"), 1, 4)
 
                                     End If
                                 ElseIf Module1.ChkCust = "telleFen" And chkAccount2.Checked = True Then
@@ -322,10 +321,10 @@ Partial Public Class frmDiskBank
                                     End If
 
                                     If drRecord("BankNameCode") = "022" Then
-                                        tmp = "0" & Mid(drRecord("AccountNo2"), 3, 5)
+                                        tmp = "0" & Mid(drRecord("AccountNo2"), 3, 3)
                                     End If
                                     If drRecord("BankNameCode") = "067" Then
-                                        tmp = Mid(drRecord("AccountNo"), 1, 4)
+                                        tmp = Mid(drRecord("AccountNo2"), 1, 4)
                                     End If
 
                                 Else
@@ -335,8 +334,8 @@ Partial Public Class frmDiskBank
                                     End If
 
                                     If drRecord("BankNameCode") = "022" Then
-                                        ' Here 022 takes three characters, against five in the
-                                        ' AccountNo2 branches, so "1234567890" gives "0345".
+                                        ' 022 takes three characters, as in the AccountNo2
+                                        ' branches, so "1234567890" gives "0345".
                                         tmp = "0" & Mid(drRecord("AccountNo"), 3, 3)
                                     End If
                                     If drRecord("BankNameCode") = "067" Or drRecord("BankNameCode") = "069" Then
@@ -403,12 +402,13 @@ Partial Public Class frmDiskBank
                         tmp = Authorization
                     Case "FileReference"
                         Dim FullCur As String = CultureInfo.CurrentCulture.Name()
-                        ' As with DateNowYYMM, the culture stays en-US after this field and after
+                        ' As with DateNowYYMM, the culture is restored after this field and after
                         ' Ref.
                         If FullCur = "th-TH" Then
                             Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                         End If
                         tmp = CompanyCode & Format(Now, "yyyyMMdd")
+                        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(FullCur)
 
                     Case "Ref"
                         Dim FullCur As String = CultureInfo.CurrentCulture.Name()
@@ -416,6 +416,7 @@ Partial Public Class frmDiskBank
                             Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                         End If
                         tmp = Trim$(txtBranchCode.Text) & "" & Format(Now, "yyyyMMdd")
+                        Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(FullCur)
                     Case "ProductCode"
                         tmp = Trim$(txtBranchCode.Text)
                     Case "Ref1"
@@ -446,8 +447,7 @@ Partial Public Class frmDiskBank
                     Case "CompanyEFT"
                         tmp = BranchCode
                     Case "TranRefNum"
-                        ' The yyyy part follows the current culture, which earlier fields may have
-                        ' switched.
+                        ' The yyyy part follows the current culture.
                         tmp = Format(Now, "yyyyMMdd") & Trim$(SEQ - 1)
                     Case "FileName"
                         tmp = txtFileName.Text
