@@ -28,8 +28,8 @@ Partial Public Class frmDiskBank
         For Each drFormatBank As DataRow In dsFormatBank.Tables("TFormatBank").Rows
             ' Applies only to 031 / iFile_Prompay detail rows. A BATHDR field with a zero Amount
             ' abandons the line. Exit Sub returns at once, so no further fields are appended,
-            ' TmpAmount is 0, and neither DS_MoveNext nor the closing DS_MoveFirst runs for this
-            ' call.
+            ' TmpAmount is 0, and daFormatBank is rewound to the first layout row before
+            ' returning.
             If mccBankName.DropDownList.GetValue("Column1") & "" = "031" And mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay" And Trim(drFormatBank("PosRecord") & "") = "D" Then
                 If Trim(drFormatBank("DataFix") & "") = "BATHDR" Then
                     strData = "Amount"
@@ -37,6 +37,7 @@ Partial Public Class frmDiskBank
                     Value = Trim(Value)
                     If Value = 0 Then
                         TmpAmount = 0
+                        daFormatBank.DS_MoveFirst(Me, dsFormatBank, "TFormatBank")
                         Exit Sub
 
                     Else
@@ -460,10 +461,10 @@ Partial Public Class frmDiskBank
                                     Value = "999" & Mid(drRecord("AccountNo2"), 1, 1)
                                 End If
                                 If drRecord("BankNameCode") = "022" Then
-                                    Value = "0" & Mid(drRecord("AccountNo2"), 3, 5)
+                                    Value = "0" & Mid(drRecord("AccountNo2"), 3, 3)
                                 End If
                                 If drRecord("BankNameCode") = "067" Then
-                                    Value = Mid(drRecord("AccountNo"), 1, 4)
+                                    Value = Mid(drRecord("AccountNo2"), 1, 4)
                                 End If
 
                             ElseIf ChkCust = "telleFen" And chkAccount2.Checked = True Then
@@ -472,10 +473,10 @@ Partial Public Class frmDiskBank
                                     Value = "999" & Mid(drRecord("AccountNo2"), 1, 1)
                                 End If
                                 If drRecord("BankNameCode") = "022" Then
-                                    Value = "0" & Mid(drRecord("AccountNo2"), 3, 5)
+                                    Value = "0" & Mid(drRecord("AccountNo2"), 3, 3)
                                 End If
                                 If drRecord("BankNameCode") = "067" Then
-                                    Value = Mid(drRecord("AccountNo"), 1, 4)
+                                    Value = Mid(drRecord("AccountNo2"), 1, 4)
                                 End If
                             Else
                                 Value = "0" & Mid(drRecord("AccountNo"), 1, 3)
@@ -997,7 +998,7 @@ Partial Public Class frmDiskBank
                             End If
 
                         Else
-                            If Trim(Value) <> Flen Then
+                            If Len(Trim(Value)) <> Flen Then
                                 ' Any other Near value is a 1-based position where Ret is
                                 ' inserted. Near 3 turns "12345" into "120345".
                                 Value = Mid(Value, 1, drFormatBank("Near") - 1) & Ret & Mid(Value, drFormatBank("Near"), Len(Value))
@@ -1046,7 +1047,7 @@ Partial Public Class frmDiskBank
                             End If
 
                         ElseIf drFormatBank("Near") & "" = "R" Then
-                            Value = Space(Flen - Len(Value)) & Value
+                            Value = Space(Math.Max(0, Flen - Len(Value))) & Value
                         Else
                         End If
                     Case "*"
