@@ -134,12 +134,12 @@ Partial Public Class frmDiskBank
                                 ' Data = CInt(Data) compares as numbers, so it is False for a
                                 ' value with cents. Example: "1234.50" at PercentAcc 60 gives
                                 ' 123450 * 0.6 = 74070. A whole amount is read again from
-                                ' TRecordBank and gets "00" appended: 1000 at 60 gives "600" &
-                                ' "00" = "60000". CInt throws on an empty or non-numeric Data.
+                                ' TRecordBank and converted to cents: 1000 at 60 gives
+                                ' 100000 * 0.6 = 60000. CInt throws on an empty or non-numeric Data.
                                 If Not (Data = CInt(Data)) Then
                                     Data = (Format(Val(Data), "0.00") * 100) * (ndrPayacc_("PercentAcc") / 100)
                                 Else
-                                    Data = Trim(daRecordBank.DS_GetColum(Me, dsRecordBank, FField, "TRecordBank") * (ndrPayacc_("PercentAcc") / 100) & "00")
+                                    Data = Trim((daRecordBank.DS_GetColum(Me, dsRecordBank, FField, "TRecordBank") * 100) * (ndrPayacc_("PercentAcc") / 100))
                                 End If
                             End If
                         End If
@@ -160,7 +160,8 @@ Partial Public Class frmDiskBank
                             If mccBankName.DropDownList.GetValue("Column4") = "10 Million" And Fdecimal = "T" Then
                                 Data = Mid(Data, 1, i + 1)
                             Else
-                                If drFormat("DataField") = "Amount" Then
+                                If drFormat("DataField") = "Amount" And Not ((mccBankName.DropDownList.GetValue("Column1") = "002" And mccBankName.DropDownList.GetValue("Column4") = "SMART") Or (mccBankName.DropDownList.GetValue("Column1") = "008" And mccBankName.DropDownList.GetValue("Column4") = "GDFF")) Then
+                                    ' SMART and GDFF amounts already carry the share above.
                                     ' Each account gets its share of the amount: 30000 at
                                     ' PercentAcc 40 becomes 12000. Mid keeps the leading
                                     ' characters, so an over-long value loses its last digits.
@@ -198,6 +199,7 @@ Partial Public Class frmDiskBank
                         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
                     End If
                     Data = Format(Now, "yyyyMM")
+                    Thread.CurrentThread.CurrentCulture = New CultureInfo(cc)
                 ElseIf FVar = "TimeNow" Then
                     Data = Format(Now, "HHmmss")
                 ElseIf FVar = "TimeNow:" Then
@@ -395,12 +397,14 @@ Partial Public Class frmDiskBank
                         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
                     End If
                     Data = CompanyCode & Format(Now, "yyyyMMdd")
+                    Thread.CurrentThread.CurrentCulture = New CultureInfo(aa)
                 ElseIf FVar = "Ref" Then
                     Dim aa As String = CultureInfo.CurrentCulture.Name
                     If aa = "th-TH" Then
                         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
                     End If
                     Data = Trim(txtBranchCode.Text) & "" & Format(Now, "yyyyMMdd")
+                    Thread.CurrentThread.CurrentCulture = New CultureInfo(aa)
                 ElseIf FVar = "ProductCode" Then
                     Data = Trim(txtBranchCode.Text)
                 ElseIf FVar = "Ref1" Then
@@ -469,6 +473,7 @@ Partial Public Class frmDiskBank
                         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
                     End If
                     Data = Format(cldSent.Value, "yyMMdd")
+                    Thread.CurrentThread.CurrentCulture = New CultureInfo(a)
                     ' The send date as yyMMdd followed by a fixed "001".
                     Data += "001"
                 ElseIf FVar = "TotalRecordA2" Then
@@ -512,6 +517,7 @@ Partial Public Class frmDiskBank
                         Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
                     End If
                     Data = CompanyCode & Format(Now, "yyMMdd") & Format(Now, "HHmmss")
+                    Thread.CurrentThread.CurrentCulture = New CultureInfo(a)
                 ElseIf FVar = "Paytype" Then
                     If RBSame.Checked = True Then
                         Data = "81"
@@ -666,9 +672,9 @@ Partial Public Class frmDiskBank
                             ElseIf ((mccBankName.DropDownList.GetValue("Column1") & "") = "027" And (mccBankName.DropDownList.GetValue("Column4") & "") = "Media CashPro(EFD)") Then
                                 Data = Data
                             Else
-                                ' Space throws ArgumentException when Data is longer than i, since
-                                ' the count goes negative.
-                                Data = Data & Space(i - Len(Data))
+                                ' Pads with spaces to i characters; a longer value is cut to its
+                                ' first i characters.
+                                Data = Mid(Data & Space(i), 1, i)
                             End If
                         ElseIf drFormat("Near") & "" = "R" Then
                             Data = Space(i - Len(Data)) & Data
