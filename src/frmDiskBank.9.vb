@@ -41,8 +41,9 @@ Partial Public Class frmDiskBank
         ' GridEX3 instead of cmbPeriod.
         If ChkCust = "welvelia" Or ChkCust = "aa" Or ChkCust = "meldetec" Or ChkCust = "compart" Or ChkCust = "Symemex" Or ChkCust = "ixvibex" _
         Or ChkCust = "oblaren" Or ChkCust = "rex" Or ChkCust = "fenbenix" Or ChkCust = "garlarex" Or ChkCust = "elvivik" Then
-            ' Reads column 0 of the grid's current row, then moves on. The scan stops at the first
+            ' From the first row, reads column 0 of each row in turn. The scan stops at the first
             ' ticked row, and at least one must be ticked.
+            GridEX3.MoveFirst()
             For i = 0 To GridEX3.RowCount - 1
                 If GridEX3.GetValue(0) = True Then
                     TabSelect = True
@@ -290,12 +291,14 @@ Partial Public Class frmDiskBank
                     ' Export continues when chkStringfuji is empty, Nothing, or exactly the text
                     ' on the right; any other value ends it silently.
                     If Not (chkStringfuji = "เลขที่บัญชีไม่ตรงกัน") And Not (chkStringfuji = Nothing) Then
+                        objWriter_A.Close()
                         Exit Sub
                     End If
                     ' A record type with no rows ends the whole export here. The count, total,
                     ' completion message and all follow-up steps are skipped.
                     If dsRecordBank.Tables("TRecordBank").Rows.Count = 0 Then
                         MsgBox("ไม่มีข้อมูล")
+                        objWriter_A.Close()
                         Exit Sub
                     End If
                     Select Case F2
@@ -466,8 +469,8 @@ Partial Public Class frmDiskBank
                         Dim objProcess As Object
                         ' The batch file is started and awaited before the generated file is
                         ' deleted. If the start or the wait fails, the outer Catch skips the
-                        ' delete, so the file stays in txtDrive. Neither failure is reported to
-                        ' the user.
+                        ' delete, so the file stays in txtDrive. The failure is reported to the
+                        ' user.
                         objProcess = System.Diagnostics.Process.Start("C:\UTF\BBL.BAT") 'แยกภาคไฟล์ Batch
                         objProcess.WaitForExit()
                         Try
@@ -475,6 +478,7 @@ Partial Public Class frmDiskBank
                         Catch ex As Exception
                         End Try
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
 
                 End If
@@ -766,10 +770,12 @@ Partial Public Class frmDiskBank
                                                 End If
                                                 Line = ""
                                                 ' The second split row (cx = 1) adds another SEQD
-                                                ' count and moves the record cursor one row. The
-                                                ' first split row never moves it.
+                                                ' count. The record cursor moves one row after the
+                                                ' last split row used for this person.
                                                 If cx <> 0 Then
                                                     SEQD = SEQD + 1
+                                                End If
+                                                If cx = Math.Min(drs.Length - 1, 1) Then
                                                     daRecordBank.DS_MoveNext(Me, dsRecordBank, "TRecordBank")
                                                 End If
 
@@ -939,19 +945,20 @@ Partial Public Class frmDiskBank
                 Button8.Enabled = True
                 Try
                     Dim x As Object
-                    ' Sha.exe gets bare file names, which resolve against the process working
-                    ' directory. The copies below read from Application.StartupPath. Both refer to
-                    ' the same files only when the current directory is the startup folder.
-                    x = System.Diagnostics.Process.Start(Application.StartupPath & "\Sha.exe", "tis-620.txt tis-620enc.txt")
+                    ' Sha.exe gets bare file names, which resolve against its working directory.
+                    ' That directory is set to Application.StartupPath, where the copies below
+                    ' read from.
+                    Dim psiSha As New System.Diagnostics.ProcessStartInfo(Application.StartupPath & "\Sha.exe", "tis-620.txt tis-620enc.txt")
+                    psiSha.WorkingDirectory = Application.StartupPath
+                    x = System.Diagnostics.Process.Start(psiSha)
                     x.WaitForExit()
 
                     Try
-                        ' File.Copy without the overwrite flag throws when the target already
-                        ' exists. The error is swallowed, so an existing file of that name in
-                        ' txtDrive is left unchanged. If the first copy fails, the second is never
+                        ' File.Copy with the overwrite flag replaces an existing file of that
+                        ' name in txtDrive. If the first copy fails, the second is never
                         ' attempted.
-                        System.IO.File.Copy(Application.StartupPath & "\tis-620.txt", "" & Trim(txtDrive.Text) & "\" & Trim(txtFileName.Text)) ' เปลี่ยนชื่อไฟล์
-                        System.IO.File.Copy(Application.StartupPath & "\tis-620enc.txt", "" & Trim(txtDrive.Text) & "\" & "tis-620enc.txt")  ' เปลี่ยนชื่อไฟล์
+                        System.IO.File.Copy(Application.StartupPath & "\tis-620.txt", "" & Trim(txtDrive.Text) & "\" & Trim(txtFileName.Text), True) ' เปลี่ยนชื่อไฟล์
+                        System.IO.File.Copy(Application.StartupPath & "\tis-620enc.txt", "" & Trim(txtDrive.Text) & "\" & "tis-620enc.txt", True)  ' เปลี่ยนชื่อไฟล์
 
                     Catch ex As Exception
                     End Try
@@ -1304,6 +1311,7 @@ Partial Public Class frmDiskBank
                     Call GetRecordBank()
                     If dsRecordBank.Tables("TRecordBank").Rows.Count = 0 Then
                         MsgBox("ไม่มีข้อมูล")
+                        objWriter_N.Close()
                         Exit Sub
                     End If
                     Select Case F2
