@@ -624,7 +624,7 @@ Partial Public Class frmDiskBank
         End If
 
         Try
-            dsRecordBank.Tables("TRecodBank").Clear()
+            dsRecordBank.Tables("TRecordBank").Clear()
         Catch ex As Exception
 
         End Try
@@ -690,7 +690,7 @@ Partial Public Class frmDiskBank
                           " and PRT_DataPay.PayTypeID = 'B' " & _
                           "   and Amount > 0 " & WhGroup & " GROUP BY PNT_Person.PersonCode "
             End If
-        ElseIf ChkCust = "quaranex" Then
+        ElseIf ChkCust = "quaranex" Or ChkCust = "torvevio" Then
             sqlRecord = " SELECT     SUM(PRT_Payment.Amount * PR_ConfigIncome.IncomeTypeNum) AS SumInc, PNT_Person.PersonCode FROM         PNT_Person INNER JOIN " & _
                  "                      PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
                 " PR_ConfigCompany ON PNT_Person.CompanyID = PR_ConfigCompany.ID_Company INNER JOIN " & _
@@ -773,7 +773,7 @@ Partial Public Class frmDiskBank
         End If
 
         Try
-            dsRecordBankAmt.Tables("TRecodBankAmt").Clear()
+            dsRecordBankAmt.Tables("TRecordBankAmt").Clear()
         Catch ex As Exception
 
         End Try
@@ -826,6 +826,7 @@ Partial Public Class frmDiskBank
             Catch ex As Exception
 
             End Try
+            ds.Tables("obvetiaTR").Clear()
             Dim dv As DataView = New DataView(ds.Tables("obvetiaTR"))
 
 
