@@ -324,14 +324,14 @@ Partial Public Class frmDiskBankRet
                             TmpData = Trim(TmpData) & WriteZero(TmpDataLong - Len(Trim(TmpData)))
                         ElseIf (drFormat("Near") & "" = "R") Then
                             TmpData = WriteZero(TmpDataLong - Len(Trim(TmpData))) & Trim(TmpData)
-                        ElseIf Trim(TmpData) <> TmpDataLong Then
+                        ElseIf Len(Trim(TmpData)) <> TmpDataLong Then
                             TmpData = Mid(TmpData, 1, drFormat("Near") - 1) & FFormat & Mid(TmpData, drFormat("Near"), Len(TmpData))
                         End If
                     Case ""
                         If (drFormat("Near") & "" = "L") Then
-                            TmpData = TmpData & Space(TmpDataLong - Len(Trim(TmpData)))
+                            TmpData = TmpData & Space(TmpDataLong - Len(TmpData))
                         ElseIf (drFormat("Near") & "" = "R") Then
-                            TmpData = Space(TmpDataLong - Len(Trim(TmpData))) & TmpData
+                            TmpData = Space(TmpDataLong - Len(TmpData)) & TmpData
                         End If
                 End Select
             End If
