@@ -353,6 +353,7 @@ Partial Public Class frmDiskBankRet
             End If
             SaveFile = Trim(txtDrive.Text) & "\" & Trim(txtFileName.Text)
             sr = New System.IO.StreamWriter(SaveFile, False, System.Text.Encoding.Default)
+            Try
             For Tmpduble = 1 To dsPosRecord.Tables("TPosRecord").Rows.Count
                 PosRecord = daPosRecord.DS_GetColum(Me, dsPosRecord, "PosRecord", "TPosRecord")
                 GetFormatBank(PosRecord)
@@ -414,9 +415,11 @@ Partial Public Class frmDiskBankRet
 
                 daPosRecord.DS_MoveNext(Me, dsPosRecord, "TPosRecord")
             Next
-            sr.Close()
+            Finally
+                sr.Close()
+            End Try
             txtCnt.Text = TotalEmp
-            txtAmount.Text = Format(TotalAmount, "#0,000.00#")
+            txtAmount.Text = Format(TotalAmount, "#,##0.00#")
             MessageBox.Show(Tmsg.บันทึกข้อมูลเรียบร้อย, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         End If
