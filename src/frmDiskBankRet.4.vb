@@ -299,6 +299,8 @@ Partial Public Class frmDiskBankRet
                     fs.Close()
                     MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
                 Catch ex As Exception
+                    sr.Close()
+                    fs.Close()
 
                     MsgBox(Err.Description)
 
@@ -363,6 +365,8 @@ Partial Public Class frmDiskBankRet
                     fs.Close()
                     MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
                 Catch ex As Exception
+                    sr.Close()
+                    fs.Close()
 
                     MsgBox(Err.Description)
 
@@ -445,6 +449,8 @@ Partial Public Class frmDiskBankRet
                     fs.Close()
                     MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
                 Catch ex As Exception
+                    sr.Close()
+                    fs.Close()
 
                     MsgBox(Err.Description)
 
