@@ -36,6 +36,7 @@ Partial Public Class frmDiskPFAIA
         ''''''''''' Temp PF Log '''''''''
         Dim totEmpPF, totComPF As Double
         ''''''''''''''''''''''''''''''''''''
+        Try
         xlBook = xlApp.Workbooks.Add
         ' The sheet is looked up by name, so this depends on the new workbook's first sheet
         ' carrying that name.
@@ -47,7 +48,7 @@ Partial Public Class frmDiskPFAIA
         ' Range.Cells(row, col) counts from the range's top-left cell A1, so every index below is
         ' a plain sheet row and column. Indexes past column R or past row intI still reach the
         ' sheet.
-        xlRng = xlSheet.Range("A1", "R" & CStr(intI))
+        xlRng = xlSheet.Range("A1", "R" & CStr(Math.Max(intI, 1)))
         totEmpPF = 0
         totComPF = 0
         ' Runs once before the loop, ahead of the per-person lookups in dvEmpPF and dvComPF.
@@ -654,6 +655,12 @@ Partial Public Class frmDiskPFAIA
         ' for the user.
         xlApp.Visible = True
         Me.XtraProgressBar1.Visible = False
+        Catch
+            xlApp.DisplayAlerts = False
+            xlApp.Quit()
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            Throw
+        End Try
     End Sub
 
 
