@@ -33,6 +33,7 @@ Partial Public Class frmDiskPFAIA
 
     Private Sub WritetoText()
         Dim dtrData, dtrPersonCode As DataRow
+        Dim sw As StreamWriter = Nothing
         Dim s As String
         Dim Year, Month, Day As String
         Dim path As String
@@ -43,7 +44,7 @@ Partial Public Class frmDiskPFAIA
             path = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' False overwrites any existing file. Encoding.Default writes in the machine's ANSI
             ' code page, which Thai names depend on.
-            Dim sw As New StreamWriter(path, False, System.Text.Encoding.Default)
+            sw = New StreamWriter(path, False, System.Text.Encoding.Default)
             'Loop เอา EMP ออกเพื่อระบพนักงานแต่ละคน
             For Each dtrPersonCode In dsPersonCode.Tables("PersonCode").Rows
 
@@ -132,18 +133,20 @@ Partial Public Class frmDiskPFAIA
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             ' Any failure stops the export at the current member and only the message is shown.
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
     Private Sub WritetoText_New62()
         Dim dtrData, dtrPersonCode As DataRow
+        Dim sw As StreamWriter = Nothing
         Dim s As String
         Dim Year, Month, Day As String
         Dim path As String
         Try
 
             path = Trim(txtDrive.Text) & Trim(txtFileName.Text)
-            Dim sw As New StreamWriter(path, False, System.Text.Encoding.Default)
+            sw = New StreamWriter(path, False, System.Text.Encoding.Default)
             'Loop เอา EMP ออกเพื่อระบพนักงานแต่ละคน
             For Each dtrPersonCode In dsPersonCode.Tables("PersonCode").Rows
 
@@ -194,7 +197,7 @@ Partial Public Class frmDiskPFAIA
                 End If
 
                 ' PFID is written as its own field after SexT in this layout.
-                If dtrPersonCode.Item("PFID") <> "" Then
+                If (dtrPersonCode.Item("PFID") & "") <> "" Then
                     PFID = dtrPersonCode.Item("PFID") & ""
                 Else
                     PFID = ""
@@ -223,6 +226,7 @@ Partial Public Class frmDiskPFAIA
 
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
