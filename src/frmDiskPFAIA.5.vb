@@ -445,14 +445,14 @@ Partial Public Class frmDiskPFAIA
         cmdExecute(sqlStr)
 
         ' Splits the fund total by the employee share. For example, EPFAll 1000, EPay 3 and PFPay
-        ' 5 give EPF 600. A PFPay of zero makes the division fail for the whole statement. Rows
+        ' 5 give EPF 600. Rows with a PFPay of zero are skipped and keep EPF unset. Rows
         ' whose person has no PRT_DataPay or fund link keep EPF unset.
-        sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' Same split for the employer side. For example, CPFAll 800, CPay 2 and PFPay 4 give CPF
         ' 400.
-        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' Stamps the chosen fund on every fund member in PRT_DataPay, not only those paid in this
@@ -486,8 +486,8 @@ Partial Public Class frmDiskPFAIA
         ' ChkForm is set before the report form is shown so that the form sees "AIA".
         ChkForm = "AIA"
         ' The fund name is placed inside single quotes in the formula text.
-        vPFReport.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
-        vPFReport.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+        vPFReport.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text.Replace("'", "''") & "'"
+        vPFReport.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text.Replace("'", "''") & "'"
         vPFReport.TmpPFNameRpt = mccBankName.Value
         vPFReport.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         vPFReport.ShowDialog()
