@@ -40,9 +40,10 @@ Partial Public Class frmDiskPFAIA
             End If
             cExecute.Commit()
         Catch ex As Exception
-            ' Any failure rolls back, so nothing from this call is committed; the error is not
-            ' passed on.
+            ' Any failure rolls back, so nothing from this call is committed; the error is then
+            ' passed on to the caller.
             cExecute.Rollback()
+            Throw
         End Try
 
     End Sub
