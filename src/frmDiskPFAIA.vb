@@ -110,7 +110,7 @@ Partial Public Class frmDiskPFAIA
         ComCode = Trim(txtCoCode.Text)
         SpaceLen = 2 - Len(ComCode)
         If SpaceLen >= 0 Then
-            ComCode = ComCode.PadRight(SpaceLen, "0"c)
+            ComCode = ComCode.PadRight(2, "0"c)
         Else
             ComCode = Mid(ComCode, 1, 2)
         End If
@@ -189,7 +189,7 @@ Partial Public Class frmDiskPFAIA
             PFID = PFID
             SpaceLen = 2 - Len(PFID)
             If SpaceLen >= 0 Then
-                PFID = PFID.PadRight(SpaceLen, "0"c)
+                PFID = PFID.PadRight(2, "0"c)
             Else
                 PFID = Mid(PFID, 1, 2)
             End If
