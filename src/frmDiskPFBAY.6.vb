@@ -499,7 +499,7 @@ Partial Public Class frmDiskPFBay
         ' GetFormatBank1 built from the bank layout, so the name shown is whichever of the two ran
         ' last.
         If Val(cmbYear.Text) < 2500 Then
-            TY = Val(cmbYear.Text) - 543
+            TY = Val(cmbYear.Text) + 543
         Else
             TY = cmbYear.Text
         End If
@@ -510,7 +510,7 @@ Partial Public Class frmDiskPFBay
         ' Same rule and file name pattern as cmbPeriod_LostFocus. Keep the two in step, because
         ' whichever field loses focus last decides the name.
         If Val(cmbYear.Text) < 2500 Then
-            TY = Val(cmbYear.Text) - 543
+            TY = Val(cmbYear.Text) + 543
         Else
             TY = cmbYear.Text
         End If
