@@ -379,10 +379,10 @@ Partial Public Class frmDiskPFBKK
               "  PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN " & _
               " PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN " & _
               "   PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID LEFT OUTER JOIN " & _
-              "  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID        where  PRT_DataPAy.chkPF = 1 and (NoTawi50 = 0 or NoTawi50 is null )  and (IncomeAuto = 'E8' )  and amount > 0 and  " & WhereUser & WhereCompany & WhGroup & TmpNoPay & WhereDate & " "
+              "  PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID        where  PRT_DataPAy.chkPF = 1 and (NoTawi50 = 0 or NoTawi50 is null )  and (IncomeAuto = 'E8' )  and amount > 0 and  " & WhereUser & WhereCompany & WhGroup & TmpNoPay & WhereDate & WhBtn & " "
         ' The headcount counts distinct people with an E8 row under the user, company, group,
-        ' pay-type and date filters only. It appends neither WhBtn nor TmpPayType, so it can
-        ' differ from the number of rows in the member list.
+        ' pay-type, date and new-member filters only. It appends WhBtn but not TmpPayType, so it
+        ' can differ from the number of rows in the member list.
         Try
             dsTotalEmp.Tables("TotalEmp").Clear()
         Catch ex As Exception
