@@ -68,7 +68,7 @@ Partial Public Class frmDiskPFBKK
             iRow = dsPersonCode.Tables("PersonCode").Rows.Count
             ' Range.Cells indices count from A1, so they match sheet coordinates even past row
             ' iRow.
-            excelRange = excelWorksheet.Range("A1", "Z" & iRow)
+            excelRange = excelWorksheet.Range("A1", "Z" & Math.Max(iRow, 1))
             excelRange.Cells(1, 1).value = "ชื่อสมาชิก"
             excelRange.Cells(1, 5).value = "เงินสะสม-สมทบ"
 
@@ -217,6 +217,11 @@ Partial Public Class frmDiskPFBKK
 
         Catch ex As Exception
             ckExcel = True
+            If currCulI = "th-TH" Then
+                System.Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(currCulI)
+            End If
+            excelApp.DisplayAlerts = False
+            excelApp.Quit()
         End Try
 
     End Sub
