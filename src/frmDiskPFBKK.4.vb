@@ -140,7 +140,7 @@ Partial Public Class frmDiskPFBKK
                 ' codes.
                 If ChkCust = "dorvovel" Then
 
-                    oSheet.Cell(intRow, 1).SetValue("'" & EmpCode) 'รหัสพนักงาน
+                    oSheet.Cell(intRow, 1).SetValue(EmpCode) 'รหัสพนักงาน
                     oSheet.Cell(intRow, 2).SetValue(myrow.Item("InitialT"))
                     oSheet.Cell(intRow, 3).SetValue(myrow.Item("FNameT"))
                     oSheet.Cell(intRow, 4).SetValue(myrow.Item("LNameT"))
@@ -154,7 +154,7 @@ Partial Public Class frmDiskPFBKK
                     oSheet.Cell(intRow, 12).SetValue("")
 
                 Else
-                    oSheet.Cell(intRow, 1).SetValue("'" & EmpCode) 'รหัสพนักงาน
+                    oSheet.Cell(intRow, 1).SetValue(EmpCode) 'รหัสพนักงาน
                     oSheet.Cell(intRow, 2).SetValue(myrow.Item("InitialT"))
                     oSheet.Cell(intRow, 3).SetValue(myrow.Item("FNameT"))
                     oSheet.Cell(intRow, 4).SetValue(myrow.Item("LNameT"))
@@ -191,15 +191,16 @@ Partial Public Class frmDiskPFBKK
                 SaveLogPF(myrow.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, ExcelFileName)
 
             Next
-            XtraProgressBar1.Visible = False
-
-            ' Restores the culture name captured before the switch.
-            Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(myCultureInfo)
 
         Catch ex As Exception
             ' After an error the workbook is still saved and opened with whatever rows were
             ' written.
             MsgBox(Err.Description)
+        Finally
+            XtraProgressBar1.Visible = False
+
+            ' Restores the culture name captured before the switch.
+            Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(myCultureInfo)
         End Try
 
         ' The time of day names the file, e.g. 14:05:09 gives TmpData140509.xlsx.
