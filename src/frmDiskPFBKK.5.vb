@@ -76,7 +76,8 @@ Partial Public Class frmDiskPFBKK
                 " (  Select DISTINCT PRT_Payment.PersonID FROM  PNT_Person INNER JOIN " & _
                 " PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN   " & _
                 " PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN" & _
-                " PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID    " & _
+                " PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN" & _
+                " PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    " & _
                  " where   PRT_DataPAy.chkPF  = 1 " & _
                  " and (NoTawi50 = 0 or NoTawi50 is null )" & _
                  " and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
@@ -101,7 +102,8 @@ Partial Public Class frmDiskPFBKK
                 " (  Select DISTINCT PRT_Payment.PersonID FROM  PNT_Person INNER JOIN " & _
                 " PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN   " & _
                 " PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN" & _
-                " PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID    " & _
+                " PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN" & _
+                " PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    " & _
                  " where   PRT_DataPAy.chkPF  = 1 " & _
                  " and (NoTawi50 = 0 or NoTawi50 is null )" & _
                  " and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
@@ -134,15 +136,16 @@ Partial Public Class frmDiskPFBKK
         Dim dsTmp As New DataSet
         Dim i As Integer
         Dim BranchName As String = ""
+        Dim dCI As String = CultureInfo.CurrentCulture.Name
+        Dim myWriter As StreamWriter = Nothing
         Try
-            Dim dCI As String = CultureInfo.CurrentCulture.Name
             If dCI = "en-US" Then
                 ' A th-TH culture formats dates with the Thai Buddhist calendar, so the years in
                 ' SDate and PFDate come out 543 higher, e.g. 2024 is written as 2567.
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("th-TH")
             End If
 
-            Dim TodayFileName As String, myWriter As StreamWriter
+            Dim TodayFileName As String
             ' The two texts are joined with no separator, so the drive text must end with one,
             ' e.g. "C:\" plus "pf.txt".
             TodayFileName = Trim(txtDrive.Text) & Trim(txtFileName.Text)
@@ -303,7 +306,9 @@ Partial Public Class frmDiskPFBKK
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
 
         Catch ex As Exception
+            Thread.CurrentThread.CurrentCulture = New CultureInfo(dCI)
             MsgBox(Err.Description)
+            If myWriter IsNot Nothing Then myWriter.Close()
         End Try
 
     End Sub
@@ -324,15 +329,16 @@ Partial Public Class frmDiskPFBKK
         TotalComPF = 0
         TotalPF = 0
         TotalEmpCount = 0
+        Dim dCI As String = CultureInfo.CurrentCulture.Name
+        Dim myWriter As StreamWriter = Nothing
         Try
-            Dim dCI As String = CultureInfo.CurrentCulture.Name
             If dCI = "en-US" Then
                 ' A th-TH culture formats dates with the Thai Buddhist calendar, so the years in
                 ' SDate and PFDate come out 543 higher, e.g. 2024 is written as 2567.
                 Thread.CurrentThread.CurrentCulture = New CultureInfo("th-TH")
             End If
 
-            Dim Line1, Line2, Line3, Line4, Line5, Line6, TodayFileName As String, myWriter As StreamWriter
+            Dim Line1, Line2, Line3, Line4, Line5, Line6, TodayFileName As String
             TodayFileName = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             myWriter = New StreamWriter(TodayFileName, False, System.Text.Encoding.Default)
 
@@ -438,7 +444,9 @@ Partial Public Class frmDiskPFBKK
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
 
         Catch ex As Exception
+            Thread.CurrentThread.CurrentCulture = New CultureInfo(dCI)
             MsgBox(Err.Description)
+            If myWriter IsNot Nothing Then myWriter.Close()
         End Try
 
     End Sub
