@@ -37,8 +37,9 @@ Partial Public Class frmDiskPFBKK
         TotalComPF = 0
         TotalPF = 0
         TotalEmpCount = 0
+        Dim cultureName As String = System.Globalization.CultureInfo.CurrentCulture.Name
+        Dim WriteText As StreamWriter = Nothing
         Try
-            Dim cultureName As String = System.Globalization.CultureInfo.CurrentCulture.Name
             If cultureName = "en-US" Then
                 ' Only an en-US culture is switched to th-TH, and the original is restored by name
                 ' after the loop. Culture-dependent formatting inside the loop follows th-TH.
@@ -48,7 +49,6 @@ Partial Public Class frmDiskPFBKK
             ' is joined with no separator, so it must end in a path separator. Example:
             ' COM_CB_P1_C01_20240131143005.TXT.
             Dim FileName As String = Trim(txtDrive.Text) & "COM_CB_" & txtPFCode.Text & "_" & txtComCode.Text & "_" & Now.Date.Year & Format((Now.Date.Month), "00") & Format((Now.Date.Day), "00") & Format((Now.Hour), "00") & Format((Now.Minute), "00") & Format((Now.Second), "00") & ".TXT"
-            Dim WriteText As StreamWriter
             ' Thai names are written in TIS-620. False overwrites any file of the same name.
             WriteText = New StreamWriter(FileName, False, System.Text.Encoding.GetEncoding("TIS-620"))
 
@@ -168,6 +168,9 @@ Partial Public Class frmDiskPFBKK
             MsgBox("บันทึกเรียบร้อย", , "")
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            Thread.CurrentThread.CurrentCulture = New CultureInfo(cultureName)
+            If WriteText IsNot Nothing Then WriteText.Close()
         End Try
 
     End Sub
