@@ -28,13 +28,12 @@ Partial Public Class frmDiskPFBKK
             TY = Trim(cmbYear.Text)
 
             ComboPayroll.GetPersonPayment(dsPersonID, daPersonID, TP, TM, TY)
-            ' With no payments in the period, the person combos keep whatever data source they had
-            ' before.
+            ' With no payments in the period, the person combos are bound to the empty result.
+            cmbPerson1.DataSource = dsPersonID.Tables("PersonPayment")
+            cmbPerson2.DataSource = dsPersonID.Tables("PersonPayment")
             If dsPersonID.Tables("PersonPayment").Rows.Count = 0 Then
                 Exit Sub
             End If
-            cmbPerson1.DataSource = dsPersonID.Tables("PersonPayment")
-            cmbPerson2.DataSource = dsPersonID.Tables("PersonPayment")
         End If
 
     End Sub
@@ -131,9 +130,9 @@ Partial Public Class frmDiskPFBKK
         ChkForm = "ธนาคารเอเชีย"
 
         frmReportPayrollPF.cry1.ParameterFieldName = "TXT_ReportName"
-        frmReportPayrollPF.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
+        frmReportPayrollPF.cry1.Formulas(1) = "TXT_ReportName = '" & Convert.ToString(mccBankName.Text).Replace("'", "''") & "'"
         frmReportPayrollPF.cry1.ParameterFieldName = "PFCode"
-        frmReportPayrollPF.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+        frmReportPayrollPF.cry1.Formulas(40) = "PFCode = '" & Convert.ToString(txtComCode.Text).Replace("'", "''") & "'"
         frmReportPayrollPF.TmpPFNameRpt = mccBankName.Value
         frmReportPayrollPF.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         frmReportPayrollPF.ShowDialog()
@@ -174,11 +173,12 @@ Partial Public Class frmDiskPFBKK
                 cExecute.Transaction()
                 cExecute.ExecuteNonQuery("")
             End If
-            ' Commit covers either branch. Any failure rolls back and is not passed on to the
+            ' Commit covers either branch. Any failure rolls back and is passed on to the
             ' caller.
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Sub
 
