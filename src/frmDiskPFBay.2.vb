@@ -282,7 +282,7 @@ Partial Public Class frmDiskPFBay
             Catch ex As Exception
             End Try
             daTotalEmp.GetDataset(dsTotalEmp, sqlStr, "TotalEmp")
-            If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 Then
+            If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 OrElse dsPersonCode.Tables("PersonCode").Rows.Count = 0 Then
                 MsgBox("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ")
                 Exit Sub
             Else
