@@ -28,9 +28,9 @@ Partial Public Class frmDiskPFBay
         Dim SumRec(2) As Long
         Dim stComName As String = ""
 
+        Dim nowformat As String = Globalization.CultureInfo.CurrentCulture.Name
         Try
             'Export to Excel
-            Dim nowformat As String = Globalization.CultureInfo.CurrentCulture.Name
             ' Under th-TH the default calendar is Buddhist, so dates would format with Buddhist
             ' years. Formatting is switched to en-US until the culture is restored below.
             If (nowformat = "th-TH") Then
@@ -123,16 +123,16 @@ Partial Public Class frmDiskPFBay
                 EmpPFstr = Format(Val(EmpPF), "0.00")
                 ComPFstr = Format(Val(ComPF), "0.00")
 
-                wks.Cell(n, 1).SetValue("'" & n - 1)
+                wks.Cell(n, 1).SetValue(CStr(n - 1))
                 wks.Cell(n, 2).SetValue("")
                 wks.Cell(n, 3).SetValue("")
-                wks.Cell(n, 4).SetValue("'" & EmpCode)
+                wks.Cell(n, 4).SetValue(EmpCode)
                 wks.Cell(n, 5).SetValue(EmpNT)
                 wks.Cell(n, 6).SetValue(EmpFName)
                 wks.Cell(n, 7).SetValue(EmpLName)
                 wks.Cell(n, 8).SetValue("")
                 wks.Cell(n, 9).SetValue(BDate)
-                wks.Cell(n, 10).SetValue("'" & IDIden)
+                wks.Cell(n, 10).SetValue(IDIden)
                 wks.Cell(n, 11).SetValue(SDate)
                 wks.Cell(n, 12).SetValue(PFDate)
                 wks.Cell(n, 13).SetValue(EmpPFstr)
@@ -147,9 +147,11 @@ Partial Public Class frmDiskPFBay
 
         Catch ex As Exception
             MsgBox(Err.Description)
+            Exit Sub
+        Finally
+            ' Runs even when the export fails partway, so the culture is always restored.
+            Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(nowformat)
         End Try
-        ' Runs after the Try block, so the culture is restored even when the export fails partway.
-        Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo(nowformat)
 
         ' For example, 14:05:09 gives TmpData140509.xlsx.
         stFile = "TmpData" & Now.ToString("HHmmss") & ".xlsx"
