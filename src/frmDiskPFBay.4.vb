@@ -152,11 +152,13 @@ Partial Public Class frmDiskPFBay
         Catch ex As Exception
             ' Rows passed to SaveLogPF before an error stay logged.
             MsgBox(Err.Description)
+            xls.DisplayAlerts = False
+            xls.Quit()
         End Try
 
 
         ' Placed after the Try block so the culture is reset whether or not the export threw.
-        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(nowformat)
+        System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(curFormat)
 
     End Sub
 
