@@ -60,7 +60,7 @@ Partial Public Class frmDiskPFBay
             TotalPF = TotalEmpPF + TotalComPF
             ' Rows(0) is read without a count check. An empty TotalEmp table throws here, after
             ' the file has already been created and truncated, so no header is written.
-            TotalEmpCount = Format(Val(dsTotalEmp.Tables("TotalEmp").Rows(0).Item("TotalEmp")), "##.00")
+            TotalEmpCount = Format(Val(dsTotalEmp.Tables("TotalEmp").Rows(0).Item("TotalEmp")) + TotalCntPF, "##.00")
             ' Runs after all totals are added, because it formats them into the fixed-width header
             ' fields.
             Call PrepareHeadData()
@@ -129,6 +129,7 @@ Partial Public Class frmDiskPFBay
             w.Close()
             MsgBox("บันทึกเรียบร้อย")
         Catch ex As Exception
+            If w IsNot Nothing Then w.Close()
             MsgBox(Err.Description)
             Exit Sub
         End Try
@@ -230,6 +231,7 @@ Partial Public Class frmDiskPFBay
             w.Close()
             MsgBox("บันทึกเรียบร้อย")
         Catch ex As Exception
+            If w IsNot Nothing Then w.Close()
             MsgBox(Err.Description)
             Exit Sub
         End Try
@@ -291,7 +293,7 @@ Partial Public Class frmDiskPFBay
         ' The overall total is sent in satang with no decimal point, unlike the employee and
         ' company totals, which keep the point. For example, 1234.5 becomes "1234.50", then
         ' 123450, then nine zeros in front.
-        TotalPFStr = Format(Val(TotalPF), "0.00") * 100
+        TotalPFStr = Format(CDec(Format(Val(TotalPF), "0.00")) * 100, "0")
         TotalPFStr = WriteZero(14 - Len(Trim(TotalPFStr))) & Trim(TotalPFStr)
         TotalEmpCountstr = WriteZero(10 - Len(Trim(TotalEmpCount))) & Trim(TotalEmpCount)
         TmpCompanyName = AddBlank(50, CompanyNameT, "L")
