@@ -102,7 +102,7 @@ Partial Public Class frmDiskPFBay
                  " PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  " & _
                  " and PRT_PFOvr.BranchPFID   = '" & SqlQuote(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
-        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From " & _
+        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From " & _
                  " PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom  where  " & _
                  " PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  " & _
                  " and PRT_PFOvr.BranchPFID   = '" & SqlQuote(mccBankName.Value) & "' "
@@ -196,6 +196,7 @@ Partial Public Class frmDiskPFBay
 
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Sub
 
