@@ -116,7 +116,7 @@ Partial Public Class frmDiskPFCIMB
     ''' </summary>
     Private Sub WritetoText(ByVal Tmpsql As String)
         Dim MD As New Mydata(adoConn)
-        Dim SW As System.IO.StreamWriter
+        Dim SW As System.IO.StreamWriter = Nothing
         Dim dsPerson As New DataSet
         Dim rowData As DataRow
         Dim rowCount As Integer
@@ -218,6 +218,7 @@ Partial Public Class frmDiskPFCIMB
             SW.Close()
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
+            If SW IsNot Nothing Then SW.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
@@ -229,13 +230,14 @@ Partial Public Class frmDiskPFCIMB
     Private Sub WritetoTextnew(ByVal Tmpsql As String)
 
         Dim MD As New Mydata(adoConn)
-        Dim SW As System.IO.StreamWriter
+        Dim SW As System.IO.StreamWriter = Nothing
         Dim dsPerson As New DataSet
         Dim rowData As DataRow
         Dim rowCount As Integer
         Dim str, strData As String
         Dim PathName As String
         Dim CultureName As String = System.Globalization.CultureInfo.CurrentCulture.Name
+        Dim OrigCulture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
 
         Dim TmpcbBankType As String = ""
         Dim L, n As Integer
@@ -348,7 +350,10 @@ Partial Public Class frmDiskPFCIMB
             SW.Close()
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
+            If SW IsNot Nothing Then SW.Close()
             MsgBox(Err.Description)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = OrigCulture
         End Try
 
     End Sub
@@ -462,9 +467,9 @@ Partial Public Class frmDiskPFCIMB
         Dim L As Integer
         Dim N As Integer
 
-        ' Length is measured after trimming, but padding goes onto the untrimmed text, so any
-        ' surrounding spaces add to the result's length.
-        L = Len(Trim(TmpStr))
+        ' Length is measured on the untrimmed text, so any surrounding spaces count toward the
+        ' width.
+        L = Len(TmpStr)
         N = TmpMax - L
         If N >= 0 Then
             If TmpLR = "L" Then
