@@ -195,6 +195,7 @@ Partial Public Class frmDiskPFCIMB
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
 
     End Sub
