@@ -9,8 +9,8 @@ Partial Public Class frmDiskPFING
     Private Sub SumOvrPF()
         Dim MyData As New Mydata(adoConn)
         Dim ds1 As New DataSet
-        ' Only this employee sum also joins PRT_PFOvr, so it counts only people who have override
-        ' rows; the employer sum and the count below do not require that.
+        ' This employee sum, the employer sum and the count below all join PRT_PFOvr, so they
+        ' count only people who have override rows.
         sqlStr = " select sum(EPF) as SumEPF  from PRT_TmpPF where Personid in ( " & _
         " SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN                      PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN                      PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN                      PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID   " & _
         " where   PRT_DataPAy.chkPF  = 1 " & _
@@ -33,7 +33,7 @@ Partial Public Class frmDiskPFING
 
         sqlStr = " select sum(CPF) as SumCPF  from PRT_TmpPFCom where Personid in ( " & _
         " Select DISTINCT PRT_Payment.PersonID FROM  PNT_Person INNER JOIN  PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN   " & _
-        " PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID    " & _
+        " PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    " & _
         " where   PRT_DataPAy.chkPF  = 1 " & _
         " and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
         " and amount > 0 " & _
@@ -51,7 +51,7 @@ Partial Public Class frmDiskPFING
 
         sqlStr = " select Count(Distinct Personid) as CntPF  from PRT_TmpPF where Personid in ( " & _
        " Select DISTINCT PRT_Payment.PersonID FROM  PNT_Person INNER JOIN  PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN   " & _
-       " PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID    " & _
+       " PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    " & _
        " where   PRT_DataPAy.chkPF  = 1 " & _
        " and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
        " and amount > 0 " & _
@@ -89,7 +89,7 @@ Partial Public Class frmDiskPFING
 
             ' False overwrites any earlier file of the same name; Encoding.Default writes in the
             ' system ANSI code page.
-            Dim afile As New System.IO.StreamWriter(PFFileName, False, System.Text.Encoding.Default)
+            Using afile As New System.IO.StreamWriter(PFFileName, False, System.Text.Encoding.Default)
 
             getTempPF_Log()
             PFCompany = "บลจ. ING"
@@ -195,6 +195,7 @@ Partial Public Class frmDiskPFING
             Next
 
             afile.Close()
+            End Using
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             MsgBox(Err.Description)
@@ -211,7 +212,7 @@ Partial Public Class frmDiskPFING
     Function AddBlank(ByVal TmpMax As Integer, ByVal TmpStr As String, ByVal TmpLR As String) As String
         Dim TmpMax2 As Integer
         Dim TmpLen As Integer
-        TmpLen = Len(Trim(TmpStr))
+        TmpLen = Len(TmpStr)
         TmpMax2 = (TmpMax - TmpLen)
         If TmpMax2 >= 0 Then
             If TmpLR = "L" Then
