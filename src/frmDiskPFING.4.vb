@@ -130,6 +130,7 @@ Partial Public Class frmDiskPFING
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Sub
 End Class
