@@ -347,7 +347,7 @@ Partial Public Class frmDiskPFING
         End Try
         daTotalEmp.GetDataset(dsTotalEmp, ModulClass.sqlStr, "TotalEmp")
 
-        If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 Then
+        If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 OrElse Convert.ToInt32(dsTotalEmp.Tables("TotalEmp").Rows(0)("TotalEmp")) = 0 Then
             MsgBox("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ")
             Exit Sub
         End If
