@@ -137,7 +137,7 @@ Partial Public Class frmDiskPFKTC
                 ElseIf ChkBtn = "Out" Then
                     ' A blank type becomes one space so the field keeps its single character. The
                     ' value is written back into the row.
-                    If row("PType") = "" Then row("PType") = " "
+                    If row("PType") & "" = "" Then row("PType") = " "
                     DetailString.AppendLine(CompanyCode & EmpCode & Space(20) & EmpName & SDate & EmpResignDate & "00000" & EmpResignDate & row("PType") & "" & WriteZero(12) & Space(1) & Space(40) & WriteZero(6) & Space(40) & WriteZero(6) & Space(40) & WriteZero(6) & WriteZero(5) & Space(150))
                 Else
 
@@ -170,7 +170,8 @@ Partial Public Class frmDiskPFKTC
     ''' </summary>
     Function AddBlank(ByVal TmpMax As Integer, ByVal TmpStr As String, ByVal TmpLR As String) As String
         Dim TmpLen, X As Integer
-        TmpLen = Len(Trim(TmpStr))
+        TmpStr = Trim(TmpStr)
+        TmpLen = Len(TmpStr)
         X = TmpMax - TmpLen
         If X >= 0 Then
             If TmpLR = "L" Then
