@@ -175,10 +175,11 @@ Partial Public Class frmDiskPFKTC
                 cExecute.ExecuteNonQuery("")
             End If
             ' The commit covers the single statement. Any exception, including a missing log
-            ' table, rolls it back and is not rethrown.
+            ' table, rolls it back and is rethrown to the caller.
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
     End Sub
 End Class
