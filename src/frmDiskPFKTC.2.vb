@@ -305,7 +305,7 @@ Partial Public Class frmDiskPFKTC
         daTotalEmp.GetDataset(dsTotalEmp, ModulClass.sqlStr, "TotalEmp")
 
 
-        If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 Then
+        If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 OrElse CInt(dsTotalEmp.Tables("TotalEmp").Rows(0)("TotalEmp")) = 0 Then
 
             MsgBox("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ")
             Exit Sub
