@@ -165,6 +165,14 @@ Partial Public Class frmDiskPFKTC
         Catch ex As Exception
             ' Errors are not rethrown. ckExcel is the only sign that the export failed.
             ckExcel = True
+            Try
+                If Not ExcelApp.Visible Then
+                    ExcelApp.DisplayAlerts = False
+                    ExcelApp.Quit()
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(ExcelApp)
+                End If
+            Catch
+            End Try
         End Try
 
     End Sub
