@@ -150,13 +150,13 @@ Partial Public Class frmDiskPFKTC
 
                 EffDate = tmpDay & tmpMonth & tmpYear
 
-                ws.Cell(intCont2, 1).SetValue("'" & txtComCode.Text)
-                ws.Cell(intCont2, 2).SetValue("'" & EmpCode)
+                ws.Cell(intCont2, 1).SetValue(txtComCode.Text)
+                ws.Cell(intCont2, 2).SetValue(EmpCode)
                 ws.Cell(intCont2, 3).SetValue(dr("Cmb2Code"))
                 ws.Cell(intCont2, 4).SetValue(dr("InitialT"))
                 ws.Cell(intCont2, 5).SetValue(dr("FNameT"))
                 ws.Cell(intCont2, 6).SetValue(dr("LNameT"))
-                ws.Cell(intCont2, 7).SetValue("'" & EffDate)
+                ws.Cell(intCont2, 7).SetValue(EffDate)
                 ' Amounts are written as text with two decimals, e.g. 1234.5 becomes "1234.50".
                 ws.Cell(intCont2, 8).SetValue(Format(EmpPF, "#0.00"))
                 ws.Cell(intCont2, 9).SetValue(Format(ComPF, "#0.00"))
