@@ -174,6 +174,11 @@ Partial Public Class frmDiskPFKTC
         Catch ex As Exception
             ' The progress bar stays visible on failure, because the hide step is skipped.
             ckExcel = True
+            Try
+                oExcel.DisplayAlerts = False
+                oExcel.Quit()
+            Catch
+            End Try
         End Try
 
     End Sub
