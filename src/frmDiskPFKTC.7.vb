@@ -179,6 +179,12 @@ Partial Public Class frmDiskPFKTC
 
         Catch ex As Exception
             ckExcel = True
+            Try
+                If xlWorkBook IsNot Nothing Then xlWorkBook.Close(False)
+                xlApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            Catch
+            End Try
         End Try
 
     End Sub
