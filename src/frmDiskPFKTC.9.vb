@@ -20,12 +20,12 @@ Partial Public Class frmDiskPFKTC
     Dim DepCode As String
     Private Sub SumOvrPF()
         Dim myData As New Mydata(adoConn), myDSSum As New DataSet
-        ' Only this EPF total joins PRT_PFOvr, so it covers only people with a PRT_PFOvr row. The
-        ' CPF total and the head count below do not apply that join.
+        ' Only this EPF total joins PRT_PFOvr, as a left join, so people with no PRT_PFOvr row are
+        ' still covered. The CPF total and the head count below do not apply that join.
         sqlStr = " select sum(EPF) as SumEPF  from PRT_TmpPF where Personid in (  SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN " & _
               "                     PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN " & _
               "                     PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
-              "                     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
+              "                     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT JOIN " & _
               "                     PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID  " & _
               "  where   PRT_DataPAy.chkPF  = 1  " & _
                                "and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22')  " & _
