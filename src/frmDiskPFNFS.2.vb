@@ -76,7 +76,8 @@ Partial Public Class frmDiskPFNFS
         Dim Printrow As Integer
         Dim BankName As String = ""
         Dim Folderpath As String
-        Dim objWriter As System.IO.StreamWriter
+        Dim objWriter As System.IO.StreamWriter = Nothing
+        Dim LCID As String = System.Globalization.CultureInfo.CurrentCulture.Name
         Try
             getTempPF_Log()
 
@@ -89,7 +90,6 @@ Partial Public Class frmDiskPFNFS
             objWriter = New System.IO.StreamWriter(Folderpath, False, System.Text.Encoding.Default)
 
 
-            Dim LCID As String
             LCID = System.Globalization.CultureInfo.CurrentCulture.Name
             If LCID = "en-US" Then
                 Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
@@ -241,6 +241,8 @@ Partial Public Class frmDiskPFNFS
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
 
         Catch ex As Exception
+            If objWriter IsNot Nothing Then objWriter.Close()
+            Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(LCID)
             MsgBox(Err.Description)
         End Try
 
@@ -252,7 +254,7 @@ Partial Public Class frmDiskPFNFS
     ''' </summary>
     Function AddBlank(ByVal TmpMax As Integer, ByVal TmpStr As String, ByVal TmpLR As String) As String
         Dim TmpLen As Integer
-        TmpLen = Len(Trim(TmpStr))
+        TmpLen = Len(TmpStr)
         Dim TmpC As Integer
         TmpC = TmpMax - TmpLen
 
