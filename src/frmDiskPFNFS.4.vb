@@ -132,11 +132,12 @@ Partial Public Class frmDiskPFNFS
                 cExecute.Transaction()
                 cExecute.ExecuteNonQuery("")
             End If
-            ' Each call commits its own single statement; on error it rolls back and the caller is
-            ' not told.
+            ' Each call commits its own single statement; on error it rolls back and passes the
+            ' error on to the caller.
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            Throw
         End Try
 
     End Sub
