@@ -106,7 +106,7 @@ Partial Public Class frmDiskPFNFS
                 Case "10"
                     whGroup &= " and EmpTypeCode >= '" & QuoteSqlValue(cmbLimit1.Value) & "' and EmpTypeCode  <= '" & QuoteSqlValue(cmbLimit2.Value) & "' "
                 Case "11"
-                    whGroup &= " and TypeProcessSalaryCode >= '" & QuoteSqlValue(cmbLimit1.Value) & "' and cTypeProcessSalaryCode  <= '" & QuoteSqlValue(cmbLimit2.Value) & "' "
+                    whGroup &= " and TypeProcessSalaryCode >= '" & QuoteSqlValue(cmbLimit1.Value) & "' and TypeProcessSalaryCode  <= '" & QuoteSqlValue(cmbLimit2.Value) & "' "
             End Select
         End If
         ' The person range is added on its own, so it also applies when group filtering is
@@ -340,7 +340,7 @@ Partial Public Class frmDiskPFNFS
 
         daTotalEmp.GetDataset(dsTotalEmp, sqlStr, "TotalEmp")
 
-        If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 Then
+        If dsTotalEmp.Tables("TotalEmp").Rows.Count = 0 OrElse CInt(dsTotalEmp.Tables("TotalEmp").Rows(0).Item("TotalEmp")) = 0 Then
             MsgBox("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ")
             Exit Sub
         End If
