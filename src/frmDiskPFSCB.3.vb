@@ -206,8 +206,8 @@ Partial Public Class frmDiskPFSCB
         Dim ds_Log As DataSet
         ds_Log = New DataSet
 
-        ' Only this query also joins PRT_PFOvr, so the employee total covers only persons who have
-        ' a PRT_PFOvr row. The employer total and the count do not need one.
+        ' Each of the three queries joins PRT_PFOvr, so the employee total, the employer total and
+        ' the count cover only persons who have a PRT_PFOvr row.
         sqlStr = " select sum(EPF) as SumEPF  from PRT_TmpPF where Personid in (  SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN                      " & _
                  "PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN                      " & _
                  "PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN                      " & _
@@ -238,7 +238,8 @@ Partial Public Class frmDiskPFSCB
         sqlStr = " select sum(CPF) as SumCPF  from PRT_TmpPFCom where Personid in (  Select DISTINCT PRT_Payment.PersonID FROM  PNT_Person INNER JOIN " & _
                " PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN  " & _
                  "  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
-                   "PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID    " & _
+                   "PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
+                   "PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID   " & _
                  " where   PRT_DataPAy.chkPF  = 1  " & _
                        "and (NoTawi50 = 0 or NoTawi50 is null ) " & _
                        "and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
@@ -259,7 +260,8 @@ Partial Public Class frmDiskPFSCB
         sqlStr = " select Count(Distinct Personid) as CntPF  from PRT_TmpPF where Personid in (  Select DISTINCT PRT_Payment.PersonID FROM  PNT_Person INNER JOIN " & _
               " PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN  " & _
                 "  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
-                  "PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID    " & _
+                  "PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
+                  "PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID   " & _
                 " where   PRT_DataPAy.chkPF  = 1  " & _
                        "and (NoTawi50 = 0 or NoTawi50 is null ) " & _
                        "and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
