@@ -16,6 +16,7 @@ Partial Public Class frmDiskPFSCB
         Dim strMember As String
         Dim colAddress() As Long = New Long(2) {}
         Dim BankName As String = ""
+        Dim ciOriginal As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         Try
 
             'ตรวจสอบภาษาจากเครื่อง
@@ -24,7 +25,7 @@ Partial Public Class frmDiskPFSCB
             If strFormat = "th-TH" Then
                 ' Under th-TH the default calendar is Thai Buddhist, so the date formats below
                 ' would give Buddhist-era years. Switching to en-US makes them Gregorian. The
-                ' original culture is restored only after all rows are written.
+                ' original culture is restored when the export ends, whether or not it succeeds.
                 System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
             End If
 
@@ -188,6 +189,8 @@ Partial Public Class frmDiskPFSCB
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(strFormat)
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = ciOriginal
         End Try
 
     End Sub
