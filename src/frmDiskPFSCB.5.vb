@@ -186,9 +186,8 @@ Partial Public Class frmDiskPFSCB
                     End Try
 
                 Else
-                    ' For all other customers the employee code always carries a leading
-                    ' apostrophe.
-                    xlsheet.Cell(irow, 5).SetValue("'" & EmpCode)
+                    ' For all other customers the employee code is always written as text.
+                    xlsheet.Cell(irow, 5).SetValue(EmpCode & "")
                 End If
 
                 xlsheet.Cell(irow, 6).SetValue(rsTmp("InitialT"))
@@ -210,6 +209,7 @@ Partial Public Class frmDiskPFSCB
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(myCulture)
 
         Catch ex As Exception
+            System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(myCulture)
             MsgBox(Err.Description)
         End Try
 
@@ -227,22 +227,27 @@ Partial Public Class frmDiskPFSCB
 
         ' Every .xlsx already in tmpExcel is removed before saving. Files that cannot be deleted,
         ' such as one still open, are skipped silently.
-        Dim ListFiles() As String = System.IO.Directory.GetFiles(f & "\tmpExcel", "*.xlsx")
-        For Each Filename As String In ListFiles
-            Try
-                System.IO.File.Delete(Filename)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            Dim ListFiles() As String = System.IO.Directory.GetFiles(f & "\tmpExcel", "*.xlsx")
+            For Each Filename As String In ListFiles
+                Try
+                    System.IO.File.Delete(Filename)
+                Catch ex As Exception
+                End Try
+            Next
 
-        ' This runs after the export block, so the file is still saved if a row failed, holding
-        ' the rows written up to that point.
-        xlapp.SaveAs(f + "\tmpExcel\" + NameFile)
+            ' This runs after the export block, so the file is still saved if a row failed, holding
+            ' the rows written up to that point.
+            xlapp.SaveAs(f + "\tmpExcel\" + NameFile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             System.Diagnostics.Process.Start(f + "\tmpExcel\" + NameFile)
         Catch ex As Exception
 
         End Try
+        xlapp.Dispose()
 
 
     End Sub
