@@ -23,13 +23,12 @@ Partial Public Class frmDiskPFSCB
         dsFC = New DataSet
         Dim arrayCount(2) As Long
         Dim acFC As String = ""
+        ' Capture the culture before switching, so it can be restored after the sheet is
+        ' filled.
+        Dim currentCultureName As String = CultureInfo.CurrentCulture.Name
         Try
             Dim exAddress As String
             Dim row As Integer
-
-            ' Capture the culture before switching, so it can be restored after the sheet is
-            ' filled.
-            Dim currentCultureName As String = CultureInfo.CurrentCulture.Name
             ' Under th-TH, numbers and dates format with Thai rules, so en-US is used while the
             ' sheet is written.
             If currentCultureName = "th-TH" Then
@@ -125,7 +124,7 @@ Partial Public Class frmDiskPFSCB
                 AmountTotal = AmountTotal + TotalFC
 
                 ' Writes one log entry per employee, tagged with the bank name held in acFC.
-                SaveLogPF(dr("PersonID"), EmpCode, EmpPFstr, ComPFstr, acFC)
+                SaveLogPF(dr("PersonID"), EmpCode, EmpFC, ComFC, acFC)
 
             Next
 
@@ -139,7 +138,11 @@ Partial Public Class frmDiskPFSCB
             Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(currentCultureName)
 
         Catch ex As Exception
+            XtraProgressBar1.Visible = False
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(currentCultureName)
             MsgBox(Err.Description)
+            wb.Dispose()
+            Exit Sub
         End Try
 
 
@@ -178,6 +181,7 @@ Partial Public Class frmDiskPFSCB
 
         End Try
 
+        wb.Dispose()
     End Sub
 #End Region
 
