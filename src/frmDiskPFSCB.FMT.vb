@@ -78,9 +78,9 @@ Partial Public Class frmDiskPFSCB
             End If
             cExecute.Commit()
         Catch ex As Exception
-            ' Any failure undoes this row only, and the error is swallowed, so the caller is not
-            ' told.
+            ' Any failure undoes this row only, and the error is passed on to the caller.
             cExecute.Rollback()
+            Throw
         End Try
 
     End Sub
