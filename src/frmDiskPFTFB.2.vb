@@ -237,6 +237,8 @@ Partial Public Class frmDiskPFTFB
                 RangeSelect.Cells(rowID, 12).value = ""
 
 
+                EmpPFstr = Format(EmpPF, "#0.00")
+                ComPFstr = Format(ComPF, "#0.00")
                 SaveLogPF(RowDetail.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, MyBank)
 
             Next
@@ -245,9 +247,14 @@ Partial Public Class frmDiskPFTFB
             myExcel.Visible = True
             XtraProgressBar1.Visible = False
         Catch exp As Exception
-            ' Any error ends the export and only sets ckExcel. Rows written so far stay in the
-            ' hidden workbook.
+            ' Any error ends the export and sets ckExcel. A workbook not yet shown is discarded
+            ' and its Excel process closed.
             ckExcel = True
+            If Not myExcel.Visible Then
+                myExcel.DisplayAlerts = False
+                myExcel.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(myExcel)
+            End If
 
         End Try
 
