@@ -152,25 +152,29 @@ Partial Public Class frmDiskPFTFB
                 End If
                 EffDate = DayPF & MonthPF & YearPF
 
-                ws.Cell(ns1, 1).SetValue("'" & txtCoCode.Text)
-                ws.Cell(ns1, 2).SetValue("'" & EmpCode)
+                ws.Cell(ns1, 1).SetValue(txtCoCode.Text)
+                ws.Cell(ns1, 2).SetValue(EmpCode)
                 ws.Cell(ns1, 3).SetValue(rowPer("Cmb2Code"))
                 ws.Cell(ns1, 4).SetValue(rowPer("InitialT"))
                 ws.Cell(ns1, 5).SetValue(rowPer("FNameT"))
                 ws.Cell(ns1, 6).SetValue(rowPer("LNameT"))
                 ws.Cell(ns1, 7).SetValue(rowPer("IdentityID"))
-                ws.Cell(ns1, 8).SetValue("'" & EffDate)
+                ws.Cell(ns1, 8).SetValue(EffDate)
                 ws.Cell(ns1, 9).SetValue(Format(SumAllAmountPF, "#0.00"))
                 ws.Cell(ns1, 10).SetValue(Format(EmpPF, "#0.00"))
                 ws.Cell(ns1, 11).SetValue(Format(ComPF, "#0.00"))
                 ws.Cell(ns1, 12).SetValue("")
+                EmpPFstr = Format(EmpPF, "#0.00")
+                ComPFstr = Format(ComPF, "#0.00")
                 SaveLogPF(rowPer("PersonID"), EmpCode, EmpPFstr, ComPFstr, UpName)
             Next
 
             XtraProgressBar1.Visible = False
 
         Catch ex As Exception
+            XtraProgressBar1.Visible = False
             MsgBox(Err.Description)
+            Exit Sub
         End Try
 
         TmpFile = "TmpData" & Date.Now.ToString("HHmmss") & ".xlsx"
