@@ -41,7 +41,7 @@ Partial Public Class frmDiskPFTFB
 
             ' The range starts at A1, so Cells(row, col) matches sheet row and column numbers,
             ' including columns past R.
-            ExRange = ExcelWorkSheet.Range("A1", "R" & CellRow)
+            ExRange = ExcelWorkSheet.Range("A1", "R" & Math.Max(CellRow, 1))
             getTempPF_Log()
             BankName = "ธนาคารกสิกรไทย(TFB)"
 
@@ -269,8 +269,8 @@ Partial Public Class frmDiskPFTFB
 
             End If
 
-            ' The workbook is shown unsaved, and the user saves it. Excel is made visible only
-            ' when the loop finishes.
+            ' The workbook is shown unsaved, and the user saves it. Excel is made visible here
+            ' when the loop finishes, or in the Catch below when an error stops the export.
             Myapp.Visible = True
 
             XtraProgressBar1.Visible = False
@@ -279,6 +279,10 @@ Partial Public Class frmDiskPFTFB
             ' Any error stops the export at the current row and sets ckExcel; rows already written
             ' stay in the workbook.
             ckExcel = True
+            Try
+                Myapp.Visible = True
+            Catch
+            End Try
         End Try
     End Sub
 
