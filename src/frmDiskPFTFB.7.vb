@@ -324,7 +324,7 @@ Partial Public Class frmDiskPFTFB
     End Sub
     ''' <summary>
     ''' Updates the log row when exactly one cached row matches the person, and inserts one
-    ''' otherwise. Each call has its own transaction; any error rolls it back and is not reported.
+    ''' otherwise. Each call has its own transaction; any error rolls it back and is shown to the user.
     ''' </summary>
     Public Sub SaveLogPF(ByVal PersonID_PF As Integer, ByVal EmpCode As String, ByVal EmpPFstr As Double, ByVal ComPFstr As Double, ByVal PF_Send As String)
         cExecute = New connExecute("")
@@ -355,6 +355,7 @@ Partial Public Class frmDiskPFTFB
             cExecute.Commit()
         Catch ex As Exception
             cExecute.Rollback()
+            MsgBox(ex.Message)
         End Try
     End Sub
 
