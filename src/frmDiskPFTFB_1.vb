@@ -119,7 +119,7 @@ Partial Public Class frmDiskPFTFB
         L = Len(ComCode)
         i = 5 - L
         If i >= 0 Then
-            ComCode = ComCode.PadRight(i, "0")
+            ComCode = ComCode.PadRight(5, "0")
         Else
             ComCode = Mid(ComCode, 1, 5)
         End If
