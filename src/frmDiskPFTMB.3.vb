@@ -160,8 +160,10 @@ Partial Public Class frmDiskPFTMB
                     ' otherwise.
                     If rbEmpCode.Checked = True Then
                         xB.Cells(ColCount, 6).value = xrowds("IdentityID")
+                        EmpCode = xrowds("PersonCode") & ""
                     Else
                         xB.Cells(ColCount, 6).value = xrowds("PFID")
+                        EmpCode = xrowds("PFID") & ""
                     End If
 
                     xB.Cells(ColCount, 7).value = xrowds("InitialT")
@@ -205,6 +207,9 @@ Partial Public Class frmDiskPFTMB
                 ' On any failure, only the error text is shown and the rest of the sheet is not
                 ' written.
                 MsgBox(Err.Description)
+                objExcel.DisplayAlerts = False
+                objExcel.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             End Try
         Else
 
@@ -297,6 +302,9 @@ Partial Public Class frmDiskPFTMB
                 XtraProgressBar1.Visible = False
             Catch ex As Exception
                 MsgBox(Err.Description)
+                objExcel.DisplayAlerts = False
+                objExcel.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(objExcel)
             End Try
 
         End If
