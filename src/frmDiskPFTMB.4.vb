@@ -170,6 +170,11 @@ Partial Public Class frmDiskPFTMB
 
                     ' Logging happens once per employee inside the loop. If an error stops the
                     ' loop, only the rows already processed are logged.
+                    If rbEmpCode.Checked Then
+                        EmpCode = row!PersonCode & ""
+                    Else
+                        EmpCode = row!PFID & ""
+                    End If
                     SaveLogPF(row.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, PFSpace)
 
                 Next
@@ -210,7 +215,7 @@ Partial Public Class frmDiskPFTMB
                 appBook.Cell(2, 3).SetValue("รหัสสมาชิก")
                 appBook.Cell(2, 4).SetValue("ชื่อสมาชิก")
                 appBook.Cell(2, 5).SetValue("เงินสะสม")
-                appBook.Cell(2, 6).SetValue("เงินสะสม")
+                appBook.Cell(2, 6).SetValue("เงินสมทบ")
 
                 appBook.Cell(3, 4).SetValue(txtCoName.Text)
 
