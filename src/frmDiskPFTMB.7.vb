@@ -149,8 +149,8 @@ Partial Public Class frmDiskPFTMB
         Try
             foundRows = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
 
-            ' Only an exact single match updates. Zero or several matches insert a new row.
-            If foundRows.Length = 1 Then
+            ' Any existing match updates every row for this person and period. No match inserts a new row.
+            If foundRows.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & SqlQuote(EmpCode) & _
                               "' ,PF_Send = '" & SqlQuote(PF_Send) & _
                               "' ,EmpPF_S = " & EmpPFstr & _
