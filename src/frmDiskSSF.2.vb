@@ -75,6 +75,7 @@ Partial Public Class frmDiskSSF
         Dim I As Integer
 
 
+        Try
         For I = 0 To CntBranch - 1 ' loop  Branch
 
 
@@ -487,7 +488,11 @@ Partial Public Class frmDiskSSF
                                 If IncSSF > EmpDtsMa.Tables("MaxMin").Rows(0).Item("SSF_SalaryMax") Then
                                     IncSSF = EmpDtsMa.Tables("MaxMin").Rows(0).Item("SSF_SalaryMax")
                                 ElseIf IncSSF < EmpDtsMa.Tables("MaxMin").Rows(0).Item("SSF_SalaryMin") Then
-                                    IncSSF = EmpDtsMa.Tables("MaxMin").Rows(0).Item("SSF_SalaryMin")
+                                    If IncSSF <= 0 Then
+                                        IncSSF = 0
+                                    Else
+                                        IncSSF = EmpDtsMa.Tables("MaxMin").Rows(0).Item("SSF_SalaryMin")
+                                    End If
                                 End If
                             End If
 
@@ -519,6 +524,9 @@ Partial Public Class frmDiskSSF
                 MsgBox(Err.Description)
             End Try
         Next
+        Finally
+            sw.Close()
+        End Try
         ' These show the totals across all branches written in this run.
         txtCnt.Text = TTSSFCount
         txtEmpSSF.Text = Format(TTSSF, "#,000.00#")
