@@ -25,9 +25,6 @@ Partial Public Class frmDiskSSF
 
         Dim aProgressBar(2) As Long
         Dim FileName As String = Trim(txtDrive.Text) & Trim(txtFileName.Text)
-        ' False overwrites any existing file. Encoding.Default writes in the system's ANSI code
-        ' page.
-        Dim objWriter As New System.IO.StreamWriter(FileName, False, Encoding.Default)
         Dim TextLine As String
         Dim DrPerson As DataRow
 
@@ -40,6 +37,7 @@ Partial Public Class frmDiskSSF
         Dim dsWage As New DataSet
 
         Dim Arr_Detail As New ArrayList
+        Dim SaveFailed As Boolean = False
         Dim i As Integer = 0
         Dim MinLine As Integer = 0
         Dim MaxLIne As Integer = 0
@@ -68,6 +66,10 @@ Partial Public Class frmDiskSSF
                            MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
+        ' False overwrites any existing file. Encoding.Default writes in the system's ANSI code
+        ' page.
+        Dim objWriter As New System.IO.StreamWriter(FileName, False, Encoding.Default)
+        Try
         ' The month code is the list position plus one, padded to two digits: the first item gives
         ' "01", the twelfth gives "12". The month list must therefore stay in calendar order.
         TM = Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0")
@@ -521,6 +523,7 @@ Partial Public Class frmDiskSSF
                 XtraProgressBar1.Visible = False
             Catch Exp As Exception
                 ' An error ends only the current branch; the loop continues with the next branch.
+                SaveFailed = True
                 MsgBox(Err.Description)
             End Try
         Next
@@ -565,7 +568,10 @@ Partial Public Class frmDiskSSF
             txtTotalWage.Text = Format(TTSSFInc, "#,000.00#")
             objWriter.Close()
         End If
-        MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
+        If Not SaveFailed Then MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
+        Finally
+            objWriter.Close()
+        End Try
 
     End Sub
 #End Region
