@@ -49,6 +49,7 @@ Partial Public Class frmDiskSSF
     Dim FName As String
     Dim LName As String
     Dim Wage As String
+    Dim HeadFailed As Boolean
 #End Region
 #Region "Controls"
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
@@ -125,6 +126,7 @@ Partial Public Class frmDiskSSF
 
         Try
             Call PrepareHeadData()
+            If HeadFailed Then Exit Sub
 
 
             ' Header record "1" is built from fields already padded by PrepareHeadData:
@@ -201,11 +203,11 @@ Partial Public Class frmDiskSSF
                 End If
             Next
             txtCnt.Text = Val(TotalEmp)
-            ' Totals are held in cents, so they are divided by 100. The "#,000.00#" format keeps
-            ' at least three integer digits: 5000 shows as "050.00".
-            txtEmpSSF.Text = Format(Val(TotalEmpSSF) / 100, "#,000.00#")
-            txtComSSF.Text = Format(Val(TotalComSSF) / 100, "#,000.00#")
-            txtTotalWage.Text = Format(Val(TotalWage) / 100, "#,000.00#")
+            ' Totals are held in cents, so they are divided by 100. The "#,##0.00#" format keeps
+            ' at least one integer digit: 5000 shows as "50.00".
+            txtEmpSSF.Text = Format(Val(TotalEmpSSF) / 100, "#,##0.00#")
+            txtComSSF.Text = Format(Val(TotalComSSF) / 100, "#,##0.00#")
+            txtTotalWage.Text = Format(Val(TotalWage) / 100, "#,##0.00#")
             XtraProgressBar1.Visible = False
 
         Catch ex As Exception
@@ -243,6 +245,7 @@ Partial Public Class frmDiskSSF
 #End Region
 #Region "PrepareHeadData"
     Private Sub PrepareHeadData()
+        HeadFailed = False
         Try
             Dim Tmpsql As String
             Dim tm1, m_day, m_month, m_year As String
@@ -311,6 +314,7 @@ Partial Public Class frmDiskSSF
             End Try
 
         Catch ex As Exception
+            HeadFailed = True
             MsgBox(Err.Description)
         End Try
     End Sub
