@@ -132,12 +132,12 @@ Partial Public Class frmDiskSSF
                     alwCode = "ContractID"
                     cmbLimit1.DisplayMember = "ContractE"
                     cmbLimit1.ValueMember = "ContractID"
-                    cmbLimit1.DropDownList.Columns(0).DataMember = "ContractE"
+                    cmbLimit1.DropDownList.Columns(0).DataMember = "ContractID"
                     cmbLimit1.DropDownList.Columns(1).DataMember = "ContractE"
 
                     cmbLimit2.DisplayMember = "ContractE"
                     cmbLimit2.ValueMember = "ContractID"
-                    cmbLimit2.DropDownList.Columns(0).DataMember = "ContractE"
+                    cmbLimit2.DropDownList.Columns(0).DataMember = "ContractID"
                     cmbLimit2.DropDownList.Columns(1).DataMember = "ContractE"
 
                 Case 10
@@ -271,13 +271,13 @@ Partial Public Class frmDiskSSF
                     alwCode = "ContractID"
                     cmbLimit1.DisplayMember = "ContractT"
                     cmbLimit1.ValueMember = "ContractID"
-                    cmbLimit1.DropDownList.Columns(0).DataMember = "ContractT"
-                    cmbLimit1.DropDownList.Columns(1).DataMember = "ContractE"
+                    cmbLimit1.DropDownList.Columns(0).DataMember = "ContractID"
+                    cmbLimit1.DropDownList.Columns(1).DataMember = "ContractT"
 
                     cmbLimit2.DisplayMember = "ContractT"
                     cmbLimit2.ValueMember = "ContractID"
-                    cmbLimit2.DropDownList.Columns(0).DataMember = "ContractT"
-                    cmbLimit2.DropDownList.Columns(1).DataMember = "ContractE"
+                    cmbLimit2.DropDownList.Columns(0).DataMember = "ContractID"
+                    cmbLimit2.DropDownList.Columns(1).DataMember = "ContractT"
                 Case 10
                     alw = "PNM_EmpType"
                     alwCode = "EmpTypeCode"
