@@ -140,7 +140,7 @@ Partial Public Class frmDiskSSF
             Personcmd(1) += 1
             ' Once BarValue reaches BarMax, neither the value nor the text is updated again.
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int(Personcmd(1) / Personcmd(0) * 100)
+                XtraProgressBar1.BarValue = Int(Personcmd(1) / (Personcmd(0) * 2) * 100)
                 XtraProgressBar1.TextBegin = dr1("PersonCode") & "  "
                 XtraProgressBar1.BarPerformStep(False)
             End If
@@ -167,7 +167,7 @@ Partial Public Class frmDiskSSF
             Personcmd(1) += 1
             i += 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int(Personcmd(1) / Personcmd(0) * 100)
+                XtraProgressBar1.BarValue = Int(Personcmd(1) / (Personcmd(0) * 2) * 100)
                 XtraProgressBar1.TextBegin = " SUM Payment.... " & dr1("PersonCode") & "    " & i & "/" & Personcmd(0)
                 XtraProgressBar1.BarPerformStep(False)
             End If
@@ -255,6 +255,7 @@ Partial Public Class frmDiskSSF
             current1 = 0
             Application.DoEvents()
             Personcmd(1) += 1
+            i += 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
                 XtraProgressBar1.BarValue = Int(Personcmd(1) / Personcmd(0) * 100)
                 XtraProgressBar1.TextBegin = "Insert To Report.....  " & dr1("PersonCode") & "  " & i & "/" & Personcmd(0)
