@@ -35,6 +35,7 @@ Partial Public Class frmDiskSSF
         Dim tmpp As String
         msg = Trim(txtDrive.Text) & Trim(txtFileName.Text)
         objWriter = New System.IO.StreamWriter(msg, False, System.Text.Encoding.Default)
+        Try
         Mydata2 = New Mydata(ModulClass.adoConn)
         ds2 = New DataSet
         Mydata1 = New Mydata(ModulClass.adoConn)
@@ -475,6 +476,8 @@ Partial Public Class frmDiskSSF
 
             Catch ex As Exception
                 MsgBox(Err.Description)
+                XtraProgressBar1.Visible = False
+                Exit Sub
             End Try
 
         Next i
@@ -501,6 +504,9 @@ Partial Public Class frmDiskSSF
 
         End If
         MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
+        Finally
+            objWriter.Close()
+        End Try
 
     End Sub
 
