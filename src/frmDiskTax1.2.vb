@@ -48,8 +48,10 @@ Partial Public Class frmDiskTax1
     Dim TaxID As String
 
     Dim TmpNoPay As String
+    Dim IsExporting As Boolean
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If IsExporting Then Exit Sub
         ' These totals are reset on every click so values from a previous run do not carry over.
         TotalIncShow = 0
         TotalTaxShow = 0
@@ -177,6 +179,8 @@ Partial Public Class frmDiskTax1
 
         End If
 
+        IsExporting = True
+        Try
         ' Tables("...") returns Nothing while the table is not in the dataset yet. The empty Catch
         ' lets the first run continue past the resulting error.
         Try
@@ -360,6 +364,9 @@ Partial Public Class frmDiskTax1
 
         ' The action is logged only after the write step has returned.
         SaveLogFile("-", 0, "Disk ส่ง สรรพากร", "-", "-", "Disk ส่ง สรรพากร")
+        Finally
+            IsExporting = False
+        End Try
     End Sub
 
 End Class
