@@ -42,12 +42,13 @@ Partial Public Class frmDiskTax1
     ''' </summary>
     Private Sub WritetoTextNew(ByVal Tmpsql As String)
         Dim Sql As String
+        Dim fs As StreamWriter = Nothing
         Try
             Dim FileName As String
             FileName = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' False overwrites any existing file; Encoding.Default writes in the system ANSI code
             ' page.
-            Dim fs As New StreamWriter(FileName, False, System.Text.Encoding.Default)
+            fs = New StreamWriter(FileName, False, System.Text.Encoding.Default)
             If Len(Trim(txtTaxIDCom.Text)) <> 10 Then
             End If
 
@@ -93,7 +94,7 @@ Partial Public Class frmDiskTax1
                 If dvEmpTax.Count > 0 And drWrite("IDAllwSect") = "4010" Then
                     EmpTax = 0
                     EmpTax = Val(dvEmpTax(0).Row("SumTax") & "")
-                ElseIf TmpPersonCodeOld = EmpCode And TmpMnyNew = 0 Then
+                ElseIf dvEmpTax.Count > 0 And TmpPersonCodeOld = EmpCode And TmpMnyNew = 0 Then
                     EmpTax = Val(dvEmpTax(0).Row("SumTax") & "")
                 Else
                     EmpTax = 0
@@ -166,6 +167,7 @@ Partial Public Class frmDiskTax1
             txtTotalWage.Text = TotalIncShow
 
         Catch myException As Exception
+            If fs IsNot Nothing Then fs.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
