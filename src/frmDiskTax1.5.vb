@@ -224,12 +224,12 @@ Partial Public Class frmDiskTax1
 
                 cmbLimit1.DisplayMember = "ContractE"
                 cmbLimit1.ValueMember = "ContractID"
-                cmbLimit1.DropDownList.Columns(0).DataMember = "ContractE"
+                cmbLimit1.DropDownList.Columns(0).DataMember = "ContractID"
                 cmbLimit1.DropDownList.Columns(1).DataMember = "ContractE"
 
                 cmbLimit2.DisplayMember = "ContractE"
                 cmbLimit2.ValueMember = "ContractID"
-                cmbLimit2.DropDownList.Columns(0).DataMember = "ContractE"
+                cmbLimit2.DropDownList.Columns(0).DataMember = "ContractID"
                 cmbLimit2.DropDownList.Columns(1).DataMember = "ContractE"
             ElseIf cmbGroup.Value = 10 Then
                 tableName = "PNM_EmpType"
@@ -523,6 +523,7 @@ Partial Public Class frmDiskTax1
 
         Dim F As New frmNewEmp
         F.ShowDialog()
+        F.Dispose()
 
     End Sub
 
