@@ -215,7 +215,7 @@ Partial Public Class frmDiskTax1
                     If AllwITemp = "" Then AllwITemp = "4010"
                 End If
                 If ChkCust = "dorvovel" Then
-                    WhereTax = " And PRT_Payment.PersonID = " & DR.Item("PersonID") & "   And PR_ConfigIncome.IDAllwSect = " & AllwITemp
+                    WhereTax = " And PNT_Person.IdentityID = '" & SqlText(DR.Item("IdentityID")) & "'   And PR_ConfigIncome.IDAllwSect = " & AllwITemp
                 Else
                     WhereTax = " And PNT_Person.IdentityID = '" & SqlText(DR.Item("IdentityID")) & "'   And PR_ConfigIncome.IDAllwSect = " & DR.Item("IDAllwSect")
                 End If
@@ -381,12 +381,12 @@ Partial Public Class frmDiskTax1
                 End If
 
                 ' Type E amounts for the same section are subtracted from the type A total. This
-                ' query filters on month TM in every mode. Example: an A total of 30,000 and an E
+                ' query covers the whole year TY. Example: an A total of 30,000 and an E
                 ' total of 1,500 give Amount 28,500.
                 sqlStr = "SELECT sum(Amount) as AmountE ,IDAllwSect, IdentityID " _
                     & " FROM PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " _
                     & " LEFT OUTER JOIN      PNT_Person ON PRT_Payment.PersonID = PNT_Person.PersonID " _
-                    & " where  PRT_Payment.Amount<>0 and   PR_ConfigIncome.IDAllwSect =  '" & SqlText(dr.Item("IDAllwSect")) & "' and   PR_ConfigIncome.ID_Company = " & CompanyID & " and  PRT_payment.PayMonth  = '" & TM & "'      and PRT_payment.PayYear = '" & TY & "' and   ChkTax = 1  and (NoTawi50 = 0 or NoTawi50 is null )   and IncomeType = 'E'   and PNT_Person.IdentityID = '" & SqlText(dr.Item("IdentityID")) & "'" & Chk_Select & " Group by IDAllwSect   ,PNT_Person.IdentityID  order by PNT_Person.IdentityID "
+                    & " where  PRT_Payment.Amount<>0 and   PR_ConfigIncome.IDAllwSect =  '" & SqlText(dr.Item("IDAllwSect")) & "' and   PR_ConfigIncome.ID_Company = " & CompanyID & "      and PRT_payment.PayYear = '" & TY & "' and   ChkTax = 1  and (NoTawi50 = 0 or NoTawi50 is null )   and IncomeType = 'E'   and PNT_Person.IdentityID = '" & SqlText(dr.Item("IdentityID")) & "'" & Chk_Select & " Group by IDAllwSect   ,PNT_Person.IdentityID  order by PNT_Person.IdentityID "
                 ' Emptied before each refill so dview1 only sees this row's deductions. On the
                 ' first pass the table does not exist yet and the error is ignored.
                 Try
@@ -512,7 +512,7 @@ Partial Public Class frmDiskTax1
 
                 sqlStr = "SELECT sum(Amount) as AmountE ,IDAllwSect, PersonID " _
                     & " FROM PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto" _
-                    & " where  PRT_Payment.Amount<>0 and   PR_ConfigIncome.IDAllwSect =  '" & SqlText(dr.Item("IDAllwSect")) & "' and   PR_ConfigIncome.ID_Company = " & CompanyID & " and  PRT_payment.PayMonth  = '" & TM & "'      and PRT_payment.PayYear = '" & TY & "' and   ChkTax = 1  and (NoTawi50 = 0 or NoTawi50 is null )   and IncomeType = 'E'   and PRT_Payment.PersonID = " & dr.Item("PersonID") & Chk_Select & " Group by IDAllwSect   ,PRT_Payment.PersonId  order by PRT_Payment.PersonId "
+                    & " where  PRT_Payment.Amount<>0 and   PR_ConfigIncome.IDAllwSect =  '" & SqlText(dr.Item("IDAllwSect")) & "' and   PR_ConfigIncome.ID_Company = " & CompanyID & IIf(ChkForm = "tax1a", "", " and  PRT_payment.PayMonth  = '" & TM & "'") & "      and PRT_payment.PayYear = '" & TY & "' and   ChkTax = 1  and (NoTawi50 = 0 or NoTawi50 is null )   and IncomeType = 'E'   and PRT_Payment.PersonID = " & dr.Item("PersonID") & Chk_Select & " Group by IDAllwSect   ,PRT_Payment.PersonId  order by PRT_Payment.PersonId "
                 Try
                     PayTempE.Tables("PaymentTaxE").Clear()
                 Catch ex As Exception
