@@ -241,7 +241,7 @@ Partial Public Class frmDiskTax1_TELRELOR
 
             End If
 
-            sqlStr = "SELECT sum(Amount) as AmountE ,IDAllwSect, PersonID  FROM PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto where  PRT_Payment.Amount<>0 and   PR_ConfigIncome.IDAllwSect =  '" & DataRow.Item("IDAllwSect") & "' and   PR_ConfigIncome.ID_Company = " & CompanyID & " and  PRT_payment.PayMonth  = '" & TM & "'      and PRT_payment.PayYear = '" & TY & "' and   ChkTax = 1  and (NoTawi50 = 0 or NoTawi50 is null )   and IncomeType = 'E'   and PRT_Payment.PersonID = " & DataRow.Item("PersonID") & TmpWherePeriodE & " Group by IDAllwSect   ,PRT_Payment.PersonId  order by PRT_Payment.PersonId "
+            sqlStr = "SELECT sum(Amount) as AmountE ,IDAllwSect, PersonID  FROM PRT_Payment INNER JOIN PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto where  PRT_Payment.Amount<>0 and   PR_ConfigIncome.IDAllwSect =  '" & DataRow.Item("IDAllwSect") & "' and   PR_ConfigIncome.ID_Company = " & CompanyID & " and " & If(ChkForm = "tax1a", "", " PRT_payment.PayMonth  = '" & TM & "'      and ") & " PRT_payment.PayYear = '" & TY & "' and   ChkTax = 1  and (NoTawi50 = 0 or NoTawi50 is null )   and IncomeType = 'E'   and PRT_Payment.PersonID = " & DataRow.Item("PersonID") & TmpWherePeriodE & " Group by IDAllwSect   ,PRT_Payment.PersonId  order by PRT_Payment.PersonId "
             '******************************************************************************************************************
             Try
                 dsE.Tables("PaymentTaxE").Clear()
