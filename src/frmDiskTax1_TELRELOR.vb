@@ -144,7 +144,7 @@ Partial Public Class frmDiskTax1_TELRELOR
                 If EmpTaxView.Count > 0 And drWrite("IDAllwSect") = "4010" Then
                     EmpTax = 0
                     EmpTax = Val(EmpTaxView(0).Row("SumTax") & "")
-                ElseIf TmpOldEmpCode = EmpCode And TmpAdd = 0 Then
+                ElseIf TmpOldEmpCode = EmpCode And TmpAdd = 0 And EmpTaxView.Count > 0 Then
                     EmpTax = Val(EmpTaxView(0).Row("SumTax") & "")
                 Else
                     EmpTax = 0
@@ -208,6 +208,8 @@ Partial Public Class frmDiskTax1_TELRELOR
                         End If
                         TmpOldEmpCode = drWrite("PersonCode")
 
+                    Else
+                        TranNo = TranNo - 1
                     End If
                 Else
                     If EmpTaxComView.Count > 0 And IncomeCode = "1" Then
@@ -286,6 +288,10 @@ Partial Public Class frmDiskTax1_TELRELOR
         Catch ex As Exception
             ' Any failure only shows its message; the total boxes keep their old values.
             MsgBox(Err.Description)
+        Finally
+            If Not wfile Is Nothing Then
+                wfile.Close()
+            End If
         End Try
 
     End Sub
