@@ -181,9 +181,12 @@ Partial Public Class frmDiskTax3
                  "where  PRM_BankName.BankNameID =  PRM_FormatBank.BankNameID  " & _
                  "and PRM_FormatBank.FormatBankID  = " & BankID & "   "
 
-        ' This clears every table held in ds, not only TFormatBank1. That includes the EmpType
-        ' rows bound to GridEX1 and the CompanyDetail and Period rows loaded at startup.
-        ds.Clear()
+        ' Only TFormatBank1 is cleared. The EmpType rows bound to GridEX1 and the CompanyDetail
+        ' and Period rows loaded at startup are kept. The first time, the table does not exist yet.
+        Try
+            ds.Tables("TFormatBank1").Clear()
+        Catch ex As Exception
+        End Try
         da.GetDataset(ds, sqlStr, "TFormatBank1")
         txtFileName.Text = da.DS_GetColum(Me, ds, "FFileName", "TFormatBank1") & "." & da.DS_GetColum(Me, ds, "FTypeName", "TFormatBank1")
         txtDrive.Text = da.DS_GetColum(Me, ds, "FDrive", "TFormatBank1")
