@@ -27,7 +27,9 @@ Partial Public Class frmDiskTax3
     Dim EmpTax, EmpTaxCPS, EmpTaxCom As Double
     Dim TaxID As String
     Dim TmpNoPay As String
+    Private IsRunning As Boolean
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If IsRunning Then Exit Sub
         ' The shown totals are reset so a second run does not add to the first.
         TotalIncShow = 0
         TotalTaxShow = 0
@@ -157,6 +159,8 @@ Partial Public Class frmDiskTax3
         Catch ex As Exception
 
         End Try
+        IsRunning = True
+        Try
         For Each dr In dsPersonEmp.Tables("PersonEmp").Rows
             ' This repaints the progress bar between database calls. It also lets other form
             ' events, such as another click, run while the loop is still going.
@@ -259,6 +263,9 @@ Partial Public Class frmDiskTax3
 
         ' This runs only after every employee's tables have been filled.
         WritetoText2(ModulClass.sqlStr)
+        Finally
+            IsRunning = False
+        End Try
 
 
     End Sub
