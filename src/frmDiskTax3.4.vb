@@ -25,13 +25,14 @@ Partial Public Class frmDiskTax3
     ''' never reset.
     ''' </summary>
     Private Sub WritetoText2(ByVal Tmpsql As String)
+        Dim objWriter As System.IO.StreamWriter = Nothing
         Try
             Dim dvEmpTax, dvEmpTaxCPS, dvEmpTaxCom As DataView
             Dim strLineWrite As String
             Dim fname1 As String
             fname1 = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' False overwrites an existing file. Encoding.Default is the system ANSI code page.
-            Dim objWriter As New System.IO.StreamWriter(fname1, False, System.Text.Encoding.Default)
+            objWriter = New System.IO.StreamWriter(fname1, False, System.Text.Encoding.Default)
             If Len(Trim(txtTaxIDCom.Text)) <> 10 Then
             End If
             TranNo = 0
@@ -71,7 +72,7 @@ Partial Public Class frmDiskTax3
                 Else
                     ' A later row of the same employee takes the tax only when the previous row's
                     ' payment was zero.
-                    If PreviousEmpCode = EmpCode And TotalWage = 0 Then
+                    If dvEmpTax.Count > 0 And PreviousEmpCode = EmpCode And TotalWage = 0 Then
                         EmpTax = Val(dvEmpTax(0).Row("SumTax") & "")
                     Else
                         EmpTax = 0
@@ -138,6 +139,7 @@ Partial Public Class frmDiskTax3
             txtTotalWage.Text = TotalIncShow
 
         Catch ex As Exception
+            If objWriter IsNot Nothing Then objWriter.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
