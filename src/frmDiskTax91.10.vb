@@ -24,6 +24,7 @@ Partial Public Class frmDiskTax91
         ' ws is typed Object, so Cell and SetValue are bound at run time. A misspelled member
         ' still compiles and fails only when this code runs.
         Dim ws As Object = workbook.Worksheets.Add("sheet1")
+        Dim FILE_NAME As StreamWriter = Nothing
         Try
             Dim nFileName, nFullFile As String
             ' The two texts are joined directly, so txtDrive must already end with a path
@@ -31,7 +32,7 @@ Partial Public Class frmDiskTax91
             nFullFile = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' Encoding.Default is the machine's ANSI code page, so Thai text is written in
             ' whatever code page the machine uses.
-            Dim FILE_NAME As New StreamWriter(nFullFile, False, System.Text.Encoding.Default)
+            FILE_NAME = New StreamWriter(nFullFile, False, System.Text.Encoding.Default)
 
             ' This is only a warning. The export continues with a tax ID that is not 13 characters
             ' long.
@@ -431,6 +432,7 @@ Partial Public Class frmDiskTax91
             End If
             MsgBox("บันทึกเรียบร้อย")
         Catch ex As Exception
+            If FILE_NAME IsNot Nothing Then FILE_NAME.Close()
             ' Any error stops the export here. Lines already written for earlier employees stay in
             ' the text file.
             MsgBox(Err.Description)
