@@ -23,13 +23,14 @@ Partial Public Class frmDiskTax91
         Dim colIndex As Integer
         Dim i As Integer
         Dim TaxStatus As String
+        Dim Writer As StreamWriter = Nothing
         Try
             ' The two boxes are joined with no separator added, so txtDrive must already end with
             ' the path separator.
             EmpFilaName = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' False overwrites any existing file. Encoding.Default writes the Thai text in the
             ' machine's ANSI code page, not UTF-8.
-            Dim Writer As New StreamWriter(EmpFilaName, False, System.Text.Encoding.Default)
+            Writer = New StreamWriter(EmpFilaName, False, System.Text.Encoding.Default)
 
 
             ' This is only a warning. The export goes on even when the employer tax number is not
@@ -361,6 +362,7 @@ Partial Public Class frmDiskTax91
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             ' Any error stops the export at the current person and shows only the error text.
+            If Writer IsNot Nothing Then Writer.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
