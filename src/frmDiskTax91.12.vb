@@ -10,7 +10,7 @@ Partial Public Class frmDiskTax91
     ''' </summary>
     Private Sub WritetoText2555(ByVal Tmpsql As String)
         '#################################################
-        Dim exApp As New Microsoft.Office.Interop.Excel.Application
+        Dim exApp As Microsoft.Office.Interop.Excel.Application = Nothing
         Dim oWB As Microsoft.Office.Interop.Excel.Workbook
 
         Dim oSheet As Microsoft.Office.Interop.Excel.Worksheet
@@ -21,18 +21,19 @@ Partial Public Class frmDiskTax91
         '#################################################
         Dim strTmp As String
         Dim strpath As String
+        Dim ObjWriter As System.IO.StreamWriter = Nothing
 
         Try
             strpath = Trim(txtDrive.Text) & Trim(txtFileName.Text)
-            ' Passing False overwrites any existing file at this path. Encoding.Default writes in
-            ' the system ANSI code page.
-            Dim ObjWriter As New System.IO.StreamWriter(strpath, False, System.Text.Encoding.Default)
             ' Len counts characters after trimming, so any 10-character value passes this check,
             ' not only 10 digits.
             If Len(Trim(txtTaxIDCom.Text)) <> 10 Then
                 MsgBox(" เลขประจำตัวผู้เสียภาษีของผู้มีหน้าที่หักภาษี ไม่ถูกต้อง ")
                 Exit Sub
             End If
+            ' Passing False overwrites any existing file at this path. Encoding.Default writes in
+            ' the system ANSI code page.
+            ObjWriter = New System.IO.StreamWriter(strpath, False, System.Text.Encoding.Default)
 
             ' TranNo counts the lines written in this export and restarts at zero on every run.
             TranNo = 0
@@ -42,6 +43,7 @@ Partial Public Class frmDiskTax91
             Dim dvEmpTaxCom As New DataView(dsEmpTaxCom.Tables("EmpTaxCom"))
 
             If chkExcel2553.Checked = True Then
+                exApp = New Microsoft.Office.Interop.Excel.Application
                 oWB = exApp.Workbooks.Add
                 oSheet = oWB.Worksheets("sheet1")
 
@@ -332,6 +334,12 @@ Partial Public Class frmDiskTax91
         Catch ex As Exception
             ' Err.Description carries the message of the exception caught here.
             MsgBox(Err.Description)
+            If ObjWriter IsNot Nothing Then
+                ObjWriter.Close()
+            End If
+            If exApp IsNot Nothing Then
+                exApp.Quit()
+            End If
         End Try
     End Sub
 
