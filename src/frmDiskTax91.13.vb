@@ -19,6 +19,7 @@ Partial Public Class frmDiskTax91
     ''' </summary>
     Private Sub WritetoText(ByVal Tmpsql As String)
         Dim oExcel As New Excel.Application
+        Dim objWriter As System.IO.StreamWriter = Nothing
         Try
             Dim FileNameR As String
             FileNameR = Trim(txtDrive.Text) & Trim(txtFileName.Text)
@@ -35,7 +36,7 @@ Partial Public Class frmDiskTax91
 
             ' Append is False, so an existing file at this path is overwritten. Encoding.Default
             ' writes in the system ANSI code page.
-            Dim objWriter As New System.IO.StreamWriter(FileNameR, False, System.Text.Encoding.Default)
+            objWriter = New System.IO.StreamWriter(FileNameR, False, System.Text.Encoding.Default)
 
             Dim dvFMT As DataView
             Dim dvEmpTaxCPS As DataView
@@ -357,6 +358,7 @@ Partial Public Class frmDiskTax91
         Catch ex As Exception
             ' Any failure, including a file open error, ends the run with only this message.
             MsgBox(Err.Description)
+            If objWriter IsNot Nothing Then objWriter.Close()
         End Try
 
     End Sub
