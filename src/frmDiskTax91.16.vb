@@ -25,6 +25,7 @@ Partial Public Class frmDiskTax91
         If Culture = "en-US" Then
             CurrentThread.CurrentCulture = New CultureInfo("th-TH")
         End If
+        Try
 
         'Fixed Data Assignment'
         TaxIDCom = Trim(txtTaxIDCom.Text)
@@ -1740,6 +1741,9 @@ Partial Public Class frmDiskTax91
             ' branch. Field 51 reads PayLTFPE here. The culture captured at the start is restored.
             CurrentThread.CurrentCulture = New CultureInfo(Culture)
         End If
+        Finally
+            CurrentThread.CurrentCulture = New CultureInfo(Culture)
+        End Try
         '------------------------------------------------------------------------------------------
     End Sub
 
