@@ -129,9 +129,13 @@ Partial Public Class frmDiskTax91
                  "where  PRM_BankName.BankNameID =  PRM_FormatBank.BankNameID  " & _
                  "and PRM_FormatBank.FormatBankID  = " & BankID & "   "
 
-        ' This clears every table in the shared ds, including CompanyDetail and the EmpType table
-        ' bound to GridEX1, not only TFormatBank1.
-        ds.Clear()
+        ' Clears only TFormatBank1 in the shared ds; CompanyDetail and the EmpType table bound to
+        ' GridEX1 are kept.
+        Try
+            ds.Tables("TFormatBank1").Clear()
+        Catch ex As Exception
+
+        End Try
         da.GetDataset(ds, sqlStr, "TFormatBank1")
         txtFileName.Text = da.DS_GetColum(Me, ds, "FFileName", "TFormatBank1") & "." & da.DS_GetColum(Me, ds, "FTypeName", "TFormatBank1")
         txtDrive.Text = da.DS_GetColum(Me, ds, "FDrive", "TFormatBank1")
@@ -408,6 +412,7 @@ Partial Public Class frmDiskTax91
 
         Dim f1 As New Frmpersontest
         f1.ShowDialog()
+        f1.Dispose()
 
     End Sub
 
