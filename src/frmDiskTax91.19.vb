@@ -217,8 +217,8 @@ Partial Public Class frmDiskTax91
                     End If
                 Else
                     PaySpouse = 0
-                    PayChildNStudy = r.Item("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                    PayChildYStudy = r.Item("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                    PayChildNStudy = Val(r.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                    PayChildYStudy = Val(r.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
                 End If
 
 
@@ -262,7 +262,7 @@ Partial Public Class frmDiskTax91
                                 PayInsParent = PayInsParent + Val(r.Item("InsAmtFSW") & "")
                             End If
                         Catch ex As Exception
-                            PayInsParent = 0
+                            PayInsParent = PayInsParent + 0
                         End Try
 
                         Try
@@ -270,7 +270,7 @@ Partial Public Class frmDiskTax91
                                 PayInsParent = PayInsParent + Val(r.Item("InsAmtMSW") & "")
                             End If
                         Catch ex As Exception
-                            PayInsParent = 0
+                            PayInsParent = PayInsParent + 0
                         End Try
 
 
@@ -335,7 +335,10 @@ Partial Public Class frmDiskTax91
                 Else
                     SumTmp = r.Item("RMF") + PayPFKPE + PayPFKHPE
                     If SumTmp > dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("RMFMax") Then
-                        PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("RMFMax")
+                        PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("RMFMax") - PayPFKPE - PayPFKHPE
+                        If PayRMFPE < 0 Then
+                            PayRMFPE = 0
+                        End If
                     End If
                 End If
 
