@@ -29,7 +29,7 @@ Partial Public Class frmDiskTax91
         Dim i As Integer
         Dim dvTax, dvTaxCom, dvTaxCPS As DataView
 
-        Dim outfile As StreamWriter
+        Dim outfile As StreamWriter = Nothing
         Dim OutFileName As String
         Try
             OutFileName = Trim(txtDrive.Text) & Trim(txtFileName.Text)
@@ -340,6 +340,13 @@ Partial Public Class frmDiskTax91
             ' Any error stops the export at the employee being processed, and only the message is
             ' shown.
             MsgBox(Err.Description)
+        Finally
+            If outfile IsNot Nothing Then outfile.Close()
+            If Not xlApp.Visible Then
+                xlApp.DisplayAlerts = False
+                xlApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            End If
         End Try
     End Sub
 #End Region
