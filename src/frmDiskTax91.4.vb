@@ -30,12 +30,12 @@ Partial Public Class frmDiskTax91
       Dim ws As Object = wb.Worksheets.Add("sheet1")
       Dim Filepath As String
       Dim Arr() As String
+      Dim aWrite21 As StreamWriter = Nothing
 
       Try
          Dim sFile21 As String
          sFile21 = Trim(txtDrive.Text) & Trim(txtFileName.Text)
 
-         Dim aWrite21 As StreamWriter
          ' False overwrites any existing file. Encoding.Default is the machine's ANSI code page,
          ' so Thai names are written in that code page, not UTF-8.
          aWrite21 = New StreamWriter(sFile21, False, System.Text.Encoding.Default)
@@ -364,6 +364,7 @@ Partial Public Class frmDiskTax91
          ' Any exception stops the export at that point. Remaining employees are not written, and
          ' no workbook is saved.
          MsgBox(Err.Description)
+         If aWrite21 IsNot Nothing Then aWrite21.Close()
       End Try
    End Sub
 
