@@ -22,7 +22,7 @@ Partial Public Class frmDiskTax91
 
         Dim Filename As String
         Dim WS As Excel.Worksheet
-        Dim objApp As New Excel.Application
+        Dim objApp As Excel.Application = Nothing
         Dim wb As Excel.Workbook
         Dim XlRange As Excel.Range
         Dim ExcelRecID As Integer
@@ -54,6 +54,7 @@ Partial Public Class frmDiskTax91
             Dim dvSumTaxCom As New DataView(dsEmpTaxCom.Tables("EmpTaxCom"))
 
             If chkExcel2563.Checked = True Then
+                objApp = New Excel.Application
                 wb = objApp.Workbooks.Add()
                 WS = wb.Worksheets("sheet1")
                 ' The range is anchored at A1, so Cells(row, col) lines up with sheet rows and
@@ -355,6 +356,11 @@ Partial Public Class frmDiskTax91
             ' On any error the file is closed as it stands, possibly holding only some records,
             ' and ckExcel is set. No message is shown from this handler.
             If myStreamWriter IsNot Nothing Then myStreamWriter.Close()
+            If objApp IsNot Nothing Then
+                objApp.DisplayAlerts = False
+                objApp.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(objApp)
+            End If
             ckExcel = True
         End Try
 
