@@ -20,7 +20,7 @@ Partial Public Class frmDiskTax91
     Private Sub WritetoText2564(ByVal Tmpsql As String)
 
         Dim strTextPass As String
-        Dim Xl As New Microsoft.Office.Interop.Excel.Application
+        Dim Xl As Microsoft.Office.Interop.Excel.Application = Nothing
         Dim BookX As Microsoft.Office.Interop.Excel.Workbook
         Dim sheetX As Microsoft.Office.Interop.Excel.Worksheet
         Dim rangeX As Microsoft.Office.Interop.Excel.Range
@@ -59,6 +59,7 @@ Partial Public Class frmDiskTax91
             dvcom = New DataView(dsEmpTaxCom.Tables("EmpTaxCom"))
 
             If chkExcel2564.Checked = True Then
+                Xl = New Microsoft.Office.Interop.Excel.Application
                 BookX = Xl.Workbooks.Add
                 sheetX = BookX.Worksheets("sheet1")
                 ' The range is only as tall as the person count, but Cells(row, col) is not
@@ -393,6 +394,11 @@ Jump:
             ' A failure shows no message; the only trace is ckExcel being set to True. The text
             ' file may be left partly written.
             If writer IsNot Nothing Then writer.Close()
+            If Xl IsNot Nothing Then
+                Xl.DisplayAlerts = False
+                Xl.Quit()
+                System.Runtime.InteropServices.Marshal.ReleaseComObject(Xl)
+            End If
             ckExcel = True
 
         End Try
