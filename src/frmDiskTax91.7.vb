@@ -27,7 +27,7 @@ Partial Public Class frmDiskTax91
     ''' box is checked, one sheet row per written line. Tmpsql is overwritten before use.
     ''' </summary>
     Private Sub WritetoText2563_Short_New(ByVal Tmpsql As String)
-        Dim fsOut2 As StreamWriter
+        Dim fsOut2 As StreamWriter = Nothing
         Dim i, C As Integer
         Dim sRet As String
         Dim xlsERP2563 As New ClosedXML.Excel.XLWorkbook
@@ -243,6 +243,7 @@ Partial Public Class frmDiskTax91
             MsgBox("บันทึกเรียบร้อย")
 
         Catch ex As Exception
+            If fsOut2 IsNot Nothing Then fsOut2.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
