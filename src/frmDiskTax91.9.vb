@@ -27,6 +27,7 @@ Partial Public Class frmDiskTax91
         Dim wb As New ClosedXML.Excel.XLWorkbook
         ' Declared as Object, so calls on ws are bound at run time.
         Dim ws As Object = wb.Worksheets.Add("sheet1")
+        Dim sw As StreamWriter = Nothing
 
 
         Try
@@ -36,7 +37,7 @@ Partial Public Class frmDiskTax91
 
             ' The False argument overwrites any existing file. Encoding.Default writes Thai text
             ' in the system ANSI code page.
-            Dim sw As New StreamWriter(MyFolder, False, Encoding.Default)
+            sw = New StreamWriter(MyFolder, False, Encoding.Default)
 
             ' This only warns; the export continues with the entered ID.
             If Not Len(Trim(txtTaxIDCom.Text)) = 13 Then
@@ -381,6 +382,7 @@ Partial Public Class frmDiskTax91
             ' Any failure ends the export here: the workbook is not saved and the success message
             ' is not shown.
             MsgBox(Err.Description)
+            If sw IsNot Nothing Then sw.Close()
         End Try
 
     End Sub
