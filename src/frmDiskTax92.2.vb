@@ -289,9 +289,11 @@ Partial Public Class frmDiskTax92
         " where  PRM_BankName.BankNameID =  PRM_FormatBank.BankNameID " & _
         " and PRM_FormatBank.FormatBankID  = " & BankID & "   "
 
-        ' This empties every table in ds, not only TFormatBank1. That includes CompanyDetail,
-        ' EmpType and Period.
-        ds.Clear()
+        ' Only TFormatBank1 is emptied. CompanyDetail, EmpType and Period keep their rows.
+        Try
+            ds.Tables("TFormatBank1").Clear()
+        Catch ex As Exception
+        End Try
         da.GetDataset(ds, sqlStr, "TFormatBank1")
         txtFileName.Text = da.DS_GetColum(Me, ds, "FFileName", "TFormatBank1") & "." & da.DS_GetColum(Me, ds, "FTypeName", "TFormatBank1")
         txtDrive.Text = da.DS_GetColum(Me, ds, "FDrive", "TFormatBank1")
