@@ -211,13 +211,14 @@ Partial Public Class frmDiskTax92
         Dim StrPrint As String
         Dim strTest As String
         Dim Txt As String
+        Dim fs As StreamWriter = Nothing
         Try
             ' Drive and file name are joined with nothing between them, so the drive text must end
             ' with a path separator.
             Txt = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' False overwrites any existing file. Encoding.Default writes in the system ANSI code
             ' page, not UTF-8.
-            Dim fs As New StreamWriter(Txt, False, System.Text.Encoding.Default)
+            fs = New StreamWriter(Txt, False, System.Text.Encoding.Default)
 
             ' A company tax ID that is not 10 characters only raises a warning; the file is still
             ' written.
@@ -318,6 +319,8 @@ Partial Public Class frmDiskTax92
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
         Catch ex As Exception
             MsgBox(Err.Description)
+        Finally
+            If fs IsNot Nothing Then fs.Close()
         End Try
     End Sub
 End Class
