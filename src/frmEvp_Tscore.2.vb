@@ -41,10 +41,10 @@ Partial Public Class frmEvp_Tscore
             Catch ex As Exception
             End Try
             da.GetDataset(ds, sqlStr, "point_old")
-            Dim Finalpoint_Old As Double = ds.Tables("point_old").Rows(0).Item("Finalpoint") & ""
+            Dim Finalpoint_Old As Double = Val(ds.Tables("point_old").Rows(0).Item("Finalpoint") & "")
             ' Every adjustment below is applied to this base, in the numbered order of the memo
             ' labels.
-            dr("Finalpoint") = ds.Tables("point_old").Rows(0).Item("Finalpoint") & ""
+            dr("Finalpoint") = Finalpoint_Old
             ' Later steps test for an empty memo to decide whether to put a comma before their
             ' entry.
             dr("Memo_Grade") = ""
@@ -85,7 +85,7 @@ Partial Public Class frmEvp_Tscore
             For Each myrow As DataRow In ds.Tables("leave4").Rows
                 ' The query divides by 480, so this is the period's sum in those units. Only the
                 ' excess over 45 is charged, at 0.25 each: 50 gives (50-45)*0.25 = 1.25.
-                If myrow("leave4") > 45 Then
+                If Not IsDBNull(myrow("leave4")) AndAlso myrow("leave4") > 45 Then
                     Dim rate As Double = 0
                     rate = (myrow("leave4") - 45) * 0.25
                     ' Format rounds to two decimals before the value is stored back.
@@ -110,7 +110,7 @@ Partial Public Class frmEvp_Tscore
             For Each myrow As DataRow In ds.Tables("leave7").Rows
                 ' The allowance here is 30, charged at 0.25 each beyond it: 34 gives (34-30)*0.25
                 ' = 1.0.
-                If myrow("leave7") > 30 Then
+                If Not IsDBNull(myrow("leave7")) AndAlso myrow("leave7") > 30 Then
                     Dim rate As Double = 0
                     rate = (myrow("leave7") - 30) * 0.25
                     dr("Finalpoint") = Format((dr("Finalpoint") - rate), "#.00")
@@ -132,7 +132,7 @@ Partial Public Class frmEvp_Tscore
             For Each myrow As DataRow In ds.Tables("leave5").Rows
                 ' The allowance here is 5, charged at 0.25 each beyond it: 7 gives (7-5)*0.25 =
                 ' 0.5.
-                If myrow("leave5") > 5 Then
+                If Not IsDBNull(myrow("leave5")) AndAlso myrow("leave5") > 5 Then
                     Dim rate As Double = 0
                     rate = (myrow("leave5") - 5) * 0.25
                     dr("Finalpoint") = Format((dr("Finalpoint") - rate), "#.00")
