@@ -64,7 +64,7 @@ Partial Public Class frmEvp_Tscore
         End Try
         da.GetDataset(ds, sqlStr, "leave4")
         For Each r As DataRow In ds.Tables("leave4").Rows
-            If r("leave4") > 45 Then
+            If Not IsDBNull(r("leave4")) AndAlso r("leave4") > 45 Then
                 leave4 = -(r("leave4") - 45) * 0.25
             End If
 
@@ -78,7 +78,7 @@ Partial Public Class frmEvp_Tscore
         End Try
         da.GetDataset(ds, sqlStr, "leave7")
         For Each r As DataRow In ds.Tables("leave7").Rows
-            If r("leave7") > 30 Then
+            If Not IsDBNull(r("leave7")) AndAlso r("leave7") > 30 Then
                 leave7 = -(r("leave7") - 30) * 0.25
             End If
 
@@ -93,7 +93,7 @@ Partial Public Class frmEvp_Tscore
         End Try
         da.GetDataset(ds, sqlStr, "leave5")
         For Each r As DataRow In ds.Tables("leave5").Rows
-            If r("leave5") > 5 Then
+            If Not IsDBNull(r("leave5")) AndAlso r("leave5") > 5 Then
                 leave5 = -(r("leave5") - 5) * 0.25
             End If
         Next
