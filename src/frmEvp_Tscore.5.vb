@@ -61,10 +61,11 @@ Partial Public Class frmEvp_Tscore
                         For Each dr As DataRow In ds.Tables("Getscore").Rows
 
 
-                            ' On every pass of the outer loop, each mev_id in Navigation has its
-                            ' grade set to NULL and ckSave set to 0 before the current row's grade
-                            ' is written. A failure here is rolled back and the loop continues
-                            ' without a message.
+                            ' On the first pass of the outer loop, each mev_id in Navigation has its
+                            ' grade set to NULL and ckSave set to 0 before any row's grade
+                            ' is written. A failure here is rolled back and the save stops
+                            ' with a message.
+                            If i(1) = 0 Then
                             ds_Navigation.Tables("Navigation").AcceptChanges()
                             For Each data As DataRow In ds_Navigation.Tables("Navigation").Rows
 
@@ -87,10 +88,15 @@ Partial Public Class frmEvp_Tscore
                                     '-------------------------
                                 Catch ex As Exception
                                     cExecute.Rollback()
+                                    xgp1.Visible = False
+                                    xgp2.Visible = False
+                                    MessageBox.Show("ไม่สามารถบันทึกข้อมูลได้ ", "แจ้งเตือน")
+                                    Exit Sub
                                 End Try
 
 
                             Next
+                            End If
 
 
                             Try
@@ -115,6 +121,8 @@ Partial Public Class frmEvp_Tscore
                                 '-------------------------
                             Catch ex As Exception
                                 cExecute.Rollback()
+                                xgp1.Visible = False
+                                xgp2.Visible = False
                                 MessageBox.Show("ไม่สามารถบันทึกข้อมูลได้ ", "แจ้งเตือน")
                                 Exit Sub
                             End Try
@@ -145,10 +153,10 @@ Partial Public Class frmEvp_Tscore
                                     '--------------------------
                                     cExecute = New connExecute("")
                                     cExecute.BeginTransaction()
-                                    ' This matches on PersonID alone, so it clears the grade with
+                                    ' This matches on PersonID and the selected period, so it clears the grade with
                                     ' an empty string and sets ckSave to 0 on that person's rows
-                                    ' for every period.
-                                    cmdsqlStr = " update EVP_MainEvolutionDorrebex set Grade_Name=?,ckSave=? where PersonID=?"
+                                    ' for this period only.
+                                    cmdsqlStr = " update EVP_MainEvolutionDorrebex set Grade_Name=?,ckSave=? where PersonID=? and yea_id=? and mon_id=? and set_id=? and mev_no=?"
                                     cExecute.sqlStr = cmdsqlStr
                                     cExecute.cmdConnection()
 
@@ -156,6 +164,10 @@ Partial Public Class frmEvp_Tscore
                                     cExecute.sqlParameter_Value("@p2", "B", 0)
 
                                     cExecute.sqlParameter_Value("@p3", "NM", data("PersonID"))
+                                    cExecute.sqlParameter_Value("@p4", "NM", mccYear.Value)
+                                    cExecute.sqlParameter_Value("@p5", "NM", mccMonth.Value)
+                                    cExecute.sqlParameter_Value("@p6", "NM", mccEvolution.Value)
+                                    cExecute.sqlParameter_Value("@p7", "C", mccMev_No.Value)
 
                                     cExecute.Transaction()
                                     cExecute.ExecuteNonQuery("")
@@ -165,6 +177,8 @@ Partial Public Class frmEvp_Tscore
                                 Catch ex As Exception
 
                                     cExecute.Rollback()
+                                    xgp1.Visible = False
+                                    xgp2.Visible = False
                                     MessageBox.Show("ไม่สามารถบันทึกข้อมูลได้ ", "แจ้งเตือน")
                                     Exit Sub
                                 End Try
@@ -221,6 +235,8 @@ Partial Public Class frmEvp_Tscore
                                 Catch ex As Exception
 
                                     cExecute.Rollback()
+                                    xgp1.Visible = False
+                                    xgp2.Visible = False
                                     MessageBox.Show("ไม่สามารถบันทึกข้อมูลได้ ", "แจ้งเตือน")
                                     Exit Sub
                                 End Try
@@ -229,10 +245,10 @@ Partial Public Class frmEvp_Tscore
                                     '--------------------------
                                     cExecute = New connExecute("")
                                     cExecute.BeginTransaction()
-                                    ' The WHERE clause is PersonID alone, so every row for that
-                                    ' person is rewritten with the selected year, month, set and
-                                    ' mev_no.
-                                    cmdsqlStr = " update EVP_MainEvolutionDorrebex set yea_id=?,mon_id=?,set_id=?,mev_no=?,ID_Company=?,Finalpoint=?,Grade_Name=?,ckSave=?,UseGrade=?,Memo_Grade=? where PersonID=?"
+                                    ' The WHERE clause is PersonID and the selected period, so only
+                                    ' that person's row for the selected year, month, set and
+                                    ' mev_no is rewritten.
+                                    cmdsqlStr = " update EVP_MainEvolutionDorrebex set yea_id=?,mon_id=?,set_id=?,mev_no=?,ID_Company=?,Finalpoint=?,Grade_Name=?,ckSave=?,UseGrade=?,Memo_Grade=? where PersonID=? and yea_id=? and mon_id=? and set_id=? and mev_no=?"
                                     cExecute.sqlStr = cmdsqlStr
                                     cExecute.cmdConnection()
                                     cExecute.sqlParameter_Value("@p1", "NM", mccYear.Value)
@@ -246,6 +262,10 @@ Partial Public Class frmEvp_Tscore
                                     cExecute.sqlParameter_Value("@p9", "C", Trim(dr("UseGrade") & ""))
                                     cExecute.sqlParameter_Value("@p10", "C", dr("Memo_Grade") & "")
                                     cExecute.sqlParameter_Value("@p11", "NM", dr("PersonID"))
+                                    cExecute.sqlParameter_Value("@p12", "NM", mccYear.Value)
+                                    cExecute.sqlParameter_Value("@p13", "NM", mccMonth.Value)
+                                    cExecute.sqlParameter_Value("@p14", "NM", mccEvolution.Value)
+                                    cExecute.sqlParameter_Value("@p15", "C", mccMev_No.Value)
                                     cExecute.Transaction()
                                     cExecute.ExecuteNonQuery("")
                                     cExecute.Commit()
@@ -254,6 +274,8 @@ Partial Public Class frmEvp_Tscore
                                 Catch ex As Exception
 
                                     cExecute.Rollback()
+                                    xgp1.Visible = False
+                                    xgp2.Visible = False
                                     MessageBox.Show("ไม่สามารถบันทึกข้อมูลได้ ", "แจ้งเตือน")
                                     Exit Sub
                                 End Try
@@ -302,6 +324,8 @@ Partial Public Class frmEvp_Tscore
                                 Catch ex As Exception
 
                                     cExecute.Rollback()
+                                    xgp1.Visible = False
+                                    xgp2.Visible = False
                                     MessageBox.Show("ไม่สามารถบันทึกข้อมูลได้ ", "แจ้งเตือน")
                                     Exit Sub
                                 End Try
@@ -320,8 +344,8 @@ Partial Public Class frmEvp_Tscore
 
 
                 End If
-                ' Reached only when every row is processed; each Exit Sub above returns before
-                ' this, leaving both panels visible.
+                ' Reached only when every row is processed; each Exit Sub above hides both
+                ' panels itself before returning.
                 xgp1.Visible = False
                 xgp2.Visible = False
                 MessageBox.Show("บันทึกสำเร็จ", "ยืนยัน", MessageBoxButtons.OK, MessageBoxIcon.Information)
