@@ -493,6 +493,10 @@ Partial Public Class frmConfigTax
                 End Try
 
             Case 5 'Cancel
+                Me.BindingContext(dsTax, "Tax").CancelCurrentEdit()
+                dsTax.RejectChanges()
+                Me.BindingContext(dsReduce, "Reduce").CancelCurrentEdit()
+                dsReduce.RejectChanges()
                 If Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3 Then
                     Call ToolsBarADEEco(tlbMenubar, mDBType.EditOnly_NoData)
                 Else
