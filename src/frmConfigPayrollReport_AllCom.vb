@@ -382,6 +382,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
         If txtReportCode.Text = "" Then
             MsgBox("กรุณาเลือกเลขที่รายงานก่อน")
             Dim frm1 As frmReportCode = New frmReportCode()
+            frm1.chkAllcom = chkAllcom
             ModulClass.ReportType = "0" 'รายงานพนักงานรายเดือน
             frm1.ShowDialog()
             txtReportCode.Text = ModulClass.ReportCode
