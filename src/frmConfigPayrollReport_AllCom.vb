@@ -191,7 +191,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
         Try
             ' If no Config row has this report code, ndr(0) throws. The catch then shows the error
             ' and the not-deleted message, and the form keeps its values.
-            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
             ndr(0).Delete()
             ' Delete only marks the row. Update is the step that removes it from the database.
             daConfig.Update(ds, "Config")
@@ -391,7 +391,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
 
         ' Reportid and Reportcode are taken by position, from columns 1 and 2 of the Config row.
         ' Changing the column order of Config changes what is passed.
-        ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+        ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
         If ndr.Length = 0 Then
             Exit Sub
         End If
