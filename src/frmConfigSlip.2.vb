@@ -136,7 +136,7 @@ Partial Public Class frmConfigSLip
         If ModulClass.chkA = 1 Then
             ' When chkA is 1, the existence check looks in ConfigCode rather than Config, but
             ' AddData and UpdateData both write to Config.
-            ndr = ds.Tables("ConfigCode").Select("ReportCode='" & txtReportCode.Text & "'")
+            ndr = ds.Tables("ConfigCode").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
             ' No matching code means a new row is created; otherwise the existing row is updated.
             If ndr.Length = 0 Then
                 AddData()
@@ -145,7 +145,7 @@ Partial Public Class frmConfigSLip
             End If
 
         Else
-            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+            ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
             If ndr.Length = 0 Then
                 AddData()
             Else
@@ -289,7 +289,7 @@ Partial Public Class frmConfigSLip
             Try
                 ' Only the first row with this code is changed. If Config holds no such row,
                 ' ndr(0) throws and the Catch reports the save as not complete.
-                ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+                ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
                 ndr(0)("ReportNameT") = txtReportNameT.Text
                 ndr(0)("ReportNameE") = txtReportNameE.Text
                 ndr(0)("ReportNameO") = txtReportNameO.Text
@@ -313,7 +313,7 @@ Partial Public Class frmConfigSLip
             End Try
         Else
             Try
-                ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text & "'")
+                ndr = ds.Tables("Config").Select("ReportCode='" & txtReportCode.Text.Replace("'", "''") & "'")
                 ndr(0)("ReportNameT") = txtReportNameT.Text
                 ndr(0)("ReportNameE") = txtReportNameE.Text
                 ndr(0)("ReportType") = ComboBox1.SelectedIndex
