@@ -96,7 +96,7 @@ Partial Public Class frmConfigPayrollReportPRILATO
             MessageBox.Show(IIf(Lang = "E", "List has already been selected", "รายการนี้ได้ถูกเลือกแล้ว"), IIf(Lang = "E", "Result", "ผลการทำงาน"))
             Return
         End If
-        If Module_Eco.Ck_TypeProgram_Eco <> 3 AndAlso CountList > 32 Then
+        If Module_Eco.Ck_TypeProgram_Eco <> 3 AndAlso CountList >= 32 Then
             MsgBox(IIf(Lang = "E", "List Over 32", "จำนวนรายการเกิน 32 รายการ"))
             Return
         End If
