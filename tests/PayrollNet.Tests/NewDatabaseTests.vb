@@ -55,6 +55,38 @@ Public Class NewDatabaseTests
         Assert.Equal(70000.0, CDbl(Query("SELECT Person FROM PR_ConfigReduce WHERE ID_Company = 1").Rows(0)(0)))
     End Sub
 
+    ' Job 73: on the tax screen a changed personal allowance is cancelled (Edit, Cancel); the next Edit, Save
+    ' keeps the allowance as it was (the cancelled value stayed in the bound row and was saved).
+    <Fact>
+    Public Sub Company_settings_tax_screen_cancel_drops_the_change()
+        Dim before As Double, shown As String = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   before = CDbl(Query("SELECT Person FROM PR_ConfigReduce WHERE ID_Company = 1").Rows(0)(0))
+                   Checked(Sub()
+                               m.MenuItem8.PerformClick()
+                               Application.DoEvents()
+                               Dim tax = m.MdiChildren.OfType(Of frmConfigTax)().Single()
+                               EmployeeTests.ClickToolbar(tax.tlbMenubar, 1)
+                               Dim page As Control = tax.txtPerson
+                               Do Until TypeOf page Is TabPage
+                                   page = page.Parent
+                               Loop
+                               tax.TabControl1.SelectedTab = page ' the allowances' tab
+                               Application.DoEvents()
+                               tax.txtPerson.Text = "70000"
+                               tax.txtPerson.DataBindings("Text").WriteValue() ' leaving the box
+                               EmployeeTests.ClickToolbar(tax.tlbMenubar, 4)
+                               EmployeeTests.ClickToolbar(tax.tlbMenubar, 1)
+                               EmployeeTests.ClickToolbar(tax.tlbMenubar, 3)
+                               shown = tax.txtPerson.Text
+                           End Sub)
+               End Sub)
+        Assert.Equal({CStr(Msg(3))}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
+        Assert.Equal(before, CDbl(Query("SELECT Person FROM PR_ConfigReduce WHERE ID_Company = 1").Rows(0)(0)))
+        Assert.Equal(before, Val(shown.Replace(",", "")))
+    End Sub
+
     ' Job 1 on rows that leave every flag and code column to the schema's defaults: the employee screen
     ' opens on the employee and saves (with NULL there its Load stopped half done and Save failed).
     <Fact>
