@@ -268,7 +268,6 @@ Partial Public Class frmDiskBank
             ' The submission is recorded only after every upload succeeds. Any earlier exception
             ' jumps to the FTP error message and nothing is saved.
             SaveTMP_PayrollPelteno()
-            MessageBox.Show("ส่งออกเรียบร้อยแล้ว ตรวจสอบข้อมูลได้ตาม Path ที่ตั้งค่าไว้", Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             MessageBox.Show("ไม่สามารถส่งไฟล์ไปยัง ftp ได้", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -312,6 +311,7 @@ Partial Public Class frmDiskBank
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
                 SaveLogFile("", 0, "ส่งออกรายงานนำส่งธนาคาร วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & cmbPeriod.Text & "_" & (Val(lblNum.Text & "") + 1), "", "", "รายงานนำส่งธนาคาร")
+                MessageBox.Show("ส่งออกเรียบร้อยแล้ว ตรวจสอบข้อมูลได้ตาม Path ที่ตั้งค่าไว้", Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 Try
                     cExecute.Rollback()
