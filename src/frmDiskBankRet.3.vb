@@ -211,7 +211,7 @@ Partial Public Class frmDiskBankRet
                             If drFmt("Near") & "" = "R" Then
                                 Result = WriteZero(flenght - Len(Trim(Result))) & Trim(Result)
                             Else
-                                If CDbl(Trim(Result)) <> flenght Then
+                                If Len(Trim(Result)) <> flenght Then
                                     Result = Mid(Result, 1, drFmt("Near") - 1) & FFormat & Mid(Result, drFmt("Near"), Len(Result))
 
                                 End If
@@ -222,11 +222,11 @@ Partial Public Class frmDiskBankRet
 
                     Case ""
                         If drFmt("Near") & "" = "L" Then
-                            Result = Result & Space(flenght - Len(Trim(Result)))
+                            Result = Result & Space(flenght - Len(Result))
 
                         Else
                             If drFmt("Near") & "" = "R" Then
-                                Result = Space(flenght - Len(Trim(Result))) & Result
+                                Result = Space(flenght - Len(Result)) & Result
                             Else
 
                             End If
