@@ -1352,6 +1352,7 @@ Partial Public Class frmDiskBankRet
         chkStringfuji = "เลขที่บัญชีไม่ตรงกัน"
         File_WriteLine(chkStringfuji)
         Dim aaa As DataRow()
+        Try
         For Each dr In dsRecordBank.Tables("TRecordBank").Rows
             ' Only the first account row with the same PersonCode is compared.
             aaa = ds.Tables("IMBrilanixBank").Select(" PersonCode = '" & dr("Personcode") & "' ")
@@ -1365,8 +1366,10 @@ Partial Public Class frmDiskBankRet
                 File_WriteLine(chkStringfuji)
             End If
         Next
+        Finally
         ' Close flushes the writer, so the file must be closed before Notepad reads it.
         W1.Close()
+        End Try
         ' chkStringfuji holds the last line written, so it still equals the header only when no
         ' mismatch or unknown code was written; Notepad opens only when there is something to
         ' review.
