@@ -637,8 +637,6 @@ Partial Public Class FrmReportPayroll
             ' file.
             request3.GetResponse.Close()
             SaveTMP_PayrollWorkplaze()
-            MessageBox.Show("ส่งออกเรียบร้อยแล้ว ตรวจสอบข้อมูลได้ตาม Path ที่ตั้งค่าไว้", Module1.Tmsg.ผลการทำงาน, MessageBoxButtons.OK,
-             MessageBoxIcon.Information)
         Catch ex As Exception
             ' Export, encryption, naming and upload errors all end here with the same message, and
             ' nothing is recorded.

@@ -64,6 +64,8 @@ Partial Public Class FrmReportPayroll
                     Case "รายงานการจ่ายเงินเดือนสร้างเอง"
                         SaveLogFile("", 0, "ส่งออก รายงานการจ่ายเงินเดือนสร้างเอง วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (Val(lblNum.Text & "") + 1), "", "", "รายงานการจ่ายเงินเดือนสร้างเอง")
                 End Select
+                MessageBox.Show("ส่งออกเรียบร้อยแล้ว ตรวจสอบข้อมูลได้ตาม Path ที่ตั้งค่าไว้", Module1.Tmsg.ผลการทำงาน, MessageBoxButtons.OK,
+                 MessageBoxIcon.Information)
 
 
             Catch ex As Exception
