@@ -369,11 +369,9 @@ Partial Public Class FrmReportTax
                 PStream.Close()
             End Using
             ' GetResponse waits for the server to confirm the transfer, so
-            ' SaveTMP_PayrollWorkplaze and the success message run only after the upload completed
-            ' without an exception.
+            ' SaveTMP_PayrollWorkplaze runs only after the upload completed without an exception.
             request.GetResponse.Close()
             SaveTMP_PayrollWorkplaze()
-            MessageBox.Show("ส่งออกเรียบร้อยแล้ว ตรวจสอบข้อมูลได้ตาม Path ที่ตั้งค่าไว้", Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         Catch ex As Exception
             ' Any failure from export to upload, or in SaveTMP_PayrollWorkplaze, ends here with

@@ -67,6 +67,7 @@ Partial Public Class FrmReportTax
                     Case "รายงานภงด. 1"
                         SaveLogFile("", 0, "ส่งออก ภงด.1 วางบน Ftp ปีเดือนงวด_ครั้งที่ : " & chkY & txtMonth & ccmPeriod.Text & "_" & (Val("" & lblNum.Text) + 1) & "", , , "รายงานนำส่ง ภงด.1")
                 End Select
+                MessageBox.Show("ส่งออกเรียบร้อยแล้ว ตรวจสอบข้อมูลได้ตาม Path ที่ตั้งค่าไว้", Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
                 Try
                     cExecute.Rollback()
