@@ -450,9 +450,9 @@ Partial Public Class frmDiskPFAIA
         sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
-        ' Same split for the employer side. For example, CPFAll 800, CPay 2 and PFPay 4 give CPF
+        ' Same split for the employer side. For example, CPFAll 800, CPay 2 and PFCPay 4 give CPF
         ' 400.
-        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' Stamps the chosen fund on every fund member in PRT_DataPay, not only those paid in this
