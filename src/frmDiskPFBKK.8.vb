@@ -101,10 +101,11 @@ Partial Public Class frmDiskPFBKK
         cmdExecute(sqlStr)
 
         ' Scales the total by EPay/PFPay. For example, EPFAll 3000 with EPay 5 and PFPay 10 gives
-        ' EPF 1500. The CPF update below does the same with CPay.
-        sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        ' EPF 1500. The CPF update below does the same with CPay/PFCPay. A zero rate leaves the
+        ' row unset.
+        sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
-        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' Stamps the chosen fund on each listed person's pay record.
