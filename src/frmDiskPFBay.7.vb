@@ -95,16 +95,16 @@ Partial Public Class frmDiskPFBay
                  " from PRT_Payment where PayYear = '" & SqlQuote(TY) & "' and PayMonth = '" & SqlQuote(TM) & "' " & _
                  " and PayPeriod = '" & SqlQuote(TP) & "' and IncomeAuto = 'A22' and PersonId in (Select Distinct Personid FRom PRT_PFOvr Where BranchPFID = '" & SqlQuote(mccBankName.Value) & "' ) "
         cmdExecute(sqlStr)
-        ' Only members listed under the chosen fund in PRT_PFOvr get an EPF. Other rows keep
-        ' whatever EPF the insert left.
+        ' Only members listed under the chosen fund in PRT_PFOvr get an EPF. Other rows, and
+        ' rows with a zero rate, keep whatever EPF the insert left.
         sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From " & _
                  " PRT_DataPay , PRT_PFOvr , PRT_TmpPF  where  " & _
-                 " PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  " & _
+                 " PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 " & _
                  " and PRT_PFOvr.BranchPFID   = '" & SqlQuote(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
         sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From " & _
                  " PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom  where  " & _
-                 " PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  " & _
+                 " PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 " & _
                  " and PRT_PFOvr.BranchPFID   = '" & SqlQuote(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
         sqlStr = "Update PRT_DataPay  set BranchPFID = '" & SqlQuote(mccBankName.Value) & "' where  PRT_DataPay.PersonId in (Select Distinct Personid From PRT_PFOvr Where BranchPFID = '" & SqlQuote(mccBankName.Value) & "' )  "
