@@ -387,6 +387,8 @@ Partial Public Class frmDiskPFAIA
         Catch ex As Exception
             ' The progress bar stays visible on failure, because the hide step is skipped.
             ckExcel = True
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
         End Try
 
     End Sub
