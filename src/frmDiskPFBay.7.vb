@@ -130,8 +130,8 @@ Partial Public Class frmDiskPFBay
         ChkForm = "ธนาคารกรุงศรีอยุธยา"
         ' The report title takes the fund's display text, while TmpPFNameRpt below takes its
         ' value.
-        FrmReportPayrollPF.cry1.Formulas(Crystal.FormulaIndexConstants.crFormulaManualSort1) = "TXT_ReportName = '" & mccBankName.Text & "'"
-        FrmReportPayrollPF.cry1.Formulas(Crystal.FormulaIndexConstants.crFormulaManualSort10) = "PFCode = '" & txtComCode.Text & "'"
+        FrmReportPayrollPF.cry1.Formulas(Crystal.FormulaIndexConstants.crFormulaManualSort1) = "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'"
+        FrmReportPayrollPF.cry1.Formulas(Crystal.FormulaIndexConstants.crFormulaManualSort10) = "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'"
         FrmReportPayrollPF.TmpPFNameRpt = mccBankName.Value
         FrmReportPayrollPF.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         FrmReportPayrollPF.ShowDialog()
