@@ -56,6 +56,54 @@ Public Class FundWebWordTests
         Assert.Contains(cents(600) & " 00000000000 " & cents(600), lines(1))
     End Sub
 
+    ' Job 66: the Krungsri fund file (MenuItem123) of February 2026, a month with no fund payments:
+    ' OK says there is no fund data and writes no file.
+    <Fact>
+    Public Sub Krungsri_fund_file_of_a_month_without_fund_payments_is_not_written()
+        Dim folder As String = Path.GetTempPath()
+        Dim name As String = "pfbay" & Guid.NewGuid().ToString("N").Substring(0, 8) & ".txt"
+        Ui.Run(Sub()
+                   Processed()
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem123.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem123.PerformClick()
+                               Dim f As frmDiskPFBay = FMain.MdiChildren.OfType(Of frmDiskPFBay)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 1
+                               f.cmbPeriod.Text = "01"
+                               f.txtComCode.Text = "C01"
+                               f.txtDrive.Text = folder
+                               f.txtFileName.Text = name
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim file As String = Path.Combine(folder, name)
+        Dim written As Boolean = IO.File.Exists(file)
+        If written Then IO.File.Delete(file)
+        Assert.False(written, "a fund file was written; messages: " & String.Join(" / ", Messages))
+        Assert.Contains("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ", Messages)
+    End Sub
+
+    ' Job 66: the Krungsri fund file's name: year 2026 and January, on leaving the month field,
+    ' name the file C01 and the Buddhist year 2569.
+    <Fact>
+    Public Sub Krungsri_fund_file_is_named_with_the_buddhist_year()
+        Dim named As String = ""
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem123.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem123.PerformClick()
+                               Dim f As frmDiskPFBay = FMain.MdiChildren.OfType(Of frmDiskPFBay)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.cmbMonth, {EventArgs.Empty})
+                               named = f.txtFileName.Text
+                           End Sub)
+               End Sub)
+        Assert.Equal("C012569.Txt", named)
+    End Sub
+
     ' Job 66: the KTC fund file (MenuItem156): month, year, period and company code, the button
     ' บันทึกลงแฟ้ม writes Contribute.txt with a line per member (the level as the HR program
     ' records it), each with the employee's (E8) and company's (A22) amounts, E002 (no tax ID) too.
