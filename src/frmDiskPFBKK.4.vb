@@ -193,9 +193,9 @@ Partial Public Class frmDiskPFBKK
             Next
 
         Catch ex As Exception
-            ' After an error the workbook is still saved and opened with whatever rows were
-            ' written.
+            ' After an error the partial workbook is neither saved nor opened.
             MsgBox(Err.Description)
+            Exit Sub
         Finally
             XtraProgressBar1.Visible = False
 
