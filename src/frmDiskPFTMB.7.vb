@@ -120,6 +120,7 @@ Partial Public Class frmDiskPFTMB
         Dim frm As New frmNewEmp
         frm.TmpHReport = mccBankName.Text
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Sub getTempPF_Log()
