@@ -468,6 +468,7 @@ Partial Public Class frmDiskPFING
         ChkForm = "NewBAY"
         Dim frm As New frmNewEmp      '----เรียกใช้งาน  form
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
