@@ -442,6 +442,7 @@ Partial Public Class frmDiskPFKTC
         ChkForm = "NewBAY"
         Dim f As New frmNewEmp
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub frmDiskPFKtc_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
