@@ -193,6 +193,7 @@ Partial Public Class frmDiskPFTFB
 
         Dim frmNewEmp As New frmNewEmp
         frmNewEmp.ShowDialog()
+        frmNewEmp.Dispose()
     End Sub
 
     Private Sub cmbGroup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGroup.Click
