@@ -50,6 +50,7 @@ Partial Public Class frmDiskPFCIMB
         frm.TmpHReport = mccBankName.Text
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
