@@ -156,7 +156,7 @@ Partial Public Class frmDiskPFKTC
                 ExcelRange.Cells(Count2, 10).value = ""
                 ExcelRange.Cells(Count2, 11).value = ""
 
-                SaveLogPF(dr("PersonID"), EmpCode, EmpPFstr, ComPFstr, ComName)
+                SaveLogPF(dr("PersonID"), EmpCode, EmpPF, ComPF, ComName)
 
             Next
             ' Excel is shown only after every row is written. The workbook stays open and unsaved.
