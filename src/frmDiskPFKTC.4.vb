@@ -163,7 +163,7 @@ Partial Public Class frmDiskPFKTC
                 ws.Cell(intCont2, 10).SetValue("")
                 ws.Cell(intCont2, 11).SetValue("")
 
-                SaveLogPF(dr("PersonID"), EmpCode, EmpPFstr, ComPFstr, BranchName)
+                SaveLogPF(dr("PersonID"), EmpCode, EmpPF, ComPF, BranchName)
 
             Next
 
