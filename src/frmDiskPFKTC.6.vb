@@ -115,7 +115,7 @@ Partial Public Class frmDiskPFKTC
                 xlSheet.Cell(Cnt, 12).SetValue(dtRow("IdentityID") & "")
                 xlSheet.Cell(Cnt, 13).SetValue("")
                 xlSheet.Cell(Cnt, 14).SetValue("")
-                SaveLogPF(dtRow("PersonID"), EmpCode, EmpPFstr, ComPFstr, CmpName)
+                SaveLogPF(dtRow("PersonID"), EmpCode, EmpPF, ComPF, CmpName)
             Next dtRow
             XtraProgressBar1.Visible = False
         Catch ex As Exception
