@@ -167,7 +167,7 @@ Partial Public Class frmDiskPFKTC
                 rng.Cells(rwIndex, 13).value = "'" & dr.Item("IdentityID")
                 rng.Cells(rwIndex, 14).value = ""
 
-                SaveLogPF(dr.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, CompName)
+                SaveLogPF(dr.Item("PersonID"), EmpCode, EmpPF, ComPF, CompName)
 
             Next
 
