@@ -132,7 +132,7 @@ Partial Public Class frmDiskPFKTC
                 xlWorkSheet1.Cell(n, 13).SetValue("'" & DR("IdentityID"))
                 xlWorkSheet1.Cell(n, 14).SetValue("")
 
-                Call SaveLogPF(CInt(DR("PersonID")), EmpCode, EmpPFstr, ComPFstr, ComName)
+                Call SaveLogPF(CInt(DR("PersonID")), EmpCode, EmpPF, ComPF, ComName)
 
             Next
 
