@@ -175,7 +175,7 @@ Partial Public Class frmDiskPFTFB
 
 
                     ' Every employee in the list is logged once, even when both amounts are zero.
-                    Call SaveLogPF(DR("PersonID"), EmpCode, EmpPFstr, ComPFstr, BankName)
+                    Call SaveLogPF(DR("PersonID"), EmpCode, EmpPF, ComPF, BankName)
 
                 Next
 
@@ -263,7 +263,7 @@ Partial Public Class frmDiskPFTFB
                     ExRange.Cells(CellRow, 24).value = txtMember.Text
 
 
-                    Call SaveLogPF(DR("PersonID"), EmpCode, EmpPFstr, ComPFstr, BankName)
+                    Call SaveLogPF(DR("PersonID"), EmpCode, EmpPF, ComPF, BankName)
 
                 Next
 
