@@ -208,7 +208,7 @@ Partial Public Class frmDiskPFTFB
                     BankTxt.Cell(start, 24).SetValue(txtMember.Text)
 
                     ' One log entry per exported employee, tagged with the bank label set above.
-                    Call SaveLogPF(TestRow("PersonID"), EmpCode, EmpPFstr, ComPFstr, Bank)
+                    Call SaveLogPF(TestRow("PersonID"), EmpCode, EmpPF, ComPF, Bank)
 
                 Next
 
@@ -312,7 +312,7 @@ Partial Public Class frmDiskPFTFB
                     BankTxt.Cell(start, 23).SetValue("")
                     BankTxt.Cell(start, 24).SetValue(txtMember.Text)
 
-                    Call SaveLogPF(TestRow("PersonID"), EmpCode, EmpPFstr, ComPFstr, Bank)
+                    Call SaveLogPF(TestRow("PersonID"), EmpCode, EmpPF, ComPF, Bank)
 
                 Next
             End If
