@@ -179,7 +179,7 @@ Partial Public Class frmDiskPFTMB
                     xB.Cells(ColCount, 17).value = ComPF
                     SumComPF = SumComPF + ComPF
                     ' Writes one log entry per exported person, tagged with cBankID.
-                    SaveLogPF(xrowds("PersonID"), EmpCode, EmpPFstr, ComPFstr, cBankID)
+                    SaveLogPF(xrowds("PersonID"), EmpCode, EmpPF, ComPF, cBankID)
                 Next
 
                 ' The sums go on the row just after the last person.
@@ -286,7 +286,7 @@ Partial Public Class frmDiskPFTMB
                     SumEmpPF = SumEmpPF + EmpPF
                     xB.Cells(RowCount, 6).value = ComPF
                     SumComPF = SumComPF + ComPF
-                    SaveLogPF(xrowds("PersonID"), EmpCode, EmpPFstr, ComPFstr, cBankID)
+                    SaveLogPF(xrowds("PersonID"), EmpCode, EmpPF, ComPF, cBankID)
 
                 Next
 
