@@ -175,7 +175,7 @@ Partial Public Class frmDiskPFTMB
                     Else
                         EmpCode = row!PFID & ""
                     End If
-                    SaveLogPF(row.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, PFSpace)
+                    SaveLogPF(row.Item("PersonID"), EmpCode, EmpPF, ComPF, PFSpace)
 
                 Next
                 ' Per-column subtotals go directly below the last employee row.
@@ -289,7 +289,7 @@ Partial Public Class frmDiskPFTMB
                     appBook.Cell(rowData, 6).SetValue(ComPF)
                     Sum2 += ComPF
 
-                    SaveLogPF(row.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, PFSpace)
+                    SaveLogPF(row.Item("PersonID"), EmpCode, EmpPF, ComPF, PFSpace)
                 Next
                 rowData += 1
 
