@@ -127,7 +127,7 @@ Partial Public Class frmDiskPFTMB
                     .Cell(I, 13).SetValue(EmpPF + ComPF)
 
 
-                    SaveLogPF(Dr("PersonID"), EmpCode, EmpPFstr, ComPFstr, StrBankID)
+                    SaveLogPF(Dr("PersonID"), EmpCode, EmpPF, ComPF, StrBankID)
                 Next
                 XtraProgressBar1.Visible = False
             End With
