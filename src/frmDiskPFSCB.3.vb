@@ -148,7 +148,7 @@ Partial Public Class frmDiskPFSCB
                 Excel.Cell(rowIndex, 8).SetValue(EmpPF)
                 Excel.Cell(rowIndex, 9).SetValue(ComPF)
 
-                SaveLogPF(dt("PersonID"), EmpCode, EmpPFstr, ComPFstr, BankName)
+                SaveLogPF(dt("PersonID"), EmpCode, EmpPF, ComPF, BankName)
             Next
 
             XtraProgressBar1.Visible = False
