@@ -177,7 +177,7 @@ Partial Public Class frmDiskPFSCB
 
                 ' One log record is written per exported person, tagged with the fixed bank
                 ' name set above.
-                Call SaveLogPF(CInt(dr("PersonID")), EmpCode, CDbl(EmpPFstr), CDbl(ComPFstr), BankName)
+                Call SaveLogPF(CInt(dr("PersonID")), EmpCode, EmpPF, ComPF, BankName)
 
             Next
             ' Excel is shown only after every row is filled. The workbook is left unsaved for
