@@ -202,7 +202,7 @@ Partial Public Class frmDiskPFSCB
                 xlsheet.Cell(irow, 37).SetValue("N")
 
 
-                Call SaveLogPF(rsTmp("PersonID"), EmpCode, EmpPFstr, ComPFstr, strCom)
+                Call SaveLogPF(rsTmp("PersonID"), EmpCode, EmpPF, ComPF, strCom)
 
             Next
             XtraProgressBar1.Visible = False
