@@ -22,8 +22,8 @@ Partial Public Class frmDiskPFCIMB
     Friend WithEvents DTPEffDate As System.Windows.Forms.DateTimePicker
 
     ''' <summary>
-    ''' Fills TotalEPF, TotalCPF and TotalCntPF from three queries with the same person filter. Only
-    ''' the first also requires a PRT_PFOvr row.
+    ''' Fills TotalEPF, TotalCPF and TotalCntPF from three queries with the same person filter. The
+    ''' first joins PRT_PFOvr as a left join, so none of them requires a PRT_PFOvr row.
     ''' </summary>
     Private Sub SumOvrPF()
         Dim mD As New Mydata(adoConn)
@@ -35,7 +35,7 @@ Partial Public Class frmDiskPFCIMB
         sqlStr &= "        PNT_Person INNER JOIN " & _
                      "                     PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN " & _
                      "                     PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
-                     "                     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
+                     "                     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT JOIN " & _
                      "                     PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID  "
         sqlStr &= "  where   PRT_DataPAy.chkPF  = 1  and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
          " and amount > 0 "
