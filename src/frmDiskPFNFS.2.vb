@@ -14,7 +14,7 @@ Partial Public Class frmDiskPFNFS
         Dim Ds As DataSet
         Ds = New DataSet
 
-        sqlStr = " select sum(EPF) as SumEPF  from PRT_TmpPF where Personid in (  SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN                      PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN                      PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN                      PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    where   PRT_DataPAy.chkPF  = 1  and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22')  and amount > 0  and  " & WhereUser & WhereCompany & WhGroup & TmpNoPay & TmpYMP & " )  "
+        sqlStr = " select sum(EPF) as SumEPF  from PRT_TmpPF where Personid in (  SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN                      PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN                      PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT JOIN                      PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    where   PRT_DataPAy.chkPF  = 1  and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22')  and amount > 0  and  " & WhereUser & WhereCompany & WhGroup & TmpNoPay & TmpYMP & " )  "
 
         Try
             ' The table does not exist yet on this first call, so Clear throws and the empty Catch
