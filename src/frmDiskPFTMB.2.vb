@@ -287,7 +287,7 @@ Partial Public Class frmDiskPFTMB
                             " FROM         PNT_Person INNER JOIN" & _
                             "                      PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN" & _
                             "                      PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN" & _
-                            "                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN" & _
+                            "                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT JOIN" & _
                             "                      PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID   " & _
                             " where  " & _
                             " PRT_DataPAy.chkPF  = 1 " & _
