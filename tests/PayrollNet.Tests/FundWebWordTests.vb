@@ -137,6 +137,65 @@ Public Class FundWebWordTests
         Assert.Contains("00000600.00" & "00000600.00", lines(1))
     End Sub
 
+    ' Job 66 on a month without fund contributions (February): OK says there is no fund data and
+    ' writes no file.
+    <Fact>
+    Public Sub KTC_fund_file_of_a_month_without_contributions_says_so_and_writes_nothing()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pfktc" & Guid.NewGuid().ToString("N").Substring(0, 8)) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Ui.Run(Sub()
+                   Processed(True)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem156.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem156.PerformClick()
+                               Dim f As frmDiskPFKTC = FMain.MdiChildren.OfType(Of frmDiskPFKTC)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 1
+                               f.cmbPeriod.Text = "01"
+                               f.txtComCode.Text = "C01"
+                               f.txtDrive.Text = folder
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Contains("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ", Messages)
+        Assert.False(IO.File.Exists(Path.Combine(folder, "Contribute.txt")), "a fund file was written; messages: " & String.Join(" / ", Messages))
+    End Sub
+
+    ' Job 66 with the new Excel layout ticked: the send log (PRT_TmpSendPF) keeps each member's own
+    ' contributions, as the sheet shows them.
+    <Fact>
+    Public Sub KTC_fund_excel_logs_each_members_own_contributions()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pfktc" & Guid.NewGuid().ToString("N").Substring(0, 8)) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", folder)
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Dim log As DataTable = Nothing
+        Try
+            Ui.Run(Sub()
+                       Dim id As Integer = Processed(True)
+                       pay = Payment(id, "2026", "01", "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem156.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem156.PerformClick()
+                                   Dim f As frmDiskPFKTC = FMain.MdiChildren.OfType(Of frmDiskPFKTC)().Last()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.txtComCode.Text = "C01"
+                                   f.txtDrive.Text = folder
+                                   f.Chkexcel_New.Checked = True
+                                   f.btnOK.PerformClick()
+                               End Sub)
+                       log = Query("SELECT EmpPF_S, ComPF_S FROM PRT_TmpSendPF WHERE PersonIDPF = @p", "@p", id)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Assert.True(log.Rows.Count = 1, "no single log row; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(pay("E8"), CDbl(log.Rows(0)("EmpPF_S")))
+        Assert.Equal(pay("A22"), CDbl(log.Rows(0)("ComPF_S")))
+    End Sub
+
     ' Job 69: the web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
     ' program's own) and the slip layout SlipWebTiger holding the salary in column 1, year, month,
     ' period and layout, โอนข้อมูล writes the employee's slip row of the period, its amounts encrypted.
