@@ -189,6 +189,8 @@ Partial Public Class frmDiskPFSCB
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(strFormat)
         Catch ex As Exception
             MsgBox(Err.Description)
+            ExcelApp.DisplayAlerts = False
+            ExcelApp.Quit()
         Finally
             System.Threading.Thread.CurrentThread.CurrentCulture = ciOriginal
         End Try
