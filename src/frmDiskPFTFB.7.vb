@@ -301,6 +301,8 @@ Partial Public Class frmDiskPFTFB
 
         Catch ex As Exception
             MsgBox(Err.Description)
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
         End Try
 
     End Sub
