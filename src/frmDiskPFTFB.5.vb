@@ -154,8 +154,8 @@ Partial Public Class frmDiskPFTFB
 
                     BankTxt.Cell(start, 1).SetValue("B")
                     BankTxt.Cell(start, 2).SetValue("")
-                    BankTxt.Cell(start, 3).SetValue("'" & txtFundCode.Text)
-                    BankTxt.Cell(start, 4).SetValue("'" & EmpCode)
+                    BankTxt.Cell(start, 3).SetValue(txtFundCode.Text)
+                    BankTxt.Cell(start, 4).SetValue(EmpCode)
                     BankTxt.Cell(start, 5).SetValue(TestRow("InitialE"))
                     BankTxt.Cell(start, 6).SetValue(TestRow("FNameE"))
                     BankTxt.Cell(start, 7).SetValue(TestRow("LNameE"))
@@ -174,7 +174,7 @@ Partial Public Class frmDiskPFTFB
                         End If
                         ' Written as day, month and year digits with no separators, e.g. 5 March
                         ' 2024 becomes "05032024".
-                        BankTxt.Cell(start, 8).SetValue("'" & DD & MM & YY)
+                        BankTxt.Cell(start, 8).SetValue(DD & MM & YY)
                     End If
 
                     If TestRow("PFDateStart") & "" <> "" Then
@@ -187,9 +187,9 @@ Partial Public Class frmDiskPFTFB
                         If Val(YY) > 2200 Then
                             YY = Val(YY) - 543
                         End If
-                        BankTxt.Cell(start, 9).SetValue("'" & DD & MM & YY)
+                        BankTxt.Cell(start, 9).SetValue(DD & MM & YY)
                     End If
-                    BankTxt.Cell(start, 10).SetValue("'" & TestRow("TaxID") & "")
+                    BankTxt.Cell(start, 10).SetValue(TestRow("TaxID") & "")
                     BankTxt.Cell(start, 11).SetValue("M")
                     BankTxt.Cell(start, 12).SetValue("")
                     BankTxt.Cell(start, 13).SetValue("")
@@ -268,8 +268,8 @@ Partial Public Class frmDiskPFTFB
 
                     BankTxt.Cell(start, 1).SetValue("B")
                     BankTxt.Cell(start, 2).SetValue("")
-                    BankTxt.Cell(start, 3).SetValue("'" & txtFundCode.Text)
-                    BankTxt.Cell(start, 4).SetValue("'" & EmpCode)
+                    BankTxt.Cell(start, 3).SetValue(txtFundCode.Text)
+                    BankTxt.Cell(start, 4).SetValue(EmpCode)
                     BankTxt.Cell(start, 5).SetValue(TestRow("InitialT"))
                     BankTxt.Cell(start, 6).SetValue(TestRow("FNameT"))
                     BankTxt.Cell(start, 7).SetValue(TestRow("LNameT"))
@@ -282,7 +282,7 @@ Partial Public Class frmDiskPFTFB
                         If Val(YY) > 2200 Then
                             YY = Val(YY) - 543
                         End If
-                        BankTxt.Cell(start, 8).SetValue("'" & DD & MM & YY)
+                        BankTxt.Cell(start, 8).SetValue(DD & MM & YY)
                     End If
 
                     If TestRow("PFDateStart") & "" <> "" Then
@@ -293,10 +293,10 @@ Partial Public Class frmDiskPFTFB
                         If Val(YY) > 2200 Then
                             YY = Val(YY) - 543
                         End If
-                        BankTxt.Cell(start, 9).SetValue("'" & DD & MM & YY)
+                        BankTxt.Cell(start, 9).SetValue(DD & MM & YY)
                     End If
 
-                    BankTxt.Cell(start, 10).SetValue("'" & TestRow("TaxID") & "")
+                    BankTxt.Cell(start, 10).SetValue(TestRow("TaxID") & "")
                     BankTxt.Cell(start, 11).SetValue("M")
                     BankTxt.Cell(start, 12).SetValue("")
                     BankTxt.Cell(start, 13).SetValue("")
