@@ -46,7 +46,7 @@ Partial Public Class frmDiskPFSCB
             exSheet.Cell(1, 1).SetValue("Share Code :")
             exSheet.Cell(2, 1).SetValue("Month/Year :")
             exSheet.Cell(1, 3).SetValue("CALLALIO")
-            exSheet.Cell(2, 3).SetValue("'" & TM & "/" & TY)
+            exSheet.Cell(2, 3).SetValue(TM & "/" & TY)
 
             exSheet.Cell(5, 1).SetValue("No.")
             exSheet.Cell(5, 2).SetValue("ASP A/C(5Digit)")
