@@ -179,7 +179,7 @@ Partial Public Class frmDiskPFCIMB
         Try
             Dim TmpLogPF As DataRow() = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
 
-            If TmpLogPF.Length = 1 Then
+            If TmpLogPF.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & EmpCode & "' ,PF_Send = '" & PF_Send & "' ,EmpPF_S = " & EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" + ConvertDate(Now.Date) + "', usersave = '" & UserName & "', comname = '" & ComName & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & TY & "' and  PayMonthPF ='" & TM & "' and  PayPeriodPF ='" & TP & "' and CompanyID=" & CompanyID
                 cExecute.sqlStr = cmdsqlStr
                 cExecute.cmdConnection()
