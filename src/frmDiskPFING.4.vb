@@ -111,10 +111,10 @@ Partial Public Class frmDiskPFING
         Dim dr As DataRow()
         cExecute.BeginTransaction()
         Try
-            ' Only a single matching row is updated. No match, or several, inserts a new row. This
+            ' Any matching row updates every row for this person and period; no match inserts a new row. This
             ' lookup relies on getTempPF_Log having loaded the same year, month and period first.
             dr = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
-            If dr.Length = 1 Then
+            If dr.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & QuoteSql(EmpCode) & "' ,PF_Send = '" & QuoteSql(PF_Send) & "' ,EmpPF_S = " & EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" & ConvertDate(Now.Date) & "', usersave = '" & QuoteSql(UserName) & "', comname = '" & QuoteSql(ComName) & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & QuoteSql(TY) & "' and  PayMonthPF ='" & TM & "' and  PayPeriodPF ='" & QuoteSql(TP) & "' and CompanyID=" & CompanyID
                 cExecute.sqlStr = cmdsqlStr
                 cExecute.cmdConnection()
