@@ -131,7 +131,7 @@ Partial Public Class frmDiskPFKTC
     End Sub
 
     ''' <summary>
-    ''' Updates when the cached log holds exactly one row for the person, and inserts otherwise.
+    ''' Updates when the cached log holds a row for the person, and inserts otherwise.
     ''' Load the log for the same period first, or an existing row gets a second insert.
     ''' </summary>
     Sub SaveLogPF(ByVal PersonID_PF As Integer, ByVal EmpCode As String, ByVal EmpPFstr As Double, ByVal ComPFstr As Double, ByVal PF_Send As String)
@@ -146,7 +146,7 @@ Partial Public Class frmDiskPFKTC
 
             rs = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
 
-            If rs.Length = 1 Then
+            If rs.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & QuoteSqlText(EmpCode) & "' ," & _
                             "PF_Send = '" & QuoteSqlText(PF_Send) & "' ," & _
                             "EmpPF_S = " & EmpPFstr & "," & _
