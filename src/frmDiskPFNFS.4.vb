@@ -117,9 +117,9 @@ Partial Public Class frmDiskPFNFS
             Dim row() As DataRow
             ' Relies on getTempPF_Log having loaded the log for the same TY, TM and TP.
             row = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
-            ' Update only when exactly one logged row matches the person; otherwise a new row is
+            ' Update when a logged row matches the person (every such row); otherwise a new row is
             ' inserted.
-            If row.Length = 1 Then
+            If row.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & SqlText(EmpCode) & "' ,PF_Send = '" & SqlText(PF_Send) & "' ,EmpPF_S = " & EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" & ConvertDate(Now.Date) & "', usersave = '" & SqlText(UserName) & "', comname = '" & SqlText(ComName) & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & SqlText(TY) & "' and  PayMonthPF ='" & TM & "' and  PayPeriodPF ='" & SqlText(TP) & "' and CompanyID=" & CompanyID
                 cExecute.sqlStr = cmdsqlStr
                 cExecute.cmdConnection()
