@@ -48,9 +48,9 @@ Partial Public Class frmDiskPFSCB
             ' Matches only the rows cached by getTempPF_Log, so that must run for the same TY, TM
             ' and TP first. Otherwise the cache may not reflect the database.
             TempPF_Log = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
-            ' Exactly one cached row means update. Zero rows, or several, fall through to an
-            ' insert.
-            If TempPF_Log.Length = 1 Then
+            ' Any cached row means update, of every row for this person and period. Zero rows fall
+            ' through to an insert.
+            If TempPF_Log.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & Replace(EmpCode, "'", "''") & "' ,PF_Send = '" & Replace(PF_Send, "'", "''") & "' ,EmpPF_S = " & _
                  EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" & Module1.ConvertDate(Now.Date) & "', usersave = '" & Replace(UserName, "'", "''") & "', comname = '" & Replace(ComName, "'", "''") & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & Replace(TY, "'", "''") & "' and  PayMonthPF ='" & Replace(TM, "'", "''") & _
                     "' and  PayPeriodPF ='" & Replace(TP, "'", "''") & "' and CompanyID=" & CompanyID
