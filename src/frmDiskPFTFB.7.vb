@@ -325,7 +325,7 @@ Partial Public Class frmDiskPFTFB
 
     End Sub
     ''' <summary>
-    ''' Updates the log row when exactly one cached row matches the person, and inserts one
+    ''' Updates the log rows when a cached row matches the person, and inserts one
     ''' otherwise. Each call has its own transaction; any error rolls it back and is shown to the user.
     ''' </summary>
     Public Sub SaveLogPF(ByVal PersonID_PF As Integer, ByVal EmpCode As String, ByVal EmpPFstr As Double, ByVal ComPFstr As Double, ByVal PF_Send As String)
@@ -337,7 +337,7 @@ Partial Public Class frmDiskPFTFB
             ' getTempPF_Log call are not seen.
             Dim DrY As DataRow() = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
 
-            If DrY.Length = 1 Then
+            If DrY.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & Replace(EmpCode, "'", "''") & "' ,PF_Send = '" & Replace(PF_Send, "'", "''") & "' ,EmpPF_S = " & EmpPFstr _
                     & ",ComPF_S = " & ComPFstr & " ,Savedate = '" & Module1.ConvertDate(Now.Date) & "', usersave = '" & Replace(UserName & "", "'", "''") & "', comname = '" & Replace(ComName & "", "'", "''") & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & TY & "' and  PayMonthPF ='" & TM _
             & "' and  PayPeriodPF ='" & TP & "' and CompanyID=" & CompanyID
