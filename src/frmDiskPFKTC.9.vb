@@ -205,7 +205,7 @@ Partial Public Class frmDiskPFKTC
                 If ChkBtn = "New" Then
                     TmpDes.AppendLine(CompanyCode & EmpCode & Space(20) & EmpName & EmpTaxID & EmpIdentId & EmpBDate & SDate & PFDate & PFDate & PFDate & Space(1) & Space(40) & WriteZero(6) & Space(40) & WriteZero(6) & Space(40) & WriteZero(6))
                 ElseIf ChkBtn = "Out" Then
-                    If objrow("PType") = "" Then
+                    If objrow("PType") & "" = "" Then
                         ' A blank type is widened to one space so the field keeps its width.
                         objrow("PType") = " "
                     End If
