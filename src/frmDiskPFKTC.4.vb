@@ -184,17 +184,21 @@ Partial Public Class frmDiskPFKTC
 
         ' Old exports are removed first. A file still open elsewhere cannot be deleted and is left
         ' in place.
-        Dim Files As String() = Directory.GetFiles(PathFiles + "\tmpExcel", "*.xlsx")
-        For Each f As String In Files
-            Try
-                File.Delete(f)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            Dim Files As String() = Directory.GetFiles(PathFiles + "\tmpExcel", "*.xlsx")
+            For Each f As String In Files
+                Try
+                    File.Delete(f)
+                Catch ex As Exception
+                End Try
+            Next
 
-        ' This runs even after the catch above, so a failed export still saves the rows written so
-        ' far.
-        xlWorkBook.SaveAs(PathFiles + "\tmpExcel\" & tmpStr)
+            ' This runs even after the catch above, so a failed export still saves the rows written so
+            ' far.
+            xlWorkBook.SaveAs(PathFiles + "\tmpExcel\" & tmpStr)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             ' Opens the file with the program registered for .xlsx. A failure to open is ignored.
