@@ -132,16 +132,20 @@ Partial Public Class frmDiskPFKTC
             FileSystem.MkDir(tmpPath & "\tmpExcel")
         Catch ex As Exception
         End Try
-        xFilename = System.IO.Directory.GetFiles(tmpPath & "\tmpExcel", "*.xlsx")
-        For Each d In xFilename
-            Try
-                System.IO.File.Delete(d)
-            Catch ex As Exception
+        Try
+            xFilename = System.IO.Directory.GetFiles(tmpPath & "\tmpExcel", "*.xlsx")
+            For Each d In xFilename
+                Try
+                    System.IO.File.Delete(d)
+                Catch ex As Exception
 
-            End Try
-        Next
-        'Save and showing saved file
-        wb.SaveAs(tmpPath & "\tmpExcel\" & tmpFileName)
+                End Try
+            Next
+            'Save and showing saved file
+            wb.SaveAs(tmpPath & "\tmpExcel\" & tmpFileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             System.Diagnostics.Process.Start(tmpPath & "\tmpExcel\" & tmpFileName)
