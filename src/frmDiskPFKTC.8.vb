@@ -151,15 +151,19 @@ Partial Public Class frmDiskPFKTC
         Catch ex As Exception
         End Try
 
-        Dim ImportexcelFiles As String() = Directory.GetFiles(TxtFind & "\tmpExcel", "*.xlsx")
-        For Each strFilename As String In ImportexcelFiles
-            Try
-                System.IO.File.Delete(strFilename)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            Dim ImportexcelFiles As String() = Directory.GetFiles(TxtFind & "\tmpExcel", "*.xlsx")
+            For Each strFilename As String In ImportexcelFiles
+                Try
+                    System.IO.File.Delete(strFilename)
+                Catch ex As Exception
+                End Try
+            Next
 
-        xlWorkBook.SaveAs(TxtFind & "\tmpExcel\" & MyDirectory)
+            xlWorkBook.SaveAs(TxtFind & "\tmpExcel\" & MyDirectory)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
 
         Try
