@@ -171,21 +171,25 @@ Partial Public Class frmDiskPFSCB
 
         End Try
 
-        Dim files() As String
-        files = Directory.GetFiles(isFilename & "\tmpExcel", "*.xlsx")
+        Try
+            Dim files() As String
+            files = Directory.GetFiles(isFilename & "\tmpExcel", "*.xlsx")
 
 
-        ' Clears earlier exports so the folder keeps only the latest file. A file that can't be
-        ' deleted, for example one still open, is skipped.
-        For Each file In files
-            Try
-                System.IO.File.Delete(file)
-            Catch ex As Exception
-            End Try
-        Next
+            ' Clears earlier exports so the folder keeps only the latest file. A file that can't be
+            ' deleted, for example one still open, is skipped.
+            For Each file In files
+                Try
+                    System.IO.File.Delete(file)
+                Catch ex As Exception
+                End Try
+            Next
 
-        ' Unlike the steps around it, a failed save is not caught here.
-        wb.SaveAs(isFilename & "\tmpExcel\" & isFile)
+            ' A failed save, like a folder that cannot be listed, is shown to the user.
+            wb.SaveAs(isFilename & "\tmpExcel\" & isFile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             ' Opens the file with whatever program Windows has for .xlsx; if that fails, nothing
             ' is shown.
