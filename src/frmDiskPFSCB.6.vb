@@ -161,15 +161,19 @@ Partial Public Class frmDiskPFSCB
 
         ' Removes earlier exports first. A file still open elsewhere cannot be deleted and is
         ' skipped.
-        Dim SourceA As String() = Directory.GetFiles(path & "\tmpExcel", "*.xlsx")
-        For Each File In SourceA
-            Try
-                System.IO.File.Delete(File)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            Dim SourceA As String() = Directory.GetFiles(path & "\tmpExcel", "*.xlsx")
+            For Each File In SourceA
+                Try
+                    System.IO.File.Delete(File)
+                Catch ex As Exception
+                End Try
+            Next
 
-        wb.SaveAs(path & "\tmpExcel\" & fileName)
+            wb.SaveAs(path & "\tmpExcel\" & fileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
 
