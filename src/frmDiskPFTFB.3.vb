@@ -189,18 +189,22 @@ Partial Public Class frmDiskPFTFB
 
         End Try
 
-        aryFiles = Directory.GetFiles(CrCode & "\tmpExcel", "*.xlsx")
+        Try
+            aryFiles = Directory.GetFiles(CrCode & "\tmpExcel", "*.xlsx")
 
-        For Each strFile As String In aryFiles
-            Try
-                File.Delete(strFile)
-            Catch ex As Exception
+            For Each strFile As String In aryFiles
+                Try
+                    File.Delete(strFile)
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-        Next
+            Next
 
-        wb.SaveAs(CrCode & "\tmpExcel\" & TmpFile)
+            wb.SaveAs(CrCode & "\tmpExcel\" & TmpFile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             System.Diagnostics.Process.Start(CrCode & "\tmpExcel\" & TmpFile)
         Catch ex As Exception
