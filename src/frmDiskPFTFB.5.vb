@@ -340,16 +340,20 @@ Partial Public Class frmDiskPFTFB
 
         ' Earlier exports are cleared first. Any that cannot be deleted, such as a file still
         ' open, are skipped.
-        Dim filePaths As String() = IO.Directory.GetFiles(strPath & "\tmpExcel", "*.xlsx")
-        For Each filePath As String In filePaths
-            Try
-                IO.File.Delete(filePath)
-            Catch ex As Exception
+        Try
+            Dim filePaths As String() = IO.Directory.GetFiles(strPath & "\tmpExcel", "*.xlsx")
+            For Each filePath As String In filePaths
+                Try
+                    IO.File.Delete(filePath)
+                Catch ex As Exception
 
-            End Try
-        Next
-        ' The HHmmss suffix only separates exports made at different seconds within a day.
-        book.SaveAs(strPath & "\tmpExcel\" & FileName)
+                End Try
+            Next
+            ' The HHmmss suffix only separates exports made at different seconds within a day.
+            book.SaveAs(strPath & "\tmpExcel\" & FileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             ' Opens with whatever program is associated with .xlsx. If that fails, the file is
