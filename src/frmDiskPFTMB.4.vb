@@ -327,16 +327,20 @@ Partial Public Class frmDiskPFTMB
         End Try
         ' Every .xlsx already in tmpExcel is deleted before the new file is saved. A file that
         ' cannot be deleted, for example one still open, is skipped silently.
-        Dim aFiles As String() = Directory.GetFiles(Temp & "\tmpExcel", "*.xlsx")
-        For Each strFile As String In aFiles
-            Try
-                File.Delete(strFile)
-            Catch ex As Exception
+        Try
+            Dim aFiles As String() = Directory.GetFiles(Temp & "\tmpExcel", "*.xlsx")
+            For Each strFile As String In aFiles
+                Try
+                    File.Delete(strFile)
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
 
-        appExcel.SaveAs(Temp & "\tmpExcel\" & TempFile)
+            appExcel.SaveAs(Temp & "\tmpExcel\" & TempFile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             ' The file opens with the shell's associated program. Any failure is ignored and the
