@@ -149,15 +149,19 @@ Partial Public Class frmDiskPFTMB
         End Try
         ' Earlier exports are cleared first; a file still open elsewhere cannot be deleted and is
         ' skipped.
-        Dim fileEntries As String() = Directory.GetFiles(ApplicationStartupPath + "\tmpExcel", "*.xlsx")
-        For Each fileName As String In fileEntries
-            Try
-                System.IO.File.Delete(fileName)
-            Catch ex As Exception
+        Try
+            Dim fileEntries As String() = Directory.GetFiles(ApplicationStartupPath + "\tmpExcel", "*.xlsx")
+            For Each fileName As String In fileEntries
+                Try
+                    System.IO.File.Delete(fileName)
+                Catch ex As Exception
 
-            End Try
-        Next
-        wb.SaveAs(ApplicationStartupPath + "\tmpExcel\" + filename__2)
+                End Try
+            Next
+            wb.SaveAs(ApplicationStartupPath + "\tmpExcel\" + filename__2)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             System.Diagnostics.Process.Start(ApplicationStartupPath + "\tmpExcel\" + filename__2)
         Catch ex As Exception
