@@ -256,12 +256,15 @@ Partial Public Class frmDiskTax92
                 PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFPay") * SumIncTax / 100
             Else
                 ' RMF plus both provident portions is checked against RMFMax. When the total is
-                ' over, the RMF allowance becomes RMFMax; the provident amounts are left
-                ' unchanged.
+                ' over, the RMF allowance becomes the room left under RMFMax (never below 0); the
+                ' provident amounts are left unchanged.
                 Dim SumAll As Double = drPerson.Item("RMF") + PayPFKPE + PayPFKHPE
 
                 If SumAll > dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFMax") Then
-                    PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFMax")
+                    PayRMFPE = dsConfigReduce.Tables("ConfigReduce").Rows(0)("RMFMax") - PayPFKPE - PayPFKHPE
+                    If PayRMFPE < 0 Then
+                        PayRMFPE = 0
+                    End If
                 End If
             End If
 
