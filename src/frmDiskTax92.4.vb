@@ -175,8 +175,8 @@ Partial Public Class frmDiskTax92
             Else
                 'โสด
                 PaySpouse = 0
-                PayChildNStudy = drPerson.Item("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                PayChildYStudy = drPerson.Item("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                PayChildNStudy = Val(drPerson.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                PayChildYStudy = Val(drPerson.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
             End If
             'เบี้ยประกันชีวิตบิดา-มารดา
             If drPerson.Item("ChkFather") <> 0 Then
