@@ -245,8 +245,8 @@ Partial Public Class frmDiskTax91
                     End If
                 Else
                     PaySpouse = 0
-                    PayChildNStudy = rowGrid("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                    PayChildYStudy = rowGrid("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                    PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                    PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                 End If
 
                 If rowGrid("ChkFather") <> 0 Then
