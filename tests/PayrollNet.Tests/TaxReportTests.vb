@@ -336,6 +336,25 @@ Public Class TaxReportTests
         Assert.Equal({"1234567890123/30000/" & tax, "3210987654321/20000/0"}, fields)
     End Sub
 
+    ' PND.91 file (MenuItem175): a single employee whose pay data holds no child counts (NULL, as
+    ' the HR program may leave them) is worked out with no child deduction, and the file has his line.
+    <Fact>
+    Public Sub PND91_file_takes_a_single_employees_empty_child_counts_as_none()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET ChildStudy = NULL, ChildNOStudy = NULL WHERE PersonID = @p", "@p", Ids(1))
+                   lines = FileLines(Of frmDiskTax91)(Main.MenuItem175, Sub(f, dir)
+                                                                          f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                          f.Button1.PerformClick()
+                                                                          f.txtDrive.Text = dir
+                                                                          f.txtFileName.Text = "PND91.txt"
+                                                                          f.btnOK.PerformClick()
+                                                                      End Sub)
+               End Sub)
+        Assert.Equal({"1234567890123/30000", "3210987654321/20000"}, lines.Select(Function(l) l.Split("|"c)(1) & "/" & l.Split("|"c)(11)).ToArray())
+    End Sub
+
     ' PND.91 file (MenuItem175), employee range: E002..E002 writes E002's line alone, E001..E002 the
     ' file of no range.
     <Fact>
