@@ -18,7 +18,7 @@ Partial Public Class frmDiskTax91
     ''' chkExcel is ticked, fills a matching sheet row.
     ''' </summary>
     Private Sub WritetoText(ByVal Tmpsql As String)
-        Dim oExcel As New Excel.Application
+        Dim oExcel As Excel.Application = Nothing
         Dim objWriter As System.IO.StreamWriter = Nothing
         Try
             Dim FileNameR As String
@@ -57,7 +57,7 @@ Partial Public Class frmDiskTax91
 
             If chkExcel.Checked = True Then
                 'init excel file
-
+                oExcel = New Excel.Application
                 oWB = oExcel.Workbooks.Add
                 oSheet = oWB.Worksheets("sheet1")
 
