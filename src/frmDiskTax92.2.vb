@@ -16,7 +16,7 @@ Partial Public Class frmDiskTax92
         If culturName = "en-US" Then
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
         End If
-
+        Try
         TaxIDCom = Trim(txtTaxIDCom.Text)
         BranchCom = Trim(txtBranchCom.Text)
         CardLen = Len(TaxIDCom)
@@ -210,9 +210,11 @@ Partial Public Class frmDiskTax92
         Tax91(48) = dvTax91(0).Row("PayInterestPE")
         Tax91(49) = dvTax91(0).Row("PaySocialPE")
         Tax91(50) = dvTax91(0).Row("SumTaxKH")
+        Finally
         ' Puts back the culture saved at the top. Keep this as the last step, so the date
         ' formatting above still runs under th-TH.
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(culturName)
+        End Try
     End Sub
 
 
