@@ -75,8 +75,9 @@ Partial Public Class frmDBF_Word
         ' The WHERE tests on PR_ConfigIncome and PRT_Payment drop persons with no matching
         ' payment, so the result can be empty.
         sqlStr &= " WHERE     (PR_ConfigIncome.IncomeType = 'A') AND (PR_ConfigIncome.IncomeShow = '1') AND (PR_ConfigIncome.ID_Company = " & CompanyID & ") AND (PNT_Person.PersonID = " & P & ") AND "
-        ' Doubling quotes keeps the year text inside the SQL literal.
-        sqlStr &= "   (PRT_Payment.PayYear = '" & Replace(TYY, "'", "''") & "') AND (PR_ConfigIncome.IncomeFix = 0) AND (PRT_Payment.IncomeAuto <> 'A1')"
+        ' Doubling quotes keeps the year text inside the SQL literal. The year before is read too,
+        ' for a look-back that steps back past January.
+        sqlStr &= "   (PRT_Payment.PayYear IN ('" & Replace(TYY, "'", "''") & "', '" & (Val(TYY) - 1) & "')) AND (PR_ConfigIncome.IncomeFix = 0) AND (PRT_Payment.IncomeAuto <> 'A1')"
         sqlStr &= " GROUP BY PNT_Person.PersonID, PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT,PRT_Payment.PayPeriod,PRT_Payment.PayMonth,PRT_Payment.PayYear"
         da_Table.GetDataset(ds_Table, sqlStr, "AllowOther")
 
