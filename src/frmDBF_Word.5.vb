@@ -169,8 +169,9 @@ Partial Public Class frmDBF_Word
 
                         ' For each payment, the search restarts at the selected month and steps
                         ' back once per month for TextBox2 months. With March and 3, it tries
-                        ' "03", "02" and "01", and the year is always compared with TYY.
+                        ' "03", "02" and "01"; past January it goes on at "12" of the year before.
                         TMM = (cmbMonth.SelectedIndex + 1)
+                        TYY = Trim(cmbYear.Text)
                         For A As Integer = 1 To TextBox2.Text
                             If drPay("PayMonth") = TMM.PadLeft(2, "0"c) And drPay("PayYear") = TYY Then
                                 OtherWelfare += Val(drPay("Amount") & "")
@@ -179,6 +180,10 @@ Partial Public Class frmDBF_Word
                                 Exit For
                             End If
                             TMM -= 1
+                            If Val(TMM) < 1 Then
+                                TMM = 12
+                                TYY = CStr(Val(TYY) - 1)
+                            End If
                         Next
                     Next
                     ' The sum is averaged over the number of months searched, e.g. 1200 over 3
