@@ -21,6 +21,7 @@ Partial Public Class frmDBF_Word
         ' exist yet.
         file1 = New FileStream("C:\Lanvavia\Emp.CSV", FileMode.Append, FileAccess.Write, FileShare.Write)
         W1 = New StreamWriter(file1)
+        Try
         For Each dr In ds_Navigation.Tables("Navigation").Rows
 
             ' The salary fields are written empty rather than dropped, so the column positions
@@ -228,10 +229,12 @@ Partial Public Class frmDBF_Word
             i += 1
 
         Next
+        Finally
         ' The writer is closed first so its buffered text reaches the stream before the stream is
         ' closed.
         W1.Close()
         file1.Close()
+        End Try
 
     End Sub
 
