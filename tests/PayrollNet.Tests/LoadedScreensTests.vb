@@ -87,6 +87,42 @@ Public Class LoadedScreensTests
         Assert.Equal({"2026", "3", "1", "1", "85", "B+", "True"}, saved.Rows.Cast(Of DataRow)().Single().ItemArray.Select(Function(v) v.ToString()).ToArray())
     End Sub
 
+    ' Evaluation grades (MenuItem235) saved again for a person who has a grade for this evaluation and
+    ' one for the year before: this evaluation's row takes the new grade, the year before's keeps its own.
+    <Fact>
+    Public Sub Evaluation_grade_saved_again_keeps_the_grade_of_an_earlier_evaluation()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = PayrollData.SeedEmployee("E001", 20000)
+                   PayrollData.Insert("Evm_Year", "yea_id", 2026)
+                   PayrollData.Insert("Evm_Month", "mon_id", 3)
+                   PayrollData.Insert("Evm_setevolution", "set_id", 1, "set_name", "รอบแรก", "DateF", New Date(2026, 1, 1), "DateE", New Date(2026, 3, 31))
+                   PayrollData.Insert("EVP_mainevolution", "PersonID", id, "mev_id", 1, "mev_no", "1", "yea_id", 2026, "mon_id", 3, "set_id", 1, "Finalpoint", 85, "ckSave", False)
+                   PayrollData.Insert("EVP_MainEvolutionNutrix", "PersonID", id, "ckSave", False)
+                   For Each y In {2025, 2026}
+                       PayrollData.Insert("EVP_MainEvolutionDorrebex", "PersonID", id, "yea_id", y, "mon_id", 3, "set_id", 1, "mev_no", "1", "ID_Company", 1, "Finalpoint", 70, "Grade_Name", "C", "ckSave", True)
+                   Next
+                   PayrollData.Checked(Sub()
+                                           PayrollData.WhenShown(Of frmEvp_Tscore)(Sub(f)
+                                                                                      Pick(f.mccMonth, 0)
+                                                                                      Pick(f.mccEvolution, 0)
+                                                                                      Pick(f.mccMev_No, 0)
+                                                                                      Pick(f.mccYear, 0)
+                                                                                      f.Button2.PerformClick()
+                                                                                      f.Button5.PerformClick()
+                                                                                      f.btnCalT_Score.PerformClick()
+                                                                                      f.Button6.PerformClick()
+                                                                                      f.Close()
+                                                                                  End Sub)
+                                           m.MenuItem235.PerformClick()
+                                       End Sub)
+               End Sub)
+        Assert.Contains("บันทึกสำเร็จ", Messages)
+        Dim saved As DataTable = PayrollData.Query("SELECT yea_id, Finalpoint, Grade_Name FROM EVP_MainEvolutionDorrebex WHERE PersonID = @p ORDER BY yea_id", "@p", id)
+        Assert.Equal({"2025|70|C", "2026|85|B+"}, saved.Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray)).ToArray())
+    End Sub
+
     ' House-rent calculation (MenuItem392): the salary-change dates and !!! list the active people
     ' whose salary changed in that range, with the date and the new salary (not those outside it).
     <Fact>
