@@ -319,6 +319,42 @@ Public Class FundWebWordTests
         Assert.Equal({"E001|30000|333.33|30333.33", "E002|20000|.00|20000.00"}, {figures(1), figures(3)})
     End Sub
 
+    ' For the customer obnedor, other welfare (CheckBox3) for January 2026 over the 3 months asked
+    ' counts E001's 301 of 900 paid in December 2025: 300 a month, with > and with >>.
+    <Fact>
+    Public Sub Word_data_file_for_obnedor_averages_other_welfare_paid_in_the_year_before()
+        Dim lines As String() = Nothing
+        Try
+            Ui.Run(Sub()
+                       NewDatabase(1)
+                       Execute("UPDATE COM_Company SET SetupPR = 'obnedor'")
+                       If Login("admin", "admin") <> DialogResult.OK Then Throw New Exception("login refused")
+                       LoadLang()
+                       OpenMainWindow()
+                       FMain.Show()
+                       Insert("PRT_Payment", "PersonID", SeedEmployee("E001", 30000), "IncomeAuto", "301", "PayYear", "2025", "PayMonth", "12", "PayPeriod", "01", "Amount", 900)
+                       Checked(Sub()
+                                   WhenShown(Of frmDBF_Word)(Sub(f)
+                                                                 f.cmbYear.Text = "2026"
+                                                                 f.cmbMonth.SelectedIndex = 0
+                                                                 f.Button1.PerformClick()
+                                                                 f.Button6.PerformClick()
+                                                                 lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                                 f.Close()
+                                                             End Sub)
+                                   DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem401.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.True(lines IsNot Nothing AndAlso lines.Length = 3, "lines: " & If(lines Is Nothing, "none", String.Join(" / ", lines)))
+        Dim names As String() = lines(0).Split(","c)
+        Dim figures As Func(Of Integer, String) = Function(n) String.Join("|", {"ID_Emp", "SumSalaryAndWelfare", "OtherWelfare", "Total"}.Select(Function(c) lines(n).Split(","c)(Array.IndexOf(names, c))))
+        Assert.Equal({"E001|30000|300.00|30300.00", "E001|30000|300.00|30300.00"}, {figures(1), figures(2)})
+    End Sub
+
     ' Issue 53: the Word data file's employee list (MenuItem401) shows each employee's code and name; in
     ' English its columns 2 and 3, which the screen switches to the English names by position. E002
     ' clicked there, > writes his line.
