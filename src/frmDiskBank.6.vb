@@ -268,15 +268,16 @@ Partial Public Class frmDiskBank
                     Value = Format(Now, "yyyMMdd")
                 ElseIf ColCal = "DateNowYYMM" Then
                     ' Under th-TH the default calendar is the Thai Buddhist one, so the year would
-                    ' not be Gregorian; switching to en-US gives a Gregorian "yyyyMM". The switch
-                    ' is not undone, so it stays on the thread for later fields and later calls.
-                    ' FileReference, Ref, CusRef, BatchMRI and Anywhere_Ref do the same.
+                    ' not be Gregorian; switching to en-US gives a Gregorian "yyyyMM". The culture
+                    ' is restored after the value is formatted. FileReference, Ref, CusRef,
+                    ' BatchMRI and Anywhere_Ref do the same.
                     Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
                     If etc = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     Value = Format(Now, "yyyyMM")
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
                 ElseIf ColCal = "TimeNow" Then
                     Value = Format(Now, "HHmmss")
                 ElseIf ColCal = "TimeNow:" Then
@@ -556,6 +557,7 @@ Partial Public Class frmDiskBank
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     Value = CompanyCode & Format(Now, "yyyyMMdd")
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
 
                 ElseIf ColCal = "Ref" Then
                     Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
@@ -564,6 +566,7 @@ Partial Public Class frmDiskBank
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     Value = Trim(txtBranchCode.Text) & "" & Format(Now, "yyyyMMdd")
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
                 ElseIf ColCal = "ProductCode" Then
                     Value = Trim(txtBranchCode.Text)
                 ElseIf ColCal = "Ref1" Then
@@ -630,8 +633,8 @@ Partial Public Class frmDiskBank
 
                     Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
                     ' Reassigns the culture the thread already has. Only th-TH is then switched to
-                    ' en-US, and it is not restored. Value is the sent date as yyMMdd followed by
-                    ' "001", nine characters.
+                    ' en-US, and restored after formatting. Value is the sent date as yyMMdd
+                    ' followed by "001", nine characters.
                     System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
 
                     If etc = "th-TH" Then
@@ -639,6 +642,7 @@ Partial Public Class frmDiskBank
                     End If
 
                     Value = Format(cldSent.Value, "yyMMdd")
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
                     Value = Value & "001"
                 ElseIf ColCal = "TotalRecordA2" Then
                     Value = TotalEmp + 2
@@ -679,6 +683,7 @@ Partial Public Class frmDiskBank
                     End If
 
                     Value = CompanyCode & Format(Now, "yyMMdd") & Format(Now, "HHmmss")
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(ilc)
                 ElseIf ColCal = "Paytype" Then
                     If mccBankName.DropDownList.GetValue("Column1") & "" = "014" And mccBankName.DropDownList.GetValue("Column4") = "Business Anywhere" Then
 
@@ -876,6 +881,7 @@ Partial Public Class frmDiskBank
                     Else
                         Value = Format(Now, "ddMMyy") & Format(Now, "HHmmss")
                     End If
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
 
                 ElseIf ColCal = "ProductCode_Anywhere" Then
                     If RBNext.Checked = True Then
