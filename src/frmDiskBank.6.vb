@@ -1038,11 +1038,10 @@ Partial Public Class frmDiskBank
                                                 End If
 
                                             Else
-                                                ' Space throws on a negative count, so a value
-                                                ' reaching here must not be longer than Flen.
-                                                ' DataVar and DataFix values are not cut to Flen
-                                                ' earlier.
-                                                Value = Value & Space(Flen - Len(Value))
+                                                ' Pads with spaces to Flen characters; a longer
+                                                ' value (DataVar and DataFix values are not cut to
+                                                ' Flen earlier) is cut to its first Flen.
+                                                Value = Mid(Value & Space(Flen), 1, Flen)
                                             End If
 
 
