@@ -654,7 +654,7 @@ Partial Public Class frmDiskBank
                         Else
                             ' Any other Near value is read as a 1-based position where the FFormat
                             ' character is inserted.
-                            If Not (Trim(Data) = i) Then
+                            If Not (Len(Trim(Data)) = i) Then
                                 Data = Mid(Data, 1, drFormat("Near") - 1) & FFormat & Mid(Data, drFormat("Near"), Len(Data))
                             Else
                             End If
@@ -677,7 +677,7 @@ Partial Public Class frmDiskBank
                                 Data = Mid(Data & Space(i), 1, i)
                             End If
                         ElseIf drFormat("Near") & "" = "R" Then
-                            Data = Space(i - Len(Data)) & Data
+                            Data = Space(Math.Max(0, i - Len(Data))) & Data
 
                         Else
                         End If
