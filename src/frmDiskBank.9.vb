@@ -498,6 +498,7 @@ Partial Public Class frmDiskBank
                     Call GetRecordBank()
                     If dsRecordBank.Tables("TRecordBank").Rows.Count = 0 Then
                         MsgBox("ไม่มีข้อมูล")
+                        objWriter_A.Close()
                         Exit Sub
                     End If
                     Select Case F2
@@ -650,6 +651,7 @@ Partial Public Class frmDiskBank
                     Call GetRecordBank()
                     If dsRecordBank.Tables("TRecordBank").Rows.Count = 0 Then
                         MsgBox("ไม่มีข้อมูล")
+                        objWriter_A.Close()
                         Exit Sub
                     End If
                     Select Case F2
@@ -996,6 +998,7 @@ Partial Public Class frmDiskBank
                     Call GetRecordBank()
                     If dsRecordBank.Tables("TRecordBank").Rows.Count = 0 Then
                         MsgBox("ไม่มีข้อมูล")
+                        objWriter_N.Close()
                         Exit Sub
                     End If
                     Select Case F2
