@@ -1107,6 +1107,8 @@ Partial Public Class frmDiskBank
                                                 Line = ""
                                                 If cx <> 0 Then
                                                     SEQD = SEQD + 1
+                                                End If
+                                                If cx = Math.Min(drs.Length - 1, 1) Then
                                                     daRecordBank.DS_MoveNext(Me, dsRecordBank, "TRecordBank")
                                                 End If
 
@@ -1423,6 +1425,8 @@ Partial Public Class frmDiskBank
                                                 Line = ""
                                                 If cx <> 0 Then
                                                     SEQD = SEQD + 1
+                                                End If
+                                                If cx = Math.Min(drs.Length - 1, 1) Then
                                                     daRecordBank.DS_MoveNext(Me, dsRecordBank, "TRecordBank")
                                                 End If
 
