@@ -6,10 +6,10 @@ Public Class BankDiskTests
     ''' <summary>One format field row as the format screen stores it (PRM_FormatBankDetail, every column set).</summary>
     Private Shared Sub Field(ByVal formatId As Integer, ByVal pos As String, ByVal ord As Integer, ByVal name As String, ByVal dataField As String,
                              ByVal dataVar As String, ByVal dataFix As String, ByVal len As Integer, ByVal pad As String, ByVal near As String,
-                             Optional ByVal dataType As String = "C", Optional ByVal hundredths As String = "F")
+                             Optional ByVal dataType As String = "C", Optional ByVal hundredths As String = "F", Optional ByVal delimiter As String = "")
         Insert("PRM_FormatBankDetail", "FormatBankID", formatId, "PosRecord", pos, "Ord", ord, "OrdDetail", ord, "DataName", name,
                "DataField", dataField, "DataVar", dataVar, "DataFix", dataFix, "DataType", dataType, "FStart", 0, "FLenght", len,
-               "FDecimal", hundredths, "FDot", "N", "FFormat", pad, "FDelimitd", "", "TypeYear", "C", "Near", near)
+               "FDecimal", hundredths, "FDot", "N", "FFormat", pad, "FDelimitd", delimiter, "TypeYear", "C", "Near", near)
     End Sub
 
     ''' <summary>The file takes the format's name, but for bank 067 (its code from the bank combo) BSDCR, company code, send date ddMMyy and _1.txt.</summary>
@@ -59,6 +59,52 @@ Public Class BankDiskTests
             Assert.Equal({"H987654321031012026",
                           "D1234567890000000950000Somchai  Jaidee     ",
                           "T000001000000950000"}, IO.File.ReadAllLines(file))
+        Finally
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+
+    ''' <summary>A comma-separated layout: a right-aligned field of length 0 (no fixed width) is written as it stands.</summary>
+    <Fact>
+    Public Sub A_right_aligned_field_of_no_fixed_width_is_written_as_it_stands()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "bankdisk" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(folder)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PRM_BankName SET BankNameT = 'ธนาคารทดสอบ', BankNameE = 'Test Bank', BankName = 'TB', BankNameCode = '006', BankNameType = 'F' WHERE BankNameID = 1")
+                   SeedEmployee("E001", 10000)
+                   Execute("UPDATE PR_ConfigCompany SET AccountCom = @a, EntityID = @e", "@a", "9876543210", "@e", "0105500000001")
+                   Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKCSV", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",
+                          "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
+                   Dim formatId As Integer = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
+                   Field(formatId, "A", 1, "Record Type", "-", "-", "H", 1, "", "L", delimiter:=",")
+                   Field(formatId, "A", 2, "Company Account", "AccountCom", "-", "-", 10, "0", "R")
+                   Field(formatId, "D", 3, "Record Type", "-", "-", "D", 1, "", "L", delimiter:=",")
+                   Field(formatId, "D", 4, "Account", "AccountNo", "-", "-", 10, "0", "R", delimiter:=",")
+                   Field(formatId, "D", 5, "Name", "NameEmpE", "-", "-", 0, "", "R", delimiter:=",")
+                   Field(formatId, "D", 6, "Amount", "Amount", "-", "-", 12, "0", "R", hundredths:="T")
+                   Field(formatId, "T", 7, "Record Type", "-", "-", "T", 1, "", "L", delimiter:=",")
+                   Field(formatId, "T", 8, "Staff", "-", "TotalEmp", "-", 6, "0", "R")
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
+                               Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
+                               f.mccBankName.Value = formatId
+                               f.txtDrive.Text = folder
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.Cal.Value = New Date(2026, 1, 31)
+                               f.cldSent.Value = New Date(2026, 2, 3)
+                               f.btnOK.PerformClick()
+                           End Sub)
+               End Sub)
+        Try
+            Dim file As String = Path.Combine(folder, "BANKCSV.txt")
+            Assert.True(IO.File.Exists(file), "no bank file; messages: " & String.Join(" / ", Messages))
+            Assert.Equal({"H,9876543210",
+                          "D,1234567890,Somchai  Jaidee,000000950000",
+                          "T,000001"}, IO.File.ReadAllLines(file))
         Finally
             Directory.Delete(folder, True)
         End Try
