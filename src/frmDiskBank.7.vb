@@ -252,7 +252,7 @@ Partial Public Class frmDiskBank
                         If Not (Data = CInt(Data)) Then
                             Data = (Format(Val(Data), "0.00") * 100) * (ndrPayacc_("PercentAcc") / 100)
                         Else
-                            Data = Trim(TotalAmount * (ndrPayacc_("PercentAcc") / 100) & "00")
+                            Data = Trim((TotalAmount * 100) * (ndrPayacc_("PercentAcc") / 100))
                         End If
                     End If
                 ElseIf FVar = "TotalAmountNodot" Then
