@@ -393,13 +393,13 @@ Partial Public Class frmDiskTax1
 
                 cmbLimit1.DisplayMember = "ContractT"
                 cmbLimit1.ValueMember = "ContractID"
-                cmbLimit1.DropDownList.Columns(0).DataMember = "ContractT"
-                cmbLimit1.DropDownList.Columns(1).DataMember = "ContractE"
+                cmbLimit1.DropDownList.Columns(0).DataMember = "ContractID"
+                cmbLimit1.DropDownList.Columns(1).DataMember = "ContractT"
 
                 cmbLimit2.DisplayMember = "ContractT"
                 cmbLimit2.ValueMember = "ContractID"
-                cmbLimit2.DropDownList.Columns(0).DataMember = "ContractT"
-                cmbLimit2.DropDownList.Columns(1).DataMember = "ContractE"
+                cmbLimit2.DropDownList.Columns(0).DataMember = "ContractID"
+                cmbLimit2.DropDownList.Columns(1).DataMember = "ContractT"
 
             ElseIf cmbGroup.Value = 10 Then
                 tableName = "PNM_EmpType"
