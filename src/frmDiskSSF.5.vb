@@ -413,6 +413,7 @@ Partial Public Class frmDiskSSF
         PFPP = TP
         Dim FNewEMPCC As New frmNewEmp
         FNewEMPCC.ShowDialog()
+        FNewEMPCC.Dispose()
     End Sub
 
     Private Sub GroupBox4_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GroupBox4.Enter
