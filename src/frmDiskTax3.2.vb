@@ -484,6 +484,7 @@ Partial Public Class frmDiskTax3
         PFPP = TP
         Dim f As New frmNewEmp
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     ''' <summary>
