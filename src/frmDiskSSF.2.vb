@@ -529,9 +529,9 @@ Partial Public Class frmDiskSSF
         End Try
         ' These show the totals across all branches written in this run.
         txtCnt.Text = TTSSFCount
-        txtEmpSSF.Text = Format(TTSSF, "#,000.00#")
-        txtComSSF.Text = Format(TTSSFCom, "#,000.00#")
-        txtTotalWage.Text = Format(TTSSFInc, "#,000.00#")
+        txtEmpSSF.Text = Format(TTSSF, "#,##0.00#")
+        txtComSSF.Text = Format(TTSSFCom, "#,##0.00#")
+        txtTotalWage.Text = Format(TTSSFInc, "#,##0.00#")
         sw.Close()
 
         MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
