@@ -554,18 +554,18 @@ Partial Public Class frmDiskSSF
                 objWriter.WriteLine(Arr_Detail.Item(i))
             Next
             txtCnt.Text = TTSSFCount
-            ' "#,000.00#" shows at least three integer digits and two or three decimals. For
-            ' example, 5.5 shows as "005.50" and 1234.567 as "1,234.567".
-            txtEmpSSF.Text = Format(TTSSF, "#,000.00#")
-            txtComSSF.Text = Format(TTSSFCom, "#,000.00#")
-            txtTotalWage.Text = Format(TTSSFInc, "#,000.00#")
+            ' "#,##0.00#" shows at least one integer digit and two or three decimals. For
+            ' example, 5.5 shows as "5.50" and 1234.567 as "1,234.567".
+            txtEmpSSF.Text = Format(TTSSF, "#,##0.00#")
+            txtComSSF.Text = Format(TTSSFCom, "#,##0.00#")
+            txtTotalWage.Text = Format(TTSSFInc, "#,##0.00#")
             ' The file is complete only after Close flushes the writer.
             objWriter.Close()
         Else
             txtCnt.Text = TTSSFCount
-            txtEmpSSF.Text = Format(TTSSF, "#,000.00#")
-            txtComSSF.Text = Format(TTSSFCom, "#,000.00#")
-            txtTotalWage.Text = Format(TTSSFInc, "#,000.00#")
+            txtEmpSSF.Text = Format(TTSSF, "#,##0.00#")
+            txtComSSF.Text = Format(TTSSFCom, "#,##0.00#")
+            txtTotalWage.Text = Format(TTSSFInc, "#,##0.00#")
             objWriter.Close()
         End If
         If Not SaveFailed Then MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
