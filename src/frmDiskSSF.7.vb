@@ -491,15 +491,15 @@ Partial Public Class frmDiskSSF
                 objWriter.WriteLine(arDet(itmRec))
             Next
             txtCnt.Text = TTSSFCount
-            txtEmpSSF.Text = Format(TTSSF, "#,000.00#")
-            txtComSSF.Text = Format(TTSSFCom, "#,000.00#")
-            txtTotalWage.Text = Format(TTSSFInc, "#,000.00#")
+            txtEmpSSF.Text = Format(TTSSF, "#,##0.00#")
+            txtComSSF.Text = Format(TTSSFCom, "#,##0.00#")
+            txtTotalWage.Text = Format(TTSSFInc, "#,##0.00#")
             objWriter.Close()
         Else
             txtCnt.Text = TTSSFCount
-            txtEmpSSF.Text = Format(TTSSF, "#,000.00#")
-            txtComSSF.Text = Format(TTSSFCom, "#,000.00#")
-            txtTotalWage.Text = Format(TTSSFInc, "#,000.00#")
+            txtEmpSSF.Text = Format(TTSSF, "#,##0.00#")
+            txtComSSF.Text = Format(TTSSFCom, "#,##0.00#")
+            txtTotalWage.Text = Format(TTSSFInc, "#,##0.00#")
             objWriter.Close()
 
         End If
