@@ -395,6 +395,7 @@ Partial Public Class frmDiskSSF
             Try
 
                 PrepareHeadData()
+                If HeadFailed Then XtraProgressBar1.Visible = False : Exit Sub
                 ' Record type "1" is the branch header and is written before the detail lines of
                 ' the same branch.
                 TextLine = "1" & ComSSFID & ChkSpace(TmpBranchSSFID, 6, "0") & PayDate & PayPeriod & ComName & Rate & TotalEmp & _
