@@ -371,6 +371,7 @@ Partial Public Class frmDiskSSF
                 If TotalEmp = "000000" Then
                 Else
                     PrepareHeadData()
+                    If HeadFailed Then XtraProgressBar1.Visible = False : Exit Sub
                     ' The fields are joined with no separators, so each value must already have
                     ' its exact width for the layout.
                     TextLine = "1" & ComSSFID & _
