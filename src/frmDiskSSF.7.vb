@@ -355,6 +355,7 @@ Partial Public Class frmDiskSSF
                 If TotalEmp = "000000" Then
                 Else
                     PrepareHeadData()
+                    If HeadFailed Then XtraProgressBar1.Visible = False : Exit Sub
                     tmpLin = "1" & ComSSFID & ChkSpace(strBranchID, 6, "0") & PayDate & PayPeriod & ComName & Rate & TotalEmp & TotalWage & TotalSSF & TotalEmpSSF & TotalComSSF
                     If chkMaxMin.Checked = True Then
                         arDet.Add(tmpLin)
