@@ -204,7 +204,7 @@ Partial Public Class frmDiskSSF
             Application.DoEvents()
             Personcmd(1) += 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int(Personcmd(1) / Personcmd(0) * 100)
+                XtraProgressBar1.BarValue = Int(Personcmd(1) / (Personcmd(0) * 2) * 100)
                 XtraProgressBar1.TextBegin = dr1("PersonCode") & "  "
                 XtraProgressBar1.BarPerformStep(False)
             End If
@@ -257,7 +257,7 @@ Partial Public Class frmDiskSSF
             Personcmd(1) += 1
             i += 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int(Personcmd(1) / Personcmd(0) * 100)
+                XtraProgressBar1.BarValue = Int(Personcmd(1) / (Personcmd(0) * 2) * 100)
                 XtraProgressBar1.TextBegin = "Insert To Report.....  " & dr1("PersonCode") & "  " & i & "/" & Personcmd(0)
                 XtraProgressBar1.BarPerformStep(False)
             End If
