@@ -12,6 +12,7 @@ Partial Public Class frmDiskTax1
     ''' be set before the queries that concatenate it.
     ''' </summary>
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If IsExporting Then Exit Sub
         ' Reset on every click so figures from an earlier run do not carry into this one.
         TotalIncShow = 0.0
         TotalTaxShow = 0.0
@@ -187,6 +188,8 @@ Partial Public Class frmDiskTax1
             End If
         End If
 
+        IsExporting = True
+        Try
         ' Tables("PersonEmp") is Nothing before the first fill, so Clear throws. The exception is
         ' swallowed so the first run can go on and create the table.
         Try
@@ -340,6 +343,9 @@ Partial Public Class frmDiskTax1
 
         ' Logged once per export, after the write.
         ModulClass.SaveLogFile("-", 0, "Disk ส่ง สรรพากร", "-", "-", "Disk ส่ง สรรพากร")
+        Finally
+            IsExporting = False
+        End Try
     End Sub
 
 End Class
