@@ -89,6 +89,7 @@ Partial Public Class frmDiskTax3
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If IsRunning Then Exit Sub
         Dim sqlProvNumber As String
         Dim sqlCheck As String
         Dim TmpMonth As String = ""
@@ -198,6 +199,8 @@ Partial Public Class frmDiskTax3
                    " and     PRT_Payment.IncomeAuto = 'A0' and PRT_DataPay.ChkTax = 1 and TaxEmp3 = 1   " & ModulClass.WhGroup & ModulClass.WhereCompany & TmpNoPay & " Order by PNT_Person.PersonCode ,  Pnt_Person.PersonID "
         End If
 
+        IsRunning = True
+        Try
         ' Each Clear is wrapped in Try because the table may not exist yet on the first run. If it
         ' is missing, the error is ignored.
         Try
@@ -298,6 +301,9 @@ Partial Public Class frmDiskTax3
             ModulClass.sqlStr = ""
             Call WritetoText(ModulClass.sqlStr)
         End If
+        Finally
+            IsRunning = False
+        End Try
 
     End Sub
 
