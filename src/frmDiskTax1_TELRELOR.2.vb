@@ -8,7 +8,9 @@ Imports Janus.Windows.GridEX
 Partial Public Class frmDiskTax1_TELRELOR
     Inherits System.Windows.Forms.Form
 
+    Dim IsExporting As Boolean
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If IsExporting Then Exit Sub
 
         ' The display totals are reset so a second click does not add to the previous run.
         TotalIncShow = 0
@@ -138,6 +140,8 @@ Partial Public Class frmDiskTax1_TELRELOR
               & WhGroup & tmpWhPresonHist & WhereCompany & TmpNoPay & strBranchTaxId _
             & " Order by PNT_Person.PersonCode ,  Pnt_Person.PersonID "
         End If
+        IsExporting = True
+        Try
         ' The Catch covers the first run, before this table exists in the dataset. Clearing it
         ' keeps rows from an earlier click out of this run.
         Try
@@ -436,6 +440,9 @@ Partial Public Class frmDiskTax1_TELRELOR
         ' The log entry below is written only if the file write returns without throwing.
         Call WritetoText(sqlStr) ' อ่านเขียนไฟล์ Text
         Call SaveLogFile("-", 0, "Disk ส่ง สรรพากร (TELRELOR)", "-", "-", "Disk ส่ง สรรพากร (TELRELOR)") ' Log File 
+        Finally
+            IsExporting = False
+        End Try
 
     End Sub
 
