@@ -310,6 +310,7 @@ Partial Public Class frmDiskTax3
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskTax1.
     Private Sub WritetoText(ByVal Tmpsql As String)
+        Dim sw As System.IO.StreamWriter = Nothing
         Try
 
             ' The path is plain concatenation, so txtDrive must end with a separator, e.g.
@@ -317,7 +318,7 @@ Partial Public Class frmDiskTax3
             Dim myPath As String = Trim(txtDrive.Text) & Trim(txtFileName.Text)  ' "C:\temp\test.txt"
             ' Append is False, so an existing file is overwritten; Encoding.Default writes in the
             ' machine's ANSI code page.
-            Dim sw As New System.IO.StreamWriter(myPath, False, System.Text.Encoding.Default)
+            sw = New System.IO.StreamWriter(myPath, False, System.Text.Encoding.Default)
 
             If Len(Trim(txtTaxIDCom.Text)) <> 10 Then
             End If
@@ -382,7 +383,7 @@ Partial Public Class frmDiskTax3
                         EmpTax = 0
                         EmpTax = Val(dv(0).Item("SumTax") & "")
 
-                    ElseIf Tmpcode = EmpCode And TmpNetSum = 0 Then
+                    ElseIf dv.Count > 0 And Tmpcode = EmpCode And TmpNetSum = 0 Then
                         EmpTax = Val(dv(0).Item("SumTax") & "")
                     Else
                         EmpTax = 0
@@ -527,7 +528,7 @@ Partial Public Class frmDiskTax3
                         ElseIf dv.Count > 0 And Trim(drWrite("IDAllwSect") & "") = "4020" Then
                             EmpTax = 0
                             EmpTax = Val(dv(0).Item("SumTax") & "")
-                        ElseIf Tmpcode = EmpCode And TmpNetSum = 0 Then
+                        ElseIf dv.Count > 0 And Tmpcode = EmpCode And TmpNetSum = 0 Then
                             EmpTax = Val(dv(0).Item("SumTax") & "")
                         Else
                             EmpTax = 0
@@ -536,7 +537,7 @@ Partial Public Class frmDiskTax3
                         If dv.Count > 0 And Trim(drWrite("IDAllwSect") & "") = "4010" Then
                             EmpTax = 0
                             EmpTax = Val(dv(0).Item("SumTax") & "")
-                        ElseIf Tmpcode = EmpCode And TmpNetSum = 0 Then
+                        ElseIf dv.Count > 0 And Tmpcode = EmpCode And TmpNetSum = 0 Then
                             EmpTax = Val(dv(0).Item("SumTax") & "")
                         Else
                             EmpTax = 0
@@ -650,6 +651,7 @@ Partial Public Class frmDiskTax3
         Catch ex As Exception
             ' Any failure ends the export here and the count and totals on the form are not
             ' updated.
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
