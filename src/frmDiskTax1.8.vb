@@ -5,6 +5,7 @@ Partial Public Class frmDiskTax1
     Friend WithEvents chkniti As System.Windows.Forms.CheckBox
 
     Private Sub WritetoText2(ByVal Tmpsql As String)
+        Dim objWriter As System.IO.StreamWriter = Nothing
         Try
             Dim Complete As String
             ' No separator is added, so the drive text must end with one. For example, "D:\" and
@@ -14,7 +15,7 @@ Partial Public Class frmDiskTax1
             Dim SumNextEmp As String
             ' False overwrites an existing file. Encoding.Default writes in the system ANSI code
             ' page.
-            Dim objWriter As New System.IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
+            objWriter = New System.IO.StreamWriter(FileName, False, System.Text.Encoding.Default)
             If Len(Trim(txtTaxIDCom.Text)) <> 10 Then
             End If
             TranNo = 0
@@ -59,7 +60,7 @@ Partial Public Class frmDiskTax1
                     ' A repeat row for the same person takes the tax only when the previous row's
                     ' payment was zero. NextEmp equals EmpCode only for consecutive rows with the
                     ' same PersonCode.
-                    If NextEmp = EmpCode And SumNextEmp = 0 Then
+                    If dvEmpTax.Count > 0 And NextEmp = EmpCode And SumNextEmp = 0 Then
                         EmpTax = Val(dvEmpTax(0).Row("SumTax") & "")
                     Else
                         EmpTax = 0
@@ -146,6 +147,7 @@ Partial Public Class frmDiskTax1
             txtTax.Text = TotalTaxShow
             txtTotalWage.Text = TotalIncShow
         Catch ex As Exception
+            If objWriter IsNot Nothing Then objWriter.Close()
             MsgBox(Err.Description)
         End Try
     End Sub
