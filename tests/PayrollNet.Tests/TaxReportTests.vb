@@ -437,6 +437,27 @@ Public Class TaxReportTests
         Assert.Contains("2000000", lines(2))
     End Sub
 
+    ' SSO file (MenuItem44) while the contribution rate (PR_ConfigPayroll.SSFEmpPay) is not set: the
+    ' run stops at the error's message, with no header missing its rate and no บันทึกเรียบร้อย.
+    <Fact>
+    Public Sub SSO_file_without_the_contribution_rate_stops_at_the_message()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PR_ConfigPayroll SET SSFEmpPay = NULL")
+                   lines = FileLines(Of frmDiskSSF)(Main.MenuItem44, Sub(f, dir)
+                                                                        f.cmbYear.Text = "2026"
+                                                                        f.cmbMonth.SelectedIndex = 0
+                                                                        f.ccmPeriod.Text = "01"
+                                                                        f.txtDrive.Text = dir
+                                                                        f.txtFileName.Text = "SSO.txt"
+                                                                        f.btnOK.PerformClick()
+                                                                    End Sub)
+               End Sub)
+        Assert.DoesNotContain("บันทึกเรียบร้อย", Messages)
+        Assert.Empty(lines)
+    End Sub
+
     ' Guarantee deductions (MenuItem263, FrmReportMelbevan): a 5,000 guarantee taken 1,000 a month,
     ' the January instalment due; the report's query holds it for the chosen dates.
     <Fact>
