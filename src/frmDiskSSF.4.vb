@@ -50,6 +50,7 @@ Partial Public Class frmDiskSSF
     Dim LName As String
     Dim Wage As String
     Dim HeadFailed As Boolean
+    Dim IsExporting As Boolean
 #End Region
 #Region "Controls"
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
@@ -97,6 +98,7 @@ Partial Public Class frmDiskSSF
 #End Region
 #Region "btnOK_Click"
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        If IsExporting Then Exit Sub
         ' Totals are reset so that a second run does not add to the first.
         TTSSFInc = 0 : TTSSF = 0 : TTSSFCom = 0 : TTSSFCount = 0 : TmpNation = ""
 
@@ -106,7 +108,12 @@ Partial Public Class frmDiskSSF
         If chkThai.Checked = False And chkNation.Checked = False Then TmpNation = ""
         If chkThai.Checked = True And chkNation.Checked = False Then TmpNation = " and ( ChkNation = 0  or ChkNation is null ) "
         If chkThai.Checked = False And chkNation.Checked = True Then TmpNation = " and ( ChkNation =1   ) "
-        WritetoTextSSF()
+        IsExporting = True
+        Try
+            WritetoTextSSF()
+        Finally
+            IsExporting = False
+        End Try
         Call SaveLogFile("-", 0, "Disk ส่งประกันสังคม", "-", "-", "Disk ส่งประกันสังคม")
     End Sub
 #End Region
