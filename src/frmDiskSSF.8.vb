@@ -8,6 +8,7 @@ Partial Public Class frmDiskSSF
     Inherits System.Windows.Forms.Form
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If IsExporting Then Exit Sub
 
         ' Totals are form fields, so each click zeroes them, or a second export would add onto the
         ' first.
@@ -26,7 +27,12 @@ Partial Public Class frmDiskSSF
         If chkThai.Checked = False And chkNation.Checked = True Then
             TmpNation = " and ( ChkNation =1   ) "
         End If
-        WritetoTextSSFEditTimeOut()
+        IsExporting = True
+        Try
+            WritetoTextSSFEditTimeOut()
+        Finally
+            IsExporting = False
+        End Try
         Call SaveLogFile("-", 0, "Disk ส่งประกันสังคม", "-", "-", "Disk ส่งประกันสังคม")
     End Sub
 End Class
