@@ -175,14 +175,14 @@ Partial Public Class frmDiskPFBKK
 
     End Sub
     ''' <summary>
-    ''' The length is measured on the trimmed text, but padding goes onto the untrimmed text. "L"
+    ''' The length is measured on the text as given, spaces included. "L"
     ''' left-aligns; any other value right-aligns. Longer input is cut to TmpMax. Example:
     ''' AddBlank(5, "AB", "L") gives "AB" followed by three spaces.
     ''' </summary>
     Public Function AddBlank(ByVal TmpMax As Integer, ByVal TmpStr As String, ByVal TmpLR As String) As String
         Dim MaxLen As Integer
         Dim TmpLen As Integer
-        TmpLen = Len(Trim(TmpStr))
+        TmpLen = Len(TmpStr)
         MaxLen = TmpMax - TmpLen
         If MaxLen >= 0 Then
             If TmpLR = "L" Then
