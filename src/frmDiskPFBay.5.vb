@@ -240,12 +240,12 @@ Partial Public Class frmDiskPFBay
     ''' <summary>
     ''' Pads or cuts TmpStr to TmpMax characters. "L" keeps the text on the left and adds spaces
     ''' after it. Any other value puts the spaces in front. For example, (7, "AB", "L") gives "AB"
-    ''' plus five spaces, and (4, "ABCDEF", "L") gives "ABCD". The length is measured on the trimmed
-    ''' text, so leading or trailing spaces make the result longer than TmpMax.
+    ''' plus five spaces, and (4, "ABCDEF", "L") gives "ABCD". The length is measured on the text
+    ''' as given, spaces included.
     ''' </summary>
     Function AddBlank(ByVal TmpMax As Integer, ByVal TmpStr As String, ByVal TmpLR As String) As String
         Dim Tmpp As Integer
-        Dim TmpLen As Integer = Len(Trim(TmpStr))
+        Dim TmpLen As Integer = Len(TmpStr)
         Tmpp = TmpMax - TmpLen
         If Tmpp >= 0 Then
             If TmpLR = "L" Then
