@@ -487,6 +487,7 @@ Partial Public Class frmDiskPFBay
         ChkForm = "NewBAY"
         Dim frm As New frmNewEmp
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
