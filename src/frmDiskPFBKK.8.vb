@@ -50,6 +50,7 @@ Partial Public Class frmDiskPFBKK
         ChkForm = "NewBAY"
         Dim frmNewEmp As New frmNewEmp
         frmNewEmp.ShowDialog()
+        frmNewEmp.Dispose()
     End Sub
 
     Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
