@@ -17,10 +17,10 @@ Partial Public Class frmDiskPFAIA
 
         Try
             Dim drx() As DataRow
-            ' Exactly one cached match means update; zero or several matches fall through to
-            ' insert.
+            ' A cached match means update (every logged row of the person and period); none
+            ' falls through to insert.
             drx = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
-            If drx.Length = 1 Then
+            If drx.Length >= 1 Then
                 ' Single quotes are doubled so text values stay inside their SQL literals.
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & Replace(EmpCode, "'", "''") & "' ,PF_Send = '" & Replace(PF_Send, "'", "''") & "' " & _
                 ",EmpPF_S = " & EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" & ConvertDate(Now.Date) & "', usersave = '" & Replace(UserName, "'", "''") & "', comname = '" & Replace(ComName, "'", "''") & "' where " & _
