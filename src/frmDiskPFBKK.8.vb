@@ -156,10 +156,10 @@ Partial Public Class frmDiskPFBKK
         cExecute = New connExecute("")
         cExecute.BeginTransaction()
         Try
-            ' The lookup uses the loaded log, not the database. Exactly one match updates that
-            ' row; zero or several matches insert a new row.
+            ' The lookup uses the loaded log, not the database. A match updates the logged
+            ' rows of the person and period; no match inserts a new row.
             Dim row_log() As DataRow = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
-            If row_log.Length = 1 Then
+            If row_log.Length >= 1 Then
                 'update
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & SqlText(EmpCode) & "' ,PF_Send = '" & SqlText(PF_Send) & "' ,EmpPF_S = " & EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" & ConvertDate(Now.Date) & "', usersave = '" & SqlText(UserName) & "', comname = '" & SqlText(ComName) & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & SqlText(TY) & "' and  PayMonthPF ='" & SqlText(TM) & "' and  PayPeriodPF ='" & SqlText(TP) & "' and CompanyID=" & CompanyID
                 cExecute.sqlStr = cmdsqlStr
