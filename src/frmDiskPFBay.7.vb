@@ -170,10 +170,10 @@ Partial Public Class frmDiskPFBay
 
             'ตรวจสอบ PersonIDPF ใน Temp
             row = ds.Tables("TempPF_Log").Select("PersonIDPF = " & PersonID_PF)
-            ' Exactly one cached row leads to an update. Zero rows, or more than one, lead to an
+            ' One or more cached rows lead to an update. Zero rows lead to an
             ' insert. Inserted rows are not added to the cached table, so saving the same person
             ' twice without reloading inserts twice.
-            If row.Length = 1 Then
+            If row.Length >= 1 Then
                 cmdsqlStr = "Update PRT_TmpSendPF set PersonCodePF = '" & SqlQuote(EmpCode) & "' ,PF_Send = '" & SqlQuote(PF_Send) & "' ,EmpPF_S = " & EmpPFstr & ",ComPF_S = " & ComPFstr & " ,Savedate = '" _
                                 & ConvertDate(Now.Date) & "', usersave = '" _
                                 & SqlQuote(UserName) & "', comname = '" & SqlQuote(ComName) & "' where  PersonIDPF = " & PersonID_PF & " and PayYearPF = '" & SqlQuote(TY) & "' and  PayMonthPF ='" & SqlQuote(TM) & "' and  PayPeriodPF ='" & SqlQuote(TP) & "' and CompanyID=" & CompanyID
