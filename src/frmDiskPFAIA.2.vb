@@ -157,7 +157,7 @@ Partial Public Class frmDiskPFAIA
 " SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN " & _
 "                      PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN " & _
 "                      PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
-"                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
+"                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT JOIN " & _
 "                      PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID " & _
 "   where   PRT_DataPAy.chkPF  = 1  and (NoTawi50 = 0 or NoTawi50 is null ) and (IncomeAuto = 'E8' or IncomeAuto = 'A22')  and amount > 0  and  " & WhereUser & "" & WhereCompany & "" & WhGroup & TmpNoPay & TmpYMP & " )  "
 
