@@ -166,14 +166,14 @@ Partial Public Class frmDiskPFBay
         Dim a As New Mydata(adoConn)
         Dim ds As New DataSet
 
-        ' Unlike the two queries below, this one also joins PRT_PFOvr, so only people with a
-        ' PRT_PFOvr row count toward TotalEPF. The filter fragments follow " and ", so WhereUser
+        ' Unlike the two queries below, this one also joins PRT_PFOvr, as a left join, so people
+        ' with no PRT_PFOvr row count toward TotalEPF as they do below. The filter fragments follow " and ", so WhereUser
         ' must begin with a condition.
         sqlStr = " select sum(EPF) as SumEPF  from PRT_TmpPF where Personid in ( " & _
                  " SELECT DISTINCT PRT_Payment.PersonID FROM         PNT_Person INNER JOIN " & _
                  "                     PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID INNER JOIN " & _
                  "                     PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN " & _
-                 "                     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
+                 "                     PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID LEFT JOIN " & _
                  "                     PRT_PFOvr ON PNT_Person.PersonID = PRT_PFOvr.PersonID    where  " & _
                  " PRT_DataPAy.chkPF  = 1  and (NoTawi50 = 0 or NoTawi50 is null )" & _
                  " and (IncomeAuto = 'E8' or IncomeAuto = 'A22') " & _
