@@ -377,7 +377,7 @@ Partial Public Class frmDiskPFAIA
                 Rangec.Cells(CountRow, 12).value = "'" & rowt.Item("IdentityID")
                 Rangec.Cells(CountRow, 13).value = ""
                 Rangec.Cells(CountRow, 14).value = ""
-                SaveLogPF(rowt.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, LogMessage)
+                SaveLogPF(rowt.Item("PersonID"), EmpCode, EmpPF, ComPF, LogMessage)
 
             Next
 
