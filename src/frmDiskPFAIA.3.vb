@@ -620,7 +620,7 @@ Partial Public Class frmDiskPFAIA
                 End If
             End If
             ' Runs for every person in every layout, after the row is written.
-            SaveLogPF(dr("PersonID"), EmpCode, EmpPFstr, ComPFstr, logstr)
+            SaveLogPF(dr("PersonID"), EmpCode, EmpPF, ComPF, logstr)
         Next
         If ChkTotal.Checked = True Then
             ' The totals go on the row right after the last person, under the EE_CON and ER_CON
