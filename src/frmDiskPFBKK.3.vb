@@ -204,9 +204,7 @@ Partial Public Class frmDiskPFBKK
                 excelRange.Cells(ix, 16).value = c.Item("TaxID")
                 excelRange.Cells(ix, 17).value = c.Item("BranchPFID")
 
-                ' The logged amounts come from the fields EmpPFstr and ComPFstr, which are not
-                ' assigned in this method, and not from EmpPF and ComPF.
-                SaveLogPF(c.Item("PersonID"), EmpCode, CDbl(EmpPFstr), CDbl(ComPFstr), strBank)
+                SaveLogPF(c.Item("PersonID"), EmpCode, EmpPF, ComPF, strBank)
 
             Next
             ' Excel is shown only after every row is written. The workbook stays unsaved for the
