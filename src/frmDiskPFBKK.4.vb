@@ -188,7 +188,7 @@ Partial Public Class frmDiskPFBKK
                 oSheet.Cell(intRow, 17).SetValue("" & myrow.Item("BranchPFID") & "")
 
                 ' Writes one log entry per exported row, tagged with ExcelFileName.
-                SaveLogPF(myrow.Item("PersonID"), EmpCode, EmpPFstr, ComPFstr, ExcelFileName)
+                SaveLogPF(myrow.Item("PersonID"), EmpCode, EmpPF, ComPF, ExcelFileName)
 
             Next
 
