@@ -56,6 +56,42 @@ Public Class FundWebWordTests
         Assert.Contains(cents(600) & " 00000000000 " & cents(600), lines(1))
     End Sub
 
+    ' Job 66 with Excel รูปแบบใหม่ ticked: the send log (PRT_TmpSendPF) keeps each member's own
+    ' contributions, as the sheet shows them.
+    <Fact>
+    Public Sub Bangkok_bank_fund_excel_logs_each_members_own_contributions()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pfbkk" & Guid.NewGuid().ToString("N").Substring(0, 8)) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", folder)
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Dim log As DataTable = Nothing
+        Try
+            Ui.Run(Sub()
+                       Dim id As Integer = Processed(True)
+                       pay = Payment(id, "2026", "01", "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem138.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem138.PerformClick()
+                                   Dim f As frmDiskPFBKK = FMain.MdiChildren.OfType(Of frmDiskPFBKK)().Last()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.txtPFCode.Text = "PF01"
+                                   f.txtComCode.Text = "C01"
+                                   f.txtDrive.Text = folder
+                                   f.chkExcelnew.Checked = True
+                                   f.btnOK.PerformClick()
+                               End Sub)
+                       log = Query("SELECT EmpPF_S, ComPF_S FROM PRT_TmpSendPF WHERE PersonIDPF = @p", "@p", id)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Assert.True(log.Rows.Count = 1, "no single log row; messages: " & String.Join(" / ", Messages))
+        Assert.Equal(pay("E8"), CDbl(log.Rows(0)("EmpPF_S")))
+        Assert.Equal(pay("A22"), CDbl(log.Rows(0)("ComPF_S")))
+    End Sub
+
     ' Job 66: the Krungsri fund file (MenuItem123) of February 2026, a month with no fund payments:
     ' OK says there is no fund data and writes no file.
     <Fact>
