@@ -92,9 +92,9 @@ Partial Public Class frmDiskPFCIMB
             cmdExecute(sqlStr)
             sqlStr = "  INSERT INTO PRT_TmpPFCom  (PersonID, CPFAll )  select PersonID  as PersonID , SUM(Amount) as CPFAll  from PRT_Payment where " & SqlWhere & " and IncomeAuto = 'A22' and PersonId in (Select Personid FRom PRT_PFOvr Where BranchPFID = '" & mccBankName.Value & "' ) group by PersonID   "
             cmdExecute(sqlStr)
-            sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
+            sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
             cmdExecute(sqlStr)
-            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
+            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
             cmdExecute(sqlStr)
             sqlStr = "Update PRT_DataPay  set BranchPFID = '" & mccBankName.Value & "' where  PRT_DataPay.PersonId in (Select Distinct Personid From PRT_PFOvr Where BranchPFID = '" & mccBankName.Value & "' )  "
             cmdExecute(sqlStr)
@@ -103,9 +103,9 @@ Partial Public Class frmDiskPFCIMB
             cmdExecute(sqlStr)
             sqlStr = "  INSERT INTO PRT_TmpPFCom  (PersonID, CPFAll )  select PersonID  as PersonID , Amount  as CPFAll  from PRT_Payment where " & SqlWhere & " and IncomeAuto = 'A22' and PersonId in (Select Distinct Personid FRom PRT_PFOvr Where BranchPFID = '" & mccBankName.Value & "' ) "
             cmdExecute(sqlStr)
-            sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
+            sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
             cmdExecute(sqlStr)
-            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
+            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & mccBankName.Value & "' "
             cmdExecute(sqlStr)
             sqlStr = "Update PRT_DataPay  set BranchPFID = '" & mccBankName.Value & "' where  PRT_DataPay.PersonId in (Select Distinct Personid From PRT_PFOvr Where BranchPFID = '" & mccBankName.Value & "' )  "
             cmdExecute(sqlStr)
