@@ -56,15 +56,15 @@ Partial Public Class frmDiskPFING
                      " set EPF = (EPFAll * EPay) / PFPay" & _
                      " From PRT_DataPay , PRT_PFOvr , PRT_TmpPF" & _
                      " where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and " & _
-                     "  PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & QuoteSql(Me.mccBankName.Value) & "' "
+                     "  PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & QuoteSql(Me.mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
 
         sqlStr = " Update PRT_TmpPFCom" & _
-                      " set CPF = (CPFAll * CPay) / PFPay" & _
+                      " set CPF = (CPFAll * CPay) / PFCPay" & _
                       " From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom" & _
                       " where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and " & _
-                      "  PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & QuoteSql(Me.mccBankName.Value) & "' "
+                      "  PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & QuoteSql(Me.mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' The fund is stamped onto pay data only after both amounts are computed.
