@@ -66,13 +66,13 @@ Partial Public Class frmDiskPFKTC
         sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay " & _
                  "From PRT_DataPay , PRT_PFOvr , PRT_TmpPF " & _
                  "where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and  " & _
-                 " PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & QuoteSqlText(mccBankName.Value) & "' "
+                 " PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & QuoteSqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
-        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay " & _
+        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay " & _
                  "From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom " & _
                  "where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and  " & _
-                 " PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & QuoteSqlText(mccBankName.Value) & "' "
+                 " PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & QuoteSqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' Stamps the chosen fund on each listed person's pay record. A later run for another fund
