@@ -57,9 +57,9 @@ Partial Public Class frmDiskPFNFS
 
         ' Splits each person's total by the EPay/PFPay share, e.g. EPFAll 3000 with EPay 1 and
         ' PFPay 3 gives EPF 1000.
-        sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID " & " and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID and PRT_DataPay.PFPay <> 0 " & " and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
-        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID " & " and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+        sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID and PRT_DataPay.PFCPay <> 0 " & " and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
         cmdExecute(sqlStr)
 
         ' Tags every person listed for this fund in PRT_PFOvr, whatever the chosen period.
