@@ -472,12 +472,12 @@ Partial Public Class frmDiskPFSCB
 
             ' This has to run after the insert, because it reads EPFAll. EPF is EPFAll scaled by
             ' EPay over PFPay. For example, EPFAll 1000, EPay 3000 and PFPay 6000 give EPF 500.
-            sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+            sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
             cmdExecute(sqlStr)
 
             ' This is the same proration as above for the employer side. For example, CPFAll 1200,
-            ' CPay 2000 and PFPay 8000 give CPF 300.
-            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
+            ' CPay 2000 and PFCPay 8000 give CPF 300.
+            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlText(mccBankName.Value) & "' "
             cmdExecute(sqlStr)
 
 
