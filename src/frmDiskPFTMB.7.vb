@@ -49,16 +49,16 @@ Partial Public Class frmDiskPFTMB
             ' Update Data
             sqlStr = " Update PRT_TmpPF set EPF = (EPFAll * EPay) / PFPay " & _
                      "From PRT_DataPay , PRT_PFOvr , PRT_TmpPF where  PRT_TmpPF.PersonId = PRT_DataPay.Personid" & _
-                     " and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = " & _
+                     " and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFPay <> 0 and PRT_PFOvr.BranchPFID   = " & _
                      "'" & SqlQuote(mccBankName.Value) & "' "
             ' This must run after the inserts above. It splits the total in proportion to EPay
             ' over PFPay, for example 1000 * 30 / 100 = 300.
             cmdExecute(sqlStr)
 
             ' บริษัท
-            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFPay " & _
+            sqlStr = " Update PRT_TmpPFCom set CPF = (CPFAll * CPay) / PFCPay " & _
                      "From PRT_DataPay , PRT_PFOvr , PRT_TmpPFCom where  PRT_TmpPFCom.PersonId = PRT_DataPay.Personid" & _
-                     " and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_PFOvr.BranchPFID   = '" & SqlQuote(mccBankName.Value) & "' "
+                     " and   PRT_DataPay.PersonID =  PRT_PFOvr.PersonID  and PRT_DataPay.PFCPay <> 0 and PRT_PFOvr.BranchPFID   = '" & SqlQuote(mccBankName.Value) & "' "
             ' This is the company-side split, with the same rule using CPay, for example 600 * 50
             ' / 100 = 300.
             cmdExecute(sqlStr)
