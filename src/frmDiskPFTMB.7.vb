@@ -182,8 +182,9 @@ Partial Public Class frmDiskPFTMB
 
             cExecute.Commit()
         Catch ex As Exception
-            ' A failure undoes both statements and is not reported to the caller.
+            ' A failure undoes both statements and is passed on to the caller.
             cExecute.Rollback()
+            Throw
 
         End Try
 
