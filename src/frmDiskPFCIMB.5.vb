@@ -130,12 +130,12 @@ Partial Public Class frmDiskPFCIMB
         ChkForm = "renvenex"
 
         If ChkCust = "ci" Then
-            frm.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Value & "  " & mccBankName.Text & "'"
+            frm.cry1.Formulas(1) = "TXT_ReportName = '" & Replace(mccBankName.Value, "'", "''") & "  " & Replace(mccBankName.Text, "'", "''") & "'"
         Else
-            frm.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
+            frm.cry1.Formulas(1) = "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'"
         End If
 
-        frm.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+        frm.cry1.Formulas(40) = "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'"
         frm.TmpPFNameRpt = mccBankName.Value
         frm.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
