@@ -88,8 +88,8 @@ Partial Public Class frmDiskPFING
     Private Sub Button7_Click(sender As System.Object, e As System.EventArgs) Handles Button7.Click
         Dim cry As New FrmReportPayroll
         ChkForm = "บลจ. ING"
-        cry.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
-        cry.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+        cry.cry1.Formulas(1) = "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'"
+        cry.cry1.Formulas(40) = "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'"
         cry.TmpPFNameRpt = mccBankName.Value
         cry.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         cry.ShowDialog()
