@@ -106,8 +106,8 @@ Partial Public Class frmDiskPFKTC
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         Dim FrmRpt1 As New FrmReportPayroll
         ChkForm = "ศูนย์รับฝากหลักทรัพย์"
-        FrmRpt1.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
-        FrmRpt1.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+        FrmRpt1.cry1.Formulas(1) = "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'"
+        FrmRpt1.cry1.Formulas(40) = "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'"
         FrmRpt1.TmpPFNameRpt = mccBankName.Value
         FrmRpt1.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         FrmRpt1.ShowDialog()
