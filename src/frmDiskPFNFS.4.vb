@@ -88,8 +88,8 @@ Partial Public Class frmDiskPFNFS
 
         ChkForm = "บลจ.ธนชาต"
 
-        fNew.cry1.set_Formulas(1, "TXT_ReportName = '" & mccBankName.Text & "'")
-        fNew.cry1.set_Formulas(40, "PFCode = '" & txtComCode.Text & "'")
+        fNew.cry1.set_Formulas(1, "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'")
+        fNew.cry1.set_Formulas(40, "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'")
         fNew.TmpPFNameRpt = mccBankName.Value
         fNew.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         fNew.ShowDialog()
