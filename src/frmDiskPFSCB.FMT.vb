@@ -12,8 +12,8 @@ Partial Public Class frmDiskPFSCB
         ChkForm = "ธนาคารไทยพาณิชย์"
 
         ' Formula slots 1 and 40 must match the positions the report expects.
-        frm.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
-        frm.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+        frm.cry1.Formulas(1) = "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'"
+        frm.cry1.Formulas(40) = "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'"
         frm.TmpPFNameRpt = CStr(mccBankName.Value)
         frm.rpt_Name = Module1.Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
