@@ -94,8 +94,8 @@ Partial Public Class frmDiskPFTMB
 
         If ChkForm = "ธนาคารทหารไทย" Then
             '' Report
-            frmRPT.cry1.Formulas(1) = "TXT_ReportName = '" & mccBankName.Text & "'"
-            frmRPT.cry1.Formulas(40) = "PFCode = '" & txtComCode.Text & "'"
+            frmRPT.cry1.Formulas(1) = "TXT_ReportName = '" & Replace(mccBankName.Text, "'", "''") & "'"
+            frmRPT.cry1.Formulas(40) = "PFCode = '" & Replace(txtComCode.Text, "'", "''") & "'"
             frmRPT.TmpPFNameRpt = mccBankName.Value
         End If
 
