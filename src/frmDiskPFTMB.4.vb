@@ -282,7 +282,7 @@ Partial Public Class frmDiskPFTMB
 
                     appBook.Cell(rowData, 1).SetValue(Runn)
                     appBook.Cell(rowData, 2).SetValue(txtCoCode.Text)
-                    appBook.Cell(rowData, 3).SetValue("'" & EmpCode)
+                    appBook.Cell(rowData, 3).SetValue(EmpCode)
                     appBook.Cell(rowData, 4).SetValue(row.Item("InitialT") & " " & row.Item("FNameT") & " " & row.Item("LNameT"))
                     appBook.Cell(rowData, 5).SetValue(EmpPF)
                     Sum1 += EmpPF
