@@ -232,6 +232,53 @@ Public Class FundWebWordTests
         Assert.Equal(pay("A22"), CDbl(log.Rows(0)("ComPF_S")))
     End Sub
 
+    ' Job 66 with the fund override (customer "ci"): E001 saves 3 % in two funds (2 % and 1 %) and
+    ' the company pays 5 % (3 % and 2 %); คำนวณ for the first fund, then OK, writes that fund's
+    ' shares: 2/3 of the employee's amount and 3/5 of the company's.
+    <Fact>
+    Public Sub KTC_fund_file_of_one_of_two_funds_has_its_share_of_each_contribution()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "pfktc" & Guid.NewGuid().ToString("N").Substring(0, 8)) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(folder)
+        Dim pay As Dictionary(Of String, Double) = Nothing
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       ChkCust = "ci"
+                       Dim id As Integer = SeedEmployee("E001", 30000)
+                       Execute("UPDATE PRT_DataPay SET ChkPF = 1, PFPay = 3, PFCPay = 5, PFEmpCal = 'E', PFComCal = 'E', PFDateStart = @d", "@d", New Date(2020, 1, 1))
+                       RunPayroll("2026", 1, "01")
+                       pay = Payment(id, "2026", "01", "01")
+                       Insert("PRM_BranchPF", "BranchPFNameE", "Fund A", "BranchPFNameT", "กองทุน A")
+                       Insert("PRM_BranchPF", "BranchPFNameE", "Fund B", "BranchPFNameT", "กองทุน B")
+                       Dim funds As DataTable = Query("SELECT BranchPFID FROM PRM_BranchPF WHERE BranchPFNameE IN ('Fund A', 'Fund B') ORDER BY BranchPFNameE")
+                       Dim fundA As String = CStr(CInt(funds.Rows(0)(0))), fundB As String = CStr(CInt(funds.Rows(1)(0)))
+                       Insert("PRT_PFOvr", "PersonID", id, "BranchPFID", fundA, "EPay", 2, "CPay", 3)
+                       Insert("PRT_PFOvr", "PersonID", id, "BranchPFID", fundB, "EPay", 1, "CPay", 2)
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem156.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem156.PerformClick()
+                                   Dim f As frmDiskPFKTC = FMain.MdiChildren.OfType(Of frmDiskPFKTC)().Last()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.txtComCode.Text = "C01"
+                                   f.txtDrive.Text = folder
+                                   f.chkOvrPF.Checked = True
+                                   f.mccBankName.Value = CInt(fundA)
+                                   f.Button6.PerformClick()
+                                   f.btnOK.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Dim file As String = Path.Combine(folder, "Contribute.txt")
+        Assert.True(IO.File.Exists(file), "no fund file; messages: " & String.Join(" / ", Messages))
+        Dim lines As String() = IO.File.ReadAllLines(file, Text.Encoding.Default)
+        Assert.Single(lines)
+        Assert.Contains(Format(pay("E8") * 2 / 3, "00000000.00") & Format(pay("A22") * 3 / 5, "00000000.00"), lines(0))
+    End Sub
+
     ' Job 69: the web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
     ' program's own) and the slip layout SlipWebTiger holding the salary in column 1, year, month,
     ' period and layout, โอนข้อมูล writes the employee's slip row of the period, its amounts encrypted.
