@@ -1085,7 +1085,7 @@ Partial Public Class frmDiskBankRet
         End If
 
         Try
-            dsRecordBank.Tables("TRecodBank").Clear()
+            dsRecordBank.Tables("TRecordBank").Clear()
         Catch ex As Exception
 
         End Try
@@ -1234,7 +1234,7 @@ Partial Public Class frmDiskBankRet
         End If
 
         Try
-            dsRecordBankAmt.Tables("TRecodBankAmt").Clear()
+            dsRecordBankAmt.Tables("TRecordBankAmt").Clear()
         Catch ex As Exception
 
         End Try
@@ -1287,6 +1287,7 @@ Partial Public Class frmDiskBankRet
             Catch ex As Exception
 
             End Try
+            ds.Tables("obvetiaTR").Clear()
             Dim dv As DataView = New DataView(ds.Tables("obvetiaTR"))
 
 
