@@ -115,7 +115,7 @@ Partial Public Class frmDiskBank
         End If
         da.GetDataset(ds, sqlStr, "TSumAmount")
         TotalAmount = Val(da.DS_GetColum(Me, ds, "SumAmount", "TSumAmount") & "")
-        ds.Clear()
+        ds.Tables("TSumAmount").Clear()
         If ChkCust = "obvetia" And chkobvetia.Checked = True Or ChkCust = "galvevex" And chkobvetia.Checked = True Then
             sqlStr = " select sum(PRT_Payment.Amount * IncomeTypeNum ) as SumAmount " &
                     "FROM         PNT_Person INNER JOIN" &
@@ -243,7 +243,7 @@ Partial Public Class frmDiskBank
         End If
         da.GetDataset(ds, sqlStr, "TSumEmp")
         TotalEmp = CInt(Val(da.DS_GetColum(Me, ds, "SumEmp", "TSumEmp") & ""))
-        ds.Clear()
+        ds.Tables("TSumEmp").Clear()
         If ChkCust = "elvivik" And CType(mccBankName.DropDownList, Janus.Windows.GridEX.GridEX).GetValue("Column1") & "" = "014" And CType(mccBankName.DropDownList, Janus.Windows.GridEX.GridEX).GetValue("Column4") & "" = "M_BCM" And chkobvetia.Checked = True Then
             Try
                 Me.ds.Tables("SumEmp_SP_2A").Clear()
