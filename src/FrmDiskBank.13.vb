@@ -68,7 +68,11 @@ L0:
     End Sub
     Private Sub GetFormatBank1()
         sqlStr = "select PRM_BankName.* ,PRM_FormatBank.* from  PRM_BankName  ,PRM_FormatBank where  PRM_BankName.BankNameID =  PRM_FormatBank.BankNameID  and PRM_FormatBank.FormatBankID  = " & BankID & "   "
-        ds.Clear()
+        Try
+            ds.Tables("TFormatBank1").Clear()
+        Catch ex As Exception
+
+        End Try
         da.GetDataset(ds, sqlStr, "TFormatBank1")
         txtFileName.Text = da.DS_GetColum(Me, ds, "FFileName", "TFormatBank1") & "." & da.DS_GetColum(Me, ds, "FTypeName", "TFormatBank1")
         txtDrive.Text = da.DS_GetColum(Me, ds, "FDrive", "TFormatBank1")
