@@ -100,14 +100,18 @@ Partial Public Class frmDiskBank
         End Try
 
 
-        Dim myfiles() As String = System.IO.Directory.GetFiles(appPath & "\tmpExcel", "*.xlsx")
-        For Each filename As String In myfiles
-            Try
-                File.Delete(filename)
-            Catch ex As Exception
-            End Try
-        Next
-        book.SaveAs(appPath & "\tmpExcel\" & sFilename)
+        Try
+            Dim myfiles() As String = System.IO.Directory.GetFiles(appPath & "\tmpExcel", "*.xlsx")
+            For Each filename As String In myfiles
+                Try
+                    File.Delete(filename)
+                Catch ex As Exception
+                End Try
+            Next
+            book.SaveAs(appPath & "\tmpExcel\" & sFilename)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         book.Dispose()
         Try
             Process.Start(appPath & "\tmpExcel\" & sFilename)
