@@ -324,7 +324,7 @@ Partial Public Class FrmReportPayroll
             iExcel = 0
             iRow = iRow + 1
             iExcel = iExcel + 1
-            xlSheet.Cell(iRow, iExcel).SetValue("'" & Row("PersonCode") & "")
+            xlSheet.Cell(iRow, iExcel).SetValue(Row("PersonCode") & "")
 
             iExcel = iExcel + 1
             If tmppay = "E" Then
