@@ -674,7 +674,7 @@ Partial Public Class FrmReportPayroll
 						If NA = 0 Then
 							If T = "" Then
 								CNo += 1
-								workSheet.Cell(4 + CNo, FirstCol).SetValue("'" & D1("PersonCode"))
+								workSheet.Cell(4 + CNo, FirstCol).SetValue(D1("PersonCode") & "")
 								Try
 									dr = ds.Tables("DetailPerson").Select(" Personid= " & D1("PersonID") & "")
 									workSheet.Cell(4 + CNo, FirstCol + 1).SetValue(Trim(dr(0)("cmb2Code") & ""))
