@@ -278,17 +278,17 @@ Partial Public Class FrmReportPayroll
 							Exit For
 						ElseIf l = 0 Then
 							Text = "0004" & "|" & Format(Me.ccbstartPeriod.Value, "yyyyMMdd") & "|" & Format(Me.ccbendPeriod.Value, "yyyyMMdd") & "|" & companyCode & "|" & row2("Cmb5Code") & "|" & row2("Cmb5NameT")
-							xlSheet.Cell(i, 1).SetValue("'" & "0004")
-							xlSheet.Cell(i, 2).SetValue("'" & Format(Me.ccbstartPeriod.Value, "yyyyMMdd"))
-							xlSheet.Cell(i, 3).SetValue("'" & Format(Me.ccbendPeriod.Value, "yyyyMMdd"))
-							xlSheet.Cell(i, 4).SetValue("'" & companyCode)
-							xlSheet.Cell(i, 5).SetValue("'" & row2("Cmb5Code"))
-							xlSheet.Cell(i, 6).SetValue("'" & row2("Cmb5NameT"))
+							xlSheet.Cell(i, 1).SetValue("0004")
+							xlSheet.Cell(i, 2).SetValue(Format(Me.ccbstartPeriod.Value, "yyyyMMdd"))
+							xlSheet.Cell(i, 3).SetValue(Format(Me.ccbendPeriod.Value, "yyyyMMdd"))
+							xlSheet.Cell(i, 4).SetValue(companyCode)
+							xlSheet.Cell(i, 5).SetValue(row2("Cmb5Code") & "")
+							xlSheet.Cell(i, 6).SetValue(row2("Cmb5NameT") & "")
 
 						End If
 						If IncomeComFull = "'A21'" Then
 							sumIn = Val(ds.Tables("Export").Rows(0)("amount") & "")
-							xlSheet.Cell(i, l + 7).SetValue("'" & Format(sumIn, "#0.00"))
+							xlSheet.Cell(i, l + 7).SetValue(Format(sumIn, "#0.00"))
 							Text &= "|" & Format(sumIn, "#0.00")
 						ElseIf IncomeComFull = "'A0'" Then
 
@@ -297,14 +297,14 @@ Partial Public Class FrmReportPayroll
 							' A21 = 1000.00 and A0 = 5000.00 gives 4500.00 in the sheet and
 							' 5000.00 in the file. 'A21' must come before A0 in IncomeList, or
 							' sumIn still holds 0 from the reset for this cost center.
-							xlSheet.Cell(i, l + 7).SetValue("'" & Format(Val(ds.Tables("Export").Rows(0)("amount") & "") - (sumIn / 2), "#0.00"))
+							xlSheet.Cell(i, l + 7).SetValue(Format(Val(ds.Tables("Export").Rows(0)("amount") & "") - (sumIn / 2), "#0.00"))
 							Text &= "|" & Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00")
 						Else
 							If tmpCOm = "รวมรายหัก" Then
-								xlSheet.Cell(i, l + 7).SetValue("'" & Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00"))
+								xlSheet.Cell(i, l + 7).SetValue(Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00"))
 								Text &= "|" & Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00")
 							Else
-								xlSheet.Cell(i, l + 7).SetValue("'" & Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00"))
+								xlSheet.Cell(i, l + 7).SetValue(Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00"))
 								Text &= "|" & Format(Val(ds.Tables("Export").Rows(0)("amount") & ""), "#0.00")
 							End If
 
@@ -337,7 +337,7 @@ Partial Public Class FrmReportPayroll
 		' For example, three written cost centers leave i = 4, so TOTAL goes on row 5 with the
 		' count 3.
 		xlSheet.Cell(i + 1, 1).SetValue("TOTAL")
-		xlSheet.Cell(i + 1, 2).SetValue("'" & i - 1)
+		xlSheet.Cell(i + 1, 2).SetValue(CStr(i - 1))
 		Text = "TOTAL" & "|" & i - 1
 		oSw.WriteLine(Text)
 
