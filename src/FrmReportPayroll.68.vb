@@ -630,7 +630,7 @@ Partial Public Class FrmReportPayroll
                         exw.Cell(xCount, 14).SetValue(RowDirect)
                         exw.Cell(xCount, 15).SetValue(RowIn + RowDirect)
 
-                        exw.Cell(xCount, 1).SetValue("'" & Row2("Cmb2Code"))
+                        exw.Cell(xCount, 1).SetValue(Row2("Cmb2Code") & "")
 
                         ' PNM_CMB2N was loaded with the same Cmb2Code <> '-' filter as PNM_CMB2,
                         ' so every code from the outer loop finds a row for its name.
@@ -747,7 +747,7 @@ Partial Public Class FrmReportPayroll
                         End If
                         exw.Cell(xCount, 8).SetValue(RowIn)
 
-                        exw.Cell(xCount, 1).SetValue("'" & Row2("Cmb2Code"))
+                        exw.Cell(xCount, 1).SetValue(Row2("Cmb2Code") & "")
                         Row2t = ds.Tables("PNM_CMB2N").Select("Cmb2Code= '" & Row2("Cmb2Code") & "' ")
                         exw.Cell(xCount, 2).SetValue(Trim(Row2t(0)("Cmb2NameT") & ""))
                         ' Column 3 takes the ChkNation=1 count and column 4 the rest of the
@@ -888,7 +888,7 @@ Partial Public Class FrmReportPayroll
 
                         exw.Cell(xCount, 8).SetValue(RowIn)
 
-                        exw.Cell(xCount, 1).SetValue("'" & Row2("Cmb2Code"))
+                        exw.Cell(xCount, 1).SetValue(Row2("Cmb2Code") & "")
 
                         Row2t = ds.Tables("PNM_CMB2N").Select("Cmb2Code= '" & Row2("Cmb2Code") & "' ")
                         exw.Cell(xCount, 2).SetValue(Trim(Row2t(0)("Cmb2NameT") & ""))
