@@ -858,7 +858,7 @@ Partial Public Class FrmReportPayroll
         For Each dr As System.Data.DataRow In ds.Tables("distinctCostCenterCode").Rows
             headCol = headCol + 1
             wsBud.Cell(3, headCol).SetValue(dr("Description"))
-            wsBud.Cell(4, headCol).SetValue("'" & dr("CostCenterCode"))
+            wsBud.Cell(4, headCol).SetValue(dr("CostCenterCode") & "")
 
         Next
 
