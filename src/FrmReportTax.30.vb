@@ -146,8 +146,8 @@ Partial Public Class FrmReportTax
                                 ' For customer "evterio", only codes starting with "0" get the
                                 ' apostrophe prefix and all other codes are written as plain text.
                                 ' If PersonCode cannot be read as a string, the catch falls back
-                                ' to the apostrophe form. Every other customer always gets the
-                                ' prefix.
+                                ' to the apostrophe form. Every other customer gets the code as
+                                ' plain text.
                                 If Mid(dr("PersonCode"), 1, 1) = "0" Then
                                     DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
                                 Else
@@ -157,7 +157,7 @@ Partial Public Class FrmReportTax
                                 DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
                             End Try
                         Else
-                            DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
+                            DefaultSheet1.Cell(row, col).SetValue("" & dr("PersonCode"))
                         End If
 
 
@@ -170,14 +170,14 @@ Partial Public Class FrmReportTax
                         DefaultSheet1.Cell(row, col).SetValue("" & dr("LNAmeT") & "")
 
                         ' Column 5 shows TaxID when chkNation is True and IdentityID otherwise,
-                        ' both with the apostrophe prefix. The header text stays the same in both
+                        ' both as plain text. The header text stays the same in both
                         ' cases.
                         If dr("chkNation") = True Then
                             col = col + 1
-                            DefaultSheet1.Cell(row, col).SetValue("'" & dr("TaxID") & "")
+                            DefaultSheet1.Cell(row, col).SetValue(dr("TaxID") & "")
                         Else
                             col = col + 1
-                            DefaultSheet1.Cell(row, col).SetValue("'" & dr("IdentityID") & "")
+                            DefaultSheet1.Cell(row, col).SetValue(dr("IdentityID") & "")
                         End If
 
                         col = col + 1
@@ -234,7 +234,7 @@ Partial Public Class FrmReportTax
                             DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
                         End Try
                     Else
-                        DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
+                        DefaultSheet1.Cell(row, col).SetValue("" & dr("PersonCode"))
                     End If
                     '2021/03/30
                     col = col + 1
@@ -246,10 +246,10 @@ Partial Public Class FrmReportTax
 
                     If dr("chkNation") = True Then
                         col = col + 1
-                        DefaultSheet1.Cell(row, col).SetValue("'" & dr("TaxID") & "")
+                        DefaultSheet1.Cell(row, col).SetValue(dr("TaxID") & "")
                     Else
                         col = col + 1
-                        DefaultSheet1.Cell(row, col).SetValue("'" & dr("IdentityID") & "")
+                        DefaultSheet1.Cell(row, col).SetValue(dr("IdentityID") & "")
                     End If
 
                     col = col + 1
@@ -397,7 +397,7 @@ Partial Public Class FrmReportTax
                                 DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
                             End Try
                         Else
-                            DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
+                            DefaultSheet1.Cell(row, col).SetValue("" & dr("PersonCode"))
                         End If
 
 
@@ -410,7 +410,7 @@ Partial Public Class FrmReportTax
                         DefaultSheet1.Cell(row, col).SetValue("" & dr("LNAmeT") & "")
 
                         col = col + 1
-                        DefaultSheet1.Cell(row, col).SetValue("'" & dr("IdentityID") & "")
+                        DefaultSheet1.Cell(row, col).SetValue(dr("IdentityID") & "")
 
                         col = col + 1
                         DefaultSheet1.Cell(row, col).SetValue(Val(dr("AllwType1A") & "") + Val(dr("AllwType2A") & "") + Val(dr("AllwType3A") & "") + Val(dr("AllwType4A") & ""))
@@ -455,7 +455,7 @@ Partial Public Class FrmReportTax
                             DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
                         End Try
                     Else
-                        DefaultSheet1.Cell(row, col).SetValue("'" & dr("PersonCode"))
+                        DefaultSheet1.Cell(row, col).SetValue("" & dr("PersonCode"))
                     End If
                     '2021/03/30
                     col = col + 1
@@ -466,7 +466,7 @@ Partial Public Class FrmReportTax
                     DefaultSheet1.Cell(row, col).SetValue("" & dr("LNAmeT") & "")
 
                     col = col + 1
-                    DefaultSheet1.Cell(row, col).SetValue("'" & dr("IdentityID") & "")
+                    DefaultSheet1.Cell(row, col).SetValue(dr("IdentityID") & "")
 
                     col = col + 1
                     DefaultSheet1.Cell(row, col).SetValue(Val(dr("AllwType1A") & "") + Val(dr("AllwType2A") & "") + Val(dr("AllwType3A") & "") + Val(dr("AllwType4A") & ""))
