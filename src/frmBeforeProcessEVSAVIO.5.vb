@@ -255,9 +255,8 @@ Partial Public Class frmBeforeProcessEVSAVIO
 
                     Else
                         If TypeOf (gexBeforeProcess.GetValue(i)) Is String Then
-                            ' The apostrophe prefix matches the Interop path's treatment of string
-                            ' values.
-                            sh.Cell(nRowStart, i + 1).SetValue("'" & gexBeforeProcess.GetValue(i))
+                            ' String values stay text, as the Interop path's apostrophe keeps them.
+                            sh.Cell(nRowStart, i + 1).SetValue(gexBeforeProcess.GetValue(i) & "")
                         Else
                             sh.Cell(nRowStart, i + 1).SetValue(gexBeforeProcess.GetValue(i))
                         End If
