@@ -209,9 +209,9 @@ Partial Public Class frmPersonBeforeProcess
 
                 For i = 0 To Ncc - 1
 
-                    ' Strings get the same leading apostrophe as in the Interop export.
+                    ' Strings stay text, as the Interop export's leading apostrophe keeps them.
                     If TypeOf grid.GetValue(i) Is String Then
-                        wsExcel.Cell(r, i + 1).SetValue("'" & grid.GetValue(i))
+                        wsExcel.Cell(r, i + 1).SetValue(grid.GetValue(i) & "")
                     Else
                         wsExcel.Cell(r, i + 1).SetValue(grid.GetValue(i))
                     End If
