@@ -286,8 +286,8 @@ Partial Public Class frmDiskTax91
                         C = C + 1
                         Select Case n
                            Case 1
-                              ' The employee code is stored as text, with the apostrophe included.
-                              ws.Cell(i, C).SetValue("'" & EmpCode)
+                              ' The employee code is stored as text.
+                              ws.Cell(i, C).SetValue(EmpCode)
                            Case 40
                               ' Column 40 (the father's ID) is left blank when the father
                               ' allowance in index 39 is 0.
