@@ -292,7 +292,7 @@ Partial Public Class frmDiskTax91
                                 Select Case x
 
                                     Case 1
-                                        ws.Cell(i, iStep).SetValue("'" & EmpCode)
+                                        ws.Cell(i, iStep).SetValue(EmpCode)
                                     Case 40
                                         ' Leaves the father's ID cell blank when the father
                                         ' allowance in column 39 is zero.
