@@ -349,7 +349,7 @@ Partial Public Class frmDiskTax91
                                 n = n + 1
                                 Select Case C
                                     Case 1
-                                        ws.Cell(m, n).SetValue("'" + EmpCode)
+                                        ws.Cell(m, n).SetValue(EmpCode)
                                     Case 40
                                         ' Column 40 holds the father's ID and column 39 the
                                         ' matching deduction. The ID is left empty when that
