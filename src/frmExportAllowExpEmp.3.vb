@@ -151,7 +151,7 @@ Partial Public Class frmExportAllowExpEmp
                         ' excelrowcount advances only here, so the sheet has no blank gaps.
                         If dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
                             excelrowcount = excelrowcount + 1
-                            ws1.Cell(excelrowcount, 1).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode"))
+                            ws1.Cell(excelrowcount, 1).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode") & "")
 
                             ' Person, name, date and grouping fields are read from Rows(0) only.
                             ' Every returned row is for the same person code, and the rows differ
@@ -163,13 +163,13 @@ Partial Public Class frmExportAllowExpEmp
                             ws1.Cell(excelrowcount, 4).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PassDate"))
                             ws1.Cell(excelrowcount, 6).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("CostCenterNameE"))
 
-                            ws1.Cell(excelrowcount, 7).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameE"))
-                            ws1.Cell(excelrowcount, 8).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameE"))
-                            ws1.Cell(excelrowcount, 9).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameE"))
-                            ws1.Cell(excelrowcount, 10).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameE"))
-                            ws1.Cell(excelrowcount, 11).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameE"))
-                            ws1.Cell(excelrowcount, 12).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameE"))
-                            ws1.Cell(excelrowcount, 13).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameE"))
+                            ws1.Cell(excelrowcount, 7).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameE") & "")
+                            ws1.Cell(excelrowcount, 8).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameE") & "")
+                            ws1.Cell(excelrowcount, 9).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameE") & "")
+                            ws1.Cell(excelrowcount, 10).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameE") & "")
+                            ws1.Cell(excelrowcount, 11).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameE") & "")
+                            ws1.Cell(excelrowcount, 12).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameE") & "")
+                            ws1.Cell(excelrowcount, 13).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameE") & "")
                             ' Special1 to Special3 come from the person's TAP_DataTime row and sit
                             ' under the company's special names written in the header.
                             ws1.Cell(excelrowcount, 14).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special1"))
@@ -259,7 +259,7 @@ Partial Public Class frmExportAllowExpEmp
                         daAllwFix.GetDataset(dsAllwFix, sqlStr, "AmountFix")
                         If dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
                             excelrowcount = excelrowcount + 1
-                            ws1.Cell(excelrowcount, 1).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode"))
+                            ws1.Cell(excelrowcount, 1).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode") & "")
 
                             ws1.Cell(excelrowcount, 2).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("InitialE") & "  " & dsAllwFix.Tables("AmountFix").Rows(0).Item("FNameE") & " " & dsAllwFix.Tables("AmountFix").Rows(0).Item("LNameE"))
 
@@ -272,13 +272,13 @@ Partial Public Class frmExportAllowExpEmp
                             ws1.Cell(excelrowcount, 5).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Salary"))
                             ws1.Cell(excelrowcount, 6).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("CostCenterNameE"))
 
-                            ws1.Cell(excelrowcount, 7).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameE"))
-                            ws1.Cell(excelrowcount, 8).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameE"))
-                            ws1.Cell(excelrowcount, 9).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameE"))
-                            ws1.Cell(excelrowcount, 10).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameE"))
-                            ws1.Cell(excelrowcount, 11).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameE"))
-                            ws1.Cell(excelrowcount, 12).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameE"))
-                            ws1.Cell(excelrowcount, 13).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameE"))
+                            ws1.Cell(excelrowcount, 7).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameE") & "")
+                            ws1.Cell(excelrowcount, 8).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameE") & "")
+                            ws1.Cell(excelrowcount, 9).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameE") & "")
+                            ws1.Cell(excelrowcount, 10).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameE") & "")
+                            ws1.Cell(excelrowcount, 11).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameE") & "")
+                            ws1.Cell(excelrowcount, 12).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameE") & "")
+                            ws1.Cell(excelrowcount, 13).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameE") & "")
                             ws1.Cell(excelrowcount, 14).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special1"))
                             ws1.Cell(excelrowcount, 15).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2"))
                             ws1.Cell(excelrowcount, 16).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3"))
@@ -420,7 +420,7 @@ Partial Public Class frmExportAllowExpEmp
                         ' Only people with rows for the chosen period produce a sheet row.
                         If dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
                             excelrowcount = excelrowcount + 1
-                            ws1.Cell(excelrowcount, 1).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode"))
+                            ws1.Cell(excelrowcount, 1).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode") & "")
 
                             ws1.Cell(excelrowcount, 2).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("InitialT") & "  " & dsAllwFix.Tables("AmountFix").Rows(0).Item("FNameT") & " " & dsAllwFix.Tables("AmountFix").Rows(0).Item("LNameT"))
 
@@ -430,13 +430,13 @@ Partial Public Class frmExportAllowExpEmp
 
                             ws1.Cell(excelrowcount, 6).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("CostCenterNameT"))
 
-                            ws1.Cell(excelrowcount, 7).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameT"))
-                            ws1.Cell(excelrowcount, 8).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameT"))
-                            ws1.Cell(excelrowcount, 9).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameT"))
-                            ws1.Cell(excelrowcount, 10).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameT"))
-                            ws1.Cell(excelrowcount, 11).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameT"))
-                            ws1.Cell(excelrowcount, 12).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameT"))
-                            ws1.Cell(excelrowcount, 13).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameT"))
+                            ws1.Cell(excelrowcount, 7).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameT") & "")
+                            ws1.Cell(excelrowcount, 8).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameT") & "")
+                            ws1.Cell(excelrowcount, 9).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameT") & "")
+                            ws1.Cell(excelrowcount, 10).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameT") & "")
+                            ws1.Cell(excelrowcount, 11).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameT") & "")
+                            ws1.Cell(excelrowcount, 12).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameT") & "")
+                            ws1.Cell(excelrowcount, 13).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameT") & "")
                             ws1.Cell(excelrowcount, 14).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special1"))
                             ws1.Cell(excelrowcount, 15).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2"))
                             ws1.Cell(excelrowcount, 16).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3"))
@@ -508,7 +508,7 @@ Partial Public Class frmExportAllowExpEmp
                         daAllwFix.GetDataset(dsAllwFix, sqlStr, "AmountFix")
                         If dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
                             excelrowcount = excelrowcount + 1
-                            ws1.Cell(excelrowcount, 1).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode"))
+                            ws1.Cell(excelrowcount, 1).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode") & "")
 
                             ws1.Cell(excelrowcount, 2).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("InitialT") & "  " & dsAllwFix.Tables("AmountFix").Rows(0).Item("FNameT") & " " & dsAllwFix.Tables("AmountFix").Rows(0).Item("LNameT"))
 
@@ -519,13 +519,13 @@ Partial Public Class frmExportAllowExpEmp
                             ws1.Cell(excelrowcount, 5).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Salary"))
                             ws1.Cell(excelrowcount, 6).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("CostCenterNameT"))
 
-                            ws1.Cell(excelrowcount, 7).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameT"))
-                            ws1.Cell(excelrowcount, 8).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameT"))
-                            ws1.Cell(excelrowcount, 9).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameT"))
-                            ws1.Cell(excelrowcount, 10).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameT"))
-                            ws1.Cell(excelrowcount, 11).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameT"))
-                            ws1.Cell(excelrowcount, 12).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameT"))
-                            ws1.Cell(excelrowcount, 13).SetValue("'" & dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameT"))
+                            ws1.Cell(excelrowcount, 7).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("PositionNameT") & "")
+                            ws1.Cell(excelrowcount, 8).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb1NameT") & "")
+                            ws1.Cell(excelrowcount, 9).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb2NameT") & "")
+                            ws1.Cell(excelrowcount, 10).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb3NameT") & "")
+                            ws1.Cell(excelrowcount, 11).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb4NameT") & "")
+                            ws1.Cell(excelrowcount, 12).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb5NameT") & "")
+                            ws1.Cell(excelrowcount, 13).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Cmb6NameT") & "")
                             ws1.Cell(excelrowcount, 14).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special1"))
                             ws1.Cell(excelrowcount, 15).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2"))
                             ws1.Cell(excelrowcount, 16).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3"))
