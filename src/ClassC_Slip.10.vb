@@ -245,16 +245,16 @@ Partial Public Class ClassC_Slip
                 If dr91("Maritalid") = 2 Then
                     If dr91("WorkSpouseID") = "Y" And dr91("SpouseTaxTypeID") = "S" And dr91("ChkMarried") = True Then
                         PaySpouse = 0
-                        PayChildNStudy = dr91("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
-                        PayChildYStudy = dr91("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
+                        PayChildNStudy = Val(dr91("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
+                        PayChildYStudy = Val(dr91("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
                         PayFatherPE = 0
                         PayMatherPE = 0
                         PayInsureSW = 0
                     End If
                     If dr91("WorkSpouseID") = "Y" And dr91("SpouseTaxTypeID") = "S" And dr91("ChkMarried") = False Then
                         PaySpouse = 0
-                        PayChildNStudy = dr91("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = dr91("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(dr91("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(dr91("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         PayFatherPE = 0
                         PayMatherPE = 0
                         PayInsureSW = 0
@@ -262,8 +262,8 @@ Partial Public Class ClassC_Slip
 
                     If dr91("WorkSpouseID") = "N" And dr91("SpouseTaxTypeID") = "C" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
-                        PayChildNStudy = dr91("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = dr91("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(dr91("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(dr91("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         If dr91("SPChkFather") <> 0 Then
                             PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("SPFamily"))
                         End If
@@ -280,8 +280,8 @@ Partial Public Class ClassC_Slip
 
                     If dr91("WorkSpouseID") = "Y" And dr91("SpouseTaxTypeID") = "C" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
-                        PayChildNStudy = dr91("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = dr91("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(dr91("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(dr91("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         If dr91("SPChkFather") <> 0 Then
                             PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("SPFamily"))
                         End If
@@ -296,8 +296,8 @@ Partial Public Class ClassC_Slip
                     End If
                 Else
                     PaySpouse = 0
-                    PayChildNStudy = dr91("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                    PayChildYStudy = dr91("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                    PayChildNStudy = Val(dr91("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                    PayChildYStudy = Val(dr91("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                 End If
 
                 PayFatherPE = 0
