@@ -190,24 +190,24 @@ Partial Public Class FrmReportTax
             If Row("Maritalid") = 2 Then
                 If Row("WorkSpouseID") = "Y" And Row("SpouseTaxTypeID") = "S" And Row("ChkMarried") = True Then
                     PaySpouse = 0.0
-                    PayChildNStudy = (Row("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))) / 2
-                    PayChildYStudy = (Row("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))) / 2
+                    PayChildNStudy = (Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))) / 2
+                    PayChildYStudy = (Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))) / 2
                     PayFatherPE = 0.0
                     PayMatherPE = 0.0
                     PayInsureSW = 0.0
                 End If
                 If Row("WorkSpouseID") = "Y" And Row("SpouseTaxTypeID") = "S" And Row("ChkMarried") = False Then
                     PaySpouse = 0.0
-                    PayChildNStudy = Row("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                    PayChildYStudy = Row("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                    PayChildNStudy = Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                    PayChildYStudy = Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
                     PayFatherPE = 0.0
                     PayMatherPE = 0.0
                     PayInsureSW = 0.0
                 End If
                 If Row("WorkSpouseID") = "N" And Row("SpouseTaxTypeID") = "C" Then
                     PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("Spouse"))
-                    PayChildNStudy = Row("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                    PayChildYStudy = Row("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                    PayChildNStudy = Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                    PayChildYStudy = Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
                     If Row("SPChkFather") <> 0 Then
                         PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("SPFamily"))
                     End If
@@ -222,8 +222,8 @@ Partial Public Class FrmReportTax
                 End If
                 If Row("WorkSpouseID") = "Y" And Row("SpouseTaxTypeID") = "C" Then
                     PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("Spouse"))
-                    PayChildNStudy = Row("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                    PayChildYStudy = Row("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                    PayChildNStudy = Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                    PayChildYStudy = Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
                     If Row("SPChkFather") <> 0 Then
                         PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("SPFamily"))
                     End If
@@ -238,13 +238,13 @@ Partial Public Class FrmReportTax
                 End If
                 If Row("WorkSpouseID") = "-" And Row("SpouseTaxTypeID") = "-" Then
                     PaySpouse = 0.0
-                    PayChildNStudy = Row("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                    PayChildYStudy = Row("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                    PayChildNStudy = Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                    PayChildYStudy = Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
                 End If
             Else
                 PaySpouse = 0.0
-                PayChildNStudy = Row("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                PayChildYStudy = Row("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                PayChildNStudy = Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                PayChildYStudy = Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
             End If
             If Row("ChkFather") <> 0 Then
                 PayFatherPE = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("Family"))
