@@ -295,9 +295,9 @@ Partial Public Class FrmReportTax
                         PaySpouse = 0
                         '*2.2  คำนวณค่าลดหย่อนบุตร
                         '**ไม่เรียน
-                        PayChildNStudy = dtEmp("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
+                        PayChildNStudy = Val(dtEmp("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
                         '**เรียน
-                        PayChildYStudy = dtEmp("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
+                        PayChildYStudy = Val(dtEmp("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
 
                         '*2.3  พ่อ  แม่
                         PayFatherPE = 0
@@ -316,9 +316,9 @@ Partial Public Class FrmReportTax
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
                         '*2.7 คำนวณค่าลดหย่อนบุตร
                         '**ไม่เรียน
-                        PayChildNStudy = dtEmp("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildNStudy = Val(dtEmp("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
                         '**เรียน
-                        PayChildYStudy = dtEmp("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildYStudy = Val(dtEmp("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         '***คำนวณเพิ่มเติม ต้องให้อยู่ในฝ่ายสามีเท่านั้น
                         '*2.8 คำนวณค่าลดหย่อน บิดา  มารดา หายไป
                         If dtEmp("SPChkFather") <> 0 Then
@@ -347,9 +347,9 @@ Partial Public Class FrmReportTax
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
                         '*3.7 คำนวณค่าลดหย่อนบุตร
                         '**ไม่เรียน
-                        PayChildNStudy = dtEmp("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildNStudy = Val(dtEmp("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
                         '**เรียน
-                        PayChildYStudy = dtEmp("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildYStudy = Val(dtEmp("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         '***คำนวณเพิ่มเติม ต้องให้อยู่ในฝ่ายสามีเท่านั้น
                         '*3.8 คำนวณค่าลดหย่อน บิดา  มารดา หายไป
                         If dtEmp("SPChkFather") <> 0 Then
@@ -373,9 +373,9 @@ Partial Public Class FrmReportTax
                 Else
                     ' Not married: no spouse allowance, and each child counts in full.
                     PaySpouse = 0
-                    PayChildNStudy = dtEmp("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                    PayChildNStudy = Val(dtEmp("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
                     '**เรียน
-                    PayChildYStudy = dtEmp("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                    PayChildYStudy = Val(dtEmp("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                 End If
 
                 '** ครอบครัว บิดา  มารดา
