@@ -165,6 +165,20 @@ Public Class TaxReportTests
         Assert.Equal({"E001/0/60000", "E002/0/0"}, Lines(rows, "PersonCode", "ANC", "Confined"))
     End Sub
 
+    ' PND.91 (MenuItem59): a single employee whose pay data holds no child counts (NULL, as the HR
+    ' program may leave them) is worked out with no child deduction, and the print lists him.
+    <Fact>
+    Public Sub PND91_print_takes_a_single_employees_empty_child_counts_as_none()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET ChildStudy = NULL, ChildNOStudy = NULL WHERE PersonID = @p", "@p", Ids(1))
+                   rows = Preview(Main.MenuItem59, Sub(f)
+                                                    End Sub, "PNT_Person.PersonCode, PRT_TmpTax91.*", file)
+               End Sub)
+        Assert.Equal({"E001/30000", "E002/20000"}, Lines(rows, "PersonCode", "TaxSum"))
+    End Sub
+
     ' SSO 1-10 (MenuItem43), attachment layout: each employee's wage and 5 % contribution.
     <Fact>
     Public Sub SSO_print_lists_each_employees_wage_and_contribution()
