@@ -189,8 +189,8 @@ Partial Public Class frmDiskTax91
                 If rowGrid("MaritalID") = 2 Then
                     If rowGrid("WorkSpouseID") = "Y" And rowGrid("SpouseTaxTypeID") = "S" And rowGrid("ChkMarried") = True Then
                         PaySpouse = 0
-                        PayChildNStudy = rowGrid("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
-                        PayChildYStudy = rowGrid("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
+                        PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
+                        PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
                         PayFatherPE = 0
                         PayMatherPE = 0
                         PayInsureSW = 0
@@ -198,8 +198,8 @@ Partial Public Class frmDiskTax91
                     End If
                     If rowGrid("WorkSpouseID") = "Y" And rowGrid("SpouseTaxTypeID") = "S" And rowGrid("ChkMarried") = False Then
                         PaySpouse = 0
-                        PayChildNStudy = rowGrid("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = rowGrid("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         PayFatherPE = 0
                         PayMatherPE = 0
                         PayInsureSW = 0
@@ -207,8 +207,8 @@ Partial Public Class frmDiskTax91
                     End If
                     If rowGrid("WorkSpouseID") = "N" And rowGrid("SpouseTaxTypeID") = "C" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
-                        PayChildNStudy = rowGrid("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = rowGrid("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         If rowGrid("SPChkFather") <> 0 Then
                             PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("SPFamily"))
                         End If
@@ -224,8 +224,8 @@ Partial Public Class frmDiskTax91
 
                     If rowGrid("WorkSpouseID") = "Y" And rowGrid("SpouseTaxTypeID") = "C" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
-                        PayChildNStudy = rowGrid("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = rowGrid("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                         If rowGrid("SPChkFather") <> 0 Then
                             PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("SPFamily"))
                         End If
@@ -240,8 +240,8 @@ Partial Public Class frmDiskTax91
                     End If
                     If rowGrid("WorkSpouseID") = "-" And rowGrid("SpouseTaxTypeID") = "-" Then
                         PaySpouse = 0
-                        PayChildNStudy = rowGrid("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                        PayChildYStudy = rowGrid("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                        PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                        PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
                     End If
                 Else
                     PaySpouse = 0
