@@ -123,8 +123,8 @@ Partial Public Class frmDiskTax92
                     PaySpouse = 0
                     ' When the spouse works and files separately, the child allowances are halved
                     ' and no spouse allowance is given.
-                    PayChildNStudy = drPerson.Item("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
-                    PayChildYStudy = drPerson.Item("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
+                    PayChildNStudy = Val(drPerson.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy")) / 2
+                    PayChildYStudy = Val(drPerson.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy")) / 2
 
                     PayFatherPE = 0
                     PayMatherPE = 0
@@ -134,8 +134,8 @@ Partial Public Class frmDiskTax92
                 If drPerson.Item("WorkSpouseID") = "N" And drPerson.Item("SpouseTaxTypeID") = "C" Then
 
                     PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
-                    PayChildNStudy = drPerson.Item("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                    PayChildYStudy = drPerson.Item("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                    PayChildNStudy = Val(drPerson.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                    PayChildYStudy = Val(drPerson.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
 
                     If drPerson.Item("SPChkFather") <> 0 Then
                         PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("SPFamily"))
@@ -155,8 +155,8 @@ Partial Public Class frmDiskTax92
                 'ถ้าคู่สามีเป็นพนง
                 If drPerson.Item("WorkSpouseID") = "Y" And drPerson.Item("SpouseTaxTypeID") = "C" Then
                     PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
-                    PayChildNStudy = drPerson.Item("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
-                    PayChildYStudy = drPerson.Item("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
+                    PayChildNStudy = Val(drPerson.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
+                    PayChildYStudy = Val(drPerson.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))
 
                     If drPerson.Item("SPChkFather") <> 0 Then
                         PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("SPFamily"))
