@@ -201,8 +201,8 @@ Partial Public Class frmDiskTax91
 
                     If r.Item("WorkSpouseID") = "Y" And r.Item("SpouseTaxTypeID") = "C" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("Spouse"))
-                        PayChildNStudy = r.Item("ChildNoStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
-                        PayChildYStudy = r.Item("ChildStudy") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
+                        PayChildNStudy = Val(r.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
+                        PayChildYStudy = Val(r.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))
                         If r.Item("SPChkFather") <> 0 Then
                             PayFatherSW = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("SPFamily"))
                         End If
