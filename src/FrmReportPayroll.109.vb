@@ -423,17 +423,21 @@ Partial Public Class FrmReportPayroll
         Dim filenames As String()
         ' Every existing .xlsx in tmpExcel is removed before saving. A file that cannot be
         ' deleted, such as one still open, is skipped.
-        filenames = IO.Directory.GetFiles(Path + "\tmpExcel", "*.xlsx")
+        Try
+            filenames = IO.Directory.GetFiles(Path + "\tmpExcel", "*.xlsx")
 
-        For Each strFilename As String In filenames
-            Try
-                File.Delete(strFilename)
-            Catch ex As Exception
+            For Each strFilename As String In filenames
+                Try
+                    File.Delete(strFilename)
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-        Next
-        xlApp.SaveAs(Path + "\tmpExcel\" & NameReport)
+            Next
+            xlApp.SaveAs(Path + "\tmpExcel\" & NameReport)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             ' This opens the file with the program associated with .xlsx. A failure to launch is
