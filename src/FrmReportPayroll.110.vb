@@ -422,15 +422,19 @@ Partial Public Class FrmReportPayroll
 
             End Try
 
-            Dim sourceFile As String() = System.IO.Directory.GetFiles(TmpFolder_Program + "\tmpExcel", "*.xlsx")
-            For Each FileName As String In sourceFile
-                Try
-                    System.IO.File.Delete(FileName)
-                Catch ex As Exception
-                End Try
-            Next
+            Try
+                Dim sourceFile As String() = System.IO.Directory.GetFiles(TmpFolder_Program + "\tmpExcel", "*.xlsx")
+                For Each FileName As String In sourceFile
+                    Try
+                        System.IO.File.Delete(FileName)
+                    Catch ex As Exception
+                    End Try
+                Next
 
-            WorkbookExcel.SaveAs(TmpFolder_Program + "\tmpExcel\" + XLS_Name_Arg)
+                WorkbookExcel.SaveAs(TmpFolder_Program + "\tmpExcel\" + XLS_Name_Arg)
+            Catch ex As Exception
+                MsgBox(Err.Description)
+            End Try
 
             Try
                 System.Diagnostics.Process.Start(TmpFolder_Program + "\tmpExcel\" + XLS_Name_Arg)
