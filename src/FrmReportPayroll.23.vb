@@ -1003,17 +1003,19 @@ GroupOrderby(1)
 
         ' Every earlier .xlsx in tmpExcel is deleted first. A file still open in another program
         ' cannot be deleted, and the empty Catch leaves it in place.
-        For Each filename As String In Directory.GetFiles(DirPath & "\tmpExcel", "*.xlsx")
-            Try
-                System.IO.File.Delete(filename)
-            Catch ex As Exception
+        Try
+            For Each filename As String In Directory.GetFiles(DirPath & "\tmpExcel", "*.xlsx")
+                Try
+                    System.IO.File.Delete(filename)
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
 
-        ' SaveAs is outside any Try, so a failed write goes up to the caller and nothing is
-        ' opened.
-        wb.SaveAs(DirPath & "\tmpExcel\" & strReportName)
+            wb.SaveAs(DirPath & "\tmpExcel\" & strReportName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             ' The file opens with the application registered for .xlsx. If that fails the error is
