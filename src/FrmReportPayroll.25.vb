@@ -1277,18 +1277,22 @@ Partial Public Class FrmReportPayroll
         Catch ex As Exception
         End Try
         Dim xlsMove() As String
-        xlsMove = System.IO.Directory.GetFiles(sFilePath & "\tmpExcel", "*.xlsx")
+        Try
+            xlsMove = System.IO.Directory.GetFiles(sFilePath & "\tmpExcel", "*.xlsx")
 
-        For Each sFile In xlsMove
-            Try
-                'kill file in folder
-                File.Delete(sFile)
+            For Each sFile In xlsMove
+                Try
+                    'kill file in folder
+                    File.Delete(sFile)
 
-            Catch ex As Exception
-            End Try
-        Next
-        'save file in folder
-        xls.SaveAs(sFilePath & "\tmpExcel\" & sFileName)
+                Catch ex As Exception
+                End Try
+            Next
+            'save file in folder
+            xls.SaveAs(sFilePath & "\tmpExcel\" & sFileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             System.Diagnostics.Process.Start(sFilePath & "\tmpExcel\" & sFileName)
