@@ -598,16 +598,20 @@ Partial Public Class FrmReportPayroll
 
             ' Earlier exports are removed before saving. A file that cannot be deleted, such as
             ' one still open, stays, and its error is ignored.
-            For Each X As String In Directory.GetFiles(AppPath & "\tmpExcel", "*.xlsx")
+            Try
+                For Each X As String In Directory.GetFiles(AppPath & "\tmpExcel", "*.xlsx")
 
-                Try
-                    IO.File.Delete(X)
-                Catch
-                End Try
+                    Try
+                        IO.File.Delete(X)
+                    Catch
+                    End Try
 
 
-            Next
-            Wb.SaveAs(AppPath & "\tmpExcel\" & FileName)
+                Next
+                Wb.SaveAs(AppPath & "\tmpExcel\" & FileName)
+            Catch ex
+                MsgBox(Err.Description)
+            End Try
             Try
                 ' This opens the file with the program registered for .xlsx. If that fails, the
                 ' error is ignored and the saved file remains.
