@@ -304,14 +304,18 @@ Partial Public Class FrmReportPayroll
             End Try
             ' Earlier exports are removed. A file still open in Excel cannot be deleted and is
             ' skipped.
-            Dim files As String() = System.IO.Directory.GetFiles(Path & "\tmpExcel", "*.xlsx")
-            For Each file1 As String In files
-                Try
-                    IO.File.Delete(file1)
-                Catch ex As Exception
-                End Try
-            Next
-            wb.SaveAs(Path & "\tmpExcel\" & Rep)
+            Try
+                Dim files As String() = System.IO.Directory.GetFiles(Path & "\tmpExcel", "*.xlsx")
+                For Each file1 As String In files
+                    Try
+                        IO.File.Delete(file1)
+                    Catch ex As Exception
+                    End Try
+                Next
+                wb.SaveAs(Path & "\tmpExcel\" & Rep)
+            Catch ex As Exception
+                MsgBox(Err.Description)
+            End Try
 
             Try
                 ' Opens the file with the program Windows links to .xlsx. If that fails the error
