@@ -164,16 +164,19 @@ Partial Public Class FrmReportPayroll
         End Try
         ' Every earlier .xlsx in tmpExcel is removed before saving. A file still open in Excel is
         ' locked, and its delete failure is skipped.
-        Dim xsFile() As String = Directory.GetFiles(fo & "\tmpExcel", "*.xlsx")
-        For Each f As String In xsFile
-            Try
-                File.Delete(f)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            Dim xsFile() As String = Directory.GetFiles(fo & "\tmpExcel", "*.xlsx")
+            For Each f As String In xsFile
+                Try
+                    File.Delete(f)
+                Catch ex As Exception
+                End Try
+            Next
 
-        ' Unlike the steps around it, SaveAs is not wrapped, so a save failure reaches the caller.
-        workbook.SaveAs(fo & "\tmpExcel\" & fileName)
+            workbook.SaveAs(fo & "\tmpExcel\" & fileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             ' Opens the file with whatever program is associated with .xlsx. If that fails, the
             ' file stays saved and no message is shown.
@@ -299,15 +302,19 @@ Partial Public Class FrmReportPayroll
             MkDir(fo & "\tmpExcel")
         Catch ex As Exception
         End Try
-        Dim xsFile() As String = Directory.GetFiles(fo & "\tmpExcel", "*.xlsx")
-        For Each f As String In xsFile
-            Try
-                File.Delete(f)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            Dim xsFile() As String = Directory.GetFiles(fo & "\tmpExcel", "*.xlsx")
+            For Each f As String In xsFile
+                Try
+                    File.Delete(f)
+                Catch ex As Exception
+                End Try
+            Next
 
-        workbook.SaveAs(fo & "\tmpExcel\" & fileName)
+            workbook.SaveAs(fo & "\tmpExcel\" & fileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             Process.Start(fo & "\tmpExcel\" & fileName)
         Catch ex As Exception
