@@ -725,20 +725,24 @@ ff:
         Catch ex As Exception
         End Try
         ' ประกาศตัวแปร fileSource , file เพื่อเอาไว้ใช้ในการวนลูป
-        Dim fileSource() As String = System.IO.Directory.GetFiles(pathData & "\tmpExcel", "*.xlsx") ' เก็บค่า array ของไฟล์ในพาท
-        ' ทำการลบไฟล์ทีละตัว จน array หมดสมาชิกแล้วจะออกจาก loop โดยอัตโนมัติ
-        For Each fileSources In fileSource
-            ' Every older .xlsx in the folder is removed before saving. A file that cannot be
-            ' deleted, such as one still open, is left in place silently.
-            Try
-                ' ลบไฟล์
-                System.IO.File.Delete(fileSources)
-            Catch ex As Exception
+        Try
+            Dim fileSource() As String = System.IO.Directory.GetFiles(pathData & "\tmpExcel", "*.xlsx") ' เก็บค่า array ของไฟล์ในพาท
+            ' ทำการลบไฟล์ทีละตัว จน array หมดสมาชิกแล้วจะออกจาก loop โดยอัตโนมัติ
+            For Each fileSources In fileSource
+                ' Every older .xlsx in the folder is removed before saving. A file that cannot be
+                ' deleted, such as one still open, is left in place silently.
+                Try
+                    ' ลบไฟล์
+                    System.IO.File.Delete(fileSources)
+                Catch ex As Exception
 
-            End Try
-        Next
-        ' Saving happens only after cleanup, so the new file is not among those deleted.
-        xlBook.SaveAs(pathData & "\tmpExcel\" & TmpSaveName)
+                End Try
+            Next
+            ' Saving happens only after cleanup, so the new file is not among those deleted.
+            xlBook.SaveAs(pathData & "\tmpExcel\" & TmpSaveName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             ' Opens the file with its associated program. If that fails, the saved file stays in
             ' tmpExcel and no message is shown.
