@@ -1329,17 +1329,21 @@ Partial Public Class FrmReportPayroll
         Catch ex As Exception
 
         End Try
-        Dim FileNames As String() = System.IO.Directory.GetFiles(FilePath & "\tmpExcel", "*.xlsx")
+        Try
+            Dim FileNames As String() = System.IO.Directory.GetFiles(FilePath & "\tmpExcel", "*.xlsx")
 
-        For Each MyFile In FileNames
-            Try
-                System.IO.File.Delete(MyFile)
-            Catch ex As Exception
+            For Each MyFile In FileNames
+                Try
+                    System.IO.File.Delete(MyFile)
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
 
-        workbook.SaveAs(FilePath & "\tmpExcel\" & TmpName)
+            workbook.SaveAs(FilePath & "\tmpExcel\" & TmpName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             Process.Start(FilePath & "\tmpExcel\" & TmpName)
         Catch ex As Exception
