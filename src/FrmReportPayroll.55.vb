@@ -768,15 +768,19 @@ Partial Public Class FrmReportPayroll
 		End Try
 		Dim sFiles() As String
 		Dim MyFile As String
-		sFiles = Directory.GetFiles(Path & "\tmpExcel", "*.xlsx")
-		For Each MyFile In sFiles
-			Try
-				File.Delete(MyFile)
-			Catch ioEx As Exception
-			End Try
-		Next MyFile
+		Try
+			sFiles = Directory.GetFiles(Path & "\tmpExcel", "*.xlsx")
+			For Each MyFile In sFiles
+				Try
+					File.Delete(MyFile)
+				Catch ioEx As Exception
+				End Try
+			Next MyFile
 
-		wb.SaveAs(Path & "\tmpExcel" & "\" & T1)
+			wb.SaveAs(Path & "\tmpExcel" & "\" & T1)
+		Catch ex As Exception
+			MsgBox(Err.Description)
+		End Try
 
 		Try
 			System.Diagnostics.Process.Start(Path & "\tmpExcel" & "\" & T1)
