@@ -447,16 +447,20 @@ Partial Public Class FrmReportPayroll
         End Try
         ' Every .xlsx file in tmpExcel is removed before saving. A file still open elsewhere
         ' cannot be deleted, so it is left in place.
-        Dim FileEx() As String = System.IO.Directory.GetFiles(Locate & "\tmpExcel", "*.xlsx")
-        For Each SingleFile As String In FileEx
-            Try
-                System.IO.File.Delete(SingleFile)
-            Catch ex As Exception
+        Try
+            Dim FileEx() As String = System.IO.Directory.GetFiles(Locate & "\tmpExcel", "*.xlsx")
+            For Each SingleFile As String In FileEx
+                Try
+                    System.IO.File.Delete(SingleFile)
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
 
-        workbook.SaveAs(Locate & "\tmpExcel\" & NAM)
+            workbook.SaveAs(Locate & "\tmpExcel\" & NAM)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             ' The file opens in whatever program is registered for .xlsx. If none can start, the
             ' error is ignored and the saved file stays in tmpExcel.
