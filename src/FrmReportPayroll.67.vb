@@ -362,16 +362,20 @@ Partial Public Class FrmReportPayroll
 
 		' Earlier exports are removed first. A file still open in Excel cannot be deleted, so it
 		' is left in place.
-		files = Directory.GetFiles(dirPath + "\tmpExcel", "*.xlsx")
-		For Each xlFILE In files
-			Try
-				File.Delete(xlFILE)
-			Catch ex As Exception
+		Try
+			files = Directory.GetFiles(dirPath + "\tmpExcel", "*.xlsx")
+			For Each xlFILE In files
+				Try
+					File.Delete(xlFILE)
+				Catch ex As Exception
 
-			End Try
-		Next
+				End Try
+			Next
 
-		xlBook.SaveAs(dirPath + "\tmpExcel\" + fName)
+			xlBook.SaveAs(dirPath + "\tmpExcel\" + fName)
+		Catch ex As Exception
+			MsgBox(Err.Description)
+		End Try
 
 
 		Try
