@@ -1117,18 +1117,22 @@ Partial Public Class FrmReportPayroll
 
         End Try
 
-        filena = System.IO.Directory.GetFiles(tmppath + "\tmpExcel", "*.xlsx")
-        For Each fileName In filena
-            ' A report still open in Excel cannot be deleted; the error is ignored and that file
-            ' stays.
-            Try
-                File.Delete(fileName)
-            Catch ex As Exception
+        Try
+            filena = System.IO.Directory.GetFiles(tmppath + "\tmpExcel", "*.xlsx")
+            For Each fileName In filena
+                ' A report still open in Excel cannot be deleted; the error is ignored and that file
+                ' stays.
+                Try
+                    File.Delete(fileName)
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-        Next
-        exc.SaveAs(tmppath + "\tmpExcel\" & namefile)
+            Next
+            exc.SaveAs(tmppath + "\tmpExcel\" & namefile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
 
