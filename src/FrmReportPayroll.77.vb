@@ -1306,18 +1306,20 @@ Partial Public Class FrmReportPayroll
         Dim StrFilea As String
         ' Removes every .xlsx left in this group's folder. A file that cannot be deleted, such as
         ' one still open, is skipped and stays.
-        strAllFile = Directory.GetFiles(revrow1 & "\" & "tmpExcel_" + Cmb5, "*.xlsx")
-        For Each StrFilea In strAllFile
-            Try
-                File.Delete(StrFilea)
-            Catch ex As Exception
+        Try
+            strAllFile = Directory.GetFiles(revrow1 & "\" & "tmpExcel_" + Cmb5, "*.xlsx")
+            For Each StrFilea In strAllFile
+                Try
+                    File.Delete(StrFilea)
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
 
-        ' SaveAs is outside any Try, so a save error reaches the caller after the progress bar has
-        ' already been hidden.
-        wbBud.SaveAs(revrow1 & "\" & "tmpExcel_" & Cmb5 & "\" & filefunex)
+            wbBud.SaveAs(revrow1 & "\" & "tmpExcel_" & Cmb5 & "\" & filefunex)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
 
             ' Opens the saved file with the program associated with .xlsx. If that fails the error
