@@ -117,18 +117,22 @@ Partial Public Class FrmReportPayroll
         Catch ex As Exception
 
         End Try
-        Dim filesIo() As String = System.IO.Directory.GetFiles(tmpPath & "\tmpExcel", "*.xlsx")
-        For Each file As String In filesIo
-            Try
-                System.IO.File.Delete(file)
-            Catch ex As Exception
+        Try
+            Dim filesIo() As String = System.IO.Directory.GetFiles(tmpPath & "\tmpExcel", "*.xlsx")
+            For Each file As String In filesIo
+                Try
+                    System.IO.File.Delete(file)
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-        Next
+            Next
 
 
-        wb.SaveAs(tmpPath & "\tmpExcel\" & timeFilename)
+            wb.SaveAs(tmpPath & "\tmpExcel\" & timeFilename)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             Process.Start(tmpPath & "\tmpExcel\" & timeFilename)
