@@ -707,16 +707,20 @@ le:
         End Try
         ' Every .xlsx already in tmpExcel is removed before saving. A file that is still open
         ' elsewhere fails to delete and is left in place.
-        Dim fileA As String() = System.IO.Directory.GetFiles(TmpS1 & "\tmpExcel", "*.xlsx")
+        Try
+            Dim fileA As String() = System.IO.Directory.GetFiles(TmpS1 & "\tmpExcel", "*.xlsx")
 
-        For Each FileToDelete As String In fileA
-            Try
-                System.IO.File.Delete(FileToDelete)
-            Catch ex As Exception
-            End Try
-        Next
+            For Each FileToDelete As String In fileA
+                Try
+                    System.IO.File.Delete(FileToDelete)
+                Catch ex As Exception
+                End Try
+            Next
 
-        wb.SaveAs(TmpS1 & "\tmpExcel\" & MyFileExcel)
+            wb.SaveAs(TmpS1 & "\tmpExcel\" & MyFileExcel)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             ' This opens the workbook in the program registered for .xlsx. If nothing starts, the
             ' file stays saved and no error is shown.
