@@ -426,16 +426,20 @@ Partial Public Class FrmReportPayroll
 
         ' Every .xlsx in tmpExcel is removed, including earlier exports. A file still open
         ' elsewhere fails to delete and is left in place.
-        Dim arrPath() As String = Directory.GetFiles(PathS & "\tmpExcel", "*.xlsx")
-        For Each path As String In arrPath
-            Try
-                File.Delete(path)
-            Catch ex As Exception
+        Try
+            Dim arrPath() As String = Directory.GetFiles(PathS & "\tmpExcel", "*.xlsx")
+            For Each path As String In arrPath
+                Try
+                    File.Delete(path)
+                Catch ex As Exception
 
-            End Try
-        Next
+                End Try
+            Next
 
-        wb.SaveAs(PathS & "\tmpExcel\" & PathExcel)
+            wb.SaveAs(PathS & "\tmpExcel\" & PathExcel)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             ' The workbook opens in the program associated with .xlsx. If that fails it stays
             ' saved and no error is shown.
