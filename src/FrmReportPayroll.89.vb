@@ -1146,17 +1146,21 @@ nextpattern4a0:
         Catch ex As Exception
 
         End Try
-        arrfilesOld = Directory.GetFiles(patchOut & "\tmpExcel", "*.xlsx")
+        Try
+            arrfilesOld = Directory.GetFiles(patchOut & "\tmpExcel", "*.xlsx")
 
-        For Each filedel As String In arrfilesOld
+            For Each filedel As String In arrfilesOld
 
-            Try
-                System.IO.File.Delete(filedel)
-            Catch ex As Exception
+                Try
+                    System.IO.File.Delete(filedel)
+                Catch ex As Exception
 
-            End Try
-        Next
-        workbook.SaveAs(patchOut & "\tmpExcel\" + TmpFilename2)
+                End Try
+            Next
+            workbook.SaveAs(patchOut & "\tmpExcel\" + TmpFilename2)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             Process.Start(patchOut & "\tmpExcel\" + TmpFilename2)
         Catch ex As Exception
