@@ -528,23 +528,27 @@ Partial Public Class FrmReportPayroll
         Catch ex As Exception
         End Try
         Dim fileEntries As String()
-        fileEntries = IO.Directory.GetFiles(strpath + "\tmpExcel\OPLine", "*.xlsx")
-        ' Process the list of . files found in the directory.
-        Dim oldFile As String
-        ' Earlier workbooks are removed so that only the newest export remains. Files that cannot
-        ' be deleted, such as ones open in Excel, are skipped.
-        For Each oldFile In fileEntries
+        Try
+            fileEntries = IO.Directory.GetFiles(strpath + "\tmpExcel\OPLine", "*.xlsx")
+            ' Process the list of . files found in the directory.
+            Dim oldFile As String
+            ' Earlier workbooks are removed so that only the newest export remains. Files that cannot
+            ' be deleted, such as ones open in Excel, are skipped.
+            For Each oldFile In fileEntries
 
-            Try
-                System.IO.File.Delete(oldFile)
+                Try
+                    System.IO.File.Delete(oldFile)
 
-            Catch ex As Exception
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-        Next
+            Next
 
-        xlBook.SaveAs(strpath + "\tmpExcel\OPLine\" & filename)
+            xlBook.SaveAs(strpath + "\tmpExcel\OPLine\" & filename)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
 
         Dim nameFile As String
