@@ -290,16 +290,18 @@ Partial Public Class FrmReportTax
             ' Every .xlsx already in tmpExcel is deleted before saving, so normally only the
             ' newest export remains. A file that cannot be deleted, for example one still open, is
             ' silently left in place.
-            Dim Files1 As String() = Directory.GetFiles(p & "\" & "tmpExcel", "*.xlsx")
-            For Each oldFile As String In Files1
-                Try
-                    File.Delete(oldFile)
-                Catch ex As Exception
-                End Try
-            Next
-            ' SaveAs is not wrapped in a Try, so a save failure leaves this method with the
-            ' exception.
-            Workbook1.SaveAs(p & "\" & "tmpExcel" & "\" & fileName)
+            Try
+                Dim Files1 As String() = Directory.GetFiles(p & "\" & "tmpExcel", "*.xlsx")
+                For Each oldFile As String In Files1
+                    Try
+                        File.Delete(oldFile)
+                    Catch ex As Exception
+                    End Try
+                Next
+                Workbook1.SaveAs(p & "\" & "tmpExcel" & "\" & fileName)
+            Catch ex As Exception
+                MsgBox(Err.Description)
+            End Try
             Try
                 ' The workbook opens with whatever program is associated with .xlsx. If that
                 ' fails, the error is ignored and the file stays in tmpExcel.
@@ -502,14 +504,18 @@ Partial Public Class FrmReportTax
             Catch ex As Exception
             End Try
 
-            Dim Files1 As String() = Directory.GetFiles(p & "\" & "tmpExcel", "*.xlsx")
-            For Each oldFile As String In Files1
-                Try
-                    File.Delete(oldFile)
-                Catch ex As Exception
-                End Try
-            Next
-            Workbook1.SaveAs(p & "\" & "tmpExcel" & "\" & fileName)
+            Try
+                Dim Files1 As String() = Directory.GetFiles(p & "\" & "tmpExcel", "*.xlsx")
+                For Each oldFile As String In Files1
+                    Try
+                        File.Delete(oldFile)
+                    Catch ex As Exception
+                    End Try
+                Next
+                Workbook1.SaveAs(p & "\" & "tmpExcel" & "\" & fileName)
+            Catch ex As Exception
+                MsgBox(Err.Description)
+            End Try
             Try
                 System.Diagnostics.Process.Start(p & "\" & "tmpExcel\" & fileName)
             Catch ex As Exception
