@@ -140,17 +140,21 @@ Partial Public Class FrmReportTax
         Dim listOfFiles() As String
         ' Earlier exports are removed before saving. A file that cannot be deleted, such as one
         ' still open, is skipped by the empty Catch.
-        listOfFiles = IO.Directory.GetFiles(sPath & "\tmpExcel", "*.xlsx")
-        For Each f As String In listOfFiles
-            Try
-                System.IO.File.Delete(f)
-            Catch ex As Exception
+        Try
+            listOfFiles = IO.Directory.GetFiles(sPath & "\tmpExcel", "*.xlsx")
+            For Each f As String In listOfFiles
+                Try
+                    System.IO.File.Delete(f)
+                Catch ex As Exception
 
-            End Try
+                End Try
 
-        Next
+            Next
 
-        wb.SaveAs(sPath & "\tmpExcel\" & fileName)
+            wb.SaveAs(sPath & "\tmpExcel\" & fileName)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
         Try
             System.Diagnostics.Process.Start(sPath & "\tmpExcel\" & fileName)
