@@ -217,18 +217,22 @@ Partial Public Class frmDiskPFBKK
 
         Dim AryFiles() As String
         Dim objFiles As String
-        AryFiles = Directory.GetFiles(ExcelObj & "\tmpExcel", "*.xlsx")
+        Try
+            AryFiles = Directory.GetFiles(ExcelObj & "\tmpExcel", "*.xlsx")
 
-        ' Removes earlier exports. A file that cannot be deleted, such as one still open, is
-        ' skipped.
-        For Each objFiles In AryFiles
-            Try
-                File.Delete(objFiles)
-            Catch ex As Exception
+            ' Removes earlier exports. A file that cannot be deleted, such as one still open, is
+            ' skipped.
+            For Each objFiles In AryFiles
+                Try
+                    File.Delete(objFiles)
+                Catch ex As Exception
 
-            End Try
-        Next
-        appExcel.SaveAs(ExcelObj & "\tmpExcel\" & TempFile)
+                End Try
+            Next
+            appExcel.SaveAs(ExcelObj & "\tmpExcel\" & TempFile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             Process.Start(ExcelObj & "\tmpExcel\" & TempFile)
         Catch ex As Exception
