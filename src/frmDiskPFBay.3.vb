@@ -165,15 +165,19 @@ Partial Public Class frmDiskPFBay
         End Try
 
         ' Earlier exports are removed. A file that is still open fails to delete and stays.
-        For Each MyFile As String In Directory.GetFiles(ExPath & ("\tmpExcel"), "*.xlsx")
-            Try
-                File.Delete(MyFile)
-            Catch ex As Exception
-            End Try
-        Next
+        Try
+            For Each MyFile As String In Directory.GetFiles(ExPath & ("\tmpExcel"), "*.xlsx")
+                Try
+                    File.Delete(MyFile)
+                Catch ex As Exception
+                End Try
+            Next
 
-        ' This is outside any Try, so a save failure reaches the caller.
-        xlApp.SaveAs(ExPath & "\tmpExcel\" & stFile)
+            ' This is outside any Try, so a save failure reaches the caller.
+            xlApp.SaveAs(ExPath & "\tmpExcel\" & stFile)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             System.Diagnostics.Process.Start(ExPath & "\tmpExcel\" & stFile)
         Catch ex As Exception
