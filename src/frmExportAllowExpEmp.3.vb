@@ -578,20 +578,23 @@ Partial Public Class frmExportAllowExpEmp
         ' Every .xlsx already in tmpExcel is deleted before saving, so the folder keeps only the
         ' latest export. Deletions that fail, for example because a file is still open, are
         ' ignored and that file stays.
-        Dim FileInDir() As String = Directory.GetFiles(MyFolder & "\tmpExcel", "*.xlsx")
-        Dim strFileName As String
-        For Each strFileName In FileInDir
-            Try
-                File.Delete(strFileName)
+        Try
+            Dim FileInDir() As String = Directory.GetFiles(MyFolder & "\tmpExcel", "*.xlsx")
+            Dim strFileName As String
+            For Each strFileName In FileInDir
+                Try
+                    File.Delete(strFileName)
 
-            Catch ex As Exception
+                Catch ex As Exception
 
-            End Try
-        Next strFileName
+                End Try
+            Next strFileName
 
 
-        ' The save sits outside any Try, so a failure here propagates to the caller.
-        wb.SaveAs(MyFolder & "\tmpExcel\" & filename)
+            wb.SaveAs(MyFolder & "\tmpExcel\" & filename)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
 
 
         Try
