@@ -740,13 +740,17 @@ Partial Public Class frmExportAllowExpFix
             MkDir(MyFolder & "\tmpExcel")
         Catch ex As Exception
         End Try
-        For Each strFileName As String In System.IO.Directory.GetFiles(MyFolder & "\tmpExcel", "*.xlsx")
-            Try
-                System.IO.File.Delete(strFileName)
-            Catch ex As Exception
-            End Try
-        Next
-        wb.SaveAs(MyFolder & "\tmpExcel\" & filename)
+        Try
+            For Each strFileName As String In System.IO.Directory.GetFiles(MyFolder & "\tmpExcel", "*.xlsx")
+                Try
+                    System.IO.File.Delete(strFileName)
+                Catch ex As Exception
+                End Try
+            Next
+            wb.SaveAs(MyFolder & "\tmpExcel\" & filename)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         Try
             System.Diagnostics.Process.Start(MyFolder & "\tmpExcel\" & filename)
         Catch ex As Exception
