@@ -110,19 +110,23 @@ Partial Public Class FrmReportPayroll
         End Try
 
         ' ลบไฟล์ในโฟลเดอร์ก่อน
-        quotesArray = Directory.GetFiles(MyDoc2 & "\tmpExcel\OPDoc", "*.xlsx")
-        For Each FileN In quotesArray
-            Dim e4 As System.Exception
-            Try
-                ' A file that cannot be deleted, for example one still open in Excel, is left in
-                ' place without notice.
-                File.Delete(FileN)
-            Catch e4
-            End Try
-        Next
+        Try
+            quotesArray = Directory.GetFiles(MyDoc2 & "\tmpExcel\OPDoc", "*.xlsx")
+            For Each FileN In quotesArray
+                Dim e4 As System.Exception
+                Try
+                    ' A file that cannot be deleted, for example one still open in Excel, is left in
+                    ' place without notice.
+                    File.Delete(FileN)
+                Catch e4
+                End Try
+            Next
 
-        ' บันทึกไฟล์excel
-        wb1.SaveAs(MyDoc2 & "\tmpExcel\OPDoc\" & NewfileN)
+            ' บันทึกไฟล์excel
+            wb1.SaveAs(MyDoc2 & "\tmpExcel\OPDoc\" & NewfileN)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         ' Only the file name is returned. The caller must add StartupPath\tmpExcel\OPDoc to locate
         ' it.
         f2_1 = NewfileN
@@ -210,17 +214,21 @@ Partial Public Class FrmReportPayroll
         End Try
 
         ' ลบไฟล์ในโฟลเดอร์ก่อน
-        quotesArray = Directory.GetFiles(MyDoc2 & "\tmpExcel\WHT", "*.xlsx")
-        For Each FileN In quotesArray
-            Dim e4 As System.Exception
-            Try
-                File.Delete(FileN)
-            Catch e4
-            End Try
-        Next
+        Try
+            quotesArray = Directory.GetFiles(MyDoc2 & "\tmpExcel\WHT", "*.xlsx")
+            For Each FileN In quotesArray
+                Dim e4 As System.Exception
+                Try
+                    File.Delete(FileN)
+                Catch e4
+                End Try
+            Next
 
-        ' บันทึกไฟล์excel
-        wb2.SaveAs(MyDoc2 & "\tmpExcel\WHT\" & NewfileN)
+            ' บันทึกไฟล์excel
+            wb2.SaveAs(MyDoc2 & "\tmpExcel\WHT\" & NewfileN)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         f3_1 = NewfileN
 
     End Sub
@@ -284,17 +292,21 @@ Partial Public Class FrmReportPayroll
         End Try
 
         ' ลบไฟล์ในโฟลเดอร์ก่อน
-        quotesArray = Directory.GetFiles(MyDoc2 & "\tmpExcel\SecurityFund", "*.xlsx")
-        For Each FileN In quotesArray
-            Dim e4 As System.Exception
-            Try
-                File.Delete(FileN)
-            Catch e4
-            End Try
-        Next
+        Try
+            quotesArray = Directory.GetFiles(MyDoc2 & "\tmpExcel\SecurityFund", "*.xlsx")
+            For Each FileN In quotesArray
+                Dim e4 As System.Exception
+                Try
+                    File.Delete(FileN)
+                Catch e4
+                End Try
+            Next
 
-        ' บันทึกไฟล์excel
-        wb3.SaveAs(MyDoc2 & "\tmpExcel\SecurityFund\" & NewfileN)
+            ' บันทึกไฟล์excel
+            wb3.SaveAs(MyDoc2 & "\tmpExcel\SecurityFund\" & NewfileN)
+        Catch ex As Exception
+            MsgBox(Err.Description)
+        End Try
         f4_1 = NewfileN
 
     End Sub
