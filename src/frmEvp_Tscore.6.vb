@@ -483,9 +483,9 @@ Partial Public Class frmEvp_Tscore
         Dim dv As New DataView(dsShow.Tables("ShowDetail"))
         ' This matches the band whose bounds enclose the score, inclusive at both ends. In the
         ' seven-grade fixed table, 72 returns the B row (71.5 to 79.49). The view is empty when no
-        ' band matches. The Double is concatenated with the current culture's decimal separator,
-        ' so the filter parses only where that separator is a period.
-        dv.RowFilter = " S_Score <= " & score_ & " and E_Score >= " & score_ & "   "
+        ' band matches. The Double is written with the invariant culture, so the filter always
+        ' uses a period as the decimal separator.
+        dv.RowFilter = " S_Score <= " & score_.ToString(System.Globalization.CultureInfo.InvariantCulture) & " and E_Score >= " & score_.ToString(System.Globalization.CultureInfo.InvariantCulture) & "   "
         Return dv
     End Function
 
@@ -542,7 +542,7 @@ Partial Public Class frmEvp_Tscore
             CheckBox1.Enabled = True
             Try
                 ' GetGrid2 runs before Load_DataOption. Any exception in either, or in the lines
-                ' after, is swallowed, so a failed load can leave the grids partly refreshed.
+                ' after, is shown in a message box, though the grids can be left partly refreshed.
                 GetGrid2()
                 Load_DataOption()
                 ' The column is chosen by position, so reordering grd_Detail's columns changes
@@ -550,7 +550,7 @@ Partial Public Class frmEvp_Tscore
                 grd_Detail.RootTable.Columns(4).ColumnType = Janus.Windows.GridEX.ColumnType.Text
                 GridEX2.MoveFirst()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
@@ -609,11 +609,12 @@ Partial Public Class frmEvp_Tscore
                 frm.Chart1.Series(0).ShadowOffset = 5
                 frm.Chart1.Series(0)("PointWidth") = 0.7   'Set value for make width small
             End If
-            ' Any failure while building or showing the chart is swallowed, so the form stays open
-            ' with no message.
+            ' Any failure while building or showing the chart is shown in a message box.
             frm.CK_Show = {"Amount", "Grade"}
             frm.ShowDialog()
+            frm.Dispose()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
