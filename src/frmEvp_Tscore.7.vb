@@ -34,7 +34,9 @@ Partial Public Class frmEvp_Tscore
             End If
             f.CK_Show = {"PersonCode", "FnameT", "Finalpoint", "T_Score"}
             f.ShowDialog()
+            f.Dispose()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "แจ้งเตือน")
 
         End Try
     End Sub
