@@ -47,7 +47,10 @@ Partial Public Class frmEvp_Tscore
                 If mcc_SelectGroup.Value > 0 Then
                     ' The column name is built from the chosen group number, so Value 3 filters on
                     ' PNT_Person.Cmb3ID. BETWEEN is inclusive, and an empty bound gives Val 0.
-                    wh = " and (PNT_Person.Cmb" & mcc_SelectGroup.Value & "ID between " & Val(mccS_Cm1.Value & "") & " and " & Val(mccE_Cm1.Value & "") & ") and (EVP_MainEvolutionNutrix.Grade_Name  = '' or EVP_MainEvolutionNutrix.Grade_Name is not null) "
+                    wh = " and (PNT_Person.Cmb" & mcc_SelectGroup.Value & "ID between " & Val(mccS_Cm1.Value & "") & " and " & Val(mccE_Cm1.Value & "") & ") "
+                    If rdbAverage.Checked = True Then
+                        wh = wh & "and (EVP_MainEvolutionNutrix.Grade_Name  = '' or EVP_MainEvolutionNutrix.Grade_Name is not null) "
+                    End If
                 End If
 
             End If
