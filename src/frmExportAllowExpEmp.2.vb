@@ -192,9 +192,9 @@ Partial Public Class frmExportAllowExpEmp
 
                         ' In the English export, logging happens only for these three ChkCust
                         ' values, matched without regard to case because of Option Compare Text.
-                        ' One log entry is written per employee, with the year, month text and
-                        ' period text.
-                        If ChkCust = "zenritra" Or ChkCust = "quavibex" Or ChkCust = "jalnoro" Then
+                        ' One log entry is written per employee whose query returned rows, with
+                        ' the year, month text and period text.
+                        If (ChkCust = "zenritra" Or ChkCust = "quavibex" Or ChkCust = "jalnoro") AndAlso dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
                             SaveLogFile(dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode"), 0, "Export รายได้/รายหัก(Excel)", "-", "-", "Export รายได้/รายหัก(Excel) ปี" & CalendarCombo1.Value.Year & " เดือน" & cbbMonth.Text & " งวด" & cbbPeriod.Text & "")
                         End If
                     Next
@@ -268,7 +268,7 @@ Partial Public Class frmExportAllowExpEmp
                             Next
                         End If
 
-                        If ChkCust = "zenritra" Or ChkCust = "quavibex" Or ChkCust = "jalnoro" Then
+                        If (ChkCust = "zenritra" Or ChkCust = "quavibex" Or ChkCust = "jalnoro") AndAlso dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
                             SaveLogFile(dsAllwFix.Tables("AmountFix").Rows(0).Item("PersonCode"), 0, "Export รายได้/รายหัก(Excel)", "-", "-", "Export รายได้/รายหัก(Excel) ปี" & CalendarCombo1.Value.Year & " เดือน" & cbbMonth.Text & " งวด" & cbbPeriod.Text & "")
                         End If
 
@@ -281,6 +281,9 @@ Partial Public Class frmExportAllowExpEmp
             Catch ex As Exception
                 ' Records the failure. Because the Visible line was skipped, Excel is not shown.
                 ckExcel = True
+                App.DisplayAlerts = False
+                App.Quit()
+                Marshal.ReleaseComObject(App)
             End Try
 
         Else
@@ -493,6 +496,9 @@ Partial Public Class frmExportAllowExpEmp
             Catch ex As Exception
                 ' Records the failure. Because the Visible line was skipped, Excel is not shown.
                 ckExcel = True
+                App.DisplayAlerts = False
+                App.Quit()
+                Marshal.ReleaseComObject(App)
             End Try
 
         End If
