@@ -309,6 +309,7 @@ Partial Public Class frmExportAllowExpEmp
                 ' Any failure while filling the sheet is shown as a message. Execution then
                 ' continues, so the rows written up to that point are still saved and opened
                 ' below.
+                XtraProgressBar1.Visible = False 'myProgressBar
                 MsgBox(Err.Description)
             End Try
 
