@@ -235,6 +235,7 @@ loop1:
         If curThreaCurrentCulture = "th-TH" Then
             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
         End If
+        Try
         sqlStr = ""
         sqlStr = " SELECT     PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNM_Position.PositionNameT, " & _
            "PNM_Cmb3.Cmb3NameT, PNM_Cmb2.Cmb2NameT, PNM_Cmb1.Cmb1NameT, PNM_Cmb6.Cmb6NameT, PNM_Cmb5.Cmb5NameT, " & _
@@ -347,6 +348,8 @@ loop1:
         If ckExcel = True Then
             WriteToExcel_NEW()
         End If
+        Finally
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(curThreaCurrentCulture)
+        End Try
     End Sub
 End Class
