@@ -38,6 +38,7 @@ Partial Public Class frmExportAllowExpFix
         If cultureName = "th-TH" Then
             Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         End If
+        Try
 
         ' Ticking the resign box leaves the status condition empty, so resigned staff are
         ' included. Otherwise WherePersonStatus1 is inserted between WhereUser and WhereCompany in
@@ -211,8 +212,10 @@ Partial Public Class frmExportAllowExpFix
         If ckExcel = True Then
             WriteToExcel_NEW()
         End If
-        ' The culture is restored by name, only after both exports have run.
+        Finally
+        ' The culture is restored by name once the queries and exports have finished or thrown.
         Thread.CurrentThread.CurrentCulture = New CultureInfo(cultureName)
+        End Try
     End Sub
 
 
