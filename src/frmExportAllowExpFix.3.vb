@@ -102,7 +102,7 @@ Partial Public Class frmExportAllowExpFix
                 ' one allowance amount. Apostrophes in PersonCode are doubled to keep the literal
                 ' intact.
                 sqlStr = " SELECT     PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNM_Position.PositionNameT, PNM_Cmb3.Cmb3NameT, " & _
-                        "                      PNM_Cmb2.Cmb2NameT, PNM_Cmb1.Cmb1NameT, PNM_Cmb6.Cmb6NameT, PNM_Cmb5.Cmb5NameT, PNM_Cmb4.Cmb4NameT, " & _
+                        "                      PNM_Cmb2.Cmb2NameT, PNM_Cmb1.Cmb1NameT, PNM_Cmb1.Cmb1Code, PNM_Cmb6.Cmb6NameT, PNM_Cmb5.Cmb5NameT, PNM_Cmb4.Cmb4NameT, " & _
                         "                      PRT_AmountFix.IncomeAuto, PRT_AmountFix.AmountMoney, PNT_Person.StartDate, PNT_Person.PassDate, PNM_Cmb2.Cmb2NameE, " & _
                         "                      PNM_Cmb3.Cmb3NameE, PNM_Position.PositionNameE, PNM_Cmb1.Cmb1NameE, PNM_Cmb4.Cmb4NameE, PNM_Cmb5.Cmb5NameE, " & _
                         "                      TAP_DataTime.Special1, TAP_DataTime.Special2, TAP_DataTime.Special3, TAM_SETUPCompany.Name_Special1, " & _
@@ -118,7 +118,7 @@ Partial Public Class frmExportAllowExpFix
                         "                      PR_ConfigIncome ON PRT_AmountFix.IncomeAuto = PR_ConfigIncome.IncomeAuto LEFT OUTER JOIN " & _
                         "                      TAM_SETUPCompany ON PNT_Person.CompanyID = TAM_SETUPCompany.ID_Company INNER JOIN " & _
                         "                      PNM_Initial ON PNT_Person.InitialID = PNM_Initial.InitialID INNER JOIN " & _
-                        "                      PNT_PersonDetail ON PNT_Person.PersonID = PNT_PersonDetail.PersonID INNER JOIN " & _
+                        "                      PNT_PersonDetail ON PNT_Person.PersonID = PNT_PersonDetail.PersonID LEFT OUTER JOIN " & _
                         "                      PR_ConfigReduce ON PR_ConfigIncome.ID_Company = PR_ConfigReduce.ID_Company LEFT OUTER JOIN " & _
                         "                      PRM_CostCenter ON PRT_DataPay.CostCenterID = PRM_CostCenter.CostCenterID LEFT OUTER JOIN " & _
                         "                      PNM_Position ON PNT_Person.PositionID = PNM_Position.PositionID LEFT OUTER JOIN " & _
@@ -163,7 +163,7 @@ Partial Public Class frmExportAllowExpFix
                 oRange.Cells(I, 16).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3")
 
                 ' Only codes 1 to 4 write a marital status label.
-                Select Case dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & ""
+                Select Case Val(dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & "")
                     Case 1
                         oRange.Cells(I, 17).value = "โสด"
                     Case 2
@@ -203,13 +203,13 @@ Partial Public Class frmExportAllowExpFix
 
                 ' Father and mother support both use the same company-level Family amount from
                 ' PR_ConfigReduce. A cleared flag writes 0.
-                If dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "" = True Then
+                If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather")) AndAlso dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "" = True Then
                     oRange.Cells(I, 28).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & ""
                 Else
                     oRange.Cells(I, 28).value = 0
                 End If
 
-                If dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "" = True Then
+                If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather")) AndAlso dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "" = True Then
                     oRange.Cells(I, 29).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & ""
                 Else
                     oRange.Cells(I, 29).value = 0
@@ -239,6 +239,9 @@ Partial Public Class frmExportAllowExpFix
             XtraProgressBar1.Visible = False
         Catch ex As Exception
             MsgBox(Err.Description)
+            oExcel.DisplayAlerts = False
+            oExcel.Quit()
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(oExcel)
 
         End Try
 
