@@ -268,9 +268,9 @@ Partial Public Class frmExportAllowExpFix
                         Case 2
                             xlrange.Cells(irow, 23).value = "Marry"
                         Case 3
-                            xlrange.Cells(irow, 23).value = "Widow"
-                        Case 4
                             xlrange.Cells(irow, 23).value = "Divorced"
+                        Case 4
+                            xlrange.Cells(irow, 23).value = "Widow"
                     End Select
                     ' Option Compare Text makes these letters match in either case. Any other
                     ' value leaves the cell blank.
@@ -349,9 +349,11 @@ Partial Public Class frmExportAllowExpFix
                 xlApp.Visible = True
                 XtraProgressBar1.Visible = False
             Catch ex As Exception
-                ' Any failure, from Excel or the database, ends the whole export here and only
-                ' sets ckExcel.
+                ' Any failure, from Excel or the database, ends the whole export here, sets
+                ' ckExcel and closes the hidden workbook and Excel.
                 ckExcel = True
+                If xlbook IsNot Nothing Then xlbook.Close(False)
+                xlApp.Quit()
             End Try
         Else
             ' This is the Thai branch. Its column numbers and their meaning match the English
@@ -623,8 +625,10 @@ Partial Public Class frmExportAllowExpFix
                 xlApp.Visible = True
                 XtraProgressBar1.Visible = False
             Catch ex As Exception
-                ' Any failure ends the whole export here and only sets ckExcel.
+                ' Any failure ends the whole export here, sets ckExcel and closes Excel.
                 ckExcel = True
+                If xlbook IsNot Nothing Then xlbook.Close(False)
+                xlApp.Quit()
             End Try
         End If
     End Sub
