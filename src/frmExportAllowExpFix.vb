@@ -42,9 +42,9 @@ Partial Public Class frmExportAllowExpFix
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        ' With a criterion other than index 0 and both bounds empty, the search does nothing.
-        ' Index 0 runs with the boxes empty.
-        If mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0 Then
+        ' With a criterion other than index 0 or 9 and both bounds empty, the search does nothing.
+        ' Index 0 and index 9 run with the boxes empty.
+        If mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0 And mcctblLabel.SelectedIndex <> 9 Then
             Exit Sub
         End If
         ' Quotes are doubled so the value can sit inside a SQL string literal. Appending "" turns
@@ -187,6 +187,7 @@ Partial Public Class frmExportAllowExpFix
             ndr = ds.Tables("Write").Select("PersonID='" & GridEX1.GetValue("PersonID") & "'")
             If ndr.Length <> 0 Then
                 MessageBox.Show("พนักงานรหัส " & GridEX1.GetValue("PersonCOde") & "ได้ถูกเลือกแล้ว", "ผลการทำงาน")
+                GridEX1.MoveNext()
             Else
                 If Lang = "E" Then
                     dr = ds.Tables("Write").NewRow
@@ -207,7 +208,6 @@ Partial Public Class frmExportAllowExpFix
                 End If
                 GridEX1.Delete()
             End If
-            GridEX1.MoveNext()
         Next
     End Sub
     Private Sub SelectOneRow()
@@ -319,7 +319,7 @@ Partial Public Class frmExportAllowExpFix
                 End If
                 GridEX2.Delete()
             End If
-            GridEX2.MoveNext()
+            GridEX2.MoveFirst()
 
         Next
     End Sub
