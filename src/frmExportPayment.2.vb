@@ -41,6 +41,8 @@ Partial Public Class frmExportPayment
             Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
         End If
 
+        Try
+
         sqlStr = ""
         ' The INNER JOINs drop anyone without rows in PRT_DataPay, TAP_DataTime and PRT_AmountFix.
         ' The result has one row per person per fixed income item. The LEFT OUTER JOINs leave
@@ -171,7 +173,9 @@ Partial Public Class frmExportPayment
         daIncomeConfig.GetDataset(dsIncomeConfig, sqlStr, "IncomeConfig")
         ' Must run before the restore below, so the export still formats under en-US.
         WriteToExcel()
+        Finally
         Thread.CurrentThread.CurrentCulture = New CultureInfo(CurrentCulture)
+        End Try
     End Sub
 
 End Class
