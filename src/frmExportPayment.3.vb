@@ -200,11 +200,11 @@ Partial Public Class frmExportPayment
                 ' again.
                 dsAllwFix.Clear()
                 daAllwFix.GetDataset(dsAllwFix, sqlStr, "AmountFix")
-                intRow = intRow + 1
-                If dsAllwFix.Tables("AmountFix").Rows.Count > 0 Then
+                If dsAllwFix.Tables("AmountFix").Rows.Count = 0 Then
+                    Continue For
                 End If
-                ' If the query returns no row, Rows(0) throws. The outer Catch then shows the
-                ' message and ends the whole export before Excel is made visible. The leading
+                intRow = intRow + 1
+                ' An employee whose query returns no row is skipped and gets no sheet row. The leading
                 ' apostrophe makes Excel keep the value as text, so leading zeros stay.
                 oSheet.Cells(intRow, 1).value = "'" & dsAllwFix.Tables("AmountFix").Rows(0)("PersonCode")
                 oSheet.Cells(intRow, 2).value = "'" & dsAllwFix.Tables("AmountFix").Rows(0)("FNameE")
@@ -277,7 +277,7 @@ Partial Public Class frmExportPayment
                 i = i + 1
                 ' Codes outside 1 to 4 leave the marital status cell blank while the column still
                 ' advances.
-                Select Case dsAllwFix.Tables("AmountFix").Rows(0)("MaritalID") & ""
+                Select Case Val(dsAllwFix.Tables("AmountFix").Rows(0)("MaritalID") & "")
                     Case Is = 1
                         oSheet.Cells(intRow, i).value = "โสด"
                     Case Is = 2
@@ -314,14 +314,14 @@ Partial Public Class frmExportPayment
                 i = i + 1
                 ' The flag is turned into a string and compared with True. When it is set, the
                 ' company's Family amount is written; otherwise 0.
-                If dsAllwFix.Tables("AmountFix").Rows(0)("ChkFather") & "" = True Then
+                If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0)("ChkFather")) AndAlso dsAllwFix.Tables("AmountFix").Rows(0)("ChkFather") & "" = True Then
                     oSheet.Cells(intRow, i).value = dsAllwFix.Tables("AmountFix").Rows(0)("Family") & ""
                 Else
                     oSheet.Cells(intRow, i).value = 0
                 End If
                 i = i + 1
                 ' Same rule as for the father's flag.
-                If dsAllwFix.Tables("AmountFix").Rows(0)("ChkMather") & "" = True Then
+                If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0)("ChkMather")) AndAlso dsAllwFix.Tables("AmountFix").Rows(0)("ChkMather") & "" = True Then
                     oSheet.Cells(intRow, i).value = dsAllwFix.Tables("AmountFix").Rows(0)("Family") & ""
                 Else
                     oSheet.Cells(intRow, i).value = 0
