@@ -59,9 +59,9 @@ Partial Public Class frmExportPayment
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        ' A range filter needs at least one of the From/To boxes filled. Only index 0 may search
+        ' A range filter (indexes 1 to 8) needs both of the From/To boxes filled. Only index 0 may search
         ' with both left empty.
-        If mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0 Then
+        If (mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0) Or ((mccFrom.Text = "" Or mccTo.Text = "") And mcctblLabel.SelectedIndex >= 1 And mcctblLabel.SelectedIndex <= 8) Then
             Exit Sub
         Else
             Select Case mcctblLabel.SelectedIndex
@@ -167,7 +167,7 @@ Partial Public Class frmExportPayment
                 ds.Tables("Write").Rows.Add(dr)
                 GridEX1.Delete()
             End If
-            GridEX1.MoveNext()
+            If ndr.Length <> 0 Then GridEX1.MoveNext()
         Next
     End Sub
 
@@ -243,7 +243,7 @@ Partial Public Class frmExportPayment
                 ds.Tables("Person").Rows.Add(dr)
                 GridEX2.Delete()
             End If
-            GridEX2.MoveNext()
+            GridEX2.MoveFirst()
         Next
     End Sub
 
