@@ -259,8 +259,8 @@ Partial Public Class frmGuarantee
             PayType = "P"
         End If
 
-        ' An empty PayBackDate is written as an unquoted SQL null. BankDate below is always
-        ' written from clcBDate, even when it is empty.
+        ' An empty PayBackDate is written as an unquoted SQL null. BankDate below is written
+        ' the same way when clcBDate is empty.
         If IsDBNull(clcPBDate.BindableValue) Then
             PBDate = " null "
         Else
@@ -272,7 +272,7 @@ Partial Public Class frmGuarantee
         sqlStr = " Update WFP_GuaranteeEmp set ToBank = " & ToBank & "  , " & _
                  "PayBack = " & Payback & "  , " & _
                  "PayType = '" & PayType & "'  , " & _
-                 "BankDate = '" & ConvertDate(clcBDate.Value) & "' ," & _
+                 "BankDate = " & If(clcBDate.IsNullDate, " null ", "'" & ConvertDate(clcBDate.Value) & "'") & " ," & _
                  "BankName = '" & SqlEscape(MccBank.Text) & "'    ," & _
                  "BranchBank =    '" & SqlEscape(txtBranchBank.Text) & "' ," & _
                  "Accno  = '" & SqlEscape(txtAccno.Text) & "' ," & _
@@ -319,10 +319,10 @@ Partial Public Class frmGuarantee
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' Runs for record rows only. The cell gets code, first name and last name,
+            ' for example "E001 - A  B".
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text + " - " + e.Row.Cells("FnameT").Text + "  " + e.Row.Cells("LnameT").Text
         End If
-        ' Runs for every row type, outside the If. The cell gets code, first name and last name,
-        ' for example "E001 - A  B".
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text + " - " + e.Row.Cells("FnameT").Text + "  " + e.Row.Cells("LnameT").Text
     End Sub
 
     ''' <summary>
