@@ -351,7 +351,7 @@ Partial Public Class frmGuarantee
             End If
             If PayLast < 0 Then
                 PayLast = 0
-                j = CInt(j = Int(PayAmount / Pay))
+                j = CInt(PayAmount / Pay)
             End If
         End If
 
@@ -510,6 +510,7 @@ Partial Public Class frmGuarantee
             delid = GridEX3.GetValue("GuaranteeDetailID")
             vid = GridEX3.GetValue("GuaranteeID")
             NumRow = dsGuaDetail.Tables("GuaranteeDetail").Rows.Count
+            GridEX3.MoveFirst()
             ' Closing turns every pending "N" installment into "R" and leaves paid "P" rows as
             ' they are. The change stays in the grid until saved.
             For j = 1 To NumRow
