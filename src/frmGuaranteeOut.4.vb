@@ -367,7 +367,7 @@ Partial Public Class frmGuaranteeOut
 
             If TmpRemain < 0 Then
                 TmpRemain = 0
-                Period = (Period = Int(Amount / GLoan))
+                Period = CInt(Math.Round(Amount / GLoan))
             End If
 
         End If
