@@ -118,8 +118,10 @@ Partial Public Class frmGuaranteeOut
         ' An empty bank list leaves MccBank with its previous binding.
         If dsBankName.Tables("TBankName").Rows.Count = 0 Then Exit Sub
 
+        Dim bankNameBinding As Binding = MccBank.DataBindings("text")
         MccBank.DataBindings.Clear()
         MccBank.SetDataBinding(dsBankName, "TBankName")
+        If bankNameBinding IsNot Nothing Then MccBank.DataBindings.Add(bankNameBinding)
     End Sub
 
     Private Sub GetCombo()
