@@ -50,6 +50,8 @@ Partial Public Class frmImportInDe
         da.GetDataset(ds, sqlStr, "PersonAll")
 
         If ds.Tables("PersonAll").Rows.Count = 0 Then
+            ccb1.IsNullDate = True
+            ccb2.IsNullDate = True
             Exit Sub
         End If
 
