@@ -99,11 +99,11 @@ Partial Public Class frmImportInDe
         sqlStr = "Insert into PRT_Amount ( PersonID, AmountPeriod, AmountMonth, AmountYear, IncomeAuto, AmountMoney ) " & _
         "SELECT     PersonID,  PP as AmountPeriod , MM as AmountMonth ,   YY as AmountYear , '" & PayID & "' as  IncomeAuto, " & _
         "InDeAmount  as AmountMoney FROM  PRT_TmpTranferInDeWeb  where  YY = '" & ccmYear1.Value.Year & "' and MM = '" & Trim(Str(Me.cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & _
-        "' and PP =  '" & PeriodText & "'  and PRT_TmpTranferInDeWeb.PersonId " & sqlwhere
+        "' and PP =  '" & PeriodText & "'  and not exists (Select 1 From PRT_Amount Where PRT_Amount.PersonID = PRT_TmpTranferInDeWeb.PersonID and PRT_Amount.AmountPeriod = PRT_TmpTranferInDeWeb.PP and PRT_Amount.AmountMonth = PRT_TmpTranferInDeWeb.MM and PRT_Amount.AmountYear = PRT_TmpTranferInDeWeb.YY and PRT_Amount.IncomeAuto = '" & PayID & "' ) and PRT_TmpTranferInDeWeb.PersonId " & sqlwhere
 
         Call cmdExecute(sqlStr)
 
-        If ErrDes <> "" Then
+        If ErrDes = "" Then
             sqlStr = "update PRT_Amount set  AmountMoney = InDeAmount" & " From " & _
             "PRT_Amount , PRT_TmpTranferInDeWeb Where " & _
             "   PRT_TmpTranferInDeWeb.PersonID = PRT_Amount.PersonID AND YY = PRT_Amount.AmountYear AND  MM = PRT_Amount.AmountMonth AND PP  = PRT_Amount.AmountPeriod" & _
