@@ -147,6 +147,11 @@ Partial Public Class frmImportInDe
         Else
 
 
+            If cmbGroup.Text = "" Then Exit Sub
+            Try
+                ds.Tables("Limit").Clear()
+            Catch ex As Exception
+            End Try
             If cmbGroup.Value = 1 Then
                 tbl = "PNM_Cmb1"
                 fld = "Cmb1Code"
@@ -260,6 +265,10 @@ Partial Public Class frmImportInDe
         End If
         If cmbPeriod.Text = "" Then
             MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & "  " & Tmsg.งวด & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
+        If mccPaytypetana.Text = "" Then
+            MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล & " " & Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End If
 
