@@ -150,7 +150,7 @@ Partial Public Class frmImportLoan
                 End If
             End If
 
-            If chkInt.Checked = True Then
+            If chkInt.Checked = True Or Trim(mccInt.Text) = "" Then
                 sqlStr = "update PRT_Amount set  AmountMoney = PayAmount From PRT_Amount , PRT_TmpLoan Where    PRT_TmpLoan.PersonID = PRT_Amount.PersonID AND PRT_TmpLoan.LYear = PRT_Amount.AmountYear AND  PRT_TmpLoan.LMonth = PRT_Amount.AmountMonth AND PRT_TmpLoan.LPeriod = PRT_Amount.AmountPeriod  and PRT_TmpLoan.IncomeAuto = '" & mccPayType.Value & "' and LYear = '" & (ccmYear1.Value.Year) & "' and LMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & "' and LPeriod =  '" & cmbPeriod.Text & "' and PRT_TmpLoan.PersonId In (Select PersonID From PRT_Amount Where AmountPeriod =   '" & cmbPeriod.Text & "' and  AmountMonth =  '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & "'  and  AmountYear = " & (ccmYear1.Value.Year) & " and   IncomeAuto  = '" & mccPayType.Value & "' ) and PRT_TmpLoan.Personid  " & Ckstr
 
                 Call cmdExecute(sqlStr)
@@ -174,7 +174,7 @@ Partial Public Class frmImportLoan
 
         If ErrDes <> "" Then
             MsgBox(ErrDes)
-
+            Exit Sub
         Else
             MsgBox("บันทึกเรียบร้อย")
         End If
