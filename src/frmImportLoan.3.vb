@@ -19,6 +19,7 @@ Partial Public Class frmImportLoan
         FPayslip.IncomeName = mccPayType.Text
         ' Modal, so this handler waits until the report window closes.
         FPayslip.ShowDialog()
+        FPayslip.Dispose()
     End Sub
 
     ' Written from the transfer (Button2) and the sibling screens frmTranserLoan and frmImportInDe:
