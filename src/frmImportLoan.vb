@@ -153,6 +153,7 @@ Partial Public Class frmImportLoan
                 cmbLimit2.DropDownList.Columns(1).DataMember = "Cmb6NameE"
             End If
         Else
+            If ds.Tables.Contains("Limit") Then ds.Tables("Limit").Clear()
             ' Here the name columns end in T instead of E, while the code columns are the same as
             ' in English.
             If cmbGroup.Value = 1 Then
@@ -226,6 +227,7 @@ Partial Public Class frmImportLoan
 
         ' Example: grouping 3 gives "Select * From PNM_Cmb3 order by Cmb3Code". Only the fixed
         ' names above go into this string.
+        If String.IsNullOrEmpty(StrField) Then Exit Sub
         sqlStr = "Select * From " & StrField & _
                  " order by " & StrTable & " "
         da.GetDataset(ds, sqlStr, "Limit")
