@@ -84,6 +84,7 @@ Partial Public Class frmKTB_Check
                             Dim sdr As DataRow()
                             sdr = dtExport.Select("personid=" & dr("personid") & " and AmountPeriod = '" & Trim(dsName2.Tables("chkPRT_Amount").Rows(0)("AmountPeriod") & "") & "'")
                             If sdr.Length > 0 Then
+                                dr2 = sdr(0)
                                 'grid Column
                                 dr2("AmountB1") = Val(dsName2.Tables("chkPRT_Amount").Rows(0)("AmountMoney") & "")
                                 dr2("AmountA1") = Val(dr("Amount") & "")
@@ -175,6 +176,7 @@ Partial Public Class frmKTB_Check
                                 Dim sdr As DataRow()
                                 sdr = dtExport.Select("personid=" & dr("personid") & " and AmountPeriod = '" & Trim(dsName2.Tables("chkPRT_Amount").Rows(0)("AmountPeriod") & "") & "'")
                                 If sdr.Length > 0 Then
+                                    dr2 = sdr(0)
                                     'grid Column
                                     dr2("AmountB1") = Val(dsName2.Tables("chkPRT_Amount").Rows(0)("AmountMoney") & "")
                                     dr2("AmountA1") = Val(dr("Amount") & "")
@@ -255,6 +257,7 @@ Partial Public Class frmKTB_Check
                             Dim sdr As DataRow()
                             sdr = dtExport.Select("personid=" & dr("PersonID") & " and AmountPeriod = '" & Trim(dsName2.Tables("chkPRT_Amount2").Rows(0)("AmountPeriod") & "") & "'")
                             If sdr.Length > 0 Then
+                                dr2 = sdr(0)
                                 'grid Column
                                 dr2("AmountB2") = Val(dsName2.Tables("chkPRT_Amount2").Rows(0)("AmountMoney") & "")
                                 dr2("AmountA2") = Val(dr("Amount") & "")
@@ -342,6 +345,7 @@ Partial Public Class frmKTB_Check
                             If txtBefore2 = txtAfter2 Then
                             Else
                                 If dtExport.Select("personid=" & dr("personid") & " and AmountPeriod = '" & Trim(dsName2.Tables("chkPRT_Amount2").Rows(0)("AmountPeriod") & "") & "'").Length > 0 Then
+                                    dr2 = dtExport.Select("personid=" & dr("personid") & " and AmountPeriod = '" & Trim(dsName2.Tables("chkPRT_Amount2").Rows(0)("AmountPeriod") & "") & "'")(0)
                                     'grid Column
                                     dr2("AmountB2") = Val(dsName2.Tables("chkPRT_Amount2").Rows(0)("AmountMoney") & "")
                                     dr2("AmountA2") = Val(dr("Amount") & "")
