@@ -199,7 +199,6 @@ Partial Public Class frmKTB_Check
                 ds.Tables("Person").Clear()
             Catch ex As Exception
             End Try
-            da.GetDataset(ds, sqlStr, "Person")
         Else
             sqlStr = "select PersonID,PersonCode,FnameT,LnameT from PNT_Person where " & WhereUser & WhereCompany & WherePersonStatus1 & WhereChkDelete1 & " order by Pnt_Person.Personcode"
 
