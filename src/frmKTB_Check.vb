@@ -67,6 +67,7 @@ Partial Public Class frmKTB_Check
 
 
                             If dtt.Select("personid=" & dr("personid")).Length > 0 Then
+                                dr2 = dtt.Select("personid=" & dr("personid"))(0)
                                 dr2("AmountB1") = Val(dsName2.Tables("chkPRT_Amount").Rows(0).Item("AmountMoney") & "")
                                 dr2("AmountA1") = Val(dr("Amount") & "")
 
@@ -232,6 +233,7 @@ Partial Public Class frmKTB_Check
                     If CheckBox2.Checked Then
                         If dsName2.Tables("chkPRT_Amount2").Rows.Count <> 0 Then
                             If dtt.Select("personid=" & dr("PersonID")).Length > 0 Then
+                                dr2 = dtt.Select("personid=" & dr("PersonID"))(0)
 
                                 dr2("AmountB2") = Val(dsName2.Tables("chkPRT_Amount2").Rows(0).Item("AmountMoney") & "")
                                 dr2("AmountA2") = Val(dr("Amount") & "")
@@ -313,6 +315,7 @@ Partial Public Class frmKTB_Check
                             If txtBefore2 = txtAfter2 Then
                             Else
                                 If dtt.Select("personid=" & dr("personid")).Length > 0 Then
+                                    dr2 = dtt.Select("personid=" & dr("personid"))(0)
 
                                     dr2("AmountB2") = Val(dsName2.Tables("chkPRT_Amount2").Rows(0).Item("AmountMoney") & "")
                                     dr2("AmountA2") = Val(dr("Amount") & "")
