@@ -38,10 +38,11 @@ Partial Public Class frmMainCyber
         ' run.
         If ChkCust = "customerfoods" Or ChkCust = "customercan" Or ChkCust = "customerunif" Then
             SaveLogFile("-", 0, "ออกจากระบบเงินเดือน", "-", "-", "ออกจากระบบเงินเดือน")
+        Else
+            ' This logout entry is written for every other customer value, so each customer gets
+            ' exactly one entry.
+            SaveLogFile("-", 0, "ออกจากระบบเงินเดือน", "-", "-", "ออกจากระบบเงินเดือน")
         End If
-        ' This logout entry is written for every customer value, whether or not the check above
-        ' matched.
-        SaveLogFile("-", 0, "ออกจากระบบเงินเดือน", "-", "-", "ออกจากระบบเงินเดือน")
 
     End Sub
 
