@@ -68,8 +68,8 @@ Partial Public Class frmMainCyber
     ''' <summary>
     ''' Reads a text file on the web and compares it with marks kept in the registry. It opens
     ''' frmWebTiger when an update should be offered. The file's content sets the rule: "A" offers
-    ''' it on every check, "D" once per day, and anything else only when it sorts after the last
-    ''' stored value.
+    ''' it on every check, "D" once per day, and anything else only when it is greater than the
+    ''' last stored value.
     ''' </summary>
     Public Sub ShowUpdateNew()
         Dim c As String
@@ -87,9 +87,9 @@ Partial Public Class frmMainCyber
                 Try
                     Dim key As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\Tiger\HR\NewTiger")
                     ' If the key is missing, OpenSubKey returns Nothing and this line throws, so c
-                    ' stays "0". If the key exists but has no Lastupdate value, c takes TNo
-                    ' itself. The Else branch then sees no change and never writes the value.
-                    c = key.GetValue("Lastupdate", TNo)
+                    ' stays "0". If the key exists but has no Lastupdate value, c also stays "0".
+                    c = key.GetValue("Lastupdate", c)
+                    key.Close()
                 Catch ex As Exception
                 End Try
                 ' Under Option Compare Text, "a" and "d" match these cases too. The whole
@@ -123,10 +123,10 @@ Partial Public Class frmMainCyber
                         End If
 
                     Case Else
-                        ' TNo and c are compared as text, case-insensitively under Option Compare
-                        ' Text, not as numbers. With "9" stored, a published "10" is not newer,
-                        ' because "1" sorts before "9". Equal values never show the form.
-                        If TNo > c Then
+                        ' TNo and c are compared as numbers when both are numeric, otherwise as
+                        ' text, case-insensitively under Option Compare Text. Equal values never
+                        ' show the form.
+                        If If(IsNumeric(TNo) AndAlso IsNumeric(c), Val(TNo) > Val(c), TNo > c) Then
                             Try
                                 ' The new mark is stored before the form opens. Closing the form
                                 ' without updating still counts this number as seen.
@@ -154,9 +154,8 @@ Partial Public Class frmMainCyber
     ''' Runs one SQL statement inside a transaction on a fresh connExecute.
     ''' </summary>
     Private Sub Exec2(ByVal TmpSql As String)
-        ' Any failing step jumps to L0, and Resume Next continues with the statement after it.
-        ' Later steps, Commit included, still run after an earlier one fails, and no error reaches
-        ' the caller.
+        ' Any failing step jumps to L0, which raises the error again to the caller. Later steps,
+        ' Commit included, do not run after an earlier one fails.
         On Error GoTo L0
         ' Replaces the shared ModulClass.cExecute. Other code that uses that shared field
         ' afterwards works with this new instance.
@@ -169,7 +168,7 @@ Partial Public Class frmMainCyber
         ModulClass.cExecute.Commit()
         Exit Sub
 L0:
-        Resume Next
+        Err.Raise(Err.Number, Err.Source, Err.Description)
     End Sub
     Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
         Dim nf As frmtoolsconfig
