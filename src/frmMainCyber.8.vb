@@ -194,9 +194,8 @@ Partial Public Class frmMainCyber
         ' If no person has this code, the result is 0 and any fixed income found above is dropped
         ' too.
         If ds.Tables("IncomeOT").Rows.Count > 0 Then
-            ' Salary is added without the Val guard that the sum has, so this line relies on
-            ' Salary not being NULL.
-            Tmp_IncomeOT = Tmp_IncomeOT + ds.Tables("IncomeOT").Rows(0).Item("Salary")
+            ' Salary uses the same Val guard as the sum, so a NULL Salary counts as 0.
+            Tmp_IncomeOT = Tmp_IncomeOT + Val(ds.Tables("IncomeOT").Rows(0).Item("Salary") & "")
         Else
             Tmp_IncomeOT = 0
         End If
