@@ -373,6 +373,7 @@ Partial Public Class frmMainEco
                 ' The report entry is registered first, and then the user's report rights decide.
                 ' The True set just above is always replaced by Report_View's answer.
                 addReport("PR3_RptSecurity1")
+                Report_ByUser("PR", UserID)
                 PR3_RptSecurity1.Visible = Report_View("PR3_RptSecurity1")
             Case "south"
                 PR3_RptMo2.Visible = True
