@@ -380,6 +380,7 @@ Partial Public Class frmMainEco
         ' ShowDialog. Several entries share FrmReportPayroll and differ only in this value.
         X.rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละคน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานรายไดรายหกแตละรายการกอนประมวลผลToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_1_2.Click
