@@ -46,13 +46,13 @@ Partial Public Class frmPayback
             ' Worked time is in minutes: days*480 + hours*60 + minutes, with holiday-pay days
             ' counted as full days. For example, 2 days and 1 hour is 1020 minutes. The "#.0000"
             ' format drops the leading zero, so 0.5 becomes ".5000".
-            cExecute.sqlParameter_Value("@p7", "DO", Format(RateSalaryO_M * (Val(drr("WorkingWorkD") * 8 * 60 & "") + Val(drr("WorkingWorkH") * 60 & "") + Val(drr("WorkingWorkM") & "") + Val(drr("WorkingHolidayPay") * 8 * 60 & "")), "#.0000"))
-            cExecute.sqlParameter_Value("@p8", "DO", Format(RateSalaryN_M * (Val(drr("WorkingWorkD") * 8 * 60 & "") + Val(drr("WorkingWorkH") * 60 & "") + Val(drr("WorkingWorkM") & "") + Val(drr("WorkingHolidayPay") * 8 * 60 & "")), "#.0000"))
+            cExecute.sqlParameter_Value("@p7", "DO", Format(RateSalaryO_M * (Val(drr("WorkingWorkD") & "") * 8 * 60 + Val(drr("WorkingWorkH") & "") * 60 + Val(drr("WorkingWorkM") & "") + Val(drr("WorkingHolidayPay") & "") * 8 * 60), "#.0000"))
+            cExecute.sqlParameter_Value("@p8", "DO", Format(RateSalaryN_M * (Val(drr("WorkingWorkD") & "") * 8 * 60 + Val(drr("WorkingWorkH") & "") * 60 + Val(drr("WorkingWorkM") & "") + Val(drr("WorkingHolidayPay") & "") * 8 * 60), "#.0000"))
             ' Each OT kind is its minutes times its TmpOT multiplier times the per-minute rate.
             ' For example, 150 minutes at multiplier 1.5 and rate 1 gives 225.
             TOTAL_OT_O = RateSalaryO_M * TmpOT1 * (Val(drr("OT1H") & "") * 60 + Val(drr("OT1M") & "")) + RateSalaryO_M * TmpOT2 * (Val(drr("OT2H") & "") * 60 + Val(drr("OT2M") & "")) + RateSalaryO_M * TmpOT3 * (Val(drr("OT3H") & "") * 60 + Val(drr("OT3M") & "")) + RateSalaryO_M * TmpOT5 * (Val(drr("OT5H") & "") * 60 + Val(drr("OT5M") & ""))
             TOTAL_OT_N = RateSalaryN_M * TmpOT1 * (Val(drr("OT1H") & "") * 60 + Val(drr("OT1M") & "")) + RateSalaryN_M * TmpOT2 * (Val(drr("OT2H") & "") * 60 + Val(drr("OT2M") & "")) + RateSalaryN_M * TmpOT3 * (Val(drr("OT3H") & "") * 60 + Val(drr("OT3M") & "")) + RateSalaryN_M * TmpOT5 * (Val(drr("OT5H") & "") * 60 + Val(drr("OT5M") & ""))
-            SalaryDiff = RateSalaryN_M * (Val(drr("WorkingWorkD") * 8 * 60) + Val(drr("WorkingWorkH") * 60) + Val(drr("WorkingWorkM")) + Val(drr("WorkingHolidayPay") * 8 * 60 & "")) - RateSalaryO_M * (Val(drr("WorkingWorkD") * 8 * 60) + Val(drr("WorkingWorkH") * 60) + Val(drr("WorkingWorkM")) + Val(drr("WorkingHolidayPay") * 8 * 60 & ""))
+            SalaryDiff = RateSalaryN_M * (Val(drr("WorkingWorkD") & "") * 8 * 60 + Val(drr("WorkingWorkH") & "") * 60 + Val(drr("WorkingWorkM") & "") + Val(drr("WorkingHolidayPay") & "") * 8 * 60) - RateSalaryO_M * (Val(drr("WorkingWorkD") & "") * 8 * 60 + Val(drr("WorkingWorkH") & "") * 60 + Val(drr("WorkingWorkM") & "") + Val(drr("WorkingHolidayPay") & "") * 8 * 60)
         Else
             ' Salary and overtime use separate day counts (MonthProcess and MonthProcessOT). A
             ' zero or blank divisor makes the per-minute rate infinite or NaN in Double
