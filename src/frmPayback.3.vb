@@ -106,23 +106,28 @@ Partial Public Class frmPayback
 
         frm._ReportFile = Rpt
         frm.ShowDialog()
+        Rpt.Close()
+        Rpt.Dispose()
+        frm.Dispose()
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Dim ctr As String = CultureInfo.CurrentCulture.Name
         Try
             Dim frmEx As New frmExportProcess
             ' Copy is needed because a DataTable can belong to only one DataSet; adding dsLoad's
             ' own table would throw.
             frmEx.ds_.Tables.Add(dsLoad.Tables("TmpPayback").Copy)
             frmEx.gdxExport = Me.GridEX1
-            Dim ctr As String = CultureInfo.CurrentCulture.Name
             ' Only th-TH is switched, so exported dates use Gregorian years rather than the Thai
             ' Buddhist calendar.
             If ctr = "th-TH" Then Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
             frmEx.ShowDialog()
-            ' Restores the culture by its saved name once the export dialog closes.
-            Thread.CurrentThread.CurrentCulture = New CultureInfo(ctr)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
+        Finally
+            ' Restores the culture by its saved name once the export ends.
+            Thread.CurrentThread.CurrentCulture = New CultureInfo(ctr)
         End Try
     End Sub
 End Class
