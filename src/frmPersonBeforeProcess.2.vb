@@ -71,8 +71,9 @@ Partial Public Class frmPersonBeforeProcess
             ' Count-3 to Count-1.
             Tb.Columns.Add(New DataColumn("TotalIncome", GetType(Double))) : Tb.Columns.Add(New DataColumn("Totalexpenses", GetType(Double))) : Tb.Columns.Add(New DataColumn("Net", GetType(Double)))
             Try
-                ' If ds2 already holds an AllowExp table, Add throws and the grid binds to that
-                ' existing table instead of Tb.
+                ' An AllowExp table left from an earlier call is replaced by Tb, so the grid
+                ' binds to the current columns.
+                If ds2.Tables.Contains("AllowExp") Then ds2.Tables.Remove("AllowExp")
                 ds2.Tables.Add(Tb)
             Catch ex As Exception
 
@@ -154,6 +155,7 @@ Partial Public Class frmPersonBeforeProcess
             ' These three must remain last for the closing loop, as in the English branch.
             Tb.Columns.Add(New DataColumn("รวมรายได้", GetType(Double))) : Tb.Columns.Add(New DataColumn("รวมรายจ่าย", GetType(Double))) : Tb.Columns.Add(New DataColumn("สุทธิ", GetType(Double)))
             Try
+                If ds2.Tables.Contains("AllowExp") Then ds2.Tables.Remove("AllowExp")
                 ds2.Tables.Add(Tb)
             Catch ex As Exception
 
