@@ -96,8 +96,10 @@ Partial Public Class frmPersonBeforeProcess
             cmbYear.Items.Insert(i, ds.Tables("Period").Rows(i).Item("SetPeriodYear"))
         Next
         ' The query sorts years descending, so the newest payroll year becomes the default. An
-        ' empty PR_ConfigSetPeriod leaves no Rows(0), and this line throws.
-        cmbYear.Text = ds.Tables("Period").Rows(0).Item("SetPeriodYear")
+        ' empty PR_ConfigSetPeriod leaves no Rows(0), so no default is set.
+        If ds.Tables("Period").Rows.Count > 0 Then
+            cmbYear.Text = ds.Tables("Period").Rows(0).Item("SetPeriodYear")
+        End If
     End Sub
     Private Sub GetCombo()
         GetCmb1()
@@ -180,7 +182,13 @@ Partial Public Class frmPersonBeforeProcess
         ' Find returns -1 when there is no match. The binding position moves only on a hit.
         cValue = dv.Find(col)
         If cValue >= 0 Then
-            Me.BindingContext(ds, "Bonus").Position = cValue
+            Dim cm As CurrencyManager = CType(Me.BindingContext(ds, "Bonus"), CurrencyManager)
+            For j As Integer = 0 To cm.Count - 1
+                If CType(cm.List(j), DataRowView).Row Is dv(CInt(cValue)).Row Then
+                    cm.Position = j
+                    Exit For
+                End If
+            Next
         End If
     End Sub
     Private Sub tlbMenubar_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
@@ -253,6 +261,7 @@ Partial Public Class frmPersonBeforeProcess
                 SearchForm = "Person"
                 Dim f As New frmSearchPerson2
                 f.ShowDialog()
+                f.Dispose()
                 ' Moving to the first record before searching starts the lookup from a known
                 ' position.
                 da.DS_MoveFirst(Me, ds, "Person")
