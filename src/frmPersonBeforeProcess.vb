@@ -55,8 +55,9 @@ Partial Public Class frmPersonBeforeProcess
             dt.Columns.Add(New System.Data.DataColumn("Totalexpenses", GetType(Double)))
             dt.Columns.Add(New System.Data.DataColumn("Net", GetType(Double)))
             Try
-                ' This fails if the DataSet already holds an "Export" table from an earlier call.
-                ' The grid then binds to that earlier table, not to this dt.
+                ' An "Export" table from an earlier call is removed first, so the grid binds to
+                ' this dt.
+                If ds.Tables.Contains("Export") Then ds.Tables.Remove("Export")
                 ds.Tables.Add(dt) 'Export
             Catch ex As Exception
 
@@ -147,6 +148,7 @@ Partial Public Class frmPersonBeforeProcess
             dt.Columns.Add(New System.Data.DataColumn("รวมรายจ่าย", GetType(Double)))
             dt.Columns.Add(New System.Data.DataColumn("สุทธิ", GetType(Double)))
             Try
+                If ds.Tables.Contains("Export") Then ds.Tables.Remove("Export")
                 ds.Tables.Add(dt) 'Export
             Catch ex As Exception
 
