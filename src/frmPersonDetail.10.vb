@@ -364,8 +364,10 @@ Partial Public Class frmPersonDetail
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
             Catch ex As Exception
-                ' A failed insert rolls back without a message, unlike the other saves.
+                ' A failed insert rolls back and shows a message, like the other saves.
                 cExecute.Rollback()
+
+                MsgBox("ไม่สามารถบันทึกได้ " + Err.Description)
 
                 Exit Sub
             End Try
