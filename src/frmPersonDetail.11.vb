@@ -290,7 +290,8 @@ Partial Public Class frmPersonDetail
         Me.GridEX2.UpdateData()
         cExecute = New connExecute("")
 
-        For Each tmpRow In dsOvrPF.Tables("OvrPF").Rows
+        Try
+        For Each tmpRow In dsOvrPF.Tables("OvrPF").Select("", "", DataViewRowState.CurrentRows Or DataViewRowState.Deleted)
             ' A deleted row can only be read through its Original version, because reading the
             ' Current version of a deleted DataRow throws.
             If tmpRow.RowState = DataRowState.Deleted Then
@@ -307,6 +308,7 @@ Partial Public Class frmPersonDetail
                 cExecute.ExecuteNonQuery("")
 
                 cExecute.Commit()
+                tmpRow.AcceptChanges()
 
             ElseIf tmpRow.RowState = DataRowState.Added Then
             ElseIf tmpRow.RowState = DataRowState.Modified Then
@@ -328,8 +330,13 @@ Partial Public Class frmPersonDetail
                 cExecute.ExecuteNonQuery("")
 
                 cExecute.Commit()
+                tmpRow.AcceptChanges()
             End If
         Next
+        Catch ex As Exception
+            cExecute.Rollback()
+            Throw
+        End Try
 
 
     End Sub
