@@ -27,12 +27,13 @@ Partial Public Class frmPersonDetail
 
             End Try
             ' PersonID passes through Val, so an empty or non-numeric id becomes 0 and the query
-            ' matches no row. Every Rows(0) read below then throws.
+            ' matches no row. An empty row is then added so the reads below get their unset values.
             DataTmp.GetDataset(DsTmp, sqlStr, "Tmp")
+            If DsTmp.Tables("Tmp").Rows.Count = 0 Then DsTmp.Tables("Tmp").Rows.Add(DsTmp.Tables("Tmp").NewRow())
 
             Try
                 ' Each flag block sets the box to False on DBNull and also in Catch. Catch covers
-                ' the missing row and any value that can't be compared with True.
+                ' any value that can't be compared with True.
                 If IsDBNull(DsTmp.Tables("Tmp").Rows(0)("TaxEmp3")) Then
                     chkTax3.Checked = False
                 Else
@@ -48,7 +49,7 @@ Partial Public Class frmPersonDetail
 
             Try
 
-                ' TaxMode falls back to "P" when the read fails, for example when there is no row.
+                ' TaxMode falls back to "P" when the read fails, for example when it is null.
                 TmpData = DsTmp.Tables("Tmp").Rows(0)("TaxMode")
             Catch
                 TmpData = "P"
@@ -85,7 +86,7 @@ Partial Public Class frmPersonDetail
             Catch
                 cmbSalary.SelectedIndex = 1
             End Try
-            ' These two reads are outside any Try, so this point requires the row to exist. & ""
+            ' These two reads are outside any Try; a row always exists at this point. & ""
             ' turns DBNull into "", which means unset.
             sTmp = DsTmp.Tables("Tmp").Rows(0)("PFEmpCal") & ""
             [CStr] = DsTmp.Tables("Tmp").Rows(0)("PFComCal") & ""
@@ -494,9 +495,11 @@ Partial Public Class frmPersonDetail
             Row = ds.Tables("Initial").Select("InitialID = '" & mccInitial.Value & "'")
 
             If Row.Length > 0 Then
-                ' A null InitialE leaves lblIntE showing its previous text.
+                ' A null InitialE blanks lblIntE.
                 If Not IsDBNull(Row(0)("InitialE")) Then
                     lblIntE.Text = Row(0)("InitialE")
+                Else
+                    lblIntE.Text = ""
                 End If
             Else
                 lblIntE.Text = ""
