@@ -343,23 +343,23 @@ Partial Public Class frmPersonDetail
                                 MessageBox.Show("เลขที่บัตรประชาชนบุตรไม่ครบ 13 หลัก")
                                 Exit Sub
                             End If
-                            If txtFather.TextLength <> 13 And txtFather.Text <> "" AndAlso txtFather.Text <> 0 Then
+                            If txtFather.TextLength <> 13 And txtFather.Text <> "" AndAlso Not (IsNumeric(txtFather.Text) AndAlso CDbl(txtFather.Text) = 0) Then
                                 MessageBox.Show("เลขที่บัตรประชาชนบิดาไม่ครบ 13 หลัก")
                                 Exit Sub
                             End If
-                            If txtMather.TextLength <> 13 And txtMather.Text <> "" AndAlso txtMather.Text <> 0 Then
+                            If txtMather.TextLength <> 13 And txtMather.Text <> "" AndAlso Not (IsNumeric(txtMather.Text) AndAlso CDbl(txtMather.Text) = 0) Then
                                 MessageBox.Show("เลขที่บัตรประชาชนมารดาไม่ครบ 13 หลัก")
                                 Exit Sub
                             End If
-                            If txtIdentitySW.TextLength <> 13 And txtIdentitySW.Text <> "" AndAlso txtIdentitySW.Text <> 0 Then
+                            If txtIdentitySW.TextLength <> 13 And txtIdentitySW.Text <> "" AndAlso Not (IsNumeric(txtIdentitySW.Text) AndAlso CDbl(txtIdentitySW.Text) = 0) Then
                                 MessageBox.Show("เลขที่บัตรประชาชนคู่สมรสไม่ครบ 13 หลัก")
                                 Exit Sub
                             End If
-                            If txtSPFather.TextLength <> 13 And txtSPFather.Text <> "" AndAlso txtSPFather.Text <> 0 Then
+                            If txtSPFather.TextLength <> 13 And txtSPFather.Text <> "" AndAlso Not (IsNumeric(txtSPFather.Text) AndAlso CDbl(txtSPFather.Text) = 0) Then
                                 MessageBox.Show("เลขที่บัตรประชาชนบิดาคู่สมรสไม่ครบ 13 หลัก")
                                 Exit Sub
                             End If
-                            If txtSPMather.TextLength <> 13 And txtSPMather.Text <> "" AndAlso txtSPMather.Text <> 0 Then
+                            If txtSPMather.TextLength <> 13 And txtSPMather.Text <> "" AndAlso Not (IsNumeric(txtSPMather.Text) AndAlso CDbl(txtSPMather.Text) = 0) Then
                                 MessageBox.Show("เลขที่บัตรประชาชนมารดาคู่สมรสไม่ครบ 13 หลัก")
                                 Exit Sub
                             End If
@@ -559,7 +559,9 @@ Partial Public Class frmPersonDetail
         End With
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            PictureBox1.Image = Image.FromFile(OpenFileDialog1.FileName)
+            Dim oldImage As Image = PictureBox1.Image
+            PictureBox1.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
         ' Exits only when no image is shown at all. If the dialog is cancelled while a picture is
         ' shown, that picture is written to the row again.
@@ -603,7 +605,6 @@ Partial Public Class frmPersonDetail
                 PictureBox1.Image = Image.FromStream(ms)
                 PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
 
-                ms.Close()
                 v = Nothing
             End If
 
