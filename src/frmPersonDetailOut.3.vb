@@ -136,6 +136,7 @@ Partial Public Class frmPersonDetailOut
             End Try
 
             Mydata.GetDataset(dsTmp, sqlStr, "Tmp")
+            If dsTmp.Tables("Tmp").Rows.Count = 0 Then Exit Sub
 
             ' Null is tested first because comparing DBNull with True would throw. A null flag
             ' shows as unchecked.
