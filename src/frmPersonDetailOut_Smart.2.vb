@@ -197,9 +197,9 @@ Partial Public Class frmPersonDetailOut_Smart
         Catch ex As Exception
         End Try
         da.GetDataset(ds, sqlStr, "ConfigPF")
-        ' This needs at least one PR_ConfigProvidentFund row for CompanyID; with none, Rows(0)
-        ' throws. Option Compare Text makes the test case-insensitive, so "a" also matches.
-        If ds.Tables("ConfigPF").Rows(0).Item("ProvidentFDate") = "A" Then
+        ' With no PR_ConfigProvidentFund row for CompanyID the labels keep their defaults.
+        ' Option Compare Text makes the test case-insensitive, so "a" also matches.
+        If ds.Tables("ConfigPF").Rows.Count > 0 AndAlso ds.Tables("ConfigPF").Rows(0).Item("ProvidentFDate") = "A" Then
             rbPF_ECalYr.Text = "คำนวณจากอายุพนักงาน"
             rbPF_CCalYr.Text = "คำนวณจากอายุพนักงาน"
         End If
