@@ -62,8 +62,9 @@ Partial Public Class frmPersonDetailOut_Smart
             End Try
             mydata.GetDataset(ds_Tmp, sqlStr, "Tmp")
 
-            ' Only the first returned row is read. The whole block expects the join to return at
-            ' least one row for this employee.
+            ' Only the first returned row is read. When the join returns no row for this
+            ' employee, the checks are left as they are.
+            If ds_Tmp.Tables("Tmp").Rows.Count = 0 Then Exit Sub
             If IsDBNull(ds_Tmp.Tables("Tmp").Rows(0)("TaxEmp3")) Then
                 chkTax3.Checked = False
             Else
@@ -638,7 +639,7 @@ Partial Public Class frmPersonDetailOut_Smart
             dd = Nothing
 
             dd = mccCmb2.DropDownList
-            dd.Columns(0).Caption = "Codeส" & LabelE(1)
+            dd.Columns(0).Caption = "Code" & LabelE(1)
             dd.Columns(1).Caption = LabelE(1) & "(thai)"
             dd.Columns(2).Caption = LabelE(1) & "(Eng)"
             dd = Nothing
