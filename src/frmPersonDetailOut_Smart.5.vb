@@ -95,7 +95,9 @@ Partial Public Class frmPersonDetailOut_Smart
             .FilterIndex = 2
         End With
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
-            PictureBox1.Image = System.Drawing.Image.FromFile(OpenFileDialog1.FileName)
+            Dim oldPic As System.Drawing.Image = PictureBox1.Image
+            PictureBox1.Image = System.Drawing.Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(OpenFileDialog1.FileName)))
+            If oldPic IsNot Nothing Then oldPic.Dispose()
         End If
         ' If the dialog is cancelled while an image is already shown, that image is still written
         ' back to the row below.
@@ -136,7 +138,6 @@ Partial Public Class frmPersonDetailOut_Smart
             PictureBox1.Image = System.Drawing.Image.FromStream(stream)
             ' Stretch mode is set only after an image has loaded.
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
-            stream.Close()
             b = Nothing
         Catch ex As Exception
 
@@ -203,9 +204,9 @@ Partial Public Class frmPersonDetailOut_Smart
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' This runs for record rows only.
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-        ' This runs for group header rows as well as record rows.
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
     Private Sub btnInitial_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInitial.Click
@@ -290,10 +291,13 @@ Partial Public Class frmPersonDetailOut_Smart
             Case 1
                 TmpTypeProcessSalary = "M"
         End Select
-        If dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original) <> TmpTypeProcessSalary Then
-            'วิธีการคิดค่าจ้าง
-            Call SaveLog(Pos1, "วิธีการคิดค่าจ้าง", dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original), TmpTypeProcessSalary)
-        End If
+        Try
+            If dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original) <> TmpTypeProcessSalary Then
+                'วิธีการคิดค่าจ้าง
+                Call SaveLog(Pos1, "วิธีการคิดค่าจ้าง", dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original), TmpTypeProcessSalary)
+            End If
+        Catch ex As Exception
+        End Try
 
         ' The detail position is read separately, but log rows are still keyed by Pos1 because the
         ' person code comes from the Load table.
