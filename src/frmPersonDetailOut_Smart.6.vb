@@ -58,7 +58,9 @@ Partial Public Class frmPersonDetailOut_Smart
     Private Sub UpdateDataPF1()
         GridEX2.UpdateData()
         cExecute = New connExecute("")
-        For Each rDetail As DataRow In dsOvrPF.Tables("OvrPF").Rows
+        Dim rowsPF(dsOvrPF.Tables("OvrPF").Rows.Count - 1) As DataRow
+        dsOvrPF.Tables("OvrPF").Rows.CopyTo(rowsPF, 0)
+        For Each rDetail As DataRow In rowsPF
 
             If rDetail.RowState = DataRowState.Deleted Then
                 cExecute.BeginTransaction()
@@ -69,6 +71,7 @@ Partial Public Class frmPersonDetailOut_Smart
                 cExecute.Transaction()
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
+                rDetail.AcceptChanges()
 
             ElseIf rDetail.RowState = DataRowState.Added Then
 
@@ -85,6 +88,7 @@ Partial Public Class frmPersonDetailOut_Smart
                 cExecute.Transaction()
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
+                rDetail.AcceptChanges()
             End If
         Next
     End Sub
