@@ -35,7 +35,7 @@ Partial Public Class frmProcess
         daPeriodDate.GetDataset(dsPeriodDate, sqlStr, "PeriodDate")
         If dsPeriodDate.Tables("PeriodDate").Rows.Count <> 0 Then
             If dsPeriodDate.Tables("PeriodDate").Rows.Count <> 0 Then
-                If (IsDBNull(dsPeriodDate.Tables("PeriodDate").Rows(0)("SetPeriodDateStart")) And (dsPeriodDate.Tables("PeriodDate").Rows(0)("SetPeriodSpecial") = 0)) Then
+                If IsDBNull(dsPeriodDate.Tables("PeriodDate").Rows(0)("SetPeriodDateStart")) Then
                     ChkPeriodWork = False
                 Else
                     ChkPeriodWork = True
