@@ -57,6 +57,9 @@ Partial Public Class frmQuadaTia
         Catch ex As Exception
         End Try
         cmbPeriod.Items.Clear()
+        cmbPeriod_1.Items.Clear()
+        cmbYear.Items.Clear()
+        cmbYear_1.Items.Clear()
         I = 0
         ComboPayroll.GetPeriod(ds, da)
         For I = 0 To ds.Tables("Period").Rows.Count - 1
@@ -88,6 +91,7 @@ Partial Public Class frmQuadaTia
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim ff As New frmProJectCode
         ff.ShowDialog()
+        ff.Dispose()
         Call GetProJectCode()
     End Sub
     Private Sub GetProJectCode()
@@ -126,6 +130,7 @@ Partial Public Class frmQuadaTia
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim ff As New frmCostCentre
         ff.ShowDialog()
+        ff.Dispose()
         Call GetCostCenter()
     End Sub
     Private Sub GetCostCenter()
