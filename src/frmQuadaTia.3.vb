@@ -111,6 +111,7 @@ Partial Public Class frmQuadaTia
             Catch ex As Exception
 
                 cExecute.Rollback()
+                MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub   'จบการทำงาน
 
 
@@ -184,6 +185,7 @@ Partial Public Class frmQuadaTia
             Catch ex As Exception
 
                 cExecute.Rollback()
+                MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub   'จบการทำงาน
 
 
@@ -308,6 +310,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub
                 End Try
 
@@ -374,12 +377,14 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
 
             End If
 
+        End If
 
         If Val(mcc_P3.Value) & "" <> 0 Then
 
@@ -496,6 +501,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -568,12 +574,14 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
 
             End If
 
+        End If
 
         If Val(mcc_P4.Value) & "" <> 0 Then
 
@@ -691,6 +699,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -763,11 +772,14 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
 
             End If
+
+        End If
 
         If Val(mcc_P5.Value) & "" <> 0 Then
 
@@ -882,6 +894,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -954,11 +967,14 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
 
             End If
+
+        End If
 
         If Val(mcc_P6.Value) & "" <> 0 Then
 
@@ -1076,6 +1092,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -1148,10 +1165,13 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
             End If
+
+        End If
 
         If Val(mcc_P7.Value) & "" <> 0 Then
 
@@ -1268,6 +1288,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -1340,10 +1361,13 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
             End If
+
+        End If
 
         If Val(mcc_P8.Value) & "" <> 0 Then
 
@@ -1460,6 +1484,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -1532,10 +1557,13 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
             End If
+
+        End If
 
         If Val(mcc_P9.Value) & "" <> 0 Then
 
@@ -1652,6 +1680,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -1724,10 +1753,13 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
             End If
+
+        End If
 
         If Val(mcc_P10.Value) & "" <> 0 Then
 
@@ -1844,6 +1876,7 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
@@ -1916,19 +1949,12 @@ Partial Public Class frmQuadaTia
                 Catch ex As Exception
 
                     cExecute.Rollback()
+                    MessageBox.Show(ex.Message, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Exit Sub   'จบการทำงาน
 
                 End Try
             End If
 
-        End If
-        End If
-        End If
-        End If
-        End If
-        End If
-        End If
-        End If
         End If
 
         Update_Allocate_Report()
