@@ -195,9 +195,9 @@ Partial Public Class frmQuadaTia
     ''' rounded to even, so 2.5 gives "2". Text that is not a number throws before any delete runs.
     ''' </summary>
     Private Function ProjectIdLiteral(ByVal value As Object) As String
-        ' An empty slot gives an empty string, not a number.
+        ' An empty slot gives NULL, which matches no row.
         If value Is Nothing OrElse TypeOf value Is DBNull Then
-            Return String.Empty
+            Return "NULL"
         End If
         Return Convert.ToInt64(value, Globalization.CultureInfo.InvariantCulture).ToString(Globalization.CultureInfo.InvariantCulture)
     End Function
