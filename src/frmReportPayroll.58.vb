@@ -24,6 +24,8 @@ Partial Public Class FrmReportPayroll
 
         If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
             MsgBox("ตั้งค่ารายงานก่อน")
+            XA.Quit()
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(XA)
             Exit Sub
         End If
         drConfigReportPR = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
@@ -365,7 +367,11 @@ Partial Public Class FrmReportPayroll
         temp = temp.ToLower
 
         If temp.IndexOf("|") > 0 Then
-            MsgBox("ไม่สามารถส่งออกได้เนื่องจากการจัดกลุ่มไม่ถูกต้อง") : Exit Sub
+            MsgBox("ไม่สามารถส่งออกได้เนื่องจากการจัดกลุ่มไม่ถูกต้อง")
+            XW.Close(False)
+            XA.Quit()
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(XA)
+            Exit Sub
         End If
 
         If temp.IndexOf("cmb1") >= 0 Then
@@ -491,6 +497,9 @@ Partial Public Class FrmReportPayroll
             End If
             da.GetDataset(ds, sqlStr, "Export")
             Dim topicTH As Object = captionListT.Item(x) & ""
+            Do While r.Cells(4, k).value = ""
+                k += 1
+            Loop
             If ds.Tables("Export").Rows.Count = 0 Then
             Else
 
@@ -519,12 +528,7 @@ Partial Public Class FrmReportPayroll
 
                     End If
 
-                    If r.Cells(4, k).value <> "" Then
-                        r.Cells(4 + N1, k).value = Val(dr("amount") & "")
-
-                    Else
-                        k += 1
-                    End If
+                    r.Cells(4 + N1, k).value = Val(dr("amount") & "")
 
                 Next
                 F += 1
