@@ -32,11 +32,12 @@ Partial Public Class FrmReportPayrollPF
             ' A failure is only shown in a message box and is not passed to the caller.
             cExecute.Transaction()      'BeginTrans'
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
 
         Catch ex As Exception
             MsgBox(ex.Message)
 
+        Finally
+            If cExecute IsNot Nothing Then cExecute.close()
         End Try
 
 
