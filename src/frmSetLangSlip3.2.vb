@@ -136,6 +136,7 @@ Partial Public Class frmSetLangSlip3
 
         da_Table.GetDataset(ds_Table, ModulClass.sqlStr, "Person")
         cExecute = New connExecute("")
+        Try
 
         ' All inserts share one transaction and are committed together after the loop. When no
         ' person qualifies, an empty transaction is committed.
@@ -155,6 +156,12 @@ Partial Public Class frmSetLangSlip3
             cExecute.ExecuteNonQuery("")
         Next
         cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+            Throw
+        Finally
+            cExecute.close()
+        End Try
 
     End Sub
 
@@ -256,10 +263,11 @@ Partial Public Class frmSetLangSlip3
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
+            MessageBox.Show("บันทึกเรียบร้อย", "ข้อความ")
         Catch ex As Exception
-            ' The failure is rolled back and swallowed. Callers get no exception and the screen
-            ' shows no message.
+            ' The failure is rolled back and its message is shown. Callers get no exception.
             cExecute.Rollback()
+            MessageBox.Show(ex.Message)
         End Try
         cExecute.close()
 
@@ -303,6 +311,7 @@ Partial Public Class frmSetLangSlip3
 
         Catch ex As Exception
             cExecute.Rollback()
+            MessageBox.Show(ex.Message)
         End Try
         cExecute.close()
 

@@ -340,7 +340,6 @@ Partial Public Class frmSetLangSlip3
         ' still runs.
         If Tmpid > 0 Then
             UpdateLang()
-            MessageBox.Show("บันทึกเรียบร้อย", "ข้อความ")
         End If
 
         ' Option Compare Text makes this comparison case-insensitive, so "Valremex" also matches.
