@@ -106,11 +106,11 @@ Partial Public Class frmSetLangSlip3
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
         Catch ex As Exception
-            ' On any failure the insert is rolled back and the exception is not rethrown, so the
-            ' caller gets no sign that the insert failed.
+            ' On any failure the insert is rolled back and its message is shown.
             cExecute.Rollback()
+            MessageBox.Show(ex.Message)
         End Try
-        ' This runs after both success and rollback, because the Catch swallows the exception.
+        ' This runs after both success and rollback, because the Catch does not rethrow.
         cExecute.close()
     End Sub
     ''' <summary>Makes the data objects the handlers read and lists the company's label sets.</summary>
