@@ -33,7 +33,7 @@ Partial Public Class frmSettingPeriodRenvenex
         Dim strsql As String
         Dim F As String = ""
         Dim MC, Nrec, ACamount As Integer
-        Dim TypeEmp, TmpEditText As String
+        Dim TypeEmp As String
 
 
 
@@ -535,10 +535,6 @@ Partial Public Class frmSettingPeriodRenvenex
                 Catch ex As Exception
 
                 End Try
-                TmpEditText = Trim(Me.txtDrive.Text) & "PTest.TXT"
-                Dim FileWriter As New System.IO.StreamWriter(TmpEditText, False, System.Text.Encoding.Default)
-                FileWriter.WriteLine(sqlStr)
-                FileWriter.Close()
                 daPersonCode.GetDataset(dsPersonCode, sqlStr, "PersonCode")
 
             End If
