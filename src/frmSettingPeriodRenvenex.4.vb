@@ -133,6 +133,7 @@ Partial Public Class frmSettingPeriodRenvenex
             End If
             I = I + 1
         Next
+        If I = 0 Then CMB = "NULL"
     End Sub
 
 End Class
