@@ -28,6 +28,7 @@ Partial Public Class frmSettingPeriodRenvenex
         Dim da As New Mydata(adoConn)
         Dim dr As DataRow
         Dim dsPerson As New DataSet
+        Dim sw As StreamWriter = Nothing
         Try
             FileNameS = txtFileName.Text
 
@@ -36,7 +37,7 @@ Partial Public Class frmSettingPeriodRenvenex
             Dim PathFile = Trim(txtDrive.Text) & Trim(FileNameS)
             ' False overwrites an existing file. Encoding.Default writes in the machine's ANSI
             ' code page, so Thai text depends on the Windows locale.
-            Dim sw As New StreamWriter(PathFile, False, System.Text.Encoding.Default)
+            sw = New StreamWriter(PathFile, False, System.Text.Encoding.Default)
             Dim SQL, Result, TotalTH As String
             Dim PFRenvenex1Code1, PFRenvenex1P1 As String
             Dim PFRenvenex1Code2, PFRenvenex1P2 As String
@@ -116,8 +117,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     If Not IsDBNull(dr.Item("BranchPFID")) Then
                         ' BranchPF is right-aligned to three characters, so "12" becomes " 12" and
                         ' "12345" becomes "123". When a bank is chosen or BranchPFID is null,
-                        ' BranchPF keeps the value it already held, which may come from an earlier
-                        ' person.
+                        ' BranchPF keeps the value PrepareDetailData took from the bank combo.
                         BranchPF = dr.Item("BranchPFID")
                         Dim S4s, S3s As String
                         S4s = Len(BranchPF)
@@ -292,6 +292,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
         Catch ex As Exception
 
+            If sw IsNot Nothing Then sw.Close()
             MsgBox(Err.Description)
 
         End Try
