@@ -37,6 +37,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
     Private Sub WritetoText_New(ByVal Tmpsql As String)
         Dim db As New Mydata(adoConn)
+        Dim SW As StreamWriter = Nothing
         Try
             Dim StrPrint As String
 
@@ -61,7 +62,6 @@ Partial Public Class frmSettingPeriodRenvenex
             Dim LC1 As String
             Dim LC1p As String
             Dim SaveFullPath As String
-            Dim SW As StreamWriter
             FileNameS = txtFileName.Text
             ' The path is plain concatenation, so txtDrive must end with a path separator.
             SaveFullPath = Trim(txtDrive.Text) & Trim(FileNameS)
@@ -246,6 +246,7 @@ Partial Public Class frmSettingPeriodRenvenex
             MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
 
         Catch Exp As Exception
+            If SW IsNot Nothing Then SW.Close()
             MsgBox(Err.Description)
         End Try
 
