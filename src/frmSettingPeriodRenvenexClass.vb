@@ -37,7 +37,7 @@ Partial Public Class frmSettingPeriodRenvenex
         Dim TampPF175_P As String
         Dim TampPF176_P As String
         Dim sFile As String
-        Dim txt As System.IO.StreamWriter
+        Dim txt As System.IO.StreamWriter = Nothing
         Dim bcommit As Boolean
         Try
             FileNameS = txtFileName.Text
@@ -336,6 +336,10 @@ Partial Public Class frmSettingPeriodRenvenex
         Catch ex As Exception
             MsgBox(Err.Description)
 
+        Finally
+            If txt IsNot Nothing Then
+                txt.Close()
+            End If
         End Try
     End Sub
 
