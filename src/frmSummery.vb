@@ -53,7 +53,7 @@ Partial Public Class frmSummery
 
         ' The period flag comes first. The person, group and status clauses below are added to it.
         WhGroup = ""
-        Select Case cmbPeriod.Text
+        Select Case strPeriod
             Case "01"
                 WhGroup = " and PRT_DataPay.Period1 = 1 "
             Case "02"
