@@ -12,12 +12,7 @@ Partial Public Class frmTimeSheet
             Case 1
             Case 2
                 If txtPerson1.Text <> "" And txtPerson2.Text <> "" Then
-                    Dim code1 As Decimal
-                    Dim code2 As Decimal
-                    Dim codeStyle As System.Globalization.NumberStyles = System.Globalization.NumberStyles.Integer Or System.Globalization.NumberStyles.AllowDecimalPoint
-                    If Not Decimal.TryParse(txtPerson1.Text, codeStyle, System.Globalization.CultureInfo.InvariantCulture, code1) _
-                       OrElse Not Decimal.TryParse(txtPerson2.Text, codeStyle, System.Globalization.CultureInfo.InvariantCulture, code2) Then Exit Sub
-                    WhGroup = WhGroup & "and PNT_Person.PersonCode >= " & code1.ToString(System.Globalization.CultureInfo.InvariantCulture) & " and PNT_Person.PersonCode <= " & code2.ToString(System.Globalization.CultureInfo.InvariantCulture) & " "
+                    WhGroup = WhGroup & "and PNT_Person.PersonCode >= '" & Replace(txtPerson1.Text, "'", "''") & "' and PNT_Person.PersonCode <= '" & Replace(txtPerson2.Text, "'", "''") & "' "
                 ElseIf txtEmp.Text <> "" Then
                     Dim strSplit() As String = txtEmp.Text.Split(",")
                     Dim StrEmp As String = ""
@@ -25,31 +20,33 @@ Partial Public Class frmTimeSheet
                         If StrEmp = "" Then StrEmp = "'" & Replace(strSplit(i), "'", "''") & "'" Else StrEmp = StrEmp & ",'" & Replace(strSplit(i), "'", "''") & "'"
                     Next
                     WhGroup = WhGroup & " and (PNT_Person.PersonCode in (" & StrEmp & "))"
+                Else
+                    Exit Sub
                 End If
             Case 3
                 If (Trim(cmbGroup.Text) <> "") Then
                     If (Trim(cmbLimit1.Text) = "") Or (Trim(cmbLimit2.Text) = "") Then Exit Sub
                     Select Case cmbGroup.Value
                         Case 1
-                            WhGroup = WhGroup & " and cmb1Code >= " & cmbLimit1.Value & " and cmb1Code <= " & cmbLimit2.Value & "  "
+                            WhGroup = WhGroup & " and cmb1Code >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and cmb1Code <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "'  "
                         Case 2
-                            WhGroup = WhGroup & " and cmb2Code >= " & cmbLimit1.Value & " and cmb2Code <= " & cmbLimit2.Value & " "
+                            WhGroup = WhGroup & " and cmb2Code >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and cmb2Code <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 3
-                            WhGroup = WhGroup & " and cmb3Code >= " & cmbLimit1.Value & " and cmb3Code <= " & cmbLimit2.Value & " "
+                            WhGroup = WhGroup & " and cmb3Code >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and cmb3Code <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 4
-                            WhGroup = WhGroup & " and cmb4Code >= " & cmbLimit1.Value & " and cmb4Code <= " & cmbLimit2.Value & " "
+                            WhGroup = WhGroup & " and cmb4Code >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and cmb4Code <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 5
-                            WhGroup = WhGroup & " and cmb5Code >= " & cmbLimit1.Value & " and cmb5Code <= " & cmbLimit2.Value & " "
+                            WhGroup = WhGroup & " and cmb5Code >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and cmb5Code <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 6
-                            WhGroup = WhGroup & " and cmb6Code >= " & cmbLimit1.Value & " and cmb6Code <= " & cmbLimit2.Value & " "
+                            WhGroup = WhGroup & " and cmb6Code >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and cmb6Code <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 7
-                            WhGroup = WhGroup & " and positioncode >= '" & cmbLimit1.Value & "' and positioncode <= '" & cmbLimit2.Value & "' "
+                            WhGroup = WhGroup & " and positioncode >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and positioncode <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 8
-                            WhGroup = WhGroup & " and Levelcode >= '" & cmbLimit1.Value & "' and Levelcode <= '" & cmbLimit2.Value & "' "
+                            WhGroup = WhGroup & " and Levelcode >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and Levelcode <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 9
-                            WhGroup = WhGroup & " and PNM_Contract.ContractID >= '" & cmbLimit1.Value & "' and PNM_Contract.ContractID <= '" & cmbLimit2.Value & "' "
+                            WhGroup = WhGroup & " and PNM_Contract.ContractID >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and PNM_Contract.ContractID <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 10
-                            WhGroup = WhGroup & " and EmpTypeCode >= '" & cmbLimit1.Value & "' and EmpTypeCode <= '" & cmbLimit2.Value & "' "
+                            WhGroup = WhGroup & " and EmpTypeCode >= '" & Replace(CStr(cmbLimit1.Value), "'", "''") & "' and EmpTypeCode <= '" & Replace(CStr(cmbLimit2.Value), "'", "''") & "' "
                         Case 11
                             Dim PrT1 As String
                             Dim PrT2 As String
