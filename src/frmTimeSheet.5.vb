@@ -429,9 +429,9 @@ Partial Public Class frmTimeSheet
                         cExecute.sqlParameter_Value("@p115", "D", dsDataPerson.Tables("DataPerson").Rows(x).Item("SDateEOT"))
                     End If
 
-                    ' TDateOT takes EDateEOT, or the row's EDate when EDateEOT is null.
+                    ' TDateOT takes EDateEOT, or the row's TDate when EDateEOT is null.
                     If IsDBNull(dsDataPerson.Tables("DataPerson").Rows(x).Item("EDateEOT")) Then
-                        cExecute.sqlParameter_Value("@p116", "D", dsDataPerson.Tables("DataPerson").Rows(x).Item("EDate"))
+                        cExecute.sqlParameter_Value("@p116", "D", dsDataPerson.Tables("DataPerson").Rows(x).Item("TDate"))
                     Else
                         cExecute.sqlParameter_Value("@p116", "D", dsDataPerson.Tables("DataPerson").Rows(x).Item("EDateEOT"))
                     End If
