@@ -106,8 +106,8 @@ Partial Public Class frmTimeSheet
                 cExecute.sqlParameter_Value("@p51", "DO", Val(dsLoad.Tables("Load").Rows(y)("Special3") & ""))
                 cExecute.sqlParameter_Value("@p52", "DO", Val(dsLoad.Tables("Load").Rows(y)("Special4") & ""))
 
-                cExecute.sqlParameter_Value("@p53", "I", Val(OT6H & ""))
-                cExecute.sqlParameter_Value("@p54", "I", Val(OT6M & ""))
+                cExecute.sqlParameter_Value("@p53", "I", Val(dsLoad.Tables("Load").Rows(y)("OT6H") & ""))
+                cExecute.sqlParameter_Value("@p54", "I", Val(dsLoad.Tables("Load").Rows(y)("OT6M") & ""))
 
                 cExecute.sqlParameter_Value("@p55", "I", Val(dsLoad.Tables("Load").Rows(y)("OT1N_H") & ""))
                 cExecute.sqlParameter_Value("@p56", "I", Val(dsLoad.Tables("Load").Rows(y)("OT1N_M") & ""))
