@@ -243,6 +243,7 @@ Partial Public Class frmTimeSheet
                New System.Globalization.CultureInfo("en-US")
         End If
         frmE.ShowDialog()
+        frmE.Dispose()
         System.Threading.Thread.CurrentThread.CurrentCulture = _
                New System.Globalization.CultureInfo(CultureName)
 
