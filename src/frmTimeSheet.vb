@@ -87,7 +87,7 @@ Partial Public Class frmTimeSheet
         If Lang = "E" Then
             SetCtrl(Me, XpGradientPanel2, GroupBox2, GroupBox3, GroupBox4)
             cmbMonth.Items(0) = "January"
-            cmbMonth.Items(1) = "Feruary"
+            cmbMonth.Items(1) = "February"
             cmbMonth.Items(2) = "March"
             cmbMonth.Items(3) = "April"
             cmbMonth.Items(4) = "May"
@@ -445,7 +445,7 @@ Partial Public Class frmTimeSheet
             Case mBtnSave
                 ' Commits the cell edit still in progress into the bound data first, so UpdateEdit
                 ' also sees the value in the cell that had focus when Save was clicked.
-                GridEX1.Update()
+                GridEX1.UpdateData()
                 Call UpdateEdit()
             ' Cancel returns the toolbar to the no-data state and then turns editing off at both
             ' levels. This mirrors the Edit case.
