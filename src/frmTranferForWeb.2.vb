@@ -35,6 +35,7 @@ Partial Public Class frmTranferForWeb
         ' concatenates as an empty string.
         RegistryKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Tiger\HR")
         sqlweb = "Application Name=TigerPayroll;server=" & RegistryKey.GetValue("ServerNameweb") & ";database=" & RegistryKey.GetValue("DatabaseNameweb") & ";uid=" & RegistryKey.GetValue("UserIDweb") & ";pwd=" & RegistryKey.GetValue("Passwordweb")
+        RegistryKey.Close()
 
 
         ' Tranfersit runs on every click, before the optional person sync and before the employee
@@ -344,7 +345,7 @@ Partial Public Class frmTranferForWeb
                 If ccmPeriod.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + "  " + "งวด" + "  " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
                 If MccConfigReport.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + "  " + "รูปแบบรายงาน Slip แบบพิเศษ" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
                 If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "ชื่อผู้จ่ายเงิน" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
-                If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
+                If calen1.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
                 ' Priviod and Priviod_SP are set to "T" only when their boxes are ticked. This
                 ' handler never clears them, so their other value comes from outside it.
                 If Previod.Checked = True Then
@@ -394,7 +395,7 @@ Partial Public Class frmTranferForWeb
 
             ElseIf ChkSlip.Checked = False And ChkTax91.Checked = False And Chk50Tawi.Checked = True Then
                 If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "ชื่อผู้จ่ายเงิน" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
-                If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
+                If calen1.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
 
                 TmpWebEn_PersonID.processTawi50(TYY1, TMM, TmpWebEn_PersonID.PersonidWeb, txtPayer.Text, calen1.Value.ToString("dd", CIth), calen1.Value.ToString("MM", CIth), calen1.Value.ToString("yyyy", CIth), sqlweb, CntOrd)
 
