@@ -148,6 +148,7 @@ Partial Public Class frmTranferForWeb
         cExecute = New connExecute(sqlweb)
         cExecute.cmdConnection()
         cExecute.BeginTransaction()
+        Try
         cmdsqlStr = " insert into   EN_User(ID_User,UserName,Pwd,WH_Person,Pwd2,ID_Company,Person_In ) values (?,?,EncryptByPassPhrase('PASSPHRASE_PLACEHOLDER',?),?,EncryptByPassPhrase('PASSPHRASE_PLACEHOLDER',?),?,?) "
         cExecute.sqlStr = cmdsqlStr
         cExecute.cmdConnection()
@@ -174,6 +175,9 @@ Partial Public Class frmTranferForWeb
         cExecute.Transaction()
         cExecute.ExecuteNonQuery("")
         cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+        End Try
     End Sub
     Public Sub InsertDataUser(ByVal dr2)
 
@@ -181,6 +185,7 @@ Partial Public Class frmTranferForWeb
         cExecute = New connExecute(sqlweb)
         cExecute.cmdConnection()
         cExecute.BeginTransaction()
+        Try
         cmdsqlStr = " insert into   EN_User(ID_User,UserName,Pwd,WH_Person,Pwd2,ID_Company ) values (?,?,EncryptByPassPhrase('PASSPHRASE_PLACEHOLDER',?),?,EncryptByPassPhrase('PASSPHRASE_PLACEHOLDER',?),?) "
         cExecute.sqlStr = cmdsqlStr
         cExecute.cmdConnection()
@@ -205,5 +210,8 @@ Partial Public Class frmTranferForWeb
         cExecute.Transaction()
         cExecute.ExecuteNonQuery("")
         cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+        End Try
     End Sub
 End Class
