@@ -36,10 +36,10 @@ Partial Public Class frmTranferForWeb
 
         ' Only persons of the current CompanyID with ChkDeletePerson = 1 and ResignStatus = 1 are
         ' read. The outer joins keep a person even when lookup rows are missing. With SQL Server's
-        ' default null concatenation, any missing name or address part makes the whole combined
+        ' default null concatenation, any missing address part makes the whole combined
         ' column NULL.
-        sqlStr = "  SELECT     PNT_Person.PersonID, PNT_Person.PersonCode, PNM_Initial.InitialT + ' ' + PNT_Person.FnameT + '  ' + PNT_Person.LnameT AS NameT, " & _
-                        "        PNM_Initial.InitialE + ' ' + PNT_Person.FnameE + '  ' + PNT_Person.LnameE AS NameE, PNM_Cmb1.Cmb1NameT AS CMD1_T, " & _
+        sqlStr = "  SELECT     PNT_Person.PersonID, PNT_Person.PersonCode, ISNULL(PNM_Initial.InitialT, '') + ' ' + ISNULL(PNT_Person.FnameT, '') + '  ' + ISNULL(PNT_Person.LnameT, '') AS NameT, " & _
+                        "        ISNULL(PNM_Initial.InitialE, '') + ' ' + ISNULL(PNT_Person.FnameE, '') + '  ' + ISNULL(PNT_Person.LnameE, '') AS NameE, PNM_Cmb1.Cmb1NameT AS CMD1_T, " & _
                         "        PNM_Cmb1.Cmb1NameE AS CMD1_E, PNM_Cmb2.Cmb2NameT AS CMD2_T, PNM_Cmb2.Cmb2NameE AS CMD2_E, " & _
                         " PNM_Cmb3.Cmb3NameT AS CMD3_T, PNM_Cmb3.Cmb3NameE AS CMD3_E, PNM_Cmb4.Cmb4NameT AS CMD4_T, " & _
                         "         PNM_Cmb4.Cmb4NameE AS CMD4_E, PNM_Cmb5.Cmb5NameT AS CMD5_T, PNM_Cmb5.Cmb5NameE AS CMD5_E, " & _
@@ -151,6 +151,7 @@ Partial Public Class frmTranferForWeb
                     ' Single quotes in the payroll password are doubled because it is placed
                     ' inside a DataTable.Select filter literal; "O'Neil" becomes "O''Neil".
                     ' Appending "" turns a DBNull Pws into an empty string.
+                    ds_trWeb.Tables("ckPerson").CaseSensitive = True
                     draPass = ds_trWeb.Tables("ckPerson").Select("pwsNew='" & CStr(dr1("Pws") & "").Replace("'", "''") & "'")
                     ' No match means the portal password differs from the payroll one, so the
                     ' payroll Pws is sent with chkPws True. On a match the portal's own decrypted
