@@ -154,7 +154,7 @@ Partial Public Class frmTranferForWeb
         End If
         cExecute.sqlParameter_Value("@P76", "NV", dr1("Email") & "")
         ' Plain value here. The statement encrypts it with EncryptByPassPhrase before storing.
-        cExecute.sqlParameter_Value("@P77", "C", dr1("Salary"))
+        cExecute.sqlParameter_Value("@P77", "NV", dr1("Salary"))
         cExecute.sqlParameter_Value("@P78", "NM", dr1("PersonId") & "")
         Dim ex2 As Exception
         ' The exception is not rethrown. After the message the method returns normally, and the
