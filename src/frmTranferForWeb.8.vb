@@ -307,7 +307,7 @@ Partial Public Class frmTranferForWeb
 ' just loaded.
 L0:
         SaveTxt2()
-        Resume Next
+        Exit Sub
 
     End Sub
 
