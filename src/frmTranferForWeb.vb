@@ -70,7 +70,7 @@ Partial Public Class frmTranferForWeb
         Dim Local As New connExecute(sqlweb)
         Dim Web As New connExecute(sqlweb)
 
-        Local.sqlStr = " select Personid , pws , PwsTmp from EN_SlipUser "
+        Local.sqlStr = " select Personid , pws , PwsTmp from EN_SlipUser where Personid = ? "
         Local.cmdConnection()
 
         ' The ? markers are positional, so the three values below must be bound in this order:
@@ -152,6 +152,7 @@ Partial Public Class frmTranferForWeb
             Dim frm As New frmConfigEn
             frm.ShowDialog()
         End If
+        If KeyReg_En IsNot Nothing Then KeyReg_En.Close()
     End Sub
 
 End Class
