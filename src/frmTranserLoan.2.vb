@@ -177,7 +177,7 @@ Partial Public Class frmTranserLoan
             ' The captions are written by index, so cmbMonth must already hold 12 items in
             ' calendar order.
             cmbMonth.Items(0) = "January"
-            cmbMonth.Items(1) = "Feruary"
+            cmbMonth.Items(1) = "February"
             cmbMonth.Items(2) = "March"
             cmbMonth.Items(3) = "April"
             cmbMonth.Items(4) = "May"
