@@ -191,7 +191,7 @@ Partial Public Class frmTranserLoan
                     sqlStr = "update PRT_Amount set  AmountMoney = PayLoan From PRT_Amount , PRT_TmpLoan Where  " & _
                          "  PRT_TmpLoan.PersonID = PRT_Amount.PersonID AND PRT_TmpLoan.LYear = PRT_Amount.AmountYear AND " & _
                          " PRT_TmpLoan.LMonth = PRT_Amount.AmountMonth AND PRT_TmpLoan.LPeriod = PRT_Amount.AmountPeriod " & _
-                         " and PRT_TmpLoan.IncomeAuto = '" & mccPayType.Value & "' and LYear = '" & ccmYear1.Value.Year & _
+                         " and PRT_Amount.IncomeAuto  = '" & mccPayType.Value & "' and PRT_TmpLoan.IncomeAuto = '" & mccPayType.Value & "' and LYear = '" & ccmYear1.Value.Year & _
                                                           "' and LMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & _
                                                          "' and LPeriod =  '" & cmbPeriod.Text & _
                         "' and PRT_TmpLoan.PersonId In (Select PersonID From PRT_Amount Where AmountPeriod =   '" & cmbPeriod.Text & _
@@ -333,7 +333,7 @@ Partial Public Class frmTranserLoan
                     sqlStr = "update PRT_Amount set  AmountMoney = PayAmount From PRT_Amount , PRT_TmpLoan Where  " & _
                          "  PRT_TmpLoan.PersonID = PRT_Amount.PersonID AND PRT_TmpLoan.LYear = PRT_Amount.AmountYear AND " & _
                          " PRT_TmpLoan.LMonth = PRT_Amount.AmountMonth AND PRT_TmpLoan.LPeriod = PRT_Amount.AmountPeriod " & _
-                         " and PRT_TmpLoan.IncomeAuto = '" & mccPayType.Value & "' and LYear = '" & ccmYear1.Value.Year & _
+                         " and PRT_Amount.IncomeAuto  = '" & mccPayType.Value & "' and PRT_TmpLoan.IncomeAuto = '" & mccPayType.Value & "' and LYear = '" & ccmYear1.Value.Year & _
                                                           "' and LMonth = '" & Trim(Str(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & _
                                                          "' and LPeriod =  '" & cmbPeriod.Text & _
                         "' and PRT_TmpLoan.PersonId In (Select PersonID From PRT_Amount Where AmountPeriod =   '" & cmbPeriod.Text & _
