@@ -142,6 +142,12 @@ Partial Public Class frmTranserLoan
         Else
             ' This branch maps group values the same way as the English one but shows the NameT
             ' columns. Keep the two branches in step when adding a grouping level.
+            If Me.cmbGroup.Text = "" Then Exit Sub
+            Try
+                ds.Tables("Limit").Clear()
+            Catch ex As Exception
+
+            End Try
             If Me.cmbGroup.Value = 1 Then
                 sqlTable = "PNM_Cmb1"
                 sqlField = "Cmb1Code"
