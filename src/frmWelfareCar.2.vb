@@ -128,6 +128,7 @@ Partial Public Class frmWelfareCar
                 chkPos_noEvent = True
                 If ds.Tables("PersonLoan").Rows.Count > 0 Then
                     If System.Windows.Forms.MessageBox.Show("คุณต้องการที่จะลบข้อมูลใช่หรือไม่", "ยืนยัน", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
+                        chkPos_noEvent = False
                         Exit Sub
                     Else
                         ' The relations cascade this delete to the loan's Loandetail, PeriodDate
@@ -462,9 +463,9 @@ Partial Public Class frmWelfareCar
             If GridEX_Laon.GetValue("StatusPayComplete") = False Then
                 ModulClass.DeleteRow(GridEX_Laon)
                 GridEX_Laon.UpdateData()
+            Else
+                GridEX_Laon.MoveNext()
             End If
-
-            GridEX_Laon.MoveNext()
         Next
         GridEX_Laon.UpdateData()
     End Sub
