@@ -260,6 +260,7 @@ Partial Public Class frmWelfareCar
         ChkForm = "Find"
         Dim frm As New frmSearchPerson
         frm.ShowDialog()
+        frm.Dispose()
         If PersonCode <> "" Then
             txtPersonCode.Text = PersonCode
             FindPerson()
@@ -271,6 +272,7 @@ Partial Public Class frmWelfareCar
         ChkForm = "Car"
         Dim frm As New frmAddLoan
         frm.ShowDialog()
+        frm.Dispose()
         ' Recalculates after the add dialog closes, then resets the shared tmp fields to no date,
         ' False, 0 and an empty remark.
         CalLoan()
@@ -291,6 +293,7 @@ Partial Public Class frmWelfareCar
             ChkForm = "Car"
             Dim frm As New frmShowTableLoan
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -306,6 +309,7 @@ Partial Public Class frmWelfareCar
 
         Dim frm As New frmCarType
         frm.ShowDialog()
+        frm.Dispose()
         ' Refills the car type table after the dialog so changes show in mccCarType.
         Me.da.Item(TableEnumeration.MT_CT).Fill()
 
@@ -315,6 +319,7 @@ Partial Public Class frmWelfareCar
 
         Dim frm As New frmCarInsure
         frm.ShowDialog()
+        frm.Dispose()
         ' Refills the insurance table after the dialog so changes show in mccInsure.
         Me.da.Item(TableEnumeration.MT_CI).Fill()
 
@@ -323,6 +328,7 @@ Partial Public Class frmWelfareCar
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim frm As New frmCarColor
         frm.ShowDialog()
+        frm.Dispose()
         ' Refills the colour table after the dialog so changes show in mccCarColor.
         Me.da.Item(TableEnumeration.MT_CC).Fill()
 
