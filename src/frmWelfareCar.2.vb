@@ -374,6 +374,14 @@ Partial Public Class frmWelfareCar
                 dr(0)("Personloan_id") = e.m_NewID
             End If
 
+        ElseIf e.m_StatementType = StatementType.Insert Then
+            ' A child row takes its database-issued key too, so a later save in this sitting that
+            ' changes or deletes it finds it.
+            Select Case sender
+                Case "Loandetail" : e.m_Row("PersonLoanDetail_ID") = e.m_NewID
+                Case "PeriodDate" : e.m_Row("PeriodDateID") = e.m_NewID
+                Case "Guarantor" : e.m_Row("ID") = e.m_NewID
+            End Select
         End If
 
     End Sub

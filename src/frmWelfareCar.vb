@@ -369,13 +369,14 @@ Partial Public Class frmWelfareCar
 
             ' The loan header is written before its child tables, all inside one transaction.
             da("PersonLoan").Update(streTran)
-            ' A DBConcurrencyException from these three updates is caught and the commit still
-            ' runs. Any other exception reaches the outer handler, which rolls back every table.
+            ' A DBConcurrencyException from these three updates, like any other exception,
+            ' reaches the outer handler, which rolls back every table.
             Try
                 da("PeriodDate").Update(streTran)
                 da("Loandetail").Update(streTran)
                 da("Guarantor").Update(streTran)
             Catch dbex As DBConcurrencyException
+                Throw
             Catch ex As Exception
                 Throw ex
             End Try
