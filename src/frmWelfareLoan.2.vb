@@ -87,8 +87,9 @@ Partial Class frmWelfareLoan
             If GridEX_Laon.GetValue("StatusPayComplete") = False Then
                 Call DeleteRow(GridEX_Laon)
                 GridEX_Laon.UpdateData()
+            Else
+                GridEX_Laon.MoveNext()
             End If
-            GridEX_Laon.MoveNext()
         Next row
         GridEX_Laon.UpdateData()
 
