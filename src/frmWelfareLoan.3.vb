@@ -567,6 +567,9 @@ Partial Public Class frmWelfareLoan
                                     dr("PayLoan") = aDR(0)("PayLoan")
                                     dr("PayRemain") = aDR(0)("PayRemain")
                                     dr("PayAmount") = aDR(0)("PayAmount")
+                                ElseIf CalPMT.Checked Then
+                                    Loan = Format(dr("PayRemain") - dr("PayAmount"), "#.00")
+                                    dr("PayRemain") = Format(Loan, "#.00")
                                 End If
                             End If
                             dr("PersonLoan_ID") = Str
