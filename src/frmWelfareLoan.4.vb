@@ -70,7 +70,7 @@ Partial Public Class frmWelfareLoan
                 'ตัดงวดสองครั้ง
                 If ckFirstRow = True And PayDay2 > StartDate.Day Then
                     'งวดแรกบวก เดือนเท่าเดิม
-                    PayDate = New Date(StartDate.Year, StartDate.Month, PayDay2)
+                    PayDate = New Date(StartDate.Year, StartDate.Month, Math.Min(PayDay2, Date.DaysInMonth(StartDate.Year, StartDate.Month)))
                     ' Raising the loop counter to 2 ends the loop after this row whenever GridEX1
                     ' has three rows or fewer.
                     i = 2
