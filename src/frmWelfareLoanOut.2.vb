@@ -57,7 +57,7 @@ Partial Public Class frmWelfareLoanOut
 
     Private Sub _CreateAdapter()
         If App.CustomerCode = "001" Then
-            sql = "select * from wfm_Loan where Loan_Status not in(0) and Loan_Code in"
+            sql = "select * from wfm_Loan where Loan_Status not in(0) and Loan_Code in " & WFType
         Else
             sql = "select * from wfm_Loan"
         End If
