@@ -129,6 +129,7 @@ Partial Public Class frmWelfareLoanOut
                 da("Loandetail").Update(otran)
                 da("Guarantor").Update(otran)
             Catch dbex As DBConcurrencyException
+                Throw
 
             Catch ex As Exception
                 ' Any other failure reaches the outer handler, which rolls back all four tables
@@ -204,7 +205,7 @@ Partial Public Class frmWelfareLoanOut
         End If
 
 
-        Return False
+        Return ckEditData_FormTextBox
     End Function
 #End Region
 #Region " ToolBar "
@@ -468,7 +469,7 @@ Partial Public Class frmWelfareLoanOut
     Private Sub GridEX1_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX1.AddingRecord, GridEX_Guarantor.AddingRecord
 
         calCredit()
-        If ds.Tables("Guarantor").Rows.Count + 1 > numGuarantor Then
+        If ds.Tables("Guarantor").Select("", "", DataViewRowState.CurrentRows).Length + 1 > numGuarantor Then
             MessageBox.Show("จำนวนผู้ค้ำประกันเกินกว่าที่กำหนดไว้")
             ckDupGua = True
 
@@ -486,7 +487,7 @@ Partial Public Class frmWelfareLoanOut
 
 
     Private Sub da_DataLoad_m_OnRowUpdated(ByVal sender As Object, ByVal e As OrmEventArgs) Handles da.m_OnRowUpdated
-        ' The table name arrives as sender. Only PersonLoan inserts get a new ID.
+        ' The table name arrives as sender.
         If sender = "PersonLoan" AndAlso e.m_StatementType = StatementType.Insert Then
             Dim dr As DataRow()
             ' The row is looked up by the key that was sent, then given the database-issued ID.
@@ -494,6 +495,14 @@ Partial Public Class frmWelfareLoanOut
             If dr.Length > 0 Then
                 dr(0)("Personloan_id") = e.m_NewID
             End If
+        ElseIf e.m_StatementType = StatementType.Insert Then
+            ' A child row takes its database-issued key too, so a later save in this sitting that
+            ' changes or deletes it finds it.
+            Select Case sender
+                Case "Loandetail" : e.m_Row("PersonLoanDetail_ID") = e.m_NewID
+                Case "PeriodDate" : e.m_Row("PeriodDateID") = e.m_NewID
+                Case "Guarantor" : e.m_Row("ID") = e.m_NewID
+            End Select
         End If
     End Sub
     Private Sub PosNa_PositionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
