@@ -17,6 +17,7 @@ Partial Public Class frmWelfareLoanOut
     Friend WithEvents Button1 As System.Windows.Forms.Button
 
     Dim ckDuplicate As Boolean  'การค้ำซ้ำ
+    Dim ckCalError As Boolean
 
     ''' <summary>
     ''' These Friend Shared fields hold one out-of-schedule payment. CalDate applies it to the first
@@ -55,8 +56,8 @@ Partial Public Class frmWelfareLoanOut
             dr = ds.Tables("LoanDetail").NewRow()
 
             If ckFirstRow = True Then
-                ' On the first row, a cut-off day later than the start day falls due in the same
-                ' month. Otherwise it falls due in the next month.
+                ' On the first row, and after each row added here, a cut-off day later than the
+                ' start day falls due in the same month. Otherwise it falls due in the next month.
                 If GridEX1.GetValue("PeriodDate") > StartDate.Day Then
                     Try
                         DateLast = New DateTime(StartDate.Year, StartDate.Month, GridEX1.GetValue("PeriodDate"))
@@ -125,11 +126,10 @@ Partial Public Class frmWelfareLoanOut
                 End If
 
             Else
-                ' The override payment takes the place of this row's due date. Both Loan and
-                ' tmpLoan take the entered value.
+                ' The override payment takes the place of this row's due date. tmpLoan takes the
+                ' entered value as this row's principal.
                 nDay = DateDiff(DateInterval.Day, CDate(StartDate.Date), CDate(tmpPayDate_obj).Date)
                 'บวกเงินต้นเข้าไป
-                Loan = tmpPayValue_obj
                 tmpLoan = tmpPayValue_obj
                 dr.Item("PayDate") = CDate(tmpPayDate_obj).Date.ToString("s")
                 dr.Item("StatusPayPeriod") = tmpPayType_obj
@@ -168,9 +168,8 @@ Partial Public Class frmWelfareLoanOut
                 dr.Item("PayAmount") = tmpLoan + ckRound(InterestDay * nDay, cboLoan.Value)
             End If
 
-            ' This requires PersonLoan to hold at least one row. Every detail row links to the
-            ' first one.
-            PersonLoan_ID = ds.Tables("PersonLoan").Rows(0).Item("Personloan_id")
+            ' Every detail row links to the current PersonLoan row.
+            PersonLoan_ID = ds.Tables("PersonLoan").Rows(pos_da.Position).Item("Personloan_id")
 
             dr.Item("PersonLoan_ID") = PersonLoan_ID
             dr.Item("LUP") = Now
@@ -178,6 +177,8 @@ Partial Public Class frmWelfareLoanOut
 
 
             ds.Tables("LoanDetail").Rows.Add(dr)
+            StartDate = CDate(dr.Item("PayDate"))
+            ckFirstRow = True
             ' Each row uses the next cut-off day, in the ascending order set on GridEX1 at load.
             GridEX1.MoveNext()
 
@@ -188,6 +189,7 @@ Partial Public Class frmWelfareLoanOut
     ''' Otherwise it derives the count from the size. Both are rounded up.
     ''' </summary>
     Private Sub CalChkChange()
+        ckCalError = False
         Try
             Dim nRow As Integer
             Dim DataLoanMoney As Double
@@ -206,8 +208,8 @@ Partial Public Class frmWelfareLoanOut
 
                     ' The balance is spread over the periods left after the paid rows, e.g. 6,000
                     ' owed after 2 of 5 periods gives 2,000.
-                    NudLoanMoney.Value = Int(DataLoanMoney) / (Val(NudLoanPeriod.Value) - (nRow + 1))
-                    If (Val(NudLoanRequest.Value) / Val(NudLoanPeriod.Value)) Mod 1 > 0 Then
+                    NudLoanMoney.Value = Int(DataLoanMoney / (Val(NudLoanPeriod.Value) - (nRow + 1)))
+                    If (DataLoanMoney / (Val(NudLoanPeriod.Value) - (nRow + 1))) Mod 1 > 0 Then
                         NudLoanMoney.Value = NudLoanMoney.Value + 1
                     End If
 
@@ -261,6 +263,8 @@ Partial Public Class frmWelfareLoanOut
                 NudLoanPeriod.DataBindings("Value").WriteValue()
             End If
         Catch ex As Exception
+            ckCalError = True
+            MessageBox.Show(ex.Message, "เตือน")
         End Try
 
     End Sub
@@ -319,6 +323,9 @@ Partial Public Class frmWelfareLoanOut
     Private Sub CalLoan()
         ' Installment size and count are brought up to date before rows are built from them.
         CalChkChange()
+        If ckCalError Then
+            Return
+        End If
         clsGrid()
 
 
