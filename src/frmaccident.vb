@@ -180,7 +180,7 @@ Partial Public Class frmaccident
         index = dv.Find(col)
 
         If index >= 0 Then
-            Me.BindingContext(ds, "Accident").Position = index
+            Me.BindingContext(ds, "Accident").Position = ds.Tables("Accident").Rows.IndexOf(dv(CInt(index)).Row)
         End If
     End Sub
 #End Region
@@ -246,6 +246,7 @@ Partial Public Class frmaccident
                     ' frmInputPWS reports its result through ChkPass.
                     Dim frmA As New frmInputPWS
                     frmA.ShowDialog()
+                    frmA.Dispose()
                     If ChkPass = False Then
                         chkPos_noEvent = False
                         CkloadData()
@@ -509,12 +510,13 @@ Partial Public Class frmaccident
             ' either rolls back both.
             da.Item("PersonAccident").Update(Trans)
 
-            ' A DBConcurrencyException from the detail update is caught and ignored, so the header
-            ' still commits. Any other error is rethrown to the outer handler, which rolls back.
+            ' A DBConcurrencyException from the detail update, like any other error, is rethrown
+            ' to the outer handler, which rolls back.
             Try
                 da.Item("Accidentdetail").Update(Trans)
 
             Catch dx As DBConcurrencyException
+                Throw
             Catch ex As Exception
                 Throw ex
             End Try
