@@ -74,10 +74,11 @@ Public Class Mydataweb
 			Case 1
 				Try
 					CTR.Rollback()
-					CCn.Close()
 					TransactionRollback = False
 				Catch ex As Exception
 					TransactionRollback = True
+				Finally
+					CCn.Close()
 				End Try
 		End Select
 	End Function
@@ -130,9 +131,9 @@ Public Class Mydataweb
 					AdapterUpdate = da
 
 				Else
-					' This adapter is built only once, so later calls reuse it even with a
-					' different xSelectCommand.
-					If DaForCRUD Is Nothing Then
+					' This adapter is rebuilt whenever xSelectCommand changes; otherwise later
+					' calls reuse it.
+					If DaForCRUD Is Nothing OrElse DaForCRUD.SelectCommand.CommandText <> xSelectCommand Then
 						DaForCRUD = New SqlDataAdapter(xSelectCommand, da.SelectCommand.Connection)
 						Dim dt As DataTable = New DataTable
 						da.Fill(dt)
