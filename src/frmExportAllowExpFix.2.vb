@@ -429,9 +429,9 @@ Partial Public Class frmExportAllowExpFix
                         Case 2
                             xlrange.Cell(irow, 23).SetValue("Marry")
                         Case 3
-                            xlrange.Cell(irow, 23).SetValue("Widow")
-                        Case 4
                             xlrange.Cell(irow, 23).SetValue("Divorced")
+                        Case 4
+                            xlrange.Cell(irow, 23).SetValue("Widow")
                     End Select
                     Select Case dsAllwFix.Tables("AmountFix").Rows(0).Item("WorkSpouseID") & ""
                         Case "Y"
