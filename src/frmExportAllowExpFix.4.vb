@@ -260,9 +260,9 @@ Partial Public Class frmExportAllowExpFix
                     xlrange.Cells(irow, 21).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2")
                     xlrange.Cells(irow, 22).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3")
 
-                    ' The text is compared with the numbers 1 to 4. Any other number leaves column
-                    ' 23 blank.
-                    Select Case dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & ""
+                    ' The code is compared with the numbers 1 to 4. Any other number, or none, leaves
+                    ' column 23 blank.
+                    Select Case Val(dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & "")
                         Case 1
                             xlrange.Cells(irow, 23).value = "Single"
                         Case 2
@@ -301,14 +301,14 @@ Partial Public Class frmExportAllowExpFix
                     ' The flag text is compared as a Boolean. When it is set, column 34 gets
                     ' Family, which comes from PR_ConfigReduce joined by company, not from the
                     ' employee's own pay data. Otherwise the column gets 0.
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
                         xlrange.Cells(irow, 34).value = (dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & "")
                     Else
                         xlrange.Cells(irow, 34).value = 0
                     End If
                     ' Same rule as the father column. Both columns show the same Family figure
                     ' when both flags are set.
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
                         xlrange.Cells(irow, 35).value = (dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & "")
                     Else
                         xlrange.Cells(irow, 35).value = 0
@@ -548,9 +548,9 @@ Partial Public Class frmExportAllowExpFix
                     xlrange.Cells(irow, 21).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2")
                     xlrange.Cells(irow, 22).value = dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3")
 
-                    ' The text is compared with the numbers 1 to 4. Any other number leaves column
-                    ' 23 blank.
-                    Select Case dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & ""
+                    ' The code is compared with the numbers 1 to 4. Any other number, or none, leaves
+                    ' column 23 blank.
+                    Select Case Val(dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & "")
                         Case 1
                             xlrange.Cells(irow, 23).value = "โสด"
                         Case 2
@@ -583,12 +583,12 @@ Partial Public Class frmExportAllowExpFix
 
                     ' When the flag is set, the company's Family figure from PR_ConfigReduce is
                     ' written. Otherwise the column gets 0.
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
                         xlrange.Cells(irow, 34).value = (dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & "")
                     Else
                         xlrange.Cells(irow, 34).value = 0
                     End If
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
                         xlrange.Cells(irow, 35).value = (dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & "")
                     Else
                         xlrange.Cells(irow, 35).value = 0
