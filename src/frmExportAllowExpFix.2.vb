@@ -423,7 +423,7 @@ Partial Public Class frmExportAllowExpFix
                     xlrange.Cell(irow, 21).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2"))
                     xlrange.Cell(irow, 22).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3"))
 
-                    Select Case dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & ""
+                    Select Case Val(dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & "")
                         Case 1
                             xlrange.Cell(irow, 23).SetValue("Single")
                         Case 2
@@ -454,12 +454,12 @@ Partial Public Class frmExportAllowExpFix
                     xlrange.Cell(irow, 32).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("RMF") & ""))
                     xlrange.Cell(irow, 33).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("Study") & ""))
 
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
                         xlrange.Cell(irow, 34).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & ""))
                     Else
                         xlrange.Cell(irow, 34).SetValue(0)
                     End If
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
                         xlrange.Cell(irow, 35).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & ""))
                     Else
                         xlrange.Cell(irow, 35).SetValue(0)
@@ -668,7 +668,7 @@ Partial Public Class frmExportAllowExpFix
                     xlrange.Cell(irow, 21).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special2"))
                     xlrange.Cell(irow, 22).SetValue(dsAllwFix.Tables("AmountFix").Rows(0).Item("Special3"))
 
-                    Select Case dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & ""
+                    Select Case Val(dsAllwFix.Tables("AmountFix").Rows(0).Item("MaritalID") & "")
                         Case 1
                             xlrange.Cell(irow, 23).SetValue("โสด")
                         Case 2
@@ -699,12 +699,12 @@ Partial Public Class frmExportAllowExpFix
                     xlrange.Cell(irow, 32).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("RMF") & ""))
                     xlrange.Cell(irow, 33).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("Study") & ""))
 
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkFather") & "") = True Then
                         xlrange.Cell(irow, 34).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & ""))
                     Else
                         xlrange.Cell(irow, 34).SetValue(0)
                     End If
-                    If (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
+                    If Not IsDBNull(dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather")) AndAlso (dsAllwFix.Tables("AmountFix").Rows(0).Item("ChkMather") & "") = True Then
                         xlrange.Cell(irow, 35).SetValue((dsAllwFix.Tables("AmountFix").Rows(0).Item("Family") & ""))
                     Else
                         xlrange.Cell(irow, 35).SetValue(0)
