@@ -59,9 +59,9 @@ Partial Public Class frmExportPayment
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        ' A range filter (indexes 1 to 8) needs both of the From/To boxes filled. Only index 0 may search
-        ' with both left empty.
-        If (mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0) Or ((mccFrom.Text = "" Or mccTo.Text = "") And mcctblLabel.SelectedIndex >= 1 And mcctblLabel.SelectedIndex <= 8) Then
+        ' A range filter (indexes 1 to 8) needs both of the From/To boxes filled. Only index 0 and
+        ' index 9 may search with both left empty.
+        If (mccFrom.Text = "" And mccTo.Text = "" And mcctblLabel.SelectedIndex <> 0 And mcctblLabel.SelectedIndex <> 9) Or ((mccFrom.Text = "" Or mccTo.Text = "") And mcctblLabel.SelectedIndex >= 1 And mcctblLabel.SelectedIndex <= 8) Then
             Exit Sub
         Else
             Select Case mcctblLabel.SelectedIndex
