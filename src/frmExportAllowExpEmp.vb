@@ -176,7 +176,7 @@ Partial Public Class frmExportAllowExpEmp
                 GridEX2.Delete()
             End If
 loop1:
-            GridEX2.MoveNext()
+            GridEX2.MoveFirst()
         Next
     End Sub
 
