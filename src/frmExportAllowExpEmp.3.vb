@@ -553,6 +553,7 @@ Partial Public Class frmExportAllowExpEmp
                 End If
                 XtraProgressBar1.Visible = False 'myProgressBar
             Catch ex As Exception
+                XtraProgressBar1.Visible = False 'myProgressBar
                 MsgBox(Err.Description)
             End Try
 
