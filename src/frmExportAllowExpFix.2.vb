@@ -488,6 +488,7 @@ Partial Public Class frmExportAllowExpFix
                 Next
                 XtraProgressBar1.Visible = False
             Catch ex As Exception
+                XtraProgressBar1.Visible = False
                 MsgBox(Err.Description)
             End Try
         Else
@@ -734,6 +735,7 @@ Partial Public Class frmExportAllowExpFix
                 Next
                 XtraProgressBar1.Visible = False
             Catch ex As Exception
+                XtraProgressBar1.Visible = False
                 MsgBox(Err.Description)
             End Try
         End If
