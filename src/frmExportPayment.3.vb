@@ -350,6 +350,7 @@ Partial Public Class frmExportPayment
             AppExcel.Visible = True  'เพื่อให้ Excel แสดงออกมา
             XtraProgressBar1.Visible = False
         Catch ex As Exception
+            XtraProgressBar1.Visible = False
             MsgBox(Err.Description)
         End Try
 
