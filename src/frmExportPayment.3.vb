@@ -352,6 +352,8 @@ Partial Public Class frmExportPayment
         Catch ex As Exception
             XtraProgressBar1.Visible = False
             MsgBox(Err.Description)
+            AppExcel.DisplayAlerts = False
+            AppExcel.Quit()
         End Try
 
 
