@@ -168,4 +168,43 @@ Public Class ExportTests
         End Using
     End Sub
 
+    ' Menu MenuItem176 (frmExportPayment): search all, choose them all (>>) and click Excel, where E001 has no
+    ' time-attendance row (TAP_DataTime) and E002 has one: the workbook is made, with E002's row.
+    <Fact>
+    Public Sub Payment_export_goes_on_past_an_employee_without_time_data()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", dir)
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       SeedEmployee("E001", 30000)
+                       Insert("TAP_DataTime", "PersonID", SeedEmployee("E002", 20000))
+                       Checked(Sub()
+                                   WhenShown(Of frmExportPayment)(
+                                       Sub(f)
+                                           f.chkFix.Checked = False
+                                           f.Button3.PerformClick()
+                                           f.Button5.PerformClick()
+                                           f.mccMonth.Value = 1
+                                           f.ccmPeriod.Text = "01"
+                                           f.ccmYear.Value = New Date(2026, 1, 1)
+                                           f.Button8.PerformClick()
+                                           f.Close()
+                                       End Sub)
+                                   m.MenuItem176.Enabled = True
+                                   m.MenuItem176.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PAYROLLNET_EXCEL_DIR", Nothing)
+        End Try
+        Dim files As String() = If(Directory.Exists(dir), Directory.GetFiles(dir, "*.xlsx"), New String() {})
+        Assert.True(files.Length = 1, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using book As New ClosedXML.Excel.XLWorkbook(files(0))
+            Dim rows = book.Worksheet(1).RowsUsed().Skip(1).ToList()
+            Assert.Equal({"E002"}, rows.Select(Function(r) r.Cell(1).GetString().TrimStart("'"c)).ToArray())
+            Assert.Equal(20000.0, rows(0).Cell(13).GetDouble())
+        End Using
+    End Sub
+
 End Class
