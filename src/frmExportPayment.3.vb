@@ -283,9 +283,9 @@ Partial Public Class frmExportPayment
                     Case Is = 2
                         oSheet.Cells(intRow, i).value = "สมรส"
                     Case Is = 3
-                        oSheet.Cells(intRow, i).value = "หม้าย"
-                    Case Is = 4
                         oSheet.Cells(intRow, i).value = "หย่า"
+                    Case Is = 4
+                        oSheet.Cells(intRow, i).value = "หม้าย"
                 End Select
 
                 i = i + 1
