@@ -169,9 +169,9 @@ Partial Public Class frmExportAllowExpFix
                     Case 2
                         oRange.Cells(I, 17).value = "สมรส"
                     Case 3
-                        oRange.Cells(I, 17).value = "หม้าย"
-                    Case 4
                         oRange.Cells(I, 17).value = "หย่า"
+                    Case 4
+                        oRange.Cells(I, 17).value = "หม้าย"
                 End Select
 
                 ' Any value other than "Y" or "N", including null, leaves column 18 blank.
