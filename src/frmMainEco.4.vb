@@ -187,31 +187,37 @@ Partial Public Class frmMainEco
         Dim X As New frmDelProcess
         ' ShowDialog is modal, so the menu is blocked until this form closes.
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR2_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR2_6.Click
         Dim X As New FrmCloseMonth
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR2_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR2_7.Click
         Dim X As New FrmCloseYear
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_1.Click
         Dim X As New frmImportTimeSheet
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_2.Click
         Dim X As New Frmprtpayroll
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_3.Click
         Dim X As New frmExcel
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_4.Click
@@ -220,16 +226,19 @@ Partial Public Class frmMainEco
         CkForm = True
         Dim X As New frmComfirmResign2
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_5.Click
         Dim X As New frmChangePassword
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_6.Click
         Dim X As New frmSalary
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR4_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_7.Click
@@ -242,6 +251,7 @@ Partial Public Class frmMainEco
     Private Sub PR4_8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_8.Click
         Dim X As New frmISONo
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR5_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_1.Click
@@ -270,32 +280,38 @@ Partial Public Class frmMainEco
         CkForm = True
         Dim X As New frmImportWage
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
 
     Private Sub PR5_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_6.Click
         Dim X As New frmImportDataPay
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR5_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_7.Click
         Dim X As New frmComfigPersonData
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR5_8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_8.Click
         Dim X As New frmsettingfee
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR5_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_9.Click
         Dim X As New FrmAbout_Eco
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR1_10_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_10_1.Click
         Dim X As New frmWelfare_Loan
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
 
@@ -319,6 +335,7 @@ Partial Public Class frmMainEco
     Private Sub PR1_5_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_5_4.Click
         Dim X As New frmDelchangsalary
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR1_10_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_10_2.Click
@@ -330,11 +347,13 @@ Partial Public Class frmMainEco
     Private Sub PR1_10_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_10_3.Click
         Dim X As New frmCheckStatusPerson
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR1_10_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_10_4.Click
         Dim X As New frmAlertResign
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR1_10_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_10_5.Click
@@ -387,78 +406,91 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละรายการ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานรายไดรายหกประจำกอนการประมวลผลToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_1_3.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานรายได้รายหักประจำ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลกอนประมวลผล1บรรทดToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_2_1.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผล1
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลกอนประมวลผลToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_2_2.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผล
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลกอนประมวลผลจำนวนเงนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_2_3.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผลจำนวนเงิน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลเงนเดอนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_3.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลเงินเดือน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานประวตการปรบรายไดรายหกประจำToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_4.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานประวัติการปรับรายได้รายหักประจำ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานสลปเงนเดอนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_5.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_6.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนสรางเองToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_7.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานสลปเงนเดอนสรางเองแบบใหมToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_8.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานควบคมการจายเงนเดอนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_9.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานควบคุมการจ่ายเงินเดือน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนสดToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_10.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการจ่ายเงินสด
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_1.Click
@@ -467,12 +499,14 @@ Partial Public Class frmMainEco
         ' rpt_Name before ShowDialog.
         X.rpt_Name = Report_Name.รายงานภงด1
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1ยนเพมเตมToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_2.Click
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานภงด1ยื่นเพิ่มเติม
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1แผนดสกInternetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_3.Click
@@ -488,12 +522,14 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานภงด3
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub แบบแจงขอความเกยวกบเงนไดของคนตางดาวToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_4.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.แบบแจ้งข้อความเกี่ยวกับเงินได้ของคนต่างด้าว
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด3แผนดสกToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_6.Click
@@ -509,6 +545,7 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานภงด1ก
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1กแผนดสกInternetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_8.Click
@@ -523,24 +560,28 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานภงด3ก
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงาน50ทวToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_10.Click
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงาน50ทวิ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงาน50ทวพนกงานภงด3ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_11.Click
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงาน50ทวิภงด3
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด91ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_12.Click
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานภงด91
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด91DiskToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_11_13.Click
@@ -558,6 +599,7 @@ Partial Public Class frmMainEco
         ChkDiskBank = "A"
         X.rpt_Name = Report_Name.รายงานนำส่งธนาคาร
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub แผนดสกนำสงธนาคารToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_12_2.Click
@@ -570,6 +612,7 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานประกันสังคม
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงประกนสงคมสปส110แผนดสกInternetToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_13_2.Click
@@ -582,18 +625,21 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานนำสงกองทนสำรองเลยงชพToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_1.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานรายละเอยดกองทนสำรองเลยงชพToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_2.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานรายละเอียดกองทุนสำรองเลี้ยงชีพ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub RenvenexToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_3_1.Click
@@ -654,36 +700,42 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานประวัติการจ่ายกองทุนสำรองเลี้ยงชีพ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานกองทนสำรองเลยงชพสะสมToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_5.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพสะสม
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานกองทนเงนทดแทนกท20ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_15.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานกท20
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub แบบคำนวณคาจางเพอประกอบรายงานคางจางตามแบบกท20กToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_16.Click
         Dim X As New FrmReportTax
         X.rpt_Name = Report_Name.รายงานแบบคำนวณค่าจ้างกท20ก
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนสรางเองสรปสนปToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_17.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนสรางเองเปรยบเทยบToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_18.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนเปรยบเทยบToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_19.Click
@@ -692,35 +744,41 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportPayrollDiff
         X.rpt_Name = Report_Name.รายงานเปรียบเทียบ
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานใบแสดงวธคดภาษToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_20.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานใบแสดงวิธีคำนวณภาษี
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานเปรยบเทยบรายการไดรายการหกToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim X As New FrmReportPayrollPerInout
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานประวตพนกงานToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_1.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานประวัติพนักงาน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานประวตพนกงานทวไปToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_2.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานประวัติพนักงานทั่วไป
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานแสดงอตราเงนเดอนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_3.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานแสดงอัตราเงินเดือน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_3_9.Click
@@ -773,6 +831,7 @@ Partial Public Class frmMainEco
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานแสดงค่าลดหย่อนพนักงาน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub แบบแจงรายการเพอหกคาลดหยอนToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_4_1.Click
@@ -782,6 +841,7 @@ Partial Public Class frmMainEco
         TmpFrm = "F"
         X.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_4_2.Click
@@ -790,6 +850,7 @@ Partial Public Class frmMainEco
         TmpFrm = "D"
         X.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_4_3.Click
@@ -798,6 +859,7 @@ Partial Public Class frmMainEco
         TmpFrm = "S"
         X.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_4_4.Click
@@ -806,29 +868,34 @@ Partial Public Class frmMainEco
         TmpFrm = "S2"
         X.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานแสดงหมายเลขต่างๆToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_6.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานตรวจสอบเลขที่บัตร
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub รายงานการตงคารายการไดรายการหกToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_22_1.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการตั้งค่ารายการได้รายการหัก
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_22_2.Click
         Dim X As New FrmReportPayroll
         X.rpt_Name = Report_Name.รายงานการตั้งค่างวดการประมวลผล
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_22_3.Click
         Dim X As New FrmPrintCostCenter
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
     Private Sub PR5_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_5.Click
@@ -836,6 +903,7 @@ Partial Public Class frmMainEco
         CkForm = True
         Dim X As New frmImportAfterProcess
         X.ShowDialog()
+        X.Dispose()
     End Sub
 
 
