@@ -18,42 +18,49 @@ Partial Public Class frmMainEco
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานประวัติการกู้เงิน
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_23_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_23_2.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานพนักงานทำเรื่องกู้เงินเพื่อโอนเงินเข้า
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_23_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_23_3.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานรายละเอียดเงินกู้
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_23_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_23_5.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานสรุปสถานะเงินกู้
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_23_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_23_4.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานสรุปยอดเงินกู้
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_23_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_23_6.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานผู้ค้ำประกันเงินกู้
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_23_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_23_7.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานสรุปการหักเงินกู้
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub รายงานหนงสอรบรองหกเงนสมทบแบบแสดงรายละเอยดToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles รายงานหนงสอรบรองหกเงนสมทบแบบแสดงรายละเอยดToolStripMenuItem.Click
@@ -62,18 +69,21 @@ Partial Public Class frmMainEco
         Dim frmReport_Payroll As New FrmReportTax
         frmReport_Payroll.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบรายละเอียด
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem1_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         Dim frmReport_Tax As New FrmReportTax
         frmReport_Tax.rpt_Name = Report_Name.รายงาน95
         frmReport_Tax.ShowDialog()
+        frmReport_Tax.Dispose()
     End Sub
 
     Private Sub PR3_24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_24.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานแสดงการปรับเงินเดือน
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR4_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_9.Click
@@ -81,6 +91,7 @@ Partial Public Class frmMainEco
         ' the main screen.
         Dim frm As New frmTranferForWeb
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub PR3_14_3_16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_3_16.Click
@@ -111,12 +122,14 @@ Partial Public Class frmMainEco
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub PR3_RptSecurity1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_RptSecurity1.Click
         Dim frmReport_Payroll As New FrmReportPayroll
         frmReport_Payroll.rpt_Name = Report_Name.รายงานJobCost
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR3_RptMo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_RptMo2.Click
@@ -126,6 +139,7 @@ Partial Public Class frmMainEco
         ' relaxes case in this file.
         frmReport_Payroll.rpt_Name = "SlipAllLang"
         frmReport_Payroll.ShowDialog()
+        frmReport_Payroll.Dispose()
     End Sub
 
     Private Sub PR2_8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR2_8.Click
@@ -141,11 +155,13 @@ Partial Public Class frmMainEco
         ' from this menu.
         Dim frm As New frmConfigPayrollReport
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub PR4_12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_12.Click
         Dim frm As New frmConfigSLip
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub PR4_13_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_13.Click
@@ -164,17 +180,20 @@ Partial Public Class frmMainEco
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานSalaryAllocationแบบรายละเอียด
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub PR4_14_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_14_3.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานSalaryAllocationแยกตามJOB
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub TESTReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TESTReportToolStripMenuItem.Click
         Dim frm As New TestReport_CR
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub PR1_11_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR1_11.Click
