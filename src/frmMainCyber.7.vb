@@ -268,6 +268,7 @@ L0:
         ' the report it shows.
         frm.rpt_Name = Module1.Report_Name.รายงานการจ่ายเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem59_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem59.Click
@@ -275,6 +276,7 @@ L0:
         frm = New FrmReportTax
         frm.rpt_Name = Module1.Report_Name.รายงานภงด91
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem30.Click
@@ -282,6 +284,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานใบแสดงวิธีคำนวณภาษี
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem79_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem79.Click
@@ -296,6 +299,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผล1
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem24_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem24.Click
@@ -303,6 +307,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานรายได้รายหักแต่ละคน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem27.Click
@@ -310,6 +315,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานใบแจ้งเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem28_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem28.Click
@@ -317,6 +323,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานควบคุมการจ่ายเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem32_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem32.Click
@@ -327,6 +334,7 @@ L0:
         ModulClass.ChkDiskBank = "A"
         frm.rpt_Name = Module1.Report_Name.รายงานนำส่งธนาคาร
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -350,11 +358,13 @@ L0:
             frm = New FrmReportPayroll
             frm.rpt_Name = Module1.Report_Name.รายงานนำส่งภาษีลาว
             frm.ShowDialog()
+            frm.Dispose()
         Else
             Dim frm As FrmReportTax
             frm = New FrmReportTax
             frm.rpt_Name = Module1.Report_Name.รายงานภงด1
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -363,6 +373,7 @@ L0:
         frm = New FrmReportTax
         frm.rpt_Name = Module1.Report_Name.รายงานประกันสังคม
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem51_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem51.Click
@@ -370,6 +381,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem70_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem70.Click
@@ -377,6 +389,7 @@ L0:
         nf = New frmDelProcess()
         ' Modal: the main window stays blocked until frmDelProcess closes.
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem49_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem49.Click
@@ -391,6 +404,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem44_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem44.Click
@@ -405,6 +419,7 @@ L0:
         frm = New FrmReportTax
         frm.rpt_Name = Module1.Report_Name.รายงานภงด1ก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem73_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem73.Click
@@ -412,6 +427,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานกท20
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem37_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem37.Click
@@ -435,6 +451,7 @@ L0:
         frm = New FrmReportPayrollDiff
         frm.rpt_Name = Module1.Report_Name.รายงานเปรียบเทียบ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem12_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
@@ -449,6 +466,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานแสดงค่าลดหย่อนพนักงาน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem89_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem89.Click
@@ -470,6 +488,7 @@ L0:
         Dim nf As frmComfirmResign2
         nf = New frmComfirmResign2
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem108_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem108.Click
@@ -477,12 +496,14 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานตรวจสอบเลขที่บัตร
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem92_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem92.Click
         Dim nf As frmExcel
         nf = New frmExcel
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem110_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem110.Click
@@ -490,6 +511,7 @@ L0:
         frm = New FrmReportTax
         frm.rpt_Name = Module1.Report_Name.รายงาน50ทวิ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem111_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem111.Click
@@ -499,11 +521,13 @@ L0:
             frm = New FrmReportPayroll
             frm.rpt_Name = Module1.Report_Name.รายงานนำส่งประกันสังคมลาว
             frm.ShowDialog()
+            frm.Dispose()
         Else
             Dim frm As FrmReportTax
             frm = New FrmReportTax
             frm.rpt_Name = Module1.Report_Name.รายงานภงด1ยื่นเพิ่มเติม
             frm.ShowDialog()
+            frm.Dispose()
         End If
     End Sub
 
@@ -512,6 +536,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem115_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem115.Click
@@ -555,6 +580,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -585,6 +611,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผล
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem125_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem125.Click
@@ -600,6 +627,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผลจำนวนเงิน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem128_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem128.Click
@@ -621,6 +649,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานการจ่ายเงินสด
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem130_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem130.Click
@@ -629,6 +658,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานตรวจสอบข้อมูลเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem132_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem132.Click
@@ -643,6 +673,7 @@ L0:
         Dim nf As frmImportWage
         nf = New frmImportWage
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem136_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem136.Click
@@ -650,6 +681,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานการตั้งค่ารายการได้รายการหัก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem137_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem137.Click
@@ -657,6 +689,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานการตั้งค่างวดการประมวลผล
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem138_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem138.Click
@@ -696,12 +729,14 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานตรวจสอบการเข้ากองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem144_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem144.Click
         Dim nf As frmCalSalaryFe
         nf = New frmCalSalaryFe
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem146_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem146.Click
@@ -709,12 +744,14 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานประวัติพนักงานทั่วไป
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem143_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem143.Click
         Dim nf As frmReportPAF
         nf = New frmReportPAF
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem147_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem147.Click
@@ -722,6 +759,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานประวัติพนักงาน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem148_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem148.Click
@@ -729,6 +767,7 @@ L0:
         Dim nf As frmImportAfterProcess
         nf = New frmImportAfterProcess
         nf.ShowDialog()
+        nf.Dispose()
     End Sub
 
     Private Sub MenuItem150_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem150.Click
@@ -743,6 +782,7 @@ L0:
         frm = New FrmReportPayroll
         frm.rpt_Name = Module1.Report_Name.รายงานแสดงการปรับเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem364_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem364.Click
