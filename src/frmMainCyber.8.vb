@@ -18,6 +18,7 @@ Partial Public Class frmMainCyber
         TmpFrm = "F"
         frm.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem154_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem154.Click
@@ -25,6 +26,7 @@ Partial Public Class frmMainCyber
         TmpFrm = "D"
         frm.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem155_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem155.Click
@@ -45,6 +47,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานรายละเอียดกองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem158_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem158.Click
@@ -58,27 +61,32 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportTax
         frm.rpt_Name = Report_Name.รายงานแบบคำนวณค่าจ้างกท20ก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem160_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem160.Click
         Dim frm As New frmSalary
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem163_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem163.Click
         Dim frm As New frmChkpayment
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem72_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem72.Click
         Dim frm As New FrmCloseYear
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem165_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem165.Click
         Dim frm As New frmHRCalPersent
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -86,36 +94,42 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานจำนวนชั่วโมงโอที
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem168_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem168.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานจำนวนวันขาดลามาสายออกก่อน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem170_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem170.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานประวัติการปรับรายได้รายหักประจำ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem171_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem171.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละรายการ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem173_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem173.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปการจ่ายเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem174_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem174.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปค่าจ้างและค่าล่วงเวลา
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem175_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem175.Click
@@ -127,11 +141,13 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem176_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem176.Click
         Dim frm As New frmExportPayment
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem177_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem177.Click
         Dim frm As New frmCalAdvCommission
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem178_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem178.Click
@@ -139,6 +155,7 @@ Partial Public Class frmMainCyber
         TmpFrm = "S"
         frm.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -208,18 +225,21 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmCloseMonth
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem180_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem180.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสิทธิการเปลี่ยนแปลงอัตราสะสมกองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem181_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem181.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานPlanOT
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem183_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem183.Click
@@ -265,6 +285,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานรายได้รายหักประจำ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem194_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem194.Click
@@ -291,12 +312,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานประวัติการจ่ายกองทุนสำรองเลี้ยงชีพ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem58_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem58.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพสะสม
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem60_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem60.Click
@@ -315,23 +338,27 @@ Partial Public Class frmMainCyber
         TmpFrm = "S2"
         frm.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem63_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem63.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานแสดงอัตราเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem80_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem80.Click
         Dim frm As New FrmReportTax
         frm.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem90_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem90.Click
         Dim frm As New frmISONo
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
@@ -341,6 +368,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem91_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem91.Click
         Dim frm As New frmImportDataPay
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem97_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem97.Click
@@ -362,29 +390,34 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem29.Click
         Dim frm As New FrmAboutCyber
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem10.Click
         Dim frm As New frmComfigPersonData
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem99_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem99.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงาน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem100_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem100.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลาพนักงานรายวัน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem101_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem101.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.บัญชีจ่ายค่าจ้างค่าล่วงเวลา
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem102_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem102.Click
@@ -409,12 +442,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportTax
         frm.rpt_Name = Report_Name.รายงาน50ทวิภงด3
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem105_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem105.Click
         Dim frm As New FrmReportTax
         frm.rpt_Name = Report_Name.รายงานภงด3
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -422,11 +457,13 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportTax
         frm.rpt_Name = Report_Name.รายงานภงด3ก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem201_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem201.Click
         Dim frm As New frmsettingfee
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -444,6 +481,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem204_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem204.Click
         Dim frm As New frmRamEvp
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem209_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -465,6 +503,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem218_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem218.Click
         Dim frm As New frmCheckStatusPerson
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -472,46 +511,54 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานผู้ค้ำประกันเงินกู้
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem227_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem227.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานรายละเอียดเงินกู้
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
     Private Sub MenuItem231_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem231.Click
         Dim frm As New frmPrintWFPayMonth
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem228_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem228.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปสถานะเงินกู้
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem229_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem229.Click
         Dim frm As New frmPrintWFSumSelmedor
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem230_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem230.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานประวัติการกู้เงิน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem234_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem234.Click
         Dim frm As New frmAlertResign
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
     Private Sub MenuItem208_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem208.Click
         Dim frm As New frmWelfare_Loan
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem224_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem224.Click
@@ -535,21 +582,25 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปยอดเงินกู้
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem93_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem93.Click
         Dim frm As New frmChangePassword
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem217_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem217.Click
         Dim frm As New frmGuaranteePayback
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem235_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem235.Click
         Dim frm As New frmEvp_Tscore
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -561,6 +612,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานการประเมิน
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -568,12 +620,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปการหักเงินประกัน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem240_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem240.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปการหักชุดยูนิฟอร์ม
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -582,6 +636,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปการหักเงินกู้
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem244_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem244.Click
@@ -628,12 +683,14 @@ Partial Public Class frmMainCyber
         ' ChkForm value.
         ChkForm = "G_U"
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem253_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem253.Click
         Dim frm As New frmImportG_U
         ChkForm = "G_U"
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -655,12 +712,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานสินค้าสูญหายในแต่ละเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem260_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem260.Click
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานแสดงรายละเอียดสินค้าสูญหาย
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -668,35 +727,41 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานสรุปยอดสินค้าสูญหายของพนักงานลาออก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem263_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem263.Click
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานแสดงการหักเงินค้ำประกัน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem264_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem264.Click
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานแสดงรายละเอียดการหักเงินค้ำประกัน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem265_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem265.Click
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานคืนเงินค้ำประกัน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem266_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem266.Click
         Dim frm As New frmDeleteAll
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem267_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem267.Click
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานสรุปยอดสินค้าสูญหายของพนักงาน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem268_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem268.Click
@@ -704,6 +769,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.PayrollReconcilationD
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -711,6 +777,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.PayrollReconcilationM
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem41_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem41.Click
@@ -724,6 +791,7 @@ Partial Public Class frmMainCyber
         Dim frm As New frmCalCostCenterMission
 
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -731,6 +799,7 @@ Partial Public Class frmMainCyber
         Dim frm As New frmImportTimeSheet
 
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem272_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem272.Click
@@ -749,6 +818,7 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานสรุปยอดสูญหายและรายได้ของพนักงานลาออก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -771,12 +841,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportMelbevan
         frm.rpt_Name = Report_Name.รายงานแสดงเงินค้ำประกันพนักงานลาออก
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem278_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem278.Click
         Dim frm As New frmUpdatePayStatus
         ChkForm = "G_U"
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem279_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem279.Click
@@ -790,11 +862,13 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportGradeMission
         frm.rpt_Name = Report_Name.รายงานเกรด
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem282_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem282.Click
         Dim frm As New frmImportCheckupPayroll
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     ''' <summary>
@@ -827,6 +901,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem280_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem280.Click
         Dim frm As New frmSetDate
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -834,11 +909,13 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานเปรียบเทียบค่าแรงต่อเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem283_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem283.Click
         Dim frm As New frmAddOT
         frm.ShowDialog()
+        frm.Dispose()
 
     End Sub
 
@@ -846,12 +923,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานเปรียบเทียบค่าแรงต่อปี
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem286_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem286.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานแสดงรายได้อื่นๆ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -901,12 +980,14 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานข้อมูลประวัติพนักงานเพื่อการคำนวนภาษี
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem297_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem297.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแบบใหม่
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem299_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem299.Click
