@@ -42,76 +42,91 @@ Partial Public Class frmMainCyber
         ' because ShowDialog does not return until the user closes the report.
         frm.rpt_Name = Report_Name.รายงานรายละเอียดกองทุนโครงการพิเศษ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem303_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem303.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานกองทุนโครงการพิเศษ
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem304_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem304.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองสรุปรายเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem305_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem305.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองสรุป
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem306_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem306.Click
         Dim frm As New FrmPrintCostCenter
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem307_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem307.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานตรวจสอบการปรับเปลี่ยนเงินเดือน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem308_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem308.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานตรวจสอบการปรับเปลี่ยนรายการได้
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem309_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem309.Click
 
         Dim Frm As New frmIncomePosition
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
     Private Sub MenuItem310_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem310.Click
 
         Dim Frm As New Frmprtpayroll
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
     Private Sub MenuItem312_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem312.Click
         Dim frm As New frmDetailPayment
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
     Private Sub MenuItem311_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem311.Click
         Dim Frm As New frmDivisionMaster
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
     Private Sub MenuItem314_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem314.Click
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานสรุปการสมทบกองทุนสำรองเลี้ยงชีพฯของพนักงาน
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem315_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem315.Click
         Dim Frm As New frmDelchangsalary
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem317_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem317.Click
         Dim Frm As New frmCostCenterTr
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem316_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem316.Click
         Dim Frm As New frmDetailPaymentPrilato
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem318_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem318.Click
@@ -137,6 +152,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem319_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem319.Click
         Dim frm As New FrmReportPayrollPerInout
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem321_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem321.Click
@@ -157,6 +173,7 @@ Partial Public Class frmMainCyber
         'Report for inter
         Dim frm As New frmDetailPaymentInter
         frm.ShowDialog()
+        frm.Dispose()
 
 
     End Sub
@@ -168,9 +185,11 @@ Partial Public Class frmMainCyber
         If ChkCust = "melvotec" Or ChkCust = "taldevex" Then
             Dim Frm As New frmDepartmentMutiCost
             Frm.ShowDialog()
+            Frm.Dispose()
         Else
             Dim Frm As New frmDepartmentAxapta
             Frm.ShowDialog()
+            Frm.Dispose()
         End If
     End Sub
 
@@ -183,17 +202,20 @@ Partial Public Class frmMainCyber
         Dim frm As New FrmReportPayroll
         frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem326_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem326.Click
         Dim Frm As New frmImportPersonToUpdate
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem327_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem327.Click
         Dim ra As New FrmReportPayroll
         ra.rpt_Name = Report_Name.แบบแจ้งข้อความเกี่ยวกับเงินได้ของคนต่างด้าว
         ra.ShowDialog()
+        ra.Dispose()
     End Sub
 
     Private Sub MenuItem328_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem328.Click
@@ -206,6 +228,7 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานCostCenter
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem330_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem330.Click
@@ -222,6 +245,7 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานหักยอดเงินกู้ของพนักงานแต่ละคน
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
 
@@ -229,24 +253,28 @@ Partial Public Class frmMainCyber
         Dim ra As New FrmReportPayroll
         ra.rpt_Name = Report_Name.รายงานส่งแผนกบัญชีออมสิน
         ra.ShowDialog()
+        ra.Dispose()
     End Sub
 
     Private Sub MenuItem333_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem333.Click
         Dim ra As New FrmReportPayroll
         ra.rpt_Name = Report_Name.รายงานนำส่งธนาคารธอส
         ra.ShowDialog()
+        ra.Dispose()
     End Sub
 
     Private Sub MenuItem336_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem336.Click
         Dim ra As New FrmReportPayroll
         ra.rpt_Name = Report_Name.รายงานนำส่งธนาคารออมสิน
         ra.ShowDialog()
+        ra.Dispose()
     End Sub
 
     Private Sub MenuItem334_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem334.Click
         Dim ra As New FrmReportPayroll
         ra.rpt_Name = Report_Name.รายงานส่งแผนกบัญชีธอส
         ra.ShowDialog()
+        ra.Dispose()
     End Sub
 
     Private Sub MenuItem340_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem340.Click
@@ -265,40 +293,47 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem342_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem342.Click
         Dim Frm As New frmImportCheckupPayrollaa
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem343_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem343.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเรียกรวมงวด
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem344_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem344.Click
         Dim Frm As New frmsetperiodauto
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem345_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem345.Click
         Dim Frm As New frmCm3
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem346_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem346.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแยกตามฝ่าย
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem347_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem347.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแยกตามแผนก
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem348_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem348.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองแยกตามรหัส
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem349_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem349.Click
@@ -310,16 +345,19 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานพนักงานทำเรื่องกู้เงินเพื่อโอนเงินเข้า
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem351_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem351.Click
         Dim Frm As New frmSettingSaving
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem354_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem354.Click
         Dim frm As New frmsettingLimit
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem352_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem352.Click
@@ -332,17 +370,20 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานนำส่งเงินสะสมบริษัท
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem358_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem358.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานประวัติการนำส่งเงินสะสมบริษัท
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem356_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem356.Click
         Dim Frm As New frmChangCompany
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     ''' <summary>
@@ -364,18 +405,21 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportTax
         Frm.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบรายละเอียด
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem360_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem360.Click
         Dim Frm As New FrmReportTax
         Frm.rpt_Name = Report_Name.รายงานแบบคำนวณค่าจ้างกท20ข
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem361_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem361.Click
         Dim Frm As New FrmReportTax
         Frm.rpt_Name = Report_Name.รายงาน95
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem362_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem362.Click
@@ -384,6 +428,7 @@ Partial Public Class frmMainCyber
         CkForm1 = True
         Dim frmApprove As New ConfigApprove
         frmApprove.ShowDialog()
+        frmApprove.Dispose()
     End Sub
 
 #End Region
@@ -392,23 +437,27 @@ Partial Public Class frmMainCyber
         Dim ra As New FrmReportPayroll
         ra.rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่
         ra.ShowDialog()
+        ra.Dispose()
     End Sub
 
     Private Sub MenuItem53_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem53.Click
         Dim frr As New FrmReportPayroll
         frr.rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเอง
         frr.ShowDialog()
+        frr.Dispose()
     End Sub
 
     Private Sub MenuItem169_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem169.Click
         Dim frr As New FrmReportPayroll
         frr.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_แสดงโครงสร้างตามการประมวล
         frr.ShowDialog()
+        frr.Dispose()
     End Sub
     Private Sub MenuItem141_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem141.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองพิเศษ
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem298_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem298.Click
@@ -418,11 +467,13 @@ Partial Public Class frmMainCyber
         ' report sets it.
         Frm.ckcombo = True
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem365_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem365.Click
         Dim Frm As New frmsync
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub TestToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TestToolStripMenuItem.Click
@@ -447,22 +498,26 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานโบนัส_bridevex
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem372_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem372.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการจ่ายโบนัส_bridevex
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem368_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem368.Click
         Dim Frm As New frmTranferForWeb
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem374_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem374.Click
         Dim Frm As New frmImportShare
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem375_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem375.Click
@@ -488,24 +543,29 @@ Partial Public Class frmMainCyber
         If ChkCust = "kingfisher" Then
             Dim Frm As New frmCalReturns_King
             Frm.ShowDialog()
+            Frm.Dispose()
         ElseIf ChkCust = "dorvolia" Then
             Dim Frm As New frmCalReturns
             Frm.ShowDialog()
+            Frm.Dispose()
         Else
             Dim Frm As New frmCalReturns_STD
             Frm.ShowDialog()
+            Frm.Dispose()
         End If
     End Sub
 
     Private Sub MenuItem378_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem378.Click
         Dim Frm As New frmAccountSeach
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem379_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem379.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานจดหมายแจ้งโบนัสและการปรับเงินเดือน
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
 
@@ -523,12 +583,14 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการใช้งานบัตรแบบแยกรายละเอียด
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem384_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem384.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานการใช้บัตรส่วนลด
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub ProcessToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProcessToolStripMenuItem.Click
@@ -546,11 +608,13 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem401_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem401.Click
         Dim Frm As New frmDBF_Word
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem402_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem402.Click
         Dim Frm As New frmCostAcc
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem403_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem403.Click
@@ -569,6 +633,7 @@ Partial Public Class frmMainCyber
         ' the name FrmReportPayroll looks for, and a typo would not be caught when compiling.
         Frm.rpt_Name = "SlipAllLang"
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub TestPayrollReportToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestPayrollReportToolStripMenuItem.Click
@@ -576,6 +641,7 @@ Partial Public Class frmMainCyber
         ' The item's name and the key differ: this entry opens the report keyed "SlipNewVersion".
         Frm.rpt_Name = "SlipNewVersion"
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub TestSlipNewVersionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TestSlipNewVersionToolStripMenuItem.Click
@@ -584,6 +650,7 @@ Partial Public Class frmMainCyber
         ' after the new slip version.
         Frm.rpt_Name = "PayrollReportNew"
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem405_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem405.Click
@@ -604,12 +671,14 @@ Partial Public Class frmMainCyber
         ' String key again, so it must match the name FrmReportPayroll looks for exactly.
         Frm.rpt_Name = "CalAccident"
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem409_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem409.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = "PayAccident"
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem410_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem410.Click
@@ -640,11 +709,13 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพสะสม_Saving
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem389_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem389.Click
         Dim Frm As New frmImportF_N
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem390_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem390.Click
@@ -665,23 +736,27 @@ Partial Public Class frmMainCyber
         ' FrmReportPayroll looks for.
         Frm.rpt_Name = "รายงานรายได้รายหักประจำByIncom"
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem419_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem419.Click
         Dim Frm As New FrmCloseMonth_SpecialWeb
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
 
     Private Sub MenuItem412_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem412.Click
         Dim Frm As New frmSetExperience
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
 
     Private Sub MenuItem413_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem413.Click
         Dim Frm As New frmImportGradekubota
         Frm.ShowDialog()
+        Frm.Dispose()
 
     End Sub
 
@@ -702,6 +777,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem416_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem416.Click
         Dim Frm As New frmImportLevel
         Frm.ShowDialog()
+        Frm.Dispose()
 
 
 
@@ -717,6 +793,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem420_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem420.Click
         Dim frm As New frmImportLoanVelroren
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem422_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem422.Click
@@ -729,6 +806,7 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem423_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem423.Click
         Dim frm As New frmImportGuarantee_lannorio
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
 
@@ -762,6 +840,7 @@ Partial Public Class frmMainCyber
         ' taldevex, but here it opens with no customer check.
         Dim Frm As New frmDepartmentAxapta
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
 
@@ -769,36 +848,42 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.Resignation_LeaveDetail_NoSSIncome
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem431_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem431.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.Tax_Allowance_Reconcilliation
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem432_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem432.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.Bank_Reconcillation
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem433_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem433.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.Zero_Negative_Net_Pay_Reconcilliation
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem434_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem434.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.Payroll_Reconcillation_Report_Fix_and_NonFix
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem435_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem435.Click
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.Provident_Fund_Rate_and_SSF_Rate_Reconcilliation
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem437_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem437.Click
@@ -812,12 +897,14 @@ Partial Public Class frmMainCyber
         Dim Frm As New FrmReportPayroll
         Frm.rpt_Name = Report_Name.รายงานกองทุนสะสมบริษัท_Inter
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
 
     Private Sub MenuItem439_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem439.Click
         Dim Frm As New frmTorlera
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem440_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem440.Click
@@ -841,20 +928,24 @@ Partial Public Class frmMainCyber
     Private Sub MenuItem444_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem444.Click
         Dim Frm As New frmImportAfter_Process_saint
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem445_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem445.Click
         Dim Frm As New frmCheckSyrovel_Union
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub MenuItem447_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem447.Click
         Dim frm As New frmAPI_Import_Venus
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 
     Private Sub MenuItem448_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem448.Click
         Dim frm As New frmAPI_Export_Venus
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class
