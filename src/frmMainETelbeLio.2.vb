@@ -549,30 +549,36 @@ Partial Public Class frmMainETelbeLio
         ' window is blocked until each one closes.
         Dim f As New frmDelProcess
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR2_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR2_6.Click
         Dim f As New FrmCloseMonth
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR2_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR2_7.Click
         Dim f As New FrmCloseYear
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR4_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim f As New frmImportTimeSheet
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR4_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim f As New Frmprtpayroll
         f.ShowDialog()
+        f.Dispose()
     End Sub
     Private Sub PR4_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_3.Click
         Dim f As New frmExcel
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR4_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_4.Click
@@ -581,15 +587,18 @@ Partial Public Class frmMainETelbeLio
         CkForm = True
         Dim f As New frmComfirmResign2
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR4_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_5.Click
         Dim f As New frmChangePassword
         f.ShowDialog()
+        f.Dispose()
     End Sub
     Private Sub PR4_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_6.Click
         Dim f As New frmSalary
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR4_7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_7.Click
@@ -601,6 +610,7 @@ Partial Public Class frmMainETelbeLio
   
         Dim f As New frmISONo
         f.ShowDialog()
+        f.Dispose()
     End Sub
 
     Private Sub PR5_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR5_1.Click
