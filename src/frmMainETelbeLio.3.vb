@@ -32,31 +32,37 @@ Partial Public Class frmMainETelbeLio
         ' No MdiParent is set for modal screens. Windows Forms throws InvalidOperationException
         ' when a form with an MDI parent is shown with ShowDialog.
         fImportWage.ShowDialog()
+        fImportWage.Dispose()
     End Sub
 
     Private Sub PR5_6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR5_6.Click
         Dim fImportDataPay As New frmImportDataPay
         fImportDataPay.ShowDialog()
+        fImportDataPay.Dispose()
     End Sub
 
     Private Sub PR5_7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR5_7.Click
         Dim frmCompanyData As New frmComfigPersonData
         frmCompanyData.ShowDialog()
+        frmCompanyData.Dispose()
     End Sub
 
     Private Sub PR5_8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR5_8.Click
         Dim frmfee As New frmsettingfee
         frmfee.ShowDialog()
+        frmfee.Dispose()
     End Sub
 
     Private Sub PR5_9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR5_9.Click
         Dim fAbout As New FrmAbout_Eco
         fAbout.ShowDialog()
+        fAbout.Dispose()
     End Sub
 
     Private Sub PR1_10_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_10_1.Click
         Dim frmW As New frmWelfare_Loan
         frmW.ShowDialog()
+        frmW.Dispose()
     End Sub
 
     Private Sub PR1_5_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_5_1.Click
@@ -80,6 +86,7 @@ Partial Public Class frmMainETelbeLio
     Private Sub PR1_5_4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_5_4.Click
         Dim frmDel As New frmDelchangsalary
         frmDel.ShowDialog()
+        frmDel.Dispose()
     End Sub
 
     Private Sub PR1_10_2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_10_2.Click
@@ -91,11 +98,13 @@ Partial Public Class frmMainETelbeLio
     Private Sub PR1_10_3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_10_3.Click
         Dim frmPerson As New frmCheckStatusPerson
         frmPerson.ShowDialog()
+        frmPerson.Dispose()
     End Sub
 
     Private Sub PR1_10_4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_10_4.Click
         Dim frmAR As New frmAlertResign
         frmAR.ShowDialog()
+        frmAR.Dispose()
     End Sub
 
     Private Sub PR1_10_5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR1_10_5.Click
@@ -137,96 +146,112 @@ Partial Public Class frmMainETelbeLio
         ' is closed, so a later assignment would come too late for the report being viewed.
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละคน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานรายไดรายหกแตละรายการกอนประมวลผลToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_1_2.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานรายได้รายหักแต่ละรายการ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานรายไดรายหกประจำกอนการประมวลผลToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_1_3.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานรายได้รายหักประจำ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลกอนประมวลผล1บรรทดToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_2_1.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผล1
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลกอนประมวลผลToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_2_2.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผล
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลกอนประมวลผลจำนวนเงนToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_2_3.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลก่อนประมวลผลจำนวนเงิน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานตรวจสอบขอมลเงนเดอนToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_3.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานตรวจสอบข้อมูลเงินเดือน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานประวตการปรบรายไดรายหกประจำToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานประวัติการปรับรายได้รายหักประจำ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานสลปเงนเดอนToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_4.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนสรางเองToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_5.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานสลปเงนเดอนสรางเองแบบใหมToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_6.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานใบแจ้งเงินเดือนสร้างเองแบบใหม่
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานควบคมการจายเงนเดอนToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานควบคุมการจ่ายเงินเดือน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนสดToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_7.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการจ่ายเงินสด
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_11_1.Click
         Dim frmShowReportTax As New FrmReportTax
         frmShowReportTax.rpt_Name = Report_Name.รายงานภงด1
         frmShowReportTax.ShowDialog()
+        frmShowReportTax.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1ยนเพมเตมToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_11_2.Click
         Dim frmShowReportTax As New FrmReportTax
         frmShowReportTax.rpt_Name = Report_Name.รายงานภงด1ยื่นเพิ่มเติม
         frmShowReportTax.ShowDialog()
+        frmShowReportTax.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด1แผนดสกInternetToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_11_3.Click
@@ -243,6 +268,7 @@ Partial Public Class frmMainETelbeLio
         Dim fshowReportTax As New FrmReportTax
         fshowReportTax.rpt_Name = Report_Name.รายงานภงด3
         fshowReportTax.ShowDialog()
+        fshowReportTax.Dispose()
     End Sub
 
     ''' <summary>
@@ -252,6 +278,7 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.แบบแจ้งข้อความเกี่ยวกับเงินได้ของคนต่างด้าว
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานนำสงภงด3แผนดสกToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_11_6.Click
@@ -270,6 +297,7 @@ Partial Public Class frmMainETelbeLio
         ChkDiskBank = "A"
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานนำส่งธนาคาร
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub แผนดสกนำสงธนาคารToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_9_2.Click
@@ -282,6 +310,7 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportTax As New FrmReportTax
         frmShowReportTax.rpt_Name = Report_Name.รายงานประกันสังคม
         frmShowReportTax.ShowDialog()
+        frmShowReportTax.Dispose()
     End Sub
 
     Private Sub รายงานนำสงประกนสงคมสปส110แผนดสกInternetToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_10_2.Click
@@ -294,12 +323,14 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานรายละเอยดกองทนสำรองเลยงชพToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_12_2.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานรายละเอียดกองทุนสำรองเลี้ยงชีพ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub RenvenexToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_12_3_1.Click
@@ -361,47 +392,55 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเอง_สรุปสิ้นปี
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนสรางเองเปรยบเทยบToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองเปรียบเทียบ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานการจายเงนเดอนเปรยบเทยบToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayrollDiff
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานเปรียบเทียบ
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานใบแสดงวธคดภาษToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_18.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานใบแสดงวิธีคำนวณภาษี
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานเปรยบเทยบรายการไดรายการหกToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim FShowRptPayperIn As New FrmReportPayrollPerInout
         FShowRptPayperIn.ShowDialog()
+        FShowRptPayperIn.Dispose()
     End Sub
 
     Private Sub รายงานประวตพนกงานToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_19_1.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานประวัติพนักงาน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานประวตพนกงานทวไปToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_19_2.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานประวัติพนักงานทั่วไป
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานแสดงอตราเงนเดอนToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานแสดงอัตราเงินเดือน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_12_3_9.Click
@@ -460,6 +499,7 @@ Partial Public Class frmMainETelbeLio
         TmpFrm = "F"
         frmShowReportPayroll.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_19_3_2.Click
@@ -468,6 +508,7 @@ Partial Public Class frmMainETelbeLio
         TmpFrm = "D"
         frmShowReportPayroll.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -475,6 +516,7 @@ Partial Public Class frmMainETelbeLio
         TmpFrm = "S"
         frmShowReportPayroll.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -482,29 +524,34 @@ Partial Public Class frmMainETelbeLio
         TmpFrm = "S2"
         frmShowReportPayroll.rpt_Name = Report_Name.แบบแจ้งรายการเพื่อหักค่าลดหย่อน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานแสดงหมายเลขต่างๆToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานตรวจสอบเลขที่บัตร
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub รายงานการตงคารายการไดรายการหกToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_20_1.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการตั้งค่ารายการได้รายการหัก
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem8_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_20_2.Click
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการตั้งค่างวดการประมวลผล
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem9_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmPrintCostCenter As New FrmPrintCostCenter
         frmPrintCostCenter.ShowDialog()
+        frmPrintCostCenter.Dispose()
     End Sub
 
     Private Sub PR5_5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR5_5.Click
@@ -512,6 +559,7 @@ Partial Public Class frmMainETelbeLio
         CkForm = True
         Dim fImportAfterProcess As New frmImportAfterProcess
         fImportAfterProcess.ShowDialog()
+        fImportAfterProcess.Dispose()
     End Sub
 
     Private Sub PR3_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_1.Click
@@ -522,42 +570,49 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานประวัติการกู้เงิน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_23_2_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานพนักงานทำเรื่องกู้เงินเพื่อโอนเงินเข้า
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_23_3_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานรายละเอียดเงินกู้
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_23_5_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานสรุปสถานะเงินกู้
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_23_4_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานสรุปยอดเงินกู้
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_23_6_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานผู้ค้ำประกันเงินกู้
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_23_7_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานสรุปการหักเงินกู้
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     ''' <summary>
@@ -568,11 +623,13 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานแสดงการปรับเงินเดือน
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR4_9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR4_9.Click
         Dim FtranferForweb As New frmTranferForWeb
         FtranferForweb.ShowDialog()
+        FtranferForweb.Dispose()
     End Sub
 
     ''' <summary>
@@ -605,18 +662,21 @@ Partial Public Class frmMainETelbeLio
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานการจ่ายเงินเดือนสร้างเองรวมบริษัท
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_RptSecurity1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = Report_Name.รายงานJobCost
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_RptMo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim frmShowReportPayroll As New FrmReportPayroll
         frmShowReportPayroll.rpt_Name = "SlipAllLang"
         frmShowReportPayroll.ShowDialog()
+        frmShowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR2_8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR2_8.Click
@@ -635,6 +695,7 @@ Partial Public Class frmMainETelbeLio
         Dim Fconfigrpt As New frmConfigPayrollReport
 
         Fconfigrpt.ShowDialog()
+        Fconfigrpt.Dispose()
 
     End Sub
 
@@ -644,48 +705,56 @@ Partial Public Class frmMainETelbeLio
     Private Sub PR4_12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR4_8_2.Click
         Dim fConfigSlip As New frmConfigSLip
         fConfigSlip.ShowDialog()
+        fConfigSlip.Dispose()
     End Sub
 
     Private Sub PR3_15_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_15_1.Click
         Dim fshowReportTax As New FrmReportTax
         fshowReportTax.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบ
         fshowReportTax.ShowDialog()
+        fshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_15_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_15_2.Click
         Dim fshowReportTax As New FrmReportTax
         fshowReportTax.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบรายละเอียด
         fshowReportTax.ShowDialog()
+        fshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_16_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_16_2.Click
         Dim fshowReportTax As New FrmReportTax
         fshowReportTax.rpt_Name = Report_Name.รายงานแบบคำนวณค่าจ้างกท20ก
         fshowReportTax.ShowDialog()
+        fshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_16_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_16_1.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.รายงานกท20
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_14_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_1.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.รายงานประวัติการจ่ายกองทุนสำรองเลี้ยงชีพ
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_14_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_14_2.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.รายงานกองทุนสำรองเลี้ยงชีพสะสม
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_13_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_13_1.Click
         Dim FshowReportTax As New FrmReportTax
         FshowReportTax.rpt_Name = Report_Name.รายงานภงด1ก
         FshowReportTax.ShowDialog()
+        FshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_13_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_13_2.Click
@@ -701,24 +770,28 @@ Partial Public Class frmMainETelbeLio
         Dim FshowReportTax As New FrmReportTax
         FshowReportTax.rpt_Name = Report_Name.รายงานภงด3ก
         FshowReportTax.ShowDialog()
+        FshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_13_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_13_4.Click
         Dim FshowReportTax As New FrmReportTax
         FshowReportTax.rpt_Name = Report_Name.รายงาน50ทวิ
         FshowReportTax.ShowDialog()
+        FshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_13_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_13_5.Click
         Dim FshowReportTax As New FrmReportTax
         FshowReportTax.rpt_Name = Report_Name.รายงาน50ทวิภงด3
         FshowReportTax.ShowDialog()
+        FshowReportTax.Dispose()
     End Sub
 
     Private Sub PR3_13_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim FshowReportTax As New FrmReportTax
         FshowReportTax.rpt_Name = Report_Name.รายงาน95
         FshowReportTax.ShowDialog()
+        FshowReportTax.Dispose()
     End Sub
 
     ''' <summary>
@@ -729,6 +802,7 @@ Partial Public Class frmMainETelbeLio
         Dim FshowReportTax As New FrmReportTax
         FshowReportTax.rpt_Name = Report_Name.รายงานภงด91
         FshowReportTax.ShowDialog()
+        FshowReportTax.Dispose()
     End Sub
 
     ''' <summary>
@@ -744,36 +818,42 @@ Partial Public Class frmMainETelbeLio
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.Resignation_LeaveDetail_NoSSIncome
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_21_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_2.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.Tax_Allowance_Reconcilliation
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_21_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_3.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.Bank_Reconcillation
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_21_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_4.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.Zero_Negative_Net_Pay_Reconcilliation
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_21_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_5.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.Payroll_Reconcillation_Report_Fix_and_NonFix
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
     Private Sub PR3_21_6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PR3_21_6.Click
         Dim FshowReportPayroll As New FrmReportPayroll
         FshowReportPayroll.rpt_Name = Report_Name.Provident_Fund_Rate_and_SSF_Rate_Reconcilliation
         FshowReportPayroll.ShowDialog()
+        FshowReportPayroll.Dispose()
     End Sub
 
 End Class
