@@ -105,6 +105,7 @@ Partial Public Class frmMainCyber
                             ' The default is TNo, which never equals an eight-digit date string,
                             ' so the first daily check shows the form.
                             c = key.GetValue("LastupdatebyDay", TNo)
+                            key.Close()
                         Catch ex As Exception
                         End Try
                         ' The format gives day, month and four-digit year as eight digits. The
@@ -117,6 +118,7 @@ Partial Public Class frmMainCyber
                                 ' rights. The failure is ignored and the form still opens.
                                 Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR\NewTiger")
                                 key.SetValue("LastupdatebyDay", Format(Now.Date, "ddMMyyyy"))
+                                key.Close()
                             Catch ex As Exception
                             End Try
                             ShowUpdateForm()
@@ -132,6 +134,7 @@ Partial Public Class frmMainCyber
                                 ' without updating still counts this number as seen.
                                 Dim key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR\NewTiger")
                                 key.SetValue("Lastupdate", TNo)
+                                key.Close()
                             Catch ex As Exception
                             End Try
                             ShowUpdateForm()
