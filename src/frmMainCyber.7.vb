@@ -473,11 +473,6 @@ L0:
     End Sub
 
     Private Sub MenuItem89_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem89.Click
-        If ChkCust = "ixririxfoods" Or ChkCust = "quavibex" Or ChkCust = "jalnoro" Then
-            ' For these three customer codes the same entry is written here and again on the next
-            ' line, so their log holds it twice.
-            ModulClass.SaveLogFile("-", 0, "ออกจากระบบเงินเดือน", "-", "-", "ออกจากระบบเงินเดือน")
-        End If
         ' The End that follows stops the process at once, without FormClosing or Dispose. The log
         ' entry must therefore be written before it.
         ModulClass.SaveLogFile("-", 0, "ออกจากระบบเงินเดือน", "-", "-", "ออกจากระบบเงินเดือน")
