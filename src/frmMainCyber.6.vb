@@ -27,7 +27,6 @@ Partial Public Class frmMainCyber
         ' ChkCust still holds whatever value it had before this form loaded. It is reloaded from
         ' com_company only further down, so these two checks do not see this company's SetupPR.
         If ChkCust = "suraponfoods" Or ChkCust = "stdcan" Or ChkCust = "sunif" Then
-            SaveLogFile("-", 0, "เข้าใช้งานระบบเงินเดือน", "-", "-", "เข้าใช้งานระบบเงินเดือน")
             ' For these three setups the items are hidden before the rights step and the switch.
             ' Neither of their own cases shows them again.
             MenuItem290.Visible = False
@@ -48,7 +47,7 @@ Partial Public Class frmMainCyber
 
         End If
 
-        ' The visit is logged here for every setup, using the same fields as above.
+        ' The visit is logged here, once for every setup.
         SaveLogFile("-", 0, "เข้าใช้งานระบบเงินเดือน", "-", "-", "เข้าใช้งานระบบเงินเดือน")
 
         Dim oDataSet As New DataSet
