@@ -256,6 +256,7 @@ Partial Public Class frmQuadaTia
                 ' The search form is given this form through fMe.
                 FSearch.fMe = Me
                 FSearch.ShowDialog()
+                FSearch.Dispose()
             Case 11
                 ' Unlike case 2, this passes True for the edit right and uses rights key 69
                 ' instead of 16. It also disables GroupBox2 again.
