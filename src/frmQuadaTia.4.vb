@@ -149,14 +149,14 @@ Partial Public Class frmQuadaTia
         cmdsqlStr = cmdsqlStr + " where PersonID= " & TmpPerID & " and PRT_Allocate_Cost.PayYear='" & Replace(Trim(cmbYear.Text), "'", "''") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Cost.PayMonth='" & Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Cost.PayPeriod='" & Replace(Trim(cmbPeriod.Text), "'", "''").PadLeft(2, "0") & "'" & ""
-        cmdsqlStr = cmdsqlStr & " and ProJectID = " & mcc_P1.Value & ""
+        cmdsqlStr = cmdsqlStr & " and ProJectID = " & ProjectIdLiteral(mcc_P1.Value) & ""
         Call cmdExecute(cmdsqlStr)
 
         cmdsqlStr = "Delete PRT_Allocate_Report " & ""
         cmdsqlStr = cmdsqlStr + " where PersonID= " & TmpPerID & " and PRT_Allocate_Report.PayYear='" & Replace(Trim(cmbYear.Text), "'", "''") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Report.PayMonth='" & Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Report.PayPeriod='" & Replace(Trim(cmbPeriod.Text), "'", "''").PadLeft(2, "0") & "'" & ""
-        cmdsqlStr = cmdsqlStr & " and ProJectID = " & mcc_P1.Value & ""
+        cmdsqlStr = cmdsqlStr & " and ProJectID = " & ProjectIdLiteral(mcc_P1.Value) & ""
         Call cmdExecute(cmdsqlStr)
 
         MessageBox.Show("ลบข้อมูลสำเร็จ", "ข้อความ")
@@ -179,14 +179,14 @@ Partial Public Class frmQuadaTia
         cmdsqlStr = cmdsqlStr + " where PersonID= " & TmpPerID & " and PRT_Allocate_Cost.PayYear='" & Replace(Trim(cmbYear.Text), "'", "''") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Cost.PayMonth='" & Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Cost.PayPeriod='" & Replace(Trim(cmbPeriod.Text), "'", "''").PadLeft(2, "0") & "'" & ""
-        cmdsqlStr = cmdsqlStr & " and ProJectID = " & mcc_P2.Value & ""
+        cmdsqlStr = cmdsqlStr & " and ProJectID = " & ProjectIdLiteral(mcc_P2.Value) & ""
         Call cmdExecute(cmdsqlStr)
 
         cmdsqlStr = "Delete PRT_Allocate_Report " & ""
         cmdsqlStr = cmdsqlStr + " where PersonID= " & TmpPerID & " and PRT_Allocate_Report.PayYear='" & Replace(Trim(cmbYear.Text), "'", "''") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Report.PayMonth='" & Trim(CStr(cmbMonth.SelectedIndex + 1)).PadLeft(2, "0") & "'" & ""
         cmdsqlStr = cmdsqlStr + " and PRT_Allocate_Report.PayPeriod='" & Replace(Trim(cmbPeriod.Text), "'", "''").PadLeft(2, "0") & "'" & ""
-        cmdsqlStr = cmdsqlStr & " and ProJectID = " & mcc_P2.Value & ""
+        cmdsqlStr = cmdsqlStr & " and ProJectID = " & ProjectIdLiteral(mcc_P2.Value) & ""
         Call cmdExecute(cmdsqlStr)
 
         MessageBox.Show("ลบข้อมูลสำเร็จ", "ข้อความ")
