@@ -609,6 +609,39 @@ Public Class LoanBonusTests
         Assert.Equal({2.0, 4000.0, 4000.0, 2.0, 3000.0, 3000.0}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) CDbl(v))).ToArray())
     End Sub
 
+    ' Job 25, daily-paid. A daily employee raised from 500 to 550 a day, saved on 5 March 2026, whose January
+    ' and February time rows hold 20 working days each and no holiday-pay value: payback for March period 01
+    ' pays the 50 a day back on the 40 days, 2,000.
+    <Fact>
+    Public Sub Payback_of_a_daily_raise_counts_a_time_row_without_holiday_pay_as_none()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Dim id As Integer = SeedEmployee("E001", 500)
+                   Execute("UPDATE PNT_Person SET TypeProcessSalary = 'D' WHERE PersonID = @p", "@p", id)
+                   Insert("PNT_ChangeSalary", "PersonID", id, "OldSalary", 500, "NewSalary", 550, "Savedate", New Date(2026, 3, 5))
+                   For month As Integer = 1 To 2
+                       Insert("PRT_TimeSheet", "PersonID", id, "TSYear", "2026", "TSMonth", "0" & month, "TSPeriod", "01", "WorkD", 20, "WorkH", 0, "WorkM", 0)
+                   Next
+                   Checked(Sub()
+                               m.MenuItem425.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmPayback = m.MdiChildren.OfType(Of frmPayback)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 2
+                               f.cmbPeriod.Text = "01"
+                               f.ccbSaveDate.Value = New Date(2026, 3, 1)
+                               f.ccbChangeDate.Value = New Date(2026, 3, 31)
+                               f.btnShow.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.txtRate.Text = "0"
+                               f.Button1.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim t As DataTable = Query("SELECT Payback_Basic_Income, Payback_Total FROM PRT_TmpPayback")
+        Assert.Equal({2000.0, 2000.0}, t.Rows.Cast(Of DataRow)().Single().ItemArray.Select(Function(v) CDbl(v)).ToArray())
+    End Sub
+
     ' Job 23. Evaluation grades in score mode (MenuItem235) for two employees with 85 and 60 points: >> moves both
     ' scores to the chosen list, the grades are calculated on the points and saved on each evaluation.
     <Fact>
