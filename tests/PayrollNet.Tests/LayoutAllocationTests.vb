@@ -120,6 +120,43 @@ Public Class LayoutAllocationTests
         Assert.Equal({"1|PJ1|CC1|20000", "4|PJ1|CC1|" & amount("A21"), "5|PJ1|CC1|" & amount("A22")}, report.Rows.Cast(Of DataRow)().Select(Function(r) r("RType") & "|" & r("ProJectCode") & "|" & r("CostCode") & "|" & Val(r("RMoney") & "")).ToArray())
     End Sub
 
+    ' Two projects and a cost centre; the person's code and Enter, the first project in slot 1 and the
+    ' second in slot 3 (slot 2 left empty), each on the cost centre at 50 %, Save: both allocations are saved.
+    <Fact>
+    Public Sub Salary_allocation_saves_a_slot_after_an_empty_one()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainEco = StartBehindLicence(2)
+                   id = SeedEmployee("E001", 20000)
+                   Insert("PRM_ProJect", "ProJectCode", "PJ1", "ProJectNameT", "โครงการหนึ่ง")
+                   Insert("PRM_ProJect", "ProJectCode", "PJ2", "ProJectNameT", "โครงการสอง")
+                   Insert("PRM_CostCenter_Percent", "CostCenterCode", "CC1", "CostCenterNameT", "ฝ่ายผลิต")
+                   Checked(Sub()
+                               m.PR4_14_1.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmQuadaTia = m.MdiChildren.OfType(Of frmQuadaTia)().Single()
+                               f.cmbYear.SelectedIndex = f.cmbYear.Items.IndexOf(f.cmbYear.Items.Cast(Of Object)().First(Function(y) y.ToString() = "2026"))
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.SelectedIndex = 0
+                               f.txtPersonCode.Text = "E001"
+                               GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f.txtPersonCode, New Object() {New KeyEventArgs(Keys.Enter)})
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               For Each pick In {({f.mcc_P1, 0}), ({f.mcc_S1, 0}), ({f.mcc_P3, 1}), ({f.mcc_S3, 0})}
+                                   Dim combo As ComboBox = CType(pick(0), Control).Controls.OfType(Of ComboBox)().Single()
+                                   combo.SelectedIndex = CInt(pick(1))
+                                   GetType(ComboBox).GetMethod("OnDropDownClosed", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(combo, New Object() {EventArgs.Empty})
+                                   Application.DoEvents()
+                               Next
+                               f.txt_A1.Text = "50"
+                               f.txt_A3.Text = "50"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim saved As DataTable = Query("SELECT ProJectCode, SalaryPercent FROM PRT_Allocate_Cost WHERE PersonID = @p ORDER BY ProJectCode", "@p", id)
+        Assert.Equal({"PJ1|50", "PJ2|50"}, saved.Rows.Cast(Of DataRow)().Select(Function(r) r("ProJectCode") & "|" & Val(r("SalaryPercent") & "")).ToArray())
+    End Sub
+
     ''' <summary>Makes the row with this item code the grid's current row.</summary>
     Private Shared Sub Choose(ByVal grid As Janus.Windows.GridEX.GridEX, ByVal code As String)
         grid.MoveFirst()
