@@ -235,6 +235,7 @@ Partial Public Class frmPersonDetailOut
             FileName = OpenFileDialog1.FileName
             PictureBox1.Image = Image.FromFile(FileName)
         End If
+        If PictureBox1.Image Is Nothing Then Exit Sub
         Dim ms As New System.IO.MemoryStream
 
         PictureBox1.Image.Save(ms, PictureBox1.Image.RawFormat)
