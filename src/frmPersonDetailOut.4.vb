@@ -233,7 +233,9 @@ Partial Public Class frmPersonDetailOut
         ' unchanged.
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             FileName = OpenFileDialog1.FileName
-            PictureBox1.Image = Image.FromFile(FileName)
+            Dim oldImage As Image = PictureBox1.Image
+            PictureBox1.Image = Image.FromStream(New MemoryStream(File.ReadAllBytes(FileName)))
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
         If PictureBox1.Image Is Nothing Then Exit Sub
         Dim ms As New System.IO.MemoryStream
@@ -280,7 +282,6 @@ Partial Public Class frmPersonDetailOut
 
             ' Stretch mode is set only after a picture has loaded.
             PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
-            ms.Close()
             bytPicture = Nothing
         Catch ex As Exception
             PictureBox1.Image = Nothing
