@@ -464,12 +464,14 @@ Partial Public Class frmPersonDetailOut
                 TypeSalary = "M"
 
         End Select
-        ' This check has no Try around it, so an error here leaves CheckLog before the detail
-        ' fields are examined.
-        If dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original) <> TypeSalary Then
-            SaveLog(Pos1, "วิธีการคิดค่าจ้าง", dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original), TypeSalary)
-        Else
-        End If
+        ' Like the other fields, a failed comparison skips only this one.
+        Try
+            If dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original) <> TypeSalary Then
+                SaveLog(Pos1, "วิธีการคิดค่าจ้าง", dsLoad.Tables("Load").Rows(Pos1).Item("TypeProcessSalary", DataRowVersion.Original), TypeSalary)
+            Else
+            End If
+        Catch ex As Exception
+        End Try
 
         ' The detail row is located through its own binding position, but every entry is logged
         ' under the PersonCode of the Load row at Pos1.
