@@ -368,11 +368,10 @@ Partial Public Class frmPersonDetailOut
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
-
+            ' This runs for records only. It changes only the displayed text,
+            ' showing the code followed by the Thai first and last names.
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-        ' This runs for group header rows as well as records. It changes only the displayed text,
-        ' showing the code followed by the Thai first and last names.
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
 
     End Sub
 
