@@ -262,11 +262,10 @@ Partial Public Class frmPersonDetail
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' For a record with code E001, first name A and last name B, the cell shows
+            ' "E001 A  B", with two spaces before the last name.
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-        ' This runs for every row type, including group headers. For a record with code E001,
-        ' first name A and last name B, the cell shows "E001 A  B", with two spaces before the
-        ' last name.
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
 
     End Sub
 
