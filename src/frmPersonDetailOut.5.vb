@@ -58,7 +58,8 @@ Partial Public Class frmPersonDetailOut
         Dim objRow As DataRow
 
         cExecute = New connExecute("")
-        For Each objRow In dsOvrPF.Tables("OvrPF").Rows
+        Try
+        For Each objRow In dsOvrPF.Tables("OvrPF").Select("", "", DataViewRowState.CurrentRows Or DataViewRowState.Deleted)
             If objRow.RowState = DataRowState.Deleted Then
                 cExecute.BeginTransaction()
                 sql = "Delete from PRT_PFOvr where PFOverID = " & objRow("PFOverID", DataRowVersion.Original) & " "
@@ -67,6 +68,7 @@ Partial Public Class frmPersonDetailOut
                 cExecute.Transaction()
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
+                objRow.AcceptChanges()
 
             ElseIf objRow.RowState = DataRowState.Added Then
 
@@ -78,8 +80,13 @@ Partial Public Class frmPersonDetailOut
                 cExecute.Transaction()
                 cExecute.ExecuteNonQuery("")
                 cExecute.Commit()
+                objRow.AcceptChanges()
             End If
         Next
+        Catch ex As Exception
+            cExecute.Rollback()
+            Throw
+        End Try
     End Sub
 
     Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.AddingRecord
