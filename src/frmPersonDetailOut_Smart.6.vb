@@ -60,6 +60,7 @@ Partial Public Class frmPersonDetailOut_Smart
         cExecute = New connExecute("")
         Dim rowsPF(dsOvrPF.Tables("OvrPF").Rows.Count - 1) As DataRow
         dsOvrPF.Tables("OvrPF").Rows.CopyTo(rowsPF, 0)
+        Try
         For Each rDetail As DataRow In rowsPF
 
             If rDetail.RowState = DataRowState.Deleted Then
@@ -91,6 +92,10 @@ Partial Public Class frmPersonDetailOut_Smart
                 rDetail.AcceptChanges()
             End If
         Next
+        Catch ex As Exception
+            cExecute.Rollback()
+            Throw
+        End Try
     End Sub
     Private Sub GridEX2_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX2.AddingRecord
         GridEX2.SetValue(3, daLoad.DS_GetColum(Me, dsLoad, "PersonID", "Load"))
