@@ -70,22 +70,22 @@ Partial Public Class frmPersonDetail
 
             OpenMenu3(GroupBox19, 0)
             OpenMenu3(GroupBox21, 0)
-            OpenMenu3(GroupBox11, 0)
-            OpenMenu3(GroupBox22, 0)
+            OpenMenu3(GroupBox11, D_Row.Length)
+            OpenMenu3(GroupBox22, D_Row.Length)
 
-            OpenMenu3(GroupBox6, 0)
-            OpenMenu3(GroupBox3, 0)
-            OpenMenu3(GroupBox4, 0)
+            OpenMenu3(GroupBox6, D_Row.Length)
+            OpenMenu3(GroupBox3, D_Row.Length)
+            OpenMenu3(GroupBox4, D_Row.Length)
 
             OpenMenu3(GroupBox16, 0)
             OpenMenu3(GroupBox17, 0)
             OpenMenu3(GroupBox23, 0)
             OpenMenu3(GroupBox8, 0)
 
-            OpenMenu3(GroupBox22, 0)
-            OpenMenu3(GroupBox4, 0)
-            OpenMenu3(GroupBox6, 0)
-            OpenMenu3(GroupBox3, 0)
+            OpenMenu3(GroupBox22, D_Row.Length)
+            OpenMenu3(GroupBox4, D_Row.Length)
+            OpenMenu3(GroupBox6, D_Row.Length)
+            OpenMenu3(GroupBox3, D_Row.Length)
 
 
         End If
