@@ -68,9 +68,8 @@ Partial Public Class frmPersonDetailOut_Smart
         End If
         ' All Salary
         dr = dscmd.Tables("ADM_CkMenu").Select("Menu_Code = '066' ")
-        ' Later calls override earlier ones, so after this block only GBSSF stays enabled.
-        ' GroupBox24, GroupBox25, GBDate, GBDateMOT, GBOT6, GBPayType, GBPeriod, GBTax, GBPF, GBP,
-        ' GroupBox17, GBSW and GBSP all end disabled.
+        ' After this block GBSSF, GBDate, GBDateMOT, GBOT6, GBPayType and GBPeriod are enabled;
+        ' GroupBox24, GroupBox25, GBTax, GBPF, GBP, GroupBox17, GBSW and GBSP end disabled.
         If dr.Length = 1 Then
             OpenMenu3(GBSSF, dr.Length)
             If dr.Length = 1 Then
@@ -91,12 +90,12 @@ Partial Public Class frmPersonDetailOut_Smart
             OpenMenu3(GBTax, 0)
             OpenMenu3(GBPF, 0)
 
-            OpenMenu3(GBDate, 0)
-            OpenMenu3(GBDateMOT, 0)
+            OpenMenu3(GBDate, dr.Length)
+            OpenMenu3(GBDateMOT, dr.Length)
 
-            OpenMenu3(GBPeriod, 0)
-            OpenMenu3(GBOT6, 0)
-            OpenMenu3(GBPayType, 0)
+            OpenMenu3(GBPeriod, dr.Length)
+            OpenMenu3(GBOT6, dr.Length)
+            OpenMenu3(GBPayType, dr.Length)
 
 
             OpenMenu3(GBP, 0)
@@ -104,10 +103,10 @@ Partial Public Class frmPersonDetailOut_Smart
             OpenMenu3(GBSW, 0)
             OpenMenu3(GBSP, 0)
 
-            OpenMenu3(GBDateMOT, 0)
-            OpenMenu3(GBPayType, 0)
-            OpenMenu3(GBPeriod, 0)
-            OpenMenu3(GBOT6, 0)
+            OpenMenu3(GBDateMOT, dr.Length)
+            OpenMenu3(GBPayType, dr.Length)
+            OpenMenu3(GBPeriod, dr.Length)
+            OpenMenu3(GBOT6, dr.Length)
 
         End If
         ' Close Salary
