@@ -78,8 +78,9 @@ Partial Public Class frmBeforeProcessEVSAVIO
             End If
 
             Try
-                ' The table is added only if ds has no Export table yet. Otherwise the error is
-                ' swallowed.
+                ' An Export table from an earlier call is removed first, so the grid binds to
+                ' this dt.
+                If ds.Tables.Contains("Export") Then ds.Tables.Remove("Export")
                 ds.Tables.Add(dt)
             Catch
             End Try
