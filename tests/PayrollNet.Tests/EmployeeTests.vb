@@ -141,6 +141,29 @@ Public Class EmployeeTests
         Assert.Equal(15000, CDbl(shownSalary))
     End Sub
 
+    ' Job 1, refused save (issue 81): a father's ID typed with its dashes, not 13 characters, stops the save with
+    ' its message like the other ID checks, and nothing of it is stored.
+    <Fact>
+    Public Sub Employee_save_with_a_fathers_ID_typed_with_dashes_is_refused_with_its_message()
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       Dim m As frmMainCyber = StartBehindLicence(1)
+                       ChkCust = "dalvato"
+                       id = AddEmployee("E001", "สมชาย")
+                       Dim f As frmPersonDetail = OpenPersonDetail(m)
+                       ClickToolbar(f.tlbMenubar, 1)
+                       f.txtFather.Text = "3-1001-00123-45-6"
+                       ClickToolbar(f.tlbMenubar, 3)
+                       f.Close()
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.Equal({"เลขที่บัตรประชาชนบิดาไม่ครบ 13 หลัก"}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
+        Assert.Equal("", Values("SELECT FatherIden FROM PNT_Person WHERE PersonID = @p0", id))
+    End Sub
+
     ' Job 1, provident-fund shares over several funds (tab 2, Button5, edition 1): two fund rows of
     ' 4 / 6 and 3 / 5 typed in (the second into the grid's new-row line, Tab after each value) are saved for the employee,
     ' and ตกลง (Button6) puts their totals in the new rates.
