@@ -42,6 +42,33 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Equal(income - deduct, CDbl(cells("สุทธิ")), 2)
     End Sub
 
+    ' January shown, an item of pay added to the company's items (as its setting screen saves it), January shown again
+    ' (issue 81): the grid is bound to a table built anew, with a column for the new item.
+    <Fact>
+    Public Sub Showing_again_after_an_item_was_added_gives_the_new_item_its_column()
+        Dim columns As String = ""
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.btnShow.PerformClick()
+                               InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "A99", "IncomeCode", "A99", "IncomeType", "A", "IncomeNameT", "ค่าทดสอบ",
+                                             "IncomeNameE", "Test pay", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeID", 100)
+                               f.btnShow.PerformClick()
+                               Dim shown = DirectCast(f.gexBeforeProcess.DataSource, DataSet).Tables(f.gexBeforeProcess.DataMember)
+                               columns = String.Join(",", shown.Columns.Cast(Of DataColumn)().Select(Function(c) c.ColumnName))
+                           End Sub)
+               End Sub)
+        Assert.Contains("ค่าทดสอบ", columns.Split(","c))
+    End Sub
+
     ' January picked as the second period of the compare option, then back to one period, January shown: the
     ' hidden second period is no duplicate of it.
     <Fact>
