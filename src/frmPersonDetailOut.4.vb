@@ -53,7 +53,7 @@ Partial Public Class frmPersonDetailOut
                 .Columns(2).Caption = ModulClass.LabelE(0) & "(Eng)"
             End With
             With mccCmb2.DropDownList
-                .Columns(0).Caption = "Codeส" & ModulClass.LabelE(1)
+                .Columns(0).Caption = "Code" & ModulClass.LabelE(1)
                 .Columns(1).Caption = ModulClass.LabelE(1) & "(thai)"
                 .Columns(2).Caption = ModulClass.LabelE(1) & "(Eng)"
             End With
