@@ -178,9 +178,9 @@ Partial Public Class frmPersonDetailOut
         End Try
         da.GetDataset(ds, sqlStr, "ConfigPF")
 
-        ' At least one PR_ConfigProvidentFund row must exist for the company, or Rows(0) throws.
+        ' With no PR_ConfigProvidentFund row for the company the labels keep their defaults.
         ' Under Option Compare Text the "A" test ignores case.
-        If ds.Tables("ConfigPF").Rows(0).Item("ProvidentFDate") = "A" Then
+        If ds.Tables("ConfigPF").Rows.Count > 0 AndAlso ds.Tables("ConfigPF").Rows(0).Item("ProvidentFDate") = "A" Then
             rbPF_ECalYr.Text = "คำนวณจากอายุพนักงาน"
             rbPF_CCalYr.Text = "คำนวณจากอายุพนักงาน"
         End If
