@@ -488,6 +488,7 @@ Partial Public Class frmPersonDetail
                 frmS.Case_ = "frmTmpEmp"
                 frmS.fMe = Me
                 frmS.ShowDialog()
+                frmS.Dispose()
             Case 13 ' Close
 
                 Me.Close()
