@@ -207,6 +207,7 @@ Partial Public Class frmPersonDetailOut
                 ObjForm.Case_ = "frmTmpEmp"
                 ObjForm.fMe = Me
                 ObjForm.ShowDialog()
+                ObjForm.Dispose()
                 ObjForm = Nothing
 
             Case Res.ออก            'Close
