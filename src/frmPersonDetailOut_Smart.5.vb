@@ -70,6 +70,7 @@ Partial Public Class frmPersonDetailOut_Smart
                 Bn1.Case_ = "frmTmpEmp"
                 Bn1.fMe = Me
                 Bn1.ShowDialog()
+                Bn1.Dispose()
 
             Case 13
                 Me.Close()
