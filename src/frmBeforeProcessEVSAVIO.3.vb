@@ -259,6 +259,7 @@ Partial Public Class frmBeforeProcessEVSAVIO
                 SearchForm = "Person"
                 Dim FindFrm As New frmSearchPerson2
                 FindFrm.ShowDialog()
+                FindFrm.Dispose()
 
                 ' Navigation restarts from the first record, then moves to the PersonID the search
                 ' left behind.
