@@ -416,9 +416,11 @@ Partial Public Class frmPersonDetailOut
         ' InitialID is quoted in the filter, so the value is compared as text.
         dr = ds.Tables("Initial").Select("InitialID = '" & mccInitial.Value & "'")
         If dr.Length > 0 Then
-            ' If the matching row has a null InitialE, the label keeps its previous text.
+            ' If the matching row has a null InitialE, the label is cleared.
             If Not IsDBNull(dr(0)("InitialE")) Then
                 lblIntE.Text = dr(0)("InitialE")
+            Else
+                lblIntE.Text = ""
             End If
         Else
             lblIntE.Text = ""
