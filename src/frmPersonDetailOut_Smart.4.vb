@@ -395,10 +395,11 @@ Partial Public Class frmPersonDetailOut_Smart
                 ' before this method.
                 fr = ds.Tables("Initial").Select("InitialID = '" & mccInitial.Value & "'")
                 If fr.Length > 0 Then
-                    ' When the matching row has a NULL InitialE, the label is left unchanged and
-                    ' keeps whatever text it had before.
+                    ' When the matching row has a NULL InitialE, the label is cleared.
                     If Not IsDBNull(fr(0)("InitialE")) Then
                         Me.lblIntE.Text = fr(0)("InitialE")
+                    Else
+                        Me.lblIntE.Text = ""
                     End If
                 Else
                     Me.lblIntE.Text = ""
