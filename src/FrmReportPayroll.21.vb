@@ -26,9 +26,10 @@ Partial Public Class FrmReportPayroll
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If cExecute IsNot Nothing Then cExecute.close()
         End Try
     End Sub
     ''' <summary>
