@@ -36,9 +36,10 @@ Partial Public Class FrmReportPayroll1
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If cExecute IsNot Nothing Then cExecute.close()
         End Try
     End Sub
     Public Sub Group_(ByVal fr)
