@@ -21,11 +21,12 @@ Partial Public Class FrmReportPayrollPerInout
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
         Catch ex As Exception
             ' Errors are only shown in a message box and are not rethrown, so callers cannot tell
             ' whether the statement ran.
             MsgBox(ex.Message)
+        Finally
+            If cExecute IsNot Nothing Then cExecute.close()
         End Try
     End Sub
     Public Sub Group_(ByVal fr)
