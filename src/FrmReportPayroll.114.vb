@@ -42,6 +42,7 @@ Partial Public Class FrmReportPayroll
 
             s = s + 1
         Next
+        If s = 0 Then CMB = "NULL"
 
     End Sub
 
