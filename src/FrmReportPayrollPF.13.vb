@@ -45,6 +45,7 @@ Partial Public Class FrmReportPayrollPF
 
             s = s + 1
         Next
+        If s = 0 Then CMB = "NULL"
 
     End Sub
 
