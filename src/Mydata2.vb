@@ -70,10 +70,11 @@ Public Class Mydata
             Case 1, 2 'ConnectType is ADO
                 Try
                     CTR.Rollback()
-                    CCn.Close()
                     Return False
                 Catch ex As Exception
                     Return True
+                Finally
+                    CCn.Close()
                 End Try
         End Select
     End Function
