@@ -38,6 +38,7 @@ Partial Public Class FrmReportPayroll1
         ' Without a configuration row there are no column definitions, so the report stops here.
         If dsConfigReportPR.Tables("ConfigReportPR").Rows.Count = 0 Then
             MsgBox("ตั้งค่ารายงานก่อน")
+            objExcel.Quit()
             Exit Sub
         End If
         drConfigReportPR = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
