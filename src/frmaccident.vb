@@ -369,6 +369,7 @@ Partial Public Class frmaccident
                 SearchForm = "Person"
                 Dim frmS As New frmSearchPerson2
                 frmS.ShowDialog()
+                frmS.Dispose()
                 ' PersonCode is set by frmSearchPerson2.
                 txtPersonCode.Text = PersonCode
                 FindPersonCode(PersonCode)
