@@ -75,6 +75,7 @@ Partial Public Class frmaccident
         Dim frm As New frmSearchPerson2
 
         frm.ShowDialog()
+        frm.Dispose()
         ' This reads whatever the search dialog left in ModulClass.PersonCode. The entry panel is
         ' enabled only if that code is not empty.
         Me.txtPersonCode.Text = ModulClass.PersonCode
@@ -505,6 +506,7 @@ ByRef N As Double)
             MsgBox("กรุณาตั้งค่าเงินตัดพนักงานก่อน")
             Dim frmSetting As New frmSettingMoney
             frmSetting.ShowDialog()
+            frmSetting.Dispose()
         End If
 
 
