@@ -515,6 +515,27 @@ Public Class FundWebWordTests
         Assert.Equal(5000.0, CDbl(saved.Rows(0)("Amount")))
     End Sub
 
+    ' Job 74: the period typed without its leading zero ("1", which the screen pads to "01" for its
+    ' queries) lists the employees paid in period 01, as "01" does.
+    <Fact>
+    Public Sub Previous_income_period_typed_without_its_zero_shows_the_period_employees()
+        Dim shown As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem74.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem74.PerformClick()
+                               Dim f As frmSummery = FMain.MdiChildren.OfType(Of frmSummery)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "1"
+                               f.Button3.PerformClick()
+                               shown = f.txtPersonCode.Text & "|" & f.txtSumAllow.Text
+                           End Sub)
+               End Sub)
+        Assert.Equal("E001|30000.00", shown)
+    End Sub
+
     ' Job 78, the payslip language sets (frmSetLangSlip3, opened by the slip report's button): the
     ' company's set is listed; choosing it shows its captions, and an edited caption is saved.
     <Fact>
