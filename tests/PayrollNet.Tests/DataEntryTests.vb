@@ -147,4 +147,42 @@ Public Class DataEntryTests
         Assert.Equal("E001 OB1 3000,E002 OB2 2000", EmployeeTests.Values("SELECT p.PersonCode + ' ' + a.OrborCode + ' ' + CAST(CAST(a.Repair AS int) AS varchar(9)) FROM PRT_Accident_SG a JOIN PNT_Person p ON p.PersonID = a.Personid ORDER BY p.PersonCode"))
     End Sub
 
+    ' Accident saved while another user has changed its instalments: แก้ไข, 500 typed as the first
+    ' instalment's cash payment and บันทึก fail with a message, not "saved" over an edit that is lost.
+    <Fact>
+    Public Sub Accident_instalment_edit_over_a_change_made_meanwhile_is_not_reported_saved()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 20000)
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                   Checked(Sub()
+                               m.MenuItem407.PerformClick()
+                               Dim f As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EnterCode(f.txtPersonCode, "E001")
+                               f.txtOrbor.Text = "OB1"
+                               f.txtCarcode.Text = "1กข 1234"
+                               f.A.Value = 3000
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                               m.MenuItem407.PerformClick()
+                               f = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               Dim list = f.GridEX_ShowPerson.Controls.OfType(Of DataGridView)().Single()
+                               EmployeeScreenTests.ClickCell(list, list.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible).Index, 0)
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               Execute("UPDATE PRT_Accident_detail_SG SET Remark = 'other user' WHERE Personid = @id", "@id", id)
+                               Dim grid As DataGridView = f.GridEX1.Controls.OfType(Of DataGridView)().First()
+                               grid.CurrentCell = grid.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "debtpaycash")
+                               grid.Focus()
+                               LoanBonusTests.Press(grid, Keys.D5, Keys.D0, Keys.D0, Keys.Enter)
+                               Messages.Clear()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.True(Messages.Count > 0 AndAlso Messages(0).StartsWith("บันทึกไม่สำเร็จ"), String.Join(" / ", Messages))
+    End Sub
+
 End Class
