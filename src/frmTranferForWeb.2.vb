@@ -425,7 +425,7 @@ Partial Public Class frmTranferForWeb
                 If ccmPeriod.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + "  " + "งวด" + "  " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
                 If MccConfigReport.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + "  " + "รูปแบบรายงาน Slip แบบพิเศษ" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
                 If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "ชื่อผู้จ่ายเงิน" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
-                If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
+                If calen1.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
 
                 If Previod.Checked = True Then
                     Priviod = "T"
@@ -443,7 +443,7 @@ Partial Public Class frmTranferForWeb
 
             ElseIf ChkSlip.Checked = False And ChkTax91.Checked = True And Chk50Tawi.Checked = True Then
                 If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "ชื่อผู้จ่ายเงิน" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
-                If txtPayer.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
+                If calen1.Text = "" Then MessageBox.Show(Tmsg.กรุณาเลือกข้อมูล + " " + "วันที่ออกหนังสือรับรอง" + " " + Tmsg.ให้เรียบร้อย, Tmsg.แจ้ง, MessageBoxButtons.OK, MessageBoxIcon.Error) : Exit Sub
 
                 TmpWebEn_PersonID.processTax91(TYY1, TMM, TmpWebEn_PersonID.PersonidWeb, sqlweb)
                 TmpWebEn_PersonID.processTawi50(TYY1, TMM, TmpWebEn_PersonID.PersonidWeb, txtPayer.Text, calen1.Value.ToString("dd", CIth), calen1.Value.ToString("MM", CIth), calen1.Value.ToString("yyyy", CIth), sqlweb, CntOrd)
