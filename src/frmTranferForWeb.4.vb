@@ -214,8 +214,8 @@ Partial Public Class frmTranferForWeb
         ' The company-side joins are attached to the person chain with a RIGHT OUTER JOIN, so a
         ' person is still returned when the company has no TAM_SETUPCompany or PR_ConfigCompany
         ' row.
-        sqlStr = "  SELECT     PNT_Person.PersonID, PNT_Person.PersonCode, PNM_Initial.InitialT + ' ' + PNT_Person.FnameT + '  ' + PNT_Person.LnameT AS NameT, " & _
-                        "        PNM_Initial.InitialE + ' ' + PNT_Person.FnameE + '  ' + PNT_Person.LnameE AS NameE, PNM_Cmb1.Cmb1NameT AS CMD1_T, " & _
+        sqlStr = "  SELECT     PNT_Person.PersonID, PNT_Person.PersonCode, ISNULL(PNM_Initial.InitialT, '') + ' ' + ISNULL(PNT_Person.FnameT, '') + '  ' + ISNULL(PNT_Person.LnameT, '') AS NameT, " & _
+                        "        ISNULL(PNM_Initial.InitialE, '') + ' ' + ISNULL(PNT_Person.FnameE, '') + '  ' + ISNULL(PNT_Person.LnameE, '') AS NameE, PNM_Cmb1.Cmb1NameT AS CMD1_T, " & _
                         "        PNM_Cmb1.Cmb1NameE AS CMD1_E, PNM_Cmb2.Cmb2NameT AS CMD2_T, PNM_Cmb2.Cmb2NameE AS CMD2_E, " & _
                         " PNM_Cmb3.Cmb3NameT AS CMD3_T, PNM_Cmb3.Cmb3NameE AS CMD3_E, PNM_Cmb4.Cmb4NameT AS CMD4_T, " & _
                         "         PNM_Cmb4.Cmb4NameE AS CMD4_E, PNM_Cmb5.Cmb5NameT AS CMD5_T, PNM_Cmb5.Cmb5NameE AS CMD5_E, " & _
@@ -316,6 +316,7 @@ Partial Public Class frmTranferForWeb
                     oDR = ds_trWeb.Tables("ckPerson").Rows(0)
                     ' Same password comparison as in TranferPerson: quotes are doubled for the
                     ' Select filter, and DBNull becomes an empty string.
+                    ds_trWeb.Tables("ckPerson").CaseSensitive = True
                     draPass = ds_trWeb.Tables("ckPerson").Select("pwsNew='" & CStr(dr1("Pws") & "").Replace("'", "''") & "'")
                     ' A mismatch sends the payroll password, and a match keeps the portal's
                     ' decrypted PwsTmpNew.
