@@ -245,7 +245,7 @@ Partial Public Class frmTranferForWeb
         cExecute.sqlParameter_Value("@P76", "NV", dr1("Email") & "")
         ' Salary is encrypted by the server in the statement, so the plain value from dr1 is what
         ' gets bound here.
-        cExecute.sqlParameter_Value("@P77", "C", dr1("Salary"))
+        cExecute.sqlParameter_Value("@P77", "NV", dr1("Salary"))
         cExecute.sqlParameter_Value("@P78", "C", dr1("ActiveDirectoryPath"))
         ' This is the WHERE key and carries the same PersonId as @P1, so the row keeps its
         ' PersonID.
