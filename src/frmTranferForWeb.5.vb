@@ -12,6 +12,7 @@ Partial Public Class frmTranferForWeb
         cExecute = New connExecute(sqlweb)
         cExecute.cmdConnection()
         cExecute.BeginTransaction()
+        Try
         ' Values bind by position: there are 77 markers for 77 columns, and the parameters below
         ' must be added in the same order as the columns. Adding or removing a column means
         ' changing the column list, the marker list and the parameter calls at the same place.
@@ -108,6 +109,10 @@ Partial Public Class frmTranferForWeb
         cExecute.Transaction()
         cExecute.ExecuteNonQuery("")
         cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+            MsgBox(" error at personcode " & dr1("PersonCode") & vbCrLf & ex.Message)
+        End Try
     End Sub
 
 
