@@ -13,6 +13,7 @@ Partial Public Class frmTranferForWeb
         cExecute = New connExecute(sqlweb)
         cExecute.cmdConnection()
         cExecute.BeginTransaction()
+        Try
         ' The statement has 78 unnamed markers (seven rows of ten plus eight), one per column.
         ' Only markers 58 (PwsNew), 74 (PwsTmpNew) and 77 (Salary) go through EncryptByPassPhrase.
         ' Adding or removing a column means changing the column list, the markers and the
@@ -134,6 +135,10 @@ Partial Public Class frmTranferForWeb
         cExecute.Transaction()
         cExecute.ExecuteNonQuery("")
         cExecute.Commit()
+        Catch ex As Exception
+            cExecute.Rollback()
+            MsgBox(" error at personcode " & dr1("PersonCode") & vbCrLf & ex.Message)
+        End Try
 
     End Sub
 
