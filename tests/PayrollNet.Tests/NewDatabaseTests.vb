@@ -179,4 +179,49 @@ Public Class NewDatabaseTests
         Assert.Equal({20.0, 1.0, 2.0, 30.0}, t.Rows(0).ItemArray.Select(Function(v) CDbl(v)).ToArray())
     End Sub
 
+    ' Job 36, ลบข้อมูล: by employee code, the delete takes the codes as the screen shows them (text, so E001
+    ' to E001 is one employee); with neither a range nor a list of codes it deletes nothing.
+    <Fact>
+    Public Sub Time_data_delete_by_employee_takes_only_the_codes_given()
+        Dim left1 As String() = Nothing, left2 As String() = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   For Each code In {"E001", "E002"}
+                       Insert("TAP_TimeSheet", "PersonID", HrEmployee(code, 30000, 1), "TSYear", "2026", "TSMonth", "1", "TSPeriod", "1", "StatusType", "N",
+                              "WorkD", 20, "SDate", New Date(2026, 1, 1), "TDate", New Date(2026, 1, 31))
+                   Next
+                   Ui.Answer = DialogResult.Yes
+                   Try
+                       Checked(Sub()
+                                   m.MenuItem68.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f = m.MdiChildren.OfType(Of frmTimeSheet)().Single()
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 0
+                                   f.cmbPeriod.Text = "01"
+                                   f.rdiAll.PerformClick()
+                                   f.btnInsert.PerformClick()
+                                   Ui.Answer = DialogResult.OK
+                                   f.rdiPerson.PerformClick()
+                                   f.Button1.PerformClick()
+                                   left1 = TimeRows()
+                                   f.txtPerson1.Text = "E001"
+                                   f.txtPerson2.Text = "E001"
+                                   f.Button1.PerformClick()
+                                   left2 = TimeRows()
+                               End Sub)
+                   Finally
+                       Ui.Answer = DialogResult.OK
+                   End Try
+               End Sub)
+        Assert.Equal({"E001", "E002"}, left1)
+        Assert.Equal({"E002"}, left2)
+    End Sub
+
+    ''' <summary>The codes of the employees with a time row of period 01/01/2026.</summary>
+    Private Shared Function TimeRows() As String()
+        Return Query("SELECT p.PersonCode FROM PRT_TimeSheet t JOIN PNT_Person p ON p.PersonID = t.PersonID " &
+                     "WHERE t.TSYear = '2026' AND t.TSMonth = '01' AND t.TSPeriod = '01' ORDER BY p.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
+    End Function
+
 End Class
