@@ -321,6 +321,46 @@ Public Class FundWebWordTests
         Assert.Equal(30000, Val(slip.Rows(0)(0) & ""))
     End Sub
 
+    ' Job 69, the employees' sync (ข้อมูลพนักงาน ticked): an employee without a title still reaches the
+    ' web database with his Thai and English names.
+    <Fact>
+    Public Sub Web_employee_sync_sends_the_name_of_an_employee_without_a_title()
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       id = SeedEmployee("E001", 30000)
+                       Execute("UPDATE PNT_Person SET InitialID = NULL WHERE PersonID = @p", "@p", id)
+                       Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+                           key.SetValue("ServerNameweb", key.GetValue("TSVName"))
+                           key.SetValue("DatabaseNameweb", key.GetValue("TDBName"))
+                           key.SetValue("UserIDweb", "sa")
+                           key.SetValue("Passwordweb", "sa")
+                       End Using
+                       Checked(Sub()
+                                   WhenShown(Of frmTranferForWeb)(Sub(f)
+                                                                      f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                      f.mccMonth.Value = 1
+                                                                      f.ccmPeriod.Text = "01"
+                                                                      f.ChkSlip.Checked = False
+                                                                      f.chkperson.Checked = True
+                                                                      f.Button3.PerformClick()
+                                                                      f.Button1.PerformClick()
+                                                                  End Sub)
+                                   DirectCast(FMain, frmMainCyber).MenuItem368.Enabled = True
+                                   DirectCast(FMain, frmMainCyber).MenuItem368.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Using key As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\Tiger\HR")
+                key.DeleteValue("ServerNameweb", False)
+            End Using
+        End Try
+        Dim user As DataTable = Query("SELECT NameT, NameE FROM EN_SlipUser WHERE PersonID = @p", "@p", id)
+        Assert.True(user.Rows.Count = 1, "no web employee; messages: " & String.Join(" / ", Messages))
+        Assert.Equal({"สมชาย  ใจดี", "Somchai  Jaidee"}, user.Rows(0).ItemArray.Select(Function(v) Trim(v & "")).ToArray())
+    End Sub
+
     ' Job 70: the Word documents' data file (MenuItem401, frmDBF_Word): >> adds every employee; the
     ' file C:\Lanvavia\Emp.CSV that the template merges has the heading and a line per employee, with
     ' the salary and its Thai words for a user allowed to see pay, and an empty probation date when
