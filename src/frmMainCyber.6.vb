@@ -24,8 +24,7 @@ Partial Public Class frmMainCyber
             StartServiceLogin()
         End If
 
-        ' ChkCust still holds whatever value it had before this form loaded. It is reloaded from
-        ' com_company only further down, so these two checks do not see this company's SetupPR.
+        ' ChkCust holds this company's SetupPR, set by the login; it is read again further down.
         If ChkCust = "suraponfoods" Or ChkCust = "stdcan" Or ChkCust = "sunif" Then
             ' For these three setups the items are hidden before the rights step and the switch.
             ' Neither of their own cases shows them again.
@@ -40,8 +39,7 @@ Partial Public Class frmMainCyber
 
         End If
 
-        ' MenuItem315 is hidden for suraponfoods only, again based on the ChkCust value from
-        ' before this load.
+        ' MenuItem315 is hidden for suraponfoods only.
         If ChkCust = "suraponfoods" Then
             MenuItem315.Visible = False
 
