@@ -169,9 +169,9 @@ Partial Public Class frmGuaranteeOut
         End If
 
         ' Only these five columns change. Amounts, periods, memo, account, and the payback and
-        ' cash dates keep their inserted values. BankDate is written here even when its calendar
+        ' cash dates keep their inserted values. BankDate is written as null when its calendar
         ' is empty. BankName comes from MccBank.Text here, while InsertData stores MccBank.Value.
-        sqlStr = " Update WFP_GuaranteeEmp set ToBank = " & intToBank & "  , PayBack = " & PayBack & "  , PayType = '" & PayType & "'  , BankDate = '" & ConvertDate(clcBDate.Value) & "' " & "  " & _
+        sqlStr = " Update WFP_GuaranteeEmp set ToBank = " & intToBank & "  , PayBack = " & PayBack & "  , PayType = '" & PayType & "'  , BankDate = " & If(clcBDate.IsNullDate, " null ", "'" & ConvertDate(clcBDate.Value) & "'") & " " & "  " & _
         ",BankName = '" & SqlText(MccBank.Text) & "' " & "        where GuaranteeID = " & GuaranteeID & " "
 
         cmdExecute(sqlStr)
