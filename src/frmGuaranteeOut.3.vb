@@ -200,10 +200,10 @@ Partial Public Class frmGuaranteeOut
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' This runs for record rows only, so the code cell shows the code, first name and last
+            ' name together, e.g. "E01 - name  surname".
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-        ' This runs for every formatted row, so the code cell shows the code, first name and last
-        ' name together, e.g. "E01 - name  surname".
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
     ''' <summary>
     ''' Each call adds one more grouping level without clearing earlier ones, so picking two menu
