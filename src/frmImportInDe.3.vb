@@ -130,6 +130,7 @@ Partial Public Class frmImportInDe
         rpt.P = cmbPeriod.Text
         rpt.IncomeName = mccPayType.Text
         rpt.ShowDialog()
+        rpt.Dispose()
 
     End Sub
 
