@@ -149,6 +149,7 @@ Partial Public Class frmKTB_Check
                             If txtBefore1 = txtAfter1 Then
                             Else
                                 If dtt.Select("personid=" & dr("personid")).Length > 0 Then
+                                    dr2 = dtt.Select("personid=" & dr("personid"))(0)
                                     dr2("AmountB1") = Val(dsName2.Tables("chkPRT_Amount").Rows(0).Item("AmountMoney") & "")
                                     dr2("AmountA1") = Val(dr("Amount") & "")
 
