@@ -109,8 +109,10 @@ Partial Public Class frmGuarantee
         If dsBankName.Tables("TBankName").Rows.Count = 0 Then
             Exit Sub
         End If
+        Dim bankNameBinding As Binding = MccBank.DataBindings("text")
         MccBank.DataBindings.Clear()
         MccBank.SetDataBinding(dsBankName, "TBankName")
+        If bankNameBinding IsNot Nothing Then MccBank.DataBindings.Add(bankNameBinding)
     End Sub
     Private Sub GetCombo()
         GetCmb1()
