@@ -135,6 +135,72 @@ Public Class IncomeDeductionTests
         Assert.Equal(850, Payment(id, "2026", "03", "01")("302"))
     End Sub
 
+    ' Job 13, not net and no interest item: the instalment of 1,000 (900 loan, 100 interest) transferred
+    ' with neither เงินกู้สุทธิ nor เงินต้น รวมดอกเบี้ย ticked and no interest item chosen is written whole.
+    <Fact>
+    Public Sub Loan_instalment_without_an_interest_item_is_transferred_whole()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 20000)
+                   Insert("WFP_PersonLoan", "Person_ID", id, "Loan_Code", "L01", "LoanPay_Period", 1, "LoanPay_Money", 1000, "Loan_Request", 1000, "CompanyID", 1)
+                   Insert("WFP_PersonLoanDetail", "PersonLoan_ID", Query("SELECT PersonLoan_ID FROM WFP_PersonLoan").Rows(0)(0), "PayDate", New Date(2026, 3, 25), "PayLoan", 900,
+                          "PayCharge", 100, "PayAmount", 1000, "PayRemain", 0, "StatusPayComplete", False, "StatusPayPeriod", False, "CompanyID", 1)
+                   Checked(Sub()
+                               m.MenuItem125.PerformClick()
+                               Dim f As frmImportLoan = m.MdiChildren.OfType(Of frmImportLoan)().Single()
+                               f.ccmYear1.Value = New Date(2026, 3, 1)
+                               f.cmbMonth.SelectedIndex = 2
+                               f.cmbPeriod.Text = "01"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               Pick(f.mccPayType, 0)
+                               f.btnInsert.PerformClick()
+                               f.chkNetLoan.Checked = False
+                               f.chkInt.Checked = False
+                               f.Button2.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal("302:1000", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_Amount WHERE PersonID = @p0", id))
+    End Sub
+
+    ' Job 14, a second employee: E001's claim transferred, then E002's claim of the same period pulled
+    ' and transferred: E002's amount is written beside E001's.
+    <Fact>
+    Public Sub Web_deduction_of_another_employee_is_transferred_beside_one_already_there()
+        Dim first, second As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   first = SeedEmployee("E001", 20000)
+                   second = SeedEmployee("E002", 20000)
+                   Insert("PRM_TanaPayType", "PayTypeID", "W", "PayTypeNameT", "เบิกค่ารักษา", "PayTypeNameE", "Medical")
+                   Insert("PR_TanaInvoice", "PersonID", first, "CompanyID", 1, "InvoiceDate", New Date(2026, 3, 10), "Monney", 300, "PayTypeID", "W", "StatusDel", False)
+                   Ui.Answer = DialogResult.Yes
+                   Try
+                       Checked(Sub()
+                                   m.MenuItem98.PerformClick()
+                                   Dim f As frmImportInDe = m.MdiChildren.OfType(Of frmImportInDe)().Single()
+                                   f.ccmYear1.Value = New Date(2026, 3, 1)
+                                   f.cmbMonth.SelectedIndex = 2
+                                   f.cmbPeriod.Text = "01"
+                                   EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                                   Pick(f.mccPaytypetana, 0)
+                                   For Each who As Integer In {first, second}
+                                       If who = second Then Insert("PR_TanaInvoice", "PersonID", second, "CompanyID", 1, "InvoiceDate", New Date(2026, 3, 12), "Monney", 450, "PayTypeID", "W", "StatusDel", False)
+                                       f.btnInsert.PerformClick()
+                                       Pick(f.mccPayType, 0)
+                                       f.Button2.PerformClick()
+                                   Next
+                                   f.Close()
+                               End Sub)
+                   Finally
+                       Ui.Answer = DialogResult.OK
+                   End Try
+               End Sub)
+        Assert.Equal("302:300", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_Amount WHERE PersonID = @p0", first))
+        Assert.Equal("302:450", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_Amount WHERE PersonID = @p0", second))
+    End Sub
+
     ' Job 17: rent 10 % of the new salary (between 500 and 3,000) for the unit; a salary change
     ' in March; range and period 1 chosen, ประมวลผล computes 2,000, โอน (ตกลง, Yes) makes it the
     ' employee's recurring income with its history.
