@@ -490,6 +490,35 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
+    ' Job 33, a split that does not come out even. A deposit of 1,800 withheld in seven periods: คำนวณ and Save
+    ' write its seven instalments of 257.14.
+    <Fact>
+    Public Sub Guarantee_deposit_split_unevenly_is_saved_with_all_its_instalments()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Checked(Sub()
+                               m.MenuItem246.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmGuarantee = m.MdiChildren.OfType(Of frmGuarantee)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               f.txtGAmount.Text = "1800"
+                               f.OptPeriod.Checked = True
+                               f.NudPayPeriod.Value = 7
+                               f.clcDDate.Value = New Date(2026, 1, 31)
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim g As DataRow = Query("SELECT * FROM WFP_GuaranteeEmp WHERE PersonID = @p", "@p", id).Rows(0)
+        Dim d As DataTable = Query("SELECT PayAmountDetail FROM WFP_GuaranteeEmpDetail WHERE GuaranteeID = @g ORDER BY Ord", "@g", g("GuaranteeID"))
+        Assert.Equal(Enumerable.Repeat(257.14, 7).ToArray(), d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
+    End Sub
+
     ' Job 33, an instalment edit. A deposit of 3,000 in three periods from last month: its first instalment, of a month
     ' gone by, is written paid. Edit, 1,500 typed over it and the cell left is refused with the program's message;
     ' 800 typed over the second and saved (บันทึก of the instalments) is written, the paid one keeps 1,000.
