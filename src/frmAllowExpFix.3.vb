@@ -54,10 +54,9 @@ Partial Public Class frmAllowExpFix
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' Record rows show the code, first name and last name, each separated by two spaces.
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & "  " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-        ' This runs for every row type, not only records. It shows the code, first name and last
-        ' name, each separated by two spaces.
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & "  " & e.Row.Cells("FNameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
 
     Private Sub GridEX1_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridEX1.SelectionChanged
