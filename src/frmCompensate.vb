@@ -332,10 +332,9 @@ Partial Public Class frmCompensate
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' Only the cell's display text changes. The bound PersonCode value stays as stored.
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-
-        ' Only the cell's display text changes. The bound PersonCode value stays as stored.
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
 
     End Sub
 
