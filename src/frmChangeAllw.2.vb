@@ -618,12 +618,11 @@ Partial Public Class frmChangeAllw
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
         End If
-        ' The PersonCode cell is rewritten for every row type and gets the name appended in the
-        ' current language.
-        If Lang = "E" Then
+        ' The PersonCode cell of a record row gets the name appended in the current language.
+        If e.Row.RowType = RowType.Record AndAlso Lang = "E" Then
 
             e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameE").Text & "  " & e.Row.Cells("LnameE").Text
-        Else
+        ElseIf e.Row.RowType = RowType.Record Then
 
             e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
