@@ -290,9 +290,9 @@ Partial Public Class frmPersonBeforeProcess
             Else
                 e.Row.Cells("Icon").ImageIndex = 4
             End If
+            ' Record rows only; always the Thai name fields, whatever Lang is.
+            e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
-        ' This runs for every row type and always uses the Thai name fields, whatever Lang is.
-        e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
     End Sub
     Private Sub SetGroup()
         Dim Col As New Janus.Windows.GridEX.GridEXGroup
