@@ -55,7 +55,7 @@ Partial Public Class frmAllowExp
             ' This overwrites the twelve designer items in place, with index 0 as January. If the
             ' list holds fewer than twelve items, this throws.
             cmbMonth.Items.Item(0) = "January"
-            cmbMonth.Items.Item(1) = "Feruary"
+            cmbMonth.Items.Item(1) = "February"
             cmbMonth.Items.Item(2) = "March"
             cmbMonth.Items.Item(3) = "April"
             cmbMonth.Items.Item(4) = "May"
@@ -69,7 +69,7 @@ Partial Public Class frmAllowExp
 
 
             df.Items.Item(0) = "January"
-            df.Items.Item(1) = "Feruary"
+            df.Items.Item(1) = "February"
             df.Items.Item(2) = "March"
             df.Items.Item(3) = "April"
             df.Items.Item(4) = "May"
