@@ -57,7 +57,7 @@ Partial Public Class frmCheckIncomeAfterALL
             ' Items are overwritten by index, so each month combo must already hold twelve entries
             ' or this throws.
             cmbMonth.Items.Item(0) = "January"
-            cmbMonth.Items.Item(1) = "Feruary"
+            cmbMonth.Items.Item(1) = "February"
             cmbMonth.Items.Item(2) = "March"
             cmbMonth.Items.Item(3) = "April"
             cmbMonth.Items.Item(4) = "May"
@@ -70,7 +70,7 @@ Partial Public Class frmCheckIncomeAfterALL
             cmbMonth.Items.Item(11) = "December"
 
             cmbMonth_TO.Items.Item(0) = "January"
-            cmbMonth_TO.Items.Item(1) = "Feruary"
+            cmbMonth_TO.Items.Item(1) = "February"
             cmbMonth_TO.Items.Item(2) = "March"
             cmbMonth_TO.Items.Item(3) = "April"
             cmbMonth_TO.Items.Item(4) = "May"
