@@ -303,7 +303,7 @@ Partial Public Class frmImportInDe
         If Lang = "E" Then 'ต่างประเทศ
             SetCtrl(Me, GroupBox1, GroupBox2, GroupBox3, GroupBox4, GroupBox5)
             cmbMonth.Items(0) = "January"
-            cmbMonth.Items(1) = "Feruary"
+            cmbMonth.Items(1) = "February"
             cmbMonth.Items(2) = "March"
             cmbMonth.Items(3) = "April"
             cmbMonth.Items(4) = "May"
