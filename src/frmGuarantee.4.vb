@@ -412,7 +412,7 @@ Partial Public Class frmGuarantee
 
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' Commits the pending cell edit into the DataTable before the adapter writes it.
-        GridEX3.Update()
+        GridEX3.UpdateData()
         daGuaDetail.Update(dsGuaDetail, "GuaranteeDetail")
         MsgBox("บันทึกเรียบร้อย", MsgBoxStyle.OkOnly, "")
     End Sub
