@@ -429,7 +429,7 @@ Partial Public Class frmGuaranteeOut
         End If
     End Sub
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Button5.Click
-        GridEX3.Update()
+        GridEX3.UpdateData()
         ' Date shifts and remaining-balance edits stay only in the grid until this save.
         daGuaDetail.Update(dsGuaDetail, "GuaranteeDetail")
         MsgBox("บันทึกเรียบร้อย")
