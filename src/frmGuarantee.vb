@@ -341,7 +341,13 @@ Partial Public Class frmGuarantee
         n = dv.Find(col)
         If n >= 0 Then
             ' แสดงค่าตำแหน่ที่ ของแถวข้อมูลที่ ถูกค้นพบ
-            Me.BindingContext(dsLG, "LG").Position() = n
+            Dim cm As CurrencyManager = CType(Me.BindingContext(dsLG, "LG"), CurrencyManager)
+            For j As Integer = 0 To cm.Count - 1
+                If CType(cm.List(j), DataRowView).Row Is dv(CInt(n)).Row Then
+                    cm.Position = j
+                    Exit For
+                End If
+            Next
         End If
     End Sub
     Private Sub txtPersonCode_LostFocus(ByVal sender As Object, ByVal e As EventArgs) Handles txtPersonCode.LostFocus
