@@ -366,7 +366,13 @@ Partial Public Class frmGuaranteeOut
         ' DataView.Find returns -1 when no guarantee has this PersonID, and the current position
         ' is then left unchanged.
         If row >= 0 Then
-            Me.BindingContext(dsLG, "LG").Position = row
+            Dim cm As CurrencyManager = CType(Me.BindingContext(dsLG, "LG"), CurrencyManager)
+            For j As Integer = 0 To cm.Count - 1
+                If CType(cm.List(j), DataRowView).Row Is dv(CInt(row)).Row Then
+                    cm.Position = j
+                    Exit For
+                End If
+            Next
         End If
     End Sub
 #End Region
