@@ -265,8 +265,7 @@ Partial Public Class frmConfigPayrollReport
         End If
 
         ' The bound RowCount - 1 is read once when the loop starts, so the loop runs once per row
-        ' present then. Each pass works on whichever row is current after the previous Delete and
-        ' MoveNext.
+        ' present then. Each pass works on the row that the previous Delete made current.
         For j As Integer = 0 To GridEX1.RowCount - 1
             ndr = ds.Tables("Write").Select("IncomeAuto='" & GridEX1.GetValue(0) & "'")
             If ndr.Length <> 0 Then
@@ -294,7 +293,6 @@ Partial Public Class frmConfigPayrollReport
 
             ds.Tables("Write").Rows.Add(dr)
             GridEX1.Delete()
-            GridEX1.MoveNext()
         Next
 
     End Sub
@@ -350,7 +348,6 @@ Partial Public Class frmConfigPayrollReport
                 ds.Tables("Income").Rows.Add(dr)
                 GridEX2.Delete()
             End If
-            GridEX2.MoveNext()
         Next
 
     End Sub
