@@ -269,7 +269,6 @@ Partial Public Class frmConfigSLip
                     ds.Tables("Write").Rows.Add(dr)
                     GridEX1.Delete()
                 End If
-                GridEX1.MoveNext()
             Next
         Else
             For a As Integer = 0 To GridEX1.RowCount - 1
@@ -293,7 +292,6 @@ Partial Public Class frmConfigSLip
                     ds.Tables("Write").Rows.Add(dr)
                     GridEX1.Delete()
                 End If
-                GridEX1.MoveNext()
             Next
         End If
 
@@ -329,7 +327,6 @@ Partial Public Class frmConfigSLip
                     End If
                     GridEX2.Delete()
                 End If
-                GridEX2.MoveNext()
             Next
         Else
             For a As Integer = 0 To GridEX2.RowCount - 1
@@ -352,7 +349,6 @@ Partial Public Class frmConfigSLip
                     End If
                     GridEX2.Delete()
                 End If
-                GridEX2.MoveNext()
 
             Next
         End If
