@@ -216,7 +216,6 @@ Partial Public Class FrmConfigperBonus
             GridEX5.Delete()
             GridEX5.AllowDelete = InheritableBoolean.False
             GridEX4.Refetch()
-            GridEX5.MoveNext()
         Next
     End Sub
 
