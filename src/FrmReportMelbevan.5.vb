@@ -34,9 +34,10 @@ Partial Public Class FrmReportMelbevan
             cExecute.cmdConnection()
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
-            cExecute.close()
         Catch ex As Exception
             MsgBox(ex.Message)
+        Finally
+            If cExecute IsNot Nothing Then cExecute.close()
         End Try
     End Sub
 
