@@ -592,8 +592,9 @@ Partial Public Class frmWelfareLoanOut
             If GridEX_Laon.GetValue("StatusPayComplete") = False Then
                 DeleteRow(Me.GridEX_Laon)
                 GridEX_Laon.UpdateData()
+            Else
+                GridEX_Laon.MoveNext()
             End If
-            GridEX_Laon.MoveNext()
         Next
         GridEX_Laon.UpdateData()
     End Sub
