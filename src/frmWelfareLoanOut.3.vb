@@ -274,6 +274,7 @@ Partial Public Class frmWelfareLoanOut
                     If MessageBox.Show("คุณต้องการที่จะลบข้อมูลใช่หรือไม่", "ยืนยัน", _
                                  MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                                  MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then
+                        chkPos_noEvent = False
                         Exit Sub
                     Else
 
