@@ -474,6 +474,7 @@ Partial Public Class frmWelfareLoan
                 da("Loandetail").Update(otran)
                 da("Guarantor").Update(otran)
             Catch dbex As DBConcurrencyException
+                Throw
 
             Catch ex As Exception
                 ' Any other failure reaches the outer handler, which rolls back all four tables
@@ -826,7 +827,7 @@ Partial Public Class frmWelfareLoan
     End Sub
 
     Private Sub da_DataLoad_m_OnRowUpdated(ByVal sender As Object, ByVal e As OrmEventArgs) Handles da.m_OnRowUpdated
-        ' The table name arrives as sender. Only PersonLoan inserts get a new ID.
+        ' The table name arrives as sender.
         If sender = "PersonLoan" AndAlso e.m_StatementType = StatementType.Insert Then
             Dim dr As DataRow()
             ' The row is looked up by the key that was sent, then given the database-issued ID.
@@ -834,6 +835,14 @@ Partial Public Class frmWelfareLoan
             If dr.Length > 0 Then
                 dr(0)("Personloan_id") = e.m_NewID
             End If
+        ElseIf e.m_StatementType = StatementType.Insert Then
+            ' A child row takes its database-issued key too, so a later save in this sitting that
+            ' changes or deletes it finds it.
+            Select Case sender
+                Case "Loandetail" : e.m_Row("PersonLoanDetail_ID") = e.m_NewID
+                Case "PeriodDate" : e.m_Row("PeriodDateID") = e.m_NewID
+                Case "Guarantor" : e.m_Row("ID") = e.m_NewID
+            End Select
         End If
     End Sub
 
