@@ -549,7 +549,7 @@ Partial Public Class frmWelfareLoan
         End If
 
 
-        Return False
+        Return ckEditData_FormTextBox
     End Function
 
     Private Sub _ToolbarADE()
