@@ -39,7 +39,7 @@ Partial Public Class frmWelfareCar
         If _check = True Then
         End If
 
-        Return False
+        Return _check
     End Function
 
     Private Sub _ToolbarADE()
