@@ -810,7 +810,7 @@ Partial Public Class frmWelfareLoan
     Private Sub GridEX1_AddingRecord(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles GridEX1.AddingRecord, GridEX_Guarantor.AddingRecord
 
         calCredit()
-        If ds.Tables("Guarantor").Rows.Count + 1 > numGuarantor Then
+        If ds.Tables("Guarantor").Select("", "", DataViewRowState.CurrentRows).Length + 1 > numGuarantor Then
             MessageBox.Show("จำนวนผู้ค้ำประกันเกินกว่าที่กำหนดไว้")
             ckDupGua = True
 
