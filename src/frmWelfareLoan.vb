@@ -734,6 +734,7 @@ Partial Public Class frmWelfareLoan
                 ModulClass.SearchForm = "Car"
                 Dim frm As New frmSearchPerson2
                 frm.ShowDialog()
+                frm.Dispose()
                 If Not ckID = "" Then
                     ' ckID is converted to Decimal to match the PersonID column compared in Find.
                     Dim _ID = CType(ckID, Decimal)
@@ -1252,6 +1253,7 @@ Partial Public Class frmWelfareLoan
         ChkForm = "Find"
         Dim _Search As New frmSearchPerson2
         _Search.ShowDialog()
+        _Search.Dispose()
         If PersonCode <> "" Then
             txtPersonCode.Text = PersonCode
             FindPerson()
@@ -1263,6 +1265,7 @@ Partial Public Class frmWelfareLoan
         ChkForm = "Other"
         Dim _AddTemp As New frmAddLoan
         _AddTemp.ShowDialog()
+        _AddTemp.Dispose()
         ' Rebuilding runs first so CalDate can consume the entered payment. The reset then keeps
         ' an unused value from reaching a later calculation.
         CalLoan()
@@ -1283,6 +1286,7 @@ Partial Public Class frmWelfareLoan
             ChkForm = "Other"
             Dim _FormTable As New frmShowTableLoan
             _FormTable.ShowDialog()
+            _FormTable.Dispose()
 
         End If
     End Sub
