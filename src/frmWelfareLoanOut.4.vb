@@ -554,6 +554,7 @@ Partial Public Class frmWelfareLoanOut
         ChkForm = "Find"
         Dim _Search As New frmSearchPerson2
         _Search.ShowDialog()
+        _Search.Dispose()
         If PersonCode <> "" Then
             txtPersonCode.Text = PersonCode
             FindPerson()
@@ -566,6 +567,7 @@ Partial Public Class frmWelfareLoanOut
         ChkForm = "Other"
         Dim _AddTemp As New frmAddLoan
         _AddTemp.ShowDialog()
+        _AddTemp.Dispose()
         ' Rebuilding runs first so CalDate can consume the entered payment. The reset then keeps
         ' an unused value from reaching a later calculation.
         CalLoan()
@@ -586,6 +588,7 @@ Partial Public Class frmWelfareLoanOut
             ChkForm = "Other"
             Dim _FormTable As New frmShowTableLoan
             _FormTable.ShowDialog()
+            _FormTable.Dispose()
 
         End If
     End Sub
