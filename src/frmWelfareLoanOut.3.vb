@@ -393,6 +393,7 @@ Partial Public Class frmWelfareLoanOut
                 ModulClass.SearchForm = "Other"
                 Dim frm As New frmSearchPerson2
                 frm.ShowDialog()
+                frm.Dispose()
                 If Not ckID = "" Then
                     ' ckID is converted to Decimal to match the PersonID column compared in Find.
                     Dim _ID = CType(ckID, Decimal)
