@@ -274,6 +274,7 @@ Partial Public Class frmWelfareCar
                 ModulClass.SearchForm = "Car"
                 Dim frm As New frmSearchPerson2
                 frm.ShowDialog()
+                frm.Dispose()
 
                 ' An empty ckID skips the lookup. Otherwise it is converted to Decimal to match
                 ' the PersonID column.
