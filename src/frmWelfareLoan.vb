@@ -28,6 +28,8 @@ Partial Public Class frmWelfareLoan
     Private numGuarantor As Integer 'จำนวนผู้ค้ำประกัน
     Private ckDupGua As Boolean 'เช็คถ้าเท่ากับจำนวนที่กำหนดไว้ไม่เพิ่ม
     Dim ckDuplicate As Boolean  'การค้ำซ้ำ
+    ' The error of the last CalChkChange, shown when CalLoan needs its result.
+    Dim calError As String = ""
 
     Friend WithEvents GroupBox_LoanHead As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox_Guarantor As System.Windows.Forms.GroupBox
@@ -888,6 +890,7 @@ Partial Public Class frmWelfareLoan
     ''' Otherwise it derives the count from the size. Both are rounded up.
     ''' </summary>
     Private Sub CalChkChange()
+        calError = ""
         Try
             Dim nRow As Integer
             Dim DataLoanMoney As Double
@@ -906,8 +909,8 @@ Partial Public Class frmWelfareLoan
 
                     ' The balance is spread over the periods left after the paid rows, e.g. 6,000
                     ' owed after 2 of 5 periods gives 2,000.
-                    NudLoanMoney.Value = Int(DataLoanMoney) / (Val(NudLoanPeriod.Value) - (nRow + 1))
-                    If (Val(NudLoanRequest.Value) / Val(NudLoanPeriod.Value)) Mod 1 > 0 Then
+                    NudLoanMoney.Value = Int(DataLoanMoney / (Val(NudLoanPeriod.Value) - (nRow + 1)))
+                    If (DataLoanMoney / (Val(NudLoanPeriod.Value) - (nRow + 1))) Mod 1 > 0 Then
                         NudLoanMoney.Value = NudLoanMoney.Value + 1
                     End If
 
@@ -957,6 +960,7 @@ Partial Public Class frmWelfareLoan
                 End If
             End If
         Catch ex As Exception
+            calError = ex.Message
         End Try
 
     End Sub
@@ -1019,6 +1023,10 @@ Partial Public Class frmWelfareLoan
     Private Sub CalLoan()
         ' Installment size and count are brought up to date before rows are built from them.
         CalChkChange()
+        If calError <> "" Then
+            MessageBox.Show(calError, "เตือน")
+            Return
+        End If
         ' The box CalChkChange fills (the instalment "by period", the periods "by amount") is disabled and
         ' never validates: its value goes to the row here (CalChkChange also runs while a loan is loaded
         ' into the boxes, where a write breaks the load).
