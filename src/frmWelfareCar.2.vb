@@ -610,6 +610,7 @@ Partial Public Class frmWelfareCar
 
     End Sub
     Private Sub CalChkChange()
+        ckCalError = False
         Try
             If OptPeriod.Checked Then
 
@@ -634,7 +635,8 @@ Partial Public Class frmWelfareCar
 
             End If
         Catch ex As Exception
-
+            ckCalError = True
+            MessageBox.Show(ex.Message, "เตือน")
         End Try
     End Sub
     Private Sub chkChange()

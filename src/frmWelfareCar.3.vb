@@ -48,6 +48,9 @@ Partial Public Class frmWelfareCar
     ''' </summary>
     Private Sub CalLoan()
         CalChkChange()
+        If ckCalError Then
+            Return
+        End If
         clsGrid()
 
         Dim i As Integer

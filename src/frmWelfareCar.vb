@@ -24,6 +24,7 @@ Partial Public Class frmWelfareCar
     Private PersonID As String
     Private PersonLoan_ID As String
     Private chkPos_noEvent As Boolean
+    Private ckCalError As Boolean
 
     Private Sub SetDataBindings(ByVal ParamArray obja() As Object)
         For Each c As Object In obja
