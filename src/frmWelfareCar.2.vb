@@ -545,7 +545,7 @@ Partial Public Class frmWelfareCar
                 Dim days As Integer = 0
 
                 ' When a preset pay date exists and is not later than the computed date, it wins,
-                ' and its amount replaces both the balance and the instalment for this row.
+                ' and its amount is this row's instalment. It is used for this one row only.
                 If tmpPayDate_obj = Nothing Or CType(tmpPayDate_obj, Date).Date > tmpPayDate.Date Then
 
                     days = DateDiff(DateInterval.Day, StartDate.Date, tmpPayDate.Date)
@@ -560,7 +560,6 @@ Partial Public Class frmWelfareCar
                 Else
 
                     days = DateDiff(DateInterval.Day, StartDate.Date, CType(tmpPayDate_obj, Date).Date)
-                    Loan = tmpPayValue_obj
                     TotalLoan = tmpPayValue_obj
                     dr("PayDate") = CType(tmpPayDate_obj, Date).Date.ToString("s")
                     dr("StatusPayPeriod") = tmpPayType_obj
@@ -569,6 +568,8 @@ Partial Public Class frmWelfareCar
                     Else
                         dr("StatusPayComplete") = True
                     End If
+                    tmpPayDate_obj = Nothing
+                    tmpPayType_obj = False
 
                 End If
                 Call calInterestDay(Loan)
