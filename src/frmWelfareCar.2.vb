@@ -499,8 +499,8 @@ Partial Public Class frmWelfareCar
 
                 Dim rPay As Integer
                 If ckFirstRow = True Then
-                    ' On the first instalment, a pay day later than the start day falls in the
-                    ' same month; otherwise it falls in the next month.
+                    ' On the first instalment, and after each row added here, a pay day later than
+                    ' the start day falls in the same month; otherwise it falls in the next month.
                     If GridEX1.GetValue("PeriodDate") > StartDate.Day Then
                         Try
                             tmpPayDate = New Date(StartDate.Year, StartDate.Month, GridEX1.GetValue("PeriodDate"))
@@ -604,6 +604,8 @@ Partial Public Class frmWelfareCar
                 ' The balance carried into the next row drops by this instalment.
                 Loan = Loan - TotalLoan
                 ds.Tables("LoanDetail").Rows.Add(dr)
+                StartDate = CDate(dr("PayDate"))
+                ckFirstRow = True
                 GridEX1.MoveNext()
 
             End If
