@@ -321,6 +321,43 @@ Public Class LoanBonusTests
         Assert.Equal(300.0, Payment(id, "2026", "01", "01")("302"))
     End Sub
 
+    ' Job 31, the interest under its own item. The loan of 900 (January instalment 300) transferred with
+    ' "เงินต้น รวมดอกเบี้ย" ticked and the interest item 303 that the loan settings name: January's deduction 302 is 300,
+    ' and the employee's other income of that period (1,000 under 301) keeps its amount.
+    <Fact>
+    Public Sub Loan_transferred_with_its_interest_item_leaves_the_other_amounts_of_the_period()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   SeedLoan(id, "L01")
+                   ' The loan settings (their screen is not in this source) name 303 the interest item of 302.
+                   InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "303", "IncomeCodeFix", "1", "IncomeCode", "303", "IncomeType", "E",
+                                 "IncomeNameT", "ดอกเบี้ยเงินกู้", "IncomeNameE", "Loan interest", "IncomeShow", 1, "IncomeTypeNum", -1, "IncomeID", 10)
+                   Insert("PR_ConfigLoan", "Loan_Code", "L01", "IncomeAuto", "302", "CompanyID", 1, "IncomeAutoInt", "303")
+                   Insert("PRT_Amount", "PersonID", id, "AmountYear", "2026", "AmountMonth", "01", "AmountPeriod", "01", "IncomeAuto", "301", "AmountMoney", 1000)
+                   Checked(Sub()
+                               m.MenuItem224.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmTranserLoan = m.MdiChildren.OfType(Of frmTranserLoan)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.ccmYear1.Value = New Date(2026, 1, 1)
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.mccPayType.Value = "302"
+                               f.chkNetLoan.Checked = False
+                               f.chkInt.Checked = True
+                               f.mccInt.Value = "303"
+                               f.ccb1.Value = New Date(2026, 1, 1)
+                               f.ccb2.Value = New Date(2026, 1, 31)
+                               f.btnInsert.PerformClick()
+                               f.Button2.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal({"301 1000", "302 300", "303 0"}, Query("SELECT IncomeAuto, AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND AmountPeriod = '01' ORDER BY IncomeAuto", "@p", id).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1))))
+    End Sub
+
     ''' <summary>A loan of 900 approved and received 1 January 2026 in three instalments of 300 cut on the 25th, as the loan screen saves it; its PersonLoan_ID.</summary>
     Private Shared Function SeedLoan(ByVal personId As Integer, ByVal loanCode As String) As Object
         Insert("WFP_PersonLoan", "Person_ID", personId, "Loan_Code", loanCode, "DocumentNo", "L-1", "LoanPay_Period", 3, "LoanPay_Money", 300,
