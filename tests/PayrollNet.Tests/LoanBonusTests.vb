@@ -447,6 +447,41 @@ Public Class LoanBonusTests
         Assert.Equal(id, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
+    ' Job 29, an extra payment. The resigned employee's loan of 900 in three instalments of 300 (25 January on): Edit,
+    ' an extra payment of 100 on 10 February added (its dialog) and Save: that row pays 100 and leaves 500 owed.
+    <Fact>
+    Public Sub Extra_payment_on_a_resigned_employees_loan_leaves_the_rest_owed()
+        Dim listed As Object = Nothing
+        ' The dialog's button leaves the shared ChkForm at "Other", which the loan screen's calculation reads: it is
+        ' put back for the tests that run after this one in the same process.
+        Dim form As String = ModulClass.ChkForm
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   listed = SeedLoan(SeedEmployee("E001", 30000, resigned:=True), "L01")
+                   Try
+                       Checked(Sub()
+                                   m.MenuItem209.PerformClick()
+                                   Application.DoEvents()
+                                   Dim f As frmWelfareLoanOut = m.MdiChildren.OfType(Of frmWelfareLoanOut)().Single()
+                                   f.ButtonItem12.PerformClick()
+                                   WhenShown(Of frmAddLoan)(Sub(d)
+                                                                d.dtpPayDate.Value = New Date(2026, 2, 10)
+                                                                d.numPayValue.Value = 100
+                                                                d.btnOK.PerformClick()
+                                                            End Sub)
+                                   f.btnAddRecord.PerformClick()
+                                   f.ButtonItem3.PerformClick()
+                                   f.Close()
+                               End Sub)
+                   Finally
+                       ModulClass.ChkForm = form
+                   End Try
+               End Sub)
+        Assert.Equal({"25/1 300 600", "10/2 100 500"}, Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Take(2).Select(Function(r) CDate(r(0)).ToString("d/M") & " " & CDbl(r(1)) & " " & CDbl(r(2))))
+    End Sub
+
     ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
     ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1. A second
     ' employee whose start date was never entered has a rate too: the list still loads and his row is saved.
