@@ -482,6 +482,33 @@ Public Class LoanBonusTests
         Assert.Equal({"25/1 300 600", "10/2 100 500"}, Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Take(2).Select(Function(r) CDate(r(0)).ToString("d/M") & " " & CDbl(r(1)) & " " & CDbl(r(2))))
     End Sub
 
+    ' Job 29, two cut-off days. The resigned employee's loan of 900 in three instalments (received 1 January 2026) cut on
+    ' the 10th and the 25th: Edit, คำนวณ and Save give 10 January, 25 January and 10 February, each counting its days
+    ' from the row before (9, 15 and 16).
+    <Fact>
+    Public Sub Loan_cut_twice_a_month_counts_each_instalments_days_from_the_one_before()
+        Dim listed As Object = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("WFM_Loan", "Loan_Code", "L01", "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   listed = SeedLoan(SeedEmployee("E001", 30000, resigned:=True), "L01")
+                   ' Its cut-off days as typed on the loan screen: the 10th, then the 25th.
+                   Execute("UPDATE WFP_PeriodDate SET PeriodDate = 10 WHERE PersonLoan_ID = @l", "@l", listed)
+                   Insert("WFP_PeriodDate", "PersonLoan_ID", listed, "PeriodDate", 25)
+                   Checked(Sub()
+                               m.MenuItem209.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmWelfareLoanOut = m.MdiChildren.OfType(Of frmWelfareLoanOut)().Single()
+                               f.ButtonItem12.PerformClick()
+                               f.btnCalculate.PerformClick()
+                               f.ButtonItem3.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal({"10/1 9", "25/1 15", "10/2 16"}, Query("SELECT PayDate, nDay FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0)).ToString("d/M") & " " & r(1)))
+    End Sub
+
     ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
     ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1. A second
     ' employee whose start date was never entered has a rate too: the list still loads and his row is saved.
