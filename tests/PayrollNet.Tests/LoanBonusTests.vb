@@ -509,6 +509,40 @@ Public Class LoanBonusTests
         Assert.Equal({"10/1 9", "25/1 15", "10/2 16"}, Query("SELECT PayDate, nDay FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0)).ToString("d/M") & " " & r(1)))
     End Sub
 
+    ' Jobs 28, 29 and 32, a loan calculated again in one sitting. On the loan screen (MenuItem211), the resigned staff's
+    ' (MenuItem209) and the car-loan screen (MenuItem216), a loan of 900 in 3: Edit, คำนวณ, Save, then Edit, 2 periods,
+    ' คำนวณ, Save: both saves succeed and the database holds the 2 instalments of 450 the screen shows.
+    <Theory>
+    <InlineData(0)>
+    <InlineData(1)>
+    <InlineData(2)>
+    Public Sub Loan_calculated_and_saved_twice_in_one_sitting_keeps_the_second_schedule(ByVal screen As Integer)
+        Dim listed As Object = Nothing
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Dim code As String = If(screen = 2, "Loan002", "L01")
+                   Insert("WFM_Loan", "Loan_Code", code, "Loan_Description", "สวัสดิการ", "Loan_Interest", 0, "Loan_Tax", 0, "Loan_Guarantor", 1,
+                          "Loan_Credit", 100000, "Loan_Status", True, "Loan_CanDupplicate", True)
+                   listed = SeedLoan(SeedEmployee("E001", 30000, resigned:=(screen = 1)), code)
+                   Checked(Sub()
+                               CType({m.MenuItem211, m.MenuItem209, m.MenuItem216}(screen), ToolStripMenuItem).PerformClick()
+                               Application.DoEvents()
+                               Dim f As Form = m.MdiChildren.Single()
+                               For Each periods As Integer In {3, 2}
+                                   Ctl(f, "ButtonItem12").PerformClick()
+                                   Ctl(f, "OptPeriod").Checked = True
+                                   Ctl(f, "NudLoanPeriod").Value = periods
+                                   Raise(Ctl(f, "NudLoanPeriod"), "OnValidating", New System.ComponentModel.CancelEventArgs())
+                                   Ctl(f, "btnCalculate").PerformClick()
+                                   Ctl(f, "ButtonItem3").PerformClick()
+                               Next
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.DoesNotContain(Messages, Function(t) t.Contains("บันทึกไม่สำเร็จ"))
+        Assert.Equal({450.0, 450.0}, Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
+    End Sub
+
     ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
     ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1. A second
     ' employee whose start date was never entered has a rate too: the list still loads and his row is saved.
