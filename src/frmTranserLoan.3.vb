@@ -329,7 +329,7 @@ Partial Public Class frmTranserLoan
                         MsgBox(ErrDes)
                     End If
                 End If
-                If chkInt.Checked Then
+                If chkInt.Checked Or Trim(mccInt.Text) = "" Then
                     sqlStr = "update PRT_Amount set  AmountMoney = PayAmount From PRT_Amount , PRT_TmpLoan Where  " & _
                          "  PRT_TmpLoan.PersonID = PRT_Amount.PersonID AND PRT_TmpLoan.LYear = PRT_Amount.AmountYear AND " & _
                          " PRT_TmpLoan.LMonth = PRT_Amount.AmountMonth AND PRT_TmpLoan.LPeriod = PRT_Amount.AmountPeriod " & _
