@@ -380,6 +380,7 @@ Partial Public Class frmTranserLoan
         End If
         If ErrDes <> "" Then
             MsgBox(ErrDes)
+            Exit Sub
         Else
             MsgBox("บันทึกเรียบร้อย")
         End If
