@@ -358,6 +358,37 @@ Public Class LoanBonusTests
         Assert.Equal({"301 1000", "302 300", "303 0"}, Query("SELECT IncomeAuto, AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND AmountPeriod = '01' ORDER BY IncomeAuto", "@p", id).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1))))
     End Sub
 
+    ' Job 31, not net and no interest item: the January instalment of 300 (250 loan, 50 interest) transferred with
+    ' neither เงินกู้สุทธิ nor เงินต้น รวมดอกเบี้ย ticked and no interest item chosen is written whole.
+    <Fact>
+    Public Sub Loan_instalment_transferred_without_an_interest_item_is_written_whole()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   SeedLoan(id, "L01")
+                   Execute("UPDATE WFP_PersonLoanDetail SET PayLoan = 250, PayCharge = 50")
+                   Checked(Sub()
+                               m.MenuItem224.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmTranserLoan = m.MdiChildren.OfType(Of frmTranserLoan)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 1)
+                               f.ccmYear1.Value = New Date(2026, 1, 1)
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.mccPayType.Value = "302"
+                               f.chkNetLoan.Checked = False
+                               f.chkInt.Checked = False
+                               f.ccb1.Value = New Date(2026, 1, 1)
+                               f.ccb2.Value = New Date(2026, 1, 31)
+                               f.btnInsert.PerformClick()
+                               f.Button2.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal({"302 300"}, Query("SELECT IncomeAuto, AmountMoney FROM PRT_Amount WHERE PersonID = @p", "@p", id).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1))))
+    End Sub
+
     ''' <summary>A loan of 900 approved and received 1 January 2026 in three instalments of 300 cut on the 25th, as the loan screen saves it; its PersonLoan_ID.</summary>
     Private Shared Function SeedLoan(ByVal personId As Integer, ByVal loanCode As String) As Object
         Insert("WFP_PersonLoan", "Person_ID", personId, "Loan_Code", loanCode, "DocumentNo", "L-1", "LoanPay_Period", 3, "LoanPay_Money", 300,
