@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 10 (income/deductions by year/month/period, frmAllowExpEVSAVIO, menu MenuItem291 of frmMainCyber).
+''' Income/deductions by year/month/period (frmAllowExpEVSAVIO, menu MenuItem291 of frmMainCyber).
 ''' </summary>
 Public Class AllowExpEVSAVIOTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 7 (recurring income/deductions per employee, frmAllowExpFix) through its screen.
+''' Recurring income/deductions per employee (frmAllowExpFix) through its screen.
 ''' </summary>
 Public Class AllowExpFixTests
 

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 8 (income/deductions of one period per employee, frmAllowExp) through its screen.
+''' Income/deductions of one period per employee (frmAllowExp) through its screen.
 ''' </summary>
 Public Class AllowExpTests
 

@@ -42,8 +42,8 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Equal(income - deduct, CDbl(cells("สุทธิ")), 2)
     End Sub
 
-    ' January shown, an item of pay added to the company's items (as its setting screen saves it), January shown again
-    ' (issue 81): the grid is bound to a table built anew, with a column for the new item.
+    ' January shown, an item of pay added to the company's items (as its setting screen saves it), January shown again:
+    ' the grid is bound to a table built anew, with a column for the new item.
     <Fact>
     Public Sub Showing_again_after_an_item_was_added_gives_the_new_item_its_column()
         Dim columns As String = ""

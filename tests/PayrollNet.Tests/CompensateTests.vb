@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Job 21: compensation on leaving by years of service (frmCompensate, Cyber MenuItem21).</summary>
+''' <summary>Compensation on leaving by years of service (frmCompensate, Cyber MenuItem21).</summary>
 Public Class CompensateTests
 
     ''' <summary>
@@ -16,7 +16,7 @@ Public Class CompensateTests
                       "ConPayContribution", 5000, "ConPayFrist", 7000, "ConPaySec", 5)
     End Sub
 
-    ' Job 21. A resigned monthly employee of 6 years (30,000 a month, 30 days a month) gets band 4:
+    ' The compensation on leaving. A resigned monthly employee of 6 years (30,000 a month, 30 days a month) gets band 4:
     ' 240 days at 1,000 a day = 240,000, nothing withheld for a resignation; less 6 × 7,000 living
     ' allowance and 5 % social security on the rest, taxed at 10 % above 150,000; saved as a
     ' resignation (R) with the end date.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 1 (employee record, frmPersonDetail): the standard save (UpdateDataPay) writes the pay data
+''' The employee record (frmPersonDetail): the standard save (UpdateDataPay) writes the pay data
 ''' the user edits on the screen.
 ''' </summary>
 Public Class EmployeePayTests

@@ -1,10 +1,10 @@
 ''' <summary>
-''' Jobs 1, 2 and 4 through their screens: the employee record opening, the resigned-staff
+''' The employee record, the resigned-staff record and the per-employee settings through their screens: the employee record opening, the resigned-staff
 ''' records' toolbar, the per-employee settings (frmComfigPersonData).
 ''' </summary>
 Public Class EmployeeScreenTests
 
-    ' Job 1: the employee record opens and closes without an error on a database with no
+    ' The employee record opens and closes without an error on a database with no
     ' employees, and opens on the first employee once there is one.
     <Fact>
     Public Sub Employee_record_opens_and_closes_without_an_error_with_no_employee_and_with_one()
@@ -26,7 +26,7 @@ Public Class EmployeeScreenTests
         Assert.Equal({"", "E001"}, shown.ToArray())
     End Sub
 
-    ' Job 1, the bank fields a customer locks (lanbedor): in edit mode the bank, branch and account
+    ' The employee record, the bank fields a customer locks (lanbedor): in edit mode the bank, branch and account
     ' number stay closed; a double-click on their box and the user's password open them.
     <Fact>
     Public Sub Employee_bank_fields_open_after_a_double_click_on_them_and_the_password()
@@ -58,7 +58,7 @@ Public Class EmployeeScreenTests
         Assert.True(after)
     End Sub
 
-    ' Job 2: the resigned-staff record (Cyber MenuItem132: frmPersonDetailOut_Smart; Eco PR1_2:
+    ' The resigned-staff record (Cyber MenuItem132: frmPersonDetailOut_Smart; Eco PR1_2:
     ' frmPersonDetailOut) opens on the first resigned employee; Last, Previous, First and Next
     ' show the rows they name, and Exit starts the close.
     <Theory>
@@ -97,11 +97,11 @@ Public Class EmployeeScreenTests
         Assert.True(closing, "Exit did not close the screen")
     End Sub
 
-    ' Jobs 1 and 2 from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
+    ' The employee and resigned-staff records from each window's menu (Cyber MenuItem2, MenuItem132; Eco and e-TelbeLio PR1_1,
     ' PR1_2) for two employees as the README makes them (no fund number): the list shows and draws each
     ' one's code and name; an account number and salary saved go to that employee and their old values
     ' are logged; Next and First show each one's own pay part (its account number) and the saved
-    ' salary, which a save with nothing changed keeps (issue 33); after Cancel, Exit closes the screen.
+    ' salary, which a save with nothing changed keeps; after Cancel, Exit closes the screen.
     <Theory>
     <InlineData(1, False)>
     <InlineData(1, True)>
@@ -177,7 +177,7 @@ Public Class EmployeeScreenTests
         Assert.True(closed, "Exit did not close the screen")
     End Sub
 
-    ' Job 4: the setting "คิดภาษี" (tax) set to "ไม่คิดภาษี" (no tax): แสดง lists the employees
+    ' The setting "คิดภาษี" (tax) set to "ไม่คิดภาษี" (no tax): แสดง lists the employees
     ' taxed now, > moves two of them into the chosen list, บันทึก saves: only those two are no
     ' longer taxed in PRT_DataPay.
     <Fact>
@@ -208,7 +208,7 @@ Public Class EmployeeScreenTests
         Assert.Equal("False,False,True", EmployeeTests.Values("SELECT ChkTax FROM PRT_DataPay WHERE PersonID IN (@p0, @p1, @p2) ORDER BY ChkTax", ids(0), ids(1), ids(2)))
     End Sub
 
-    ' Job 4 in English (Lang as the login's English choice sets it): each list shows an employee as
+    ' The per-employee settings in English (Lang as the login's English choice sets it): each list shows an employee as
     ' "code - first name  last name" in its one column of text, the names those its columns 2 and 3
     ' are switched to; E002 picked in the list and > move him to the chosen list, < takes him back.
     <Fact>
@@ -236,7 +236,7 @@ Public Class EmployeeScreenTests
         Assert.Equal("E001 - Somchai  Jaidee,E002 - Somchai  Jaidee | 0", back)
     End Sub
 
-    ' Job 1 in English (Lang as the login's English choice sets it): the employee record opens
+    ' The employee record in English (Lang as the login's English choice sets it): the employee record opens
     ' without an error, its list gives the employee's position and level 1 their English names and
     ' its second tab offers the tax-branch box (MultiColumnCombo1) instead of the old one.
     <Fact>
@@ -261,7 +261,7 @@ Public Class EmployeeScreenTests
         Assert.True(taxBranch)
     End Sub
 
-    ' Job 1, the change log (Cyber MenuItem2): a save of a new salary and account writes one
+    ' The employee record, the change log (Cyber MenuItem2): a save of a new salary and account writes one
     ' PRT_LogFile row for each, with the employee's code and the old and new values, under the edit
     ' types the resigned-staff screens write; a save that changes nothing writes none.
     <Fact>
@@ -289,7 +289,7 @@ Public Class EmployeeScreenTests
         Assert.Equal(logged, EmployeeTests.Values(log))
     End Sub
 
-    ' Job 2 (Cyber MenuItem132), provident-fund shares over several funds (tab 2, Button5): two fund
+    ' The resigned-staff record (Cyber MenuItem132), provident-fund shares over several funds (tab 2, Button5): two fund
     ' rows of 4 / 6 and 3 / 5 typed in belong to the employee, and ตกลง (Button6) totals them in the rates.
     <Fact>
     Public Sub Resigned_staff_fund_shares_over_several_funds_total_into_the_rates()
@@ -315,8 +315,8 @@ Public Class EmployeeScreenTests
         Assert.Equal("07.00 11.00 " & id, rates & " " & owner)
     End Sub
 
-    ' Job 2 (Eco PR1_2: frmPersonDetailOut, customer Workplaze), fund shares over several funds (tab 2, Button5):
-    ' two fund rows of 4 / 6 and 3 / 5 typed in are saved to the employee, and ปิด (Button6) totals them (issue 67).
+    ' The resigned-staff record (Eco PR1_2: frmPersonDetailOut, customer Workplaze), fund shares over several funds (tab 2, Button5):
+    ' two fund rows of 4 / 6 and 3 / 5 typed in are saved to the employee, and ปิด (Button6) totals them.
     <Fact>
     Public Sub Eco_resigned_staff_fund_shares_typed_are_saved_to_the_employee()
         Dim rates As String = ""
@@ -346,8 +346,8 @@ Public Class EmployeeScreenTests
         Assert.Equal(id & " 01 4 6," & id & " 02 3 5", EmployeeTests.Values("SELECT CAST(CAST(PersonID AS int) AS varchar(9)) + ' ' + BranchPFID + ' ' + CAST(CAST(EPay AS int) AS varchar(9)) + ' ' + CAST(CAST(CPay AS int) AS varchar(9)) FROM PRT_PFOvr ORDER BY BranchPFID"))
     End Sub
 
-    ' Job 2 (Cyber MenuItem132) on a list sorted by clicks on its header "พนักงาน" (twice: E004 above E003):
-    ' the salary saved after a click on E004, แก้ไข and บันทึก goes to E004 (issue 57).
+    ' The resigned-staff record (Cyber MenuItem132) on a list sorted by clicks on its header "พนักงาน" (twice: E004 above E003):
+    ' the salary saved after a click on E004, แก้ไข and บันทึก goes to E004.
     <Fact>
     Public Sub Resigned_staff_salary_saved_from_a_sorted_list_goes_to_the_employee_clicked()
         Dim order As String = ""

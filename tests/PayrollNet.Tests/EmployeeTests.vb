@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 
 ''' <summary>
-''' Job 1 (employee record, frmPersonDetail) through its screen.
+''' The employee record (frmPersonDetail) through its screen.
 ''' </summary>
 Public Class EmployeeTests
 
@@ -49,7 +49,7 @@ Public Class EmployeeTests
         Return m.MdiChildren.OfType(Of frmPersonDetail)().Single()
     End Function
 
-    ' Job 1. A new employee can't be entered: the toolbar's Add does nothing in this source (its
+    ' The employee record. A new employee can't be entered: the toolbar's Add does nothing in this source (its
     ' button stays off). The screen opens on the employees of PNT_Person; Edit and Save run the
     ' customer's own step, e.g. the savings rate a customer setting (garrivex) writes to PRT_DataPay.
     <Fact>
@@ -78,7 +78,7 @@ Public Class EmployeeTests
         Assert.True(CBool(Sql("SELECT chkSaving FROM PRT_DataPay WHERE PersonID = @p0", id)))
     End Sub
 
-    ' Job 1 and the run (issue 48): E002 married (MaritalID 2, as the HR program writes it) is shown so; his spouse's work
+    ' The employee record and the run: E002 married (MaritalID 2, as the HR program writes it) is shown so; his spouse's work
     ' N chosen from its list sets the spouse tax type C and is saved; January's run gives him the spouse allowance of
     ' 60,000 a year: on 50,000 a month 1,216.67 tax where single E001 pays 1,716.67 (10 % of 5,000 a month less).
     <Fact>
@@ -111,7 +111,7 @@ Public Class EmployeeTests
         Assert.Equal(1216.67, Payment(married, "2026", "01", "01")("E5"))
     End Sub
 
-    ' Job 1, refused saves: a customer check of Save stops it with the program's message instead of
+    ' The employee record, refused saves: a customer check of Save stops it with the program's message instead of
     ' the saved one (a child's ID not of 13 digits; a salary over the employee's ceiling, which
     ' also puts the stored salary back).
     <Theory>
@@ -141,7 +141,7 @@ Public Class EmployeeTests
         Assert.Equal(15000, CDbl(shownSalary))
     End Sub
 
-    ' Job 1, refused save (issue 81): a father's ID typed with its dashes, not 13 characters, stops the save with
+    ' The employee record, refused save: a father's ID typed with its dashes, not 13 characters, stops the save with
     ' its message like the other ID checks, and nothing of it is stored.
     <Fact>
     Public Sub Employee_save_with_a_fathers_ID_typed_with_dashes_is_refused_with_its_message()
@@ -164,7 +164,7 @@ Public Class EmployeeTests
         Assert.Equal("", Values("SELECT FatherIden FROM PNT_Person WHERE PersonID = @p0", id))
     End Sub
 
-    ' Job 1, provident-fund shares over several funds (tab 2, Button5, edition 1): two fund rows of
+    ' The employee record, provident-fund shares over several funds (tab 2, Button5, edition 1): two fund rows of
     ' 4 / 6 and 3 / 5 typed in (the second into the grid's new-row line, Tab after each value) are saved for the employee,
     ' and ตกลง (Button6) puts their totals in the new rates.
     <Fact>
@@ -200,10 +200,10 @@ Public Class EmployeeTests
         Assert.Equal({id & " 01 4 6", id & " 02 3 5"}, saved.Select(Function(r) r("PersonID") & " " & r("BranchPFID") & " " & r("EPay") & " " & r("CPay")))
     End Sub
 
-    ' Job 1, fund shares typed into the grid's new-row line (issue 38): after two rows typed (each ended by Down), a click on
+    ' The employee record, fund shares typed into the grid's new-row line: after two rows typed (each ended by Down), a click on
     ' the new-row line and away from it leaves no row, and a third row typed is saved too: exactly the three rows. The user
     ' then clicks the last, its cell in edit, and ลบ with the mouse: ลบ has the focus, the share is deleted, a share typed next is
-    ' saved (issue 61), and "..." shows the three (a click on a button takes the focus from the grid).
+    ' saved, and "..." shows the three (a click on a button takes the focus from the grid).
     <Fact>
     Public Sub Fund_shares_typed_around_a_new_row_line_left_blank_are_saved_once_each_and_one_deleted_and_one_added_after()
         Dim typed As String = "", shown As String = ""
@@ -247,7 +247,7 @@ Public Class EmployeeTests
         Assert.Equal("01,02,04", Values("SELECT BranchPFID FROM PRT_PFOvr WHERE PersonID = @p0 ORDER BY BranchPFID", id))
     End Sub
 
-    ' Job 1, fund shares (issue 61): after two clicks on the cell of share 01 (4 / 6), the second of which starts its edit,
+    ' The employee record, fund shares: after two clicks on the cell of share 01 (4 / 6), the second of which starts its edit,
     ' a click on the new-row line and 02, 7, 8 typed there add a second share and leave 01 as it was.
     <Fact>
     Public Sub Fund_share_typed_after_a_click_on_another_share_is_added()

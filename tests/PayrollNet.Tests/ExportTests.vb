@@ -95,7 +95,7 @@ Public Class ExportTests
         End Using
     End Sub
 
-    ' Menu MenuItem117 on a list sorted by two clicks on its header (E003 first, issue 61): a click on E003 and ">", then
+    ' Menu MenuItem117 on a list sorted by two clicks on its header (E003 first): a click on E003 and ">", then
     ' on E001 and ">" choose those two, and the list keeps E002.
     <Fact>
     Public Sub Employees_chosen_from_a_sorted_list_leave_the_others_in_it()

@@ -19,7 +19,7 @@ Public Class FundWebWordTests
         Return id
     End Function
 
-    ' Job 66: the Bangkok Bank fund file (MenuItem138): month, year, period, fund and company codes,
+    ' The Bangkok Bank fund file (MenuItem138): month, year, period, fund and company codes,
     ' OK writes a fixed-width line per member with the employee's (E8) and company's (A22) amounts in
     ' satang, E002 (no tax ID) too.
     <Fact>
@@ -56,7 +56,7 @@ Public Class FundWebWordTests
         Assert.Contains(cents(600) & " 00000000000 " & cents(600), lines(1))
     End Sub
 
-    ' Job 66 with Excel รูปแบบใหม่ ticked: the send log (PRT_TmpSendPF) keeps each member's own
+    ' The provident fund file with Excel รูปแบบใหม่ ticked: the send log (PRT_TmpSendPF) keeps each member's own
     ' contributions, as the sheet shows them.
     <Fact>
     Public Sub Bangkok_bank_fund_excel_logs_each_members_own_contributions()
@@ -92,7 +92,7 @@ Public Class FundWebWordTests
         Assert.Equal(pay("A22"), CDbl(log.Rows(0)("ComPF_S")))
     End Sub
 
-    ' Job 66: the Krungsri fund file (MenuItem123) of February 2026, a month with no fund payments:
+    ' The Krungsri fund file (MenuItem123) of February 2026, a month with no fund payments:
     ' OK says there is no fund data and writes no file.
     <Fact>
     Public Sub Krungsri_fund_file_of_a_month_without_fund_payments_is_not_written()
@@ -120,7 +120,7 @@ Public Class FundWebWordTests
         Assert.Contains("ไม่มีข้อมูลเงินกองทุนสำรองเลี้ยงชีพ", Messages)
     End Sub
 
-    ' Job 66: the Krungsri fund file's name: year 2026 and January, on leaving the month field,
+    ' The Krungsri fund file's name: year 2026 and January, on leaving the month field,
     ' name the file C01 and the Buddhist year 2569.
     <Fact>
     Public Sub Krungsri_fund_file_is_named_with_the_buddhist_year()
@@ -140,7 +140,7 @@ Public Class FundWebWordTests
         Assert.Equal("C012569.Txt", named)
     End Sub
 
-    ' Job 66: the KTC fund file (MenuItem156): month, year, period and company code, the button
+    ' The KTC fund file (MenuItem156): month, year, period and company code, the button
     ' บันทึกลงแฟ้ม writes Contribute.txt with a line per member (the level as the HR program
     ' records it), each with the employee's (E8) and company's (A22) amounts, E002 (no tax ID) too.
     <Fact>
@@ -173,7 +173,7 @@ Public Class FundWebWordTests
         Assert.Contains("00000600.00" & "00000600.00", lines(1))
     End Sub
 
-    ' Job 66 on a month without fund contributions (February): OK says there is no fund data and
+    ' The provident fund file on a month without fund contributions (February): OK says there is no fund data and
     ' writes no file.
     <Fact>
     Public Sub KTC_fund_file_of_a_month_without_contributions_says_so_and_writes_nothing()
@@ -197,7 +197,7 @@ Public Class FundWebWordTests
         Assert.False(IO.File.Exists(Path.Combine(folder, "Contribute.txt")), "a fund file was written; messages: " & String.Join(" / ", Messages))
     End Sub
 
-    ' Job 66 with the new Excel layout ticked: the send log (PRT_TmpSendPF) keeps each member's own
+    ' The provident fund file with the new Excel layout ticked: the send log (PRT_TmpSendPF) keeps each member's own
     ' contributions, as the sheet shows them.
     <Fact>
     Public Sub KTC_fund_excel_logs_each_members_own_contributions()
@@ -232,7 +232,7 @@ Public Class FundWebWordTests
         Assert.Equal(pay("A22"), CDbl(log.Rows(0)("ComPF_S")))
     End Sub
 
-    ' Job 66 with the fund override (customer "ci"): E001 saves 3 % in two funds (2 % and 1 %) and
+    ' The provident fund file with the fund override (customer "ci"): E001 saves 3 % in two funds (2 % and 1 %) and
     ' the company pays 5 % (3 % and 2 %); คำนวณ for the first fund, then OK, writes that fund's
     ' shares: 2/3 of the employee's amount and 3/5 of the company's.
     <Fact>
@@ -279,7 +279,7 @@ Public Class FundWebWordTests
         Assert.Contains(Format(pay("E8") * 2 / 3, "00000000.00") & Format(pay("A22") * 3 / 5, "00000000.00"), lines(0))
     End Sub
 
-    ' Job 69: the web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
+    ' The web payslips (MenuItem368, frmTranferForWeb): with the web database set (here the
     ' program's own) and the slip layout SlipWebTiger holding the salary in column 1, year, month,
     ' period and layout, โอนข้อมูล writes the employee's slip row of the period, its amounts encrypted.
     <Fact>
@@ -321,7 +321,7 @@ Public Class FundWebWordTests
         Assert.Equal(30000, Val(slip.Rows(0)(0) & ""))
     End Sub
 
-    ' Job 69, the employees' sync (ข้อมูลพนักงาน ticked): an employee without a title still reaches the
+    ' The web payslips, the employees' sync (ข้อมูลพนักงาน ticked): an employee without a title still reaches the
     ' web database with his Thai and English names.
     <Fact>
     Public Sub Web_employee_sync_sends_the_name_of_an_employee_without_a_title()
@@ -361,7 +361,7 @@ Public Class FundWebWordTests
         Assert.Equal({"สมชาย  ใจดี", "Somchai  Jaidee"}, user.Rows(0).ItemArray.Select(Function(v) Trim(v & "")).ToArray())
     End Sub
 
-    ' Job 70: the Word documents' data file (MenuItem401, frmDBF_Word): >> adds every employee; the
+    ' The Word documents' data file (MenuItem401, frmDBF_Word): >> adds every employee; the
     ' file C:\Lanvavia\Emp.CSV that the template merges has the heading and a line per employee, with
     ' the salary and its Thai words for a user allowed to see pay, and an empty probation date when
     ' the employee has none.
@@ -390,7 +390,7 @@ Public Class FundWebWordTests
         Assert.Equal("", field("PassDate"))
     End Sub
 
-    ' Issue 49: for the customer obnedor (COM_Company.SetupPR), > and then >> with other welfare
+    ' For the customer obnedor (COM_Company.SetupPR), > and then >> with other welfare
     ' (CheckBox3) for January write E001's 301 of 1,000 (entered before the run) averaged over the 3
     ' months asked, the company's A21/A22 not counted; >> writes E001 as > does, and a second >> works.
     <Fact>
@@ -478,7 +478,7 @@ Public Class FundWebWordTests
         Assert.Equal({"E001|30000|300.00|30300.00", "E001|30000|300.00|30300.00"}, {figures(1), figures(2)})
     End Sub
 
-    ' Issue 53: the Word data file's employee list (MenuItem401) shows each employee's code and name; in
+    ' The Word data file's employee list (MenuItem401) shows each employee's code and name; in
     ' English its columns 2 and 3, which the screen switches to the English names by position. E002
     ' clicked there, > writes his line.
     <Fact>
@@ -513,7 +513,7 @@ Public Class FundWebWordTests
         Assert.Equal({"E002"}, lines.Skip(1).Select(Function(l) l.Split(","c)(11)))
     End Sub
 
-    ' Job 74: previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
+    ' Previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
     ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount into its
     ' row's amount cell and saves: PRT_Payment holds it for that period, where the year's run reads it,
     ' and the sum shows it.
@@ -555,7 +555,7 @@ Public Class FundWebWordTests
         Assert.Equal(5000.0, CDbl(saved.Rows(0)("Amount")))
     End Sub
 
-    ' Job 74: the period typed without its leading zero ("1", which the screen pads to "01" for its
+    ' The period typed without its leading zero ("1", which the screen pads to "01" for its
     ' queries) lists the employees paid in period 01, as "01" does.
     <Fact>
     Public Sub Previous_income_period_typed_without_its_zero_shows_the_period_employees()
@@ -576,7 +576,7 @@ Public Class FundWebWordTests
         Assert.Equal("E001|30000.00", shown)
     End Sub
 
-    ' Job 78, the payslip language sets (frmSetLangSlip3, opened by the slip report's button): the
+    ' The payslip language sets (frmSetLangSlip3, opened by the slip report's button): the
     ' company's set is listed; choosing it shows its captions, and an edited caption is saved.
     <Fact>
     Public Sub Slip_language_set_is_listed_and_an_edited_caption_saved()
@@ -603,7 +603,7 @@ Public Class FundWebWordTests
         Assert.Equal("เงินเดือน", Query("SELECT HCol101 FROM PRM_SlipLangtype3 WHERE ID_SlipLang = @i", "@i", id).Rows(0)(0))
     End Sub
 
-    ' Job 78: a new payslip language set, from the all-language payslip (MenuItem391) and its button to the language sets
+    ' A new payslip language set, from the all-language payslip (MenuItem391) and its button to the language sets
     ' (Button5, frmSetLangSlip3): the name typed in ชื่อภาษา and "+" add the set with the program's captions and list it.
     <Fact>
     Public Sub Slip_language_set_is_added_with_plus()
@@ -631,7 +631,7 @@ Public Class FundWebWordTests
         Assert.Equal("English|1|รหัสพนักงาน", saved("LangType") & "|" & saved("ID_Company") & "|" & saved("HPersonCode"))
     End Sub
 
-    ' Job 67: the student-loan check (MenuItem427, frmKTB_Check): with the deductions KTB1 and KTB2
+    ' The student-loan check (MenuItem427, frmKTB_Check): with the deductions KTB1 and KTB2
     ' set up and 500 of KTB1 entered for January before the run, แสดง with แสดงยอดทั้งหมด lists the
     ' employee with the amount entered, the amount the run deducted and his net pay.
     <Fact>

@@ -21,7 +21,7 @@ Public Class IncomeDeductionTests
                       "IncomeNameE", name, "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeFix", fix, "IncomeID", 100)
     End Sub
 
-    ' Job 8, tab by employee: year, month and period, "!" lists the period's employees, the second
+    ' One-period income/deductions, tab by employee: year, month and period, "!" lists the period's employees, the second
     ' one chosen, แสดง lists the seed's items, Edit, an income and a deduction entered, Save: PRT_Amount
     ' holds both rows of that employee and period.
     <Fact>
@@ -56,7 +56,7 @@ Public Class IncomeDeductionTests
         Assert.Equal("2", EmployeeTests.Values("SELECT COUNT(*) FROM PRT_Amount"))
     End Sub
 
-    ' Job 13: a loan with instalments in March and April; March period 01 chosen, Edit, the loan
+    ' A loan with instalments in March and April; March period 01 chosen, Edit, the loan
     ' deduction item chosen (the seed's 302), ดึงข้อมูล shows March's instalment, โอนข้อมูล (net) writes it to
     ' PRT_Amount and marks that instalment paid.
     <Fact>
@@ -91,7 +91,7 @@ Public Class IncomeDeductionTests
         Assert.Equal("True,False", EmployeeTests.Values("SELECT StatusPayComplete FROM WFP_PersonLoanDetail ORDER BY PayDate"))
     End Sub
 
-    ' Job 14: two web claims of March of one pay type; period chosen, Edit, the pay type chosen,
+    ' Two web claims of March of one pay type; period chosen, Edit, the pay type chosen,
     ' ดึงข้อมูล lists their sum, the deduction item chosen (the seed's 302), โอนข้อมูล answered Yes: PRT_Amount.
     ' A late claim pulled and transferred again replaces the amount, and the run deducts it.
     <Fact>
@@ -135,7 +135,7 @@ Public Class IncomeDeductionTests
         Assert.Equal(850, Payment(id, "2026", "03", "01")("302"))
     End Sub
 
-    ' Job 13, not net and no interest item: the instalment of 1,000 (900 loan, 100 interest) transferred
+    ' The loan deductions brought over, not net and no interest item: the instalment of 1,000 (900 loan, 100 interest) transferred
     ' with neither เงินกู้สุทธิ nor เงินต้น รวมดอกเบี้ย ticked and no interest item chosen is written whole.
     <Fact>
     Public Sub Loan_instalment_without_an_interest_item_is_transferred_whole()
@@ -164,7 +164,7 @@ Public Class IncomeDeductionTests
         Assert.Equal("302:1000", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_Amount WHERE PersonID = @p0", id))
     End Sub
 
-    ' Job 14, a second employee: E001's claim transferred, then E002's claim of the same period pulled
+    ' The web claims brought over, a second employee: E001's claim transferred, then E002's claim of the same period pulled
     ' and transferred: E002's amount is written beside E001's.
     <Fact>
     Public Sub Web_deduction_of_another_employee_is_transferred_beside_one_already_there()
@@ -201,7 +201,7 @@ Public Class IncomeDeductionTests
         Assert.Equal("302:450", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountMoney AS varchar(20)) FROM PRT_Amount WHERE PersonID = @p0", second))
     End Sub
 
-    ' Job 17: rent 10 % of the new salary (between 500 and 3,000) for the unit; a salary change
+    ' Rent 10 % of the new salary (between 500 and 3,000) for the unit; a salary change
     ' in March; range and period 1 chosen, ประมวลผล computes 2,000, โอน (ตกลง, Yes) makes it the
     ' employee's recurring income with its history.
     <Fact>
@@ -237,7 +237,7 @@ Public Class IncomeDeductionTests
         Assert.Equal("A40:2000", EmployeeTests.Values("SELECT IncomeAuto + ':' + CAST(AmountAllw AS varchar(20)) FROM PRT_HistoryAllwance WHERE PersonID = @p0", id))
     End Sub
 
-    ' Jobs 12 and MenuItem117: both exports run twice from one window; each workbook has every
+    ' The income/deduction exports (MenuItem12 and MenuItem117): both exports run twice from one window; each workbook has every
     ' item column once and the employee's amount under it.
     <Fact>
     Public Sub Both_exports_write_the_amounts_twice_in_a_row()

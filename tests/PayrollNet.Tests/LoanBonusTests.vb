@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' Jobs 19, 21, 28, 29, 31, 32, 33, 34: bonus, compensation, welfare loans (with their schedule and
+''' Bonus, compensation, welfare loans (with their schedule and
 ''' guarantors) and their deduction in the period, car loans, guarantees and accidents, each from its menu item.
 ''' </summary>
 Public Class LoanBonusTests
@@ -43,7 +43,7 @@ Public Class LoanBonusTests
         Next
     End Sub
 
-    ' Job 28. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
+    ' The welfare loan. A loan of 900 over 3 monthly instalments cut on the 25th, received 1 January 2026,
     ' guaranteed by a second employee: the loan (its PMT, fixed and old-rate flags off), its 3 instalments of 300
     ' and the guarantor are saved; opened again it shows them, and a new document number is saved.
     <Fact>
@@ -85,7 +85,7 @@ Public Class LoanBonusTests
         Assert.Equal(guarantor, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", id).Rows(0)(0)))
     End Sub
 
-    ' Jobs 28 and 32, each listed employee. Three employees' car loans (2, 3 and 4 instalments of 300 cut on the
+    ' The welfare and car loans, each listed employee. Three employees' car loans (2, 3 and 4 instalments of 300 cut on the
     ' 25th, each guaranteed by the next employee) typed on MenuItem211, the third on the car-loan item MenuItem216:
     ' the car loan is saved with its schedule and guarantor; picked from the list of MenuItem216 and MenuItem211,
     ' and of MenuItem209 once they have resigned, each employee opens with his own schedule and guarantor.
@@ -131,7 +131,7 @@ Public Class LoanBonusTests
         Assert.Equal(ids(0), CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", car("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
-    ' Job 28 (issue 38), the cut-off day typed as a user types it. On the loan screen (MenuItem211) and the car-loan
+    ' The welfare loan, the cut-off day typed as a user types it. On the loan screen (MenuItem211) and the car-loan
     ' screen (MenuItem216), 1,200 in 4 periods with the cut-off day 25 typed into the cut-off grid's new-row line and
     ' ended by Down, Enter or Tab, then คำนวณ and บันทึก: the loan is saved as 4 instalments of 300 due on the 25th, with that one
     ' cut-off row.
@@ -162,7 +162,7 @@ Public Class LoanBonusTests
         Assert.Equal({"25"}, Query("SELECT PeriodDate FROM WFP_PeriodDate WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ""))
     End Sub
 
-    ' Job 32 (issue 43). A car loan of 1,200 in 4 periods saved on MenuItem216 for its only borrower: the screen opened
+    ' The car loan. A car loan of 1,200 in 4 periods saved on MenuItem216 for its only borrower: the screen opened
     ' again shows his 4 instalments (a screen that does not open within a minute is stopped and fails the test).
     <Fact>
     Public Sub Car_loan_screen_opens_again_on_a_4_instalment_loan()
@@ -190,7 +190,7 @@ Public Class LoanBonusTests
         Assert.Equal("E001 4", shown)
     End Sub
 
-    ' Job 28, an amount of thousands. A loan of 12,000 typed on MenuItem211, by period (6 into the period box) or by
+    ' The welfare loan, an amount of thousands. A loan of 12,000 typed on MenuItem211, by period (6 into the period box) or by
     ' amount (2,000 into the instalment box), is saved as 12,000 in 6 instalments of 2,000: the box worked out, which
     ' is disabled, reaches the row.
     <Theory>
@@ -215,7 +215,7 @@ Public Class LoanBonusTests
         Assert.Equal(Enumerable.Repeat(2000.0, 6), Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", loan("PersonLoan_ID")).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
     End Sub
 
-    ' Job 28, ค้นหา. With loans of E001 (900 in 3) and E002 (600 in 2) typed on MenuItem211, its ค้นหา lists both (at
+    ' The welfare loan, ค้นหา. With loans of E001 (900 in 3) and E002 (600 in 2) typed on MenuItem211, its ค้นหา lists both (at
     ' work); E002 picked shows his loan, and แก้ไข, คำนวณ make its schedule again: 2 instalments of 300.
     <Fact>
     Public Sub Search_on_the_loan_screen_finds_a_working_employee_whose_loan_is_calculated()
@@ -289,7 +289,7 @@ Public Class LoanBonusTests
         Return f.GetType().GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(f)
     End Function
 
-    ' Job 31. A loan of 900 in three instalments of 300 (the first due 25 January 2026): แสดง takes the January
+    ' The loan transfer. A loan of 900 in three instalments of 300 (the first due 25 January 2026): แสดง takes the January
     ' instalment under the seed's deduction item 302, โอนข้อมูล writes it to January's deductions and marks it paid, and the
     ' payroll run deducts it.
     <Fact>
@@ -321,7 +321,7 @@ Public Class LoanBonusTests
         Assert.Equal(300.0, Payment(id, "2026", "01", "01")("302"))
     End Sub
 
-    ' Job 31, the interest under its own item. The loan of 900 (January instalment 300) transferred with
+    ' The loan transfer, the interest under its own item. The loan of 900 (January instalment 300) transferred with
     ' "เงินต้น รวมดอกเบี้ย" ticked and the interest item 303 that the loan settings name: January's deduction 302 is 300,
     ' and the employee's other income of that period (1,000 under 301) keeps its amount.
     <Fact>
@@ -358,7 +358,7 @@ Public Class LoanBonusTests
         Assert.Equal({"301 1000", "302 300", "303 0"}, Query("SELECT IncomeAuto, AmountMoney FROM PRT_Amount WHERE PersonID = @p AND AmountYear = '2026' AND AmountMonth = '01' AND AmountPeriod = '01' ORDER BY IncomeAuto", "@p", id).Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & CDbl(r(1))))
     End Sub
 
-    ' Job 31, not net and no interest item: the January instalment of 300 (250 loan, 50 interest) transferred with
+    ' The loan transfer, not net and no interest item: the January instalment of 300 (250 loan, 50 interest) transferred with
     ' neither เงินกู้สุทธิ nor เงินต้น รวมดอกเบี้ย ticked and no interest item chosen is written whole.
     <Fact>
     Public Sub Loan_instalment_transferred_without_an_interest_item_is_written_whole()
@@ -402,7 +402,7 @@ Public Class LoanBonusTests
         Return loanId
     End Function
 
-    ' Job 28, a refused edit. The loan's January instalment is paid: a new date typed over it, the row left and saved is refused
+    ' The welfare loan, a refused edit. The loan's January instalment is paid: a new date typed over it, the row left and saved is refused
     ' with the program's message and undone, so the table and the database keep 25 January.
     <Fact>
     Public Sub Refused_edit_of_a_paid_instalment_is_undone()
@@ -434,7 +434,7 @@ Public Class LoanBonusTests
         Assert.Equal(New Date(2026, 1, 25), CDate(Query("SELECT MIN(PayDate) FROM WFP_PersonLoanDetail").Rows(0)(0)))
     End Sub
 
-    ' Job 29. The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
+    ' The loan of an employee who has resigned: the resigned staff's loan screen lists the employee with the
     ' loan and its three instalments; a loan typed there after เพิ่ม (600 in 2 instalments, with its guarantor) for a
     ' second employee (the person box finds employees still at work) is saved; Edit, a new document number, คำนวณ
     ' (the schedule made again, 25 January to 25 March) and Save write the listed loan.
@@ -478,7 +478,7 @@ Public Class LoanBonusTests
         Assert.Equal(id, CInt(Query("SELECT Guarantor_ID FROM WFP_Guarantor WHERE PersonLoan_ID = @l", "@l", loan("PersonLoan_ID")).Rows(0)(0)))
     End Sub
 
-    ' Job 29, an extra payment. The resigned employee's loan of 900 in three instalments of 300 (25 January on): Edit,
+    ' The resigned staff's loan, an extra payment. The resigned employee's loan of 900 in three instalments of 300 (25 January on): Edit,
     ' an extra payment of 100 on 10 February added (its dialog) and Save: that row pays 100 and leaves 500 owed.
     <Fact>
     Public Sub Extra_payment_on_a_resigned_employees_loan_leaves_the_rest_owed()
@@ -513,7 +513,7 @@ Public Class LoanBonusTests
         Assert.Equal({"25/1 300 600", "10/2 100 500"}, Query("SELECT PayDate, PayLoan, PayRemain FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Take(2).Select(Function(r) CDate(r(0)).ToString("d/M") & " " & CDbl(r(1)) & " " & CDbl(r(2))))
     End Sub
 
-    ' Job 29, two cut-off days. The resigned employee's loan of 900 in three instalments (received 1 January 2026) cut on
+    ' The resigned staff's loan, two cut-off days. The resigned employee's loan of 900 in three instalments (received 1 January 2026) cut on
     ' the 10th and the 25th: Edit, คำนวณ and Save give 10 January, 25 January and 10 February, each counting its days
     ' from the row before (9, 15 and 16).
     <Fact>
@@ -540,7 +540,7 @@ Public Class LoanBonusTests
         Assert.Equal({"10/1 9", "25/1 15", "10/2 16"}, Query("SELECT PayDate, nDay FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Select(Function(r) CDate(r(0)).ToString("d/M") & " " & r(1)))
     End Sub
 
-    ' Jobs 28, 29 and 32, a loan calculated again in one sitting. On the loan screen (MenuItem211), the resigned staff's
+    ' The welfare, resigned staff's and car loans, a loan calculated again in one sitting. On the loan screen (MenuItem211), the resigned staff's
     ' (MenuItem209) and the car-loan screen (MenuItem216), a loan of 900 in 3: Edit, คำนวณ, Save, then Edit, 2 periods,
     ' คำนวณ, Save: both saves succeed and the database holds the 2 instalments of 450 the screen shows.
     <Theory>
@@ -574,7 +574,7 @@ Public Class LoanBonusTests
         Assert.Equal({450.0, 450.0}, Query("SELECT PayLoan FROM WFP_PersonLoanDetail WHERE PersonLoan_ID = @l ORDER BY PayDate", "@l", listed).Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))))
     End Sub
 
-    ' Job 19. The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
+    ' The bonus screen of MenuItem103 (FrmBonusPm) for a monthly employee of 20,000 whose bonus rate of
     ' 150 % is set with no evaluation score (the rate screen writes none): 30,000, saved as round 1. A second
     ' employee whose start date was never entered has a rate too: the list still loads and his row is saved.
     <Fact>
@@ -604,7 +604,7 @@ Public Class LoanBonusTests
         Assert.Equal(1, Query("SELECT AmountBonus FROM PRT_TmpBonus WHERE PersonID = @p AND Ord = 1", "@p", noStart).Rows.Count)
     End Sub
 
-    ' Job 21. Cancel after an Add on the compensation screen of a company with no compensation yet puts the
+    ' The compensation on leaving. Cancel after an Add on the compensation screen of a company with no compensation yet puts the
     ' toolbar back with Add available.
     <Fact>
     Public Sub Compensation_cancel_after_an_empty_add_gives_add_back()
@@ -624,7 +624,7 @@ Public Class LoanBonusTests
         Assert.True(addBack)
     End Sub
 
-    ' Job 33. A guarantee deposit of 3,000 withheld in three periods from 31 January 2026: คำนวณ and Save write
+    ' A guarantee deposit of 3,000 withheld in three periods from 31 January 2026: คำนวณ and Save write
     ' the deposit and its three instalments of 1,000.
     <Fact>
     Public Sub Guarantee_deposit_is_saved_with_its_instalments()
@@ -654,7 +654,7 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
-    ' Job 33, a split that does not come out even. A deposit of 1,800 withheld in seven periods: คำนวณ and Save
+    ' The guarantee deposit, a split that does not come out even. A deposit of 1,800 withheld in seven periods: คำนวณ and Save
     ' write its seven instalments of 257.14.
     <Fact>
     Public Sub Guarantee_deposit_split_unevenly_is_saved_with_all_its_instalments()
@@ -683,7 +683,7 @@ Public Class LoanBonusTests
         Assert.Equal(Enumerable.Repeat(257.14, 7).ToArray(), d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
-    ' Job 33, an instalment edit. A deposit of 3,000 in three periods from last month: its first instalment, of a month
+    ' The guarantee deposit, an instalment edit. A deposit of 3,000 in three periods from last month: its first instalment, of a month
     ' gone by, is written paid. Edit, 1,500 typed over it and the cell left is refused with the program's message;
     ' 800 typed over the second and saved (บันทึก of the instalments) is written, the paid one keeps 1,000.
     <Fact>
@@ -728,7 +728,7 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 800, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
-    ' Job 34. An accident of employee E001 with 1,500 of repairs, recorded on 5 January 2026, with deductions of
+    ' An accident of employee E001 with 1,500 of repairs, recorded on 5 January 2026, with deductions of
     ' 1,000 a period for debts up to 100,000 (the cut-money setting): คำนวณ and Save write the accident and its
     ' deductions, 1,000 and the 500 left.
     <Fact>
@@ -764,7 +764,7 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 500}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
-    ' Job 25. Two monthly employees (one pay period a month, 30 days for salary and overtime) whose salaries were raised, saved on 5 March 2026
+    ' The payback. Two monthly employees (one pay period a month, 30 days for salary and overtime) whose salaries were raised, saved on 5 March 2026
     ' (20,000 to 22,000 and 30,000 to 31,500), with time sheets for January and February: payback for March
     ' period 01 from its menu item pays back the two earlier periods' difference, 4,000 and 3,000.
     <Fact>
@@ -802,7 +802,7 @@ Public Class LoanBonusTests
         Assert.Equal({2.0, 4000.0, 4000.0, 2.0, 3000.0, 3000.0}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) CDbl(v))).ToArray())
     End Sub
 
-    ' Job 25, daily-paid. A daily employee raised from 500 to 550 a day, saved on 5 March 2026, whose January
+    ' The payback, daily-paid. A daily employee raised from 500 to 550 a day, saved on 5 March 2026, whose January
     ' and February time rows hold 20 working days each and no holiday-pay value: payback for March period 01
     ' pays the 50 a day back on the 40 days, 2,000.
     <Fact>
@@ -835,7 +835,7 @@ Public Class LoanBonusTests
         Assert.Equal({2000.0, 2000.0}, t.Rows.Cast(Of DataRow)().Single().ItemArray.Select(Function(v) CDbl(v)).ToArray())
     End Sub
 
-    ' Job 23. Evaluation grades in score mode (MenuItem235) for two employees with 85 and 60 points: >> moves both
+    ' Evaluation grades in score mode (MenuItem235) for two employees with 85 and 60 points: >> moves both
     ' scores to the chosen list, the grades are calculated on the points and saved on each evaluation.
     <Fact>
     Public Sub Evaluation_scores_of_two_employees_are_moved_all_graded_and_saved()
@@ -868,7 +868,7 @@ Public Class LoanBonusTests
         Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
-    ' Job 24. The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง, pressed
+    ' The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง, pressed
     ' twice, lists both once with those grades under the last two years, บันทึก stores the check of 2026. (The promotion rule itself,
     ' CalForPromotion, is not in this source: the note stays empty.)
     <Fact>
@@ -899,7 +899,7 @@ Public Class LoanBonusTests
         Assert.Equal({"2026", "A", "B", "2026", "BA", "C"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
-    ' Job 24, the promotion report (พิมพ์ on MenuItem415's screen) for 2026: its five year headings are 2021 to 2025.
+    ' The promotion review, the promotion report (พิมพ์ on MenuItem415's screen) for 2026: its five year headings are 2021 to 2025.
     <Fact>
     Public Sub Promotion_report_heads_its_grades_with_the_last_five_years()
         Dim heads As New List(Of String)
@@ -926,7 +926,7 @@ Public Class LoanBonusTests
         Assert.Equal({"'2021'", "'2022'", "'2023'", "'2024'", "'2025'"}, heads.ToArray())
     End Sub
 
-    ' Job 24, approval (MenuItem417). E001 and E002 at level S1 (start in January, round 2) whose 2026 check says
+    ' The promotion review, approval (MenuItem417). E001 and E002 at level S1 (start in January, round 2) whose 2026 check says
     ' "if this year B or BA or A" and whose 2026 grade is B: แสดง proposes S2 and 22,000 (110 %); E001's row ticked,
     ' บันทึก stores both approvals and writes E001's salary history (20,000 to 22,000, the two dates, the note), none
     ' for E002.
@@ -968,7 +968,7 @@ Public Class LoanBonusTests
                      t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("yyyy-MM-dd"), v.ToString()))).ToArray())
     End Sub
 
-    ' Job 24, approval rebuilt for one person: E001's and E002's approvals saved, then แสดง again for E001 only and
+    ' The promotion review, approval rebuilt for one person: E001's and E002's approvals saved, then แสดง again for E001 only and
     ' the rebuild confirmed, บันทึก: E001's approval is made anew and E002's stays.
     <Fact>
     Public Sub Promotion_approval_rebuilt_for_one_person_keeps_the_others()
@@ -1005,7 +1005,7 @@ Public Class LoanBonusTests
         Assert.Equal("E001,E002", EmployeeTests.Values("SELECT PersonCode FROM PRT_EvaApprove a JOIN PNT_Person p ON p.PersonID = a.PersonID ORDER BY PersonCode"))
     End Sub
 
-    ' Job 24, approval of E001, graded B for 2026 but not in the 2026 check, and E002 (salary 13,955, grades A for 2024
+    ' The promotion review, approval of E001, graded B for 2026 but not in the 2026 check, and E002 (salary 13,955, grades A for 2024
     ' and B for 2026, none for 2025): แสดง, บันทึก: E002 is proposed with 15,360 (110 % = 15,350.50, up to the next ten)
     ' and his grades under 2024 and 2026; E001 has no approval.
     <Fact>
@@ -1036,7 +1036,7 @@ Public Class LoanBonusTests
         Assert.Equal({"E002", "15360", "A", "", "B"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
-    ' Job 33, a deposit looked up: deposits of 2,000 for E002, then 3,000 and 5,000 for E001 entered
+    ' The guarantee deposit, a deposit looked up: deposits of 2,000 for E002, then 3,000 and 5,000 for E001 entered
     ' (MenuItem246); the screen opened again (or, once both have resigned, MenuItem273), E001 typed
     ' with Enter, a click on each of his deposits shows its amount.
     <Theory>

@@ -26,7 +26,7 @@ Public Class NewDatabaseTests
         Return id
     End Function
 
-    ' Job 73: the menu's company settings open the calculation settings with the tax, fund and rounding
+    ' The menu's company settings open the calculation settings with the tax, fund and rounding
     ' screens beside them; the tax screen saves a changed personal allowance (Edit, Save).
     <Fact>
     Public Sub Company_settings_open_the_settings_screens_and_the_tax_screen_saves()
@@ -55,7 +55,7 @@ Public Class NewDatabaseTests
         Assert.Equal(70000.0, CDbl(Query("SELECT Person FROM PR_ConfigReduce WHERE ID_Company = 1").Rows(0)(0)))
     End Sub
 
-    ' Job 73: on the tax screen a changed personal allowance is cancelled (Edit, Cancel); the next Edit, Save
+    ' On the tax screen a changed personal allowance is cancelled (Edit, Cancel); the next Edit, Save
     ' keeps the allowance as it was (the cancelled value stayed in the bound row and was saved).
     <Fact>
     Public Sub Company_settings_tax_screen_cancel_drops_the_change()
@@ -87,7 +87,7 @@ Public Class NewDatabaseTests
         Assert.Equal(before, Val(shown.Replace(",", "")))
     End Sub
 
-    ' Job 1 on rows that leave every flag and code column to the schema's defaults: the employee screen
+    ' The employee record on rows that leave every flag and code column to the schema's defaults: the employee screen
     ' opens on the employee and saves (with NULL there its Load stopped half done and Save failed).
     <Fact>
     Public Sub Employee_screen_opens_and_saves_an_employee_with_the_schema_defaults()
@@ -108,7 +108,7 @@ Public Class NewDatabaseTests
         Assert.Equal({CStr(Tmsg.บันทึกข้อมูลเรียบร้อย)}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
     End Sub
 
-    ' Job 38 on the seed alone: 30,000 a month pays 750 social security and 170.83 tax a month.
+    ' The payroll run on the seed alone: 30,000 a month pays 750 social security and 170.83 tax a month.
     <Fact>
     Public Sub A_period_is_processed_on_the_seed_with_tax_and_social_security()
         Dim id As Integer
@@ -123,7 +123,7 @@ Public Class NewDatabaseTests
         Assert.Equal(170.83, pay("E5"))
     End Sub
 
-    ' Job 2: the resigned-staff screen of each window (Cyber MenuItem132, Eco PR1_2) opens on the
+    ' The resigned-staff screen of each window (Cyber MenuItem132, Eco PR1_2) opens on the
     ' resigned employee, with the salary shown (the seed's ZVSA right).
     <Theory>
     <InlineData(1)>
@@ -149,7 +149,7 @@ Public Class NewDatabaseTests
         Assert.True(salaryShown)
     End Sub
 
-    ' Job 36: ดึงข้อมูล copies the time system's rows of the period (TAP_TimeSheet) into the payroll's.
+    ' ดึงข้อมูล copies the time system's rows of the period (TAP_TimeSheet) into the payroll's.
     <Fact>
     Public Sub Time_data_is_pulled_from_the_time_attendance_rows()
         Dim id As Integer
@@ -179,7 +179,7 @@ Public Class NewDatabaseTests
         Assert.Equal({20.0, 1.0, 2.0, 30.0}, t.Rows(0).ItemArray.Select(Function(v) CDbl(v)).ToArray())
     End Sub
 
-    ' Job 36, ลบข้อมูล: by employee code, the delete takes the codes as the screen shows them (text, so E001
+    ' The time data, ลบข้อมูล: by employee code, the delete takes the codes as the screen shows them (text, so E001
     ' to E001 is one employee); with neither a range nor a list of codes it deletes nothing.
     <Fact>
     Public Sub Time_data_delete_by_employee_takes_only_the_codes_given()

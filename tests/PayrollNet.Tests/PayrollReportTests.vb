@@ -98,10 +98,10 @@ Public Class PayrollReportTests
         Assert.Equal(Val(period.Select("IncomeAuto = 'A0'")(0)("Amount") & ""), seen("A0"))
     End Sub
 
-    ' Job 65: the bank transfer report (MenuItem32, เอกสารนำส่งธนาคาร). The user types a grouping by company (8) into the last (blank)
+    ' The bank transfer report (MenuItem32, เอกสารนำส่งธนาคาร). The user types a grouping by company (8) into the last (blank)
     ' line of the screen's grouping dialog (Button3, FrmGroupReport), ends it with Enter and saves (บันทึก), then reopens the dialog
     ' for a second and a third grouping, typed into the blank line with the list sorted by a click on the Group1 header (the second
-    ' ascending, the third descending; issue 69): the three are saved, each alone, no blank row, and ภาพก่อนพิมพ์ runs
+    ' ascending, the third descending): the three are saved, each alone, no blank row, and ภาพก่อนพิมพ์ runs
     ' ReportToBank.rpt with the first on the employee's pay.
     <Fact>
     Public Sub Bank_transfer_report_runs_with_the_grouping_typed_in_the_dialog()
@@ -142,7 +142,7 @@ Public Class PayrollReportTests
         Assert.Contains(rows.Rows.Cast(Of DataRow)(), Function(r) r("PersonCode") & "" = "E001")
     End Sub
 
-    ' Job 47: the cash payment report (MenuItem131, รายงานการจ่ายเงินสด) lists the staff paid in cash: pay type
+    ' The cash payment report (MenuItem131, รายงานการจ่ายเงินสด) lists the staff paid in cash: pay type
     ' เงินสด picked on the employee record (MenuItem2, Edit, Save) before the run.
     <Fact>
     Public Sub Cash_report_lists_the_staff_paid_in_cash()
@@ -282,7 +282,7 @@ Public Class PayrollReportTests
         End Using
     End Sub
 
-    ' Job 45: the payslips MenuItem391 (SlipAllLang, read by its layout code) and MenuItem296 (the new custom payslip, read
+    ' The payslips MenuItem391 (SlipAllLang, read by its layout code) and MenuItem296 (the new custom payslip, read
     ' by the layout picked): ตั้งค่ารายงาน (Button4, frmConfigSLip) makes a layout with the salary (A1) in column 1, it is
     ' picked, and the preview hands the viewer the employee's slip line of the period: salary and net pay. Both group by unit
     ' (their queries join no company table). 391 slips whoever is linked to a language set (PRM_SlipPersonType, written by
@@ -318,7 +318,7 @@ Public Class PayrollReportTests
                                                                       End Sub)
                                       End Sub, "1")
                    Next
-                   ' The new slip previewed for February, period 01: its month field is the month, 02 (issue 73).
+                   ' The new slip previewed for February, period 01: its month field is the month, 02.
                    FromMenu(m.MenuItem296, Sub(f)
                                                f.MccConfigReport.Text = "S296"
                                                WhenShown(Of FrmReportView)(Sub(v)
@@ -337,7 +337,7 @@ Public Class PayrollReportTests
         Assert.Equal("'02'", monthField)
     End Sub
 
-    ' Job 45: the custom payslip (MenuItem53) previewed with no layout picked stops at the program's "ตั้งค่ารายงานก่อน".
+    ' The custom payslip (MenuItem53) previewed with no layout picked stops at the program's "ตั้งค่ารายงานก่อน".
     <Fact>
     Public Sub Custom_payslip_without_a_layout_stops_at_the_programs_message()
         Dim rows As DataTable = Nothing
@@ -349,7 +349,7 @@ Public Class PayrollReportTests
         Assert.Equal("ตั้งค่ารายงานก่อน", Messages.Last())
     End Sub
 
-    ' Job 34's reports: two accidents of E001 recorded on its screen under one code with other cars (MenuItem407: 3,000
+    ' The accident charges' reports: two accidents of E001 recorded on its screen under one code with other cars (MenuItem407: 3,000
     ' and 2,000 of repairs, 1,000 a period), then the accident calculation (MenuItem408) and payment (MenuItem409)
     ' reports over March 2026, ส่งออก Excel (Button5): the calculation lists the first accident and its repairs, the
     ' payment the first accident's three deductions, then the second's.

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Rules of the payroll run (job 38, from frmBeforeProcess): overtime in the withholding tax, a day
+''' Rules of the payroll run (from frmBeforeProcess): overtime in the withholding tax, a day
 ''' of absence deducted.
 ''' </summary>
 Public Class PayrollRuleTests

@@ -134,7 +134,7 @@ Public Module PayrollData
 
 End Module
 
-''' <summary>Job 38: the monthly payroll run (frmBeforeProcess → frmProcess → C_ProcessSalary).</summary>
+''' <summary>The monthly payroll run (frmBeforeProcess → frmProcess → C_ProcessSalary).</summary>
 Public Class PayrollTests
 
     <Fact>

@@ -20,7 +20,7 @@ Public Class ReportTests
         Return dir & Path.DirectorySeparatorChar
     End Function
 
-    ' Job 64: the social security (SSO 1-10) file: a header line "1" and one line "2" per insured
+    ' The social security (SSO 1-10) file: a header line "1" and one line "2" per insured
     ' employee: SSO number (13), title code (3), first name (30), last name (35), wage and
     ' contribution in satang (8 and 7), 29 blanks; the wage capped at the social security maximum.
     <Fact>

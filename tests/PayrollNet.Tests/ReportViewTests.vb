@@ -22,7 +22,7 @@ Public Class ReportViewTests
         Return id
     End Function
 
-    ' Job 48: the payroll comparison report (menu รายงานการจ่ายเงินเดือนเปรียบเทียบ): the user picks the two periods and a
+    ' The payroll comparison report (menu รายงานการจ่ายเงินเดือนเปรียบเทียบ): the user picks the two periods and a
     ' grouping, ภาพก่อนพิมพ์ runs PayrollDiff.rpt with the periods as formulas YMP1/YMP2 and a query
     ' that selects the employee's pay from the earlier period up to the later one.
     ' Grouped by company (8), or by employee code alone (7), whose grouping gives no ORDER BY column.
@@ -182,7 +182,7 @@ Public Class ReportViewTests
         Assert.DoesNotContain("E002", codes)
     End Sub
 
-    ' Job 66: the provident fund file for TMB (menu รายงานนำส่งกองทุนสำรองเลี้ยงชีพ → ธนาคารทหารไทย): month, year and period, OK; Excel
+    ' The provident fund file for TMB (menu รายงานนำส่งกองทุนสำรองเลี้ยงชีพ → ธนาคารทหารไทย): month, year and period, OK; Excel
     ' opens a sheet with a line per member: company code, employee code, name, the employee's
     ' contribution (E8) and the company's (A22) of the month.
     <Fact>
@@ -221,7 +221,7 @@ Public Class ReportViewTests
         End Using
     End Sub
 
-    ' Job 66 with the employee-type list (a tick box per type): E001 is monthly (รายเดือน), E002
+    ' The provident fund file with the employee-type list (a tick box per type): E001 is monthly (รายเดือน), E002
     ' daily (รายวัน), both fund members; with only รายวัน ticked the file has E002 alone.
     <Fact>
     Public Sub Provident_fund_file_lists_only_the_ticked_employee_type()

@@ -491,7 +491,7 @@ Public Class TaxReportTests
     End Sub
 
     ' Loss summary (MenuItem267, FrmReportMelbevan) over March 2026: the report compares it with the
-    ' same dates a month earlier, 1 to 28 February (issue 73: the end 31 March gave 3 March).
+    ' same dates a month earlier, 1 to 28 February (the end 31 March gave 3 March).
     <Fact>
     Public Sub Loss_summary_compares_with_the_month_before()
         Dim formulas As New List(Of String), shown As Boolean
