@@ -49,20 +49,20 @@ Partial Public Class FrmReportPayroll
 
         If PTs.Tables("EmpSlip").Rows.Count > 0 Then
             ' Slot 0 holds the employee count and slot 1 the number processed so far.
-            Dim Examining() As Long = New Long(2) {}
-            Examining(0) = 0
-            Examining(1) = 0
-            Examining(2) = 0
-            Examining(0) = PTs.Tables("EmpSlip").Rows.Count
+            Dim Progress() As Long = New Long(2) {}
+            Progress(0) = 0
+            Progress(1) = 0
+            Progress(2) = 0
+            Progress(0) = PTs.Tables("EmpSlip").Rows.Count
             XtraProgressBar1.Visible = True
             XtraProgressBar1.BarValue = 0
             For Each drowmtp In PTs.Tables("EmpSlip").Rows
                 ' Lets the form repaint and the bar update during the long loop.
                 Application.DoEvents()
-                Examining(1) += 1
+                Progress(1) += 1
                 If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
                     ' With 12 employees, the 3rd gives Int(3 / 12 * 100) = 25.
-                    XtraProgressBar1.BarValue = Int(Examining(1) / Examining(0) * 100)
+                    XtraProgressBar1.BarValue = Int(Progress(1) / Progress(0) * 100)
                     XtraProgressBar1.TextBegin = drowmtp("PersonCode") & "  "
                     XtraProgressBar1.BarPerformStep(False)
                 End If
