@@ -32,7 +32,7 @@ Partial Public Class frmDiskPFTMB
     Friend WithEvents txtCoName As System.Windows.Forms.TextBox
     Friend WithEvents GridEX1 As Janus.Windows.GridEX.GridEX
 
-    Private Sub frmDiskPFBOA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDiskPFTMB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This sets en-US on the UI thread so formatting and parsing on this screen do not follow
         ' the machine's regional settings. The setting stays on the thread after the form closes.
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
