@@ -230,7 +230,7 @@ Partial Public Class frmDiskPFAIA
             MsgBox(Err.Description)
         End Try
     End Sub
-    Private Sub frmDiskPFBOA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDiskPFAIA_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The en-US culture stays on the UI thread after this form loads. It fixes the Gregorian
         ' year and "." decimals in the Format calls and number strings of the export.
         Threading.Thread.CurrentThread.CurrentCulture = New CultureInfo("en-US")
