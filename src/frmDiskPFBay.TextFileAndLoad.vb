@@ -319,7 +319,7 @@ Partial Public Class frmDiskPFBay
         EmpName = AddBlank(50, EmpNT & " " & EmpFName & " " & EmpLName, "L")
     End Sub
 
-    Private Sub frmDiskPF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDiskPFBay_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Switching to th-TH changes date formatting from here on. "MMM" gives Thai month
         ' abbreviations, and "yyyy" gives the Buddhist-era year from the Thai calendar.
         If nowformat = "en-US" Then System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
