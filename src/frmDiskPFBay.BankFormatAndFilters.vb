@@ -490,7 +490,7 @@ Partial Public Class frmDiskPFBay
         frm.Dispose()
     End Sub
 
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmDiskPFBay_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         ' Puts the main window caption back when this form closes.
         FMain.Text = ModuleNameCompany
     End Sub
