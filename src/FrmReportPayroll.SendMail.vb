@@ -299,12 +299,9 @@ Partial Public Class FrmReportPayroll
                     rpt.DataDefinition.FormulaFields("YMP").Text = "'" & ynp & "'"
 
                     If chkaddSP.Checked = True Then
-                        Dim ynsp As String
-                        ynsp = TYY + TMM + "11"
-                        rpt.DataDefinition.FormulaFields("YMSP").Text = "'" & ynsp & "'"
+                        rpt.DataDefinition.FormulaFields("YMSP").Text = "'" & TYY & TMM & "11'"
                     Else
-                        Dim xnsp As String = "00000000"
-                        rpt.DataDefinition.FormulaFields("YMSP").Text = "'" & xnsp & "'"
+                        rpt.DataDefinition.FormulaFields("YMSP").Text = "'00000000'"
                     End If
 
                     rpt.DataDefinition.FormulaFields("PayDate").Text = "'" & Format(calenPayDate.Value, "dd/MMM/yyyy") & "'"
