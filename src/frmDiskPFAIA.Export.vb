@@ -26,8 +26,7 @@ Partial Public Class frmDiskPFAIA
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
         Dim whProv As String = ""
-        Dim PF As Boolean = chkOvrPF.Checked
-        If PF = True Then
+        If chkOvrPF.Checked = True Then
             whProv = " and  PRT_Payment.Personid not in ( Select Distinct Personid From PRT_PFOvr)  "
         End If
 
