@@ -151,8 +151,7 @@ Partial Public Class FrmReportPayroll
             Get_Period()
         End If
         ' Fee data is loaded only for this customer, this report and when acc2 is True.
-        Dim checkExpr As Boolean = ((ChkCust = "tellefen") And (rpt_Name = Report_Name.รายงานนำส่งธนาคาร)) And (acc2 = True)
-        If checkExpr Then
+        If ((ChkCust = "tellefen") And (rpt_Name = Report_Name.รายงานนำส่งธนาคาร)) And (acc2 = True) Then
             getdata_fee()
         End If
         ' These four reports reload the period dates for every customer.
