@@ -141,14 +141,14 @@ Partial Public Class frmDiskPFCIMB
 
 
             For Each rowData In dsPersonCode.Tables("PersonCode").Rows
-                TranCode = CStr(rowData("BranchPFID") & "")
+                TranCode = rowData("BranchPFID") & ""
 
                 If rbEmpCode.Checked Then
-                    EmpCode = CStr(rowData("PersonCode") & "")
+                    EmpCode = rowData("PersonCode") & ""
                 Else
-                    EmpCode = CStr(rowData("PFID") & "")
+                    EmpCode = rowData("PFID") & ""
                 End If
-                DeptCode = CStr(rowData("Cmb2Code") & "")
+                DeptCode = rowData("Cmb2Code") & ""
                 EmpPF = 0
                 ' Only the first matching row is used, and a person with no row keeps 0.
                 dvEmpPF.RowFilter = "PersonID = " & rowData("PersonID") & " "
@@ -184,14 +184,14 @@ Partial Public Class frmDiskPFCIMB
 
                 YY = Microsoft.VisualBasic.Right(YY, 2)
                 EffDate = DayStr & CMonth & YY
-                EmpFName = CStr(rowData("FNameT") & "")
-                EmpLName = CStr(rowData("LNameT") & "")
-                EmpNT = CStr(rowData("InitialT") & "")
+                EmpFName = rowData("FNameT") & ""
+                EmpLName = rowData("LNameT") & ""
+                EmpNT = rowData("InitialT") & ""
                 EmpName = EmpNT & EmpFName & " " & EmpLName
                 ' The name field is 50 characters, padded on the right or cut to the first 50.
                 EmpName = AddBlank(50, EmpName, "L")
-                EmpTaxID = CStr(rowData("TaxID") & "")
-                EmpIdentId = CStr(rowData("identityID") & "")
+                EmpTaxID = rowData("TaxID") & ""
+                EmpIdentId = rowData("identityID") & ""
 
                 ' These four amounts are always written as zero in this layout.
                 ReEmpPFstr = "00000000000"
@@ -251,12 +251,12 @@ Partial Public Class frmDiskPFCIMB
             TmpcbBankType = "CIMB THAI"
 
             For Each rowData In dsPersonCode.Tables("PersonCode").Rows
-                TranCode = CStr(rowData("BranchPFID") & "")
+                TranCode = rowData("BranchPFID") & ""
 
-                EmpCode = CStr(rowData("PersonCode") & "")
+                EmpCode = rowData("PersonCode") & ""
 
-                EmpcodePF = Trim(CStr(rowData("PFID") & ""))
-                DeptCode = CStr(rowData("Cmb2Code") & "")
+                EmpcodePF = Trim(rowData("PFID") & "")
+                DeptCode = rowData("Cmb2Code") & ""
                 DeptCode = AddBlank(5, DeptCode & "", "L")
                 EmpPF = 0
                 dvEmpPF.RowFilter = "PersonID = " & rowData("PersonID") & " "
