@@ -140,10 +140,10 @@ Partial Public Class FrmReportPayroll
         ' TmpData.
         If calenPayDate.Value.Year > 2500 Then
             strYear = calenPayDate.Value.Year - 543
-            TmpData = Trim(CStr(strYear)).PadLeft(2, "0")
+            TmpData = Trim(strYear).PadLeft(2, "0")
         Else
             strYear = calenPayDate.Value.Year
-            TmpData = Trim(CStr(strYear)).PadLeft(2, "0")
+            TmpData = Trim(strYear).PadLeft(2, "0")
         End If
 
 
