@@ -78,7 +78,7 @@ Partial Public Class FrmReportPayroll
             Dim vv As String
             vv = dr("AccountCode") & ""
             Dim other_account
-            vv = Mid(CStr(vv), Math.Max(1, vv.Length - 2))
+            vv = Mid(vv, Math.Max(1, vv.Length - 2))
             other_account = vv
             For i As Integer = 1 To IncomeList.Count
                 Dim incometmp
