@@ -88,7 +88,7 @@ Partial Public Class FrmReportPayroll
 
         ' The pay date's year gets the same Buddhist Era shift.
         If calenPayDate.Value.Year > 2500 Then
-            checkyearmoth = CInt(calenPayDate.Value.Year) - 543
+            checkyearmoth = calenPayDate.Value.Year - 543
         Else
             checkyearmoth = calenPayDate.Value.Year
         End If
