@@ -76,7 +76,7 @@ Partial Public Class FrmReportPayroll
         i(0) = ds.Tables("FindP").Rows.Count
         i(1) = 0
         XtraProgressBar1.Visible = True
-        XtraProgressBar1.BarValue = CInt(0)
+        XtraProgressBar1.BarValue = 0
 
         For Each r As DataRow In ds.Tables("FindP").Rows
             ' One command object is reused for every person, and only the PersonID value changes.
