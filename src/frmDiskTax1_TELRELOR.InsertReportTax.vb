@@ -137,7 +137,7 @@ Partial Public Class frmDiskTax1_TELRELOR
         Cl(2) = 0
         Cl(0) = ds.Tables("P").Rows.Count
 
-        CType(XtraProgressBar1, Control).Visible = True
+        XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         a = 0
         For Each Datarow0 In ds.Tables("P").Rows
@@ -209,7 +209,7 @@ Partial Public Class frmDiskTax1_TELRELOR
         Cl(2) = 0
         Cl(0) = Val(dsA.Tables("PaymentTaxA").Rows.Count() & "")
 
-        CType(XtraProgressBar1, Control).Visible = True
+        XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         a = 0
         cExecuteBUT = New connExecuteBut(0)
@@ -319,7 +319,7 @@ Partial Public Class frmDiskTax1_TELRELOR
 
         Next
         cExecuteBUT.Commit()
-        CType(XtraProgressBar1, Control).Visible = False
+        XtraProgressBar1.Visible = False
     End Sub
 
     ' Members this part uses whose own copy is not in the source, taken from frmDiskTax91.
