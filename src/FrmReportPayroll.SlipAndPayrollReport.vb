@@ -24,9 +24,8 @@ Partial Public Class FrmReportPayroll
 
         Tmp = Tmp.Replace("Order by", "")
         Tmp = Tmp.Replace(", Pnt_Person.PersonCode", "")
-        Dim aa As String = Tmp
 
-        Dim c() As String = aa.Split(CChar(","))
+        Dim c() As String = Tmp.Split(CChar(","))
 
         Tmp = ""
 
@@ -144,9 +143,8 @@ Partial Public Class FrmReportPayroll
 
         Tmp = Tmp.Replace("Order by", "")
         Tmp = Tmp.Replace(", Pnt_Person.PersonCode", "")
-        Dim aa As String = Tmp
 
-        Dim c() As String = aa.Split(CChar(","))
+        Dim c() As String = Tmp.Split(CChar(","))
 
         Tmp = ""
 
