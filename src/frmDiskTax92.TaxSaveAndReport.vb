@@ -85,15 +85,15 @@ Partial Public Class frmDiskTax92
                       "                      PNM_Province ON PNT_Person.CurrentProvince = PNM_Province.ProvID LEFT OUTER JOIN " & _
                       "                      PNM_Amphur ON PNT_Person.CurrentAmphur = PNM_Amphur.AmphurID LEFT OUTER JOIN " & _
                       "                      PNM_District ON PNT_Person.CurrentDistric = PNM_District.DistrictID where Pnt_Person.PersonID in (Select PersonID From PRT_NoTax91 where  tax91_year = '" & ccmYear.Value.Year & "' )   " & WhGroup & " Order By PersonCode "
-        Dim aa As String
+        Dim reportYear As String
         cry1.Connect = "dsn=SyrilioSybase;uid=" & TUID & ";pwd=" & TPW
-        aa = ccmYear.Value.Year
+        reportYear = ccmYear.Value.Year
         ' A year below 2500 is taken as Gregorian and moved to the Buddhist era by adding 543. A
         ' year already at 2500 or above is printed unchanged.
-        If aa < 2500 Then
-            aa = Val(aa) + 543
+        If reportYear < 2500 Then
+            reportYear = Val(reportYear) + 543
         End If
-        cry1.Formulas(6) = "PYear = '" & aa & "'"
+        cry1.Formulas(6) = "PYear = '" & reportYear & "'"
         cry1.ReportFileName = Application.StartupPath & "\ReportPayroll\Tax91.rpt "
         cry1.SQLQuery = sqlStr
         ' Setting Action to 1 runs the report with the query and formula set above.
