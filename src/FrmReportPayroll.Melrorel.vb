@@ -89,8 +89,8 @@ Partial Public Class FrmReportPayroll
         Dim headersq() As String
 
         Dim N, m As Double
-        Dim aa As Object
-        Dim bb As Object
+        Dim incomeCodes As Object
+        Dim captionText As Object
 
         Dim ssq, ccq As String
         Dim ssp, ccp As String
@@ -161,7 +161,7 @@ Partial Public Class FrmReportPayroll
             ' IncomeList, incomenot and captionListT are read by the same 1-based index. They must
             ' keep the same order, and each must hold at least IncomeList.Count items.
             For i = 1 To IncomeList.Count
-                aa = incomenot.Item(i)
+                incomeCodes = incomenot.Item(i)
 
                 sqlStr = "  SELECT PRM_CostCenterCode.CostCenterCode,PRM_CostCenterCode.Description,SUM(PRT_Payment.Amount * PR_ConfigIncome.IncomeTypeNum) AS amount, PRM_DetailPaymentSeltalix.MatGroup, PRM_DetailPaymentSeltalix.Remark, PRM_DetailPaymentSeltalix.Status  "
                 sqlStr = sqlStr & " FROM PRT_DataPay "
@@ -181,9 +181,9 @@ Partial Public Class FrmReportPayroll
                 sqlStr = sqlStr & " LEFT OUTER JOIN    PRM_CostCenter ON PRT_DataPay.CostCenterID = PRM_CostCenter.CostCenterID "
 
                 sqlStr = sqlStr & " Where " & WhereUser & WhereCompany & TmpYMP & Wh & "  and Pr_ConfigIncome.ID_Company  = " & CompanyID & " and  PRM_DetailPaymentSeltalix.ID_Company = " & CompanyID & GroupOrderby(1)
-                ' aa is inserted as written, so it must already be a comma-separated list of
+                ' incomeCodes is inserted as written, so it must already be a comma-separated list of
                 ' single-quoted codes.
-                sqlStr += " and incometype in('A','E','Z')  and amount <> 0 and PR_ConfigIncome.incomeauto in (" & aa & ") "
+                sqlStr += " and incometype in('A','E','Z')  and amount <> 0 and PR_ConfigIncome.incomeauto in (" & incomeCodes & ") "
                 sqlStr += " and PRM_CostCenterCode.CostCenterCode ='" & dr.Item("CostCenterCode").ToString().Replace("'", "''") & "'  and PRM_CostCenterCode.ID_Company = " & CompanyID
                 sqlStr += " group by PRM_CostCenterCode.CostCenterCode,PRM_CostCenterCode.Description ,  PRM_DetailPaymentSeltalix.MatGroup , PRM_DetailPaymentSeltalix.Remark , PRM_DetailPaymentSeltalix.Status"
                 sqlStr += " order by PRM_CostCenterCode.CostCenterCode "
@@ -195,7 +195,7 @@ Partial Public Class FrmReportPayroll
 
                 da.GetDataset(ds, sqlStr, "Export")
 
-                bb = captionListT.Item(i) & ""
+                captionText = captionListT.Item(i) & ""
 
                 ' An income group with no rows for this cost centre writes nothing, and the loop
                 ' moves on to the next group.
@@ -217,18 +217,18 @@ Partial Public Class FrmReportPayroll
                     ' conversion rate fixed at 1 in this column.
                     xlSheet1.Cell(CellNum, 6).SetValue("1")
 
-                    ' aa is the same list of quoted codes that goes into the IN clause above. The
+                    ' incomeCodes is the same list of quoted codes that goes into the IN clause above. The
                     ' quotes are part of the match, so "'A0'" does not match a code such as 'A01'.
                     ' The checks run in this order, so a list holding both A21 and A0 is treated
                     ' as SSO.
-                    If aa.IndexOf("'A21'") >= 0 Then
+                    If incomeCodes.IndexOf("'A21'") >= 0 Then
                         xlSheet1.Cell(CellNum, 7).SetValue("SSO Accrual")
                         account = "SSO Accrual"
-                    ElseIf aa.IndexOf("'A22'") >= 0 Then
+                    ElseIf incomeCodes.IndexOf("'A22'") >= 0 Then
                         xlSheet1.Cell(CellNum, 7).SetValue("PVD Accrual")
                         account = "PVD Accrual"
 
-                    ElseIf aa.IndexOf("'A0'") >= 0 Then
+                    ElseIf incomeCodes.IndexOf("'A0'") >= 0 Then
                         xlSheet1.Cell(CellNum, 7).SetValue("Salary Accrual")
                         account = "Salary Accrual"
 
