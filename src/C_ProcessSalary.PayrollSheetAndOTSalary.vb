@@ -43,7 +43,7 @@ Partial Public Class C_ProcessSalary
 
             ' DPM counts both ends of the period, so 1 Jan to 31 Jan gives 30 + 1 = 31 days.
             ' DPMResing keeps this real count before the 30-day rule below replaces DPM.
-            DPM = DateDiff(DateInterval.Day, CDate(C_Salary.V_PeriodDateStartWork), CDate(C_Salary.V_PeriodDateEndWork)) + 1
+            DPM = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_PeriodDateEndWork) + 1
             DPMResing = DPM
             ' With the 30-day setting, DPM becomes 30 split by the number of periods: 30, 15, 10
             ' or 8. For any other V_TotalPeriod the real day count stays.
@@ -88,7 +88,7 @@ Partial Public Class C_ProcessSalary
                 C_Salary.V_TimeCut = 0
                 ' A full period uses real calendar days, not DPM, so the 30-day setting does not
                 ' apply here.
-                C_Salary.V_DateWorkD = DateDiff(DateInterval.Day, CDate(C_Salary.V_PeriodDateStartWork), CDate(C_Salary.V_PeriodDateEndWork)) + 1
+                C_Salary.V_DateWorkD = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_PeriodDateEndWork) + 1
             ElseIf CkStartDate = True And CkEndDate = False And ChkChangeSalaryWork = False Then
                 C_Salary.V_TimeCut = 0
                 ' The cut is the days before the start date. A period from the 1st with a start on
