@@ -164,7 +164,7 @@ Partial Public Class C_ProcessSalary
                         Then Dayleft = 30
                     End If
                 ElseIf IsDBNull(drChangeSalary("EDDate")) = False And IsDBNull(drChangeSalary("SDDate")) = False Then
-                    Dayleft = DateDiff(DateInterval.Day, CDate(drChangeSalary("SDDate")), CDate(IIf(CDate(drChangeSalary("EDDate")) < CDate(C_Salary.V_PeriodDateEndWork), drChangeSalary("EDDate"), C_Salary.V_PeriodDateEndWork))) + 1
+                    Dayleft = DateDiff(DateInterval.Day, CDate(drChangeSalary("SDDate")), CDate(IIf(CDate(drChangeSalary("EDDate")) < C_Salary.V_PeriodDateEndWork, drChangeSalary("EDDate"), C_Salary.V_PeriodDateEndWork))) + 1
                     If C_Salary.V_Chk30 = True And C_Salary.V_ChkInReg = "N" Then ' คิดเงินหัก ทุกกรณี ให้คิดเป็น 30 วัน
                         If C_Salary.V_SalaryCal = "T" Then
                             Dayleft = TotalWorkingDayofPeriod - TmpWorkChangeAllw
