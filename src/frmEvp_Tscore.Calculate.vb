@@ -21,7 +21,6 @@ Partial Public Class frmEvp_Tscore
         Dim late1 As Double = 0
         Dim late2 As Double = 0
         late3 = 0
-        Dim point_new As Double = 0
         sqlwhere = " where (TAM_TimeDay.WorkDay >= '" & Module1.ConvertDate(DateStart) & "' and TAM_TimeDay.WorkDay <= '" & Module1.ConvertDate(DateEnd) & "') "
         sqlStr = "select EVP_MainEvolution.Finalpoint from EVP_mainevolution where PersonID ={0} and yea_id={1} and mon_id={2} and set_id={3} and mev_no={4} "
         ' The invariant-culture round trip lets only a numeric literal reach the query. A
@@ -137,8 +136,7 @@ Partial Public Class frmEvp_Tscore
         If ds.Tables("behave4").Rows.Count > 0 Then
             late3 = (ds.Tables("behave4").Rows.Count) * 0.5
         End If
-        point_new = leave2 + leave4 + leave7 + leave5 + absent + late1 + late2 + late3
-        Return point_new
+        Return leave2 + leave4 + leave7 + leave5 + absent + late1 + late2 + late3
     End Function
 #End Region
 End Class
