@@ -74,8 +74,7 @@ Partial Public Class C_ProcessSalary
             ' items.
             If C_Salary.V_FCChk = True And ChkCust = "callalio" Then
 
-                Dim PFGroup As String = "E"
-                Call Cal_ProvidentFFC(PFGroup)
+                Call Cal_ProvidentFFC("E")
             End If
 
         End If
