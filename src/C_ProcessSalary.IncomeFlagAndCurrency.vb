@@ -2,39 +2,39 @@ Option Compare Text
 
 Partial Public Class C_ProcessSalary
     Public Function Cal_Cal(ByVal x As String, ByVal Chk As String, ByVal TmpPay As Double) As Double
-        Dim incomxx As String
-        Dim Chkxx As Boolean
+        Dim flagColumn As String
+        Dim included As Boolean
         ' Option Compare Text makes these matches and the client checks below case-insensitive.
         Select Case x
             Case "Tax"
-                incomxx = "IncomeTax"
+                flagColumn = "IncomeTax"
             Case "SSF"
-                incomxx = "IncomeSSF"
+                flagColumn = "IncomeSSF"
             Case "PF"
-                incomxx = "IncomePF"
+                flagColumn = "IncomePF"
             Case "AB"
-                incomxx = "IncomeAB"
+                flagColumn = "IncomeAB"
             Case "LA"
-                incomxx = "IncomeLA"
+                flagColumn = "IncomeLA"
             Case "LE"
-                incomxx = "IncomeLE"
+                flagColumn = "IncomeLE"
             Case "ER"
-                incomxx = "IncomeER"
+                flagColumn = "IncomeER"
             Case "OT"
-                incomxx = "IncomeOT"
+                flagColumn = "IncomeOT"
         End Select
         ' Chk must match an IncomeAuto row in the Add table, and x must be one of the codes above;
         ' only the first matching row is read.
         drr = dsAdd.Tables("Add").Select("IncomeAuto='" & Chk & "'")
-        If Not IsDBNull(drr(0)(incomxx)) Then
-            Chkxx = CBool(drr(0)(incomxx))
+        If Not IsDBNull(drr(0)(flagColumn)) Then
+            included = CBool(drr(0)(flagColumn))
         Else
-            Chkxx = False
+            included = False
         End If
 
         ' When the flag is off or null, the result stays at the Double default of 0, so the item
         ' adds nothing to that total.
-        If Chkxx = True Then
+        If included = True Then
             Cal_Cal = Val(TmpPay)
         End If
 
