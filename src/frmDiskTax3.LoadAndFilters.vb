@@ -490,7 +490,7 @@ Partial Public Class frmDiskTax3
     ''' <summary>
     ''' Closing the form puts back the main window caption that was changed during load.
     ''' </summary>
-    Private Sub frmDiskPF_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmDiskTax3_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
