@@ -475,7 +475,7 @@ Partial Public Class frmDiskPFING
     ''' <summary>
     ''' On close the main window's title goes back to ModuleNameCompany.
     ''' </summary>
-    Private Sub frmDiskPFKtc_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmDiskPFING_Closed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModuleNameCompany
     End Sub
 
