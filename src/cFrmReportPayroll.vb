@@ -170,7 +170,7 @@ Partial Public Class cFrmReportPayroll
         LoadTableMaster.PRM_GroupReport(ds_Table, da_Table)
         Me.mcc_GroupReport.SetDataBinding(ds_Table, "PRM_GroupReport")
     End Sub
-    Private Sub FrmReport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub cFrmReportPayroll_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Top = FMain.Height / 2 - Me.Height / 2
         Left = FMain.Width / 2 - Me.Width / 2
         Me.ccmYear.Value = Now
