@@ -29,10 +29,8 @@ Partial Public Class frmDiskTax3
         Try
             Dim dvEmpTax, dvEmpTaxCPS, dvEmpTaxCom As DataView
             Dim strLineWrite As String
-            Dim fname1 As String
-            fname1 = Trim(txtDrive.Text) & Trim(txtFileName.Text)
             ' False overwrites an existing file. Encoding.Default is the system ANSI code page.
-            objWriter = New System.IO.StreamWriter(fname1, False, System.Text.Encoding.Default)
+            objWriter = New System.IO.StreamWriter(Trim(txtDrive.Text) & Trim(txtFileName.Text), False, System.Text.Encoding.Default)
             If Len(Trim(txtTaxIDCom.Text)) <> 10 Then
             End If
             TranNo = 0
