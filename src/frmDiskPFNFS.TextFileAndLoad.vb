@@ -75,7 +75,6 @@ Partial Public Class frmDiskPFNFS
         Dim PrintStr As String
         Dim Printrow As Integer
         Dim BankName As String = ""
-        Dim Folderpath As String
         Dim objWriter As System.IO.StreamWriter = Nothing
         Dim LCID As String = System.Globalization.CultureInfo.CurrentCulture.Name
         Try
@@ -84,10 +83,9 @@ Partial Public Class frmDiskPFNFS
 
             BankName = "บลจ.ธนชาต"
 
-            Folderpath = txtDrive.Text + txtFileName.Text
             ' False overwrites any existing file. Encoding.Default writes in the machine's ANSI
             ' code page.
-            objWriter = New System.IO.StreamWriter(Folderpath, False, System.Text.Encoding.Default)
+            objWriter = New System.IO.StreamWriter(txtDrive.Text + txtFileName.Text, False, System.Text.Encoding.Default)
 
 
             LCID = System.Globalization.CultureInfo.CurrentCulture.Name
