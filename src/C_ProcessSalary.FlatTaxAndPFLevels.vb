@@ -149,7 +149,7 @@ Partial Public Class C_ProcessSalary
         Dim ds_LPF As New DataSet
         Dim TmpLevelID As Integer = 0
         Dim dr As DataRow()
-        Dim sss As Integer
+        Dim bandRow As Integer
         Dim sEnd As Integer
         ' For this ChkCust value the level is read from Cmb4ID instead of LevelID.
         If ChkCust = "quarato" Then
@@ -197,20 +197,20 @@ Partial Public Class C_ProcessSalary
                 If dr.Length > 0 Then
                     ' The number of rows below the service is the index of the first row not below
                     ' it.
-                    sss = dr.Length
+                    bandRow = dr.Length
                     sEnd = ds_LPF.Tables("LevelPF").Rows.Count - 1
                     If PFType = "S" Then
                         ' Service past the last Year uses the last row.
                         If YrService >= ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
                             TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerEmp") & "")
                         Else
-                            TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerEmp") & "")
+                            TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(bandRow)("PerEmp") & "")
                         End If
                     Else
                         If YrService >= ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
                             TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerEmp") & "")
                         Else
-                            TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerEmp") & "")
+                            TmpRate = Val(ds_LPF.Tables("LevelPF").Rows(bandRow)("PerEmp") & "")
                         End If
                     End If
                 Else
@@ -238,7 +238,7 @@ Partial Public Class C_ProcessSalary
         Dim ds_LPF As New DataSet
         Dim TmpLevelID As Integer = 0
         Dim dr As DataRow()
-        Dim sss As Integer
+        Dim bandRow As Integer
         Dim sEnd As Integer
         If ChkCust = "quarato" Then
             sqlStr = "Select PersonID,Cmb4ID FROM PNT_Person Where Personid =" & C_Salary.V_PersonID & " and CompanyID =" & CompanyID
@@ -275,19 +275,19 @@ Partial Public Class C_ProcessSalary
                     dr = ds_LPF.Tables("LevelPF").Select("Year<=" & YrService)
                 End If
                 If dr.Length > 0 Then
-                    sss = dr.Length
+                    bandRow = dr.Length
                     sEnd = ds_LPF.Tables("LevelPF").Rows.Count - 1
                     If PFType = "S" Then
                         If YrService >= ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
                             TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerCom") & "")
                         Else
-                            TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerCom") & "")
+                            TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(bandRow)("PerCom") & "")
                         End If
                     Else
                         If YrService >= ds_LPF.Tables("LevelPF").Rows(sEnd)("Year") Then
                             TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sEnd)("PerCom") & "")
                         Else
-                            TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(sss)("PerCom") & "")
+                            TmpRate2 = Val(ds_LPF.Tables("LevelPF").Rows(bandRow)("PerCom") & "")
                         End If
                     End If
                 Else
