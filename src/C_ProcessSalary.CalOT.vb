@@ -265,70 +265,70 @@ P:
         ' j = 1 to 6 map to income codes A2 to A7 and to pairs OT1 to OT6. Each amount is the N
         ' pay plus the P pay.
         For j = 1 To 6
-            Dim vX1 As Double
+            Dim otPay As Double
             Dim IncomeAuto As String
             If j = 1 Then
                 IncomeAuto = "A2"
-                vX1 = C_Salary.V_PayOT1 + C_Salary.V_PayOT1P
-                Check_TempN(IncomeAuto, vX1, vX1, ChkEdit)
+                otPay = C_Salary.V_PayOT1 + C_Salary.V_PayOT1P
+                Check_TempN(IncomeAuto, otPay, otPay, ChkEdit)
             ElseIf j = 2 Then
                 IncomeAuto = "A3"
 
 
-                vX1 = C_Salary.V_PayOT2 + C_Salary.V_PayOT2P
+                otPay = C_Salary.V_PayOT2 + C_Salary.V_PayOT2P
 
 
-                Check_TempN(IncomeAuto, vX1, vX1, ChkEdit)
+                Check_TempN(IncomeAuto, otPay, otPay, ChkEdit)
             ElseIf j = 3 Then
                 IncomeAuto = "A4"
 
 
-                vX1 = C_Salary.V_PayOT3 + C_Salary.V_PayOT3P
+                otPay = C_Salary.V_PayOT3 + C_Salary.V_PayOT3P
 
 
-                Check_TempN(IncomeAuto, vX1, vX1, ChkEdit)
+                Check_TempN(IncomeAuto, otPay, otPay, ChkEdit)
             ElseIf j = 4 Then
                 IncomeAuto = "A5"
 
 
-                vX1 = C_Salary.V_PayOT4 + C_Salary.V_PayOT4P
+                otPay = C_Salary.V_PayOT4 + C_Salary.V_PayOT4P
 
 
-                Check_TempN(IncomeAuto, vX1, vX1, ChkEdit)
+                Check_TempN(IncomeAuto, otPay, otPay, ChkEdit)
             ElseIf j = 5 Then
                 IncomeAuto = "A6"
 
 
-                vX1 = C_Salary.V_PayOT5 + C_Salary.V_PayOT5P
+                otPay = C_Salary.V_PayOT5 + C_Salary.V_PayOT5P
 
 
-                Check_TempN(IncomeAuto, vX1, vX1, ChkEdit)
+                Check_TempN(IncomeAuto, otPay, otPay, ChkEdit)
             ElseIf j = 6 Then
                 IncomeAuto = "A7"
 
 
-                vX1 = C_Salary.V_PayOT6 + C_Salary.V_PayOT6P
+                otPay = C_Salary.V_PayOT6 + C_Salary.V_PayOT6P
 
 
-                Check_TempN(IncomeAuto, vX1, vX1, ChkEdit)
+                Check_TempN(IncomeAuto, otPay, otPay, ChkEdit)
             End If
 
 
             ' Each amount is rounded with RoundM "OT" before posting. The regular totals and the
             ' Sp totals receive the same values.
-            C_Salary.A_SumSSFC += Cal_Cal("SSF", IncomeAuto, RoundM(vX1, "OT"))
-            C_Salary.A_SumPFC += Cal_Cal("PF", IncomeAuto, RoundM(vX1, "OT"))
+            C_Salary.A_SumSSFC += Cal_Cal("SSF", IncomeAuto, RoundM(otPay, "OT"))
+            C_Salary.A_SumPFC += Cal_Cal("PF", IncomeAuto, RoundM(otPay, "OT"))
 
 
-            C_Salary.A_SumSSFCSp += Cal_Cal("SSF", IncomeAuto, RoundM(vX1, "OT"))
-            C_Salary.A_SumPFCSp += Cal_Cal("PF", IncomeAuto, RoundM(vX1, "OT"))
+            C_Salary.A_SumSSFCSp += Cal_Cal("SSF", IncomeAuto, RoundM(otPay, "OT"))
+            C_Salary.A_SumPFCSp += Cal_Cal("PF", IncomeAuto, RoundM(otPay, "OT"))
 
             If ChkCust = "zalnorex" Then
                 Dim drr() As DataRow
                 drr = dsAdd.Tables("Add").Select("IncomeAuto='" & IncomeAuto & "'")
                 If Not IsDBNull(drr(0).Item("Per5")) Then
                     If drr(0).Item("Per5") = True Then
-                        C_Salary.V_SavingPaySum += RoundM(vX1, "OT") * drr(0).Item("incomeTypenum")
+                        C_Salary.V_SavingPaySum += RoundM(otPay, "OT") * drr(0).Item("incomeTypenum")
                     End If
                 Else
                     C_Salary.V_SavingPaySum = C_Salary.V_SavingPaySum
@@ -339,30 +339,30 @@ P:
                 If drr(0).Item("IncomeFix") = True Then
                     ' Fixed incomes go through Cal_SumAllow. Others are added to A_SumTax
                     ' directly.
-                    C_Salary.A_SumTotalTax += Cal_SumAllow(drr(0).Item("IncomeAuto"), RoundM(vX1, "OT"), "N")
+                    C_Salary.A_SumTotalTax += Cal_SumAllow(drr(0).Item("IncomeAuto"), RoundM(otPay, "OT"), "N")
 
                     ' The company-paid tax total takes this income only when dvPersonTaxCom has a
                     ' row for this code. The filter stays set to the last code after the loop.
                     dvPersonTaxCom.RowFilter = "IncomeAuto= '" & IncomeAuto & "' "
                     If dvPersonTaxCom.Count <> 0 Then
-                        C_Salary.A_SumTotalTaxCom += Cal_SumAllow(drr(0).Item("IncomeAuto"), vX1, "N")
+                        C_Salary.A_SumTotalTaxCom += Cal_SumAllow(drr(0).Item("IncomeAuto"), otPay, "N")
 
                     End If
                 Else
 
-                    C_Salary.A_SumTax += RoundM(vX1, "OT")
+                    C_Salary.A_SumTax += RoundM(otPay, "OT")
                     dvPersonTaxCom.RowFilter = "IncomeAuto= '" & IncomeAuto & "' "
                     If dvPersonTaxCom.Count <> 0 Then
-                        C_Salary.A_SumTaxCom += RoundM(vX1, "OT")
+                        C_Salary.A_SumTaxCom += RoundM(otPay, "OT")
                     End If
                 End If
             End If
 
             If drr(0).Item("IncomeTax") = True And C_Salary.V_TaxChk = True Then
-                ' The flag is chosen by value: the first of V_PayOT1 to V_PayOT6 that equals vX1
-                ' gets it. When two pays are equal, or vX1 includes a P amount, the flag may land
+                ' The flag is chosen by value: the first of V_PayOT1 to V_PayOT6 that equals otPay
+                ' gets it. When two pays are equal, or otPay includes a P amount, the flag may land
                 ' on a different OT than j.
-                Select Case vX1
+                Select Case otPay
 
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_ChkTaxOT1 = True
@@ -378,7 +378,7 @@ P:
                         C_Salary.A_ChkTaxOT6 = True
                 End Select
             Else
-                Select Case vX1
+                Select Case otPay
 
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_ChkTaxOT1 = False
@@ -396,7 +396,7 @@ P:
             End If
             ' Same value-matching rule as the tax flags, gated by IncomeSSF and V_SSFChk.
             If drr(0).Item("IncomeSSF") = True And C_Salary.V_SSFChk = True Then
-                Select Case vX1
+                Select Case otPay
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_ChkSSFOT1 = True
                     Case Is = C_Salary.V_PayOT2
@@ -411,7 +411,7 @@ P:
                         C_Salary.A_ChkSSFOT6 = True
                 End Select
             Else
-                Select Case vX1
+                Select Case otPay
 
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_ChkSSFOT1 = False
@@ -430,7 +430,7 @@ P:
 
             ' Same value-matching rule, gated by IncomePF and V_PFChk.
             If drr(0).Item("IncomePF") = True And C_Salary.V_PFChk = True Then
-                Select Case vX1
+                Select Case otPay
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_ChkPFOT1 = True
                     Case Is = C_Salary.V_PayOT2
@@ -445,7 +445,7 @@ P:
                         C_Salary.A_ChkPFOT6 = True
                 End Select
             Else
-                Select Case vX1
+                Select Case otPay
 
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_ChkPFOT1 = False
@@ -465,7 +465,7 @@ P:
 
             ' Income20 is gated by V_PFChk, not a separate switch.
             If drr(0).Item("Income20") = True And C_Salary.V_PFChk = True Then
-                Select Case vX1
+                Select Case otPay
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_Chk20OT1 = True
                     Case Is = C_Salary.V_PayOT2
@@ -480,7 +480,7 @@ P:
                         C_Salary.A_Chk20OT6 = True
                 End Select
             Else
-                Select Case vX1
+                Select Case otPay
 
                     Case Is = C_Salary.V_PayOT1
                         C_Salary.A_Chk20OT1 = False
@@ -499,7 +499,7 @@ P:
 
 
             ' Every OT amount is added here whether or not IncomeTax is set.
-            C_Salary.A_SumTaxSalary = C_Salary.A_SumTaxSalary + RoundM(vX1, "OT")
+            C_Salary.A_SumTaxSalary = C_Salary.A_SumTaxSalary + RoundM(otPay, "OT")
         Next
 
         ' Restores the multipliers saved at the start. This must stay the last step for "melbevan".
