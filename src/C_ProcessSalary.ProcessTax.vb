@@ -17,44 +17,44 @@ Partial Public Class C_ProcessSalary
     Function ProcessTax()
 
         Dim i As Integer
-        Dim Dumb3(2) As Double
+        Dim taxable(2) As Double
 
         For i = 0 To 1
 
-            Dumb3(i) = C_Salary.V_SumTaxTotal5(i)
+            taxable(i) = C_Salary.V_SumTaxTotal5(i)
             ' T1..T9 must be ascending, or a lower branch catches income meant for a higher one.
             ' Each bracket taxes only the part above the previous threshold at its percent rate
             ' and adds Step1..Step(k-1) as fixed amounts. Example: T2=300000, Tax3=10,
             ' Step1+Step2=7500, income 400000 gives 100000*10/100+7500 = 17500.
-            If Dumb3(i) <= C_Salary.T1 Then
-                C_Salary.V_TaxPay(i) = Dumb3(i) * C_Salary.Tax1 / 100
-            ElseIf Dumb3(i) <= C_Salary.T2 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T1
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax2 / 100) + C_Salary.Step1
-            ElseIf Dumb3(i) <= C_Salary.T3 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T2
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax3 / 100) + C_Salary.Step1 + C_Salary.Step2
-            ElseIf Dumb3(i) <= C_Salary.T4 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T3
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax4 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3
-            ElseIf Dumb3(i) <= C_Salary.T5 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T4
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax5 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4
-            ElseIf Dumb3(i) <= C_Salary.T6 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T5
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax6 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5
-            ElseIf Dumb3(i) <= C_Salary.T7 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T6
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax7 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6
-            ElseIf Dumb3(i) <= C_Salary.T8 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T7
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax8 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7
-            ElseIf Dumb3(i) <= C_Salary.T9 Then
-                Dumb3(i) = Dumb3(i) - C_Salary.T8
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax9 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7 + C_Salary.Step8
+            If taxable(i) <= C_Salary.T1 Then
+                C_Salary.V_TaxPay(i) = taxable(i) * C_Salary.Tax1 / 100
+            ElseIf taxable(i) <= C_Salary.T2 Then
+                taxable(i) = taxable(i) - C_Salary.T1
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax2 / 100) + C_Salary.Step1
+            ElseIf taxable(i) <= C_Salary.T3 Then
+                taxable(i) = taxable(i) - C_Salary.T2
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax3 / 100) + C_Salary.Step1 + C_Salary.Step2
+            ElseIf taxable(i) <= C_Salary.T4 Then
+                taxable(i) = taxable(i) - C_Salary.T3
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax4 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3
+            ElseIf taxable(i) <= C_Salary.T5 Then
+                taxable(i) = taxable(i) - C_Salary.T4
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax5 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4
+            ElseIf taxable(i) <= C_Salary.T6 Then
+                taxable(i) = taxable(i) - C_Salary.T5
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax6 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5
+            ElseIf taxable(i) <= C_Salary.T7 Then
+                taxable(i) = taxable(i) - C_Salary.T6
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax7 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6
+            ElseIf taxable(i) <= C_Salary.T8 Then
+                taxable(i) = taxable(i) - C_Salary.T7
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax8 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7
+            ElseIf taxable(i) <= C_Salary.T9 Then
+                taxable(i) = taxable(i) - C_Salary.T8
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax9 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7 + C_Salary.Step8
             Else
-                Dumb3(i) = Dumb3(i) - C_Salary.T9
-                C_Salary.V_TaxPay(i) = (Dumb3(i) * C_Salary.Tax10 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7 + C_Salary.Step8 + C_Salary.Step9
+                taxable(i) = taxable(i) - C_Salary.T9
+                C_Salary.V_TaxPay(i) = (taxable(i) * C_Salary.Tax10 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7 + C_Salary.Step8 + C_Salary.Step9
             End If
 
         Next
