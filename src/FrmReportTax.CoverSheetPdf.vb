@@ -160,10 +160,10 @@ Partial Public Class FrmReportTax
                         x.DataDefinition.FormulaFields("Pagecount").Text = "" & Pagecount & ""
                         x.DataDefinition.FormulaFields("SPosition").Text = "'" & txtPosition.Text & "'"  'ตำแหน่งผู้ชำระ
                         x._Master_Table("PNM_Amphur,PNM_District,PNM_Province,PNT_Person,PR_ConfigPayroll,PRT_DataPay,PRT_TmpReportSSF")
-                        Dim sdfds As String = "SELECT  *  FROM  PRM_BranchSSF where  PRM_BranchSSF.companyid = " & CompanyID & " "
-                        x._Table("PRM_BranchSSF", sdfds)
-                        sdfds = "SELECT  *  FROM Com_Company where  Id_company = " & CompanyID
-                        x._Table("Com_Company", sdfds)
+                        Dim tableSql As String = "SELECT  *  FROM  PRM_BranchSSF where  PRM_BranchSSF.companyid = " & CompanyID & " "
+                        x._Table("PRM_BranchSSF", tableSql)
+                        tableSql = "SELECT  *  FROM Com_Company where  Id_company = " & CompanyID
+                        x._Table("Com_Company", tableSql)
                     End If
                 End If
 
@@ -305,8 +305,8 @@ Partial Public Class FrmReportTax
 
                     x.DataDefinition.FormulaFields("Pagecount").Text = "" & Pagecount & ""
                     x._Master_Table("PNM_Amphur,PNM_District,PNM_Province,PNT_Person,PR_ConfigCompany,PRT_DataPay,PRT_TmpReportTax")
-                    Dim sdfds As String = "SELECT  *  FROM Com_Company where  Id_company = " & CompanyID
-                    x._Table("Com_Company", sdfds)
+                    Dim tableSql As String = "SELECT  *  FROM Com_Company where  Id_company = " & CompanyID
+                    x._Table("Com_Company", tableSql)
                 End If
         End Select
 
