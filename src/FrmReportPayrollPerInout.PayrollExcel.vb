@@ -26,11 +26,11 @@ Partial Public Class FrmReportPayrollPerInout
         Dim W_Personel, W_Company, W_DateWork, W_DaleWork2 As String
         Dim Dr_Excel As DataRow
         Dim I, J, NumberRow As Integer
-        Dim Mulriple As Double
+        Dim IncomeSum As Double
 
         Dim DrCheck As DataRow
 
-        Dim Keyos As String
+        Dim GroupBy As String
 
         Dim xlApp As New Microsoft.Office.Interop.Excel.Application()
         Dim xlWorkbook As Microsoft.Office.Interop.Excel.Workbook
@@ -41,20 +41,20 @@ Partial Public Class FrmReportPayrollPerInout
         GroupOrderby(1) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group1"))
         GroupOrderby(2) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group2"))
         GroupOrderby(3) = _getGroupOrderby(mcc_GroupReport.DropDownList.GetValue("Group3"))
-        Keyos = GroupOrderby(1)
+        GroupBy = GroupOrderby(1)
         If GroupOrderby(2) <> "" Then
-            Keyos = Keyos & "," & GroupOrderby(2) & ""
+            GroupBy = GroupBy & "," & GroupOrderby(2) & ""
         End If
 
         If GroupOrderby(3) <> "" Then
-            Keyos = Keyos & "," & GroupOrderby(3) & ""
+            GroupBy = GroupBy & "," & GroupOrderby(3) & ""
         End If
-        Keyos = Keyos.TrimStart(","c)
+        GroupBy = GroupBy.TrimStart(","c)
 
         ' PersonCode is always the last sort key. For example, groups X and Y give " Order by X,Y,
         ' Pnt_Person.PersonCode".
-        If Keyos <> "" Then
-            GroupOrderby(1) = " Order by  " & Keyos & ", Pnt_Person.PersonCode"
+        If GroupBy <> "" Then
+            GroupOrderby(1) = " Order by  " & GroupBy & ", Pnt_Person.PersonCode"
         Else
             GroupOrderby(1) = " Order by   pnt_Person.PersonCode "
         End If
@@ -236,13 +236,13 @@ Partial Public Class FrmReportPayrollPerInout
                 AdoPayroll.GetDataset(Ds_Income, sqlStr, "Excel")
                 For Each Dr_Excel In Ds_Income.Tables("Excel").Rows
                     J = J + 1
-                    Mulriple = 0
+                    IncomeSum = 0
                     ' Appending "" turns a null sum into an empty string, which Val reads as 0.
                     ' Only non-zero totals are written, so zero and missing amounts leave the
                     ' cell blank.
                     If Val(Dr_Excel("SumAmount") & "") <> 0 Then
-                        Mulriple = Val(Dr_Excel("SumAmount") & "")
-                        Dat.Cells(I, J).value = Mulriple
+                        IncomeSum = Val(Dr_Excel("SumAmount") & "")
+                        Dat.Cells(I, J).value = IncomeSum
                     End If
                 Next
                 ' Each person's row starts again at column 1.
