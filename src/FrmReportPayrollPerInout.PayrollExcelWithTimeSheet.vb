@@ -35,7 +35,7 @@ Partial Public Class FrmReportPayrollPerInout
 
         Dim iRowsPerson As Integer
         Dim RowCountDatasource, iCol As Integer
-        Dim puvssal As Double
+        Dim IncomeSum As Double
 
         Dim xlApp As New Excel.Application()
         Dim rangeleak As Excel.Range
@@ -422,13 +422,13 @@ Partial Public Class FrmReportPayrollPerInout
 
                 For Each PayMoneyDr In PayMoneyDs.Tables("Excel").Rows
                     iCol = iCol + 1
-                    puvssal = 0
+                    IncomeSum = 0
                     ' Only non-zero sums are written. Zero or NULL sums leave the cell blank, but
                     ' iCol still advances, so later columns stay aligned. Appending "" turns
                     ' DBNull into "", which Val reads as 0.
                     If Val(PayMoneyDr("SumAmount") & "") <> 0 Then
-                        puvssal = Val(PayMoneyDr("SumAmount") & "")
-                        rangeleak.Cells(iRowsPerson, iCol).value = puvssal
+                        IncomeSum = Val(PayMoneyDr("SumAmount") & "")
+                        rangeleak.Cells(iRowsPerson, iCol).value = IncomeSum
                     End If
                 Next
 
