@@ -50,7 +50,7 @@ Partial Public Class FrmReportPayrollnew
         Dim dv, dv_CheckZero As DataView
         Dim TT(2) As Long, I As Integer
         Dim strMonth2, strAmountN, StrAmountN2, strMzero As String
-        Dim dolar As Double
+        Dim IncomeSum As Double
 
         ' Only elements 1 to 3 are used, so the array must already have an upper bound of at least
         ' 3.
@@ -240,12 +240,12 @@ Partial Public Class FrmReportPayrollnew
 
             For Each dr3 In PS_Excel.Tables("Excel").Rows
                 pcount = pcount + 1
-                dolar = 0
+                IncomeSum = 0
                 ' Only non-zero sums are written. Zero and null sums leave the cell blank, but
                 ' pcount still advances, so later columns stay aligned.
                 If Val(dr3("SumAmount") & "") <> 0 Then
-                    dolar = Val(dr3("SumAmount") & "")
-                    xlRange.Cells(I, pcount).value = dolar
+                    IncomeSum = Val(dr3("SumAmount") & "")
+                    xlRange.Cells(I, pcount).value = IncomeSum
                 End If
             Next
 
