@@ -43,10 +43,10 @@ Partial Public Class FrmReportTax
         Dim incomeTDataView, incomeTDataView1, incomeComDataView, incomeTCPSDataView, IncomeTDataView2 As DataView
         Dim amountAll1, amountAll2, amountAll3, amountAll4, sumPayTax As Double
         Dim i As Long
-        Dim IDAllwType(2) As Long
+        Dim ProgressCount(2) As Long
         Dim adoPersonal As New Mydata(adoConn)
         Dim PersonCodeTaxDataSet As New DataSet
-        Dim Ppeirod As String
+        Dim PayPeriodWhere As String
         Dim addTax As String
         Dim sumIncTax As Double
         Dim IDAllwSect As String
@@ -67,7 +67,7 @@ Partial Public Class FrmReportTax
         Dim [cStr] As String = ""
         If mccTax.Text <> "" Then [cStr] = " and PRT_DataPay.BranchTaxID ='" & Replace(mccTax.Text, "'", "''") & "'"
         If Trim(TPP) <> "" Then
-            Ppeirod = " and PayPeriod = '" & TPP.PadLeft(2, "0") & "' "
+            PayPeriodWhere = " and PayPeriod = '" & TPP.PadLeft(2, "0") & "' "
             addTax = " and PPeriod = '" & TPP.PadLeft(2, "0") & "' "
         End If
         oldCodeGroup = " and PRT_Payment.Personid not In (Select Personid from PRT_ChkPayment where  PMonth = '" & TMM & "' and PYear = '" & TYY & "' and ChkTax = 1  ) "
@@ -172,7 +172,7 @@ Partial Public Class FrmReportTax
                 & " and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  ))  and IncomeType = 'A'  " _
                 & Wgrp3 _
                 & WhereCompany _
-                & Ppeirod _
+                & PayPeriodWhere _
      & "   Group by  PNM_Cmb1.Cmb1Code ,PNM_Cmb2.Cmb2Code, PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1,  Pnt_Person.PersonID   " _
     & TmpOrder
                 Case 2
@@ -185,7 +185,7 @@ Partial Public Class FrmReportTax
                 & " and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  )) and IncomeType = 'A'  " _
                 & Wgrp3 _
                 & WhereCompany _
-                & Ppeirod _
+                & PayPeriodWhere _
      & "   Group by  PNM_Cmb1.Cmb1Code,  PNT_Person.PersonCode ,  PR_ConfigIncome.ReportCode1, Pnt_Person.PersonID   " _
     & TmpOrder
                 Case 3
@@ -198,7 +198,7 @@ Partial Public Class FrmReportTax
                 & " and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  )) and IncomeType = 'A'  " _
                 & Wgrp3 _
                 & WhereCompany _
-                & Ppeirod _
+                & PayPeriodWhere _
      & "   Group by  PNM_Cmb2.Cmb2Code ,  PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1,  Pnt_Person.PersonID   " _
     & TmpOrder
                 Case 4
@@ -211,7 +211,7 @@ Partial Public Class FrmReportTax
                 & " and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  )) and IncomeType = 'A'  " _
                 & Wgrp3 _
                 & WhereCompany _
-                & Ppeirod _
+                & PayPeriodWhere _
      & "   Group by  PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1, Pnt_Person.PersonID   " _
     & TmpOrder
                 Case 5
@@ -223,7 +223,7 @@ Partial Public Class FrmReportTax
                 & " and   ChkTax = 1   and (NoTawi50 = 0 or NoTawi50 is null )" _
                 & " and   (PRT_Payment.ChkTax = 1 or (  Prt_Payment.IncomeAuto =  'A20' or Prt_Payment.IncomeAuto =  'A18'   or Prt_Payment.IncomeAuto =  'A19'  )) and IncomeType = 'A'  " _
                 & Wgrp3 _
-                & Ppeirod _
+                & PayPeriodWhere _
      & "   Group by   IdentityID ,  PNT_Person.PersonCode , PR_ConfigIncome.ReportCode1, Pnt_Person.PersonID   " _
     & TmpOrder
             End Select
@@ -327,17 +327,17 @@ Partial Public Class FrmReportTax
 
         amountAll1 = 0
         amountAll2 = 0
-        IDAllwType(0) = 0
-        IDAllwType(1) = 0
-        IDAllwType(2) = 0
-        IDAllwType(0) = PersonCodeTaxDataSet.Tables("PersonCodeTax").Rows.Count
+        ProgressCount(0) = 0
+        ProgressCount(1) = 0
+        ProgressCount(2) = 0
+        ProgressCount(0) = PersonCodeTaxDataSet.Tables("PersonCodeTax").Rows.Count
         XtraProgressBar1.Visible = True
         XtraProgressBar1.BarValue = 0
         For Each dataRepPrint In PersonCodeTaxDataSet.Tables("PersonCodeTax").Rows
             Application.DoEvents()
-            IDAllwType(1) = IDAllwType(1) + 1
+            ProgressCount(1) = ProgressCount(1) + 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int((CDbl(IDAllwType(1)) / CDbl(IDAllwType(0))) * 100)
+                XtraProgressBar1.BarValue = Int((CDbl(ProgressCount(1)) / CDbl(ProgressCount(0))) * 100)
                 XtraProgressBar1.TextBegin = dataRepPrint("PersonCode") & "  "
                 XtraProgressBar1.BarPerformStep(False)
             End If
