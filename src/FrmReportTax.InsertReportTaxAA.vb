@@ -27,7 +27,7 @@ Partial Public Class FrmReportTax
         Dim dv4 As DataView
         Dim AmountE As Double
         Dim ChkAmountE As Double
-        Dim Tays1(2) As Long
+        Dim ProgressCount(2) As Long
 
         cExecute = New connExecute("")
         cExecute.BeginTransaction()
@@ -171,11 +171,11 @@ Partial Public Class FrmReportTax
         ChkAmountE = 0
 
 
-        Tays1(0) = 0
-        Tays1(1) = 0
-        Tays1(2) = 0
+        ProgressCount(0) = 0
+        ProgressCount(1) = 0
+        ProgressCount(2) = 0
 
-        Tays1(0) = dsFrmTmp.Tables("PaymentTaxA").Rows.Count
+        ProgressCount(0) = dsFrmTmp.Tables("PaymentTaxA").Rows.Count
         With XtraProgressBar1
             .Visible = True
             .BarValue = 0
@@ -183,10 +183,10 @@ Partial Public Class FrmReportTax
             For Each rd In dsFrmTmp.Tables("PaymentTaxA").Rows
                 Application.DoEvents()
 
-                Tays1(1) = Tays1(1) + 1
+                ProgressCount(1) = ProgressCount(1) + 1
                 If .BarValue < .BarMax Then
 
-                    .BarValue = Int(Tays1(1) / Tays1(0) * 100)
+                    .BarValue = Int(ProgressCount(1) / ProgressCount(0) * 100)
                     .TextBegin = rd("PersonCode") & "  "
                     .BarPerformStep(False)
 
