@@ -44,7 +44,7 @@ Partial Public Class FrmReportTax
     Public Sub InsertTmpPayment(ByVal Tmpsql As String, ByVal TmpP As String)
         Dim daTmp As New Mydata(adoConn)
         Dim dsTmp As New DataSet
-        Dim redd(2) As Long
+        Dim ProgressCount(2) As Long
         sqlStr = " SELECT     TOP 1  PersonID         FROM PRT_Payment  " & Tmpsql & "   ORDER BY PersonID DESC"
         Try
             ds.Tables("maxid").Clear()
@@ -61,16 +61,16 @@ Partial Public Class FrmReportTax
             Exit Sub
         End If
 
-        redd(0) = 0
-        redd(1) = 0
-        redd(2) = 0
+        ProgressCount(0) = 0
+        ProgressCount(1) = 0
+        ProgressCount(2) = 0
         Dim b2 As Integer
         If b1 > 200 Then
             b2 = Int(b1 / 200)
         Else
             b2 = Int(b1)
         End If
-        redd(0) = b2
+        ProgressCount(0) = b2
         Dim c1 As Integer = 1
         Dim bb As Integer
         XtraProgressBar1.Visible = True
@@ -80,9 +80,9 @@ Partial Public Class FrmReportTax
         cExecute.cmdConnection()
         For a As Integer = 1 To b2 + 1
             System.Windows.Forms.Application.DoEvents()
-            redd(1) = redd(1) + 1
+            ProgressCount(1) = ProgressCount(1) + 1
             If XtraProgressBar1.BarValue < XtraProgressBar1.BarMax Then
-                XtraProgressBar1.BarValue = Int((redd(1) / redd(0)) * 100)
+                XtraProgressBar1.BarValue = Int((ProgressCount(1) / ProgressCount(0)) * 100)
                 XtraProgressBar1.TextBegin = c1 & "    "
                 XtraProgressBar1.BarPerformStep(False)
             End If
