@@ -152,9 +152,7 @@ Partial Public Class frmDiskBankRet
         End If
         Dim dr1 As DataRow
         dr1 = dsConfigReportPR.Tables("ConfigReportPR").Rows(0)
-        Dim Tcol As String
-        Tcol = GetFCol(dr1("Column11field") & "", dr1("Column11fieldE") & "")
-        Return Tcol
+        Return GetFCol(dr1("Column11field") & "", dr1("Column11fieldE") & "")
     End Function
 
     Public Function GetNetSalary() As Double
