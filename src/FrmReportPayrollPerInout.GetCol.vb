@@ -20,12 +20,10 @@ Partial Public Class FrmReportPayrollPerInout
         ' Empties every table in the set so rows from an earlier layout do not remain in
         ' ConfigReportPR.
         dsConfigReportPR.Clear()
-        Dim ssql As String
 
         ' Val turns an empty selection or non-numeric text into 0 and keeps only the leading
         ' number, so only a number reaches the SQL, e.g. "12abc" gives 12.
-        ssql = "Select * From PRT_ConfigPayrollReport where ReportID = " & Val(MccConfigReport.Value & "") & "  "
-        sqlStr = ssql
+        sqlStr = "Select * From PRT_ConfigPayrollReport where ReportID = " & Val(MccConfigReport.Value & "") & "  "
         daConfigReportPR.GetDataset(dsConfigReportPR, sqlStr, "ConfigReportPR")
         ' With no settings row the user is asked to configure the report and every formula slot
         ' keeps whatever it held before.
