@@ -246,7 +246,7 @@ Partial Public Class frmDiskTax91
                     ' first EmpTaxCom SumTax is added to Payment and the result is reformatted
                     ' with two decimals, e.g. "1200.50" plus 300 gives "1500.50".
                     If dvEmpTaxCom.Count > 0 And IncomeCode = "1" Then
-                        Payment = Format(CDbl(Val(Payment)) + dvEmpTaxCom(0).Row("SumTax"), "#0.00")
+                        Payment = Format(Val(Payment) + dvEmpTaxCom(0).Row("SumTax"), "#0.00")
                     End If
                     ' This compares strings, so only a Payment formatted exactly as "0.00" is
                     ' skipped. Undoing the TranNo increment keeps the numbering contiguous, and
