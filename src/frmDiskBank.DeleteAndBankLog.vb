@@ -165,8 +165,7 @@ Partial Public Class frmDiskBank
 
                             Try
                                 Dim req = DirectCast(FtpWebRequest.Create(PathAttach), System.Net.FtpWebRequest)
-                                Dim defaultProxy As IWebProxy = Nothing
-                                req.Proxy = defaultProxy
+                                req.Proxy = Nothing
                                 req.Method = System.Net.WebRequestMethods.Ftp.DeleteFile
                                 Dim resp = DirectCast(req.GetResponse(), System.Net.FtpWebResponse)
                                 resp.Close()
@@ -186,8 +185,7 @@ Partial Public Class frmDiskBank
                             da_wp.GetDataset(ds_wp, sqlstr, "Num")
                             lblNum.Text = Val(ds_wp.Tables("Num").Rows(0)("Num") & "")
                             ' End Enew
-                            Dim MDescriptionLogfile As String = " ประจำปี " & TY & " เดือน " & TM & " งวด " & TP
-                            SaveLogFile("-", 0, "เรียก  เอกสารนำส่งธนาคาร", "-", "-", MDescriptionLogfile)
+                            SaveLogFile("-", 0, "เรียก  เอกสารนำส่งธนาคาร", "-", "-", " ประจำปี " & TY & " เดือน " & TM & " งวด " & TP)
 
 
                             MessageBox.Show("ลบข้อมูลสำเร็จ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.None)
