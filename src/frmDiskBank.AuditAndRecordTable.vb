@@ -41,14 +41,14 @@ Partial Public Class frmDiskBank
 
         chkStringfuji = "เลขที่บัญชีไม่ตรงกัน"
         File_WriteLine(chkStringfuji)
-        Dim aaa As DataRow()
+        Dim matchRows As DataRow()
         Try
         For Each dr In dsRecordBank.Tables("TRecordBank").Rows
             ' Only the first account row with the same PersonCode is compared.
-            aaa = ds.Tables("IMBrilanixBank").Select(" PersonCode = '" & dr("Personcode") & "' ")
-            If aaa.Length Then
-                If aaa(0)("Account") <> dr("AccountNO") Then
-                    chkStringfuji = "รหัส " & dr("PersonCode") & " เลขที่บัญชี HR " & dr("accountno") & " เลขที่บัญชี Audit " & aaa(0)("Account")
+            matchRows = ds.Tables("IMBrilanixBank").Select(" PersonCode = '" & dr("Personcode") & "' ")
+            If matchRows.Length Then
+                If matchRows(0)("Account") <> dr("AccountNO") Then
+                    chkStringfuji = "รหัส " & dr("PersonCode") & " เลขที่บัญชี HR " & dr("accountno") & " เลขที่บัญชี Audit " & matchRows(0)("Account")
                     File_WriteLine(chkStringfuji)
                 End If
             Else
