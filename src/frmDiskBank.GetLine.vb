@@ -271,13 +271,13 @@ Partial Public Class frmDiskBank
                     ' not be Gregorian; switching to en-US gives a Gregorian "yyyyMM". The culture
                     ' is restored after the value is formatted. FileReference, Ref, CusRef,
                     ' BatchMRI and Anywhere_Ref do the same.
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
-                    If etc = "th-TH" Then
+                    If savedCulture = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     Value = Format(Now, "yyyyMM")
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
                 ElseIf ColCal = "TimeNow" Then
                     Value = Format(Now, "HHmmss")
                 ElseIf ColCal = "TimeNow:" Then
@@ -291,40 +291,40 @@ Partial Public Class frmDiskBank
 
                 ElseIf ColCal = "PayDate" Then
 
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
                     ' Only th-TH and en-US are switched. Under any other current culture, the date
                     ' is formatted with that culture. The original culture is restored after
                     ' formatting.
                     If strTmp = "C" Then
-                        If etc = "th-TH" Then
+                        If savedCulture = "th-TH" Then
                             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                         End If
                     Else
-                        If etc = "en-US" Then
+                        If savedCulture = "en-US" Then
                             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
                         End If
                     End If
 
                     Value = Format(Cal.Value, daFormatBank.DS_GetColum(Me, dsFormatBank, "FFormat", "TFormatBank"))
                     Value = Format(Cal.Value, drFormatBank("FFormat"))
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
                 ElseIf ColCal = "RecDate" Then
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
                     If strTmp = "C" Then
-                        If etc = "th-TH" Then
+                        If savedCulture = "th-TH" Then
                             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                         End If
                     Else
-                        If etc = "en-US" Then
+                        If savedCulture = "en-US" Then
                             System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("th-TH")
                         End If
                     End If
 
                     Value = Format(cldSent.Value, daFormatBank.DS_GetColum(Me, dsFormatBank, "FFormat", "TFormatBank"))
                     Value = Format(cldSent.Value, drFormatBank("FFormat"))
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
                 ElseIf ColCal = "Spaces" Then
                     Value = ""
                 ElseIf ColCal = "TotalEmp" Then
@@ -551,22 +551,22 @@ Partial Public Class frmDiskBank
                 ElseIf ColCal = "Authorization" Then
                     Value = Authorization
                 ElseIf ColCal = "FileReference" Then
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
-                    If etc = "th-TH" Then
+                    If savedCulture = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     Value = CompanyCode & Format(Now, "yyyyMMdd")
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
 
                 ElseIf ColCal = "Ref" Then
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
-                    If etc = "th-TH" Then
+                    If savedCulture = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     Value = Trim(txtBranchCode.Text) & "" & Format(Now, "yyyyMMdd")
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
                 ElseIf ColCal = "ProductCode" Then
                     Value = Trim(txtBranchCode.Text)
                 ElseIf ColCal = "Ref1" Then
@@ -631,18 +631,18 @@ Partial Public Class frmDiskBank
                     End If
                 ElseIf ColCal = "CusRef" Then
 
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
                     ' Reassigns the culture the thread already has. Only th-TH is then switched to
                     ' en-US, and restored after formatting. Value is the sent date as yyMMdd
                     ' followed by "001", nine characters.
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
 
-                    If etc = "th-TH" Then
+                    If savedCulture = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
 
                     Value = Format(cldSent.Value, "yyMMdd")
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
                     Value = Value & "001"
                 ElseIf ColCal = "TotalRecordA2" Then
                     Value = TotalEmp + 2
@@ -850,9 +850,9 @@ Partial Public Class frmDiskBank
 
                 ElseIf ColCal = "Anywhere_Ref" Then
 
-                    Dim etc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
-                    If etc = "th-TH" Then
+                    If savedCulture = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
                     If mccBankName.DropDownList.GetValue("Column1") & "" = "014" And mccBankName.DropDownList.GetValue("Column4") & "" = "New_PAY_Anywhere" Then
@@ -881,7 +881,7 @@ Partial Public Class frmDiskBank
                     Else
                         Value = Format(Now, "ddMMyy") & Format(Now, "HHmmss")
                     End If
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(etc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
 
                 ElseIf ColCal = "ProductCode_Anywhere" Then
                     If RBNext.Checked = True Then
