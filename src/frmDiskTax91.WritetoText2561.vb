@@ -250,19 +250,19 @@ Partial Public Class frmDiskTax91
                         TranNo = TranNo - 1
                     Else
                         strLine = ""
-                        Dim tmpForSss As String
+                        Dim paidStatus As String
                         ' Equal amounts count as overpaid (0). Only an index 60 smaller than index
                         ' 15 gives 1.
                         If Tax91_61(60) >= Tax91_61(15) Then
-                            tmpForSss = 0 'ชำระเกิน
+                            paidStatus = 0 'ชำระเกิน
                         Else
-                            tmpForSss = 1 'ชำระขาด
+                            paidStatus = 1 'ชำระขาด
                         End If
                         ' Fields are positional and no header line is written, so moving or
                         ' dropping one shifts every later field. Indexes 63 and 15 are written
                         ' twice, and two literal zeros follow index 19. Values are joined without
                         ' escaping, so none may contain a pipe.
-                        strLine = "00" & " |" & Tax91_61(1) & "|" & Tax91_61(2) & "|" & Tax91_61(3) & "|" & Tax91_61(4) & "|" & Tax91_61(5) & "|" & Tax91_61(6) & "|" & Tax91_61(7) & "|" & Tax91_61(8) & "|" & Tax91_61(9) & "|" & Tax91_61(10) & "|" & Tax91_61(11) & "|" & Tax91_61(62) & "|" & Tax91_61(63) & "|" & Tax91_61(15) & "|" & Tax91_61(63) & "|" & Tax91_61(15) & "|" & tmpForSss & "|" & Tax91_61(19) & "|0|0|" & Tax91_61(13) & "|" & Tax91_61(23) & "|" & Tax91_61(27) & "|" & Tax91_61(28) & "|" & Tax91_61(32) & "|" & Tax91_61(33) & "|" & Tax91_61(34) & "|" & Tax91_61(35) & "|" & Tax91_61(36) & "|" & Tax91_61(37) & "|" & Tax91_61(38) & "|" & Tax91_61(39) & "|" & Tax91_61(40) & "|" & Tax91_61(41) & "|" & Tax91_61(42) & "|" & Tax91_61(43) & "|" & Tax91_61(44) & "|" & Tax91_61(45) & "|" & Tax91_61(46) & "|" & Tax91_61(47) & "|" & Tax91_61(48) & "|" & Tax91_61(49) & "|" & Tax91_61(50) & "|" & Tax91_61(51) & "|" & Tax91_61(52) & "|" & Tax91_61(53) & "|" & Tax91_61(54) & "|" & Tax91_61(56)
+                        strLine = "00" & " |" & Tax91_61(1) & "|" & Tax91_61(2) & "|" & Tax91_61(3) & "|" & Tax91_61(4) & "|" & Tax91_61(5) & "|" & Tax91_61(6) & "|" & Tax91_61(7) & "|" & Tax91_61(8) & "|" & Tax91_61(9) & "|" & Tax91_61(10) & "|" & Tax91_61(11) & "|" & Tax91_61(62) & "|" & Tax91_61(63) & "|" & Tax91_61(15) & "|" & Tax91_61(63) & "|" & Tax91_61(15) & "|" & paidStatus & "|" & Tax91_61(19) & "|0|0|" & Tax91_61(13) & "|" & Tax91_61(23) & "|" & Tax91_61(27) & "|" & Tax91_61(28) & "|" & Tax91_61(32) & "|" & Tax91_61(33) & "|" & Tax91_61(34) & "|" & Tax91_61(35) & "|" & Tax91_61(36) & "|" & Tax91_61(37) & "|" & Tax91_61(38) & "|" & Tax91_61(39) & "|" & Tax91_61(40) & "|" & Tax91_61(41) & "|" & Tax91_61(42) & "|" & Tax91_61(43) & "|" & Tax91_61(44) & "|" & Tax91_61(45) & "|" & Tax91_61(46) & "|" & Tax91_61(47) & "|" & Tax91_61(48) & "|" & Tax91_61(49) & "|" & Tax91_61(50) & "|" & Tax91_61(51) & "|" & Tax91_61(52) & "|" & Tax91_61(53) & "|" & Tax91_61(54) & "|" & Tax91_61(56)
                         TmpAttr = strLine
                         File_Text.WriteLine(TmpAttr)
 
