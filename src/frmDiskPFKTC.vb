@@ -18,12 +18,12 @@ Partial Public Class frmDiskPFKTC
     ''' Returns cnt zeros, e.g. 3 gives "000"; zero or negative gives an empty string.
     ''' </summary>
     Function WriteZero(ByVal cnt As Integer)
-        Dim Way_ As Integer, Germ As String
-        Germ = ""
-        For Way_ = 1 To cnt
-            Germ &= "0"
-        Next Way_
-        Return Germ
+        Dim i As Integer, zeros As String
+        zeros = ""
+        For i = 1 To cnt
+            zeros &= "0"
+        Next i
+        Return zeros
     End Function
 
     ''' <summary>
