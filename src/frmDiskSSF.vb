@@ -23,12 +23,12 @@ Partial Public Class frmDiskSSF
     ''' Returns cnt zeros as text, e.g. 3 gives "000"; zero or a negative count gives "".
     ''' </summary>
     Public Function WriteZero(ByVal cnt As Integer) As Object
-        Dim SZah As String = ""
+        Dim zeros As String = ""
         Dim i As Integer
         For i = 1 To cnt
-            SZah = SZah & "0"
+            zeros = zeros & "0"
         Next
-        Return SZah
+        Return zeros
     End Function
 
     ''' <summary>
