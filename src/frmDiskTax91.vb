@@ -28,11 +28,11 @@ Partial Public Class frmDiskTax91
     ''' Returns cnt zeros, e.g. 3 gives "000"; zero or a negative count gives an empty string.
     ''' </summary>
     Public Function WriteZero(ByVal cnt As Integer)
-        Dim aa As String = ""
+        Dim zeros As String = ""
         For i As Integer = 1 To cnt
-            aa &= "0"
+            zeros &= "0"
         Next
-        Return aa
+        Return zeros
     End Function
 
     ''' <summary>
