@@ -56,12 +56,12 @@ L0:
     Sub SaveAddressBOA()
         Try
             Dim tmpstr As String = System.Windows.Forms.Application.StartupPath & "\AddressBOA.Txt"
-            Dim reader As StreamWriter = New StreamWriter(tmpstr, False, System.Text.Encoding.UTF8)
-            'assign address to reader stream
-            reader.WriteLine(txtHexagon.Text & "")
-            reader.WriteLine(txtHSBCnet.Text & "")
-            reader.WriteLine(txtAuthorization.Text & "")
-            reader.Close()
+            Dim writer As StreamWriter = New StreamWriter(tmpstr, False, System.Text.Encoding.UTF8)
+            'assign address to writer stream
+            writer.WriteLine(txtHexagon.Text & "")
+            writer.WriteLine(txtHSBCnet.Text & "")
+            writer.WriteLine(txtAuthorization.Text & "")
+            writer.Close()
         Catch ex As Exception
             MsgBox("ไม่สามารถสร้าง Text File ได้")
         End Try
