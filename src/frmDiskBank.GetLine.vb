@@ -676,14 +676,14 @@ Partial Public Class frmDiskBank
                     End If
                     Value = drRecord("BankNameCode") & Value
                 ElseIf ColCal = "BatchMRI" Then
-                    Dim ilc As String = System.Globalization.CultureInfo.CurrentCulture.Name
+                    Dim savedCulture As String = System.Globalization.CultureInfo.CurrentCulture.Name
 
-                    If ilc = "th-TH" Then
+                    If savedCulture = "th-TH" Then
                         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
                     End If
 
                     Value = CompanyCode & Format(Now, "yyMMdd") & Format(Now, "HHmmss")
-                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(ilc)
+                    System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo(savedCulture)
                 ElseIf ColCal = "Paytype" Then
                     If mccBankName.DropDownList.GetValue("Column1") & "" = "014" And mccBankName.DropDownList.GetValue("Column4") = "Business Anywhere" Then
 
