@@ -26,7 +26,7 @@ Partial Public Class frmDiskBank
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Dim i As Integer
         Dim TabSelect As Boolean = False
-        Dim m99 As String = ""
+        Dim lineStarted As String = ""
 
         Line = ""
         txtCnt.Text = ""
@@ -323,19 +323,19 @@ Partial Public Class frmDiskBank
                                 Next
                             End If
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "B"
                             SEQ += 1
                             SEQB += 1
                             GetLine()
                             dsFormatBank.Clear()
                             dsRecordBank.Clear()
-                            ' The batch header starts a new physical line and sets m99, so the
+                            ' The batch header starts a new physical line and sets lineStarted, so the
                             ' first detail line is also preceded by a break.
                             objWriter_A.WriteLine("")
                             objWriter_A.Write(Line)
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "D"
                             ' When Column4 is "1" and Column3 matches, a fixed CSV column-title
                             ' line is written first. SEQ is set to 1 so the first detail gets 2.
@@ -354,12 +354,12 @@ Partial Public Class frmDiskBank
 
                                 If TmpAmount > 0 Then
                                     ' Records are written with Write, and the line break is
-                                    ' emitted before the next record rather than after it. m99 =
+                                    ' emitted before the next record rather than after it. lineStarted =
                                     ' "A" means text is already on the current line, so this
-                                    ' WriteLine ends that line first. While m99 is still empty, as
+                                    ' WriteLine ends that line first. While lineStarted is still empty, as
                                     ' set at the top of the method, nothing is written before the
                                     ' first detail line.
-                                    If m99 = "A" Then objWriter_A.WriteLine("")
+                                    If lineStarted = "A" Then objWriter_A.WriteLine("")
                                     If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                         ' For iFile layouts, one generated line is split at the
                                         ' first "ADV". The text from that marker onward goes on
@@ -376,7 +376,7 @@ Partial Public Class frmDiskBank
                                             ' BCM layouts split the generated line at the first
                                             ' "00400000001", and Business Anywhere layouts at the
                                             ' first "30100". As with the iFile split, a line
-                                            ' lacking the marker is not written, and m99 is left
+                                            ' lacking the marker is not written, and lineStarted is left
                                             ' unchanged.
                                             If Line.IndexOf("00400000001") > -1 Then
                                                 objWriter_A.Write(Line.Substring(0, Line.IndexOf("00400000001")))
@@ -397,7 +397,7 @@ Partial Public Class frmDiskBank
                                                 If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                             End If
                                             objWriter_A.Write(Line)
-                                            m99 = "A"
+                                            lineStarted = "A"
                                         End If
 
                                     End If
@@ -520,7 +520,7 @@ Partial Public Class frmDiskBank
                                 Next
                             End If
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "B"
                             ' SEQB is reset for every batch header here. For Column1 "014" with
                             ' BCM or Business Anywhere layouts, SEQ restarts at 1 and SEQB becomes
@@ -535,7 +535,7 @@ Partial Public Class frmDiskBank
                             objWriter_A.WriteLine("")
                             objWriter_A.Write(Line)
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "D"
                             ' Detail numbering restarts at every D record type in this and the
                             ' later branches. The first branch does not reset SEQD.
@@ -552,7 +552,7 @@ Partial Public Class frmDiskBank
                                 Call GetLine()
                                 If TmpAmount > 0 Then
 
-                                    If m99 = "A" Then objWriter_A.WriteLine("")
+                                    If lineStarted = "A" Then objWriter_A.WriteLine("")
                                     If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                         If Line.IndexOf("ADV") > -1 Then
                                             objWriter_A.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -575,7 +575,7 @@ Partial Public Class frmDiskBank
                                             End If
                                         Else
                                             objWriter_A.Write(Line)
-                                            m99 = "A"
+                                            lineStarted = "A"
                                         End If
 
                                     End If
@@ -673,7 +673,7 @@ Partial Public Class frmDiskBank
                                 Next
                             End If
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "B"
                             SEQ += 1 : SEQB = 0
                             If (mccBankName.DropDownList.GetValue("Column1") & "" = "014") And (mccBankName.DropDownList.GetValue("Column4") & "" = "BCM" Or mccBankName.DropDownList.GetValue("Column4") & "" = "M_BCM" Or mccBankName.DropDownList.GetValue("Column4") & "" = "FBusiness Anywhere" Or mccBankName.DropDownList.GetValue("Column4") & "" = "Business Anywhere") Then
@@ -685,7 +685,7 @@ Partial Public Class frmDiskBank
                             objWriter_A.WriteLine("")
                             objWriter_A.Write(Line)
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "D"
                             SEQD = 0
                             If ((mccBankName.DropDownList.GetValue("Column4") & "" = "1") And (mccBankName.DropDownList.GetValue("Column3") & "" = "BTMU")) Then
@@ -715,7 +715,7 @@ Partial Public Class frmDiskBank
                                                 Call GetLine_Payacc(drs(cx))
 
                                                 If TmpAmount > 0 Then
-                                                    If m99 = "A" Then objWriter_A.WriteLine("")
+                                                    If lineStarted = "A" Then objWriter_A.WriteLine("")
                                                     If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                         If Line.IndexOf("ADV") > -1 Then
                                                             objWriter_A.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -746,22 +746,22 @@ Partial Public Class frmDiskBank
                                                                 If CheckBox4.Checked = True Then
                                                                     Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                                     objWriter_A.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 ElseIf CheckBox3.Checked = True Then
                                                                     Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                                     objWriter_A.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 Else
                                                                     objWriter_A.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 End If
                                                             ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                                 If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                                 objWriter_A.Write(Line)
-                                                                m99 = "A"
+                                                                lineStarted = "A"
                                                             Else
                                                                 objWriter_A.Write(Line)
-                                                                m99 = "A"
+                                                                lineStarted = "A"
                                                             End If
 
                                                         End If
@@ -789,7 +789,7 @@ Partial Public Class frmDiskBank
                                         ' way through GetLine, and the cursor moves once.
                                         Call GetLine()
                                         If TmpAmount > 0 Then
-                                            If m99 = "A" Then objWriter_A.WriteLine("")
+                                            If lineStarted = "A" Then objWriter_A.WriteLine("")
                                             If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                 If Line.IndexOf("ADV") > -1 Then
                                                     objWriter_A.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -815,22 +815,22 @@ Partial Public Class frmDiskBank
                                                         If CheckBox4.Checked = True Then
                                                             Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                             objWriter_A.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         ElseIf CheckBox3.Checked = True Then
                                                             Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                             objWriter_A.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         Else
                                                             objWriter_A.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         End If
                                                     ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                         If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                         objWriter_A.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     Else
                                                         objWriter_A.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     End If
 
                                                 End If
@@ -851,7 +851,7 @@ Partial Public Class frmDiskBank
                                     TmpAmount = 0
                                     Call GetLine()
                                     If TmpAmount > 0 Then
-                                        If m99 = "A" Then objWriter_A.WriteLine("")
+                                        If lineStarted = "A" Then objWriter_A.WriteLine("")
                                         If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                             If Line.IndexOf("ADV") > -1 Then
                                                 objWriter_A.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -877,22 +877,22 @@ Partial Public Class frmDiskBank
                                                     If CheckBox4.Checked = True Then
                                                         Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                         objWriter_A.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     ElseIf CheckBox3.Checked = True Then
                                                         Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                         objWriter_A.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     Else
                                                         objWriter_A.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     End If
                                                 ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                     If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                     objWriter_A.Write(Line)
-                                                    m99 = "A"
+                                                    lineStarted = "A"
                                                 Else
                                                     objWriter_A.Write(Line)
-                                                    m99 = "A"
+                                                    lineStarted = "A"
                                                 End If
 
                                             End If
@@ -1020,7 +1020,7 @@ Partial Public Class frmDiskBank
                                 Next
                             End If
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "B"
                             SEQ += 1 : SEQB = 0
                             If (mccBankName.DropDownList.GetValue("Column1") & "" = "014") And (mccBankName.DropDownList.GetValue("Column4") & "" = "BCM" Or mccBankName.DropDownList.GetValue("Column4") & "" = "M_BCM" Or mccBankName.DropDownList.GetValue("Column4") & "" = "FBusiness Anywhere" Or mccBankName.DropDownList.GetValue("Column4") & "" = "Business Anywhere") Then
@@ -1032,7 +1032,7 @@ Partial Public Class frmDiskBank
                             objWriter_N.WriteLine("")
                             objWriter_N.Write(Line)
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "D"
                             SEQD = 0
                             If ((mccBankName.DropDownList.GetValue("Column4") & "" = "1") And (mccBankName.DropDownList.GetValue("Column3") & "" = "BTMU")) Then
@@ -1054,7 +1054,7 @@ Partial Public Class frmDiskBank
                                                 Call GetLine_Payacc(drs(cx))
 
                                                 If TmpAmount > 0 Then
-                                                    If m99 = "A" Then objWriter_N.WriteLine("")
+                                                    If lineStarted = "A" Then objWriter_N.WriteLine("")
                                                     If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                         If Line.IndexOf("ADV") > -1 Then
                                                             objWriter_N.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -1080,22 +1080,22 @@ Partial Public Class frmDiskBank
                                                                 If CheckBox4.Checked = True Then
                                                                     Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                                     objWriter_N.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 ElseIf CheckBox3.Checked = True Then
                                                                     Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                                     objWriter_N.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 Else
                                                                     objWriter_N.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 End If
                                                             ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                                 If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                                 objWriter_N.Write(Line)
-                                                                m99 = "A"
+                                                                lineStarted = "A"
                                                             Else
                                                                 objWriter_N.Write(Line)
-                                                                m99 = "A"
+                                                                lineStarted = "A"
                                                             End If
 
                                                         End If
@@ -1118,7 +1118,7 @@ Partial Public Class frmDiskBank
                                     Else
                                         Call GetLine()
                                         If TmpAmount > 0 Then
-                                            If m99 = "A" Then objWriter_N.WriteLine("")
+                                            If lineStarted = "A" Then objWriter_N.WriteLine("")
                                             If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                 If Line.IndexOf("ADV") > -1 Then
                                                     objWriter_N.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -1144,22 +1144,22 @@ Partial Public Class frmDiskBank
                                                         If CheckBox4.Checked = True Then
                                                             Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                             objWriter_N.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         ElseIf CheckBox3.Checked = True Then
                                                             Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                             objWriter_N.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         Else
                                                             objWriter_N.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         End If
                                                     ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                         If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     Else
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     End If
 
                                                 End If
@@ -1180,7 +1180,7 @@ Partial Public Class frmDiskBank
                                     TmpAmount = 0
                                     Call GetLine()
                                     If TmpAmount > 0 Then
-                                        If m99 = "A" Then objWriter_N.WriteLine("")
+                                        If lineStarted = "A" Then objWriter_N.WriteLine("")
                                         ' This test has only "iFile", unlike the other detail
                                         ' loops. iFile_Prompay therefore falls through to the
                                         ' Column1 "031" SECPTY split below. With any other Column1
@@ -1210,14 +1210,14 @@ Partial Public Class frmDiskBank
                                                     If CheckBox4.Checked = True Then
                                                         Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     ElseIf CheckBox3.Checked = True Then
                                                         Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     Else
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     End If
                                                 ElseIf (mccBankName.DropDownList.GetValue("Column1") & "" = "031") And (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                     If Line.IndexOf("SECPTY") > -1 Then
@@ -1228,10 +1228,10 @@ Partial Public Class frmDiskBank
                                                 ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                     If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                     objWriter_N.Write(Line)
-                                                    m99 = "A"
+                                                    lineStarted = "A"
                                                 Else
                                                     objWriter_N.Write(Line)
-                                                    m99 = "A"
+                                                    lineStarted = "A"
                                                 End If
 
                                             End If
@@ -1338,7 +1338,7 @@ Partial Public Class frmDiskBank
                                 Next
                             End If
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "B"
                             SEQ += 1 : SEQB = 0
                             If (mccBankName.DropDownList.GetValue("Column1") & "" = "014") And (mccBankName.DropDownList.GetValue("Column4") & "" = "BCM" Or mccBankName.DropDownList.GetValue("Column4") & "" = "M_BCM" Or mccBankName.DropDownList.GetValue("Column4") & "" = "FBusiness Anywhere" Or mccBankName.DropDownList.GetValue("Column4") & "" = "Business Anywhere") Then
@@ -1350,7 +1350,7 @@ Partial Public Class frmDiskBank
                             objWriter_N.WriteLine("")
                             objWriter_N.Write(Line)
                             Line = ""
-                            m99 = "A"
+                            lineStarted = "A"
                         Case "D"
                             SEQD = 0
                             If ((mccBankName.DropDownList.GetValue("Column4") & "" = "1") And (mccBankName.DropDownList.GetValue("Column3") & "" = "BTMU")) Then
@@ -1372,7 +1372,7 @@ Partial Public Class frmDiskBank
                                                 Call GetLine_Payacc(drs(cx))
 
                                                 If TmpAmount > 0 Then
-                                                    If m99 = "A" Then objWriter_N.WriteLine("")
+                                                    If lineStarted = "A" Then objWriter_N.WriteLine("")
                                                     If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                         If Line.IndexOf("ADV") > -1 Then
                                                             objWriter_N.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -1398,22 +1398,22 @@ Partial Public Class frmDiskBank
                                                                 If CheckBox4.Checked = True Then
                                                                     Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                                     objWriter_N.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 ElseIf CheckBox3.Checked = True Then
                                                                     Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                                     objWriter_N.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 Else
                                                                     objWriter_N.Write(Line)
-                                                                    m99 = "A"
+                                                                    lineStarted = "A"
                                                                 End If
                                                             ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                                 If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                                 objWriter_N.Write(Line)
-                                                                m99 = "A"
+                                                                lineStarted = "A"
                                                             Else
                                                                 objWriter_N.Write(Line)
-                                                                m99 = "A"
+                                                                lineStarted = "A"
                                                             End If
 
                                                         End If
@@ -1436,7 +1436,7 @@ Partial Public Class frmDiskBank
                                     Else
                                         Call GetLine()
                                         If TmpAmount > 0 Then
-                                            If m99 = "A" Then objWriter_N.WriteLine("")
+                                            If lineStarted = "A" Then objWriter_N.WriteLine("")
                                             If (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile") Or (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                 If Line.IndexOf("ADV") > -1 Then
                                                     objWriter_N.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -1462,22 +1462,22 @@ Partial Public Class frmDiskBank
                                                         If CheckBox4.Checked = True Then
                                                             Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                             objWriter_N.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         ElseIf CheckBox3.Checked = True Then
                                                             Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                             objWriter_N.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         Else
                                                             objWriter_N.Write(Line)
-                                                            m99 = "A"
+                                                            lineStarted = "A"
                                                         End If
                                                     ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                         If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     Else
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     End If
 
                                                 End If
@@ -1498,7 +1498,7 @@ Partial Public Class frmDiskBank
                                     TmpAmount = 0
                                     Call GetLine()
                                     If TmpAmount > 0 Then
-                                        If m99 = "A" Then objWriter_N.WriteLine("")
+                                        If lineStarted = "A" Then objWriter_N.WriteLine("")
                                         If mccBankName.DropDownList.GetValue("Column4") & "" = "iFile" Then
                                             If Line.IndexOf("ADV") > -1 Then
                                                 objWriter_N.Write(Line.Substring(0, Line.IndexOf("ADV")))
@@ -1524,14 +1524,14 @@ Partial Public Class frmDiskBank
                                                     If CheckBox4.Checked = True Then
                                                         Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,ND"
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     ElseIf CheckBox3.Checked = True Then
                                                         Line += ",,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,,PM"
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     Else
                                                         objWriter_N.Write(Line)
-                                                        m99 = "A"
+                                                        lineStarted = "A"
                                                     End If
                                                 ElseIf (mccBankName.DropDownList.GetValue("Column1") & "" = "031") And (mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
                                                     If Line.IndexOf("SECPTY") > -1 Then
@@ -1542,10 +1542,10 @@ Partial Public Class frmDiskBank
                                                 ElseIf (mccBankName.DropDownList.GetValue("Column1") = "045") And (mccBankName.DropDownList.GetValue("Column4") = "Payroll") Then
                                                     If RBNext.Checked = True Then Line += ";PAYR" Else Line += ";PAYR_UGRM"
                                                     objWriter_N.Write(Line)
-                                                    m99 = "A"
+                                                    lineStarted = "A"
                                                 Else
                                                     objWriter_N.Write(Line)
-                                                    m99 = "A"
+                                                    lineStarted = "A"
                                                 End If
 
                                             End If
