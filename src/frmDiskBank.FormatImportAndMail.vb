@@ -339,8 +339,7 @@ Partial Public Class frmDiskBank
         Label31.Text = ""
         Panel1.Visible = True
         GroupBox1.Visible = True
-        Dim strCulture As String = CultureInfo.CurrentCulture.Name
-        Thread.CurrentThread.CurrentCulture = New CultureInfo(strCulture)
+        Thread.CurrentThread.CurrentCulture = New CultureInfo(CultureInfo.CurrentCulture.Name)
 
         sqlStr = "SELECT  distinct PNT_Person.PersonCode, PNT_Person.FnameT, PNT_Person.LnameT, PNT_PersonDetail.Email"
         sqlStr = sqlStr & " FROM    PNT_Person AS PNT_Person LEFT OUTER JOIN "
