@@ -560,7 +560,7 @@ Partial Public Module UpdateDatabaseModul
 
         End If
     End Sub
-    Private Sub Updaet176()
+    Private Sub Update176()
         'Update 176
         If ckLase_UpdateinDataBase <= 176 And Ck_TypeProgram_Eco = 1 Then
             ' Same check-then-insert pattern as the other menu steps: clear, reload, and insert

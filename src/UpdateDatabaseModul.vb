@@ -216,7 +216,7 @@ Partial Public Module UpdateDatabaseModul
         Update173()
         Update174()
         Update175()
-        Updaet176()
+        Update176()
         Update177()
         Update178()
         Update179()
