@@ -508,7 +508,7 @@ Partial Public Class FrmConfigperBonus
     End Sub
 
     Private Shared Function SqlText(ByVal value As Object) As String
-        Dim text As String = CStr("" & value)
+        Dim text As String = "" & value
         Return text.Replace("'", "''")
     End Function
 
