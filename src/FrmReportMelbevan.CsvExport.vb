@@ -86,7 +86,7 @@ Partial Public Class FrmReportMelbevan
                 ' Only "D" gives posting key 40, and Option Compare Text also accepts "d". Any
                 ' other value, including a null DrCr turned into "" by the concatenation, gives
                 ' 50.
-                If Trim(CStr(drd("DrCr") & "")) = "D" Then
+                If Trim(drd("DrCr") & "") = "D" Then
                     'dr
                     sDrCr = "40"
                 Else
