@@ -52,13 +52,13 @@ Partial Public Class FrmConfigperBonus
         dac.GetDataset(ds, sql, "TrainPerson")
         GridEX5.DataSource = ds.Tables("TrainPerson")
     End Sub
-    Private Sub unlockbutom()
+    Private Sub UnlockButtons()
         Button6.Enabled = True
         Button5.Enabled = True
         Button7.Enabled = True
         Button27.Enabled = True
     End Sub
-    Private Sub Lockbutom()
+    Private Sub LockButtons()
         Button6.Enabled = False
         Button5.Enabled = False
         Button7.Enabled = False
