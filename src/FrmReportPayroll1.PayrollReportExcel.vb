@@ -22,7 +22,7 @@ Partial Public Class FrmReportPayroll1
         Dim dsExcel As New DataSet
         Dim ExcelData As New Mydata(adoConn)
         Dim dsIncome As New DataSet
-        Dim InsomeData As New Mydata(adoConn)
+        Dim IncomeData As New Mydata(adoConn)
         Dim ExcelApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
         Dim workBk As Microsoft.Office.Interop.Excel.Workbook
         Dim workSheet As Microsoft.Office.Interop.Excel.Worksheet
@@ -123,7 +123,7 @@ Partial Public Class FrmReportPayroll1
         Catch ex As Exception
         End Try
 
-        InsomeData.GetDataset(dsIncome, sqlStr, "IncomeConfig")
+        IncomeData.GetDataset(dsIncome, sqlStr, "IncomeConfig")
 
         workBk = ExcelApp.Workbooks.Add
         workSheet = workBk.Worksheets("sheet1")
