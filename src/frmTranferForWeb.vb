@@ -129,13 +129,13 @@ Partial Public Class frmTranferForWeb
 
     Public Sub ConDatabase()
         Dim KeyReg_En As Microsoft.Win32.RegistryKey
-        Dim DataSoureEn, DataBaseEn, UserEn, PasswordEn, TypeConDatabase As String
+        Dim DataSourceEn, DataBaseEn, UserEn, PasswordEn, TypeConDatabase As String
         KeyReg_En = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\Tiger\HR")
         ' The web settings are read only when ServerNameweb exists. Otherwise the user is sent to
         ' the config dialog.
         If KeyReg_En IsNot Nothing AndAlso KeyReg_En.GetValue("ServerNameweb") <> Nothing Then
             Try
-                DataSoureEn = CType(KeyReg_En.GetValue("ServerNameweb"), String)
+                DataSourceEn = CType(KeyReg_En.GetValue("ServerNameweb"), String)
                 DataBaseEn = CType(KeyReg_En.GetValue("DatabaseNameweb"), String)
                 UserEn = CType(KeyReg_En.GetValue("UserIDweb"), String)
                 PasswordEn = CType(KeyReg_En.GetValue("Passwordweb"), String)
