@@ -64,12 +64,12 @@ Partial Public Class frmTimeSheet
                     Dim KStr As String = ""
                     ' Codes are split on commas only, so surrounding spaces stay part of each
                     ' code. "A01,O'B" becomes 'A01','O''B'.
-                    Dim Kum() As String = txtEmp.Text.Split(",")
-                    For i As Integer = 0 To Kum.Length - 1
+                    Dim empCodes() As String = txtEmp.Text.Split(",")
+                    For i As Integer = 0 To empCodes.Length - 1
                         If KStr = "" Then
-                            KStr = "'" & Kum(i).Replace("'", "''") & "'"
+                            KStr = "'" & empCodes(i).Replace("'", "''") & "'"
                         Else
-                            KStr = KStr & ",'" & Kum(i).Replace("'", "''") & "'"
+                            KStr = KStr & ",'" & empCodes(i).Replace("'", "''") & "'"
                         End If
                     Next
                     WhGroup = WhGroup & " and (PNT_Person.PersonCode in (" & KStr & "))"
