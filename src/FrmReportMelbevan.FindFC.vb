@@ -9,8 +9,8 @@ Partial Public Class FrmReportMelbevan
     Private FC2 As String
     Private Sub FindFC(ByVal TmpFColumn As String)
         ' Both fields start as a quoted empty string, which blank or empty input keeps.
-        FC1 = Chr(34) + "" + Chr(34)
-        FC2 = Chr(34) + "" + Chr(34)
+        FC1 = ControlChars.Quote + "" + ControlChars.Quote
+        FC2 = ControlChars.Quote + "" + ControlChars.Quote
         Dim TmpPart As String
         Dim TxtFC1 As String
         Dim TxtFC2 As String
@@ -35,12 +35,12 @@ Partial Public Class FrmReportMelbevan
                 RepeatCount = RepeatCount + 1
             End While
             TxtFC2 = tmpCal
-            FC1 = Chr(34) & TxtFC1 & Chr(34)
-            FC2 = Chr(34) & TxtFC2 & Chr(34)
+            FC1 = ControlChars.Quote & TxtFC1 & ControlChars.Quote
+            FC2 = ControlChars.Quote & TxtFC2 & ControlChars.Quote
         Else
             ' Lists of 250 characters or fewer go whole into FC1, however many commas they hold.
-            FC1 = Chr(34) & TmpFColumn & Chr(34)
-            FC2 = Chr(34) & "" & Chr(34)
+            FC1 = ControlChars.Quote & TmpFColumn & ControlChars.Quote
+            FC2 = ControlChars.Quote & "" & ControlChars.Quote
         End If
     End Sub
 
