@@ -252,7 +252,7 @@ Partial Public Class frmCheckPromotion
             LevelStartRows = ds.Tables("LevelData").Select("Personid=" & DataCheck.Item("PersonID"))
 
             DataDR = ds.Tables("EvaData").NewRow
-            DataDR("EvaYear") = Trim(CStr(cmbYear.Text) & "")
+            DataDR("EvaYear") = Trim(cmbYear.Text & "")
             DataDR("Rank_no") = runint
             DataDR("PersonID") = DataCheck.Item("PersonID")
             DataDR("PersonCode") = DataCheck.Item("PersonCode")
