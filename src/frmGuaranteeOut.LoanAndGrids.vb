@@ -266,7 +266,7 @@ Partial Public Class frmGuaranteeOut
                 GLoan = GLoan + TmpRemain
             End If
             TmpPayAmount = TmpPayAmount - GLoan
-            GLoan = Format(CDbl(GLoan), "#.00")
+            GLoan = Format(GLoan, "#.00")
 
             Dim CurrDateD As Long
             CurrDateD = Format(Year(CurrDate), "0000") & Format(Month(CurrDate), "00")
@@ -387,7 +387,7 @@ Partial Public Class frmGuaranteeOut
             ' PayRemain is reduced by the unrounded installment. Stored remains can therefore
             ' differ from the sum of the stored rounded amounts by cents.
             TmpPayAmount = TmpPayAmount - GLoan
-            GLoan = Format(CDbl(GLoan), "#.00")
+            GLoan = Format(GLoan, "#.00")
 
             Dim CurrDateD As Long
             CurrDateD = Format(Year(CurrDate), "0000") & Format(Month(CurrDate), "00")
