@@ -114,7 +114,7 @@ Partial Public Class FrmBonusPm
     Private Sub GridEX2_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles GridEX2.KeyUp
         ' Enter commits the grid edit, saves it, then reloads so the row is shown in S_Score
         ' order.
-        If e.KeyCode = Keys.Enter Or e.KeyValue = 13 Then
+        If e.KeyCode = Keys.Enter Or e.KeyValue = Keys.Enter Then
             GridEX2.UpdateData()
             daPlan.Update(dsPlan, "EVM_configPlan")
             Me.BindingContext(dsPlan).EndCurrentEdit()
