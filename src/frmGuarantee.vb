@@ -230,13 +230,13 @@ Partial Public Class frmGuarantee
                 & " PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID where (CompanyID IN(" & CompanyID & ")) and PNT_Person.PersonCode='" & Replace(PersonCode & "", "'", "''") & "'"
 
         Dim dsd As New DataSet
-        Dim adad As New Mydata(adoConn)
+        Dim daOld As New Mydata(adoConn)
         Try
             ' dsd is new on every call, so this Clear always fails and is ignored.
             dsd.Tables("Old").Clear()
         Catch ex As Exception
         End Try
-        adad.GetDataset(dsd, sql, "Old")
+        daOld.GetDataset(dsd, sql, "Old")
         If dsd.Tables("Old").Rows.Count <> 0 Then
             ' The summary lists the six labels with their names, then the position, separated by
             ' commas, e.g. "<label0> <name1>,<label1> <name2>,...".
