@@ -126,8 +126,8 @@ Partial Public Class frmWelfareCar
     Private Sub frm_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' Enter acts as Tab everywhere except txtRemark, where the key is passed through
         ' unchanged.
-        Dim abc As String = Me.ActiveControl.Name
-        If abc = "txtRemark" Then
+        Dim nameControl As String = Me.ActiveControl.Name
+        If nameControl = "txtRemark" Then
 
         Else
             If e.KeyChar = vbCr Then
