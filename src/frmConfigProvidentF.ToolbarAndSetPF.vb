@@ -8,10 +8,10 @@ Partial Public Class frmConfigProvidentF
     ''' Reads from dsLoad, so it must be filled before this runs.
     ''' </summary>
     Public Sub ShowCheck()
-        Dim snst As String
+        Dim settingCode As String
         ' Any value other than "S" shows as rdiMuch, and saving that writes "M".
-        snst = CStr(daLoad.DS_GetColum(Me, dsLoad, "ProvidentFType", "Load"))
-        If snst = "S" Then
+        settingCode = CStr(daLoad.DS_GetColum(Me, dsLoad, "ProvidentFType", "Load"))
+        If settingCode = "S" Then
             rdiSmall.Checked = True
         Else
             rdiMuch.Checked = True
@@ -19,51 +19,51 @@ Partial Public Class frmConfigProvidentF
 
         ' Only the codes S, P, I, A and B select a button. Any other value leaves the date choice
         ' as it was.
-        snst = CStr(daLoad.DS_GetColum(Me, dsLoad, "ProvidentFDate", "Load"))
-        If snst = "S" Then
+        settingCode = CStr(daLoad.DS_GetColum(Me, dsLoad, "ProvidentFDate", "Load"))
+        If settingCode = "S" Then
             rdiStart.Checked = True
-        ElseIf snst = "P" Then
+        ElseIf settingCode = "P" Then
             rdiProb.Checked = True
-        ElseIf snst = "I" Then
+        ElseIf settingCode = "I" Then
             rdiProvident.Checked = True
-        ElseIf snst = "A" Then
+        ElseIf settingCode = "A" Then
             rdiAge.Checked = True
-        ElseIf snst = "B" Then
+        ElseIf settingCode = "B" Then
             RadioButton1.Checked = True
         End If
 
         ' Appending "" lets the comparison run on a string. Any value other than "C" leaves index
         ' 0.
-        snst = daLoad.DS_GetColum(Me, dsLoad, "BType1", "Load") & ""
+        settingCode = daLoad.DS_GetColum(Me, dsLoad, "BType1", "Load") & ""
         ' Index 0 is saved as "P" and index 1 as "C". A stored code that is neither "C" nor "P"
         ' therefore comes back as "P" after the next save.
         cmbType1.SelectedIndex = 0
-        If snst = "C" Then
+        If settingCode = "C" Then
             cmbType1.SelectedIndex = 1
         End If
-        snst = daLoad.DS_GetColum(Me, dsLoad, "BType2", "Load") & ""
+        settingCode = daLoad.DS_GetColum(Me, dsLoad, "BType2", "Load") & ""
         cmbType2.SelectedIndex = 0
-        If snst = "C" Then
+        If settingCode = "C" Then
             cmbType2.SelectedIndex = 1
         End If
-        snst = daLoad.DS_GetColum(Me, dsLoad, "BType3", "Load") & ""
+        settingCode = daLoad.DS_GetColum(Me, dsLoad, "BType3", "Load") & ""
         cmbType3.SelectedIndex = 0
-        If snst = "C" Then
+        If settingCode = "C" Then
             cmbType3.SelectedIndex = 1
         End If
-        snst = daLoad.DS_GetColum(Me, dsLoad, "BTypeC1", "Load") & ""
+        settingCode = daLoad.DS_GetColum(Me, dsLoad, "BTypeC1", "Load") & ""
         cmbTypeC1.SelectedIndex = 0
-        If snst = "C" Then
+        If settingCode = "C" Then
             cmbTypeC1.SelectedIndex = 1
         End If
-        snst = daLoad.DS_GetColum(Me, dsLoad, "BTypeC2", "Load") & ""
+        settingCode = daLoad.DS_GetColum(Me, dsLoad, "BTypeC2", "Load") & ""
         cmbTypeC2.SelectedIndex = 0
-        If snst = "C" Then
+        If settingCode = "C" Then
             cmbTypeC2.SelectedIndex = 1
         End If
-        snst = daLoad.DS_GetColum(Me, dsLoad, "BTypeC3", "Load") & ""
+        settingCode = daLoad.DS_GetColum(Me, dsLoad, "BTypeC3", "Load") & ""
         cmbTypeC3.SelectedIndex = 0
-        If snst = "C" Then
+        If settingCode = "C" Then
             cmbTypeC3.SelectedIndex = 1
         End If
     End Sub
