@@ -100,7 +100,7 @@ Partial Public Class frmImportLoan
                        " Where PayDate >= @d1 and PayDate <= @d2 and WFP_PersonLoanDetail.StatusPayComplete = 0 " & _
                        " and WFP_PersonLoan.Person_ID in (Select PersonID from PNT_Person Where CompanyID = @c) Group by WFP_PersonLoan.Person_ID", _
                        "@y", CStr(ccmYear1.Value.Year), "@m", M, "@p", cmbPeriod.Text, "@i", mccPayType.Value & "", "@ii", mccInt.Value & "", _
-                       "@d1", CDate(ccb1.Value).Date, "@d2", CDate(ccb2.Value).Date.AddDays(1).AddSeconds(-1), "@c", CompanyID)
+                       "@d1", ccb1.Value.Date, "@d2", ccb2.Value.Date.AddDays(1).AddSeconds(-1), "@c", CompanyID)
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Sub
