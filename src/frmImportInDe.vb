@@ -237,8 +237,7 @@ Partial Public Class frmImportInDe
     End Sub
 
     Private Sub tlbMenubar_ButtonClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles tlbMenubar.ButtonClick
-        Dim n As Integer = tlbMenubar.Buttons.IndexOf(e.Button) + 1
-        Select Case (n)
+        Select Case tlbMenubar.Buttons.IndexOf(e.Button) + 1
             Case 2  ' position of แก้ไข (Edit): the pull and the transfer on
                 btnInsert.Enabled = True
                 Button2.Enabled = True
