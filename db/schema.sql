@@ -23,7 +23,7 @@
 --   ADM_CkProgram  the admin's salary right ZVSA
 --   TAM_SETUPCompany  company 001's time-attendance setup (the payment export joins it)
 -- The flag and code columns of an employee that the employee screens bind (PNT_Person, PNT_PersonDetail,
--- PRT_DataPay) default to the values the program's own update gives empty ones (UpdateDatabaseModul.2.vb,
+-- PRT_DataPay) default to the values the program's own update gives empty ones (UpdateDatabaseModul.Updates1012To1998And349To347.vb,
 -- Update1015 and Update1016): flags 0, pay by bank 'B', withholding tax 'X', spouse '-', tax branch
 -- '0000' (the head office that the update step records in PRM_BranchTax), bank 1, single (MaritalID 1);
 -- tax mode 'P' and company fund 'N' (not by work age: what the screens take any other value for), OT
@@ -3095,7 +3095,7 @@ CREATE TABLE [PRM_FormatBankDetail_Tmp] (
     CONSTRAINT [PK_PRM_FormatBankDetail_Tmp] PRIMARY KEY CLUSTERED ( [FormatBankDetailID] ) ON [PRIMARY] ) ON [PRIMARY]
 GO
 
--- The loans: the program's own DDL (UpdateDatabaseModul.17.vb, with Charge_Period of Update344), made
+-- The loans: the program's own DDL (UpdateDatabaseModul.Updates16To2.vb, with Charge_Period of Update344), made
 -- here so that its flags CalOld, CalFix (Update212) and CalPMT (Update258) default to 0, as Update213
 -- and Update259 set them: the loan screens bind them to check boxes, and a new loan leaves them empty.
 CREATE TABLE [WFP_PersonLoan] (

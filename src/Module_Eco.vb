@@ -11,7 +11,7 @@ Module Module_Eco
 
     ''' <summary>
     ''' Edition values by name. AddandSubtract is the e-TelbeLio edition (3), whose bank disk screen
-    ''' takes the company's default bank layout (frmDiskBank.12.vb).
+    ''' takes the company's default bank layout (frmDiskBank.BankNameEvents.vb).
     ''' </summary>
     Public Enum ENM_TypeProgram_Eco
         AddandSubtract = 3
