@@ -25,7 +25,7 @@ Partial Public Class FrmReportPayroll
     Inherits System.Windows.Forms.Form
 
 
-    Public Function ComputeFibonacci(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
+    Public Function SendMails(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
 
         Dim loop_ As Integer = 1
 

@@ -50,13 +50,13 @@ Partial Public Class FrmReportPayroll
     End Sub
 
     ''' <summary>
-    ''' Runs on the worker thread. The slip files are deleted only after ComputeFibonacci returns,
+    ''' Runs on the worker thread. The slip files are deleted only after SendMails returns,
     ''' so they stay on disk while it is still using them.
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
 
-        e.Result = ComputeFibonacci(CInt(e.Argument), e)
+        e.Result = SendMails(CInt(e.Argument), e)
         Try
             For i = 0 To file_path.Length - 1
                 ' Each delete has its own Try, so a missing or locked file does not stop the
@@ -116,7 +116,7 @@ Partial Public Class FrmReportPayroll
     ''' Sends one test message using the stored login and port. Any failure is shown in a message
     ''' box rather than thrown, and the function returns 0.
     ''' </summary>
-    Public Function ComputeFibonacciCheck(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
+    Public Function SendMailsCheck(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
         Dim sb As New System.Text.StringBuilder()
         sb.Append("The following email was sent to you from the Send Mail sample application:")
         sb.Append(vbCrLf)

@@ -46,7 +46,7 @@ Partial Public Class FrmReportPayroll1
     ''' exports that person's slip to PDF and mails it. It always returns 0. A timeout ends the
     ''' whole run early.
     ''' </summary>
-    Public Function ComputeFibonacci(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
+    Public Function SendMails(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
         Dim xSec As Integer = 1
         Dim Number, ss As Integer
         Number = 0
@@ -199,7 +199,7 @@ Partial Public Class FrmReportPayroll1
             End While
         Next
         AddListBox2(Now())
-        ComputeFibonacci = 0
+        SendMails = 0
         Exit Function
     End Function
 #End Region

@@ -262,7 +262,7 @@ Partial Public Class FrmReportPayrollPerInout
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim i As Integer
         Dim worker As System.ComponentModel.BackgroundWorker = CType(sender, System.ComponentModel.BackgroundWorker)
-        e.Result = ComputeFibonacci(e.Argument, e)
+        e.Result = SendMails(e.Argument, e)
         Try : For i = 0 To file_path.Length : Try : File.Delete(file_path(i)) : Catch ex As Exception : End Try : Next : Catch ex As Exception : End Try
     End Sub
 
@@ -270,7 +270,7 @@ Partial Public Class FrmReportPayrollPerInout
         ProgressBar1.Value = e.ProgressPercentage
 
     End Sub
-    Function ComputeFibonacci(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
+    Function SendMails(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
 
         Dim i As Integer = 1
         Dim j As Integer

@@ -38,7 +38,7 @@ Partial Public Class FrmReportPayrollnew
     ''' Worker body: for each row of SendMail_Person it filters the report to that person, exports a
     ''' PDF, mails it, logs the result, then honours cancel and pause. Always returns 0.
     ''' </summary>
-    Public Function ComputeFibonacci(ByVal n As Integer, Optional ByVal e As DoWorkEventArgs = Nothing) As Long
+    Public Function SendMails(ByVal n As Integer, Optional ByVal e As DoWorkEventArgs = Nothing) As Long
         Dim previous As Integer = 1
 
         Dim itemp As Integer = 0

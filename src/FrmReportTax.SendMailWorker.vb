@@ -9,7 +9,7 @@ Imports System.Threading
 Partial Public Class FrmReportTax
     Inherits System.Windows.Forms.Form
 
-    Sub ComputeFibonacci(ByVal rpt_N As String)
+    Sub SendMails(ByVal rpt_N As String)
 
         Dim i As Integer = 1, j, k As Integer
         Dim Err_Send As String

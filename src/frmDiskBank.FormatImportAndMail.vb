@@ -407,7 +407,7 @@ Partial Public Class frmDiskBank
 
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
-        e.Result = ComputeFibonacci(CInt(e.Argument), e)
+        e.Result = SendMails(CInt(e.Argument), e)
     End Sub
 
     Private Sub BackgroundWorker1_ProgressChanged(ByVal sender As System.Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles BackgroundWorker1.ProgressChanged

@@ -21,7 +21,7 @@ Partial Public Class frmDiskBank
     ''' This runs on the background worker. It sends one mail per row of SendMail_Person, and every
     ''' UI update goes through AddListBox and AddLabel.
     ''' </summary>
-    Public Function ComputeFibonacci(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
+    Public Function SendMails(ByVal n As Integer, Optional ByVal e As System.ComponentModel.DoWorkEventArgs = Nothing) As Long
         Dim ThreadNo As Integer = 1
         Dim StatusSend As String
         Dim lbCount_Int As Integer
