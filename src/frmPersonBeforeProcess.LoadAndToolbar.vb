@@ -278,7 +278,7 @@ Partial Public Class frmPersonBeforeProcess
     Private Sub UpdateData()
     End Sub
     Private Sub GridEX2_FormattingRow(ByVal sender As System.Object, ByVal e As Janus.Windows.GridEX.RowLoadEventArgs) Handles GridEX2.FormattingRow
-        If e.Row.RowType = CType(2, Janus.Windows.GridEX.RowType) Then
+        If e.Row.RowType = Janus.Windows.GridEX.RowType.GroupHeader Then
             If Lang = "E" Then
                 e.Row.GroupCaption &= " (" & e.Row.GetRecordCount(e.Row.Table) & " Person)"
             Else
@@ -307,7 +307,7 @@ Partial Public Class frmPersonBeforeProcess
             Dim i As Integer = .RootTable.Groups.Count
             If i <> 0 Then
                 ' Only the most recently added group gets this interval.
-                .RootTable.Groups(i - 1).GroupInterval = CType(2, Janus.Windows.GridEX.GroupInterval)
+                .RootTable.Groups(i - 1).GroupInterval = Janus.Windows.GridEX.GroupInterval.Text
             End If
         End With
 
