@@ -177,7 +177,7 @@ Partial Public Class frmPersonDetailOut_Smart
         Dim Cnt As Integer = GridEX1.RootTable.Groups.Count()
         If Cnt <> 0 Then
             ' Cnt - 1 is the group just added, so the interval applies only to that group.
-            GridEX1.RootTable.Groups(Cnt - 1).GroupInterval = CType(2, GroupInterval)
+            GridEX1.RootTable.Groups(Cnt - 1).GroupInterval = GroupInterval.Text
         End If
     End Sub
 
