@@ -278,7 +278,7 @@ Partial Public Class frmPersonDetail
                     GetCkSit()
                     MaxS = If(IsDBNull(dr("MaxSalary")), 0, dr("MaxSalary"))
                     EmpTypeID = If(IsDBNull(dr("EmpTypeID")), 0, dr("EmpTypeID"))
-                    sSalary = IIf(CStr(txtSalary.Text & "") = "", 0, txtSalary.Text)
+                    sSalary = IIf(txtSalary.Text & "" = "", 0, txtSalary.Text)
 
                     ' The salary limit applies only to EmpTypeID 2 and to users outside group 2,
                     ' and a MaxSalary of 0 means no limit. With MaxS = 50000 and 60000 entered,
