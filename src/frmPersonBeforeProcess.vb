@@ -43,12 +43,10 @@ Partial Public Class frmPersonBeforeProcess
                     ' here. The item is then left out, and the loop continues with the next item.
                     dt.Columns.Add(New System.Data.DataColumn(rowProcess("incomeNameE") & "", GetType(Double)))
                 Catch ex As Exception
-                    Dim ss As String = ex.Message
                     ' The exception message quotes the duplicate name. The text between the first
                     ' pair of single quotes is shown to the user.
-                    Dim s1() As String = ss.Split("'")
-                    Dim a1 As String = s1(1)
-                    MessageBox.Show("You have settings " & a1 & "  Please check the company settings menu >> Set Income/Set Deduct ", "Alert", MessageBoxButtons.OK, MessageBoxIcon.Question)
+                    Dim s1() As String = ex.Message.Split("'")
+                    MessageBox.Show("You have settings " & s1(1) & "  Please check the company settings menu >> Set Income/Set Deduct ", "Alert", MessageBoxButtons.OK, MessageBoxIcon.Question)
                 End Try
             Next
             dt.Columns.Add(New System.Data.DataColumn("TotalIncome", GetType(Double)))
@@ -135,12 +133,10 @@ Partial Public Class frmPersonBeforeProcess
                 Try
                     dt.Columns.Add(New System.Data.DataColumn(rowProcess("incomeNameT") & "", GetType(Double)))
                 Catch ex As Exception
-                    Dim ss As String = ex.Message
-                    Dim s1() As String = ss.Split("'")
-                    Dim a1 As String = s1(1)
+                    Dim s1() As String = ex.Message.Split("'")
                     ' The warning names the duplicated item and points to the company
                     ' income/deduction settings.
-                    MessageBox.Show("คุณมีการตั้งค่า  " & a1 & "  ซ้ำกัน กรุณาเช็คที่เมนูตั้งค่าบริษัท >> กำหนดรายการได้/รายการหัก ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Question)
+                    MessageBox.Show("คุณมีการตั้งค่า  " & s1(1) & "  ซ้ำกัน กรุณาเช็คที่เมนูตั้งค่าบริษัท >> กำหนดรายการได้/รายการหัก ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Question)
                 End Try
 
             Next
