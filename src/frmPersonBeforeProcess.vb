@@ -45,8 +45,8 @@ Partial Public Class frmPersonBeforeProcess
                 Catch ex As Exception
                     ' The exception message quotes the duplicate name. The text between the first
                     ' pair of single quotes is shown to the user.
-                    Dim s1() As String = ex.Message.Split("'")
-                    MessageBox.Show("You have settings " & s1(1) & "  Please check the company settings menu >> Set Income/Set Deduct ", "Alert", MessageBoxButtons.OK, MessageBoxIcon.Question)
+                    Dim quoteParts() As String = ex.Message.Split("'")
+                    MessageBox.Show("You have settings " & quoteParts(1) & "  Please check the company settings menu >> Set Income/Set Deduct ", "Alert", MessageBoxButtons.OK, MessageBoxIcon.Question)
                 End Try
             Next
             dt.Columns.Add(New System.Data.DataColumn("TotalIncome", GetType(Double)))
@@ -133,10 +133,10 @@ Partial Public Class frmPersonBeforeProcess
                 Try
                     dt.Columns.Add(New System.Data.DataColumn(rowProcess("incomeNameT") & "", GetType(Double)))
                 Catch ex As Exception
-                    Dim s1() As String = ex.Message.Split("'")
+                    Dim quoteParts() As String = ex.Message.Split("'")
                     ' The warning names the duplicated item and points to the company
                     ' income/deduction settings.
-                    MessageBox.Show("คุณมีการตั้งค่า  " & s1(1) & "  ซ้ำกัน กรุณาเช็คที่เมนูตั้งค่าบริษัท >> กำหนดรายการได้/รายการหัก ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Question)
+                    MessageBox.Show("คุณมีการตั้งค่า  " & quoteParts(1) & "  ซ้ำกัน กรุณาเช็คที่เมนูตั้งค่าบริษัท >> กำหนดรายการได้/รายการหัก ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Question)
                 End Try
 
             Next
