@@ -61,8 +61,8 @@ Partial Public Class frmPersonBeforeProcess
                     ' The exception text quotes the column name, so the piece after the first
                     ' apostrophe is the name. For "A column named 'Bonus' already belongs to this
                     ' DataTable." it is "Bonus".
-                    Dim arrPw() As String = ex.Message.Split("'")
-                    MessageBox.Show("You have settings " & arrPw(1) & "  Please check the company settings menu >> Set Income/Set Deduct ", "Alert", MessageBoxButtons.OK, MessageBoxIcon.Question)
+                    Dim quoteParts() As String = ex.Message.Split("'")
+                    MessageBox.Show("You have settings " & quoteParts(1) & "  Please check the company settings menu >> Set Income/Set Deduct ", "Alert", MessageBoxButtons.OK, MessageBoxIcon.Question)
                 End Try
             Next
             ' The totals must stay the last three columns, because the loop at the end styles
@@ -144,8 +144,8 @@ Partial Public Class frmPersonBeforeProcess
                 Try
                     Tb.Columns.Add(New DataColumn(dr("incomeNameT") & "", GetType(Double)))
                 Catch ex As Exception
-                    Dim arrPw() As String = ex.Message.Split("'")
-                    MessageBox.Show("คุณมีการตั้งค่า " & arrPw(1) & " ซ้ำกัน กรุณาเช็คที่เมนูตั้งค่าบริษัท >> กำหนดรายการได้/รายการหัก ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Question)
+                    Dim quoteParts() As String = ex.Message.Split("'")
+                    MessageBox.Show("คุณมีการตั้งค่า " & quoteParts(1) & " ซ้ำกัน กรุณาเช็คที่เมนูตั้งค่าบริษัท >> กำหนดรายการได้/รายการหัก ", "แจ้งเตือน", MessageBoxButtons.OK, MessageBoxIcon.Question)
                 End Try
             Next
             ' These three must remain last for the closing loop, as in the English branch.
