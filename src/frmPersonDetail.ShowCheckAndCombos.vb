@@ -12,7 +12,7 @@ Partial Public Class frmPersonDetail
     ''' nothing, so values appear from the second call on.
     ''' </summary>
     Private Sub ShowCheck()
-        Dim sTmp, [CStr] As String
+        Dim empPfCal, comPfCal As String
         Dim DataTmp As Mydata = New Mydata(adoConn)
         Dim DsTmp As DataSet = New DataSet
         If ckLoad = "Load" Then
@@ -88,15 +88,15 @@ Partial Public Class frmPersonDetail
             End Try
             ' These two reads are outside any Try; a row always exists at this point. & ""
             ' turns DBNull into "", which means unset.
-            sTmp = DsTmp.Tables("Tmp").Rows(0)("PFEmpCal") & ""
-            [CStr] = DsTmp.Tables("Tmp").Rows(0)("PFComCal") & ""
+            empPfCal = DsTmp.Tables("Tmp").Rows(0)("PFEmpCal") & ""
+            comPfCal = DsTmp.Tables("Tmp").Rows(0)("PFComCal") & ""
             ' For valvinia there are three choices: "Y", "M" (RadioButton1 and RadioButton2), and
             ' anything else. Other installations only tell "Y" from anything else.
             If ChkCust = "valvinia" Then
                 ' An empty value leaves these radio buttons as they were, so no choice is made for
                 ' this person.
-                If sTmp <> "" Then
-                    TmpData = sTmp
+                If empPfCal <> "" Then
+                    TmpData = empPfCal
                     If TmpData = "Y" Then
                         rbPF_ECalYr.Checked = True
                     ElseIf TmpData = "M" Then
@@ -106,8 +106,8 @@ Partial Public Class frmPersonDetail
                         rbPF_ECalEach.Checked = True
                     End If
                 End If
-                If [CStr] <> "" Then
-                    TmpData = [CStr]
+                If comPfCal <> "" Then
+                    TmpData = comPfCal
                     If TmpData = "Y" Then
                         rbPF_CCalYr.Checked = True
                     ElseIf TmpData = "M" Then
@@ -118,16 +118,16 @@ Partial Public Class frmPersonDetail
                     End If
                 End If
             Else
-                If sTmp <> "" Then
-                    TmpData = sTmp
+                If empPfCal <> "" Then
+                    TmpData = empPfCal
                     If TmpData = "Y" Then
                         rbPF_ECalYr.Checked = True
                     Else
                         rbPF_ECalEach.Checked = True
                     End If
                 End If
-                If [CStr] <> "" Then
-                    TmpData = [CStr]
+                If comPfCal <> "" Then
+                    TmpData = comPfCal
                     If TmpData = "Y" Then
                         rbPF_CCalYr.Checked = True
                     Else
