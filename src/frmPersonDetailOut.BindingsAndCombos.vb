@@ -115,8 +115,8 @@ Partial Public Class frmPersonDetailOut
         Dim Mydata As New Mydata(adoConn)
         Dim dsTmp As New DataSet
 
-        Dim TmpSSF As String
-        Dim TmpPF As String
+        Dim empPfCal As String
+        Dim comPfCal As String
         ' While ckLoad is "Load", the call only switches it to "NOLoad" and leaves the controls as
         ' they are. Every later call queries the database.
         If ckLoad = "Load" Then
@@ -166,15 +166,15 @@ Partial Public Class frmPersonDetailOut
                 cmbSalary.SelectedIndex = 1
             End If
 
-            ' Appending "" turns a null field into an empty string. TmpSSF holds PFEmpCal
-            ' (employee) and TmpPF holds PFComCal (company).
-            TmpSSF = dsTmp.Tables("Tmp").Rows(0)("PFEmpCal") & ""
-            TmpPF = dsTmp.Tables("Tmp").Rows(0)("PFComCal") & ""
+            ' Appending "" turns a null field into an empty string. empPfCal holds PFEmpCal
+            ' (employee) and comPfCal holds PFComCal (company).
+            empPfCal = dsTmp.Tables("Tmp").Rows(0)("PFEmpCal") & ""
+            comPfCal = dsTmp.Tables("Tmp").Rows(0)("PFComCal") & ""
 
             ' An empty value leaves both employee radio buttons as they were. "Y" selects the
             ' yearly option, and any other text selects the per-period option.
-            If Not (TmpSSF = "") Then
-                TmpData = TmpSSF
+            If Not (empPfCal = "") Then
+                TmpData = empPfCal
                 If TmpData = "Y" Then
                     rbPF_ECalYr.Checked = True
                 Else
@@ -185,8 +185,8 @@ Partial Public Class frmPersonDetailOut
 
             ' The company calculation follows the same rule as the employee one above: empty
             ' changes nothing, and "Y" means yearly.
-            If Not (TmpPF = "") Then
-                TmpData = TmpPF
+            If Not (comPfCal = "") Then
+                TmpData = comPfCal
                 If TmpData = "Y" Then
                     rbPF_CCalYr.Checked = True
                 Else
