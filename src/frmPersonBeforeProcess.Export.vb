@@ -35,7 +35,7 @@ Partial Public Class frmPersonBeforeProcess
         Dim testPrice As Integer
         Dim daX As Mydata = New Mydata(adoConn)
         Dim dsX As DataSet = New DataSet
-        Dim omvariable(2) As Long
+        Dim progressCount(2) As Long
         Dim dsX2 As DataSet = New DataSet
         Dim findText As String
 
@@ -49,8 +49,8 @@ Partial Public Class frmPersonBeforeProcess
             Dim i, ii, r, c As Integer
             Dim Ncc, pRowCount As Long
             ii = 0 : r = 2 : c = 1
-            omvariable(0) = 0 : omvariable(1) = 0 : omvariable(2) = 0
-            omvariable(0) = gexAllowExp.RowCount
+            progressCount(0) = 0 : progressCount(1) = 0 : progressCount(2) = 0
+            progressCount(0) = gexAllowExp.RowCount
             XtraProgressBar2.BarValue = 0
 
             Ncc = gexAllowExp.RootTable.Columns.Count
@@ -66,7 +66,7 @@ Partial Public Class frmPersonBeforeProcess
             Next
             gexAllowExp.MoveFirst()
 
-            omvariable(0) = dsX2.Tables("AllowExp").Rows.Count
+            progressCount(0) = dsX2.Tables("AllowExp").Rows.Count
 
 
             xgp3.Visible = True
@@ -78,10 +78,10 @@ Partial Public Class frmPersonBeforeProcess
 
                 ' Lets the form repaint the progress bar during the long cell-by-cell loop.
                 System.Windows.Forms.Application.DoEvents()
-                omvariable(1) = omvariable(1) + 1
+                progressCount(1) = progressCount(1) + 1
                 ' Once the bar reaches BarMax it is no longer updated for the remaining rows.
                 If XtraProgressBar2.BarValue < XtraProgressBar2.BarMax Then
-                    XtraProgressBar2.BarValue = Int(omvariable(1) / omvariable(0) * 100)
+                    XtraProgressBar2.BarValue = Int(progressCount(1) / progressCount(0) * 100)
                     XtraProgressBar2.TextBegin = "กำลังส่งออกข้อมูล...  "
                     XtraProgressBar2.BarPerformStep(False)
 
@@ -157,7 +157,7 @@ Partial Public Class frmPersonBeforeProcess
         Dim lowRow, Ncc As Integer
         Dim daX As Mydata = New Mydata(adoConn)
         Dim dsX As DataSet = New DataSet
-        Dim omvariable(2) As Long
+        Dim progressCount(2) As Long
         Dim dsX2 As DataSet = New DataSet
         Dim i, ii, r, c As Integer
         Dim wbExcel As New ClosedXML.Excel.XLWorkbook
@@ -168,8 +168,8 @@ Partial Public Class frmPersonBeforeProcess
 
             lowRow = dsX2.Tables(0).Rows.Count
             ii = 0 : r = 2 : c = 1
-            omvariable(0) = 0 : omvariable(1) = 0 : omvariable(2) = 0
-            omvariable(0) = grid.RowCount
+            progressCount(0) = 0 : progressCount(1) = 0 : progressCount(2) = 0
+            progressCount(0) = grid.RowCount
             bar.BarValue = 0
 
             Ncc = grid.RootTable.Columns.Count
@@ -186,7 +186,7 @@ Partial Public Class frmPersonBeforeProcess
             Next
             grid.MoveFirst()
 
-            omvariable(0) = dsX2.Tables(0).Rows.Count
+            progressCount(0) = dsX2.Tables(0).Rows.Count
 
 
             panel1.Visible = True
@@ -195,9 +195,9 @@ Partial Public Class frmPersonBeforeProcess
             For rc = 1 To grid.RecordCount
 
                 System.Windows.Forms.Application.DoEvents()
-                omvariable(1) = omvariable(1) + 1
+                progressCount(1) = progressCount(1) + 1
                 If bar.BarValue < bar.BarMax Then
-                    bar.BarValue = Int(omvariable(1) / omvariable(0) * 100)
+                    bar.BarValue = Int(progressCount(1) / progressCount(0) * 100)
                     bar.TextBegin = "กำลังส่งออกข้อมูล...  "
                     bar.BarPerformStep(False)
 
@@ -247,19 +247,19 @@ Partial Public Class frmPersonBeforeProcess
             panel2.Visible = False
             ' The file name carries the time down to the second, so each export normally gets a
             ' new file.
-            Dim spk As String = ("TmpData") & Date.Now.ToString("HHmmss") & ".xlsx"
-            Dim mdx As String = String.Empty
-            mdx = Application.StartupPath
+            Dim excelFileName As String = ("TmpData") & Date.Now.ToString("HHmmss") & ".xlsx"
+            Dim startupFolder As String = String.Empty
+            startupFolder = Application.StartupPath
 
             Try
                 ' MkDir throws when the folder already exists, and the empty catch lets that pass.
-                MkDir(mdx & "\tmpExcel")
+                MkDir(startupFolder & "\tmpExcel")
 
             Catch ex As Exception
             End Try
             ' Earlier exports are removed before saving. A file still open in Excel cannot be
             ' deleted, and the empty catch skips it.
-            Dim array As String() = System.IO.Directory.GetFiles(mdx & "\tmpExcel", "*.xlsx")
+            Dim array As String() = System.IO.Directory.GetFiles(startupFolder & "\tmpExcel", "*.xlsx")
             For Each file As String In array
                 Try
                     System.IO.File.Delete(file)
@@ -268,11 +268,11 @@ Partial Public Class frmPersonBeforeProcess
                 End Try
             Next
 
-            wbExcel.SaveAs(mdx + "\tmpExcel\" + spk)
+            wbExcel.SaveAs(startupFolder + "\tmpExcel\" + excelFileName)
             Try
 
                 ' Opens the saved file with whatever program Windows associates with .xlsx.
-                System.Diagnostics.Process.Start(mdx & "\tmpExcel\" & spk)
+                System.Diagnostics.Process.Start(startupFolder & "\tmpExcel\" & excelFileName)
             Catch ex As Exception
             End Try
             xgp1.Visible = False
