@@ -301,9 +301,9 @@ Partial Public Class frmMainETelbeLio
     End Sub
 
     Private Sub แผนดสกนำสงธนาคารToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_9_2.Click
-        Dim frmfrmDiskBank As New frmDiskBank
-        frmfrmDiskBank.MdiParent = FMain
-        frmfrmDiskBank.Show()
+        Dim frmDiskBank As New frmDiskBank
+        frmDiskBank.MdiParent = FMain
+        frmDiskBank.Show()
     End Sub
 
     Private Sub รายงานนำสงประกนสงคมสปส110ToolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles PR3_10_1.Click
