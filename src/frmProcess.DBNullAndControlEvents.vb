@@ -9,9 +9,9 @@ Partial Public Class frmProcess
     Friend WithEvents WDTK As System.Windows.Forms.NumericUpDown
 
 Public Sub File_WriteLine(ByVal txt_WriteLine As String)
-    ' IsError is set before writing, so any logged line flags an error. W1 must already be open.
+    ' IsError is set before writing, so any logged line flags an error. logWriter must already be open.
     IsError = True
-    W1.WriteLine(txt_WriteLine)
+    logWriter.WriteLine(txt_WriteLine)
 End Sub
 Sub updateDBNull()
     sqlStr = " update PR_ConfigIncome  set IncomeFix = 0  where IncomeFix is null "

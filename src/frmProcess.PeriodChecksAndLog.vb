@@ -12,7 +12,7 @@ Imports System.IO
 Partial Public Class frmProcess
     Inherits System.Windows.Forms.Form
 
-    Dim W1 As System.IO.StreamWriter
+    Dim logWriter As System.IO.StreamWriter
     Public IsError As Boolean
     Private CountPersonProcess As Integer
     Private daTmpTime As New Mydata(adoConn)
@@ -63,11 +63,11 @@ Partial Public Class frmProcess
     End Sub
 #End Region
     ''' <summary>
-    ''' Any line written here marks the run as failed. W1 must already be open.
+    ''' Any line written here marks the run as failed. logWriter must already be open.
     ''' </summary>
     Public Sub File_WriteLineP(ByVal txt_WriteLineP As String)
         Me.IsError = True
-        W1.WriteLine(txt_WriteLineP)
+        logWriter.WriteLine(txt_WriteLineP)
     End Sub
     Private Sub CheckLog()
         Dim TmpLogMsg As String = ""

@@ -326,7 +326,7 @@ Partial Public Class frmProcess
         ' for each person.
         If ChkCust = "dormetro" Then
             BankError = Application.StartupPath & "\NotTime.txt"
-            W1 = New System.IO.StreamWriter(BankError, False, System.Text.Encoding.Default)
+            logWriter = New System.IO.StreamWriter(BankError, False, System.Text.Encoding.Default)
 
             TmpData = Process_PersonID.TmpSalaryCal
         End If
@@ -585,9 +585,9 @@ Partial Public Class frmProcess
 
 
             ':::::::::::::Close File Error_LogTime:::::::::::::::
-            W1.Close()
+            logWriter.Close()
             ' chkStringP is only set when a line was written, so the file opens only when someone
-            ' was logged. W1 is closed first so the text is flushed.
+            ' was logged. logWriter is closed first so the text is flushed.
             If Not (chkStringP = "") Then
                 System.Diagnostics.Process.Start(Application.StartupPath & "\NotTime.txt")
             End If
@@ -672,7 +672,7 @@ Partial Public Class frmProcess
                     MessageBox.Show(Tmsg.ประมวลผลเรียบร้อย, Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             Else
-                W1 = New System.IO.StreamWriter(ErrorPath, False, System.Text.Encoding.Default)
+                logWriter = New System.IO.StreamWriter(ErrorPath, False, System.Text.Encoding.Default)
 
                 str = "รหัสพนักงานที่ไม่สามารถประมวลผลได้ตามเงื่อนไข"
                 File_WriteLine(str)
@@ -695,7 +695,7 @@ Partial Public Class frmProcess
                 Else
                     MessageBox.Show(Tmsg.ประมวลผลเรียบร้อย & " จำนวนพนักงานที่เลือกประมวลทั้งหมด " & CountPersonNoProcess & " คน  จำนวนพนักงานที่ประมวลผลสำเร็จ " & CountPersonNoProcess1 & " คน ", Tmsg.ผลการทำงาน, MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
-                W1.Close()
+                logWriter.Close()
                 ' str still holds the header only when no failure line was written. In that case
                 ' Notepad is not opened.
                 If Not (str = "รหัสพนักงานที่ไม่สามารถประมวลผลได้ตามเงื่อนไข") Then
