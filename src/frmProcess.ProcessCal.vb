@@ -4,7 +4,7 @@ Option Explicit On
 Imports System.IO
 Partial Public Class frmProcess
     Inherits System.Windows.Forms.Form
-    Dim BankError As String
+    Dim notTimeLogPath As String
     Dim checkcal As Boolean
     Dim chkStringP As String
     Dim daLoad As New Mydata(adoConn)
@@ -325,8 +325,8 @@ Partial Public Class frmProcess
         ' instead of stopping the run. The current TmpSalaryCal is captured once, then rechecked
         ' for each person.
         If ChkCust = "dormetro" Then
-            BankError = Application.StartupPath & "\NotTime.txt"
-            logWriter = New System.IO.StreamWriter(BankError, False, System.Text.Encoding.Default)
+            notTimeLogPath = Application.StartupPath & "\NotTime.txt"
+            logWriter = New System.IO.StreamWriter(notTimeLogPath, False, System.Text.Encoding.Default)
 
             TmpData = Process_PersonID.TmpSalaryCal
         End If
