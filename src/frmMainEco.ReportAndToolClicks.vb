@@ -64,12 +64,11 @@ Partial Public Class frmMainEco
     End Sub
 
     Private Sub รายงานหนงสอรบรองหกเงนสมทบแบบแสดงรายละเอยดToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles รายงานหนงสอรบรองหกเงนสมทบแบบแสดงรายละเอยดToolStripMenuItem.Click
-        ' This item opens the tax report form, not the payroll one, even though the variable is
-        ' named frmReport_Payroll.
-        Dim frmReport_Payroll As New FrmReportTax
-        frmReport_Payroll.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบรายละเอียด
-        frmReport_Payroll.ShowDialog()
-        frmReport_Payroll.Dispose()
+        ' This item opens the tax report form, not the payroll one.
+        Dim frmReport_Tax As New FrmReportTax
+        frmReport_Tax.rpt_Name = Report_Name.รายงานหนังสือรับรองหักเงินสมทบรายละเอียด
+        frmReport_Tax.ShowDialog()
+        frmReport_Tax.Dispose()
     End Sub
 
     Private Sub ToolStripMenuItem1_Click_2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
