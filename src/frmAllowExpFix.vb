@@ -342,7 +342,7 @@ Partial Public Class frmAllowExpFix
         GridEX1.RootTable.Groups.Add(gIndex)
         Dim gStart = GridEX1.RootTable.Groups.Count
         ' The interval is set only on the group that was just added.
-        If Not gStart = 0 Then GridEX1.RootTable.Groups(gStart - 1).GroupInterval = CType(2, Janus.Windows.GridEX.GroupInterval)
+        If Not gStart = 0 Then GridEX1.RootTable.Groups(gStart - 1).GroupInterval = Janus.Windows.GridEX.GroupInterval.Text
     End Sub
     Private Sub MenuItem3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         GroupBy = "Cmb1ID"
