@@ -321,13 +321,13 @@ Partial Public Class frmSettingPeriodRenvenex
                 ArrPM2(18) = TampPF175_M
                 ArrPM2(19) = TampPF176_M
                 ArrPM2(20) = TampPF168_M
-                Dim bb As String
+                Dim memberLine As String
                 ' Fields are joined with no separators or padding, so each value must already have
                 ' its fixed width. A short company or member code shifts every later field. The
                 ' Space fields fill blank columns of 5, 25 and 13 characters.
-                bb = ArrPM2(0) & ArrPM2(1) & ArrPM2(2) & ArrPM2(3) & ArrPM2(4) & ArrPM2(5) & ArrPM2(6) & ArrPM2(7) & ArrPM2(8) & ArrPM2(9) & ArrPM2(10) & ArrPM2(11) & ArrPM2(12) & ArrPM2(13) & ArrPM2(14) & ArrPM2(15) & ArrPM2(16) & ArrPM2(17) & ArrPM2(18) & ArrPM2(19) & ArrPM2(20)
+                memberLine = ArrPM2(0) & ArrPM2(1) & ArrPM2(2) & ArrPM2(3) & ArrPM2(4) & ArrPM2(5) & ArrPM2(6) & ArrPM2(7) & ArrPM2(8) & ArrPM2(9) & ArrPM2(10) & ArrPM2(11) & ArrPM2(12) & ArrPM2(13) & ArrPM2(14) & ArrPM2(15) & ArrPM2(16) & ArrPM2(17) & ArrPM2(18) & ArrPM2(19) & ArrPM2(20)
 
-                txt.WriteLine(bb)
+                txt.WriteLine(memberLine)
 
             Next
             txt.Close()
