@@ -35,7 +35,7 @@ Partial Public Class frmAllowExpPrilato
 
 #Region "ShowData"
     Public Sub ShowData()
-        Dim Trs As String
+        Dim sqlAmount As String
         Dim dv As DataView
         Dim GroupId As String
         Dim GroupId2 As String = ""
@@ -178,9 +178,9 @@ Partial Public Class frmAllowExpPrilato
         End If
 
         GridEX1.DataSource = Nothing
-        Trs = LoadSQLPayroll.sqlAllowPrilato & "WHERE  " & WhereUser & "" & WhereCompany & "" & WherePersonStatus1 & "" & WhereYMP & " and IncomeAuto='" & SqlText(cmbDetail.Value) & "' " & WhGroup & "" & WhCombo
+        sqlAmount = LoadSQLPayroll.sqlAllowPrilato & "WHERE  " & WhereUser & "" & WhereCompany & "" & WherePersonStatus1 & "" & WhereYMP & " and IncomeAuto='" & SqlText(cmbDetail.Value) & "' " & WhGroup & "" & WhCombo
 
-        daLoad.GetDataset(dsLoad, Trs, "Load")
+        daLoad.GetDataset(dsLoad, sqlAmount, "Load")
         GridEX1.SetDataBinding(dsLoad, "Load")
         txtInDeName.Text = cmbDetail.Text
         ' Column 6 must be the amount column in the sqlAllowPrilato result. The format keeps at
