@@ -1302,9 +1302,8 @@ Public Class ClassC_LineSlip
                                  " PRT_DataPay ON PNT_Person.PersonID = PRT_DataPay.PersonID  INNER JOIN  " & _
                                  " PRM_SlipPersonType ON  PNT_Person.PersonID = PRM_SlipPersonType.PersonID "
 
-        ' Despite their names, tmp_Frm holds the select list and tmp_Frm_B the FROM clause for
-        ' this branch. This branch adds NNameO and Cmb2NameT.
-        Dim tmp_Frm As String = " SELECT Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE,Cmb2NameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
+        ' The select list and FROM clause for this branch, which adds NNameO and Cmb2NameT.
+        Dim tmp_slqO As String = " SELECT Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE,Cmb2NameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
                                " PNM_Initial.InitialT + ' ' +  PNT_Person.FnameT + ' ' +  PNT_Person.LnameT AS NNameT ," & _
                                " PNM_Initial.InitialNameOther + ' ' +  PNT_PersonOther.FName + ' ' +  PNT_PersonOther.LName AS NNameO ," & _
                                " PNT_Person.PersonID  ,PNM_Initial.InitialE + ' '+ PNT_Person.FnameE + ' ' + PNT_Person.LnameE as NNameE , " & _
@@ -1312,7 +1311,7 @@ Public Class ClassC_LineSlip
 
         ' PNT_PersonOther is left-joined. If a person has no row there, NNameO is NULL and is
         ' written as an empty name.
-        Dim tmp_Frm_B As String = " FROM  PNT_Person INNER JOIN " & _
+        Dim tmp_FrmO As String = " FROM  PNT_Person INNER JOIN " & _
                                  "PNM_Sex ON  PNT_Person.SexID =  PNM_Sex.SexID INNER JOIN " & _
                                  " PNM_Position ON  PNT_Person.PositionID =  PNM_Position.PositionID INNER JOIN " & _
                                  " PNM_Cmb1 ON PNT_Person.Cmb1ID = PNM_Cmb1.Cmb1ID INNER JOIN " & _
@@ -1337,7 +1336,7 @@ Public Class ClassC_LineSlip
         ' These two ChkCust values take the other-language name and the Thai Cmb2 name. The insert
         ' below repeats the same test, so both places must change together.
         If ChkCust = "soldato" Or ChkCust = "renrilio" Then
-            sqlStr = tmp_Frm & tmp_Frm_B & " Where   PNT_Person.PersonID = " & Personid
+            sqlStr = tmp_slqO & tmp_FrmO & " Where   PNT_Person.PersonID = " & Personid
             da_tr.GetDataset(ds_tr, sqlStr, "Person")
         Else
             sqlStr = tmp_slqE & tmp_FrmE & " Where   PNT_Person.PersonID = " & Personid
