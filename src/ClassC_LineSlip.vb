@@ -950,7 +950,7 @@ Public Class ClassC_LineSlip
 
         ' tmpGroup is spliced into the select list as is. It must end with a comma and supply
         ' columns named G1, G2 and G3, which the insert reads.
-        Dim tmp_slq As String = " SELECT Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
+        Dim tmp_sql As String = " SELECT Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
                                 " PNM_Initial.InitialT + ' ' +  PNT_Person.FnameT + ' ' +  PNT_Person.LnameT AS NNameT ," & _
                                 " PNT_Person.PersonID  ,PNM_Initial.InitialE + ' '+ PNT_Person.FnameE + ' ' + PNT_Person.LnameE as NNameE , " & _
                                 " PNM_Position.PositionNameE     ,PRT_DataPay.AccountNO, PNT_Person.TypeProcessSalary  "
@@ -976,7 +976,7 @@ Public Class ClassC_LineSlip
 
         End Try
 
-        sqlStr = tmp_slq & tmp_Frm & " Where   PNT_Person.PersonID = " & Personid
+        sqlStr = tmp_sql & tmp_Frm & " Where   PNT_Person.PersonID = " & Personid
 
         da_tr.GetDataset(ds_tr, sqlStr, "Person")
 
@@ -1121,7 +1121,7 @@ Public Class ClassC_LineSlip
             Exit Sub
         End If
 
-        Dim tmp_slq As String = " SELECT Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
+        Dim tmp_sql As String = " SELECT Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
                                 " PNM_Initial.InitialT + ' ' +  PNT_Person.FnameT + ' ' +  PNT_Person.LnameT AS NNameT ," & _
                                 " PNT_Person.PersonID  ,PNM_Initial.InitialE + ' '+ PNT_Person.FnameE + ' ' + PNT_Person.LnameE as NNameE , " & _
                                 " PNM_Position.PositionNameE     ,PRT_DataPay.AccountNO, PNT_Person.TypeProcessSalary  "
@@ -1145,7 +1145,7 @@ Public Class ClassC_LineSlip
 
         End Try
 
-        sqlStr = tmp_slq & tmp_Frm & " Where   PNT_Person.PersonID = " & Personid
+        sqlStr = tmp_sql & tmp_Frm & " Where   PNT_Person.PersonID = " & Personid
 
         da_tr.GetDataset(ds_tr, sqlStr, "Person")
 
@@ -1284,7 +1284,7 @@ Public Class ClassC_LineSlip
         End If
 
         ' The inner join to PRM_SlipPersonType skips any person who has no slip-language row.
-        Dim tmp_slqE As String = " SELECT Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE, " & tmpGroup & " PNT_Person.PersonCode , " & _
+        Dim tmp_sqlE As String = " SELECT Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE, " & tmpGroup & " PNT_Person.PersonCode , " & _
                                 " PNM_Initial.InitialT + ' ' +  PNT_Person.FnameT + ' ' +  PNT_Person.LnameT AS NNameT ," & _
                                 " PNT_Person.PersonID  ,PNM_Initial.InitialE + ' '+ PNT_Person.FnameE + ' ' + PNT_Person.LnameE as NNameE , " & _
                                 " PNM_Position.PositionNameE     ,PRM_SlipPersonType.ID_SlipLang ,PRT_DataPay.AccountNO, PNT_Person.TypeProcessSalary  "
@@ -1303,7 +1303,7 @@ Public Class ClassC_LineSlip
                                  " PRM_SlipPersonType ON  PNT_Person.PersonID = PRM_SlipPersonType.PersonID "
 
         ' The select list and FROM clause for this branch, which adds NNameO and Cmb2NameT.
-        Dim tmp_slqO As String = " SELECT Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE,Cmb2NameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
+        Dim tmp_sqlO As String = " SELECT Cmb1NameE,Cmb2NameE,Cmb3NameE,Cmb4NameE,Cmb5NameE,Cmb6NameE,PositionNameE,Cmb2NameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
                                " PNM_Initial.InitialT + ' ' +  PNT_Person.FnameT + ' ' +  PNT_Person.LnameT AS NNameT ," & _
                                " PNM_Initial.InitialNameOther + ' ' +  PNT_PersonOther.FName + ' ' +  PNT_PersonOther.LName AS NNameO ," & _
                                " PNT_Person.PersonID  ,PNM_Initial.InitialE + ' '+ PNT_Person.FnameE + ' ' + PNT_Person.LnameE as NNameE , " & _
@@ -1336,10 +1336,10 @@ Public Class ClassC_LineSlip
         ' These two ChkCust values take the other-language name and the Thai Cmb2 name. The insert
         ' below repeats the same test, so both places must change together.
         If ChkCust = "soldato" Or ChkCust = "renrilio" Then
-            sqlStr = tmp_slqO & tmp_FrmO & " Where   PNT_Person.PersonID = " & Personid
+            sqlStr = tmp_sqlO & tmp_FrmO & " Where   PNT_Person.PersonID = " & Personid
             da_tr.GetDataset(ds_tr, sqlStr, "Person")
         Else
-            sqlStr = tmp_slqE & tmp_FrmE & " Where   PNT_Person.PersonID = " & Personid
+            sqlStr = tmp_sqlE & tmp_FrmE & " Where   PNT_Person.PersonID = " & Personid
             da_tr.GetDataset(ds_tr, sqlStr, "Person")
         End If
 
@@ -1474,7 +1474,7 @@ Public Class ClassC_LineSlip
             Exit Sub
         End If
 
-        Dim tmp_slq As String = " SELECT Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
+        Dim tmp_sql As String = " SELECT Cmb1NameT,Cmb2NameT,Cmb3NameT,Cmb4NameT,Cmb5NameT,Cmb6NameT,PositionNameT, " & tmpGroup & " PNT_Person.PersonCode , " & _
                                 " PNM_Initial.InitialT + ' ' +  PNT_Person.FnameT + ' ' +  PNT_Person.LnameT AS NNameT ," & _
                                 " PNT_Person.PersonID  ,PNM_Initial.InitialE + ' '+ PNT_Person.FnameE + ' ' + PNT_Person.LnameE as NNameE , " & _
                                 " PNM_Position.PositionNameE     ,PRT_DataPay.AccountNO, PNT_Person.TypeProcessSalary  "
@@ -1498,7 +1498,7 @@ Public Class ClassC_LineSlip
 
         End Try
 
-        sqlStr = tmp_slq & tmp_Frm & " Where   PNT_Person.PersonID = " & Personid
+        sqlStr = tmp_sql & tmp_Frm & " Where   PNT_Person.PersonID = " & Personid
 
         da_tr.GetDataset(ds_tr, sqlStr, "Person")
 
