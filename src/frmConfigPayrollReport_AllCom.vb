@@ -372,7 +372,7 @@ Partial Public Class frmConfigPayrollReport_AllCom
     ''' <summary>
     ''' Gives the main window its module caption back when this form closes.
     ''' </summary>
-    Private Sub frmConfigPayrollReport_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
+    Private Sub frmConfigPayrollReport_AllCom_Closed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Closed
         FMain.Text = ModulClass.ModuleNameCompany
     End Sub
 
