@@ -27,70 +27,70 @@ Public Class connExecutePub
     End Sub
     Public Sub sqlParameter(ByVal xtype As String)
         Dim sarr() As String
-        Dim sql As SqlParameter
+        Dim param As SqlParameter
         sarr = Split(xtype, ";")
         Select Case adoConn
             Case 1
                 Dim icount As Integer = 0
                 For icount = 0 To sarr.Length - 1
-                    sql = New SqlParameter
-                    sql.ParameterName = "@p" & icount + 1
+                    param = New SqlParameter
+                    param.ParameterName = "@p" & icount + 1
                     Select Case UCase(sarr(icount))
                         Case "D"
-                            sql.SqlDbType = SqlDbType.DateTime
+                            param.SqlDbType = SqlDbType.DateTime
                         Case "C"
-                            sql.SqlDbType = SqlDbType.VarChar
+                            param.SqlDbType = SqlDbType.VarChar
                         Case "I"
-                            sql.SqlDbType = SqlDbType.Int
+                            param.SqlDbType = SqlDbType.Int
                         Case "NV"
-                            sql.SqlDbType = SqlDbType.NVarChar
+                            param.SqlDbType = SqlDbType.NVarChar
                         Case "NM"
-                            sql.SqlDbType = SqlDbType.Decimal
+                            param.SqlDbType = SqlDbType.Decimal
                         Case "NT"
-                            sql.SqlDbType = SqlDbType.NText
+                            param.SqlDbType = SqlDbType.NText
                         Case "B"
-                            sql.SqlDbType = SqlDbType.Bit
+                            param.SqlDbType = SqlDbType.Bit
                         Case "T"
-                            sql.SqlDbType = SqlDbType.Text
+                            param.SqlDbType = SqlDbType.Text
                         Case "R"
-                            sql.SqlDbType = SqlDbType.Real
+                            param.SqlDbType = SqlDbType.Real
                         Case "F"
-                            sql.SqlDbType = SqlDbType.Float
+                            param.SqlDbType = SqlDbType.Float
                         Case "DO"
-                            sql.SqlDbType = SqlDbType.Decimal
+                            param.SqlDbType = SqlDbType.Decimal
                     End Select
-                    Me.cmdsqlPub.Parameters.Add(sql)
+                    Me.cmdsqlPub.Parameters.Add(param)
                 Next
             Case 2
         End Select
     End Sub
     Public Sub sqlParameter_Value(ByVal xname As String, ByVal xtype2 As String, ByVal Fvalue As Object)
-        Dim sql As SqlParameter
+        Dim param As SqlParameter
         Select Case adoConn
             Case 1
-                sql = New SqlParameter
-                sql.ParameterName = xname
+                param = New SqlParameter
+                param.ParameterName = xname
                 Select Case UCase(xtype2)
                     Case "D"
-                        sql.SqlDbType = SqlDbType.DateTime
+                        param.SqlDbType = SqlDbType.DateTime
                     Case "C"
-                        sql.SqlDbType = SqlDbType.VarChar
+                        param.SqlDbType = SqlDbType.VarChar
                     Case "I"
-                        sql.SqlDbType = SqlDbType.Int
+                        param.SqlDbType = SqlDbType.Int
                     Case "NV"
-                        sql.SqlDbType = SqlDbType.NVarChar
+                        param.SqlDbType = SqlDbType.NVarChar
                     Case "NM"
-                        sql.SqlDbType = SqlDbType.Decimal
+                        param.SqlDbType = SqlDbType.Decimal
                     Case "NT"
-                        sql.SqlDbType = SqlDbType.NText
+                        param.SqlDbType = SqlDbType.NText
                     Case "B"
-                        sql.SqlDbType = SqlDbType.Bit
+                        param.SqlDbType = SqlDbType.Bit
                     Case "T"
-                        sql.SqlDbType = SqlDbType.Text
+                        param.SqlDbType = SqlDbType.Text
                     Case "IM"
-                        sql.SqlDbType = SqlDbType.Image
+                        param.SqlDbType = SqlDbType.Image
                 End Select
-                Me.cmdsqlPub.Parameters.Add(sql)
+                Me.cmdsqlPub.Parameters.Add(param)
                 Me.cmdsqlPub.Parameters(xname).Value = Fvalue
             Case 2
         End Select
