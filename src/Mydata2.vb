@@ -189,10 +189,10 @@ Public Class Mydata
         dv_Navigation = New DataView(ds_Navigation.Tables(tblTable))
         dv_Navigation.Sort = colName
         ' Find searches the sorted column and returns -1 when there is no match.
-        Dim intI As Double = dv_Navigation.Find(sFind)
-        If intI >= 0 Then
+        Dim foundIndex As Double = dv_Navigation.Find(sFind)
+        If foundIndex >= 0 Then
             ' P_ID follows row order: the found row's P_ID minus the first row's gives its position.
-            M.BindingContext(ds_Navigation, tblTable).Position = dv_Navigation(intI)("P_ID") - ds_Navigation.Tables(tblTable).Rows(0)("P_ID")
+            M.BindingContext(ds_Navigation, tblTable).Position = dv_Navigation(foundIndex)("P_ID") - ds_Navigation.Tables(tblTable).Rows(0)("P_ID")
             ckFind = True
 
         Else
