@@ -188,21 +188,21 @@ Public Class Mydataweb
 
 	Function FindNavigation(ByVal M As Form, ByVal sFind As String, ByVal colName As String, ByVal tblTable As String, ByVal ds_Navigation As DataSet) As DataSet
 		dv_Navigation = New DataView(ds_Navigation.Tables(tblTable))
-		Dim dr As Double
-		Dim Valid As String
+		Dim foundIndex As Double
+		Dim firstPID As String
 		dv_Navigation.Sort = "P_id"
 		Try
-			Valid = dv_Navigation(0)("p_id") & ""
+			firstPID = dv_Navigation(0)("p_id") & ""
 		Catch ex As Exception
-			Valid = "0"
+			firstPID = "0"
 		End Try
 
 		dv_Navigation.Sort = colName
-		dr = dv_Navigation.Find(sFind)
+		foundIndex = dv_Navigation.Find(sFind)
 
 		' The found row's P_ID minus the lowest P_ID gives the position, e.g. lowest 1 and found 5
 		' gives 4. Find returns -1 when nothing matches, which leaves the position unchanged.
-		If dr >= 0 Then M.BindingContext(ds_Navigation, tblTable).Position = dv_Navigation(dr)("P_ID") - Val(Valid)
+		If foundIndex >= 0 Then M.BindingContext(ds_Navigation, tblTable).Position = dv_Navigation(foundIndex)("P_ID") - Val(firstPID)
 		Return ds_Navigation
 	End Function
 
