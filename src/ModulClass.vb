@@ -1397,7 +1397,7 @@ L0:
             Dim TmpDbl As Double
             Dim sMonth As Double
             Dim Tmpsqlstr() As String
-            Dim tmpStr2 As String
+            Dim custCode As String
 
             If Not PersonID = "" Then
 
@@ -1424,8 +1424,8 @@ L0:
 
                 End Try
                 daChkLoan.GetDataset(dsChkLoan, sSql, "ckLoan")
-                tmpStr2 = App.CustomerCode
-                If tmpStr2 = "001" Then
+                custCode = App.CustomerCode
+                If custCode = "001" Then
 
                     If CalWorkOld = True Then
                         Result.L_Credit = dsChkLoan.Tables("chkCredit").Rows(0).Item("Salary") * (Val(dsChkLoan.Tables("chkCredit").Rows(0).Item("WorkMStart") & "") * 0.5 / 12)
@@ -1440,7 +1440,7 @@ L0:
                     End If
 
                     Result.L_Balance = Result.L_Credit - Result.L_sumLoan
-                ElseIf tmpStr2 = "002" Then
+                ElseIf custCode = "002" Then
 
                     ''ถ้าอนุญาต ให้ขอกู้ได้หลายครั้ง
                     Result.L_Duplicate = dsChkLoan.Tables("ckLoan").Rows(0).Item("Loan_CanDupplicate")
