@@ -56,8 +56,8 @@ Partial Public Class frmConfigProvidentF
     End Sub
 
     Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
-        Dim from As New frmDepartmentAxapta
-        from.ShowDialog()
+        Dim frm As New frmDepartmentAxapta
+        frm.ShowDialog()
     End Sub
 End Class
 
