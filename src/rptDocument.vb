@@ -41,9 +41,9 @@ Public Class rptDocument
         T.ConnectionInfo.DatabaseName = ""
         T.ConnectionInfo.UserID = TUID
         T.ConnectionInfo.Password = TPW
-        Dim i As Integer
-        For i = 0 To Me.Database.Tables.Count - 1
-            Me.Database.Tables(i).ApplyLogOnInfo(T)
+        Dim tableIndex As Integer
+        For tableIndex = 0 To Me.Database.Tables.Count - 1
+            Me.Database.Tables(tableIndex).ApplyLogOnInfo(T)
         Next
     End Sub
     Private Sub ReportClass_InitReport(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.InitReport
