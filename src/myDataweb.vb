@@ -40,7 +40,7 @@ Public Class Mydataweb
 	Public Function BeginTransactionUpdate(ByVal ds As DataSet, Optional ByVal tbName As String = "table1") As Boolean
 		Select Case adoConn
 			Case 1
-				If CCn.State = 0 Then CCn.Open()
+				If CCn.State = ConnectionState.Closed Then CCn.Open()
 				Cmdbuilder = New SqlCommandBuilder(da)
 
 				CTR = CCn.BeginTransaction(IsolationLevel.ReadCommitted)
@@ -104,7 +104,7 @@ Public Class Mydataweb
 
 		Select Case adoConn
 			Case 1	 'sql
-				If CCn.State = 0 Then CCn.Open()
+				If CCn.State = ConnectionState.Closed Then CCn.Open()
 				da = New SqlDataAdapter(strsql, CCn)
 				Try
 					da.Fill(dataDS, tbName)
