@@ -195,7 +195,7 @@ Partial Public Class FrmReportPayroll
 
                     ' nLine numbers the rows of the current document and restarts at 1 with each
                     ' extra special-income document.
-                    For Each dc As DataRow In ds.Tables("Export").Rows
+                    For Each exportRow As DataRow In ds.Tables("Export").Rows
                         nLine += 1
 
                         cExecute.sqlParameter_Value("@p1", "NV", ccmYear.Value.Year)
@@ -215,40 +215,40 @@ Partial Public Class FrmReportPayroll
                             If str_R = "True" Then
 
 
-                                RemarkSte = dc("Remark").ToString.Split("-")
+                                RemarkSte = exportRow("Remark").ToString.Split("-")
                                 Remark_Rec = RemarkSte(0)
 
                                 cExecute.sqlParameter_Value("@p6", "NV", Remark_Rec)
-                                sheet1.Cell(iRow, 3).SetValue(dc("Remark"))
+                                sheet1.Cell(iRow, 3).SetValue(exportRow("Remark"))
 
                             Else
 
-                                RemarkSte = dc("MatGroup").ToString.Split("-")
+                                RemarkSte = exportRow("MatGroup").ToString.Split("-")
                                 Remark_Rec = RemarkSte(0)
 
                                 cExecute.sqlParameter_Value("@p6", "NV", Remark_Rec)
-                                sheet1.Cell(iRow, 3).SetValue(dc("MatGroup"))
+                                sheet1.Cell(iRow, 3).SetValue(exportRow("MatGroup"))
 
                             End If
 
-                            Account_R = dc("Account_2").ToString.Split("-")
+                            Account_R = exportRow("Account_2").ToString.Split("-")
                             Account_Rec = Account_R(0)
 
                             cExecute.sqlParameter_Value("@p7", "NV", Account_Rec)
-                            sheet1.Cell(iRow, 4).SetValue(dc("Account_2"))
+                            sheet1.Cell(iRow, 4).SetValue(exportRow("Account_2"))
                         Else
 
                             If str_R = "True" Then
-                                cExecute.sqlParameter_Value("@p6", "NV", dc("Remark"))
-                                sheet1.Cell(iRow, 3).SetValue(dc("Remark"))
+                                cExecute.sqlParameter_Value("@p6", "NV", exportRow("Remark"))
+                                sheet1.Cell(iRow, 3).SetValue(exportRow("Remark"))
                             Else
-                                cExecute.sqlParameter_Value("@p6", "NV", dc("MatGroup"))
-                                sheet1.Cell(iRow, 3).SetValue(dc("MatGroup"))
+                                cExecute.sqlParameter_Value("@p6", "NV", exportRow("MatGroup"))
+                                sheet1.Cell(iRow, 3).SetValue(exportRow("MatGroup"))
                             End If
 
 
-                            cExecute.sqlParameter_Value("@p7", "NV", dc("Account_2"))
-                            sheet1.Cell(iRow, 4).SetValue(dc("Account_2"))
+                            cExecute.sqlParameter_Value("@p7", "NV", exportRow("Account_2"))
+                            sheet1.Cell(iRow, 4).SetValue(exportRow("Account_2"))
                         End If
 
                         cExecute.sqlParameter_Value("@p8", "NV", "")
@@ -262,44 +262,44 @@ Partial Public Class FrmReportPayroll
                             cExecute.sqlParameter_Value("@p9", "DO", 0)
                             sheet1.Cell(iRow, 6).SetValue("")
 
-                            cExecute.sqlParameter_Value("@p10", "DO", dc("amount"))
-                            sheet1.Cell(iRow, 7).SetValue(dc("amount"))
+                            cExecute.sqlParameter_Value("@p10", "DO", exportRow("amount"))
+                            sheet1.Cell(iRow, 7).SetValue(exportRow("amount"))
 
                         Else
                             ' Val reads the amount from its text form, so a null amount counts as
                             ' 0 and goes to the credit branch.
-                            If Val(dc("amount") & "") > 0 Then
-                                cExecute.sqlParameter_Value("@p9", "DO", dc("amount"))
-                                sheet1.Cell(iRow, 6).SetValue(dc("amount"))
+                            If Val(exportRow("amount") & "") > 0 Then
+                                cExecute.sqlParameter_Value("@p9", "DO", exportRow("amount"))
+                                sheet1.Cell(iRow, 6).SetValue(exportRow("amount"))
 
                                 cExecute.sqlParameter_Value("@p10", "DO", 0)
                                 sheet1.Cell(iRow, 7).SetValue("")
-                                sumamount += dc("amount")
+                                sumamount += exportRow("amount")
                             Else
                                 cExecute.sqlParameter_Value("@p9", "DO", 0)
                                 sheet1.Cell(iRow, 6).SetValue("")
 
-                                cExecute.sqlParameter_Value("@p10", "DO", dc("amount") * -1)
-                                sheet1.Cell(iRow, 7).SetValue(dc("amount") * -1)
-                                sumamountR += dc("amount") * -1
+                                cExecute.sqlParameter_Value("@p10", "DO", exportRow("amount") * -1)
+                                sheet1.Cell(iRow, 7).SetValue(exportRow("amount") * -1)
+                                sumamountR += exportRow("amount") * -1
 
                                 ' Only credits whose MatGroup or Remark contains these codes add
                                 ' to sumamountSp. The total runs across all income groups of the
                                 ' cost center and is reset only when the next cost center starts.
-                                If dc("MatGroup").ToString.IndexOf("12418") >= 0 Or dc("Remark").ToString.IndexOf("51901") >= 0 Then
-                                    sumamountSp += dc("amount") * -1
+                                If exportRow("MatGroup").ToString.IndexOf("12418") >= 0 Or exportRow("Remark").ToString.IndexOf("51901") >= 0 Then
+                                    sumamountSp += exportRow("amount") * -1
                                 End If
 
                             End If
                         End If
 
-                        cExecute.sqlParameter_Value("@p11", "NV", dc("CostCenterCode"))
-                        sheet1.Cell(iRow, 8).SetValue(dc("CostCenterCode"))
+                        cExecute.sqlParameter_Value("@p11", "NV", exportRow("CostCenterCode"))
+                        sheet1.Cell(iRow, 8).SetValue(exportRow("CostCenterCode"))
 
                         ' Rows whose MatGroup or Remark contains this code get bank code B03, the
                         ' pay date and the BankAccount pay type. All other rows leave those three
                         ' columns empty.
-                        If dc("MatGroup").ToString.IndexOf("10214") >= 0 Or dc("Remark").ToString.IndexOf("10214") >= 0 Then
+                        If exportRow("MatGroup").ToString.IndexOf("10214") >= 0 Or exportRow("Remark").ToString.IndexOf("10214") >= 0 Then
 
                             cExecute.sqlParameter_Value("@p12", "NV", "B03")
                             sheet1.Cell(iRow, 9).SetValue("B03")
@@ -338,12 +338,12 @@ Partial Public Class FrmReportPayroll
                             If str_R = "True" Then
 
 
-                                RemarkSte = dc("Remark").ToString.Split("-")
+                                RemarkSte = exportRow("Remark").ToString.Split("-")
 
 
                             Else
 
-                                RemarkSte = dc("MatGroup").ToString.Split("-")
+                                RemarkSte = exportRow("MatGroup").ToString.Split("-")
 
 
                             End If
@@ -351,7 +351,7 @@ Partial Public Class FrmReportPayroll
 
                             sheet1.Cell(iRow - 1, 3).SetValue(Remark_Rec)
 
-                            Account_R = dc("Account_2").ToString.Split("-")
+                            Account_R = exportRow("Account_2").ToString.Split("-")
                             Account_Rec = Account_R(0)
                             sheet1.Cell(iRow - 1, 4).SetValue(Account_Rec)
 
@@ -415,7 +415,7 @@ Partial Public Class FrmReportPayroll
                                 sheet1.Cell(iRow, 6).SetValue(sumamountSp * 2)
 
                                 sheet1.Cell(iRow, 7).SetValue("")
-                                sheet1.Cell(iRow, 8).SetValue(dc("CostCenterCode"))
+                                sheet1.Cell(iRow, 8).SetValue(exportRow("CostCenterCode"))
 
                                 iRow += 1
 
@@ -469,8 +469,8 @@ Partial Public Class FrmReportPayroll
                                 cExecute.sqlParameter_Value("@p10", "DO", sumamountSp * 2)
                                 sheet1.Cell(iRow, 7).SetValue(sumamountSp * 2)
 
-                                cExecute.sqlParameter_Value("@p11", "NV", dc("CostCenterCode"))
-                                sheet1.Cell(iRow, 8).SetValue(dc("CostCenterCode"))
+                                cExecute.sqlParameter_Value("@p11", "NV", exportRow("CostCenterCode"))
+                                sheet1.Cell(iRow, 8).SetValue(exportRow("CostCenterCode"))
 
                                 cExecute.sqlParameter_Value("@p12", "NV", "B04")
                                 sheet1.Cell(iRow, 9).SetValue("B04")
