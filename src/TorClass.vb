@@ -122,8 +122,7 @@ Public Class TorClass
                 sqlStrFormat(strsql)
                 Dim FAdapter As New SqlDataAdapter
 
-                Dim FCommand = New SqlCommand(strsql, conn)
-                FAdapter.SelectCommand = FCommand
+                FAdapter.SelectCommand = New SqlCommand(strsql, conn)
                 DaList.Add(tbname, FAdapter)
         End Select
 
