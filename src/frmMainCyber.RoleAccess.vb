@@ -8,6 +8,9 @@ Imports CrystalDecisions.CrystalReports.Engine
 Partial Public Class frmMainCyber
     Inherits System.Windows.Forms.Form
 
+    ' Set while the role denies code 028, so that a report code handled later keeps MenuItem2 off.
+    Dim Deny028 As Boolean
+
     'User Role Access
     Private Sub OpenMenu3(ByVal TmpMenu As String, ByVal TmpValue As Integer)
         '0 no access
@@ -23,6 +26,7 @@ Partial Public Class frmMainCyber
                     Me.MenuItem1.Enabled = False
                 Case "028" 'Planning Item
                     Me.MenuItem2.Enabled = False
+                    Deny028 = True
                 Case "029" 'Total Planning
                     Me.MenuItem132.Enabled = False
                 Case "030" 'Training Plan 
@@ -110,6 +114,7 @@ Partial Public Class frmMainCyber
                     Me.MenuItem1.Enabled = True
                 Case "028" 'Planning Item
                     Me.MenuItem2.Enabled = True
+                    Deny028 = False
                 Case "029" 'Total Planning
                     Me.MenuItem132.Enabled = True
                 Case "030" 'Training Plan 
@@ -190,9 +195,8 @@ Partial Public Class frmMainCyber
                 Case "065" 'Crystal Report
                     CloseReport()
                     ' MenuItem2 is also set by code 028 and is not switched off by CloseReport. A
-                    ' later grant of 065, 066 or 067 turns it on even after 028 was denied, and a
-                    ' later 028=0 turns it off again.
-                    OpenMenu2(Me.MenuItem2, 1) 'Crystal Report Planning Individu 
+                    ' grant of 065, 066 or 067 turns it on only while 028 is not denied.
+                    If Not Deny028 Then OpenMenu2(Me.MenuItem2, 1) 'Crystal Report Planning Individu 
                     OpenMenu2(Me.MenuItem35, 1) 'Crystal Report Master Training
                     OpenMenu2(Me.MenuItem30, 1) 'Crystal Report Training Plan
                     OpenMenu2(Me.MenuItem87, 1) 'Crystal Report Detail Training
@@ -200,13 +204,13 @@ Partial Public Class frmMainCyber
                     OpenMenu2(Me.MenuItem108, 1) 'Crystal Report Training Organisasi
                 Case "066" 'Crystal Report Planning From Approve Atasan
                     CloseReport()
-                    OpenMenu2(Me.MenuItem2, 1) 'Crystal Report Planning Individu 
+                    If Not Deny028 Then OpenMenu2(Me.MenuItem2, 1) 'Crystal Report Planning Individu 
                     OpenMenu2(Me.MenuItem42, 1) 'Crystal Report Planning Individu Grouping Line
                     OpenMenu2(Me.MenuItem108, 1) 'Crystal Report Training Organisasi
                     OpenMenu2(Me.MenuItem73, 1) 'Crystal Report Bending Agenda
                 Case "067" 'Crystal Report Planning From Approve Atasan
                     CloseReport()
-                    OpenMenu2(Me.MenuItem2, 1) 'Crystal Report Planning Individu 
+                    If Not Deny028 Then OpenMenu2(Me.MenuItem2, 1) 'Crystal Report Planning Individu 
                     OpenMenu2(Me.MenuItem108, 1) 'Crystal Report Training Organisasi
                     OpenMenu2(Me.MenuItem45, 1) 'Crystal Report Planning Individu Line Sudah Approve Dan Input Lagi Pada Periode Berbeda 
                 Case "068" 'Input BAK Realisasi
