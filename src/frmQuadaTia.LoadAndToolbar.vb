@@ -23,7 +23,7 @@ Partial Public Class frmQuadaTia
         GetPeriod()
         GetProJectCode()
         GetCostCenter()
-        Call ToolsBarADE(tlbMenubar, mDBType.EditOnly, ModulClass.CkAdd(69), True, ModulClass.CkDel(69))
+        Call ToolsBarADE(tlbMenubar, mDBType.EditOnly, ModulClass.CkAdd(69), ModulClass.CkEdit(69) Or Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3, ModulClass.CkDel(69))
         GroupBox2.Enabled = False
     End Sub
 
@@ -258,9 +258,10 @@ Partial Public Class frmQuadaTia
                 FSearch.ShowDialog()
                 FSearch.Dispose()
             Case 11
-                ' Unlike case 2, this passes True for the edit right and uses rights key 69
-                ' instead of 16. It also disables GroupBox2 again.
-                Call ToolsBarADE(tlbMenubar, mDBType.EditOnly, ModulClass.CkAdd(69), True, ModulClass.CkDel(69))
+                ' Unlike case 2, this uses rights key 69 instead of 16; the Eco editions keep no
+                ' edit rights and get the edit button as ToolsBarADEEco gives it. It also disables
+                ' GroupBox2 again.
+                Call ToolsBarADE(tlbMenubar, mDBType.EditOnly, ModulClass.CkAdd(69), ModulClass.CkEdit(69) Or Ck_TypeProgram_Eco = 2 Or Ck_TypeProgram_Eco = 3, ModulClass.CkDel(69))
                 GroupBox2.Enabled = False
 
             Case 13
