@@ -37,9 +37,11 @@ Partial Public Class frmAllowExp
                     If Val(dvPerson(i)("AmountMoney") & "") = 0 Then
 
 
-                        cmdsqlStr = "Delete PRT_Amount  where PersonID='" & PersonCode & "' and AmountPeriod='" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear2.Text) & "' and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
+                        cmdsqlStr = "Delete PRT_Amount  where PersonID='" & PersonCode & "' and AmountPeriod=@period2 and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year2 and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
                         cExecute.sqlStr = cmdsqlStr
                         cExecute.cmdConnection()
+                        cExecute.sqlParameter_Value("@period2", "NV", Trim(cmbPeriod2.Text).PadLeft(2, "0"))
+                        cExecute.sqlParameter_Value("@year2", "NV", Trim(cmbYear2.Text))
                         cExecute.Transaction()
                         cExecute.ExecuteNonQuery("")
                         dvPerson(i)("ckh") = 0
@@ -52,11 +54,11 @@ Partial Public Class frmAllowExp
                             If drArr.Length = 0 Then
                                 camount = Val(dvLoad(i)("AmountMoney") & "")
 
-                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(i)("AmountMoney") & "") & "' where PersonID=" & PersonCode & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(i)("AmountMoney") & "") & "' where PersonID=" & PersonCode & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
                             ElseIf Val(dvLoad(i)("AmountMoney") & "") > Val(drArr(0)("AmountMoney") & "") Then
                                 camount = Val(drArr(0)("AmountMoney") & "")
 
-                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & camount & "' where PersonID=" & PersonCode & " and AmountPeriod='" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear2.Text) & "' and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
+                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & camount & "' where PersonID=" & PersonCode & " and AmountPeriod=@period2 and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year2 and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
 
                                 If W1 Is Nothing Then
                                     W1 = New System.IO.StreamWriter(a, False, System.Text.Encoding.Default)
@@ -69,16 +71,20 @@ Partial Public Class frmAllowExp
 
                                 camount = Val(dvLoad(i)("AmountMoney") & "")
 
-                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & camount & "' where PersonID=" & PersonCode & " and AmountPeriod='" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear2.Text) & "' and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
+                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & camount & "' where PersonID=" & PersonCode & " and AmountPeriod=@period2 and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year2 and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
                             End If
 
                         ElseIf ChkCust = "brasafen" Then
-                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & dvPerson(i)("AmountMoney") & "' , CurrencyID=" & Val(dvPerson(i)("CurrencyID") & "") & " where PersonID='" & PersonCode & "' and AmountPeriod='" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear2.Text) & "' and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
+                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & dvPerson(i)("AmountMoney") & "' , CurrencyID=" & Val(dvPerson(i)("CurrencyID") & "") & " where PersonID='" & PersonCode & "' and AmountPeriod=@period2 and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year2 and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
                         Else
-                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & dvPerson(i)("AmountMoney") & "' where PersonID='" & PersonCode & "' and AmountPeriod='" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear2.Text) & "' and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
+                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & dvPerson(i)("AmountMoney") & "' where PersonID='" & PersonCode & "' and AmountPeriod=@period2 and AmountMonth='" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year2 and IncomeAuto= '" & Trim(dvPerson(i)("IncomeAuto")) & "' "
                         End If
                         cExecute.sqlStr = cmdsqlStr
                         cExecute.cmdConnection()
+                        cExecute.sqlParameter_Value("@period2", "NV", Trim(cmbPeriod2.Text).PadLeft(2, "0"))
+                        cExecute.sqlParameter_Value("@year2", "NV", Trim(cmbYear2.Text))
+                        cExecute.sqlParameter_Value("@period", "NV", Trim(cmbPeriod.Text).PadLeft(2, "0"))
+                        cExecute.sqlParameter_Value("@year", "NV", Trim(cmbYear.Text))
                         cExecute.Transaction()
                         cExecute.ExecuteNonQuery("")
                     End If
@@ -95,13 +101,13 @@ Partial Public Class frmAllowExp
 
 
                                 cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values" & _
-                                            "(" & Trim(PersonCode) & ",'" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear2.Text) & "' ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & " )"
+                                            "(" & Trim(PersonCode) & ",@period2 , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year2 ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & " )"
 
                             ElseIf Val(dvLoad(i)("AmountMoney") & "") > Val(drArr(0)("AmountMoney") & "") Then
                                 camount = Val(drArr(0)("AmountMoney") & "")
 
                                 cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values" & _
-                                            "(" & Trim(PersonCode) & ",'" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear2.Text) & "' ,'" & dvPerson(i)("IncomeAuto") & "', " & camount & " )"
+                                            "(" & Trim(PersonCode) & ",@period2 , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year2 ,'" & dvPerson(i)("IncomeAuto") & "', " & camount & " )"
 
                                 If W1 Is Nothing Then
                                     W1 = New System.IO.StreamWriter(a, False, System.Text.Encoding.Default)
@@ -113,21 +119,23 @@ Partial Public Class frmAllowExp
                                 camount = Val(dvLoad(i)("AmountMoney") & "")
 
                                 cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values" & _
-                                             "(" & Trim(PersonCode) & ",'" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear2.Text) & "' ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & " )"
+                                             "(" & Trim(PersonCode) & ",@period2 , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year2 ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & " )"
 
                             End If
 
                         ElseIf ChkCust = "brasafen" Then
 
                             cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney,CurrencyID) values" & _
-                                        "(" & Trim(PersonCode) & ",'" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear2.Text) & "' ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & ", " & Val(dvPerson(i)("CurrencyID")) & " )"
+                                        "(" & Trim(PersonCode) & ",@period2 , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year2 ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & ", " & Val(dvPerson(i)("CurrencyID")) & " )"
 
                         Else
                             cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values" & _
-                                        "(" & Trim(PersonCode) & ",'" & Trim(cmbPeriod2.Text).PadLeft(2, "0") & "' , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear2.Text) & "' ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & " )"
+                                        "(" & Trim(PersonCode) & ",@period2 , '" & Trim(df.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year2 ,'" & dvPerson(i)("IncomeAuto") & "', " & Val(dvPerson(i)("AmountMoney")) & " )"
                         End If
                         cExecute.sqlStr = cmdsqlStr
                         cExecute.cmdConnection()
+                        cExecute.sqlParameter_Value("@period2", "NV", Trim(cmbPeriod2.Text).PadLeft(2, "0"))
+                        cExecute.sqlParameter_Value("@year2", "NV", Trim(cmbYear2.Text))
                         cExecute.Transaction()
                         cExecute.ExecuteNonQuery("")
                         dvPerson(i)("ckh") = 1

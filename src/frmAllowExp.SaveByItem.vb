@@ -65,10 +65,12 @@ Partial Public Class frmAllowExp
 
                 If dvLoad(num).Item("ckh") = 1 Then
                     If Val(dvLoad(num).Item("AmountMoney") & "") = 0 Then
-                        cmdsqlStr = "Delete PRT_Amount  where PersonID='" & perID & "' and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "'  "
+                        cmdsqlStr = "Delete PRT_Amount  where PersonID='" & perID & "' and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "'  "
 
                         cExecute.sqlStr = cmdsqlStr
                         cExecute.cmdConnection()
+                        cExecute.sqlParameter_Value("@period", "NV", Trim(cmbPeriod.Text).PadLeft(2, "0"))
+                        cExecute.sqlParameter_Value("@year", "NV", Trim(cmbYear.Text))
                         cExecute.Transaction()
                         cExecute.ExecuteNonQuery("")
 
@@ -81,16 +83,16 @@ Partial Public Class frmAllowExp
                             nname = dvLoad(num).Item("FNameT") & " " & dvLoad(num).Item("LNameT")
                             If dr.Length = 0 Then
                                 TotalMoney = Val(dvLoad(num).Item("AmountMoney") & "")
-                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                                cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
                             Else
                                 If IsDBNull(dr(0).Item("AmountMoney")) Then
                                     TotalMoney = Val(dvLoad(num).Item("AmountMoney") & "")
-                                    cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                                    cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
                                 Else
                                     If Val(dvLoad(num).Item("AmountMoney") & "") > Val(dr(0).Item("AmountMoney") & "") Then
                                         TotalMoney = Val(dr(0).Item("AmountMoney") & "")
 
-                                        cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & TotalMoney & "' where PersonID=" & perID & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                                        cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & TotalMoney & "' where PersonID=" & perID & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
                                         If W1 Is Nothing Then
                                             W1 = New StreamWriter(fileOvercapmax, False, Encoding.Default)
                                             cc = "Over Capmax"
@@ -100,18 +102,20 @@ Partial Public Class frmAllowExp
 
                                     ElseIf Val(dvLoad(num).Item("AmountMoney") & "") <= Val(dr(0).Item("AmountMoney") & "") Then
                                         TotalMoney = Val(dvLoad(num).Item("AmountMoney") & "")
-                                        cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                                        cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
 
                                     End If
                                 End If
                             End If
                         ElseIf ChkCust = "brasafen" Then
-                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' , CurrencyID=" & Val(dvLoad(num).Item("CurrencyID") & "") & " where PersonID=" & perID & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' , CurrencyID=" & Val(dvLoad(num).Item("CurrencyID") & "") & " where PersonID=" & perID & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
                         Else
-                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod='" & Trim(cmbPeriod.Text).PadLeft(2, "0") & "' and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear='" & Trim(cmbYear.Text) & "' and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
+                            cmdsqlStr = "Update PRT_Amount Set AmountMoney='" & Val(dvLoad(num).Item("AmountMoney") & "") & "' where PersonID=" & perID & " and AmountPeriod=@period and AmountMonth='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and AmountYear=@year and IncomeAuto= '" & Trim(cmbDetail.Value) & "' "
                         End If
                         cExecute.sqlStr = cmdsqlStr
                         cExecute.cmdConnection()
+                        cExecute.sqlParameter_Value("@period", "NV", Trim(cmbPeriod.Text).PadLeft(2, "0"))
+                        cExecute.sqlParameter_Value("@year", "NV", Trim(cmbYear.Text))
                         cExecute.Transaction()
                         cExecute.ExecuteNonQuery("")
                     End If
@@ -137,16 +141,16 @@ Partial Public Class frmAllowExp
                             nname = dvLoad(num).Item("FNameT") & " " & dvLoad(num).Item("LNameT")
                             If dr.Length = 0 Then
                                 Total = Val(dvLoad(num).Item("AmountMoney") & "")
-                                cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",'" & Trim(cmbPeriod.Text.PadLeft(2, "0")) & "' ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear.Text) & "' ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
+                                cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",@period ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
 
                             Else
                                 If IsDBNull(dr(0).Item("AmountMoney")) Then
                                     Total = Val(dvLoad(num).Item("AmountMoney") & "")
-                                    cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",'" & Trim(cmbPeriod.Text.PadLeft(2, "0")) & "' ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear.Text) & "' ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
+                                    cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",@period ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
                                 Else
                                     If Val(dvLoad(num).Item("AmountMoney") & "") > Val(dr(0).Item("AmountMoney") & "") Then
                                         Total = Val(dr(0).Item("AmountMoney") & "")
-                                        cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",'" & Trim(cmbPeriod.Text.PadLeft(2, "0")) & "' ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear.Text) & "' ,'" & Trim(cmbDetail.Value) & "' ," & Total & " )"
+                                        cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",@period ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year ,'" & Trim(cmbDetail.Value) & "' ," & Total & " )"
                                         If W1 Is Nothing Then
                                             W1 = New StreamWriter(fileOvercapmax, False, Encoding.Default)
                                             cc = "Over Capmax"
@@ -155,18 +159,20 @@ Partial Public Class frmAllowExp
                                         OverCapmax(perID, Val(dvLoad(num).Item("AmountMoney") & ""))
                                     ElseIf Val(dvLoad(num).Item("AmountMoney") & "") <= Val(dr(0).Item("AmountMoney") & "") Then
                                         Total = Val(dvLoad(num).Item("AmountMoney") & "")
-                                        cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",'" & Trim(cmbPeriod.Text.PadLeft(2, "0")) & "' ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear.Text) & "' ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
+                                        cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",@period ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
 
                                     End If
                                 End If
                             End If
                         ElseIf ChkCust = "brasafen" Then
-                            cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney,CurrencyID) values(" & Trim(perID) & ",'" & Trim(cmbPeriod.Text.PadLeft(2, "0")) & "' ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear.Text) & "' ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " ," & Val(dvLoad(num).Item("CurrencyID")) & " )"
+                            cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney,CurrencyID) values(" & Trim(perID) & ",@period ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " ," & Val(dvLoad(num).Item("CurrencyID")) & " )"
                         Else
-                            cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",'" & Trim(cmbPeriod.Text.PadLeft(2, "0")) & "' ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,'" & Trim(cmbYear.Text) & "' ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
+                            cmdsqlStr = "Insert Into PRT_Amount (PersonID,AmountPeriod,AmountMonth,AmountYear,IncomeAuto,AmountMoney) values(" & Trim(perID) & ",@period ,'" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' ,@year ,'" & Trim(cmbDetail.Value) & "' ," & Val(dvLoad(num).Item("AmountMoney")) & " )"
                         End If
                         cExecute.sqlStr = cmdsqlStr
                         cExecute.cmdConnection()
+                        cExecute.sqlParameter_Value("@period", "NV", Trim(cmbPeriod.Text.PadLeft(2, "0")))
+                        cExecute.sqlParameter_Value("@year", "NV", Trim(cmbYear.Text))
                         cExecute.Transaction()
                         cExecute.ExecuteNonQuery("")
                         dvLoad(num).Item("ckh") = 1
