@@ -2802,7 +2802,7 @@ Partial Public Class FrmReportPayrollPF
                     End If
                 End If
 
-            ' Every A3 customer layout requires ChkModify to be checked.
+            ' Every A3 customer layout but fenlador's configuration layout requires ChkModify.
             Case reportpublic.PaperSize.A3
                 If NColumn = 0 Then
                     If rdbTaxX.Checked = True Then
@@ -2837,6 +2837,30 @@ Partial Public Class FrmReportPayrollPF
                         If ChkCust = "velroren" And ChkModify.Checked = True Then
                             GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_velroren.rpt "
                         End If
+                    End If
+                    ' This check sits in the one-line A3 branch and runs after both the tax and
+                    ' the plain choice. It needs PeperType 6 with nLine 0.
+                    If rdbSumP.Checked = False Then
+                        Try
+                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
+                                If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 6 And _
+                                dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
+                                    ' Only fenlador is redirected here. Other customers keep the
+                                    ' layout chosen above even when the configuration matches.
+                                    If Module1.ChkCust = "fenlador" Then
+                                        If rdbTaxX.Checked = True Then
+                                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L_fenlador_new.rpt"
+
+                                        Else
+                                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_fenlador_new.rpt"
+                                        End If
+                                    End If
+
+                                End If
+                            End If
+                        Catch ex As Exception
+
+                        End Try
                     End If
                 Else
                     If rdbTaxX.Checked = True Then
@@ -2880,30 +2904,6 @@ Partial Public Class FrmReportPayrollPF
                         If ChkCust = "velroren" And ChkModify.Checked = True Then
                             GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA32L_velroren.rpt "
                         End If
-                    End If
-                    ' This check sits in the two-line A3 branch and runs after both the tax and
-                    ' the plain choice. It needs PeperType 6 with nLine 0.
-                    If rdbSumP.Checked = False Then
-                        Try
-                            If ds.Tables("TmpTotalIncomeDeduct").Rows.Count <> 0 Then
-                                If (dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("PeperType") = 6 And _
-                                dsConfigReportPR.Tables("ConfigReportPR").Rows(0).Item("nLine") = 0) Then
-                                    ' Only fenlador is redirected here. Other customers keep the
-                                    ' layout chosen above even when the configuration matches.
-                                    If Module1.ChkCust = "fenlador" Then
-                                        If rdbTaxX.Checked = True Then
-                                            GetFileReport = Application.StartupPath & "\ReportPayroll\FPayrollReportA31L_fenlador_new.rpt"
-
-                                        Else
-                                            GetFileReport = Application.StartupPath & "\ReportPayroll\PayrollReportA31L_fenlador_new.rpt"
-                                        End If
-                                    End If
-
-                                End If
-                            End If
-                        Catch ex As Exception
-
-                        End Try
                     End If
 
                 End If
