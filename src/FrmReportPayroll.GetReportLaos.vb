@@ -149,6 +149,8 @@ Partial Public Class FrmReportPayroll
             objData.GetDataset(dsReport, sqlStr, "Tax")
 
         End If
+        ' The report reads the filtered payment rows, not the whole table.
+        frmShow._ReportFile.Database.Tables("PRT_Payment").SetDataSource(dsReport.Tables(0))
         '**********************จบ ประเภทเอกสาร***************************************
         '***************************************************************************
         If chkmonth.Checked = True Then
