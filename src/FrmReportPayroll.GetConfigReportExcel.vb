@@ -111,6 +111,8 @@ Partial Public Class FrmReportPayroll
             ' When unchecked, WhMZero stays Nothing, which concatenates as an empty string. When
             ' checked, it keeps only employees who have a zero A0 line in the same pay range.
             If ChkMZero.Checked Then WhMZero = " and PRT_Payment.Personid in ( select Personid From Prt_payment where IncomeAuto = 'A0' and Amount = 0 " & PYear & " ) "
+            ' An unchecked rdoTorE picks the English query, headings and names.
+            If rdoTorE.Checked Then Eng = "T" Else Eng = "E"
 
             If Eng = "E" Then
                 ' DISTINCT collapses the join, which gives one row per payment line, to one row
@@ -265,7 +267,7 @@ Partial Public Class FrmReportPayroll
                 r = r + 1
                 rng.Cells(r, 1).value = dr("PersonCode")
 
-                rng.Cells(r, 2).value = dr("FnameT") & " " & dr("LnameT")
+                rng.Cells(r, 2).value = dr("Fname" & Eng) & " " & dr("Lname" & Eng)
 
                 For I = 1 To 19
                     c = c + 1
