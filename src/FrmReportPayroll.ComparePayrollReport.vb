@@ -115,23 +115,23 @@ Partial Public Class FrmReportPayroll
                     ' change of 100 and 10 percent.
                     CompRePercent = (ComValue / drx("Compare1")) * 100
 
-                End If
-                Try
-                    ' Writes the change only onto the company's row for the chosen year and month.
-                    sqlStr = "update  PRT_TmpPayrollReportCompare set  " & _
-                     "AddReduce = " & Format(Val(ComValue), "##0.##") & _
-                     " ,AddReducePercent = " & Format(Val(CompRePercent), "##0.##") & "  " & _
-                     " where CompanyYear = '" & ccmYear.Value.Year & "'  and " & _
-                     "CompanyMonth =  '" & Trim(mccMonth.Value).PadLeft(2, "0") & "' and " & _
-                     " ComputerName = '" & ComName & "'  and ID_company =" & value1("ID_company")
+                    Try
+                        ' Writes the change only onto the company's row for the chosen year and month.
+                        sqlStr = "update  PRT_TmpPayrollReportCompare set  " & _
+                         "AddReduce = " & Format(Val(ComValue), "##0.##") & _
+                         " ,AddReducePercent = " & Format(Val(CompRePercent), "##0.##") & "  " & _
+                         " where CompanyYear = '" & ccmYear.Value.Year & "'  and " & _
+                         "CompanyMonth =  '" & Trim(mccMonth.Value).PadLeft(2, "0") & "' and " & _
+                         " ComputerName = '" & ComName & "'  and ID_company =" & value1("ID_company")
 
-                    cExecute.sqlStr = sqlStr
-                    cExecute.cmdConnection()
-                    cExecute.Transaction()
-                    cExecute.ExecuteNonQuery("")
-                    cExecute.Commit()
-                Catch ex As Exception
-                End Try
+                        cExecute.sqlStr = sqlStr
+                        cExecute.cmdConnection()
+                        cExecute.Transaction()
+                        cExecute.ExecuteNonQuery("")
+                        cExecute.Commit()
+                    Catch ex As Exception
+                    End Try
+                End If
             Next
         Next
 
