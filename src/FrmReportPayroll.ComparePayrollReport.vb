@@ -109,7 +109,7 @@ Partial Public Class FrmReportPayroll
         For Each drx In ds.Tables("Compare").Rows
             For Each value1 In ds.Tables("CompareN").Rows
                 If value1("ID_company") = drx("ID_company") AndAlso _
-                   value1("CompanyMonth") >= drx("CompanyMonth") Then
+                   value1("CompanyYear") & value1("CompanyMonth") >= drx("CompanyYear") & drx("CompanyMonth") Then
                     ComValue = value1("Compare1") - drx("Compare1")
                     ' Example: a previous amount of 1000 and a current amount of 1100 give a
                     ' change of 100 and 10 percent.
