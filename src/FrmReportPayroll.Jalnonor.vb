@@ -275,7 +275,7 @@ Partial Public Class FrmReportPayroll
                                 Case "04" : TmpPer = "EXE_"
                             End Select
                             objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                            TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                            TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                             OBJStreamWriter.WriteLine(TxtLine)
 
                         ElseIf Mid(SusRemark, 1, 1) = "2" Then
@@ -325,7 +325,7 @@ Partial Public Class FrmReportPayroll
                                 Case "04" : TmpPer = "EXE_"
                             End Select
                             objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                            TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                            TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                             OBJStreamWriter.WriteLine(TxtLine)
                         ElseIf Mid(SusRemark, 1, 3) = "121" AndAlso Not Person121Done Then
                             Person121Done = True
@@ -388,7 +388,7 @@ Partial Public Class FrmReportPayroll
                                     Case "04" : TmpPer = "EXE_"
                                 End Select
                                 objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                                TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                                TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                                 OBJStreamWriter.WriteLine(TxtLine)
                             Next
                         End If
@@ -473,7 +473,7 @@ Partial Public Class FrmReportPayroll
                                 Case "04" : TmpPer = "EXE_"
                             End Select
                             objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                            TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                            TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                             OBJStreamWriter.WriteLine(TxtLine)
 
                             If incomelst = "'A21'" Then
@@ -503,7 +503,7 @@ Partial Public Class FrmReportPayroll
                                     Case "04" : TmpPer = "EXE_"
                                 End Select
                                 objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                                TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                                TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                                 OBJStreamWriter.WriteLine(TxtLine)
                             ElseIf incomelst = "'A22'" Then
                                 iRow3 = iRow3 + 1 : iRow2 = iRow2 + 1 : dvPRM_DetailPaymentSeltalix.RowFilter = " incomeauto in (" & incomelst & ")"
@@ -532,7 +532,7 @@ Partial Public Class FrmReportPayroll
                                     Case "04" : TmpPer = "EXE_"
                                 End Select
                                 objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                                TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                                TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                                 OBJStreamWriter.WriteLine(TxtLine)
                             End If
                         Next
@@ -623,7 +623,7 @@ Partial Public Class FrmReportPayroll
                                 Case "04" : TmpPer = "EXE_"
                             End Select
                             objRange.Cells(4 + iRow2, 17).value = TmpPer & TmpMonth & "_" & Currency
-                            TxtLine = "F11," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
+                            TxtLine = "FI1," & iRow2 & ",710," & SusRemark & "," & TypValue & "," & DimValue & ",0,,0,,0,," & Personcode6 & "," & Personcodeline & "," & DC & "," & AmountOne & "," & TmpPer & TmpMonth & "_" & Currency
                             OBJStreamWriter.WriteLine(TxtLine)
                         Next
                     End If
