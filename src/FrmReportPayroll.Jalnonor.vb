@@ -307,7 +307,7 @@ Partial Public Class FrmReportPayroll
                             Personcodeline = ""
                             If SusRemark = "216205" Then
                                 objRange.Cells(4 + iRow2, 15).value = "1"
-                                DC = "2"
+                                DC = "1"
                             Else
                                 objRange.Cells(4 + iRow2, 15).value = "2"
                                 DC = "2"
