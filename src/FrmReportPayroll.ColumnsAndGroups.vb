@@ -11,13 +11,11 @@ Partial Public Class FrmReportPayroll
 
 #Region "Add Group"
     ''' <summary>
-    ''' Fills the FCol formula fields with column codes, FCol1xx for earnings and FCol2xx for
-    ''' deductions. Each Text is a Crystal formula, so the value must be a quoted string literal.
-    ''' Unused deduction slots get a single space.
+    ''' Fills the FCol formula fields of rpt, the loaded report, with column codes, FCol1xx for
+    ''' earnings and FCol2xx for deductions. Each Text is a Crystal formula, so the value must be a
+    ''' quoted string literal. Unused deduction slots get a single space.
     ''' </summary>
     Private Sub GetCol1_T()
-
-        Dim rpt As New rptDocument
 
         rpt.DataDefinition.FormulaFields("FCol101").Text = " 'A1' "
         rpt.DataDefinition.FormulaFields("FCol102").Text = " 'A2' "
@@ -65,13 +63,11 @@ Partial Public Class FrmReportPayroll
     End Sub
 
     ''' <summary>
-    ''' Fills the column headings with the same numbering as the FCol fields: HCol1xx are earnings
-    ''' and HCol2xx are deductions. Each value is a Crystal formula and must stay quoted. Unused
-    ''' deduction slots get an empty string.
+    ''' Fills the column headings of rpt, the loaded report, with the same numbering as the FCol
+    ''' fields: HCol1xx are earnings and HCol2xx are deductions. Each value is a Crystal formula and
+    ''' must stay quoted. Unused deduction slots get an empty string.
     ''' </summary>
     Private Sub GetHColT()
-
-        Dim rpt As New rptDocument
 
         rpt.DataDefinition.FormulaFields("HCol101").Text = "'เงินเดือน'"
         rpt.DataDefinition.FormulaFields("HCol102").Text = "'โอที 1'"
