@@ -208,6 +208,30 @@ Partial Public Class C_ProcessSalary
                 If SumAmount <= C_Salary.T2 Then
                     SumAmount = SumAmount - C_Salary.T1
                     C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax2 / 100) + C_Salary.Step1
+                ElseIf SumAmount <= C_Salary.T3 Then
+                    SumAmount = SumAmount - C_Salary.T2
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax3 / 100) + C_Salary.Step1 + C_Salary.Step2
+                ElseIf SumAmount <= C_Salary.T4 Then
+                    SumAmount = SumAmount - C_Salary.T3
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax4 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3
+                ElseIf SumAmount <= C_Salary.T5 Then
+                    SumAmount = SumAmount - C_Salary.T4
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax5 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4
+                ElseIf SumAmount <= C_Salary.T6 Then
+                    SumAmount = SumAmount - C_Salary.T5
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax6 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5
+                ElseIf SumAmount <= C_Salary.T7 Then
+                    SumAmount = SumAmount - C_Salary.T6
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax7 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6
+                ElseIf SumAmount <= C_Salary.T8 Then
+                    SumAmount = SumAmount - C_Salary.T7
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax8 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7
+                ElseIf SumAmount <= C_Salary.T9 Then
+                    SumAmount = SumAmount - C_Salary.T8
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax9 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7 + C_Salary.Step8
+                Else
+                    SumAmount = SumAmount - C_Salary.T9
+                    C_Salary.V_TaxPayEmp = (SumAmount * C_Salary.Tax10 / 100) + C_Salary.Step1 + C_Salary.Step2 + C_Salary.Step3 + C_Salary.Step4 + C_Salary.Step5 + C_Salary.Step6 + C_Salary.Step7 + C_Salary.Step8 + C_Salary.Step9
                 End If
             End If
         Else

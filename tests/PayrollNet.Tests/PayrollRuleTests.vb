@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Rules of the payroll run (from frmBeforeProcess): overtime in the withholding tax, a day
-''' of absence deducted.
+''' of absence deducted, the Lao tax brackets.
 ''' </summary>
 Public Class PayrollRuleTests
 
@@ -78,6 +78,25 @@ Public Class PayrollRuleTests
                    RunPayroll("2026", 1, "01")
                End Sub)
         Assert.Equal({1000.0, 11000.0}, {Payment(e4, "2026", "01", "01")("101"), Payment(e5, "2026", "01", "01")("A1")})
+    End Sub
+
+    ' Lao tax (customer lao aerowork) on the company's tax table: a month's taxable pay of 400,000
+    ' lies in the third bracket (300,000 to 500,000 at 10 %): 100,000 x 10 % plus the 7,500 of the
+    ' second bracket, 17,500.
+    <Fact>
+    Public Sub Lao_tax_above_the_second_bracket_takes_the_third()
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       ChkCust = "lao aerowork"
+                       id = SeedEmployee("E001", 400000)
+                       RunPayroll("2026", 1, "01")
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.Equal(17500.0, Payment(id, "2026", "01", "01")("E5"))
     End Sub
 
 End Class
