@@ -76,8 +76,8 @@ Partial Public Class frmDiskBank
                     cmdExecute(sqlStr)
                     While Sr.Peek > -1
                         Stxt = Sr.ReadLine
-                        sqlStr = " insert into PRM_FormatBank( BanknameID,FFileName,FTypeName,FDrive,FType,ComCode,BankOnly,BranchCode ) values ( " & Stxt & ")"
-                        cmdExecute(sqlStr)
+                        sqlStr = " insert into PRM_FormatBank( BanknameID,FFileName,FTypeName,FDrive,FType,ComCode,BankOnly,BranchCode ) values ( "
+                        InsertFormatLine(sqlStr, Stxt)
                     End While
 
                 End If
@@ -92,6 +92,55 @@ Partial Public Class frmDiskBank
             End Try
 
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Inserts one line of a bank format file. insertSql is the insert up to "values ( "; the line holds
+    ''' its values as SQL literals, each passed as a parameter: 'text' (a doubled quote inside is one
+    ''' quote, N'text' alike), NULL or a number. Example: 1,'SCB',NULL gives 1, "SCB" and NULL. As with
+    ''' cmdExecute, a line that fails is left out, with CkCmdError and ErrDes set.
+    ''' </summary>
+    Friend Shared Sub InsertFormatLine(ByVal insertSql As String, ByVal line As String)
+        Dim nameValue As New List(Of Object)
+        Dim marks As String = ""
+        Dim field As New StringBuilder
+        Dim quoted As Boolean = False
+        Dim inQuote As Boolean = False
+        Dim i As Integer = 0
+        Try
+            ErrDes = ""
+            CkCmdError = False
+            Do While i <= line.Length
+                Dim c As Char = If(i < line.Length, line(i), ","c)
+                If inQuote AndAlso c = "'"c AndAlso i + 1 < line.Length AndAlso line(i + 1) = "'"c Then
+                    field.Append(c)
+                    i += 1
+                ElseIf c = "'"c Then
+                    If Not inQuote Then field.Clear()
+                    inQuote = Not inQuote
+                    quoted = True
+                ElseIf inQuote OrElse c <> ","c Then
+                    If inQuote OrElse Not quoted Then field.Append(c)
+                Else
+                    marks = marks & ",@p" & (nameValue.Count \ 2 + 1)
+                    nameValue.Add("@p" & (nameValue.Count \ 2 + 1))
+                    If quoted Then
+                        nameValue.Add(field.ToString())
+                    ElseIf field.ToString().Trim() = "NULL" Then
+                        nameValue.Add(DBNull.Value)
+                    Else
+                        nameValue.Add(Decimal.Parse(field.ToString(), NumberStyles.Float, CultureInfo.InvariantCulture))
+                    End If
+                    field.Clear()
+                    quoted = False
+                End If
+                i += 1
+            Loop
+            ExecuteSql(insertSql & marks.Substring(1) & ")", nameValue.ToArray())
+        Catch ex As Exception
+            ErrDes = ex.Message
+            CkCmdError = True
+        End Try
     End Sub
 
     Private Sub FormatBankDetail_Tmp()

@@ -396,8 +396,8 @@ L0:
                     Call cmdExecute(sqlStr)
                     While reader.Peek() > -1
                         dataTemplate = reader.ReadLine()
-                        sqlStr = " insert into PRM_BankName ( BankNameT,BankNameE,BankName,Detail,Detail2,BankNameCode,BankNameType ) values ( " & dataTemplate & ")"
-                        Call cmdExecute(sqlStr)
+                        sqlStr = " insert into PRM_BankName ( BankNameT,BankNameE,BankName,Detail,Detail2,BankNameCode,BankNameType ) values ( "
+                        Call InsertFormatLine(sqlStr, dataTemplate)
                     End While
                 End If
                 MsgBox("บันทึกเรียบร้อย")

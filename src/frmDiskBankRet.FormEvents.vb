@@ -291,8 +291,8 @@ Partial Public Class frmDiskBankRet
 
                         Do While sr.Peek() > -1
                             Line = sr.ReadLine()
-                            sqlStr = " insert into PRM_BankName ( BankNameT,BankNameE,BankName,Detail,Detail2,BankNameCode,BankNameType ) values ( " & Line & ")"
-                            ModulClass.cmdExecute(sqlStr)
+                            sqlStr = " insert into PRM_BankName ( BankNameT,BankNameE,BankName,Detail,Detail2,BankNameCode,BankNameType ) values ( "
+                            frmDiskBank.InsertFormatLine(sqlStr, Line)
                         Loop
                     End If
                     sr.Close()
@@ -357,8 +357,8 @@ Partial Public Class frmDiskBankRet
 
                         Do While sr.Peek() > -1
                             Line = sr.ReadLine()
-                            sqlStr = " insert into PRM_FormatBank( BanknameID,FFileName,FTypeName,FDrive,FType,ComCode,BankOnly,BranchCode ) values ( " & Line & ")"
-                            ModulClass.cmdExecute(sqlStr)
+                            sqlStr = " insert into PRM_FormatBank( BanknameID,FFileName,FTypeName,FDrive,FType,ComCode,BankOnly,BranchCode ) values ( "
+                            frmDiskBank.InsertFormatLine(sqlStr, Line)
                         Loop
                     End If
                     sr.Close()
