@@ -320,8 +320,8 @@ Partial Public Class frmDiskBank
                     cmdExecute(sqlStr)
                     While Sr.Peek > -1
                         Stxt = Sr.ReadLine
-                        sqlStr = " insert into PRM_FormatBankDetail (FormatBankID,PosRecord,Ord,OrdDetail,DataName,DataField,DataVar,DataFix,DataType,FStart,FLenght,FDecimal,FDot,FFormat,FDelimitd,TypeYear,Near ) values ( " & Stxt & ")"
-                        cmdExecute(sqlStr)
+                        sqlStr = " insert into PRM_FormatBankDetail (FormatBankID,PosRecord,Ord,OrdDetail,DataName,DataField,DataVar,DataFix,DataType,FStart,FLenght,FDecimal,FDot,FFormat,FDelimitd,TypeYear,Near ) values ( "
+                        InsertFormatLine(sqlStr, Stxt)
                     End While
 
                 End If

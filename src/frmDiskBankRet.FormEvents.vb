@@ -441,8 +441,8 @@ Partial Public Class frmDiskBankRet
 
                         Do While sr.Peek() > -1
                             Line = sr.ReadLine()
-                            sqlStr = " insert into PRM_FormatBankDetail (FormatBankID,PosRecord,Ord,OrdDetail,DataName,DataField,DataVar,DataFix,DataType,FStart,FLenght,FDecimal,FDot,FFormat,FDelimitd,TypeYear,Near ) values ( " & Line & ")"
-                            ModulClass.cmdExecute(sqlStr)
+                            sqlStr = " insert into PRM_FormatBankDetail (FormatBankID,PosRecord,Ord,OrdDetail,DataName,DataField,DataVar,DataFix,DataType,FStart,FLenght,FDecimal,FDot,FFormat,FDelimitd,TypeYear,Near ) values ( "
+                            frmDiskBank.InsertFormatLine(sqlStr, Line)
                         Loop
                     End If
                     sr.Close()

@@ -149,4 +149,52 @@ Public Class BankDiskTests
         End Try
     End Sub
 
+    ''' <summary>The format tab's Add FormatBankDetail loads a format file, one field a line as its values; a name with a question mark stays as written.</summary>
+    <Fact>
+    Public Sub Loading_a_format_detail_file_keeps_each_value_as_written()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "fmtdetail" & Guid.NewGuid().ToString("N").Substring(0, 8) & ".txt")
+        IO.File.WriteAllText(file, "1,'D',1,1,'Branch code?','BranchCode','-','-','C',0,4,'F','N','0','','C','R'" & vbCrLf)
+        Dim rows As DataTable = Nothing
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       Dim dialogs As New Timer With {.Interval = 100}, seen As New List(Of Form)
+                       ' the file dialog gets the file typed in and Open a tick after it shows
+                       AddHandler dialogs.Tick, Sub()
+                                                    For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                                        If Not seen.Contains(d) Then seen.Add(d) : Continue For
+                                                        AllControls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                                        AllControls(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                                    Next
+                                                End Sub
+                       Ui.Answer = DialogResult.Yes
+                       Try
+                           Checked(Sub()
+                                       DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
+                                       Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
+                                       f.TabControl1.SelectedTab = f.TabPage2
+                                       WhenShown(Of frmInputPWS)(Sub(p)
+                                                                     p.txtPassword.Text = "admin"
+                                                                     p.btnOK.PerformClick()
+                                                                 End Sub)
+                                       dialogs.Start()
+                                       f.Button6.PerformClick()
+                                   End Sub)
+                       Finally
+                           dialogs.Stop()
+                           Ui.Answer = DialogResult.OK
+                       End Try
+                       rows = Query("SELECT DataName, DataField, FLenght FROM PRM_FormatBankDetail")
+                   End Sub)
+        Finally
+            IO.File.Delete(file)
+        End Try
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal({"Branch code?", "BranchCode", "4"}, {rows.Rows(0)(0) & "", rows.Rows(0)(1) & "", rows.Rows(0)(2) & ""})
+    End Sub
+
+    Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
 End Class
