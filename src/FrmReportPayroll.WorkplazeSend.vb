@@ -288,10 +288,11 @@ Partial Public Class FrmReportPayroll
                         ' at hand after that row is gone.
                         chk = Trim(ds_wp.Tables("chkDelSND").Rows(0).Item("RPT_PathAttach"))
                         chk = chk.Replace("rptwz/", "")
-                        chk = chk.Replace("http://", "ftp://FTP_USER:FTP_PASSWORD@")
+                        chk = chk.Replace("http://", "ftp://")
 
                         Try
                             Dim ftpRequest As System.Net.FtpWebRequest = System.Net.WebRequest.Create(chk)
+                            ftpRequest.Credentials = New System.Net.NetworkCredential("FTP_USER", "FTP_PASSWORD")
                             ' With an HTTP proxy, FtpWebRequest supports only download and listing
                             ' commands, so the proxy is cleared for DeleteFile.
                             ftpRequest.Proxy = Nothing

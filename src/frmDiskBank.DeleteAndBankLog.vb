@@ -161,10 +161,11 @@ Partial Public Class frmDiskBank
                             Dim PathAttach As String = ""
                             PathAttach = Trim(CType(ds_wp.Tables("chkDelSND").Rows(0)("RPT_PathAttach"), String))
                             PathAttach = PathAttach.Replace("rptwz/", "")
-                            PathAttach = PathAttach.Replace("http://", "ftp://FTP_USER:FTP_PASSWORD@")
+                            PathAttach = PathAttach.Replace("http://", "ftp://")
 
                             Try
                                 Dim req = DirectCast(FtpWebRequest.Create(PathAttach), System.Net.FtpWebRequest)
+                                req.Credentials = New NetworkCredential("FTP_USER", "FTP_PASSWORD")
                                 req.Proxy = Nothing
                                 req.Method = System.Net.WebRequestMethods.Ftp.DeleteFile
                                 Dim resp = DirectCast(req.GetResponse(), System.Net.FtpWebResponse)
