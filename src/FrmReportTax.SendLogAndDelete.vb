@@ -221,10 +221,11 @@ Partial Public Class FrmReportTax
             ' though the row is now gone.
             a = Trim(dsName2.Tables("chkDelSND").Rows(0).Item("RPT_PathAttach"))
             a = a.Replace("rptwz/", "")
-            a = a.Replace("http://", "ftp://FTP_USER:FTP_PASSWORD@")
+            a = a.Replace("http://", "ftp://")
 
             Try
                 Dim request As FtpWebRequest = WebRequest.Create(a)
+                request.Credentials = New NetworkCredential("FTP_USER", "FTP_PASSWORD")
                 ' Clearing the proxy makes the request go straight to the FTP server instead of
                 ' through the system default proxy.
                 request.Proxy = Nothing
