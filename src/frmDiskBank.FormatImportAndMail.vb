@@ -414,7 +414,7 @@ Partial Public Class frmDiskBank
         sqlStr = sqlStr & "    PRM_PayType AS PRM_PayType ON PRT_DataPay.PayTypeID = PRM_PayType.PayTypeID LEFT OUTER JOIN "
         sqlStr = sqlStr & "    PRM_BankName AS PRM_BankName ON PRT_DataPay.BankNameID = PRM_BankName.BankNameID "
 
-        sqlStr = sqlStr & " Where  " & WhereUser & " and  PR_ConfigIncome.id_company = " & CompanyID & " and  pnt_person.CompanyID = " & CompanyID & " and PNT_Person.ChkDeletePerson = 1  and PNT_Person.Resignstatus= 1 " & " and PRT_Payment.PayYear = '" & Strings.Replace(Trim(cmbYear.Text), "'", "''") & "' and PRT_Payment.PayMonth ='" & Strings.Replace(Trim(cmbPeriod.Text), "'", "''").PadLeft(2, "0") & "' and PRT_Payment.PayPeriod ='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' "
+        sqlStr = sqlStr & " Where  " & WhereUser & " and  PR_ConfigIncome.id_company = " & CompanyID & " and  pnt_person.CompanyID = " & CompanyID & " and PNT_Person.ChkDeletePerson = 1  and PNT_Person.Resignstatus= 1 " & " and PRT_Payment.PayYear = '" & Strings.Replace(Trim(cmbYear.Text), "'", "''") & "' and PRT_Payment.PayMonth ='" & Trim(cmbMonth.SelectedIndex + 1).PadLeft(2, "0") & "' and PRT_Payment.PayPeriod ='" & Strings.Replace(Trim(cmbPeriod.Text), "'", "''").PadLeft(2, "0") & "' "
         sqlStr = sqlStr & WhGroup & ""
 
         Try

@@ -193,6 +193,56 @@ Public Class BankDiskTests
         Assert.Equal({"Branch code?", "BranchCode", "4"}, {rows.Rows(0)(0) & "", rows.Rows(0)(1) & "", rows.Rows(0)(2) & ""})
     End Sub
 
+    ''' <summary>After the bank file of March, period 01, the customer interface's send-mail button picks the people paid in that month and period.</summary>
+    <Fact>
+    Public Sub Send_mail_after_the_bank_file_picks_the_people_of_the_month_and_period()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "bankmail" & Guid.NewGuid().ToString("N").Substring(0, 8))
+        Directory.CreateDirectory(folder)
+        Dim progress As Integer = -1
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       ChkCust = "interface"
+                       Execute("UPDATE PRM_BankName SET BankNameT = 'ธนาคารทดสอบ', BankNameE = 'Test Bank', BankName = 'TB', BankNameCode = '006', BankNameType = 'F' WHERE BankNameID = 1")
+                       SeedEmployee("E001", 10000)
+                       Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKMAIL", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",
+                              "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
+                       Dim formatId As Integer = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
+                       Field(formatId, "D", 1, "Account", "AccountNo", "-", "-", 10, "0", "R")
+                       RunPayroll("2026", 3, "01")
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
+                                   Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
+                                   f.mccBankName.Value = formatId
+                                   f.txtDrive.Text = folder
+                                   f.cmbYear.Text = "2026"
+                                   f.cmbMonth.SelectedIndex = 2
+                                   f.cmbPeriod.Text = "01"
+                                   f.Cal.Value = New Date(2026, 3, 31)
+                                   f.cldSent.Value = New Date(2026, 4, 3)
+                                   f.btnOK.PerformClick()
+                                   Ui.Answer = DialogResult.Yes
+                                   Try
+                                       f.btnSendMail.PerformClick()
+                                       Dim until As Date = Now.AddSeconds(30)
+                                       While f.BackgroundWorker1.IsBusy AndAlso Now < until
+                                           Application.DoEvents()
+                                       End While
+                                       Application.DoEvents()
+                                   Finally
+                                       Ui.Answer = DialogResult.OK
+                                   End Try
+                                   progress = f.ProgressBar1.Value
+                               End Sub)
+                   End Sub)
+        Finally
+            ChkCust = ""
+            Directory.Delete(folder, True)
+        End Try
+        Assert.DoesNotContain("ไม่พบรายการที่ต้องการส่ง", Messages)
+        Assert.Equal(100, progress)
+    End Sub
+
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
