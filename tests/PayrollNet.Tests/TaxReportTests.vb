@@ -504,6 +504,40 @@ Public Class TaxReportTests
         Assert.Equal({"SDateBe =  #2026/02/01# ", "TDateBe =  #2026/02/28# "}, formulas.ToArray())
     End Sub
 
+    ' PND.95 (MenuItem361) of the current staff (ChkCurrent) on the tax branch 0000: E002, filed on a
+    ' branch 0001 added in the employee record's tax-branch list, is left out.
+    <Fact>
+    Public Sub PND95_of_the_current_staff_on_one_branch_leaves_out_the_other_branch()
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_DataPay SET ChkTax95 = 1")
+                   Checked(Sub()
+                               Main.MenuItem2.PerformClick()
+                               Application.DoEvents()
+                               Dim person As frmPersonDetail = Main.MdiChildren.OfType(Of frmPersonDetail)().Single()
+                               WhenShown(Of frmTaxadd)(Sub(t)
+                                                           CType(t.GridMaster.DataSource, DataTable).Rows.Add("0001", "สาขา 1")
+                                                           t.btnSave.PerformClick()
+                                                           t.Close()
+                                                       End Sub)
+                               ' Edit (toolbar button 2) opens the tax tab, whose ... button lists the tax branches.
+                               EmployeeTests.ClickToolbar(person.tlbMenubar, 1)
+                               person.TabControl1.SelectedTab = person.TabPage2
+                               person.btnTaxAdd.PerformClick()
+                               person.Close()
+                           End Sub)
+                   Execute("UPDATE PRT_DataPay SET BranchTaxID = '0001' WHERE PersonID = @p", "@p", Ids(1))
+                   rows = Preview(Main.MenuItem361, Sub(f)
+                                                        f.MultiColumnCombo1.Text = "0000"
+                                                        f.ChkCurrent.Checked = True
+                                                    End Sub, "Pnt_Person.PersonCode, PRT_Payment.IncomeAuto, PRT_Payment.Amount", file)
+               End Sub)
+        Dim got = Lines(rows, "PersonCode", "IncomeAuto", "Amount")
+        Assert.Contains("E001/A1/30000", got)
+        Assert.DoesNotContain("E002/A1/20000", got)
+    End Sub
+
     ''' <summary>
     ''' The FrmReportMelbevan of a menu item (enabled, as for the customer whose menu shows it): the dates and the
     ''' first grouping picked, its report button pressed, read given the screen, the report window closed; whether
