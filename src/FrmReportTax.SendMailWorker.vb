@@ -67,9 +67,11 @@ Partial Public Class FrmReportTax
             Fax_page = ""
 
         Else
+            ' The box holds the PDF password, then a comma and the folder the files go to. A
+            ' password without a comma gives no folder, as for the customers above.
             checkpass = Trim(txtpassword.Text)
             Fax_page = checkpass.Split(",")(0)
-            directorypath = checkpass.Split(",")(1)
+            If checkpass.Contains(",") Then directorypath = checkpass.Split(",")(1)
 
         End If
         Try
