@@ -568,6 +568,35 @@ Public Class TaxReportTests
         Assert.Equal({"E001/True", "E002/False"}, flags)
     End Sub
 
+    ' Update Tax (chkTax) of the PND.1 additional filing for January with the filter row รหัสพนักงาน = E001:
+    ' E001's net pay (A0, an item not taxed) is flagged untaxed again, E002's is left as it was.
+    <Fact>
+    Public Sub Update_Tax_of_a_filtered_employee_clears_his_untaxed_items()
+        Dim flags As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PRT_Payment SET ChkTax = 1")
+                   Checked(Sub()
+                               WhenShown(Of FrmReportTax)(Sub(f)
+                                                              f.ccmYear.Value = New Date(2026, 1, 1)
+                                                              f.mccMonth.Value = 1
+                                                              Dim row As DataRow = f.ds_.Tables("TmpSelect").NewRow()
+                                                              row("Col") = 1 : row("Begin") = "E001"
+                                                              f.ds_.Tables("TmpSelect").Rows.Add(row)
+                                                              BonusTests.TypeIntoInputBox("รหัสผ่าน", "admin")
+                                                              Ui.Answer = DialogResult.Yes
+                                                              f.chkTax.PerformClick()
+                                                              Ui.Answer = DialogResult.OK
+                                                              f.Close()
+                                                          End Sub)
+                               Main.MenuItem111.Enabled = True
+                               Main.MenuItem111.PerformClick()
+                           End Sub)
+                   flags = Query("SELECT PNT_Person.PersonCode, PRT_Payment.ChkTax FROM PRT_Payment INNER JOIN PNT_Person ON PRT_Payment.PersonID = PNT_Person.PersonID WHERE PRT_Payment.IncomeAuto = 'A0' AND PRT_Payment.PayMonth = '01' ORDER BY PNT_Person.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("PersonCode")) & "/" & r("ChkTax").ToString()).ToArray()
+               End Sub)
+        Assert.Equal({"E001/False", "E002/True"}, flags)
+    End Sub
+
     ''' <summary>
     ''' The FrmReportMelbevan of a menu item (enabled, as for the customer whose menu shows it): the dates and the
     ''' first grouping picked, its report button pressed, read given the screen, the report window closed; whether
