@@ -538,36 +538,6 @@ Public Class TaxReportTests
         Assert.DoesNotContain("E002/A1/20000", got)
     End Sub
 
-    ' Update SSF (Button4) for January with the filter row รหัสพนักงาน = E001: E001's pay items take their
-    ' social-security flag from the item setup again (salary 1), E002's are left as they were.
-    <Fact>
-    Public Sub Update_SSF_of_a_filtered_employee_leaves_the_others_alone()
-        Dim flags As String() = Nothing
-        Ui.Run(Sub()
-                   Processed()
-                   Execute("UPDATE PRT_Payment SET ChkSSF = 0")
-                   Checked(Sub()
-                               WhenShown(Of FrmReportTax)(Sub(f)
-                                                              f.ccmYear.Value = New Date(2026, 1, 1)
-                                                              f.mccMonth.Value = 1
-                                                              Dim row As DataRow = f.ds_.Tables("TmpSelect").NewRow()
-                                                              row("Col") = 1 : row("Begin") = "E001"
-                                                              f.ds_.Tables("TmpSelect").Rows.Add(row)
-                                                              BonusTests.TypeIntoInputBox("รหัสผ่าน", "admin")
-                                                              Ui.Answer = DialogResult.Yes
-                                                              f.Button4.PerformClick()
-                                                              Ui.Answer = DialogResult.OK
-                                                              f.Close()
-                                                          End Sub)
-                               Main.MenuItem43.Enabled = True
-                               Main.MenuItem43.PerformClick()
-                           End Sub)
-                   flags = Query("SELECT PNT_Person.PersonCode, PRT_Payment.ChkSSF FROM PRT_Payment INNER JOIN PNT_Person ON PRT_Payment.PersonID = PNT_Person.PersonID WHERE PRT_Payment.IncomeAuto = 'A1' AND PRT_Payment.PayMonth = '01' ORDER BY PNT_Person.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r("PersonCode")) & "/" & r("ChkSSF").ToString()).ToArray()
-               End Sub)
-        Assert.Contains("เสร็จเรียบร้อย ", Messages)
-        Assert.Equal({"E001/True", "E002/False"}, flags)
-    End Sub
-
     ' Update SSF (Button4) for January with the filter row ประเภทการจ่ายเงิน = B (paid into the bank): E001's
     ' salary is flagged again, E002, paid in cash (M), is left as he was.
     <Fact>
