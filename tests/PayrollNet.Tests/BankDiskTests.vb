@@ -198,7 +198,7 @@ Public Class BankDiskTests
     Public Sub Send_mail_after_the_bank_file_picks_the_people_of_the_month_and_period()
         Dim folder As String = Path.Combine(Path.GetTempPath(), "bankmail" & Guid.NewGuid().ToString("N").Substring(0, 8))
         Directory.CreateDirectory(folder)
-        Dim progress As Integer = -1
+        Dim picked As String = Nothing
         Try
             Ui.Run(Sub()
                        StartBehindLicence(1)
@@ -210,6 +210,8 @@ Public Class BankDiskTests
                        Dim formatId As Integer = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
                        Field(formatId, "D", 1, "Account", "AccountNo", "-", "-", 10, "0", "R")
                        RunPayroll("2026", 3, "01")
+                       ' the mail settings point at this machine, where nothing listens on the port
+                       Execute("UPDATE PRT_ConfigMail SET HostMail = '127.0.0.1', PortMail = 9")
                        Checked(Sub()
                                    DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
                                    Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
@@ -232,7 +234,8 @@ Public Class BankDiskTests
                                    Finally
                                        Ui.Answer = DialogResult.OK
                                    End Try
-                                   progress = f.ProgressBar1.Value
+                                   Dim people As DataSet = CType(GetType(frmDiskBank).GetField("ds", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f), DataSet)
+                                   picked = String.Join(",", people.Tables("SendMail_Person").Rows.Cast(Of DataRow)().Select(Function(r) r("PersonCode") & ""))
                                End Sub)
                    End Sub)
         Finally
@@ -240,7 +243,7 @@ Public Class BankDiskTests
             Directory.Delete(folder, True)
         End Try
         Assert.DoesNotContain("ไม่พบรายการที่ต้องการส่ง", Messages)
-        Assert.Equal(100, progress)
+        Assert.Equal("E001", picked)
     End Sub
 
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
