@@ -107,7 +107,6 @@ Partial Public Class frmBeforeProcessEVSAVIO
                 ds.Tables("Person").Clear() 'ลบค่าใน DataSet ออก
             Catch ex As Exception
             End Try
-            da.GetDataset(ds, sqlStr, "Person")
         Else
             sqlStr = "select PersonID,PersonCode,FnameT,LnameT from PNT_Person where " & WhereUser & WhereCompany & WherePersonStatus1 & WhereChkDelete1 & " order by Pnt_Person.Personcode"
             Try

@@ -255,6 +255,24 @@ Public Class BeforeProcessEVSAVIOTests
         Assert.Equal({"E001 Somchai   Jaidee", "E002 Somchai   Jaidee"}, labels)
     End Sub
 
+    ' In English the person pickers list each employee once.
+    <Fact>
+    Public Sub The_person_pickers_list_each_employee_once_in_English()
+        Dim rows As Integer
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Lang = "E"
+                   SeedEmployee("E001", 30000)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem292.PerformClick()
+                               Application.DoEvents()
+                               Dim f = FMain.MdiChildren.OfType(Of frmBeforeProcessEVSAVIO)().Single()
+                               rows = DirectCast(f.cmbPerson11.DataSource, DataSet).Tables(f.cmbPerson11.DataMember).Rows.Count
+                           End Sub)
+               End Sub)
+        Assert.Equal(1, rows)
+    End Sub
+
     ' The lines of the workbook that work (run as a user, on the UI thread) exports, under the captions cols of its
     ' second line.
     Private Shared Function ExportedLines(ByVal cols As String(), ByVal work As Action) As List(Of String)
