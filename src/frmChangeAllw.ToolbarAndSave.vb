@@ -627,8 +627,6 @@ Partial Public Class frmChangeAllw
             e.Row.Cells("PersonCode").Text = e.Row.Cells("PersonCode").Text & " - " & e.Row.Cells("FnameT").Text & "  " & e.Row.Cells("LnameT").Text
         End If
 
-        ShowGrid("")
-
     End Sub
 
     Private Sub SetGroup()

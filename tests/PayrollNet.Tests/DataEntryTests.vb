@@ -70,6 +70,43 @@ Public Class DataEntryTests
         Assert.True(CBool(fix("Period1")))
     End Sub
 
+    ' Regular income adjustment: E001's history (one A30 change) shown for the second income picked (none) stays so
+    ' when the person list is sorted by a click on its header.
+    <Fact>
+    Public Sub Income_adjustment_history_of_the_picked_income_stays_when_the_person_list_is_sorted()
+        Dim rows As Integer = -1
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   SeedEmployee("E001", 20000)
+                   For Each code In {"A30", "A31"}
+                       InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", code, "IncomeCode", code, "IncomeType", "A", "IncomeNameT", "ค่า" & code,
+                                     "IncomeNameE", code, "IncomeShow", 1, "IncomeTypeNum", 1, "IncomeFix", 1, "IncomeCodeFix", "1")
+                   Next
+                   Checked(Sub()
+                               m.MenuItem120.PerformClick()
+                               Dim f As frmChangeAllw = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EnterCode(f.txtPersonCode, "E001")
+                               Pick(f.cmbDetailName, 0)
+                               f.txtAllwNew.Text = "1000"
+                               f.chkP1.Checked = True
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                               m.MenuItem120.PerformClick()
+                               f = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
+                               Dim people = f.GridEX2.Controls.OfType(Of DataGridView)().Single()
+                               people.Refresh()
+                               Application.DoEvents()
+                               Pick(f.cmbDetailName, 1)
+                               people.Sort(people.Columns.Cast(Of DataGridViewColumn)().First(Function(c) c.Visible), ComponentModel.ListSortDirection.Descending)
+                               people.Refresh()
+                               Application.DoEvents()
+                               rows = f.GridEX1.RowCount
+                           End Sub)
+               End Sub)
+        Assert.Equal(0, rows)
+    End Sub
+
     ' Accident record: an accident of 3,000 baht repair, cut 1,000 a month by the cut table, is
     ' saved with its number 1 for the person and three monthly instalments down to nothing.
     <Fact>
