@@ -179,7 +179,7 @@ Partial Public Class frmConfigCal
             Case "M" : TmpOldInfo = "ตั้งค่ากองทุน คิดงวดสิ้นเดือน"
         End Select
 
-        If rbTax_CalPeriod.Checked Then
+        If rbPF_CalPeriod.Checked Then
             TmpNewStatus = "P"
             TmpNewInfo = "ตั้งค่ากองทุน คิดทุกงวด"
         Else

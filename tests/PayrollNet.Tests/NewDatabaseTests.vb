@@ -87,6 +87,24 @@ Public Class NewDatabaseTests
         Assert.Equal(before, Val(shown.Replace(",", "")))
     End Sub
 
+    ' The calculation settings: only the fund's option changed (every period to month end) and saved logs the fund's change alone.
+    <Fact>
+    Public Sub Company_settings_log_a_changed_fund_option()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Checked(Sub()
+                               m.MenuItem8.PerformClick()
+                               Application.DoEvents()
+                               Dim cal = m.MdiChildren.OfType(Of frmtoolsconfig)().Single()
+                               EmployeeTests.ClickToolbar(cal.tlbMenubar, 1)
+                               cal.rbPF_CalMonth.Checked = True
+                               EmployeeTests.ClickToolbar(cal.tlbMenubar, 3)
+                           End Sub)
+               End Sub)
+        Dim logs = Query("SELECT EditType, NewValue FROM PRT_LogFile WHERE EditType LIKE 'แก้ไขการตั้งค่าการคิด%'").Rows.Cast(Of DataRow)()
+        Assert.Equal({"แก้ไขการตั้งค่าการคิดกองทุน ตั้งค่ากองทุน คิดงวดสิ้นเดือน"}, logs.Select(Function(r) r(0) & " " & r(1)).ToArray())
+    End Sub
+
     ' The employee record on rows that leave every flag and code column to the schema's defaults: the employee screen
     ' opens on the employee and saves (with NULL there its Load stopped half done and Save failed).
     <Fact>
