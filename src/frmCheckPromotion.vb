@@ -182,7 +182,7 @@ Partial Public Class frmCheckPromotion
         Catch ex As Exception
         End Try
 
-        ' Rows are sorted newest year first, which the y1..y5 fill below relies on. GradeYear is
+        ' Rows are sorted newest year first. GradeYear is
         ' compared as text against TYY-5.
         sqlStr = "select * from PRT_Gradekubota where CompanyID =" & CompanyID & " and GradeYear >='" & CStr(CDbl(TYY) - 5) & "' Order by GradeYear Desc"
         da.GetDataset(ds, sqlStr, "Gradekubota")
@@ -279,13 +279,10 @@ Partial Public Class frmCheckPromotion
 
             If GradekubotaRows.Length <> 0 Then
                 For i As Integer = 0 To GradekubotaRows.Length - 1
-                    ' Grades are written only when the person has at most five rows. Otherwise
-                    ' y1..y5 all stay unset. Each grade goes to the column of its year (y5 is
-                    ' TYY - 1), so a missing year leaves its column empty.
-                    If GradekubotaRows.Length - 1 < 5 Then
-                        Dim slot As Integer = CInt(Val(GradekubotaRows(i).Item("GradeYear") & "") - CDbl(TYY) + 6)
-                        If slot >= 1 And slot <= 5 Then DataDR("y" & CStr(slot)) = GradekubotaRows(i).Item("Grade")
-                    End If
+                    ' Each grade goes to the column of its year (y5 is TYY - 1), so a missing
+                    ' year leaves its column empty and a grade of TYY or later is not shown.
+                    Dim slot As Integer = CInt(Val(GradekubotaRows(i).Item("GradeYear") & "") - CDbl(TYY) + 6)
+                    If slot >= 1 And slot <= 5 Then DataDR("y" & CStr(slot)) = GradekubotaRows(i).Item("Grade")
                 Next
             Else
                 DataDR("y1") = ""

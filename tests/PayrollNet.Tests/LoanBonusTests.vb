@@ -899,6 +899,30 @@ Public Class LoanBonusTests
         Assert.Equal({"2026", "A", "B", "2026", "BA", "C"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
+    ' The promotion check for 2026 of an employee graded for 2021 to 2026: the five grades before 2026 are listed and saved.
+    <Fact>
+    Public Sub Promotion_check_of_an_employee_graded_six_years_lists_the_five_before()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Dim id As Integer = SeedEmployee("E001", 20000)
+                   For y As Integer = 2021 To 2026
+                       Insert("PRT_Gradekubota", "PersonID", id, "Grade", "G" & y, "GradeYear", CStr(y), "CompanyID", 1)
+                   Next
+                   Checked(Sub()
+                               m.MenuItem415.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmCheckPromotion = m.MdiChildren.OfType(Of frmCheckPromotion)().Single()
+                               f.cmbYear.Text = "2026"
+                               f.chkAll.Checked = True
+                               f.btnShow.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim r As DataRow = Query("SELECT y1, y2, y3, y4, y5 FROM PRT_EvaCheck").Rows.Cast(Of DataRow)().Single()
+        Assert.Equal({"G2021", "G2022", "G2023", "G2024", "G2025"}, r.ItemArray.Select(Function(v) v.ToString()).ToArray())
+    End Sub
+
     ' The promotion review, the promotion report (พิมพ์ on MenuItem415's screen) for 2026: its five year headings are 2021 to 2025.
     <Fact>
     Public Sub Promotion_report_heads_its_grades_with_the_last_five_years()
