@@ -53,7 +53,7 @@ Partial Public Class frmEvp_Tscore
     End Sub
 
     ''' <summary>
-    ''' Moves the current available row into Getscore. Score mode fills FinalpointEVP and mev_id.
+    ''' Moves the current available row into Getscore. Score mode fills Finalpoint, FinalpointEVP and mev_id.
     ''' Average mode fills Finalpoint, UseGrade and Memo_Grade.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -79,6 +79,8 @@ Partial Public Class frmEvp_Tscore
             dr("FnameT") = grd_Detail.GetValue("FnameT") & ""
             dr("LnameT") = grd_Detail.GetValue("LnameT") & ""
 
+            ' Finalpoint goes along as in the bulk move: the T-score and the move back read it.
+            dr("Finalpoint") = grd_Detail.GetValue("Finalpoint") & ""
             ' "#.00" gives two decimals with no leading zero. 7.5 becomes "7.50" and 0.5 becomes
             ' ".50".
             dr("FinalpointEVP") = Format(grd_Detail.GetValue("Finalpoint"), "#.00")

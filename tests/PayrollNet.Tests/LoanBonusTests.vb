@@ -868,6 +868,39 @@ Public Class LoanBonusTests
         Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
     End Sub
 
+    ' The same in score mode, with the two scores moved one at a time by >: the points go along, are graded and saved.
+    <Fact>
+    Public Sub Evaluation_scores_moved_one_at_a_time_are_graded_and_saved()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Insert("Evm_Year", "yea_id", 2026)
+                   Insert("Evm_Month", "mon_id", 3)
+                   Insert("Evm_setevolution", "set_id", 1, "set_name", "รอบแรก", "DateF", New Date(2026, 1, 1), "DateE", New Date(2026, 3, 31))
+                   For Each p In {({"E001", 1, 85}), ({"E002", 2, 60})}
+                       Insert("EVP_mainevolution", "PersonID", SeedEmployee(p(0), 20000), "mev_id", p(1), "mev_no", "1", "yea_id", 2026, "mon_id", 3, "set_id", 1, "Finalpoint", p(2), "ckSave", False)
+                   Next
+                   Checked(Sub()
+                               WhenShown(Of frmEvp_Tscore)(Sub(f)
+                                                               f.rdbScore.Checked = True
+                                                               For Each c In {f.mccMonth, f.mccEvolution, f.mccMev_No, f.mccYear}
+                                                                   Dim combo As ComboBox = c.Controls.OfType(Of ComboBox)().Single()
+                                                                   combo.SelectedIndex = 0
+                                                                   Raise(combo, "OnDropDownClosed", EventArgs.Empty)
+                                                               Next
+                                                               f.Button1.PerformClick()
+                                                               f.Button1.PerformClick()
+                                                               f.Button5.PerformClick()
+                                                               f.btnCalT_Score.PerformClick()
+                                                               f.Button6.PerformClick()
+                                                               f.Close()
+                                                           End Sub)
+                               m.MenuItem235.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim t As DataTable = Query("SELECT Grade_Name, FinalPointEVP, ckSave FROM EVP_MainEvolution ORDER BY mev_id")
+        Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
+    End Sub
+
     ' The promotion check (MenuItem415) for 2026 of two employees with grades for 2024 and 2025: แสดง, pressed
     ' twice, lists both once with those grades under the last two years, บันทึก stores the check of 2026. (The promotion rule itself,
     ' CalForPromotion, is not in this source: the note stays empty.)
