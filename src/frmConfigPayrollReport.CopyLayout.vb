@@ -96,16 +96,17 @@ Partial Public Class frmConfigPayrollReport
                             If ndrOld.Length <> 0 Then
                                 ' Items flagged IncomeCodeFix "1" are matched in the target
                                 ' company by IncomeCode. All other items are looked up in the
-                                ' target by the same IncomeAuto value. Option Compare Text makes
+                                ' target by the same IncomeAuto value, and by IncomeCode when the
+                                ' target has no item of that number. Option Compare Text makes
                                 ' this comparison text-based.
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
                                     IncomeAuto = ndrOld(0).Item("IncomeCode")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeCode='" & IncomeAuto & "'")
 
-                                    ' Only fixed-code items are checked for a missing match.
+                                    ' Only a match by IncomeCode can be missing here.
                                     ' Exiting here abandons the whole copy before the new row is
                                     ' added, so no partial layout is kept.
                                     If ndrNew.Length = 0 Then
@@ -136,7 +137,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strIDEng(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
@@ -172,7 +173,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strInCome(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
@@ -202,7 +203,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strIDEng(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
@@ -237,7 +238,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strInCome(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
@@ -267,7 +268,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strIDEng(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
@@ -302,7 +303,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strInCome(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else
@@ -332,7 +333,7 @@ Partial Public Class frmConfigPayrollReport
                             End If
                             ndrOld = ds.Tables("Income_Old").Select("IncomeAuto='" & strIDEng(k) & "'")
                             If ndrOld.Length <> 0 Then
-                                If ndrOld(0).Item("IncomeCodeFix") <> "1" Then
+                                If ndrOld(0).Item("IncomeCodeFix") <> "1" AndAlso ds.Tables("Income_Copy").Select("IncomeAuto='" & ndrOld(0).Item("IncomeAuto") & "'").Length <> 0 Then
                                     IncomeAuto = ndrOld(0).Item("IncomeAuto")
                                     ndrNew = ds.Tables("Income_Copy").Select("IncomeAuto='" & IncomeAuto & "'")
                                 Else

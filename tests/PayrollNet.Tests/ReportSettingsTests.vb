@@ -48,6 +48,37 @@ Public Class ReportSettingsTests
         Assert.Equal({"กรุณาเลือกเลขที่รายงานก่อน"}, Messages.Where(Function(t) Not t.StartsWith("Update Database")).ToArray())
     End Sub
 
+    ' Copy to another company (the label beside the code, then Copy): a contribution item, whose number
+    ' differs in the other company, is listed there under that company's number of the same code.
+    <Fact>
+    Public Sub Copied_layout_lists_the_other_companys_item_of_the_same_code()
+        Ui.Run(Sub()
+                   Dim main As Form = StartBehindLicence(2)
+                   PayrollData.Insert("COM_Company", "Company_Code", "002", "Company_NameT", "บริษัทสอง", "Company_NameE", "Company 2", "SetupPR", "")
+                   PayrollData.Execute("DELETE FROM PR_ConfigIncome WHERE ID_Company = @c", "@c", CompanyID)
+                   For Each item In {New Object() {CompanyID, "303"}, New Object() {2, "304"}}
+                       PayrollData.Insert("PR_ConfigIncome", "ID_Company", item(0), "IncomeAuto", item(1), "IncomeCode", "C01", "IncomeID", 1, "IncomeNameT", "เงินสมทบ",
+                                          "IncomeNameE", "Contribution", "IncomeType", "A", "IncomeCodeFix", "Contri1", "IncomeShow", 1, "IncomeFix", 0)
+                   Next
+                   WhenShown(Of frmConfigPayrollReport)(Sub(f)
+                                                            Try
+                                                                f.txtReportCode.Text = "R01"
+                                                                f.txtReportNameT.Text = "รายงานทดสอบ"
+                                                                f.GridEX1.MoveFirst()
+                                                                f.Button1.PerformClick()
+                                                                f.Button5.PerformClick()
+                                                                GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Label2, {EventArgs.Empty})
+                                                                f.Button10.PerformClick()
+                                                            Finally
+                                                                f.Close()
+                                                            End Try
+                                                        End Sub)
+                   Checked(Sub() CType(main, frmMainEco).PR4_11.PerformClick())
+               End Sub)
+        Dim t As DataTable = PayrollData.Query("SELECT ReportCode, Column11Field FROM PRT_ConfigPayrollReport WHERE CompanyID = 2")
+        Assert.Equal("R01|'304'", String.Join("|", t.Rows.Cast(Of DataRow)().Single().ItemArray))
+    End Sub
+
     ''' <summary>
     ''' On the Eco window with two income items (as their setting screen stores them), opens the screen
     ''' by click, and on it: code and name, the first item to column 1, Save, column 2, the other item,
