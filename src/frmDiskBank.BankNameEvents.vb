@@ -262,7 +262,8 @@ Partial Public Class frmDiskBank
         End If
 
         ' This block runs after the other relabelling steps, so for every format except 079 "Smart
-        ' Credit" its Else branch puts Label6 and Label10 back to the default captions.
+        ' Credit" its Else branch puts Label6 back to the default caption, and Label10 too except for
+        ' 002 SMART, 027 Media CashPro(EFD) and 004 Promptpay, which relabel it above.
         If mccBankName.DropDownList.GetValue("Column1") & "" = "079" And mccBankName.DropDownList.GetValue("Column4") & "" = "Smart Credit" Then
 
             txtComCode.Enabled = True
@@ -273,7 +274,9 @@ Partial Public Class frmDiskBank
 
         Else
             Label6.Text = "รหัสบริษัท"
-            Label10.Text = "รหัสสาขา"
+            If Not ((mccBankName.DropDownList.GetValue("Column1") = "002" And mccBankName.DropDownList.GetValue("Column4") = "SMART") Or (mccBankName.DropDownList.GetValue("Column1") = "027" And mccBankName.DropDownList.GetValue("Column4") = "Media CashPro(EFD)") Or (mccBankName.DropDownList.GetValue("Column1") = "004" And mccBankName.DropDownList.GetValue("Column4") = "Promptpay")) Then
+                Label10.Text = "รหัสสาขา"
+            End If
         End If
 
         If mccBankName.DropDownList.GetValue("Column1") & "" = "014" And (mccBankName.DropDownList.GetValue("Column4") = "Business Anywhere" Or mccBankName.DropDownList.GetValue("Column4") = "New_SMART_Anywhere") Then

@@ -246,6 +246,27 @@ Public Class BankDiskTests
         Assert.Equal("E001", picked)
     End Sub
 
+    ''' <summary>Picking bank 002's SMART format from the list relabels the branch code box Product Code.</summary>
+    <Fact>
+    Public Sub Picking_the_SMART_format_names_the_branch_code_box_product_code()
+        Dim caption As String = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PRM_BankName SET BankNameCode = '002' WHERE BankNameID = 1")
+                   Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "SMART", "FTypeName", "txt", "FDrive", "C:", "FType", "SMART",
+                          "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
+                               Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
+                               f.mccBankName.Value = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
+                               Dim list As ComboBox = AllControls(f.mccBankName).OfType(Of ComboBox)().First()
+                               GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
+                               caption = f.Label10.Text
+                           End Sub)
+               End Sub)
+        Assert.Equal("Product Code", caption)
+    End Sub
+
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
