@@ -519,13 +519,13 @@ Partial Public Class frmDiskBank
                             ElseIf mccBankName.DropDownList.GetValue("Column1") & "" = "027" And mccBankName.DropDownList.GetValue("Column4") & "" = "Media CashPro(EFD)" Then
                                 tmp = tmp
                             Else
-                                ' Space throws ArgumentException when tmp is longer than IValue.
-                                ' DataVar and DataFix values are never cut to FLenght, so such a
-                                ' value must already fit.
-                                tmp = tmp & Space(IValue - Len(tmp))
+                                ' Pads with spaces to IValue characters; a longer value (DataVar
+                                ' and DataFix values are never cut to FLenght) is cut to its first
+                                ' IValue.
+                                tmp = Mid(tmp & Space(IValue), 1, IValue)
                             End If
                         ElseIf drRecordBank("Near") & "" = "R" Then
-                            tmp = Space(IValue - Len(tmp)) & tmp
+                            tmp = Space(Math.Max(0, IValue - Len(tmp))) & tmp
                         Else
 
                         End If

@@ -327,9 +327,9 @@ Partial Public Class frmDiskBankRet
                         End If
                     Case ""
                         If (drFormat("Near") & "" = "L") Then
-                            TmpData = TmpData & Space(TmpDataLong - Len(TmpData))
+                            TmpData = Mid(TmpData & Space(TmpDataLong), 1, TmpDataLong)
                         ElseIf (drFormat("Near") & "" = "R") Then
-                            TmpData = Space(TmpDataLong - Len(TmpData)) & TmpData
+                            TmpData = Space(Math.Max(0, TmpDataLong - Len(TmpData))) & TmpData
                         End If
                 End Select
             End If

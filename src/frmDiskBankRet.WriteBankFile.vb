@@ -222,11 +222,11 @@ Partial Public Class frmDiskBankRet
 
                     Case ""
                         If drFmt("Near") & "" = "L" Then
-                            Result = Result & Space(flenght - Len(Result))
+                            Result = Mid(Result & Space(flenght), 1, flenght)
 
                         Else
                             If drFmt("Near") & "" = "R" Then
-                                Result = Space(flenght - Len(Result)) & Result
+                                Result = Space(Math.Max(0, flenght - Len(Result))) & Result
                             Else
 
                             End If
