@@ -457,7 +457,7 @@ Partial Public Class frmDiskPFKTC
 
     Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.LostFocus
         If Val(cmbYear.Text) < 2500 Then
-            TY = Val(cmbYear.Text) - 543
+            TY = Val(cmbYear.Text) + 543
         Else
             TY = cmbYear.Text
         End If
@@ -468,7 +468,7 @@ Partial Public Class frmDiskPFKTC
 
     Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.LostFocus
         If Val(cmbYear.Text) < 2500 Then
-            TY = Val(cmbYear.Text) - 543
+            TY = Val(cmbYear.Text) + 543
         Else
             TY = cmbYear.Text
         End If

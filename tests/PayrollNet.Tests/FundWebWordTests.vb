@@ -140,6 +140,26 @@ Public Class FundWebWordTests
         Assert.Equal("C012569.Txt", named)
     End Sub
 
+    ' The KTC fund file's name: year 2026 and January, on leaving the period field, name the
+    ' file C01 and the Buddhist year 2569.
+    <Fact>
+    Public Sub KTC_fund_file_is_named_with_the_buddhist_year()
+        Dim named As String = ""
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem156.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem156.PerformClick()
+                               Dim f As frmDiskPFKTC = FMain.MdiChildren.OfType(Of frmDiskPFKTC)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               GetType(Control).GetMethod("OnLostFocus", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.cmbPeriod, {EventArgs.Empty})
+                               named = f.txtFileName.Text
+                           End Sub)
+               End Sub)
+        Assert.Equal("C012569.Txt", named)
+    End Sub
+
     ' The KTC fund file (MenuItem156): month, year, period and company code, the button
     ' บันทึกลงแฟ้ม writes Contribute.txt with a line per member (the level as the HR program
     ' records it), each with the employee's (E8) and company's (A22) amounts, E002 (no tax ID) too.
