@@ -485,7 +485,7 @@ Partial Public Class frmDiskPFING
 
     Private Sub cmbPeriod_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbPeriod.LostFocus
         If Val(cmbYear.Text) < 2500 Then
-            TY = Val(cmbYear.Text) - 543
+            TY = Val(cmbYear.Text) + 543
         Else
             TY = cmbYear.Text
         End If
@@ -496,7 +496,7 @@ Partial Public Class frmDiskPFING
 
     Private Sub cmbMonth_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbMonth.LostFocus
         If Val(cmbYear.Text) < 2500 Then
-            TY = Val(cmbYear.Text) - 543
+            TY = Val(cmbYear.Text) + 543
         Else
             TY = cmbYear.Text
         End If
