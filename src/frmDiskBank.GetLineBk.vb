@@ -497,9 +497,9 @@ Partial Public Class frmDiskBank
                             tmp = WriteZero(IValue - Len(Trim(tmp))) & Trim(tmp)
                         Else
                             ' Here Near holds a position, and FFormat is inserted before that
-                            ' character. For example, Near 3 and "12345" give "120345". CDbl
-                            ' throws on a non-numeric value.
-                            If CDbl(Trim(tmp)) <> IValue Then
+                            ' character when the value is not already IValue long. For example,
+                            ' Near 3 and "12345" give "120345".
+                            If Len(Trim(tmp)) <> IValue Then
                                 tmp = Mid(tmp, 1, drRecordBank("Near") - 1) & FFormat & Mid(tmp, drRecordBank("Near"), Len(tmp))
                             End If
                         End If
