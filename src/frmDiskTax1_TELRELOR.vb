@@ -256,9 +256,9 @@ Partial Public Class frmDiskTax1_TELRELOR
             If chkBank.Checked = False Then
                 TmpTotalTELRELOR = 0
             Else
-                ' Throws when EmpTaxTELRELOR has no rows; the Catch below then shows the message and no
-                ' totals are shown.
-                TmpTotalTELRELOR = Format(dsEmpTaxTELRELOR.Tables("EmpTaxTELRELOR").Rows(0)("SumTax"), "#0.00")
+                ' The tax of every kept line, as in the header's tax fields (EmpTaxTELRELOR holds one
+                ' employee's tax only).
+                TmpTotalTELRELOR = Format(TotalTaxShow, "#0.00")
             End If
 
             ' Built after the loop because it carries the count, income and tax totals of the kept

@@ -117,4 +117,36 @@ Public Class TaxFileTests
         Assert.Equal({"30000.00", Format(tax, "#0.00")}, lines(1).Split("|"c).Skip(10).Take(2))
     End Sub
 
+    ' The TELRELOR monthly file of two employees, E002 (no tax) last: the header's tax filed
+    ' through the bank (ticked by default) is the whole filing's tax, as its tax field.
+    <Fact>
+    Public Sub Telrelor_header_bank_tax_is_the_tax_of_every_employee()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Dim tax As Double
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+                   Dim id As Integer = SeedEmployee("E001", 30000)
+                   SeedEmployee("E002", 20000)
+                   RunPayroll("2026", 1, "01")
+                   tax = Payment(id, "2026", "01", "01")("E5")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem37.PerformClick()
+                               FMain.MdiChildren.OfType(Of frmDiskTax1)().Last().btnTELRELOR.PerformClick()
+                               Dim f As frmDiskTax1_TELRELOR = FMain.MdiChildren.OfType(Of frmDiskTax1_TELRELOR)().Last()
+                               f.cmbMonth.SelectedIndex = 0
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.clcSend.Value = New Date(2026, 1, 31)
+                               f.dtpPayDate.Value = New Date(2026, 1, 31)
+                               f.txtEntrepreneur.Text = "1"
+                               f.txtDrive.Text = dir
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim header As String() = File.ReadAllLines(Directory.GetFiles(dir).Single(), Text.Encoding.Default)(0).Split("|"c)
+        Assert.True(tax > 0)
+        Assert.Equal({Format(tax, "#0.00"), Format(tax, "#0.00")}, {header(16), header(19)})
+    End Sub
+
 End Class
