@@ -259,7 +259,10 @@ Partial Public Class frmDiskTax1
                 cmbLimit2.DropDownList.Columns(1).DataMember = "TypeProcessSalaryNameE"
 
             ElseIf cmbGroup.Value = 12 Then
-
+                ' Group 12 has no lookup table here (nor a filter in GetWhGroup), so it is
+                ' refused before the query, as frmProcess does.
+                MsgBox("ไม่สามารถเลือกเงื่อนไขนี้ได้")
+                Exit Sub
             ElseIf cmbGroup.Value = 13 Then
                 tableName = "PRM_Paytype"
                 filter = "PaytypeID"
@@ -429,7 +432,10 @@ Partial Public Class frmDiskTax1
                 cmbLimit2.DropDownList.Columns(1).DataMember = "TypeProcessSalaryNameT"
 
             ElseIf cmbGroup.Value = 12 Then
-
+                ' Group 12 has no lookup table here (nor a filter in GetWhGroup), so it is
+                ' refused before the query, as frmProcess does.
+                MsgBox("ไม่สามารถเลือกเงื่อนไขนี้ได้")
+                Exit Sub
             ElseIf cmbGroup.Value = 13 Then
                 tableName = "PRM_Paytype"
                 filter = "PaytypeID"

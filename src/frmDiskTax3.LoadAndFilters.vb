@@ -411,6 +411,10 @@ Partial Public Class frmDiskTax3
             cmbLimit2.DropDownList.Columns(0).DataMember = "TypeProcessSalaryName"
             cmbLimit2.DropDownList.Columns(1).DataMember = "TypeProcessSalaryNameT"
 
+        ElseIf cmbGroup.Value = 12 Then
+            ' Group 12 has no lookup table, so it is refused before the query, as frmProcess does.
+            MsgBox("ไม่สามารถเลือกเงื่อนไขนี้ได้")
+            Exit Sub
         End If
         ' Rows are ordered by the code column so the from and to combos list codes in range order.
         sqlStr = "Select * From " & sql & " order by " & sqlID & " "
