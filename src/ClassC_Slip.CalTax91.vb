@@ -260,7 +260,7 @@ Partial Public Class ClassC_Slip
                         PayInsureSW = 0
                     End If
 
-                    If dr91("WorkSpouseID") = "N" And dr91("SpouseTaxTypeID") = "C" Then
+                    If dr91("WorkSpouseID") = "N" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
                         PayChildNStudy = Val(dr91("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
                         PayChildYStudy = Val(dr91("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))

@@ -204,7 +204,7 @@ Partial Public Class FrmReportTax
                     PayMatherPE = 0.0
                     PayInsureSW = 0.0
                 End If
-                If Row("WorkSpouseID") = "N" And Row("SpouseTaxTypeID") = "C" Then
+                If Row("WorkSpouseID") = "N" Then
                     PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("Spouse"))
                     PayChildNStudy = Val(Row("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
                     PayChildYStudy = Val(Row("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))

@@ -311,7 +311,7 @@ Partial Public Class FrmReportTax
                     End If
 
                     '*2.9  ถ้าภรรยาเป็นเบญจา
-                    If dtEmp("WorkSpouseID") = "N" And dtEmp("SpouseTaxTypeID") = "C" Then
+                    If dtEmp("WorkSpouseID") = "N" Then
                         '*2.6 คำนวณค่าลดหย่อนภรรยาถ้าทำงานไม่ได้
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
                         '*2.7 คำนวณค่าลดหย่อนบุตร

@@ -205,7 +205,7 @@ Partial Public Class frmDiskTax91
                         PayInsureSW = 0
 
                     End If
-                    If rowGrid("WorkSpouseID") = "N" And rowGrid("SpouseTaxTypeID") = "C" Then
+                    If rowGrid("WorkSpouseID") = "N" Then
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
                         PayChildNStudy = Val(rowGrid("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))
                         PayChildYStudy = Val(rowGrid("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildYStudy"))

@@ -179,7 +179,7 @@ Partial Public Class frmDiskTax91
                         PayMatherPE = 0
                         PayInsureSW = 0
                     End If
-                    If r.Item("WorkSpouseID") = "N" And r.Item("SpouseTaxTypeID") = "C" Then '  ถ้าคู่สมรสไม่ใบเสียภาษี
+                    If r.Item("WorkSpouseID") = "N" Then '  ถ้าคู่สมรสไม่ใบเสียภาษี
                         PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("Spouse"))
                         PayChildNStudy = Val(r.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildNStudy"))
                         PayChildYStudy = Val(r.Item("ChildStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0).Item("ChildYStudy"))

@@ -131,7 +131,7 @@ Partial Public Class frmDiskTax92
                     PayInsureSW = 0
                 End If
                 ' ถ้าคู่สามีไม่ทำงาน หรือ ถ้าเลือกรวมกันยื่น
-                If drPerson.Item("WorkSpouseID") = "N" And drPerson.Item("SpouseTaxTypeID") = "C" Then
+                If drPerson.Item("WorkSpouseID") = "N" Then
 
                     PaySpouse = Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("Spouse"))
                     PayChildNStudy = Val(drPerson.Item("ChildNoStudy") & "") * Val(dsConfigReduce.Tables("ConfigReduce").Rows(0)("ChildNStudy"))

@@ -625,4 +625,24 @@ Public Class TaxReportTests
         Return shown
     End Function
 
+    ' PND.91 file (MenuItem175): E001 married, his spouse without work and her tax type left on แยก
+    ' (S) gets the spouse allowance (field 20, the seed's 60,000), as a non-working spouse does.
+    <Fact>
+    Public Sub PND91_file_gives_a_spouse_without_work_the_spouse_allowance()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PNT_PersonDetail SET MaritalID = 2 WHERE PersonID = @p", "@p", Ids(0))
+                   Execute("UPDATE PRT_DataPay SET WorkSpouseID = 'N', SpouseTaxTypeID = 'S' WHERE PersonID = @p", "@p", Ids(0))
+                   lines = FileLines(Of frmDiskTax91)(Main.MenuItem175, Sub(f, dir)
+                                                                          f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                          f.Button1.PerformClick()
+                                                                          f.txtDrive.Text = dir
+                                                                          f.txtFileName.Text = "PND91.txt"
+                                                                          f.btnOK.PerformClick()
+                                                                      End Sub)
+               End Sub)
+        Assert.Equal("1234567890123/60000", lines.Select(Function(l) l.Split("|"c)(1) & "/" & l.Split("|"c)(20)).First())
+    End Sub
+
 End Class
