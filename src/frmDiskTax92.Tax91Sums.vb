@@ -10,16 +10,16 @@ Partial Public Class frmDiskTax92
     Friend WithEvents cmbYear As System.Windows.Forms.ComboBox
 
 #Region "Variable Private"
-    Dim daPersonID As Mydata, dsPersonID As DataSet
+    Dim daPersonID As New Mydata(adoConn), dsPersonID As New DataSet
     Dim Wh As String
 
-    Dim daSumIncTax As Mydata, dsSumIncTax As DataSet
-    Dim daSumTax As Mydata, dsSumTax As DataSet
-    Dim daSumSSF As Mydata, dsSumSSF As DataSet
-    Dim daSumPF As Mydata, dsSumPF As DataSet
-    Dim daConfigReduce As Mydata, dsConfigReduce As DataSet
-    Dim daConfigIncomeTax As Mydata, dsConfigIncomeTax As DataSet
-    Dim daSumIncComTax As Mydata, dsSumIncComTax As DataSet
+    Dim daSumIncTax As New Mydata(adoConn), dsSumIncTax As New DataSet
+    Dim daSumTax As New Mydata(adoConn), dsSumTax As New DataSet
+    Dim daSumSSF As New Mydata(adoConn), dsSumSSF As New DataSet
+    Dim daSumPF As New Mydata(adoConn), dsSumPF As New DataSet
+    Dim daConfigReduce As New Mydata(adoConn), dsConfigReduce As New DataSet
+    Dim daConfigIncomeTax As New Mydata(adoConn), dsConfigIncomeTax As New DataSet
+    Dim daSumIncComTax As New Mydata(adoConn), dsSumIncComTax As New DataSet
 #End Region
 
 #Region "Variable Module"

@@ -48,7 +48,7 @@ Partial Public Class frmDiskTax92
     Private Payment As String
     Private TmpNoPay As String
 
-    Private Tax91() As String
+    Private Tax91(50) As String
     Private PersonMoney As Double
     ' #2
     Private PayChildYStudy As Double

@@ -645,4 +645,28 @@ Public Class TaxReportTests
         Assert.Equal("1234567890123/60000", lines.Select(Function(l) l.Split("|"c)(1) & "/" & l.Split("|"c)(20)).First())
     End Sub
 
+    ' The older PND.91 file screen (frmDiskTax92; no menu opens it, so it is opened as an MDI child of
+    ' the main window): ประมวลผล then ตกลง write a line per employee, his national ID in field 3 and
+    ' the year's income in field 13.
+    <Fact>
+    Public Sub PND91_older_file_screen_writes_a_line_per_employee()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Ui.Run(Sub()
+                   Processed()
+                   Checked(Sub()
+                               Dim f As New frmDiskTax92 With {.MdiParent = FMain}
+                               f.Show()
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.Button1.PerformClick()
+                               f.txtDrive.Text = dir
+                               f.txtFileName.Text = "PND91.txt"
+                               f.btnOK.PerformClick()
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim lines As String() = File.ReadAllLines(dir & "PND91.txt", Text.Encoding.Default)
+        Assert.Equal({"1234567890123/30000", "3210987654321/20000"}, lines.Select(Function(l) l.Split("|"c)(2) & "/" & l.Split("|"c)(12)))
+    End Sub
+
 End Class
