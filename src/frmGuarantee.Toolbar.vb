@@ -95,7 +95,9 @@ Partial Public Class frmGuarantee
                 ' chkCommand is set by Add or Edit, and it decides which save path runs here.
                 Select Case chkCommand
                     Case "Insert"
-
+                        ' After คำนวณ the row is already in; the repeat insert then fails on its
+                        ' key (PersonID, DeductDate) without a message, as in Button3_Click.
+                        InsertData()
                         ClearCtrl()
 
                         ChkIns = "insert"

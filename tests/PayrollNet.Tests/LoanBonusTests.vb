@@ -654,6 +654,32 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
+    ' A guarantee deposit of 3,000 in three periods typed and saved straight away, without คำนวณ: Save writes the deposit.
+    <Theory>
+    <InlineData(False)>
+    Public Sub Guarantee_deposit_saved_without_calculating_is_written(ByVal resigned As Boolean)
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Checked(Sub()
+                               Call If(resigned, m.MenuItem273, m.MenuItem246).PerformClick()
+                               Application.DoEvents()
+                               Dim f As Form = m.MdiChildren.Last(Function(c) c.Name.StartsWith("frmGuarantee"))
+                               EmployeeTests.ClickToolbar(Ctl(f, "tlbMenubar"), 0)
+                               Ctl(f, "txtPersonCode").Text = "E001"
+                               Raise(Ctl(f, "txtPersonCode"), "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               Ctl(f, "txtGAmount").Text = "3000"
+                               Ctl(f, "OptPeriod").Checked = True
+                               Ctl(f, "NudPayPeriod").Value = 3
+                               Ctl(f, "clcDDate").Value = New Date(2026, 1, 31)
+                               EmployeeTests.ClickToolbar(Ctl(f, "tlbMenubar"), 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(3000.0, CDbl(Query("SELECT GAmount FROM WFP_GuaranteeEmp WHERE PersonID = @p", "@p", id).Rows(0)(0)))
+    End Sub
+
     ' The guarantee deposit, a split that does not come out even. A deposit of 1,800 withheld in seven periods: คำนวณ and Save
     ' write its seven instalments of 257.14.
     <Fact>
