@@ -89,6 +89,9 @@ Partial Public Class frmGuaranteeOut
                 End If
                 Select Case chkCommand
                     Case "Insert"
+                        ' After คำนวณ the row is already in; the repeat insert then fails on its
+                        ' key (PersonID, DeductDate) without a message, as in Button3_Click.
+                        Call InsertData()
                         Call ClearCtrl()
                         ChkIns = "insert"
                     Case "Update"

@@ -654,14 +654,17 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 1000, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
-    ' A guarantee deposit of 3,000 in three periods typed and saved straight away, without คำนวณ: Save writes the deposit.
+    ' A guarantee deposit of 3,000 in three periods typed and saved straight away, without คำนวณ
+    ' (MenuItem246, or for resigned employees MenuItem273): Save writes the deposit.
     <Theory>
     <InlineData(False)>
+    <InlineData(True)>
     Public Sub Guarantee_deposit_saved_without_calculating_is_written(ByVal resigned As Boolean)
         Dim id As Integer
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    id = SeedEmployee("E001", 30000)
+                   If resigned Then Execute("UPDATE PNT_Person SET ResignStatus = 0")
                    Checked(Sub()
                                Call If(resigned, m.MenuItem273, m.MenuItem246).PerformClick()
                                Application.DoEvents()
