@@ -110,9 +110,12 @@ Public Class BankDiskTests
         End Try
     End Sub
 
-    ''' <summary>Job: the bank file of menu MenuItem188 (frmDiskBankRet). A blank code-sent field (pay date = send date) keeps its width.</summary>
-    <Fact>
-    Public Sub The_bank_file_of_the_second_bank_screen_keeps_a_blank_code_sent_field_one_character_wide()
+    ''' <summary>Job: the bank file of menu MenuItem188 (frmDiskBankRet). A blank code-sent field (pay date = send date) keeps its width;
+    ''' a fixed value longer than its field is cut to the field's width.</summary>
+    <Theory>
+    <InlineData("D", 1, "D 1234567890000000950000")>
+    <InlineData("ACME TRADING", 4, "ACME 1234567890000000950000")>
+    Public Sub The_bank_file_of_the_second_bank_screen_keeps_a_blank_code_sent_field_one_character_wide(ByVal fixedValue As String, ByVal width As Integer, ByVal line As String)
         Dim folder As String = Path.Combine(Path.GetTempPath(), "bankret" & Guid.NewGuid().ToString("N").Substring(0, 8))
         Directory.CreateDirectory(folder)
         Ui.Run(Sub()
@@ -122,7 +125,7 @@ Public Class BankDiskTests
                    Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKRET", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",
                           "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
                    Dim formatId As Integer = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
-                   Field(formatId, "D", 1, "Record Type", "-", "-", "D", 1, "", "L")
+                   Field(formatId, "D", 1, "Record Type", "-", "-", fixedValue, width, "", "L")
                    Field(formatId, "D", 2, "Code Sent", "-", "CodeSent", "-", 1, "", "L")
                    Field(formatId, "D", 3, "Account", "AccountNo", "-", "-", 10, "0", "R")
                    Field(formatId, "D", 4, "Amount", "Amount", "-", "-", 12, "0", "R", hundredths:="T")
@@ -143,45 +146,7 @@ Public Class BankDiskTests
         Try
             Dim file As String = Path.Combine(folder, "BANKRET.txt")
             Assert.True(IO.File.Exists(file), "no bank file; messages: " & String.Join(" / ", Messages))
-            Assert.Equal({"D 1234567890000000950000"}, IO.File.ReadAllLines(file))
-        Finally
-            Directory.Delete(folder, True)
-        End Try
-    End Sub
-
-    ''' <summary>On the second bank screen a fixed value longer than its field is cut to the field's width.</summary>
-    <Fact>
-    Public Sub The_bank_file_of_the_second_bank_screen_cuts_a_fixed_value_longer_than_its_field()
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "bankret" & Guid.NewGuid().ToString("N").Substring(0, 8))
-        Directory.CreateDirectory(folder)
-        Ui.Run(Sub()
-                   StartBehindLicence(1)
-                   Execute("UPDATE PRM_BankName SET BankNameT = 'ธนาคารทดสอบ', BankNameE = 'Test Bank', BankName = 'TB', BankNameCode = '006', BankNameType = 'F' WHERE BankNameID = 1")
-                   SeedEmployee("E001", 10000)
-                   Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "BANKRET", "FTypeName", "txt", "FDrive", "C:", "FType", "Media",
-                          "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
-                   Dim formatId As Integer = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank").Rows(0)(0))
-                   Field(formatId, "D", 1, "Company", "-", "-", "ACME TRADING", 4, "", "L")
-                   Field(formatId, "D", 2, "Account", "AccountNo", "-", "-", 10, "0", "R")
-                   Field(formatId, "D", 3, "Amount", "Amount", "-", "-", 12, "0", "R", hundredths:="T")
-                   RunPayroll("2026", 1, "01")
-                   Checked(Sub()
-                               DirectCast(FMain, frmMainCyber).MenuItem188.PerformClick()
-                               Dim f = FMain.MdiChildren.OfType(Of frmDiskBankRet)().Last()
-                               f.mccBankName.Value = formatId
-                               f.txtDrive.Text = folder
-                               f.cmbYear.Text = "2026"
-                               f.cmbMonth.SelectedIndex = 0
-                               f.cmbPeriod.Text = "01"
-                               f.Cal.Value = New Date(2026, 1, 31)
-                               f.cldSent.Value = New Date(2026, 1, 31)
-                               f.btnOK.PerformClick()
-                           End Sub)
-               End Sub)
-        Try
-            Dim file As String = Path.Combine(folder, "BANKRET.txt")
-            Assert.True(IO.File.Exists(file), "no bank file; messages: " & String.Join(" / ", Messages))
-            Assert.Equal({"ACME1234567890000000950000"}, IO.File.ReadAllLines(file))
+            Assert.Equal({line}, IO.File.ReadAllLines(file))
         Finally
             Directory.Delete(folder, True)
         End Try

@@ -865,9 +865,11 @@ Public Class LoanBonusTests
     End Sub
 
     ' Evaluation grades in score mode (MenuItem235) for two employees with 85 and 60 points: >> moves both
-    ' scores to the chosen list, the grades are calculated on the points and saved on each evaluation.
-    <Fact>
-    Public Sub Evaluation_scores_of_two_employees_are_moved_all_graded_and_saved()
+    ' scores to the chosen list (or > one at a time), the grades are calculated on the points and saved on each evaluation.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Evaluation_scores_of_two_employees_are_moved_all_graded_and_saved(ByVal oneAtATime As Boolean)
         Ui.Run(Sub()
                    Dim m As frmMainCyber = StartBehindLicence(1)
                    Insert("Evm_Year", "yea_id", 2026)
@@ -884,40 +886,9 @@ Public Class LoanBonusTests
                                                                    combo.SelectedIndex = 0
                                                                    Raise(combo, "OnDropDownClosed", EventArgs.Empty)
                                                                Next
-                                                               f.Button2.PerformClick()
-                                                               f.Button5.PerformClick()
-                                                               f.btnCalT_Score.PerformClick()
-                                                               f.Button6.PerformClick()
-                                                               f.Close()
-                                                           End Sub)
-                               m.MenuItem235.PerformClick()
-                           End Sub)
-               End Sub)
-        Dim t As DataTable = Query("SELECT Grade_Name, FinalPointEVP, ckSave FROM EVP_MainEvolution ORDER BY mev_id")
-        Assert.Equal({"B+", "85", "True", "C+", "60", "True"}, t.Rows.Cast(Of DataRow)().SelectMany(Function(r) r.ItemArray.Select(Function(v) v.ToString())).ToArray())
-    End Sub
-
-    ' The same in score mode, with the two scores moved one at a time by >: the points go along, are graded and saved.
-    <Fact>
-    Public Sub Evaluation_scores_moved_one_at_a_time_are_graded_and_saved()
-        Ui.Run(Sub()
-                   Dim m As frmMainCyber = StartBehindLicence(1)
-                   Insert("Evm_Year", "yea_id", 2026)
-                   Insert("Evm_Month", "mon_id", 3)
-                   Insert("Evm_setevolution", "set_id", 1, "set_name", "รอบแรก", "DateF", New Date(2026, 1, 1), "DateE", New Date(2026, 3, 31))
-                   For Each p In {({"E001", 1, 85}), ({"E002", 2, 60})}
-                       Insert("EVP_mainevolution", "PersonID", SeedEmployee(p(0), 20000), "mev_id", p(1), "mev_no", "1", "yea_id", 2026, "mon_id", 3, "set_id", 1, "Finalpoint", p(2), "ckSave", False)
-                   Next
-                   Checked(Sub()
-                               WhenShown(Of frmEvp_Tscore)(Sub(f)
-                                                               f.rdbScore.Checked = True
-                                                               For Each c In {f.mccMonth, f.mccEvolution, f.mccMev_No, f.mccYear}
-                                                                   Dim combo As ComboBox = c.Controls.OfType(Of ComboBox)().Single()
-                                                                   combo.SelectedIndex = 0
-                                                                   Raise(combo, "OnDropDownClosed", EventArgs.Empty)
+                                                               For Each b In If(oneAtATime, {f.Button1, f.Button1}, {f.Button2})
+                                                                   b.PerformClick()
                                                                Next
-                                                               f.Button1.PerformClick()
-                                                               f.Button1.PerformClick()
                                                                f.Button5.PerformClick()
                                                                f.btnCalT_Score.PerformClick()
                                                                f.Button6.PerformClick()
