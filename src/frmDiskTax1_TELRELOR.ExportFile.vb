@@ -421,8 +421,8 @@ Partial Public Class frmDiskTax1_TELRELOR
         ' When unticked, the header's TaxBank field is 0, whatever E5 totals.
         If chkBank.Checked = False Then
             TaxBank = 0
-        Else
-            ' Rows(0) requires the E5 summary to return at least one row, or this line throws.
+        ElseIf dsEmpTaxTELRELOR.Tables("EmpTaxTELRELOR").Rows.Count > 0 Then
+            ' Read only when the E5 summary returned a row; a month with no E5 rows leaves TaxBank 0.
             ' Format yields text, which is then converted back to Double.
             TaxBank = Format(dsEmpTaxTELRELOR.Tables("EmpTaxTELRELOR").Rows(0)("SumTax"), "#0.00")
         End If
@@ -430,9 +430,10 @@ Partial Public Class frmDiskTax1_TELRELOR
 
         ' The header is pipe-delimited. The count field is the number of rows in PersonCode, and
         ' that table can hold several rows per employee, one per IDAllwSect. Only the first row of
-        ' EmpINCSWC and of EmpTaxTELRELOR is read, and an empty table throws here. The E5 total appears
-        ' twice, with a fixed 0.00 between the two.
-        Dim strHeader As String = "H|" & SenderID & "|" & Trim(txtTaxIDCom.Text) & "|" & BranchComTELRELOR & "|1|" & ChkTax & "|" & Trim(txtTaxIDCom.Text) & "|" _
+        ' EmpINCSWC and of EmpTaxTELRELOR is read, so it is built only when both hold a row (a month
+        ' with no E5 rows leaves it empty). The E5 total appears twice, with a fixed 0.00 between the two.
+        Dim strHeader As String = ""
+        If dsEmpTaxTELRELOR.Tables("EmpINCSWC").Rows.Count > 0 And dsEmpTaxTELRELOR.Tables("EmpTaxTELRELOR").Rows.Count > 0 Then strHeader = "H|" & SenderID & "|" & Trim(txtTaxIDCom.Text) & "|" & BranchComTELRELOR & "|1|" & ChkTax & "|" & Trim(txtTaxIDCom.Text) & "|" _
         & BranchComTELRELOR & "|" & DepC & "|" & LTO & "|" & TaxMonth & "|" & TaxYear & "|" & BranchType _
         & "|" & FormType & "|" & dsPersonCode.Tables("PersonCode").Rows.Count & "|" & Format(dsEmpTaxTELRELOR.Tables("EmpINCSWC").Rows(0)("IncTax"), "#0.00") _
         & "|" & Format(dsEmpTaxTELRELOR.Tables("EmpTaxTELRELOR").Rows(0)("SumTax"), "#0.00") & "|0.00|" & Format(dsEmpTaxTELRELOR.Tables("EmpTaxTELRELOR").Rows(0)("SumTax"), "#0.00") _
