@@ -159,7 +159,8 @@ Partial Public Class frmDiskTax1_TELRELOR
         Try
             dsPersonCode.Tables("PersonCode").Clear()
         Catch ex As Exception
-
+            ' First run: the table is made here, so a month with no paid employee still writes the header.
+            dsPersonCode.Tables.Add("PersonCode")
         End Try
         Try
             dsEmpTax.Tables("EmpTax").Clear()

@@ -149,4 +149,30 @@ Public Class TaxFileTests
         Assert.Equal({Format(tax, "#0.00"), Format(tax, "#0.00")}, {header(16), header(19)})
     End Sub
 
+    ' The TELRELOR file of February when only January was processed (no E5 tax rows that month):
+    ' the export saves a file whose header counts 0 employees.
+    <Fact>
+    Public Sub Telrelor_file_of_a_month_with_no_pay_is_saved_with_an_empty_header()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem37.PerformClick()
+                               FMain.MdiChildren.OfType(Of frmDiskTax1)().Last().btnTELRELOR.PerformClick()
+                               Dim f As frmDiskTax1_TELRELOR = FMain.MdiChildren.OfType(Of frmDiskTax1_TELRELOR)().Last()
+                               f.cmbMonth.SelectedIndex = 1
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.txtEntrepreneur.Text = "1"
+                               f.txtDrive.Text = dir
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Contains("บันทึกเรียบร้อย", Messages)
+        Dim header As String() = File.ReadAllLines(Directory.GetFiles(dir).Single(), Text.Encoding.Default).Single().Split("|"c)
+        Assert.Equal({"H", "0"}, {header(0), header(14)})
+    End Sub
+
 End Class
