@@ -213,6 +213,8 @@ Partial Public Class frmDiskTax1
         Try
             dsPersonCode.Tables("PersonCode").Clear()
         Catch ex As Exception
+            ' First run: the table is made here, so a month with no paid employee still writes its file.
+            dsPersonCode.Tables.Add("PersonCode")
         End Try
 
         Try
