@@ -35,7 +35,7 @@ Public Class PrtPayrollTests
                    Dim main = StartBehindLicence(1)
                    Dim id = NewPerson("E001", True)
                    Dim file = TimesheetFile(Timesheet(id, "E001", "1"))
-                   Dim again = TimesheetFile(Timesheet(id, "E001", "1").Concat({"WorkD", 18}).ToArray())
+                   Dim again = TimesheetFile(Timesheet(id, "E001", "1").Concat({"WorkD", 18, "TDate", New Date(2026, 1, 30)}).ToArray())
                    Drive(main, Sub(f)
                                    f.Button1.PerformClick()
                                    f.Button2.PerformClick()
@@ -49,6 +49,8 @@ Public Class PrtPayrollTests
         ' The stored month "01" is found by the number 1 that the file gives.
         Assert.Equal({"18,01,01"},
                      Query("SELECT WorkD, TSMonth, TSPeriod FROM PRT_TimeSheet").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
+        ' The file gives no end of overtime (EDateEOT), so the OT end date is the timesheet's new end date.
+        Assert.Equal(New Date(2026, 1, 30), CDate(Query("SELECT TDateOT FROM PRT_TimeSheet").Rows(0)(0)))
     End Sub
 
     ''' <summary>An employee as the README adds one, paid in period 1 or not, not in period 2; the PersonID.</summary>
