@@ -58,6 +58,7 @@ Partial Public Class C_ProcessSalary
                 If drr(0)("IncomeAB") = False Then
                     SumSalaryMATSalary = C_Salary.A_SumAB - C_Salary.E_SumAB
                     SumSalaryAbsent = C_Salary.A_SumAB - C_Salary.E_SumAB
+                    MaxSalaryAbsent = SumSalaryMATSalary
                 Else
                     SumSalaryMATSalary = C_Salary.V_SalaryALLB + C_Salary.A_SumAB - C_Salary.E_SumAB
                     SumSalaryAbsent = C_Salary.V_SalaryALLB + C_Salary.A_SumAB - C_Salary.E_SumAB
@@ -66,6 +67,7 @@ Partial Public Class C_ProcessSalary
                 If drr(0)("IncomeLE") = False Then
                     SumSalaryMATSalaryP = C_Salary.A_SumLE - C_Salary.E_SumLE
                     SumSalaryLeave = C_Salary.A_SumLE - C_Salary.E_SumLE
+                    MaxSalaryLeave = SumSalaryMATSalaryP
                 Else
                     SumSalaryMATSalaryP = C_Salary.V_SalaryALLB + C_Salary.A_SumLE - C_Salary.E_SumLE
                     SumSalaryLeave = C_Salary.V_SalaryALLB + C_Salary.A_SumLE - C_Salary.E_SumLE
@@ -129,6 +131,7 @@ Partial Public Class C_ProcessSalary
 
                     SumSalaryAbsentP = C_Salary.A_SumAB - C_Salary.E_SumAB
                     V_HourLe = C_Salary.A_SumAB - C_Salary.E_SumAB
+                    MaxSalaryAbsentP = SumSalaryAbsentP
                 Else
 
                     SumSalaryAbsentP = C_Salary.V_SalaryALLBP + C_Salary.A_SumAB - C_Salary.E_SumAB
@@ -164,6 +167,7 @@ Partial Public Class C_ProcessSalary
                 If drr(0)("IncomeLE") = False Then
                     SumSalaryLeaveP = C_Salary.A_SumLE - C_Salary.E_SumLE
                     V_HourLeP = C_Salary.A_SumLE - C_Salary.E_SumLE
+                    MaxSalaryLeaveP = SumSalaryLeaveP
                 Else
                     SumSalaryLeaveP = C_Salary.V_SalaryALLBP + C_Salary.A_SumLE - C_Salary.E_SumLE
                     V_HourLeP = C_Salary.V_SalaryALLBP + C_Salary.A_SumLE - C_Salary.E_SumLE

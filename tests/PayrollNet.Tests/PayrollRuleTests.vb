@@ -39,19 +39,32 @@ Public Class PayrollRuleTests
     End Sub
 
     ' A day absent costs a day's pay (12,000 / 30 = 400, the company's absence rate 1) and social
-    ' security is 5 % of the pay left: 11,600 x 5 % = 580.
-    <Fact>
-    Public Sub A_day_of_absence_is_deducted_before_social_security()
+    ' security is 5 % of the pay left: 11,600 x 5 % = 580. With the salary left out of the absence
+    ' and leave bases (the salary item's absence and leave boxes off) and an allowance of 3,000 counted
+    ' in them, a day absent and a day on leave cost a day of the allowance, 100 each (not nothing):
+    ' 15,000 less 200, x 5 % = 740.
+    <Theory>
+    <InlineData(True, 400.0, 0.0, 580.0)>
+    <InlineData(False, 100.0, 100.0, 740.0)>
+    Public Sub A_day_of_absence_is_deducted_before_social_security(ByVal salaryInBase As Boolean, ByVal absence As Double, ByVal leave As Double, ByVal ssf As Double)
         Dim id As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   Execute("UPDATE PR_ConfigCompany SET AbsentM = 1")
+                   Execute("UPDATE PR_ConfigCompany SET AbsentM = 1, LeaveM = 1")
                    id = SeedEmployee("E002", 12000)
                    SeedTimeSheet(id, "E002", "AbsentD", 1)
+                   If Not salaryInBase Then
+                       Execute("UPDATE PR_ConfigIncome SET IncomeAB = 0, IncomeLE = 0 WHERE IncomeAuto = 'A1'")
+                       InsertSetting("PR_ConfigIncome", "ID_Company", 1, "IncomeAuto", "101", "IncomeCode", "X101", "IncomeType", "A", "IncomeNameT", "I101",
+                                     "IncomeNameE", "I101", "IncomeShow", 1, "IncomeCodeFix", "1", "IncomeTypeNum", 1, "IncomeTax", 1, "IncomeSSF", 1, "IncomeFix", 1,
+                                     "IncomeAB", 1, "IncomeLE", 1)
+                       InsertSetting("PRT_AmountFix", "PersonID", id, "IncomeAuto", "101", "AmountMoney", 3000, "Period1", True, "PeriodMax", 1, "PeriodTotal", 1)
+                       Execute("UPDATE PRT_TimeSheet SET LeaveDD = 1 WHERE PersonID = @p", "@p", id)
+                   End If
                    RunPayroll("2026", 1, "01")
                End Sub)
         Dim pay = Payment(id, "2026", "01", "01")
-        Assert.Equal({12000.0, 400.0, 580.0}, {pay("A1"), pay("E1"), pay("E7")})
+        Assert.Equal({12000.0, absence, leave, ssf}, {pay("A1"), pay("E1"), pay("E2"), pay("E7")})
     End Sub
 
     ' Joining or leaving within January 2026 (allowances prorated, fixed 30-day month):
