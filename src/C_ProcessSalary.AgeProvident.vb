@@ -37,9 +37,13 @@ Partial Public Class C_ProcessSalary
                     End If
                 End If
             Else
-                PayFund1 = C_Salary.V_PFPaySum * C_Salary.V_PFCond(1) / 100
+                PayFund1 = C_Salary.V_PFM2(1) * C_Salary.V_PFCond(1) / 100
                 If CkPeriodSP <> 0 Then
-                    PayFund2Sp = C_Salary.A_SumPFCSp * C_Salary.V_PFCond(1) / 100
+                    If C_Salary.A_SumPFCSp > C_Salary.V_PFM2(1) Then
+                        PayFund2Sp = C_Salary.V_PFM2(1) * C_Salary.V_PFCond(1) / 100
+                    Else
+                        PayFund2Sp = C_Salary.A_SumPFCSp * C_Salary.V_PFCond(1) / 100
+                    End If
                 End If
                 RatePFEmp = C_Salary.V_PFCond(1)
             End If
@@ -115,9 +119,13 @@ Partial Public Class C_ProcessSalary
                     End If
                 End If
             Else
-                PayFund1 = C_Salary.V_PFPaySum * C_Salary.V_PFCondC(1) / 100
+                PayFund1 = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
                 If CkPeriodSP <> 0 Then
-                    PayFund2Sp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                    If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                        PayFund2Sp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
+                    Else
+                        PayFund2Sp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                    End If
                 End If
                 RatePFCom = C_Salary.V_PFCondC(1)
             End If

@@ -99,11 +99,15 @@ Partial Public Class C_ProcessSalary
                         RatePFCom = C_Salary.V_PFPerCom
                     Else
                         ' With a base type other than "P", V_PFCondC(1) is used as a percentage of
-                        ' the whole pay sum, not of the ceiling. For example, 20000 at 3 gives
-                        ' 600.
-                        V_PFPayTmp = C_Salary.V_PFPaySum * C_Salary.V_PFCondC(1) / 100
+                        ' the pay up to the ceiling; the second tier takes the excess. For example,
+                        ' 20000 with a ceiling of 15000 at 3 gives 450.
+                        V_PFPayTmp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
                         If CkPeriodSP <> 0 Then
-                            V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                            If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                                V_PFPaySpTmp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
+                            Else
+                                V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                            End If
                         End If
                         RatePFCom = C_Salary.V_PFCondC(1)
                     End If
@@ -167,9 +171,13 @@ Partial Public Class C_ProcessSalary
                         End If
                         RatePFEmp = C_Salary.V_PFPerEmp
                     Else
-                        V_PFPayTmp = C_Salary.V_PFPaySum * C_Salary.V_PFCond(1) / 100
+                        V_PFPayTmp = C_Salary.V_PFM2(1) * C_Salary.V_PFCond(1) / 100
                         If CkPeriodSP <> 0 Then
-                            V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCond(1) / 100
+                            If C_Salary.A_SumPFCSp > C_Salary.V_PFM2(1) Then
+                                V_PFPaySpTmp = C_Salary.V_PFM2(1) * C_Salary.V_PFCond(1) / 100
+                            Else
+                                V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCond(1) / 100
+                            End If
                         End If
                         RatePFEmp = C_Salary.V_PFCond(1)
                     End If
@@ -246,9 +254,13 @@ Partial Public Class C_ProcessSalary
                         End If
                         RatePFCom = C_Salary.V_PFPerCom
                     Else
-                        V_PFPayTmp = C_Salary.V_PFPaySum * C_Salary.V_PFCondC(1) / 100
+                        V_PFPayTmp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
                         If CkPeriodSP <> 0 Then
-                            V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                            If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                                V_PFPaySpTmp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
+                            Else
+                                V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                            End If
                         End If
                         RatePFCom = C_Salary.V_PFCondC(1)
                     End If
@@ -322,9 +334,13 @@ Partial Public Class C_ProcessSalary
                         End If
                         RatePFEmp = C_Salary.V_PFPerEmp
                     Else
-                        V_PFPayTmp = C_Salary.V_PFPaySum * C_Salary.V_PFCond(1) / 100
+                        V_PFPayTmp = C_Salary.V_PFM2(1) * C_Salary.V_PFCond(1) / 100
                         If CkPeriodSP <> 0 Then
-                            V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCond(1) / 100
+                            If C_Salary.A_SumPFCSp > C_Salary.V_PFM2(1) Then
+                                V_PFPaySpTmp = C_Salary.V_PFM2(1) * C_Salary.V_PFCond(1) / 100
+                            Else
+                                V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCond(1) / 100
+                            End If
                         End If
                         RatePFEmp = C_Salary.V_PFCond(1)
                     End If
@@ -391,9 +407,13 @@ Partial Public Class C_ProcessSalary
                         End If
                         RatePFCom = C_Salary.V_PFPerCom
                     Else
-                        V_PFPayTmp = C_Salary.V_PFPaySum * C_Salary.V_PFCondC(1) / 100
+                        V_PFPayTmp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
                         If CkPeriodSP <> 0 Then
-                            V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                            If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                                V_PFPaySpTmp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
+                            Else
+                                V_PFPaySpTmp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                            End If
                         End If
                         RatePFCom = C_Salary.V_PFCondC(1)
                     End If

@@ -240,11 +240,15 @@ Partial Public Class C_ProcessSalary
                     End If
                 End If
             Else
-                ' A non-P first tier applies V_PFCondC(1) to the whole pay, not only to the part
-                ' up to the cap.
-                PayFund1 = C_Salary.V_PFPaySum * C_Salary.V_PFCondC(1) / 100
+                ' A non-P first tier applies V_PFCondC(1) to the part up to the cap; the second
+                ' tier takes the excess.
+                PayFund1 = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
                 If CkPeriodSP <> 0 Then
-                    PayFund2Sp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                    If C_Salary.A_SumPFCSp > C_Salary.V_PFM2C(1) Then
+                        PayFund2Sp = C_Salary.V_PFM2C(1) * C_Salary.V_PFCondC(1) / 100
+                    Else
+                        PayFund2Sp = C_Salary.A_SumPFCSp * C_Salary.V_PFCondC(1) / 100
+                    End If
                 End If
                 RatePFCom = C_Salary.V_PFCondC(1)
             End If

@@ -27,6 +27,11 @@ Public Class ProvidentAgeTests
                    Execute("UPDATE PRT_DataPay SET PeriodSP = 1 WHERE PersonID = @p", "@p", id)
                    Insert("PRT_Amount", "PersonID", id, "AmountYear", "2026", "AmountMonth", "01", "AmountPeriod", "11", "IncomeAuto", "303", "AmountMoney", 30000)
                    RunPayroll("2026", 1, "11")
+                   ' Then, for February, the first tier of each side a condition (3 % for the
+                   ' employee, 4 % for the company) and the second still P.
+                   Execute("UPDATE PR_ConfigProvidentFund SET BType1 = 'C', Cond1 = 3, BTypeC1 = 'C', CondC1 = 4 WHERE ID_Company = @c", "@c", 1)
+                   Execute("UPDATE PRT_DataPay SET PeriodSP = 0 WHERE PersonID = @p", "@p", id)
+                   RunPayroll("2026", 2, "01")
                End Sub)
         Dim pay = Payment(id, "2026", "01", "01")
         Assert.True(pay.ContainsKey("E8"), "no fund deduction; messages: " & String.Join(" / ", Messages))
@@ -35,6 +40,10 @@ Public Class ProvidentAgeTests
         ' The bonus pays 5 % and 7 % of all of it: the 20,000 up to the cap and the 10,000 above.
         Dim special = Payment(id, "2026", "01", "11")
         Assert.Equal({30000.0, 1500.0, 2100.0}, {special("303"), special("E8"), special("A22")})
+        ' The condition rate takes the 20,000 up to the cap, the band's rate the 10,000 above:
+        ' 600 + 500 and 800 + 700 (not the condition rate on all 30,000 and the excess again).
+        Dim february = Payment(id, "2026", "02", "01")
+        Assert.Equal({1100.0, 1500.0}, {february("E8"), february("A22")})
     End Sub
 
 End Class
