@@ -267,12 +267,11 @@ Partial Public Class FrmReportPayrollnew
 
                 End If
 
-            ' Neither branch here checks the comparison name. With the box checked, this layout
-            ' returns the same file that GetFileReportProject returns for it.
+            ' Neither branch here checks the comparison name.
             Case "3"
                 If NColumn = 0 Then
                     If rdbTaxX.Checked = True Then
-                        GetFileReport2 = Application.StartupPath & "\ReportPayroll\FPayrollReportA41P.rpt"
+                        GetFileReport2 = Application.StartupPath & "\ReportPayroll\PayrollReportA41PYrAllF.rpt "
                     Else
 
                         GetFileReport2 = Application.StartupPath & "\ReportPayroll\PayrollReportA41PYr.rpt "
