@@ -78,8 +78,8 @@ Partial Public Class FrmReportPayrollPF
         End If
 
         If chkN.Checked = True Then
-            ' This only decides which employees are listed. The income cells still show only
-            ' positive totals, so a listed employee's negative amounts do not appear.
+            ' This only decides which employees are listed. The income cells show every nonzero
+            ' total, so a listed employee's negative amounts appear.
             Amtstr = " and amount < 0 "
         Else
             Amtstr = ""
@@ -232,8 +232,8 @@ Partial Public Class FrmReportPayrollPF
                 If dv.Count > 0 Then
                     ' A null sum becomes "", which Val turns into 0.
                     tmpsum = Val(dv(0).Row("SumAmount") & "")
-                    ' Zero and negative totals leave the cell blank.
-                    If tmpsum > 0 Then
+                    ' Zero totals leave the cell blank.
+                    If tmpsum <> 0 Then
                         xlrange.Cells(rowindex, colIndex).value = tmpsum
                     End If
                 End If

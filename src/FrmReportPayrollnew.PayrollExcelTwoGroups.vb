@@ -244,8 +244,8 @@ Partial Public Class FrmReportPayrollnew
                 If dv.Count > 0 Then
                     ' Appending "" turns DBNull into an empty string, which Val reads as 0.
                     X = Val(dv(0).Row("SumAmount") & "")
-                    ' Only positive sums are written. Zero or negative sums leave the cell blank.
-                    If X > 0 Then xRg.Cells(row, Col).value = X
+                    ' Only nonzero sums are written. Zero sums leave the cell blank.
+                    If X <> 0 Then xRg.Cells(row, Col).value = X
                 End If
             Next
             Col = 0
