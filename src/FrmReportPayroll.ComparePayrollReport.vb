@@ -150,12 +150,12 @@ Partial Public Class FrmReportPayroll
             cExecute.Rollback()
         End Try
 
-        ' Within a company and year, months run in descending order, so the chosen month's row is
-        ' inserted before the previous month's values are written onto it.
+        ' Within a company, years and months run in descending order, so the chosen month's row is
+        ' inserted before the previous month's values are written onto it, also in January.
         sqlStr = " Select ID_company,CompanyYear,CompanyMonth,Compare1,AddReduce,AddReducePercent from PRT_TmpPayrollReportCompare where " & _
                 "CompanyYear + CompanyMonth >=  " & M_MonthVal1 & " and  " & _
                 "ComputerName = '" & ComName & "' " & _
-                " Group By ID_company,CompanyYear,CompanyMonth,Compare1,AddReduce,AddReducePercent order by ID_company , CompanyYear , CompanyMonth desc "
+                " Group By ID_company,CompanyYear,CompanyMonth,Compare1,AddReduce,AddReducePercent order by ID_company , CompanyYear desc , CompanyMonth desc "
 
         Try
             ds.Tables("FindCompare").Clear()
