@@ -39,6 +39,7 @@ Partial Public Class FrmReportPayroll
                         Call File_WriteLine(line)
                         Dim SearchStr() As String
                         Dim RefNo As Long, c As String
+                        daRe = New Mydata(adoConn)
 
                         Do While sr.Peek() > -1
                             line = sr.ReadLine()
