@@ -44,8 +44,9 @@ Partial Public Class FrmReportPayroll
                         Do While sr.Peek() > -1
                             line = sr.ReadLine()
                             ' Field 0 is the employee code and field 1 the remark. A remark that
-                            ' contains a comma is cut at its first comma.
-                            SearchStr = line.Split(",")
+                            ' contains a comma is cut at its first comma; a line with the code alone
+                            ' gets an empty remark.
+                            SearchStr = (line & ",").Split(",")
                             ' Doubling single quotes keeps the code inside the SQL string literal.
                             sql = "select PersonID,PersonCode from PNT_Person where PersonCode='" & SearchStr(0).Replace("'", "''") & "' and CompanyID='" & CompanyID & "'" & WherePersonStatus1
                             Try

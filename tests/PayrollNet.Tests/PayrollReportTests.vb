@@ -442,4 +442,65 @@ Public Class PayrollReportTests
         Assert.True(rows IsNot Nothing, "no report; messages: " & String.Join(" / ", Messages))
     End Sub
 
+    ' The slip remarks' import (Button10, kept hidden on the screen) from the payslip's screen (MenuItem27): January 2026 period
+    ' 01 picked, a text file of "employee code,remark" lines chosen in the file dialog and the question answered Yes; each
+    ' remark is saved for the period in PRT_Remarktmp_Slip. A line with the code alone (E001) gets an empty remark, and
+    ' the line after it (E002) is saved too.
+    <Fact>
+    Public Sub Slip_remarks_import_saves_each_line_of_the_file()
+        Dim dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "remarks-" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(dir)
+        Dim file As String = IO.Path.Combine(dir, "remarks.txt")
+        IO.File.WriteAllLines(file, {"E001", "E002,มาสาย 2 ครั้ง"})
+        ' Notepad, which opens the list of codes not found, is a script that does nothing.
+        IO.File.WriteAllText(IO.Path.Combine(dir, "notepad.exe"), "#!/bin/sh" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & IO.Path.Combine(dir, "notepad.exe")).WaitForExit()
+        Dim path As String = Environment.GetEnvironmentVariable("PATH")
+        Environment.SetEnvironmentVariable("PATH", dir & IO.Path.PathSeparator & path)
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       SeedEmployee("E001", 30000)
+                       SeedEmployee("E002", 20000)
+                       ' The file dialog gets the file typed in and Open, a tick after it shows.
+                       Dim seen As New List(Of Form)
+                       Dim dialogs As New Timer With {.Interval = 100}
+                       AddHandler dialogs.Tick, Sub()
+                                                    For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
+                                                        If Not seen.Contains(d) Then seen.Add(d) : Continue For
+                                                        AllControls(d).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = file
+                                                        AllControls(d).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Open").PerformClick()
+                                                    Next
+                                                End Sub
+                       Checked(Sub()
+                                   WhenShown(Of FrmReportPayroll)(Sub(f)
+                                                                      Try
+                                                                          f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                          f.mccMonth.Value = 1
+                                                                          f.ccmPeriod.Text = "01"
+                                                                          f.Button10.Visible = True
+                                                                          Ui.Answer = DialogResult.Yes
+                                                                          dialogs.Start()
+                                                                          f.Button10.PerformClick()
+                                                                      Finally
+                                                                          dialogs.Stop()
+                                                                          Ui.Answer = DialogResult.OK
+                                                                          f.Close()
+                                                                      End Try
+                                                                  End Sub)
+                                   Dim item As ToolStripItem = DirectCast(FMain, frmMainCyber).MenuItem27
+                                   item.Enabled = True
+                                   item.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            Environment.SetEnvironmentVariable("PATH", path)
+        End Try
+        Assert.Contains("บันทึกเรียบร้อย", Messages)
+        Assert.DoesNotContain("ไม่สามารถบันทึกได้", Messages)
+        Assert.Equal({"E001|", "E002|มาสาย 2 ครั้ง"},
+                     Query("SELECT p.PersonCode, r.TmpRemark FROM PRT_Remarktmp_Slip r JOIN PNT_Person p ON p.PersonID = r.PersonID " &
+                           "WHERE r.Remarktmp_Year = '2026' AND r.Remarktmp_Month = '01' AND r.Remarktmp_Period = '01' ORDER BY p.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) r("PersonCode") & "|" & r("TmpRemark")).ToArray())
+    End Sub
+
 End Class
