@@ -358,7 +358,7 @@ Partial Public Class FrmReportTax
                     cExecute.sqlParameter_Value("@p3", "DO", Income03)
                     cExecute.sqlParameter_Value("@p4", "DO", Income04)
                     cExecute.sqlParameter_Value("@p5", "NM", dr.Item("PersonID"))
-                    cExecute.sqlParameter_Value("@p6", "NV", "4010")
+                    cExecute.sqlParameter_Value("@p6", "NV", If(dvIncTax3.Count <> 0, Val(dvIncTax3(0).Row("IDAllwSect") & ""), 4010))
                     cExecute.sqlParameter_Value("@p7", "DO", Tmp2)
                     cExecute.sqlParameter_Value("@p8", "DO", Tmp127)
                     cExecute.Transaction()

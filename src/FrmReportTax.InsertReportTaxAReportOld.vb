@@ -599,7 +599,7 @@ Partial Public Class FrmReportTax
                         cExecute.sqlParameter_Value("@p3", "DO", AllwType3)
                         cExecute.sqlParameter_Value("@p4", "DO", AllwType4)
                         cExecute.sqlParameter_Value("@p5", "NM", rdoPer("PersonID"))
-                        cExecute.sqlParameter_Value("@p6", "NV", "4010")
+                        cExecute.sqlParameter_Value("@p6", "NV", IIf(IDAllwSect = "", "4010", IDAllwSect))
                         cExecute.sqlParameter_Value("@p7", "DO", TaxT1)
                         cExecute.sqlParameter_Value("@p8", "DO", SocT1)
 

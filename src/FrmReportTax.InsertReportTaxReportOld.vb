@@ -454,7 +454,7 @@ Partial Public Class FrmReportTax
                         cExecute.sqlParameter_Value("@p4", "DO", amountAll6)
 
                         cExecute.sqlParameter_Value("@p5", "NM", dataRepPrint("PersonID"))
-                        cExecute.sqlParameter_Value("@p6", "NV", "4010")
+                        cExecute.sqlParameter_Value("@p6", "NV", IIf(IDAllwSect = "", "4010", IDAllwSect))
 
                         cExecute.sqlParameter_Value("@p7", "DO", amountAll2)
                         cExecute.sqlParameter_Value("@p8", "DO", sumPayTax)

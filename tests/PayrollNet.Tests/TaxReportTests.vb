@@ -104,6 +104,27 @@ Public Class TaxReportTests
         Assert.Equal({"E001/30000/" & tax}, Lines(rows, "PersonCode", "AllwType1A", "IncTax"))
     End Sub
 
+    ' The old layout (chkOldReport) of PND.1A (MenuItem56), PND.1 (MenuItem36) and PND.3 (MenuItem105,
+    ' E001 its payee) for a company that files the salary and its tax (E5) under section 4020: each
+    ' row carries the tax item's section, as with ไม่แสดงภาษีเป็นศูนย์ ticked.
+    <Theory>
+    <InlineData("MenuItem56", 0, "E001/4020|E002/4020")>
+    <InlineData("MenuItem36", 1, "E001/4020|E002/4020")>
+    <InlineData("MenuItem105", 1, "E001/4020")>
+    Public Sub Old_layout_rows_carry_the_tax_items_section(ByVal item As String, ByVal month As Integer, ByVal expected As String)
+        Dim rows As DataTable = Nothing, file As String = Nothing
+        Ui.Run(Sub()
+                   Processed()
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4020' WHERE IncomeAuto IN ('A1', 'E5')")
+                   If item = "MenuItem105" Then Execute("UPDATE PRT_DataPay SET TaxEmp3 = 1 WHERE PersonID = @p", "@p", Ids(0))
+                   rows = Preview(If(item = "MenuItem56", Main.MenuItem56, If(item = "MenuItem36", Main.MenuItem36, Main.MenuItem105)), Sub(f)
+                                                                                                          If month <> 0 Then f.mccMonth.Value = month
+                                                                                                          f.chkOldReport.Checked = True
+                                                                                                      End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+               End Sub)
+        Assert.Equal(expected.Split("|"c), Lines(rows, "PersonCode", "IDAllwSect"))
+    End Sub
+
     ' 50 Tawi (MenuItem110): the certificate's query holds each employee's paid salary and tax of the year.
     <Fact>
     Public Sub Tawi50_print_holds_the_years_salary_and_tax()
