@@ -282,14 +282,17 @@ Partial Public Class frmaccident
             End Try
         End If
         Dim iRow As Integer
+        GridEX1.MoveFirst()
         For iRow = 0 To GridEX1.RowCount - 1 Step +1
             ' Only unpaid instalments are removed, so paid ones survive a recalculation. The loop
-            ' bound is the row count at the start.
+            ' bound is the row count at the start. A delete makes the next row current, so only a
+            ' kept row moves on.
             If (GridEX1.GetValue("StatusPay") = False) Then
                 ModulClass.DeleteRow(GridEX1)
                 GridEX1.UpdateData()
+            Else
+                GridEX1.MoveNext()
             End If
-            GridEX1.MoveNext()
         Next
         GridEX1.UpdateData()
     End Sub

@@ -108,9 +108,14 @@ Public Class DataEntryTests
     End Sub
 
     ' Accident record: an accident of 3,000 baht repair, cut 1,000 a month by the cut table, is
-    ' saved with its number 1 for the person and three monthly instalments down to nothing.
-    <Fact>
-    Public Sub Accident_is_saved_with_its_instalments()
+    ' saved with its number 1 for the person and three monthly instalments down to nothing. With the
+    ' second or the last instalment ticked paid and คำนวณ pressed again, the unpaid instalments go and
+    ' the paid one alone is saved.
+    <Theory>
+    <InlineData(-1, "2000,1000,0")>
+    <InlineData(1, "1000")>
+    <InlineData(2, "0")>
+    Public Sub Accident_is_saved_with_its_instalments(ByVal paidRow As Integer, ByVal debtNet As String)
         Dim id As Integer, unitLine As String = ""
         Ui.Run(Sub()
                    StartBehindLicence(1)
@@ -129,6 +134,15 @@ Public Class DataEntryTests
                                f.txtCarcode.Text = "1กข 1234"
                                f.A.Value = 3000
                                f.Button3.PerformClick()
+                               If paidRow >= 0 Then
+                                   Dim grid As DataGridView = f.GridEX1.Controls.OfType(Of DataGridView)().First()
+                                   Dim paid As DataGridViewCell = grid.Rows(paidRow).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.OwningColumn.DataPropertyName = "StatusPay")
+                                   grid.CurrentCell = paid
+                                   grid.Focus()
+                                   paid.Value = True
+                                   grid.EndEdit()
+                                   f.Button3.PerformClick()
+                               End If
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                f.Close()
                            End Sub)
@@ -139,8 +153,9 @@ Public Class DataEntryTests
         Assert.Equal("1กข 1234", h("CarCode"))
         Assert.Equal(3000.0, CDbl(h("TotalCostAccident")))
         Dim d = Query("SELECT * FROM PRT_Accident_detail_SG WHERE AccidentID = @a ORDER BY Datepayment", "@a", h("AccidentID")).Rows.Cast(Of DataRow)().ToList()
-        Assert.Equal({2000.0, 1000.0, 0.0}, d.Select(Function(r) CDbl(r("DebtNet"))).ToArray())
-        Assert.Equal(New Date(2026, 4, 1), CDate(d(0)("Datepayment")))
+        Assert.Equal(debtNet, String.Join(",", d.Select(Function(r) CDbl(r("DebtNet")))))
+        Assert.Equal(New Date(2026, 4 + Math.Max(paidRow, 0), 1), CDate(d(0)("Datepayment")))
+        Assert.All(d, Sub(r) Assert.Equal(paidRow >= 0, CBool(r("StatusPay"))))
     End Sub
 
     ' Accident picked from the list: with accidents of E001 (repair 3,000) and E002 (2,000) recorded, E002 clicked in
