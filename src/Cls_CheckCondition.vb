@@ -21,7 +21,11 @@ Public Class Cls_CheckCondition
     Public Function ChkLoanDupplication(ByVal tmpPersonCode As String, ByVal tmploanID As Int64) As Boolean
         'for LoanID
         ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
-        ' The person code must match a row; its PersonID limits the loan lookup to that person.
+        ' With no person for the code, this returns False: no loan is held. Otherwise the
+        ' PersonID limits the loan lookup to that person.
+        If ds.Tables("Person").Rows.Count = 0 Then
+            Exit Function
+        End If
         ds = da.GetDataset(ds, SelectQuery.Load_PersonLoanMaster(" Where Person_ID = " & ds.Tables("Person").Rows(0)("PersonID") & " And Loan_ID = " & tmploanID & " "), "LoanMaster")
         ' True means the person already holds this loan type.
         If ds.Tables("LoanMaster").Rows.Count > 0 Then
