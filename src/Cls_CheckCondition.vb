@@ -4,7 +4,7 @@ Public Class Cls_CheckCondition
     Dim ds As New DataSet
     Dim SelectQuery As New Cls_SelectQuery
     Public Function ChkConditionStartDate(ByVal tmpPersonCode As String) As Boolean
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
         ' If no person matches the code, this exits and returns False, the Boolean default, so the
         ' start date counts as not passed.
         If ds.Tables("Person").Rows.Count = 0 Then
@@ -20,7 +20,7 @@ Public Class Cls_CheckCondition
     End Function
     Public Function ChkLoanDupplication(ByVal tmpPersonCode As String, ByVal tmploanID As Int64) As Boolean
         'for LoanID
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
         ' With no person for the code, this returns False: no loan is held. Otherwise the
         ' PersonID limits the loan lookup to that person.
         If ds.Tables("Person").Rows.Count = 0 Then
@@ -36,7 +36,7 @@ Public Class Cls_CheckCondition
     End Function
 
     Public Function ChkMultiGuarantor(ByVal tmpPersonCode As String) As Boolean
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
         ds = da.GetDataset(ds, SelectQuery.Load_GuarantorCondition(""), "ChkGuarantorCondition")
         If ds.Tables("Person").Rows.Count = 0 Then
             Exit Function
@@ -70,8 +70,8 @@ Public Class Cls_CheckCondition
 
 
     Public Function ChkMorethanSalary(ByVal tmpPersonCode As String, ByVal tmpGuarantorCode As String) As Boolean
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpGuarantorCode, "'", "''") & "' "), "GuarantorPerson")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpGuarantorCode, "'", "''") & "' "), "GuarantorPerson")
         ds = da.GetDataset(ds, SelectQuery.Load_GuarantorCondition(""), "ChkGuarantorCondition")
         ' With no condition row, this returns False, unlike ChkMultiGuarantor.
         If ds.Tables("ChkGuarantorCondition").Rows.Count = 0 Then
@@ -97,8 +97,8 @@ Public Class Cls_CheckCondition
 
 
     Public Function ChkReverseGuarantor(ByVal tmpPersonCode As String, ByVal tmpGuarantorCode As String) As Boolean
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
-        ds = da.GetDataset(ds, SelectQuery.Load_Person(" Where PersonCode = '" & Replace(tmpGuarantorCode, "'", "''") & "' "), "GuarantorPerson")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpPersonCode, "'", "''") & "' "), "Person")
+        ds = da.GetDataset(ds, SelectQuery.Load_Person(" and PersonCode = '" & Replace(tmpGuarantorCode, "'", "''") & "' "), "GuarantorPerson")
         ds = da.GetDataset(ds, SelectQuery.Load_GuarantorCondition(""), "ChkGuarantorCondition")
         ' All guarantor rows are loaded and then filtered in memory below.
         ds = da.GetDataset(ds, SelectQuery.Load_Guarantor(""), "Guarantor")
