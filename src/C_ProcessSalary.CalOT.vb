@@ -77,7 +77,9 @@ Partial Public Class C_ProcessSalary
                     OT_Rate = OT_Rate / C_Salary.V_MonthProcessOT / C_Salary.V_HourMProcessOT / 60
                     If ChkCust = "soldato" Then
                         If CkStartDate = True Or CkEndDate = True Then
-                            OT_Rate = OT_Rate / C_Salary.V_WDTK / C_Salary.V_HourMProcessOT / 60
+                            ' A joiner or leaver takes the work days typed on the processing screen
+                            ' (V_WDTK) in place of V_MonthProcessOT, as the salary does.
+                            OT_Rate = OT_Rate * C_Salary.V_MonthProcessOT / C_Salary.V_WDTK
                         End If
                     End If
                 Else

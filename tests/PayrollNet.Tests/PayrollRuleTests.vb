@@ -93,6 +93,39 @@ Public Class PayrollRuleTests
         Assert.Equal({1000.0, 11000.0}, {Payment(e4, "2026", "01", "01")("101"), Payment(e5, "2026", "01", "01")("A1")})
     End Sub
 
+    ' Overtime of a joiner (customer soldato, work days per month 26 typed on the processing screen):
+    ' 26,000 / 26 days / 8 hours = 125 an hour, so 10 hours of OT1 at 1.5 give 1,875.
+    <Fact>
+    Public Sub Overtime_of_a_joiner_is_paid_at_the_rate_of_the_typed_work_days()
+        Dim id As Integer
+        Try
+            Ui.Run(Sub()
+                       StartBehindLicence(1)
+                       ChkCust = "soldato"
+                       id = SeedEmployee("E001", 26000)
+                       Execute("UPDATE PNT_Person SET StartDate = @d WHERE PersonID = @p", "@d", New Date(2026, 1, 11), "@p", id)
+                       SeedTimeSheet(id, "E001", "OT1H", 10)
+                       Checked(Sub()
+                                   DirectCast(FMain, frmMainCyber).MenuItem69.PerformClick()
+                                   Dim before As frmBeforeProcess = FMain.MdiChildren.OfType(Of frmBeforeProcess)().Last()
+                                   before.cmbYear.Text = "2026"
+                                   before.cmbMonth.SelectedIndex = 0
+                                   before.cmbPeriod.Text = "01"
+                                   before.Button3.PerformClick()
+                                   WhenShown(Of frmProcess)(Sub(f)
+                                                                f.WDTK.Value = 26
+                                                                f.btnOK.PerformClick()
+                                                                f.Close()
+                                                            End Sub)
+                                   before.btnProcess.PerformClick()
+                               End Sub)
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.Equal(1875.0, Payment(id, "2026", "01", "01")("A2"))
+    End Sub
+
     ' Lao tax (customer lao aerowork) on the company's tax table: a month's taxable pay of 400,000
     ' lies in the third bracket (300,000 to 500,000 at 10 %): 100,000 x 10 % plus the 7,500 of the
     ' second bracket, 17,500.
