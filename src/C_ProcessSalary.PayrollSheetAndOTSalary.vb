@@ -149,9 +149,9 @@ Partial Public Class C_ProcessSalary
                 C_Salary.V_TimeCut = 0
                 C_Salary.V_TimeCutP = 0
                 C_Salary.V_TimeCut = 0
-                ' Both cuts count the days from period start to the change date, so the D and DP
-                ' values match in this branch.
-                C_Salary.V_TimeCut = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate")))
+                ' As in the leaver branches below, the base rate covers every day worked, here the
+                ' whole period, and the difference the days from the change date; only DP is cut.
+                C_Salary.V_TimeCut = 0
                 C_Salary.V_TimeCutP = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate")))
                 If C_Salary.V_ChkRealWD = "N" Then
                     C_Salary.V_DateWorkD = DPM - C_Salary.V_TimeCut
