@@ -166,9 +166,9 @@ Partial Public Class C_ProcessSalary
             ElseIf CkStartDate = True And CkEndDate = False And ChkChangeSalaryWork = True Then
                 C_Salary.V_TimeCut = 0
                 C_Salary.V_TimeCutP = 0
-                ' The old-rate cut covers the days before the start and the days from the change
-                ' date to period end.
-                C_Salary.V_TimeCut = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_EmpStartDate) + DateDiff(DateInterval.Day, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate")), C_Salary.V_PeriodDateEndWork) + 1
+                ' The base-rate cut covers the days before the start, as in the start-only branch;
+                ' the difference covers the change date to period end.
+                C_Salary.V_TimeCut = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, C_Salary.V_EmpStartDate)
                 C_Salary.V_TimeCutP = DateDiff(DateInterval.Day, C_Salary.V_PeriodDateStartWork, CDate(dsChangeSal.Tables("ChangeSal").Rows(0)("ChangeDate")))
                 C_Salary.V_DateWorkD = DPM - C_Salary.V_TimeCut
                 C_Salary.V_DateWorkDP = DPM - C_Salary.V_TimeCutP

@@ -72,9 +72,11 @@ Public Class PayrollRuleTests
     ' period: 10 days of 3,000 / 30 = 1,000 (not the 20 days from the period start, 2,000).
     ' E005 joins on 11 January, is raised from 30,000 to 36,000 on 16 January and leaves on 21
     ' January: 10 days at 1,000 and 5 of them 200 more, 11,000 (not nothing).
+    ' E006 joins on 11 January and is raised from 30,000 to 36,000 on 16 January: 21 days at 1,000
+    ' and 16 of them 200 more, 24,200 (not the 5 days before the raise, 8,200).
     <Fact>
     Public Sub Joining_and_leaving_within_the_period_are_prorated()
-        Dim e4, e5 As Integer
+        Dim e4, e5, e6 As Integer
         Ui.Run(Sub()
                    StartBehindLicence(1)
                    Execute("UPDATE PR_ConfigPayroll SET ChkRealWD = 'N', ChkIncomeReg = 'N'")
@@ -88,9 +90,13 @@ Public Class PayrollRuleTests
                    Execute("UPDATE PNT_Person SET StartDate = @d WHERE PersonID = @p", "@d", New Date(2026, 1, 11), "@p", e5)
                    Insert("PNT_ChangeSalary", "PersonID", e5, "ChangeDate", New Date(2026, 1, 16), "OldSalary", 30000, "NewSalary", 36000)
                    Insert("PNT_Resign", "PersonID", e5, "ResignDate", New Date(2026, 1, 21), "ResignStatus", 1)
+                   e6 = SeedEmployee("E006", 36000)
+                   Execute("UPDATE PNT_Person SET StartDate = @d WHERE PersonID = @p", "@d", New Date(2026, 1, 11), "@p", e6)
+                   Insert("PNT_ChangeSalary", "PersonID", e6, "ChangeDate", New Date(2026, 1, 16), "OldSalary", 30000, "NewSalary", 36000)
                    RunPayroll("2026", 1, "01")
                End Sub)
         Assert.Equal({1000.0, 11000.0}, {Payment(e4, "2026", "01", "01")("101"), Payment(e5, "2026", "01", "01")("A1")})
+        Assert.Equal(24200.0, Payment(e6, "2026", "01", "01")("A1"))
     End Sub
 
     ' Overtime of a joiner (customer soldato, work days per month 26 typed on the processing screen):
