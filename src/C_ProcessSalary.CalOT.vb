@@ -212,9 +212,9 @@ P:
         '=========01.04.2014
 
         If ChkCust = "bralatro" And CkPeriodSP = 1 Then
-            ' After the loop, j equals Rows.Count, so j - 1 is the last TS row. This needs at
-            ' least one row. The recalculation runs only when that last row is "P".
-            If TmpChkOTSpacial = "Y" And dsTS.Tables("TS").Rows(j - 1).Item("StatusType") = "P" Then
+            ' After the loop, j equals Rows.Count, so j - 1 is the last TS row; with no row
+            ' there is nothing to recalculate. The recalculation runs only when that last row is "P".
+            If TmpChkOTSpacial = "Y" AndAlso j > 0 AndAlso dsTS.Tables("TS").Rows(j - 1).Item("StatusType") = "P" Then
 
                 For j = 0 To dsTS.Tables("TS").Rows.Count - 1
                     If dsTS.Tables("TS").Rows(j).Item("StatusType") = "P" Then
