@@ -208,9 +208,9 @@ Partial Public Class frmBeforeProcessEVSAVIO
         ' DataTable.Select filter below, which uses the same quoting.
         sql = "SELECT PNT_Person.PersonID,PNT_Person.PersonCode,PNT_Person.FnameT,PNT_Person.LnameT,PNT_Person.Salary,PNT_Person.JGID,PNM_JG.JG,CASE WHEN TypeProcessSalary = 'D' THEN 'รายวัน' ELSE 'รายเดือน' END AS TypeProcess " & _
           "FROM PNT_Person LEFT OUTER JOIN PNM_JG ON PNT_Person.JGID = PNM_JG.JGID " & _
-            "where (CompanyID IN(" & CompanyID & "))" & " and " & "PersonCOde='" & Replace(PersonCode, "'", "''") & "'" & " and " & WhereUser & WherePersonStatus1 & " And ChkDeletePerson = 1"
+            "where (CompanyID IN(" & CompanyID & "))" & " and " & "PersonCOde='" & Replace(TmpPersonID, "'", "''") & "'" & " and " & WhereUser & WherePersonStatus1 & " And ChkDeletePerson = 1"
         da.GetDataset(ds, sql, "PersonName")
-        ndr = ds.Tables("PersonName").Select("PersonCode='" & Replace(PersonCode, "'", "''") & "'")
+        ndr = ds.Tables("PersonName").Select("PersonCode='" & Replace(TmpPersonID, "'", "''") & "'")
         ' TmpName is only set when a row matches; otherwise it keeps its earlier value.
         If ndr.Length <> 0 Then
             TmpName = ndr(0)("FnameT") & "   " & ndr(0)("LnameT")
