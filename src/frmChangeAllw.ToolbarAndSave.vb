@@ -584,7 +584,7 @@ Partial Public Class frmChangeAllw
         If daGrid.BeginTransactionUpdate(dsGrid, "ShowGrid") = False Then
             daGrid.TransactionCommit()
             msgBoxNew.msgSaveComplete()
-            daGrid.DS_MoveNext(Me, dsGrid, "Person")
+            da.DS_MoveNext(Me, ds, "Person")
             FindDetail(txtPersonID.Text)
             FindPersonID(txtPersonID.Text)
             ShowGrid("")
