@@ -322,7 +322,6 @@ Partial Public Class frmDBF_Word
     Private Sub mcc_CloseUp(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim mcc As Janus.Windows.GridEX.EditControls.MultiColumnCombo
         mcc = CType(sender, Janus.Windows.GridEX.EditControls.MultiColumnCombo)
-        Load_DataOption()
         ' Closing a range combo also selects its matching radio button. That way the range the
         ' user just picked belongs to the active option.
         Select Case mcc.Name
@@ -331,6 +330,7 @@ Partial Public Class frmDBF_Word
             Case "mccE_Emp", "mccS_Emp"
                 rdb_IDEmp.Checked = True
         End Select
+        Load_DataOption()
     End Sub
 
     Private Sub rdb_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -503,7 +503,7 @@ Public Class FundWebWordTests
     ' clicked there, > writes his line.
     <Fact>
     Public Sub Word_data_file_writes_the_employee_clicked_in_the_list_by_code_and_name()
-        Dim listed As String = "", lines As String() = Nothing
+        Dim listed As String = "", lines As String() = Nothing, ranged As String = ""
         Try
             Ui.Run(Sub()
                        StartBehindLicence(1)
@@ -520,6 +520,11 @@ Public Class FundWebWordTests
                                                                  list.CurrentCell = list.Rows.Cast(Of DataGridViewRow)().Single(Function(x) x.Cells(shown(1).Index).FormattedValue = "E002").Cells(shown(1).Index)
                                                                  f.Button1.PerformClick()
                                                                  lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                                 f.mccS_Emp.Text = "E002"
+                                                                 f.mccE_Emp.Text = "E002"
+                                                                 GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.mccE_Emp.Controls.OfType(Of ComboBox)().Single(), {EventArgs.Empty})
+                                                                 Application.DoEvents()
+                                                                 ranged = String.Join(",", list.Rows.Cast(Of DataGridViewRow)().Select(Function(x) x.Cells(shown(1).Index).FormattedValue))
                                                                  f.Close()
                                                              End Sub)
                                    DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
@@ -531,6 +536,7 @@ Public Class FundWebWordTests
         End Try
         Assert.Equal("|E001|Somchai|Jaidee,|E002|Somying|Jaidee", listed)
         Assert.Equal({"E002"}, lines.Skip(1).Select(Function(l) l.Split(","c)(11)))
+        Assert.Equal("E002", ranged)
     End Sub
 
     ' Previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
