@@ -291,7 +291,7 @@ Partial Public Class frmDiskBank
             GbCiti.Text = ""
 
 
-        ElseIf mccBankName.DropDownList.GetValue("Column1") <> "045" And mccBankName.DropDownList.GetValue("Column1") <> "017" And mccBankName.DropDownList.GetValue("Column4") <> "PayLink Cheque" Then
+        ElseIf mccBankName.DropDownList.GetValue("Column1") <> "045" And mccBankName.DropDownList.GetValue("Column1") <> "017" And mccBankName.DropDownList.GetValue("Column4") <> "PayLink Cheque" And Not (mccBankName.DropDownList.GetValue("Column1") & "" = "031" And mccBankName.DropDownList.GetValue("Column4") & "" = "iFile_Prompay") Then
             GbCiti.Visible = False
         End If
 

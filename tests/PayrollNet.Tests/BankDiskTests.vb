@@ -249,14 +249,17 @@ Public Class BankDiskTests
         Assert.Equal("E001", picked)
     End Sub
 
-    ''' <summary>Picking bank 002's SMART format from the list relabels the branch code box Product Code.</summary>
-    <Fact>
-    Public Sub Picking_the_SMART_format_names_the_branch_code_box_product_code()
-        Dim caption As String = Nothing
+    ''' <summary>Picking bank 002's SMART format from the list relabels the branch code box Product Code; bank 031's
+    ''' iFile_Prompay format shows the PromptPay group (GbCiti) its file reads.</summary>
+    <Theory>
+    <InlineData("002", "SMART", "Product Code", False)>
+    <InlineData("031", "iFile_Prompay", "รหัสสาขา", True)>
+    Public Sub Picking_a_bank_format_names_the_branch_code_box_and_shows_its_groups(ByVal bankCode As String, ByVal format As String, ByVal expected As String, ByVal promptPay As Boolean)
+        Dim caption As String = Nothing, shown As Boolean
         Ui.Run(Sub()
                    StartBehindLicence(1)
-                   Execute("UPDATE PRM_BankName SET BankNameCode = '002' WHERE BankNameID = 1")
-                   Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", "SMART", "FTypeName", "txt", "FDrive", "C:", "FType", "SMART",
+                   Execute("UPDATE PRM_BankName SET BankNameCode = @c WHERE BankNameID = 1", "@c", bankCode)
+                   Insert("PRM_FormatBank", "BanknameID", 1, "FFileName", format, "FTypeName", "txt", "FDrive", "C:", "FType", format,
                           "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
                    Checked(Sub()
                                DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
@@ -265,9 +268,11 @@ Public Class BankDiskTests
                                Dim list As ComboBox = AllControls(f.mccBankName).OfType(Of ComboBox)().First()
                                GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
                                caption = f.Label10.Text
+                               shown = f.GbCiti.Visible
                            End Sub)
                End Sub)
-        Assert.Equal("Product Code", caption)
+        Assert.Equal(expected, caption)
+        Assert.Equal(promptPay, shown)
     End Sub
 
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
