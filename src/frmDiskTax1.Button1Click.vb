@@ -169,6 +169,8 @@ Partial Public Class frmDiskTax1
 
         ' InsertReportTax runs before the person query because that query inner-joins
         ' PRT_TmpReportTax. A person with no row in that table is left out of the list entirely.
+        IsExporting = True
+        Try
         InsertReportTax()
 
         ' Keeps only people with PRT_DataPay.ChkTax = 1 and TaxEmp3 0 or null. DISTINCT collapses
@@ -188,8 +190,6 @@ Partial Public Class frmDiskTax1
             End If
         End If
 
-        IsExporting = True
-        Try
         ' Tables("PersonEmp") is Nothing before the first fill, so Clear throws. The exception is
         ' swallowed so the first run can go on and create the table.
         Try

@@ -175,4 +175,29 @@ Public Class TaxFileTests
         Assert.Equal({"H", "0"}, {header(0), header(14)})
     End Sub
 
+    ' A second click on the file button while the export still runs (queued, so that it comes in at
+    ' the first Application.DoEvents, in InsertReportTax) is ignored: one run, with its one message.
+    <Fact>
+    Public Sub Annual_file_second_click_while_the_export_runs_is_ignored()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+                   SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem38.PerformClick()
+                               Dim f As frmDiskTax1 = FMain.MdiChildren.OfType(Of frmDiskTax1)().Last()
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.dtpPayDate.Value = New Date(2026, 1, 31)
+                               f.txtDrive.Text = dir
+                               f.txtFileName.Text = "PND1A.txt"
+                               f.BeginInvoke(New MethodInvoker(AddressOf f.Button1.PerformClick))
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Single(Messages.Where(Function(m) m = "บันทึกเรียบร้อย"))
+    End Sub
+
 End Class
