@@ -104,6 +104,8 @@ Partial Public Class frmDiskTax1_TELRELOR
         End If
         ' This must run before the employee query, which inner joins PRT_TmpReportTax. Anyone
         ' without a row there is left out of the filing.
+        IsExporting = True
+        Try
         Call InsertReportTax()
         If ModulClass.ChkForm = "tax1" Then
             sqlStr = "SELECT DISTINCT PNT_Person.PersonCode, PNT_Person.PersonID " _
@@ -140,8 +142,6 @@ Partial Public Class frmDiskTax1_TELRELOR
               & WhGroup & tmpWhPresonHist & WhereCompany & TmpNoPay & strBranchTaxId _
             & " Order by PNT_Person.PersonCode ,  Pnt_Person.PersonID "
         End If
-        IsExporting = True
-        Try
         ' The Catch covers the first run, before this table exists in the dataset. Clearing it
         ' keeps rows from an earlier click out of this run.
         Try

@@ -200,4 +200,31 @@ Public Class TaxFileTests
         Assert.Single(Messages.Where(Function(m) m = "บันทึกเรียบร้อย"))
     End Sub
 
+    ' The same second click on the TELRELOR screen's button is ignored too.
+    <Fact>
+    Public Sub Telrelor_second_click_while_the_export_runs_is_ignored()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "payrollnet-" & Guid.NewGuid().ToString("N")) & Path.DirectorySeparatorChar
+        Directory.CreateDirectory(dir)
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'A1'")
+                   SeedEmployee("E001", 30000)
+                   RunPayroll("2026", 1, "01")
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem37.PerformClick()
+                               FMain.MdiChildren.OfType(Of frmDiskTax1)().Last().btnTELRELOR.PerformClick()
+                               Dim f As frmDiskTax1_TELRELOR = FMain.MdiChildren.OfType(Of frmDiskTax1_TELRELOR)().Last()
+                               f.cmbMonth.SelectedIndex = 0
+                               f.ccmYear.Value = New Date(2026, 1, 1)
+                               f.clcSend.Value = New Date(2026, 1, 31)
+                               f.dtpPayDate.Value = New Date(2026, 1, 31)
+                               f.txtEntrepreneur.Text = "1"
+                               f.txtDrive.Text = dir
+                               f.BeginInvoke(New MethodInvoker(AddressOf f.Button1.PerformClick))
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Single(Messages.Where(Function(m) m = "บันทึกเรียบร้อย"))
+    End Sub
+
 End Class
