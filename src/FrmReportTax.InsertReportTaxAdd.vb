@@ -460,8 +460,9 @@ Partial Public Class FrmReportTax
                 If ChkNoZero.Checked = True And cmbIncomeTaxAll = 0 Then
                     TmpChkE6 = False
                 End If
-                ' In this mode, only sections with non-zero income get a report row.
-                If cmbIncomeTaxAll = 0 Then
+                ' In this mode, only sections with non-zero income that pass the checks above get
+                ' a report row.
+                If cmbIncomeTaxAll = 0 Or TmpChkE6 = False Then
                     GoTo NextReport
                 End If
                 ' Income goes into AllwType1A and the other three types are written as 0. PersonID

@@ -618,6 +618,31 @@ Public Class TaxReportTests
         Assert.Equal({"E001/False", "E002/True"}, flags)
     End Sub
 
+    ' The PND.1 additional filing (MenuItem111) for the customer kingfisher with Sheet2 (ChkModify) and
+    ' ไม่แสดงภาษีเป็นศูนย์ ticked, period 01 of January, salary and its tax under 4010: E002, who paid no
+    ' tax, is left out.
+    <Fact>
+    Public Sub PND1_additional_filing_for_kingfisher_without_zero_tax_leaves_out_the_untaxed_employee()
+        Dim rows As DataTable = Nothing, file As String = Nothing, tax As Double
+        Try
+            Ui.Run(Sub()
+                       Processed()
+                       ChkCust = "kingfisher"
+                       Execute("UPDATE PR_ConfigIncome SET IDAllwSect = '4010' WHERE IncomeAuto = 'E5'")
+                       tax = Payment(Ids(0), "2026", "01", "01")("E5")
+                       rows = Preview(Main.MenuItem111, Sub(f)
+                                                            f.mccMonth.Value = 1
+                                                            f.ccmPeriod.Text = "01"
+                                                            f.ChkModify.Checked = True
+                                                            f.chkNoZeroTax.Checked = True
+                                                        End Sub, "PNT_Person.PersonCode, PRT_TmpReportTax.*", file)
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.Equal({"E001/4010/30000/" & tax}, Lines(rows, "PersonCode", "IDAllwSect", "AllwType1A", "IncTax"))
+    End Sub
+
     ''' <summary>
     ''' The FrmReportMelbevan of a menu item (enabled, as for the customer whose menu shows it): the dates and the
     ''' first grouping picked, its report button pressed, read given the screen, the report window closed; whether
