@@ -91,7 +91,7 @@ Partial Public Class FrmReportTax
         k4 = 0
         k5 = 0
         If chkNotzero20.Checked = True Then
-            ChkNotZero = " and Prt_Payment.amount > 0  "
+            ChkNotZero = " and Prt_Payment.amount <> 0  "
         Else
             ChkNotZero = ""
         End If
@@ -110,9 +110,9 @@ Partial Public Class FrmReportTax
                 Me.XtraProgressBar1.BarPerformStep(False)
             End If
             TMAX = TMAX + 100
-            ' When the box is checked, only the January count runs and k2 is the only counter set.
-            ' The other eleven month counts, the Person and PersonM queries and all the per-person
-            ' sums sit in the Else branch, so they run only when the box is unchecked.
+            ' Only the January count has a query of its own for each state of the box. The other
+            ' eleven month counts take ChkNotZero, and the Person and PersonM queries and the
+            ' per-person sums run in either state.
             If chkNotzero20.Checked = True Then
                 ' WhereUser and WhereCompany are pasted straight after Where and followed by "
                 ' and", so together they must form a complete condition. The INNER JOINs drop a
@@ -185,9 +185,11 @@ Partial Public Class FrmReportTax
                 Else
                     k2 = 0
                 End If
+            End If
 
                 ' The eleven queries from here to December differ only in PayMonth, the table they
-                ' fill and the counter they set. February goes to PersonID2 and k6.
+                ' fill and the counter they set. With the box checked, ChkNotZero drops zero
+                ' amounts from them as the January query does. February goes to PersonID2 and k6.
                 sqlStr = "SELECT  DISTINCT PNT_Person.PersonID" _
                          + " FROM         PRT_DataPay INNER JOIN" _
                          + "                          PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID INNER JOIN" _
@@ -205,7 +207,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '02' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '02' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID2").Clear()
                 Catch ex As Exception
@@ -236,7 +238,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '03' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '03' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID3").Clear()
                 Catch ex As Exception
@@ -266,7 +268,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '04' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '04' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID4").Clear()
                 Catch ex As Exception
@@ -296,7 +298,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '05' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '05' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID5").Clear()
                 Catch ex As Exception
@@ -326,7 +328,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '06' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '06' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID6").Clear()
                 Catch ex As Exception
@@ -356,7 +358,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '07' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '07' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID7").Clear()
                 Catch ex As Exception
@@ -386,7 +388,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '08' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '08' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID8").Clear()
                 Catch ex As Exception
@@ -416,7 +418,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '09' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '09' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID9").Clear()
                 Catch ex As Exception
@@ -446,7 +448,7 @@ Partial Public Class FrmReportTax
                         + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                         + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                         + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                        + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '10' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                        + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '10' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID10").Clear()
                 Catch ex As Exception
@@ -475,7 +477,7 @@ Partial Public Class FrmReportTax
                         + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                         + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                         + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                        + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '11' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                        + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '11' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID11").Clear()
                 Catch ex As Exception
@@ -505,7 +507,7 @@ Partial Public Class FrmReportTax
                          + "                      PNM_Cmb2 ON PNT_Person.Cmb2ID = PNM_Cmb2.Cmb2ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb4 ON PNT_Person.Cmb4ID = PNM_Cmb4.Cmb4ID LEFT OUTER JOIN" _
                          + "                      PNM_Cmb5 ON PNT_Person.Cmb5ID = PNM_Cmb5.Cmb5ID " _
-                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '12' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) "
+                         + " Where  " & WhereUser & WhereCompany & "   and PRT_Payment.PayYear='" & ccmYear.Value.Year & "' and PRT_Payment.PayMonth = '12' and PRT_DataPay.ChkSSF = 1  and PR_ConfigIncome.ID_Company = " & CompanyID & "  and (NoTawi50 = 0 or NoTawi50 is null ) " & ChkNotZero
                 Try
                     ds.Tables("PersonID12").Clear()
                 Catch ex As Exception
@@ -770,7 +772,6 @@ Partial Public Class FrmReportTax
                         tm12TS = tm12TS + tm12T
 
                 Next
-            End If
 
         Next
         ' This line is reached only when the loop completes. The early exits above leave before
