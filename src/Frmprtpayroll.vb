@@ -29,6 +29,9 @@ Partial Public Class Frmprtpayroll
         amount(1) = 0
         amount(2) = 0
 
+        ' The DoEvents in the loop would let a second click start another transfer over this one.
+        Button2.Enabled = False
+        Try
         XtraProgressBar1.BarValue = 0
         amount(0) = ds.Tables("Pnt_person").Rows.Count
 
@@ -215,6 +218,9 @@ Partial Public Class Frmprtpayroll
         End If
 
         MessageBox.Show(Tmsg.บันทึกเสร็จเรียบร้อย, Tmsg.ข้อความ, MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            Button2.Enabled = True
+        End Try
 
     End Sub
 

@@ -30,6 +30,28 @@ Public Class PrtPayrollTests
     End Sub
 
     <Fact>
+    Public Sub Transfer_clicked_again_while_it_runs_writes_each_timesheet_once()
+        Ui.Run(Sub()
+                   Dim main = StartBehindLicence(1)
+                   Dim file = TimesheetFile(Timesheet(NewPerson("E001", True), "E001", "1"), Timesheet(NewPerson("E002", True), "E002", "1"))
+                   Drive(main, Sub(f)
+                                   f.Button1.PerformClick()
+                                   ' a second click while the first row's progress is drawn
+                                   Dim again As New Timer With {.Interval = 1}
+                                   AddHandler again.Tick, Sub()
+                                                              again.Stop()
+                                                              f.Button2.PerformClick()
+                                                          End Sub
+                                   again.Start()
+                                   f.Button2.PerformClick()
+                                   f.Button3.PerformClick()
+                               End Sub, file)
+               End Sub)
+        Assert.Equal({"E001,4,10", "E002,4,10"},
+                     Query("SELECT p.PersonCode, t.OT1H, t.OT1M FROM PRT_TimeSheet t JOIN PNT_Person p ON p.PersonID = t.PersonID ORDER BY p.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
+    End Sub
+
+    <Fact>
     Public Sub Importing_a_period_again_updates_its_timesheet()
         Ui.Run(Sub()
                    Dim main = StartBehindLicence(1)
