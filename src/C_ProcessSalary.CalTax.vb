@@ -394,9 +394,8 @@ Partial Public Class C_ProcessSalary
                 End If
             Else
                 If C_Salary.V_MaxPeriod = C_Salary.V_Period Then
-                    ' Unlike the single-period branch, Pay is only counted inside the months-left
-                    ' term.
-                    SumTax = PresentPay + ((PresentPay + Pay) * (12 - C_Salary.V_Month))
+                    ' As in the single-period branch, the month's pay includes this payment.
+                    SumTax = PresentPay + Pay + ((PresentPay + Pay) * (12 - C_Salary.V_Month))
                 ElseIf CkPeriodSP = 0 Then
                     SumTax = PresentPay + (Pay * (PeriodTotal))
                 Else
@@ -506,7 +505,7 @@ Partial Public Class C_ProcessSalary
                 End If
             Else
                 If C_Salary.V_MaxPeriod = C_Salary.V_Period Then
-                    SumTax = PresentPay + ((PresentPay + Pay) * (12 - C_Salary.V_Month))
+                    SumTax = PresentPay + Pay + ((PresentPay + Pay) * (12 - C_Salary.V_Month))
                 ElseIf CkPeriodSP = 0 Then
                     SumTax = PresentPay + (Pay * (PeriodTotal))
                 Else
