@@ -29,7 +29,9 @@ Partial Public Class Frmprtpayroll
         amount(1) = 0
         amount(2) = 0
 
-        ' The DoEvents in the loop would let a second click start another transfer over this one.
+        ' The DoEvents in the loop would let a second click start another transfer over this one,
+        ' or an import replace the rows it reads.
+        Button1.Enabled = False
         Button2.Enabled = False
         Try
         XtraProgressBar1.BarValue = 0
@@ -219,6 +221,7 @@ Partial Public Class Frmprtpayroll
 
         MessageBox.Show(Tmsg.บันทึกเสร็จเรียบร้อย, Tmsg.ข้อความ, MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
+            Button1.Enabled = True
             Button2.Enabled = True
         End Try
 

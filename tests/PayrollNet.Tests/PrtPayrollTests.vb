@@ -52,6 +52,31 @@ Public Class PrtPayrollTests
     End Sub
 
     <Fact>
+    Public Sub Import_clicked_while_a_transfer_runs_leaves_the_transfer_its_rows()
+        Ui.Run(Sub()
+                   Dim main = StartBehindLicence(1)
+                   Dim id = NewPerson("E001", True)
+                   Dim file = TimesheetFile(Timesheet(id, "E001", "1"), Timesheet(NewPerson("E002", True), "E002", "1"))
+                   Dim other = TimesheetFile(Timesheet(id, "E001", "1"))
+                   Drive(main, Sub(f)
+                                   f.Button1.PerformClick()
+                                   ' the next file chosen while the first row's progress is drawn
+                                   Dim import As New Timer With {.Interval = 1}
+                                   AddHandler import.Tick, Sub()
+                                                               import.Stop()
+                                                               IO.File.Copy(other, file, True)
+                                                               f.Button1.PerformClick()
+                                                           End Sub
+                                   import.Start()
+                                   f.Button2.PerformClick()
+                                   f.Button3.PerformClick()
+                               End Sub, file)
+               End Sub)
+        Assert.Equal({"E001,20", "E002,20"},
+                     Query("SELECT p.PersonCode, t.WorkD FROM PRT_TimeSheet t JOIN PNT_Person p ON p.PersonID = t.PersonID ORDER BY p.PersonCode").Rows.Cast(Of DataRow)().Select(Function(r) String.Join(",", r.ItemArray)))
+    End Sub
+
+    <Fact>
     Public Sub Importing_a_period_again_updates_its_timesheet()
         Ui.Run(Sub()
                    Dim main = StartBehindLicence(1)
