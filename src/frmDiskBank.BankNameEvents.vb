@@ -248,11 +248,16 @@ Partial Public Class frmDiskBank
             CheckBox4.Location = New System.Drawing.Point(611, 7)
             CheckBox4.Visible = True
             CheckBox4.Text = "F_170_ND"
+            CheckBox3.Location = New System.Drawing.Point(611, 24)
             CheckBox3.Visible = True
             CheckBox3.Text = "F_170_PM"
         ElseIf mccBankName.DropDownList.GetValue("Column1") = "002" And mccBankName.DropDownList.GetValue("Column4") = "SMART" Then
+            CheckBox4.Visible = False
+            CheckBox3.Location = New System.Drawing.Point(611, 24)
+            CheckBox3.Text = "UTF8-WithBom"
             CheckBox3.Visible = True
         ElseIf mccBankName.DropDownList.GetValue("Column1") & "" = "014" And (mccBankName.DropDownList.GetValue("Column4") & "" = "New_SMART_Anywhere" Or mccBankName.DropDownList.GetValue("Column4") & "" = "New_PAY_Anywhere") Then
+            CheckBox4.Visible = False
             CheckBox3.Location = New System.Drawing.Point(611, 15)
             CheckBox3.Text = "UTF-8"
             CheckBox3.Visible = True

@@ -275,6 +275,33 @@ Public Class BankDiskTests
         Assert.Equal(promptPay, shown)
     End Sub
 
+    ''' <summary>Picking bank 020's Media(TH) format and then bank 002's SMART format shows SMART's UTF8-WithBom box
+    ''' (CheckBox3) where the screen puts it, and not Media(TH)'s F_170_ND and F_170_PM.</summary>
+    <Fact>
+    Public Sub Picking_bank_002_SMART_after_020_Media_TH_shows_only_its_own_option()
+        Dim shown As String = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PRM_BankName SET BankNameCode = '020' WHERE BankNameID = 1")
+                   Insert("PRM_BankName", "BankNameT", "กรุงเทพ", "BankName", "BBL", "BankNameCode", "002")
+                   For Each ftype In {"Media(TH)", "SMART"}
+                       Insert("PRM_FormatBank", "BanknameID", Query("SELECT BankNameID FROM PRM_BankName WHERE BankNameCode = @c", "@c", If(ftype = "SMART", "002", "020")).Rows(0)(0),
+                              "FFileName", "f", "FTypeName", "txt", "FDrive", "C:", "FType", ftype, "ComCode", 0, "BankOnly", "T", "BranchCode", 0)
+                   Next
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem33.PerformClick()
+                               Dim f = FMain.MdiChildren.OfType(Of frmDiskBank)().Last()
+                               Dim list As ComboBox = AllControls(f.mccBankName).OfType(Of ComboBox)().First()
+                               For Each ftype In {"Media(TH)", "SMART"}
+                                   f.mccBankName.Value = CInt(Query("SELECT FormatBankID FROM PRM_FormatBank WHERE FType = @f", "@f", ftype).Rows(0)(0))
+                                   GetType(ComboBox).GetMethod("OnDropDownClosed", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(list, {EventArgs.Empty})
+                               Next
+                               shown = String.Join("|", {f.CheckBox3, f.CheckBox4}.Where(Function(c) c.Visible).Select(Function(c) c.Text & " " & c.Location.Y))
+                           End Sub)
+               End Sub)
+        Assert.Equal("UTF8-WithBom 24", shown)
+    End Sub
+
     Private Shared Function AllControls(ByVal c As Control) As IEnumerable(Of Control)
         Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
     End Function
