@@ -46,17 +46,17 @@ Partial Public Class frmDBF_Word
             Dim TL2 As String = ""
             ' TL2 starts with a comma because it is joined straight onto str with no separator
             ' between them.
-            TL2 = ("" & "," & dr("InitialE") & "")
-            TL2 += ("" & "," & dr("FNameE") & "")
-            TL2 += ("" & "," & dr("LNameE") & "")
+            TL2 = ("" & "," & CsvField(dr("InitialE")) & "")
+            TL2 += ("" & "," & CsvField(dr("FNameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("LNameE")) & "")
 
-            TL2 += ("" & "," & dr("Cmb1NameE") & "")
-            TL2 += ("" & "," & dr("Cmb2NameE") & "")
-            TL2 += ("" & "," & dr("Cmb3NameE") & "")
-            TL2 += ("" & "," & dr("Cmb4NameE") & "")
-            TL2 += ("" & "," & dr("Cmb5NameE") & "")
-            TL2 += ("" & "," & dr("Cmb6NameE") & "")
-            TL2 += ("" & "," & dr("PositionNameE") & "")
+            TL2 += ("" & "," & CsvField(dr("Cmb1NameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("Cmb2NameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("Cmb3NameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("Cmb4NameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("Cmb5NameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("Cmb6NameE")) & "")
+            TL2 += ("" & "," & CsvField(dr("PositionNameE")) & "")
 
 
             ' When T2 is checked, the third ConvertDateToText argument is always False, whatever
@@ -65,7 +65,7 @@ Partial Public Class frmDBF_Word
 
 
                 Try
-                    str = Trim("" & dr("CurrentAddress") & "") & "," & Trim("" & dr("CurrentBuilding") & "") & "," & Trim("" & dr("CurrentSoi") & "") & "," & Trim("" & dr("CurrentRoad") & "") & "," & Trim("" & dr("DistrictT") & "") & "," & Trim("" & dr("AmphurT") & "") & "," & Trim("" & dr("ProveNameT") & "") & "," & Trim("" & dr("CardAddress") & "") & "," & Trim("" & dr("CardBuilding") & "") & "," & Trim("" & dr("CardSoi") & "") & "," & Trim("" & dr("CardRoad") & "") & "," & Trim("" & dr("CardDistrictT") & "") & "," & Trim("" & dr("CardAmphurT") & "") & "," & Trim("" & dr("CardProveNameT") & "") & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, False) & "," & ConvertDateToText(If(IsDBNull(dr("PassDate")), Date.MinValue, dr("PassDate")), TextBox1.Text, False) & ""
+                    str = CsvField(Trim("" & dr("CurrentAddress") & "")) & "," & CsvField(Trim("" & dr("CurrentBuilding") & "")) & "," & CsvField(Trim("" & dr("CurrentSoi") & "")) & "," & CsvField(Trim("" & dr("CurrentRoad") & "")) & "," & CsvField(Trim("" & dr("DistrictT") & "")) & "," & CsvField(Trim("" & dr("AmphurT") & "")) & "," & CsvField(Trim("" & dr("ProveNameT") & "")) & "," & CsvField(Trim("" & dr("CardAddress") & "")) & "," & CsvField(Trim("" & dr("CardBuilding") & "")) & "," & CsvField(Trim("" & dr("CardSoi") & "")) & "," & CsvField(Trim("" & dr("CardRoad") & "")) & "," & CsvField(Trim("" & dr("CardDistrictT") & "")) & "," & CsvField(Trim("" & dr("CardAmphurT") & "")) & "," & CsvField(Trim("" & dr("CardProveNameT") & "")) & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, False) & "," & ConvertDateToText(If(IsDBNull(dr("PassDate")), Date.MinValue, dr("PassDate")), TextBox1.Text, False) & ""
                 Catch ex As Exception
 
                 End Try
@@ -73,7 +73,7 @@ Partial Public Class frmDBF_Word
 
                 Try
 
-                    str = Trim("" & dr("CurrentAddress") & "") & "," & Trim("" & dr("CurrentBuilding") & "") & "," & Trim("" & dr("CurrentSoi") & "") & "," & Trim("" & dr("CurrentRoad") & "") & "," & Trim("" & dr("DistrictT") & "") & "," & Trim("" & dr("AmphurT") & "") & "," & Trim("" & dr("ProveNameT") & "") & "," & Trim("" & dr("CardAddress") & "") & "," & Trim("" & dr("CardBuilding") & "") & "," & Trim("" & dr("CardSoi") & "") & "," & Trim("" & dr("CardRoad") & "") & "," & Trim("" & dr("CardDistrictT") & "") & "," & Trim("" & dr("CardAmphurT") & "") & "," & Trim("" & dr("CardProveNameT") & "") & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, T1.Checked) & "," & ConvertDateToText(If(IsDBNull(dr("PassDate")), Date.MinValue, dr("PassDate")), TextBox1.Text, T1.Checked) & ""
+                    str = CsvField(Trim("" & dr("CurrentAddress") & "")) & "," & CsvField(Trim("" & dr("CurrentBuilding") & "")) & "," & CsvField(Trim("" & dr("CurrentSoi") & "")) & "," & CsvField(Trim("" & dr("CurrentRoad") & "")) & "," & CsvField(Trim("" & dr("DistrictT") & "")) & "," & CsvField(Trim("" & dr("AmphurT") & "")) & "," & CsvField(Trim("" & dr("ProveNameT") & "")) & "," & CsvField(Trim("" & dr("CardAddress") & "")) & "," & CsvField(Trim("" & dr("CardBuilding") & "")) & "," & CsvField(Trim("" & dr("CardSoi") & "")) & "," & CsvField(Trim("" & dr("CardRoad") & "")) & "," & CsvField(Trim("" & dr("CardDistrictT") & "")) & "," & CsvField(Trim("" & dr("CardAmphurT") & "")) & "," & CsvField(Trim("" & dr("CardProveNameT") & "")) & "," & ConvertDateToText(dr("StartDate"), TextBox1.Text, T1.Checked) & "," & ConvertDateToText(If(IsDBNull(dr("PassDate")), Date.MinValue, dr("PassDate")), TextBox1.Text, T1.Checked) & ""
                 Catch ex As Exception
 
                 End Try
@@ -218,10 +218,10 @@ Partial Public Class frmDBF_Word
                     ResignDate = ""
 
                 End If
-                W1.WriteLine(ds_Navigation.Tables("Navigation").Rows(i)("InitialT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("PositionNameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("Cmb1NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("Cmb2NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("Cmb3NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("Cmb4NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("Cmb5NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("Cmb6NameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("PersonCardID") & "," & ds_Navigation.Tables("Navigation").Rows(i)("FnameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("LnameT") & "," & ds_Navigation.Tables("Navigation").Rows(i)("PersonCode") & "," & _salary & "," & _salaryText & "," & str & "" & TL2 & "," & ds_Navigation.Tables("Navigation").Rows(i)("TypeProcessSalary") & "," & SumSalaryAndWelfare & "," & Format(OtherWelfare, "##.00") & "," & Format(Total, "##.00") & "," & TotalText & "," & ResignDate & "," & ModulClass.CompanyNameT & "," & ModulClass.CompanyNameE & "")
+                W1.WriteLine(CsvField(ds_Navigation.Tables("Navigation").Rows(i)("InitialT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("PositionNameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("Cmb1NameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("Cmb2NameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("Cmb3NameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("Cmb4NameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("Cmb5NameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("Cmb6NameT")) & "," & ds_Navigation.Tables("Navigation").Rows(i)("PersonCardID") & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("FnameT")) & "," & CsvField(ds_Navigation.Tables("Navigation").Rows(i)("LnameT")) & "," & ds_Navigation.Tables("Navigation").Rows(i)("PersonCode") & "," & _salary & "," & _salaryText & "," & str & "" & TL2 & "," & ds_Navigation.Tables("Navigation").Rows(i)("TypeProcessSalary") & "," & SumSalaryAndWelfare & "," & Format(OtherWelfare, "##.00") & "," & Format(Total, "##.00") & "," & TotalText & "," & ResignDate & "," & CsvField(ModulClass.CompanyNameT) & "," & CsvField(ModulClass.CompanyNameE) & "")
 
             Else
-                W1.WriteLine(dr("InitialT") & "," & dr("PositionNameT") & "," & dr("Cmb1NameT") & "," & dr("Cmb2NameT") & "," & dr("Cmb3NameT") & "," & dr("Cmb4NameT") & "," & dr("Cmb5NameT") & "," & dr("Cmb6NameT") & "," & dr("PersonCardID") & "," & dr("FnameT") & "," & dr("LnameT") & "," & dr("PersonCode") & "," & _salary & "," & _salaryText & "," & str & "" & TL2 & "," & ds_Navigation.Tables("Navigation").Rows(i)("TypeProcessSalary") & "," & ModulClass.CompanyNameT & "," & ModulClass.CompanyNameE & "")
+                W1.WriteLine(CsvField(dr("InitialT")) & "," & CsvField(dr("PositionNameT")) & "," & CsvField(dr("Cmb1NameT")) & "," & CsvField(dr("Cmb2NameT")) & "," & CsvField(dr("Cmb3NameT")) & "," & CsvField(dr("Cmb4NameT")) & "," & CsvField(dr("Cmb5NameT")) & "," & CsvField(dr("Cmb6NameT")) & "," & dr("PersonCardID") & "," & CsvField(dr("FnameT")) & "," & CsvField(dr("LnameT")) & "," & dr("PersonCode") & "," & _salary & "," & _salaryText & "," & str & "" & TL2 & "," & ds_Navigation.Tables("Navigation").Rows(i)("TypeProcessSalary") & "," & CsvField(ModulClass.CompanyNameT) & "," & CsvField(ModulClass.CompanyNameE) & "")
             End If
 
 

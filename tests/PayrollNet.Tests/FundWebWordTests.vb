@@ -539,6 +539,37 @@ Public Class FundWebWordTests
         Assert.Equal("E002", ranged)
     End Sub
 
+    ' An address holding a comma (PNT_Person.CurrentAddress, written by the HR program) stays one field of the
+    ' Word data file, read as a CSV reader and Word's merge read it, with > and with >>.
+    <Fact>
+    Public Sub Word_data_file_keeps_an_address_with_a_comma_in_its_own_field()
+        Dim lines As String() = Nothing
+        Ui.Run(Sub()
+                   StartBehindLicence(1)
+                   Execute("UPDATE PNT_Person SET CurrentAddress = '12/3 Moo 4, Bang Na' WHERE PersonID = @p", "@p", SeedEmployee("E001", 30000))
+                   Checked(Sub()
+                               WhenShown(Of frmDBF_Word)(Sub(f)
+                                                             f.Button1.PerformClick()
+                                                             f.Button6.PerformClick()
+                                                             lines = IO.File.ReadAllLines("C:\Lanvavia\Emp.CSV")
+                                                             f.Close()
+                                                         End Sub)
+                               DirectCast(FMain, frmMainCyber).MenuItem401.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem401.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.True(lines IsNot Nothing AndAlso lines.Length = 3, "lines: " & If(lines Is Nothing, "none", String.Join(" / ", lines)))
+        Using reader As New Microsoft.VisualBasic.FileIO.TextFieldParser(New StringReader(String.Join(vbLf, lines)))
+            reader.SetDelimiters(",")
+            Dim names As String() = reader.ReadFields()
+            For Each n In {1, 2}
+                Dim values As String() = reader.ReadFields()
+                Assert.Equal(names.Length, values.Length)
+                Assert.Equal("12/3 Moo 4, Bang Na|E001", values(Array.IndexOf(names, "CurrentAddress")) & "|" & values(Array.IndexOf(names, "ID_Emp")))
+            Next
+        End Using
+    End Sub
+
     ' Previous accumulated income (MenuItem74, frmSummery): year, month and period, แสดง
     ' shows the employee; แก้ไข, เพิ่มรายการ lists the items, the user types an allowance amount into its
     ' row's amount cell and saves: PRT_Payment holds it for that period, where the year's run reads it,
