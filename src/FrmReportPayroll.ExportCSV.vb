@@ -81,14 +81,18 @@ Partial Public Class FrmReportPayroll
                 End Try
                 da.GetDataset(ds, sqlStr, "Slip")
 
+                Dim SumA2 As Boolean = False, SumE5 As Boolean = False
                 For Each dtr In ds.Tables("Slip").Rows
 
-                    ' A3 to A7 and E6 are skipped because they are folded into the A2 and E5
-                    ' totals below. Option Compare Text makes these code tests case-insensitive.
-                    If ds.Tables("Slip").Rows.Count > 0 And dtr("IncomeAuto") <> "A3" And dtr("IncomeAuto") <> "A4" And dtr("IncomeAuto") <> "A5" And dtr("IncomeAuto") <> "A6" And dtr("IncomeAuto") <> "A7" And dtr("IncomeAuto") <> "E6" Then
+                    ' The rest of A2 to A7, and of E5 and E6, is skipped once the first of them
+                    ' has written its group's total below. Option Compare Text makes these code
+                    ' tests case-insensitive.
+                    If ds.Tables("Slip").Rows.Count > 0 And Not (SumA2 And dtr("IncomeAuto") Like "A[2-7]") And Not (SumE5 And dtr("IncomeAuto") Like "E[56]") Then
 
-                        ' One line under A2's IncomeCode2 carries the sum of A2 to A7.
-                        If dtr("IncomeAuto") = "A2" Then
+                        ' One line under the IncomeCode2 of the first of A2 to A7 (A2's when the
+                        ' person has it) carries the sum of A2 to A7.
+                        If dtr("IncomeAuto") Like "A[2-7]" Then
+                            SumA2 = True
                             sqlStr = " SELECT  sum(amount) as Amount  FROM         PRT_Payment INNER JOIN " _
                                         & " PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto WHERE     (PR_ConfigIncome.ID_Company = " & CompanyID & " ) " _
                                         & "AND (PRT_Payment.PayYear = '" & TYY & "') AND (PRT_Payment.PayMonth = '" & Replace(TMM, "'", "''") & "' ) AND (PRT_Payment.PayPeriod = '" & Replace(TPP, "'", "''") & "' )  " _
@@ -109,8 +113,9 @@ Partial Public Class FrmReportPayroll
                                 End If
 
                             End If
-                        ElseIf dtr("IncomeAuto") = "E5" Then
-                            ' E5 and E6 are summed into one deduction under E5's code.
+                        ElseIf dtr("IncomeAuto") Like "E[56]" Then
+                            SumE5 = True
+                            ' E5 and E6 are summed into one deduction under the first one's code.
                             sqlStr = " SELECT  sum(amount) as Amount  FROM         PRT_Payment INNER JOIN " _
                                 & " PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto WHERE     (PR_ConfigIncome.ID_Company = " & CompanyID & " ) " _
                                 & "AND (PRT_Payment.PayYear = '" & TYY & "') AND (PRT_Payment.PayMonth = '" & Replace(TMM, "'", "''") & "' ) AND (PRT_Payment.PayPeriod = '" & Replace(TPP, "'", "''") & "' )  " _

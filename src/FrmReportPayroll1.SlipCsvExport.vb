@@ -66,11 +66,13 @@ Partial Public Class FrmReportPayroll1
                 End Try
                 da.GetDataset(ds, sqlStr, "Slip")
 
+                Dim SumA2 As Boolean = False, SumE5 As Boolean = False
                 For Each rw As DataRow In ds.Tables("Slip").Rows
-                    If ds.Tables("Slip").Rows.Count > 0 And rw("IncomeAuto") <> "A3" And rw("IncomeAuto") <> "A4" And rw("IncomeAuto") <> "A5" And rw("IncomeAuto") <> "A6" And rw("IncomeAuto") <> "A7" And rw("IncomeAuto") <> "E6" Then
+                    If ds.Tables("Slip").Rows.Count > 0 And Not (SumA2 And rw("IncomeAuto") Like "A[2-7]") And Not (SumE5 And rw("IncomeAuto") Like "E[56]") Then
 
 
-                        If rw("IncomeAuto") = "A2" Then
+                        If rw("IncomeAuto") Like "A[2-7]" Then
+                            SumA2 = True
                             sqlStr = " SELECT  sum(amount) as Amount  " _
                   & "FROM         PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto WHERE " _
                   & "    " _
@@ -86,7 +88,8 @@ Partial Public Class FrmReportPayroll1
                                 s = rw("PersonCode") & "," & rw("IncomeCode2") & "," & "THB" & "," & "0" & "," & "0" & "," & dsTmp.Tables("Tmp").Rows(0).Item("Amount") & "," & dsTmp.Tables("Tmp").Rows(0).Item("Amount")
                                 If dsTmp.Tables("Tmp").Rows(0).Item("Amount") > 0 Then sw.WriteLine(s)
                             End If
-                        ElseIf rw("IncomeAuto") = "E5" Then
+                        ElseIf rw("IncomeAuto") Like "E[56]" Then
+                            SumE5 = True
                             sqlStr = " SELECT  sum(amount) as Amount  " _
                  & "FROM         PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto WHERE " _
                  & "    " _

@@ -95,14 +95,15 @@ Partial Public Class FrmReportPayrollPerInout
 
                 End Try
                 da.GetDataset(ds, sqlStr, "Slip")
+                Dim SumA2 As Boolean = False, SumE5 As Boolean = False
                 For Each dr3 As DataRow In ds.Tables("Slip").Rows()
-                    ' Codes A3 to A7 and E6 are skipped here because their amounts are already
-                    ' added into the A2 and E5 totals below. Writing them again would count them
-                    ' twice.
-                    If ds.Tables("Slip").Rows.Count > 0 And dr3("IncomeAuto") <> "A3" And dr3("IncomeAuto") <> "A4" And dr3("IncomeAuto") <> "A5" And dr3("IncomeAuto") <> "A6" And dr3("IncomeAuto") <> "A7" And dr3("IncomeAuto") <> "E6" Then
-                        ' A2 gets one line holding the sum of A2 to A7, under A2's IncomeCode2. A
-                        ' person with A3 to A7 rows but no A2 row gets no line for them.
-                        If dr3("IncomeAuto") = "A2" Then
+                    ' The rest of A2 to A7, and of E5 and E6, is skipped once the first of them has
+                    ' written its group's total below. Writing them again would count them twice.
+                    If ds.Tables("Slip").Rows.Count > 0 And Not (SumA2 And dr3("IncomeAuto") Like "A[2-7]") And Not (SumE5 And dr3("IncomeAuto") Like "E[56]") Then
+                        ' The first of A2 to A7 gets one line holding the sum of A2 to A7, under
+                        ' its IncomeCode2 (A2's when the person has it).
+                        If dr3("IncomeAuto") Like "A[2-7]" Then
+                            SumA2 = True
                             sqlStr = " SELECT  sum(amount) as Amount " & _
                                      " FROM         PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _
                                      "WHERE     (PR_ConfigIncome.ID_Company = " & CompanyID & _
@@ -125,8 +126,9 @@ Partial Public Class FrmReportPayrollPerInout
                                     mysw.WriteLine(strLine)
                                 End If
                             End If
-                        ElseIf dr3("IncomeAuto") = "E5" Then
-                            ' E5 gets one deduction line holding the sum of E5 and E6, written as
+                        ElseIf dr3("IncomeAuto") Like "E[56]" Then
+                            SumE5 = True
+                            ' The first of E5 and E6 gets one deduction line holding their sum, written as
                             ' a negative number.
                             sqlStr = " SELECT  sum(amount) as Amount " & _
                                      " FROM         PRT_Payment INNER JOIN  PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _

@@ -80,14 +80,16 @@ Partial Public Class FrmReportPayrollnew
 
                 da.GetDataset(ds, ModulClass.sqlStr, "Slip")
 
+                Dim SumA2 As Boolean = False, SumE5 As Boolean = False
                 For Each dr2 In ds.Tables("Slip").Rows
-                    ' A3 to A7 and E6 are left out here because their amounts are already added
-                    ' into the A2 and E5 totals below; letting them through would count them
+                    ' The rest of A2 to A7, and of E5 and E6, is left out once the first of them
+                    ' has written its group's total below; letting them through would count them
                     ' twice. Under Option Compare Text these code matches ignore case.
-                    If ds.Tables("Slip").Rows.Count > 0 And dr2("IncomeAuto") <> "A3" And dr2("IncomeAuto") <> "A4" And dr2("IncomeAuto") <> "A5" And dr2("IncomeAuto") <> "A6" And dr2("IncomeAuto") <> "A7" And dr2("IncomeAuto") <> "E6" Then
-                        If dr2("IncomeAuto") = "A2" Then
+                    If ds.Tables("Slip").Rows.Count > 0 And Not (SumA2 And dr2("IncomeAuto") Like "A[2-7]") And Not (SumE5 And dr2("IncomeAuto") Like "E[56]") Then
+                        If dr2("IncomeAuto") Like "A[2-7]" Then
+                            SumA2 = True
                             ' One line per employee carries the sum of A2 to A7, under the
-                            ' IncomeCode2 of the A2 row.
+                            ' IncomeCode2 of the first of them (A2's when the employee has it).
                             ModulClass.sqlStr = " SELECT  sum(amount) as Amount  " & _
                             "FROM         PRT_Payment INNER JOIN  " & _
                             "PR_ConfigIncome ON PRT_Payment.IncomeAuto = PR_ConfigIncome.IncomeAuto " & _
@@ -109,8 +111,9 @@ Partial Public Class FrmReportPayrollnew
                                     SW.WriteLine(L2)
                                 End If
                             End If
-                        ElseIf dr2("IncomeAuto") = "E5" Then
-                            ' E5 and E6 are merged into one deduction line under the E5 row's
+                        ElseIf dr2("IncomeAuto") Like "E[56]" Then
+                            SumE5 = True
+                            ' E5 and E6 are merged into one deduction line under the first one's
                             ' IncomeCode2.
                             ModulClass.sqlStr = " SELECT  sum(amount) as Amount  " & _
                               "FROM         PRT_Payment INNER JOIN  " & _

@@ -442,6 +442,49 @@ Public Class PayrollReportTests
         Assert.True(rows IsNot Nothing, "no report; messages: " & String.Join(" / ", Messages))
     End Sub
 
+    ' The custom payslip's CSV export (MenuItem53, Button5, kept disabled on the screen): January run with 10 hours of
+    ' overtime 2 (A3), then saved once on the previous income screen (MenuItem74, frmSummery), which drops the items of 0
+    ' such as overtime 1 (A2); the file still carries the overtime on a line of the employee.
+    <Fact>
+    Public Sub Custom_payslip_csv_holds_overtime_without_overtime_1()
+        Dim file As String = IO.Path.GetTempFileName(), period As DataTable = Nothing
+        Ui.Run(Sub()
+                   Processed(False, Sub(id) Insert("PRT_TimeSheet", "PersonID", id, "PersonCode", "E001", "TSYear", "2026", "TSMonth", "01", "TSPeriod", "01", "StatusType", "N", "WorkD", 30, "OT2H", 10))
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem74.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem74.PerformClick()
+                               Dim s As frmSummery = FMain.MdiChildren.OfType(Of frmSummery)().Last()
+                               s.cmbYear.Text = "2026"
+                               s.cmbMonth.SelectedIndex = 0
+                               s.cmbPeriod.Text = "01"
+                               s.Button3.PerformClick()
+                               For Each n As Integer In {1, 3}
+                                   GetType(ToolBar).GetMethod("OnButtonClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.tlbMenubar, {New ToolBarButtonClickEventArgs(s.tlbMenubar.Buttons(n))})
+                               Next
+                               s.Close()
+                           End Sub)
+                   period = Query("SELECT IncomeAuto, Amount FROM PRT_Payment WHERE PayYear = '2026' AND PayMonth = '01' AND PayPeriod = '01'")
+                   Checked(Sub()
+                               WhenShown(Of FrmReportPayroll)(Sub(f)
+                                                                  f.ccmYear.Value = New Date(2026, 1, 1)
+                                                                  f.mccMonth.Value = 1
+                                                                  f.ccmPeriod.Text = "01"
+                                                                  f.Button5.Enabled = True
+                                                                  BonusTests.TypeIntoInputBox("FileName", file)
+                                                                  f.Button5.PerformClick()
+                                                                  f.Close()
+                                                              End Sub)
+                               Dim item As ToolStripItem = DirectCast(FMain, frmMainCyber).MenuItem53
+                               item.Enabled = True
+                               item.PerformClick()
+                           End Sub)
+               End Sub)
+        Assert.Equal(0, period.Select("IncomeAuto = 'A2'").Length)
+        Dim ot As Double = Val(period.Select("IncomeAuto = 'A3'")(0)("Amount") & "")
+        Assert.True(ot > 0)
+        Assert.Contains(IO.File.ReadAllLines(file), Function(l) l.StartsWith("E001,") AndAlso Val(l.Split(","c)(5)) = ot)
+    End Sub
+
     ' The slip remarks' import (Button10, kept hidden on the screen) from the payslip's screen (MenuItem27): January 2026 period
     ' 01 picked, a text file of "employee code,remark" lines chosen in the file dialog and the question answered Yes; each
     ' remark is saved for the period in PRT_Remarktmp_Slip. A line with the code alone (E001) gets an empty remark, and
