@@ -17,10 +17,10 @@ Partial Public Class FrmReportPayroll
     ''' <summary>
     ''' Builds the journal export in a new Excel workbook and leaves it open for the user; nothing
     ''' is saved here. Rows 1–2 hold captions and row 3 the document header. Rows 4 to 3+o hold one
-    ''' line per cost centre and pay item. Every later row is an offset from the final o: +2 social
-    ''' security, +3 tax, +4 staff bank, +5 secondment bank, +6 to +8 fund lines, +10 total
-    ''' breakdown, +11 staff breakdown, +12 secondment breakdown. With o = 5 these fall on rows
-    ''' 10–16 and 18–20, leaving rows 9 and 17 empty.
+    ''' line per cost centre, pay item and account group. Every later row is an offset from the
+    ''' final o: +2 social security, +3 tax, +4 staff bank, +5 secondment bank, +6 to +8 fund
+    ''' lines, +10 total breakdown, +11 staff breakdown, +12 secondment breakdown. With o = 5
+    ''' these fall on rows 10–16 and 18–20, leaving rows 9 and 17 empty.
     ''' </summary>
     Sub telromex()
 
@@ -258,9 +258,7 @@ Partial Public Class FrmReportPayroll
 
                     End Try
 
-                    ' The query groups by type, account, MatGroup, remark and fund fields, but
-                    ' only row 0 is exported and added to the totals; any further group for the
-                    ' same item and cost centre is not written.
+                    ' The query groups by type, account, MatGroup, remark and fund fields.
                     da.GetDataset(ds, sqlStr, "Export")
                     Dim capply As Object = captionListE(cc) & "" & " - " & captionListT(cc) & ""
 
@@ -271,52 +269,56 @@ Partial Public Class FrmReportPayroll
 
                     Else
 
-                        ' o counts the item lines written so far. Row 3 + o is the line being
-                        ' filled, and every row after the loop is positioned from the final o.
-                        o = o + 1
+                        ' One line for each group the query returns (type, account, MatGroup, remark,
+                        ' funds), each added to the totals.
+                        For Each drx As DataRow In ds.Tables("Export").Rows
+                            ' o counts the item lines written so far. Row 3 + o is the line being
+                            ' filled, and every row after the loop is positioned from the final o.
+                            o = o + 1
 
-                        dv2.RowFilter = " incomeauto in (" & incomeauto & ")"
+                            dv2.RowFilter = " incomeauto in (" & incomeauto & ")"
 
-                        .Cells(3 + o, 2).value = "'0001"
-                        .Cells(3 + o, 3).value = "G"
-                        ' Posting key 40 goes to type A items and to items A22 and A21 whatever
-                        ' their type; every other item gets 50.
-                        If ds.Tables("Export").Rows(0)("incometype") & "" = "A" Or incomeauto = "'A22'" Then
-                            .Cells(3 + o, 4).value = "40"
-                        ElseIf incomeauto = "'A21'" Then
-                            .Cells(3 + o, 4).value = "40"
-                        Else
-                            .Cells(3 + o, 4).value = "50"
-                        End If
+                            .Cells(3 + o, 2).value = "'0001"
+                            .Cells(3 + o, 3).value = "G"
+                            ' Posting key 40 goes to type A items and to items A22 and A21 whatever
+                            ' their type; every other item gets 50.
+                            If drx("incometype") & "" = "A" Or incomeauto = "'A22'" Then
+                                .Cells(3 + o, 4).value = "40"
+                            ElseIf incomeauto = "'A21'" Then
+                                .Cells(3 + o, 4).value = "40"
+                            Else
+                                .Cells(3 + o, 4).value = "50"
+                            End If
 
-                        .Cells(3 + o, 5).value = ds.Tables("Export").Rows(0)("MatGroup") & ""
-                        .Cells(3 + o, 6).value = ds.Tables("Export").Rows(0)("amount") & ""
-                        .Cells(3 + o, 7).value = ds.Tables("Export").Rows(0)("amount") & ""
-                        .Cells(3 + o, 8).value = ""
-                        .Cells(3 + o, 9).value = ""
-                        .Cells(3 + o, 10).value = "12"
-                        .Cells(3 + o, 11).value = "'0000"
-                        .Cells(3 + o, 12).value = ""
+                            .Cells(3 + o, 5).value = drx("MatGroup") & ""
+                            .Cells(3 + o, 6).value = drx("amount") & ""
+                            .Cells(3 + o, 7).value = drx("amount") & ""
+                            .Cells(3 + o, 8).value = ""
+                            .Cells(3 + o, 9).value = ""
+                            .Cells(3 + o, 10).value = "12"
+                            .Cells(3 + o, 11).value = "'0000"
+                            .Cells(3 + o, 12).value = ""
 
-                        ' Cost centre (column 13) and its description (column 15) are filled only
-                        ' on type A lines and left blank otherwise.
-                        If ds.Tables("Export").Rows(0)("incometype") & "" = "A" Then
-                            .Cells(3 + o, 13).value = ds.Tables("Export").Rows(0)("CostCenterCode") & ""
-                        Else
-                            .Cells(3 + o, 13).value = ""
-                        End If
+                            ' Cost centre (column 13) and its description (column 15) are filled only
+                            ' on type A lines and left blank otherwise.
+                            If drx("incometype") & "" = "A" Then
+                                .Cells(3 + o, 13).value = drx("CostCenterCode") & ""
+                            Else
+                                .Cells(3 + o, 13).value = ""
+                            End If
 
-                        .Cells(3 + o, 14).value = ""
+                            .Cells(3 + o, 14).value = ""
 
-                        If ds.Tables("Export").Rows(0)("incometype") & "" = "A" Then
-                            .Cells(3 + o, 15).value = ds.Tables("Export").Rows(0)("Description") & ""
-                        Else
-                            .Cells(3 + o, 15).value = ""
-                        End If
+                            If drx("incometype") & "" = "A" Then
+                                .Cells(3 + o, 15).value = drx("Description") & ""
+                            Else
+                                .Cells(3 + o, 15).value = ""
+                            End If
 
-                        .Cells(3 + o, 22).value = "'" & ds.Tables("Export").Rows(0)("Remark") & ""
-                        'ทุกคน
-                        sumNet = sumNet + ds.Tables("Export").Rows(0)("amount")
+                            .Cells(3 + o, 22).value = "'" & drx("Remark") & ""
+                            'ทุกคน
+                            sumNet = sumNet + drx("amount")
+                        Next
 
                         ''กบข พนักงานไม่รวมพนักงาน TELROMEX
                         sqlStr = "  select PRM_CostCenterCode.CostCenterCode,PRM_CostCenterCode.Description,sum(amount) as amount,incometype,accountcode, PRM_DetailPaymentUttc.MatGroup, PRM_DetailPaymentUttc.Remark,  "
@@ -358,9 +360,9 @@ Partial Public Class FrmReportPayroll
                         da.GetDataset(ds, sqlStr, "SumNetEm")
 
                         If ds.Tables("SumNetEm").Rows.Count <> 0 Then
-                            ' Accumulated over all cost centres and pay items, using row 0 of each
-                            ' result only.
-                            SumNetEm = SumNetEm + Val(ds.Tables("SumNetEm").Rows(0)("amount"))
+                            ' Accumulated over all cost centres and pay items, with every group of
+                            ' each result.
+                            SumNetEm = SumNetEm + Val(ds.Tables("SumNetEm").Compute("sum(amount)", ""))
                         End If
 
                         ''กบข พนักงาน  TELROMEX
@@ -400,7 +402,7 @@ Partial Public Class FrmReportPayroll
                         da.GetDataset(ds, sqlStr, "SumNetTELROMEX")
 
                         If ds.Tables("SumNetTELROMEX").Rows.Count <> 0 Then
-                            SumNetTELROMEX = SumNetTELROMEX + ds.Tables("SumNetTELROMEX").Rows(0)("amount")
+                            SumNetTELROMEX = SumNetTELROMEX + ds.Tables("SumNetTELROMEX").Compute("sum(amount)", "")
                         End If
 
 
