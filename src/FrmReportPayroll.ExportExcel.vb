@@ -229,7 +229,7 @@ Partial Public Class FrmReportPayroll
                 _GGroup()
             Next
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
