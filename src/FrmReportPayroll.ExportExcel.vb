@@ -212,7 +212,7 @@ Partial Public Class FrmReportPayroll
                 If (Lang = "E" Or _TorE = "E") Then
                     ReportNameT = ReportNameE & " " & Period
                 Else
-                    ReportNameT = ReportNameT & " " & Period
+                    ReportNameT = drConfigReportPR("ReportNameT") & " " & Period
                 End If
                 cry1.Formulas(1) = "TXT_ReportName =  '" & ReportNameT & "' "
                 If (Lang = "E" Or _TorE = "E") Then

@@ -383,7 +383,7 @@ Partial Public Class FrmReportPayrollPF
         If Lang = "E" Or _TorE = "E" Then
             ReportNameT = ReportNameE & " " & SMonth2
         Else
-            ReportNameT = ReportNameT & " " & SMonth2
+            ReportNameT = drConfigReportPR("ReportNameT") & " " & SMonth2
         End If
 
         cry1.Formulas(1) = "TXT_ReportName =  '" & ReportNameT & "' "
