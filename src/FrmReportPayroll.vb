@@ -397,9 +397,9 @@ Partial Public Class FrmReportPayroll
     ''' stay case-sensitive. Add throws ArgumentException on a duplicate key, while assigning
     ''' through the indexer replaces the value. Reading a missing key returns Nothing.
     ''' </summary>
-    Dim captionListT As Hashtable
-    Dim captionListE As Hashtable
-    Dim IncomeList As Hashtable, weeks As Hashtable, incomenot As Hashtable, count_ As Integer
+    Dim captionListT As New Hashtable
+    Dim captionListE As New Hashtable
+    Dim IncomeList As New Hashtable, weeks As Hashtable, incomenot As New Hashtable, count_ As Integer
     ''' <summary>
     ''' ArrayList stores Object, so items come back untyped and value types are boxed. Every
     ''' read needs a cast.
