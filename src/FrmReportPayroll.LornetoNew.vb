@@ -492,7 +492,7 @@ Partial Public Class FrmReportPayroll
                     ' amount on the row written in the first pass.
                     sqlStr = " select * from ( select DISTINCT PNT_Person.personcode,pnt_person.fnamee,pnt_person.lnamee  from PNT_Person LEFT OUTER JOIN  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID where " & WhereUser & WhereCompany & TmpYMP & ") as PNT_Person left join "
 
-                    sqlStr = sqlStr & "  ( SELECT    PNT_Person.personcode ,PNM_Initial.InitialE , pnt_person.fnameE,pnt_person.lnameE , PNT_Person.Birthdate  , PNT_Person.StartDate  , PNT_Person.EndDate , COM_Company.Company_NameE , PNM_Cmb1.Cmb1NameE , PNM_Cmb2.Cmb2NameE , PNM_Position.PositionNameE ,SUM(PRT_Payment.Amount) AS amount  "
+                    sqlStr = sqlStr & "  ( SELECT    PNT_Person.personcode ,PNM_Initial.InitialE , pnt_person.fnameE,pnt_person.lnameE , PNT_Person.Birthdate  , PNT_Person.StartDate  , PNT_Person.EndDate , COM_Company.Company_NameE , PNM_Cmb1.Cmb1NameE , PNM_Cmb2.Cmb2NameE , PNM_Cmb3.Cmb3NameE , PNM_Position.PositionNameE ,SUM(PRT_Payment.Amount) AS amount  "
                     sqlStr = sqlStr & " FROM  PRT_DataPay "
                     sqlStr = sqlStr & " INNER JOIN   PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID "
                     sqlStr = sqlStr & " INNER JOIN   PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN "
@@ -516,7 +516,7 @@ Partial Public Class FrmReportPayroll
                     sqlStr += " and incometype in('A','E','Z')  " & WhereZero & " and PR_ConfigIncome.incomeauto in (" & QuoteSqlList(incomeE & "") & ") "
                     sqlStr += " group by  PNT_Person.personcode ,PNM_Initial.InitialE , pnt_person.fnameE,pnt_person.lnameE "
                     sqlStr += " , PNT_Person.personcode  , PNT_Person.Birthdate  , PNT_Person.StartDate  , PNT_Person.EndDate , COM_Company.Company_NameE "
-                    sqlStr += " , PNM_Cmb1.Cmb1NameE , PNM_Cmb2.Cmb2NameE , PNM_Position.PositionNameE  ) as b on PNT_Person.personcode = b.personcode "
+                    sqlStr += " , PNM_Cmb1.Cmb1NameE , PNM_Cmb2.Cmb2NameE , PNM_Cmb3.Cmb3NameE , PNM_Position.PositionNameE  ) as b on PNT_Person.personcode = b.personcode "
                     ' Ordering by person code keeps the row order the same for every item, which
                     ' the amount placement depends on.
                     sqlStr += " order by  PNT_Person.personcode  , pnt_person.fnameE,pnt_person.lnameE  "
@@ -550,7 +550,7 @@ Partial Public Class FrmReportPayroll
                             ws1.Cell(4 + countA, colFirst).SetValue("" & drfix("Company_NameE"))
                             ws1.Cell(4 + countA, colFirst + 1).SetValue("" & drfix("Cmb1NameE"))
                             ws1.Cell(4 + countA, colFirst + 2).SetValue("" & drfix("Cmb2NameE"))
-                            ws1.Cell(4 + countA, colFirst + 3).SetValue("" & drfix("Cmb1NameE"))
+                            ws1.Cell(4 + countA, colFirst + 3).SetValue("" & drfix("Cmb3NameE"))
                             ws1.Cell(4 + countA, colFirst + 4).SetValue("" & drfix("PositionNameE"))
                             ws1.Cell(4 + countA, colFirst + 5).SetValue("" & drfix("InitialE"))
                             ws1.Cell(4 + countA, colFirst + 6).SetValue("" & drfix("fnamee") & " " & drfix("Lnamee"))
@@ -626,7 +626,7 @@ ff1:
                     ' the names written in the first pass.
                     sqlStr = " select * from ( select DISTINCT PNT_Person.personcode,pnt_person.fnamet,pnt_person.lnamet  from PNT_Person LEFT OUTER JOIN  PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID where " & WhereUser & WhereCompany & TmpYMP & ") as PNT_Person left join "
 
-                    sqlStr = sqlStr & "  ( SELECT   PNT_Person.personcode ,PNM_Initial.InitialT , pnt_person.fnamet,pnt_person.lnamet , PNT_Person.Birthdate  , PNT_Person.StartDate  , PNT_Person.EndDate , COM_Company.Company_NameT , PNM_Cmb1.Cmb1NameT , PNM_Cmb2.Cmb2NameT , PNM_Position.PositionNameT ,SUM(PRT_Payment.Amount) AS amount  "
+                    sqlStr = sqlStr & "  ( SELECT   PNT_Person.personcode ,PNM_Initial.InitialT , pnt_person.fnamet,pnt_person.lnamet , PNT_Person.Birthdate  , PNT_Person.StartDate  , PNT_Person.EndDate , COM_Company.Company_NameT , PNM_Cmb1.Cmb1NameT , PNM_Cmb2.Cmb2NameT , PNM_Cmb3.Cmb3NameT , PNM_Position.PositionNameT ,SUM(PRT_Payment.Amount) AS amount  "
                     sqlStr = sqlStr & " FROM  PRT_DataPay "
                     sqlStr = sqlStr & " INNER JOIN   PNT_Person ON PRT_DataPay.PersonID = PNT_Person.PersonID "
                     sqlStr = sqlStr & " INNER JOIN   PRT_Payment ON PNT_Person.PersonID = PRT_Payment.PersonID INNER JOIN "
@@ -646,7 +646,7 @@ ff1:
                     sqlStr += " and incometype in('A','E','Z')  " & WhereZero & " and PR_ConfigIncome.incomeauto in (" & QuoteSqlList(incomeT & "") & ") "
                     sqlStr += " group by   PNT_Person.personcode ,PNM_Initial.InitialT , pnt_person.fnamet,pnt_person.lnamet "
                     sqlStr += " , PNT_Person.Birthdate  , PNT_Person.StartDate  , PNT_Person.EndDate , COM_Company.Company_NameT"
-                    sqlStr += " , PNM_Cmb1.Cmb1NameT , PNM_Cmb2.Cmb2NameT , PNM_Position.PositionNameT ) as b on PNT_Person.personcode = b.personcode "
+                    sqlStr += " , PNM_Cmb1.Cmb1NameT , PNM_Cmb2.Cmb2NameT , PNM_Cmb3.Cmb3NameT , PNM_Position.PositionNameT ) as b on PNT_Person.personcode = b.personcode "
                     sqlStr += " order by   PNT_Person.personcode  , pnt_person.fnamet,pnt_person.lnamet "
 
                 End If
@@ -671,7 +671,7 @@ ff1:
                             ws1.Cell(4 + countA, colFirst).SetValue("" & drfix("Company_NameT"))
                             ws1.Cell(4 + countA, colFirst + 1).SetValue("" & drfix("Cmb1NameT"))
                             ws1.Cell(4 + countA, colFirst + 2).SetValue("" & drfix("Cmb2NameT"))
-                            ws1.Cell(4 + countA, colFirst + 3).SetValue("" & drfix("Cmb1NameT"))
+                            ws1.Cell(4 + countA, colFirst + 3).SetValue("" & drfix("Cmb3NameT"))
                             ws1.Cell(4 + countA, colFirst + 4).SetValue("" & drfix("PositionNameT"))
                             ws1.Cell(4 + countA, colFirst + 5).SetValue("" & drfix("InitialT"))
                             ws1.Cell(4 + countA, colFirst + 6).SetValue("" & drfix("fnamet") & " " & drfix("Lnamet"))

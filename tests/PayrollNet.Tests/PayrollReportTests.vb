@@ -442,6 +442,65 @@ Public Class PayrollReportTests
         Assert.True(rows IsNot Nothing, "no report; messages: " & String.Join(" / ", Messages))
     End Sub
 
+    ' The register of the customer lorneto (COM_Company.SetupPR, read at the login) from the custom register's screen
+    ' (MenuItem51): a layout made on ตั้งค่ารายงาน (A4, one line, the salary in column 1), Modify ticked, Excel (Button9, kept hidden on the screen): the workbook's
+    ' Department column holds the employee's third level, not his first.
+    <Fact>
+    Public Sub Lorneto_register_writes_the_department_level()
+        Dim book As String = Nothing
+        Try
+            Ui.Run(Sub()
+                       Processed(False, Sub(id)
+                                            Insert("PNM_Cmb3", "Cmb3Code", "02", "Cmb3NameT", "Sales", "Cmb3NameE", "Sales")
+                                            Execute("UPDATE PNT_Person SET Cmb3ID = (SELECT Cmb3ID FROM PNM_Cmb3 WHERE Cmb3Code = '02') WHERE PersonID = @p", "@p", id)
+                                            Execute("UPDATE COM_Company SET SetupPR = 'lorneto'")
+                                        End Sub)
+                       If Login("admin", "admin") <> DialogResult.OK Then Throw New Exception("login refused")
+                       Checked(Sub()
+                                   WhenShown(Of FrmReportPayroll)(
+                                       Sub(f)
+                                           WhenShown(Of frmConfigPayrollReport)(
+                                               Sub(c)
+                                                   c.txtReportCode.Text = "R01"
+                                                   c.txtReportNameT.Text = "ทะเบียนเงินเดือน"
+                                                   c.ComboBox2.SelectedIndex = 3
+                                                   c.ComboBox3.SelectedIndex = 0
+                                                   c.RadioButton1.Checked = True
+                                                   c.GridEX1.MoveFirst()
+                                                   While c.GridEX1.GetValue("IncomeAuto") & "" <> "A1"
+                                                       c.GridEX1.MoveNext()
+                                                   End While
+                                                   c.Button1.PerformClick()
+                                                   c.Button5.PerformClick()
+                                                   c.Close()
+                                               End Sub)
+                                           f.Button4.PerformClick()
+                                           f.MccConfigReport.Text = "ทะเบียนเงินเดือน"
+                                           f.ccmYear.Value = New Date(2026, 1, 1)
+                                           f.mccMonth.Value = 1
+                                           f.ccmPeriod.Text = "01"
+                                           f.ChkModify.Checked = True
+                                           f.Button9.Visible = True
+                                           f.Button9.PerformClick()
+                                           f.Close()
+                                       End Sub)
+                                   Dim item As ToolStripItem = DirectCast(FMain, frmMainCyber).MenuItem51
+                                   item.Enabled = True
+                                   item.PerformClick()
+                               End Sub)
+                       Dim folder As String = IO.Path.Combine(Application.StartupPath, "tmpExcel")
+                       If IO.Directory.Exists(folder) Then book = IO.Directory.GetFiles(folder, "TmpData*.xlsx").LastOrDefault()
+                   End Sub)
+        Finally
+            ChkCust = ""
+        End Try
+        Assert.True(book IsNot Nothing, "no workbook; messages: " & String.Join(" / ", Messages))
+        Using wb As New ClosedXML.Excel.XLWorkbook(book)
+            Dim line = wb.Worksheet(1).RowsUsed().First(Function(r) r.Cell(8).GetString() = "E001")
+            Assert.Equal("ส่วนกลาง|ส่วนกลาง|Sales", line.Cell(2).GetString() & "|" & line.Cell(3).GetString() & "|" & line.Cell(4).GetString())
+        End Using
+    End Sub
+
     ' The custom payslip's CSV export (MenuItem53, Button5, kept disabled on the screen): January run with 10 hours of
     ' overtime 2 (A3), then saved once on the previous income screen (MenuItem74, frmSummery), which drops the items of 0
     ' such as overtime 1 (A2); the file still carries the overtime on a line of the employee.
