@@ -50,13 +50,17 @@ Partial Public Class frmGuarantee
                     ' least one matching row exists in dsLG.
                     ndr = dsLG.Tables("LG").Select("GuaranteeID =" & GridEX1.GetValue("GuaranteeID") & " ")
                     ndr(0).Delete()
-                    ' Detail rows for the guarantee are removed by their own command before
-                    ' daLG.Update sends the header delete. If Update throws, only the
-                    ' cannot-delete message is shown.
-                    ModulClass.sqlStr = "delete from WFP_GuaranteeEmpDetail Where  GuaranteeID = " & GridEX1.GetValue("GuaranteeID") & " "
-                    ModulClass.cmdExecute(ModulClass.sqlStr)
+                    ' The header delete is held in daLG's transaction while the detail rows are
+                    ' removed by their own command, and is committed only once both went through.
+                    ' A failure of either rolls the header back and leaves the details, with the
+                    ' cannot-delete message.
                     Try
-                        daLG.Update(dsLG, "LG")
+                        If daLG.BeginTransactionUpdate(dsLG, "LG") Then Throw New DataException()
+                        ModulClass.sqlStr = "delete from WFP_GuaranteeEmpDetail Where  GuaranteeID = " & GridEX1.GetValue("GuaranteeID") & " "
+                        ModulClass.cmdExecute(ModulClass.sqlStr)
+                        If ModulClass.CkCmdError Then Throw New DataException(ModulClass.ErrDes)
+                        If daLG.TransactionCommit() Then Throw New DataException()
+                        dsLG.Tables("LG").AcceptChanges()
 
                         App.msgBoxNew.msgDeleteComplete()
                         GetPerson()
@@ -72,6 +76,8 @@ Partial Public Class frmGuarantee
                         End If
 
                     Catch ex As Exception
+                        daLG.TransactionRollback()
+                        dsLG.Tables("LG").RejectChanges()
                         App.msgBoxNew.msgDoNotDelete()
                     End Try
                 End If

@@ -683,6 +683,32 @@ Public Class LoanBonusTests
         Assert.Equal(3000.0, CDbl(Query("SELECT GAmount FROM WFP_GuaranteeEmp WHERE PersonID = @p", "@p", id).Rows(0)(0)))
     End Sub
 
+    ' A guarantee deposit of 3,000 in three instalments, changed by another user after the guarantee screen opened
+    ' (MenuItem246): its delete is refused, and the deposit keeps its instalments.
+    <Fact>
+    Public Sub Guarantee_deposit_whose_delete_is_refused_keeps_its_instalments()
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   Dim id As Integer = SeedEmployee("E001", 30000)
+                   Insert("WFP_GuaranteeEmp", "PersonID", id, "GAmount", 3000, "PayType", "P", "PayPeriod", 3, "DeductDate", New Date(2026, 1, 31), "GMemo", "", "ToBank", False, "PayBack", False)
+                   For k As Integer = 1 To 3
+                       Insert("WFP_GuaranteeEmpDetail", "GuaranteeID", Query("SELECT GuaranteeID FROM WFP_GuaranteeEmp").Rows(0)(0), "PayDate", New Date(2026, k, 28), "PayAmountDetail", 1000, "PayStatus", "N", "Ord", k)
+                   Next
+                   Checked(Sub()
+                               m.MenuItem246.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmGuarantee = m.MdiChildren.OfType(Of frmGuarantee)().Single()
+                               Execute("UPDATE WFP_GuaranteeEmp SET GMemo = 'x'")
+                               Ui.Answer = DialogResult.Yes
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 2)
+                               Ui.Answer = DialogResult.OK
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Assert.Equal(1, Query("SELECT * FROM WFP_GuaranteeEmp").Rows.Count)
+        Assert.Equal(3, Query("SELECT * FROM WFP_GuaranteeEmpDetail").Rows.Count)
+    End Sub
+
     ' The guarantee deposit, a split that does not come out even. A deposit of 1,800 withheld in seven periods: คำนวณ and Save
     ' write its seven instalments of 257.14.
     <Fact>
