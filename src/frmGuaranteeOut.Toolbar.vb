@@ -48,17 +48,20 @@ Partial Public Class frmGuaranteeOut
             Case 3 'Delete
                 If msgBoxNew.msgChkDelete Then
                     ndr = dsLG.Tables("LG").Select("GuaranteeID =" & GridEX1.GetValue("GuaranteeID") & " ")
-                    ' Delete only marks the row. It is removed from the database when daLG.Update
-                    ' runs below.
+                    ' Delete only marks the row. It is removed from the database by daLG's
+                    ' transaction below.
                     ndr(0).Delete()
-                    ' The detail rows are deleted straight through SQL before the guarantee row
-                    ' itself is written back.
-                    sqlStr = "delete from WFP_GuaranteeEmpDetail Where  GuaranteeID = " & GridEX1.GetValue("GuaranteeID") & " "
-                    cmdExecute(sqlStr)
                     Try
-                        ' Any failure here, including a failed update, shows the cannot-delete
-                        ' message instead of the completion message.
-                        daLG.Update(dsLG, "LG")
+                        ' The guarantee row's delete is held in daLG's transaction while the detail
+                        ' rows are deleted straight through SQL, and is committed only once both went
+                        ' through. Any failure here rolls the guarantee row back, leaves the details
+                        ' and shows the cannot-delete message instead of the completion message.
+                        If daLG.BeginTransactionUpdate(dsLG, "LG") Then Throw New DataException()
+                        sqlStr = "delete from WFP_GuaranteeEmpDetail Where  GuaranteeID = " & GridEX1.GetValue("GuaranteeID") & " "
+                        cmdExecute(sqlStr)
+                        If CkCmdError Then Throw New DataException(ErrDes)
+                        If daLG.TransactionCommit() Then Throw New DataException()
+                        dsLG.Tables("LG").AcceptChanges()
                         msgBoxNew.msgDeleteComplete()
                         GetPerson()
                         If ds.Tables("Person").Rows.Count = 0 Then
@@ -73,6 +76,8 @@ Partial Public Class frmGuaranteeOut
                         End If
 
                     Catch ex As Exception
+                        daLG.TransactionRollback()
+                        dsLG.Tables("LG").RejectChanges()
                         msgBoxNew.msgDoNotDelete()
                     End Try
                 End If
