@@ -399,20 +399,14 @@ ByRef N As Double)
         sql = "Select * from PRT_Accident_SG where Personid= '" & Replace(Me.txtPersonID.Text, "'", "''") & "' and (statuscomplete <> 'True' or (statuscomplete = 'True' and Remarkpay = 'Cal Import')) " & " Order By AccidentID"
         daAccident.GetDataset(ds, sql, "AccidentPriviod")
         If ds.Tables("AccidentPriviod").Rows.Count <> 0 Then
-            ' Only the first row's status chooses which total is used, and that choice then
-            ' applies to every earlier accident.
-            If ds.Tables("AccidentPriviod").Rows(0)("statuscomplete") = "True" Then
-
-                ' RemainValue is a fresh local starting at 0, which the Remain routines need
-                ' because they add to the value passed in.
-                RemainAccidentPriviodIM(RemainValue)
-                PriviodRemain = RemainValue
-                chkupdateST = True
-            Else
-                RemainAccidentPriviod(RemainValue)
-                PriviodRemain = RemainValue
-                chkupdateST = True
-            End If
+            ' Each routine adds the earlier accidents of its own kind: the closed 'Cal Import'
+            ' ones and the open ones.
+            ' RemainValue is a fresh local starting at 0, which the Remain routines need
+            ' because they add to the value passed in.
+            RemainAccidentPriviodIM(RemainValue)
+            RemainAccidentPriviod(RemainValue)
+            PriviodRemain = RemainValue
+            chkupdateST = True
         Else
             PriviodRemain = 0
             chkupdateST = False
@@ -426,6 +420,7 @@ ByRef N As Double)
         Dim iRowt As Integer = 0
         Dim i As Integer
         For Each dtmain_row As DataRow In ds.Tables("AccidentPriviod").Rows
+            If dtmain_row("statuscomplete") = "True" Then Continue For
             Try
                 ds.Tables("RemainAccidentPriviod").Clear()
             Catch ex As Exception
@@ -435,7 +430,7 @@ ByRef N As Double)
 
             sql = "Select * from PRT_Accident_Detail_SG where accidentID= " & dtmain_row("accidentID") & " and statuspay <> 'True'  Order By DebtNet Desc "
             daAccident.GetDataset(ds, sql, "RemainAccidentPriviod")
-            ' Only the unpaid detail row with the largest DebtNet is used. Each earlier accident
+            ' Only the unpaid detail row with the largest DebtNet is used. Each open earlier accident
             ' must have at least one unpaid detail row, because Rows(0) is read without a check.
             TotalDebt(iRowt) = (ds.Tables("RemainAccidentPriviod").Rows(0)("TotalDebt"))
 
@@ -450,6 +445,7 @@ ByRef N As Double)
         Dim iRowt As Integer = 0
         Dim i As Integer
         For Each dtmain_row As DataRow In ds.Tables("AccidentPriviod").Rows
+            If dtmain_row("statuscomplete") <> "True" Then Continue For
             Try
                 ds.Tables("RemainAccidentPriviodIM").Clear()
             Catch ex As Exception

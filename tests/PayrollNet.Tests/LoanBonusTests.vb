@@ -819,6 +819,42 @@ Public Class LoanBonusTests
         Assert.Equal({1000.0, 500}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
     End Sub
 
+    ' The same accident of 1,500 for an employee who still owes 300 of an imported, closed accident and 200 of an open
+    ' one: คำนวณ carries both debts, so the deductions are 1,000 and 1,000.
+    <Fact>
+    Public Sub Accident_carries_the_debts_of_an_imported_and_an_open_earlier_accident()
+        Dim id As Integer
+        Ui.Run(Sub()
+                   Dim m As frmMainCyber = StartBehindLicence(1)
+                   id = SeedEmployee("E001", 30000)
+                   Insert("PRM_CutMoneySG", "CutMoney_Rang", 100000, "CutMoney_Money", 1000)
+                   For Each debt In {300, 200}
+                       Insert("PRT_Accident_SG", "Personid", id, "NO", If(debt = 300, 1, 2), "AccidentDate", New Date(2025, 6, 1), "SaveDate", New Date(2025, 6, 1), "Repair", debt, "glass", 0, "spares", 0, "Other", 0,
+                              "TotalCostAccident", debt, "Employer", 0, "debtpaycash", 0, "DebtNet", debt, "Statuscomplete", debt = 300, "RemarkPay", If(debt = 300, "Cal Import", Nothing))
+                   Next
+                   Insert("PRT_Accident_detail_SG", "Personid", id, "AccidentID", Query("SELECT MAX(AccidentID) FROM PRT_Accident_SG").Rows(0)(0), "NO", 1, "TotalDebt", 200, "DebtNet", 200, "StatusPay", False)
+                   Checked(Sub()
+                               m.MenuItem407.PerformClick()
+                               Application.DoEvents()
+                               Dim f As frmaccident = m.MdiChildren.OfType(Of frmaccident)().Single()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               f.txtPersonCode.Text = "E001"
+                               Raise(f.txtPersonCode, "OnKeyUp", New KeyEventArgs(Keys.Enter))
+                               Dim leave = Sub(c As Control) Raise(c, "OnValidating", New System.ComponentModel.CancelEventArgs())
+                               f.txtCarcode.Text = "1กข-1234" : leave(f.txtCarcode)
+                               f.txtOrbor.Text = "OB1" : leave(f.txtOrbor)
+                               f.ccbAccident.Value = New Date(2026, 1, 2) : leave(f.ccbAccident)
+                               f.ccbSavedate.Value = New Date(2026, 1, 5) : leave(f.ccbSavedate)
+                               f.A.Value = 1500 : leave(f.A)
+                               f.Button3.PerformClick()
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
+                               f.Close()
+                           End Sub)
+               End Sub)
+        Dim d As DataTable = Query("SELECT debtpayment FROM PRT_Accident_detail_SG WHERE AccidentID = (SELECT MAX(AccidentID) FROM PRT_Accident_SG) ORDER BY Datepayment")
+        Assert.Equal({1000.0, 1000}, d.Rows.Cast(Of DataRow)().Select(Function(r) CDbl(r(0))).ToArray())
+    End Sub
+
     ' The payback. Two monthly employees (one pay period a month, 30 days for salary and overtime) whose salaries were raised, saved on 5 March 2026
     ' (20,000 to 22,000 and 30,000 to 31,500), with time sheets for January and February: payback for March
     ' period 01 from its menu item pays back the two earlier periods' difference, 4,000 and 3,000.
