@@ -111,10 +111,8 @@ Partial Public Class frmChangeAllw
                 End If
                 Select Case ChkCommand
                     Case "Insert"
-                        ' InsertData returns no status, so UpdateAmountFix runs after it whether
-                        ' the insert saved, failed or exited early.
-                        InsertData()
-                        UpdateAmountFix()
+                        ' The fixed amount is updated only when InsertData committed its history row.
+                        If InsertData() Then UpdateAmountFix()
                         ccbSaveDate.Value = Now
                         txtAllwNew.Text = ""
                         ccbSDNew.Value = Now.Date
@@ -299,17 +297,17 @@ Partial Public Class frmChangeAllw
         txtEDOld.Text = ""
     End Sub
 
-    Private Sub InsertData()
+    Private Function InsertData() As Boolean
         cExecute = New connExecute("")
 
 
         If txtPersonCode.Text = "" Then
-            If Not msgBoxNew.msgChkData("รหัสพนักงาน") Then Exit Sub
+            If Not msgBoxNew.msgChkData("รหัสพนักงาน") Then Exit Function
         Else
             ' FindPersonCode fills txtPersonID. An empty result means the code was not found.
             FindPersonCode(txtPersonCode.Text)
             If txtPersonID.Text = "" Then
-                If Not msgBoxNew.msgSearchNotFound Then Exit Sub
+                If Not msgBoxNew.msgSearchNotFound Then Exit Function
             End If
         End If
 
@@ -466,6 +464,7 @@ Partial Public Class frmChangeAllw
             cExecute.Transaction()
             cExecute.ExecuteNonQuery("")
             cExecute.Commit()
+            InsertData = True
 
             ' The logs run after Commit but inside the same Try, so if a log call throws, the
             ' history row is already committed.
@@ -481,7 +480,7 @@ Partial Public Class frmChangeAllw
 
         End Try
 
-    End Sub
+    End Function
 
     ''' <summary>
     ''' Writes one PRT_AmountFix_Log row in its own transaction. TmpMax is assigned here only for

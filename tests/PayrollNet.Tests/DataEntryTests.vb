@@ -21,9 +21,9 @@ Public Class DataEntryTests
         Application.DoEvents()
     End Sub
 
-    ' Regular income adjustment: new monthly amounts of a fixed income for period 1 (1,000, then 1,500 and
-    ' 2,000) are kept in the history with the unit names of the person, each becomes the person's fixed
-    ' amount; the second change clicked in the history and deleted (ลบ, Yes to both questions) goes alone,
+    ' Regular income adjustment: a save for a code no employee has (E999, 500) keeps nothing; new monthly
+    ' amounts of a fixed income for period 1 (1,000, then 1,500 and 2,000) are kept in the history with the
+    ' unit names of the person, each becomes the person's fixed amount; the second change clicked in the history and deleted (ลบ, Yes to both questions) goes alone,
     ' and its old amount (1,000) is the fixed amount again.
     <Fact>
     Public Sub Income_adjustment_saves_the_history_and_the_fixed_amount()
@@ -38,6 +38,10 @@ Public Class DataEntryTests
                                m.MenuItem120.PerformClick()
                                Dim f As frmChangeAllw = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
+                               EnterCode(f.txtPersonCode, "E999")
+                               Pick(f.cmbDetailName, 0)
+                               f.txtAllwNew.Text = "500"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                For Each amount In {"1000", "1500", "2000"}
                                    EnterCode(f.txtPersonCode, "E001")
                                    unitLine = f.lblPersonData.Text
@@ -64,7 +68,7 @@ Public Class DataEntryTests
         Assert.Equal({1000.0, 2000.0}, h.Select(Function(r) CDbl(r("AmountAllw"))).ToArray())
         Assert.Equal("A30", h(0)("IncomeAuto"))
         Assert.Equal("ส่วนกลาง", h(0)("BCmb1NameT"))
-        Dim fix As DataRow = Query("SELECT * FROM PRT_AmountFix WHERE PersonID = @id", "@id", id).Rows.Cast(Of DataRow)().Single()
+        Dim fix As DataRow = Query("SELECT * FROM PRT_AmountFix").Rows.Cast(Of DataRow)().Single()
         Assert.Equal("A30", fix("IncomeAuto"))
         Assert.Equal(1000.0, CDbl(fix("AmountMoney")))
         Assert.True(CBool(fix("Period1")))
