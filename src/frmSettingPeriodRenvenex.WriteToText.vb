@@ -298,7 +298,7 @@ Partial Public Class frmSettingPeriodRenvenex
         End Try
     End Sub
 
-    Dim dsPersonCode As DataSet
+    Dim dsPersonCode As New DataSet
     Dim dvEmpPF As DataView
     Dim dvComPF As DataView
     ''' <summary>
