@@ -506,6 +506,8 @@ Public Class Engine
         Dim schema = rd.GetSchemaTable()
         For i = 0 To rd.FieldCount - 1
             Dim c As New Column With {.Name = rd.GetName(i)}
+            ' a column read through a parenthesized join keeps its own name, as on SQL Server (SQLite says PersonID:2)
+            c.Name = System.Text.RegularExpressions.Regex.Replace(c.Name, ":\d+$", "")
             Dim row = schema.Rows(i)
             Dim bt = TryCast(row("BaseTableName"), String)
             Dim bc = TryCast(row("BaseColumnName"), String)
