@@ -119,10 +119,10 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
 
                 If Not IsDBNull(dr("PFRenvenex_Code")) Then
-                    PreparePF(Trim(dr("PFRenvenex_Code")), Trim(dr("PFRenvenex1_P")), BC1, BC1p)
+                    PreparePF(Trim(dr("PFRenvenex_Code")), Trim(dr("PFRenvenex1_P") & ""), BC1, BC1p)
                     ' Comparing the padded percent text with 0 converts it to a number, so a zero
-                    ' percentage ("   0.00" or "     .0") blanks both the code and the percent of
-                    ' this slot.
+                    ' or empty percentage ("   0.00", "     .0" or "    .00") blanks both the code
+                    ' and the percent of this slot.
                     If BC1p = 0 Then
                         BC1 = "" : BC1p = ""
                     Else
@@ -133,7 +133,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     BC1 = "" : BC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_2")) Then
-                    PreparePF(Trim(dr("PFRenvenex_2")), Trim(dr("PFRenvenex2_P")), IC1, IC1p)
+                    PreparePF(Trim(dr("PFRenvenex_2")), Trim(dr("PFRenvenex2_P") & ""), IC1, IC1p)
                     If IC1p = 0 Then
                         IC1 = "" : IC1p = ""
                     Else
@@ -144,7 +144,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     IC1 = "" : IC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_3")) Then
-                    PreparePF(Trim(dr("PFRenvenex_3")), Trim(dr("PFRenvenex3_P")), DC1, DC1p)
+                    PreparePF(Trim(dr("PFRenvenex_3")), Trim(dr("PFRenvenex3_P") & ""), DC1, DC1p)
                     If DC1p = 0 Then
                         DC1 = "" : DC1p = ""
                     Else
@@ -155,7 +155,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     DC1 = "" : DC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_4")) Then
-                    PreparePF(Trim(dr("PFRenvenex_4")), Trim(dr("PFRenvenex4_P")), JC1, JC1p)
+                    PreparePF(Trim(dr("PFRenvenex_4")), Trim(dr("PFRenvenex4_P") & ""), JC1, JC1p)
                     If JC1p = 0 Then
                         JC1 = "" : JC1p = ""
                     Else
@@ -166,7 +166,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     JC1 = "" : JC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_5")) Then
-                    PreparePF(Trim(dr("PFRenvenex_5")), Trim(dr("PFRenvenex5_P")), EC1, EC1p)
+                    PreparePF(Trim(dr("PFRenvenex_5")), Trim(dr("PFRenvenex5_P") & ""), EC1, EC1p)
                     If EC1p = 0 Then
                         EC1 = "" : EC1p = ""
                     Else
@@ -177,7 +177,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     EC1 = "" : EC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_6")) Then
-                    PreparePF(Trim(dr("PFRenvenex_6")), Trim(dr("PFRenvenex6_P")), KC1, KC1p)
+                    PreparePF(Trim(dr("PFRenvenex_6")), Trim(dr("PFRenvenex6_P") & ""), KC1, KC1p)
                     If KC1p = 0 Then
                         KC1 = "" : KC1p = ""
                     Else
@@ -188,7 +188,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     KC1 = "" : KC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_7")) Then
-                    PreparePF(Trim(dr("PFRenvenex_7")), Trim(dr("PFRenvenex7_P")), FC1, FC1p)
+                    PreparePF(Trim(dr("PFRenvenex_7")), Trim(dr("PFRenvenex7_P") & ""), FC1, FC1p)
                     If FC1p = 0 Then
                         FC1 = "" : FC1p = ""
                     Else
@@ -199,7 +199,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     FC1 = "" : FC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_8")) Then
-                    PreparePF(Trim(dr("PFRenvenex_8")), Trim(dr("PFRenvenex8_P")), LC1, LC1p)
+                    PreparePF(Trim(dr("PFRenvenex_8")), Trim(dr("PFRenvenex8_P") & ""), LC1, LC1p)
                     If LC1p = 0 Then
                         LC1 = "" : LC1p = ""
                     Else
@@ -210,7 +210,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     LC1 = "" : LC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_9")) Then
-                    PreparePF(Trim(dr("PFRenvenex_9")), Trim(dr("PFRenvenex9_P")), GC1, GC1p)
+                    PreparePF(Trim(dr("PFRenvenex_9")), Trim(dr("PFRenvenex9_P") & ""), GC1, GC1p)
                     If GC1p = 0 Then
                         GC1 = "" : GC1p = ""
                     Else
@@ -221,7 +221,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     GC1 = "" : GC1p = ""
                 End If
                 If Not IsDBNull(dr("PFRenvenex_10")) Then
-                    PreparePF(Trim(dr("PFRenvenex_10")), Trim(dr("PFRenvenex10_P")), HC1, HC1p)
+                    PreparePF(Trim(dr("PFRenvenex_10")), Trim(dr("PFRenvenex10_P") & ""), HC1, HC1p)
                     If HC1p = 0 Then
                         HC1 = "" : HC1p = ""
                     Else

@@ -133,9 +133,9 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
 
                 If Not IsDBNull(dr.Item("PFRenvenex_Code")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_Code")), Trim(dr.Item("PFRenvenex1_P")), PFRenvenex1Code1, PFRenvenex1P1)
-                    ' A zero percentage blanks both the code and the percentage, so that plan is
-                    ' left out of the line; each of the ten slots follows this rule.
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_Code")), Trim(dr.Item("PFRenvenex1_P") & ""), PFRenvenex1Code1, PFRenvenex1P1)
+                    ' A zero or empty percentage blanks both the code and the percentage, so that
+                    ' plan is left out of the line; each of the ten slots follows this rule.
                     If PFRenvenex1P1 = 0 Then
                         PFRenvenex1Code1 = ""
                         PFRenvenex1P1 = ""
@@ -148,7 +148,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex1P1 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_2")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_2")), Trim(dr.Item("PFRenvenex2_P")), PFRenvenex2Code1, PFRenvenex2P1)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_2")), Trim(dr.Item("PFRenvenex2_P") & ""), PFRenvenex2Code1, PFRenvenex2P1)
                     If PFRenvenex2P1 = 0 Then
                         PFRenvenex2Code1 = ""
                         PFRenvenex2P1 = ""
@@ -161,7 +161,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex2P1 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_3")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_3")), Trim(dr.Item("PFRenvenex3_P")), PFRenvenex3Code1, PFRenvenex3P1)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_3")), Trim(dr.Item("PFRenvenex3_P") & ""), PFRenvenex3Code1, PFRenvenex3P1)
                     If PFRenvenex3P1 = 0 Then
                         PFRenvenex3Code1 = ""
                         PFRenvenex3P1 = ""
@@ -174,7 +174,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex3P1 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_4")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_4")), Trim(dr.Item("PFRenvenex4_P")), PFRenvenex4Code1, PFRenvenex4P1)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_4")), Trim(dr.Item("PFRenvenex4_P") & ""), PFRenvenex4Code1, PFRenvenex4P1)
                     If PFRenvenex4P1 = 0 Then
                         PFRenvenex4Code1 = ""
                         PFRenvenex4P1 = ""
@@ -187,7 +187,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex4P1 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_5")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_5")), Trim(dr.Item("PFRenvenex5_P")), PFRenvenex5Code1, PFRenvenex5P1)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_5")), Trim(dr.Item("PFRenvenex5_P") & ""), PFRenvenex5Code1, PFRenvenex5P1)
                     If PFRenvenex5P1 = 0 Then
                         PFRenvenex5Code1 = ""
                         PFRenvenex5P1 = ""
@@ -200,7 +200,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex5P1 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_6")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_6")), Trim(dr.Item("PFRenvenex6_P")), PFRenvenex6Code1, PFRenvenex6P1)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_6")), Trim(dr.Item("PFRenvenex6_P") & ""), PFRenvenex6Code1, PFRenvenex6P1)
                     If PFRenvenex6P1 = 0 Then
                         PFRenvenex6Code1 = ""
                         PFRenvenex6P1 = ""
@@ -213,7 +213,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex6P1 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_7")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_7")), Trim(dr.Item("PFRenvenex7_P")), PFRenvenex6Code2, PFRenvenex6P2)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_7")), Trim(dr.Item("PFRenvenex7_P") & ""), PFRenvenex6Code2, PFRenvenex6P2)
                     If PFRenvenex6P2 = 0 Then
                         PFRenvenex6Code2 = ""
                         PFRenvenex6P2 = ""
@@ -226,7 +226,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex6P2 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_8")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_8")), Trim(dr.Item("PFRenvenex8_P")), PFRenvenex1Code2, PFRenvenex1P2)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_8")), Trim(dr.Item("PFRenvenex8_P") & ""), PFRenvenex1Code2, PFRenvenex1P2)
                     If PFRenvenex1P2 = 0 Then
                         PFRenvenex1Code2 = ""
                         PFRenvenex1P2 = ""
@@ -239,7 +239,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex1P2 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_9")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_9")), Trim(dr.Item("PFRenvenex9_P")), PFRenvenex2Code2, PFRenvenex2P2)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_9")), Trim(dr.Item("PFRenvenex9_P") & ""), PFRenvenex2Code2, PFRenvenex2P2)
                     If PFRenvenex2P2 = 0 Then
                         PFRenvenex2Code2 = ""
                         PFRenvenex2P2 = ""
@@ -252,7 +252,7 @@ Partial Public Class frmSettingPeriodRenvenex
                     PFRenvenex2P2 = ""
                 End If
                 If Not IsDBNull(dr.Item("PFRenvenex_10")) Then
-                    Call PreparePF(Trim(dr.Item("PFRenvenex_10")), Trim(dr.Item("PFRenvenex10_P")), PFRenvenex3Code2, PFRenvenex3P2)
+                    Call PreparePF(Trim(dr.Item("PFRenvenex_10")), Trim(dr.Item("PFRenvenex10_P") & ""), PFRenvenex3Code2, PFRenvenex3P2)
                     If PFRenvenex3P2 = 0 Then
                         PFRenvenex3Code2 = ""
                         PFRenvenex3P2 = ""

@@ -138,9 +138,8 @@ Partial Public Class frmSettingPeriodRenvenex
                 PrepareDetailDataNew()
 
                 If Not IsDBNull(Perid("PFRenvenex_Code")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_Code")), Trim(Perid("PFRenvenex1_P")), TampPF1_M, TampPF1_P)
-                    ' A zero share blanks both parts, so the slot is written empty. CDbl of an
-                    ' empty string throws, which ends the whole export in the Catch below.
+                    PreparePF(Trim(Perid("PFRenvenex_Code")), Trim(Perid("PFRenvenex1_P") & ""), TampPF1_M, TampPF1_P)
+                    ' A zero or empty share blanks both parts, so the slot is written empty.
                     If CDbl(TampPF1_P) = 0 Then
                         TampPF1_M = ""
                         TampPF1_P = ""
@@ -154,7 +153,7 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
                 'PF บิดา
                 If Not IsDBNull(Perid("PFRenvenex_2")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_2")), Trim(Perid("PFRenvenex2_P")), TampPF169_M, TampPF169_P)
+                    PreparePF(Trim(Perid("PFRenvenex_2")), Trim(Perid("PFRenvenex2_P") & ""), TampPF169_M, TampPF169_P)
 
                     If CDbl(TampPF169_P) = 0 Then
                         TampPF169_M = ""
@@ -169,7 +168,7 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
                 'PF มารดา
                 If Not IsDBNull(Perid("PFRenvenex_3")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_3")), Trim(Perid("PFRenvenex3_P")), TampPF170_M, TampPF170_P)
+                    PreparePF(Trim(Perid("PFRenvenex_3")), Trim(Perid("PFRenvenex3_P") & ""), TampPF170_M, TampPF170_P)
 
                     If CDbl(TampPF170_P) = 0 Then
                         TampPF170_M = ""
@@ -184,7 +183,7 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
                 'PF คู่สมรส
                 If Not IsDBNull(Perid("PFRenvenex_4")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_4")), Trim(Perid("PFRenvenex4_P")), TampPF171_M, TampPF171_P)
+                    PreparePF(Trim(Perid("PFRenvenex_4")), Trim(Perid("PFRenvenex4_P") & ""), TampPF171_M, TampPF171_P)
 
                     If CDbl(TampPF171_P) = 0 Then
                         TampPF171_M = ""
@@ -200,7 +199,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
                 'PF ประกัน
                 If Not IsDBNull(Perid("PFRenvenex_5")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_5")), Trim(Perid("PFRenvenex5_P")), TampPF172_M, TampPF172_P)
+                    PreparePF(Trim(Perid("PFRenvenex_5")), Trim(Perid("PFRenvenex5_P") & ""), TampPF172_M, TampPF172_P)
 
                     If CDbl(TampPF172_P) = 0 Then
                         TampPF172_M = ""
@@ -216,7 +215,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
                 'PF ทุพลภาพ
                 If Not IsDBNull(Perid("PFRenvenex_6")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_6")), Trim(Perid("PFRenvenex6_P")), TampPF173_M, TampPF173_P)
+                    PreparePF(Trim(Perid("PFRenvenex_6")), Trim(Perid("PFRenvenex6_P") & ""), TampPF173_M, TampPF173_P)
 
                     If CDbl(TampPF173_P) = 0 Then
                         TampPF173_M = ""
@@ -232,7 +231,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
                 'PF การศึกษา
                 If Not IsDBNull(Perid("PFRenvenex_7")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_7")), Trim(Perid("PFRenvenex7_P")), TampPF174_M, TampPF174_P)
+                    PreparePF(Trim(Perid("PFRenvenex_7")), Trim(Perid("PFRenvenex7_P") & ""), TampPF174_M, TampPF174_P)
 
                     If CDbl(TampPF174_P) = 0 Then
                         TampPF174_M = ""
@@ -247,7 +246,7 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
 
                 If Not IsDBNull(Perid("PFRenvenex_8")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_8")), Trim(Perid("PFRenvenex8_P")), TampPF175_M, TampPF175_P)
+                    PreparePF(Trim(Perid("PFRenvenex_8")), Trim(Perid("PFRenvenex8_P") & ""), TampPF175_M, TampPF175_P)
 
                     If CDbl(TampPF175_P) = 0 Then
                         TampPF175_M = ""
@@ -263,7 +262,7 @@ Partial Public Class frmSettingPeriodRenvenex
 
                 'PF กู้ยืม
                 If Not IsDBNull(Perid("PFRenvenex_9")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_9")), Trim(Perid("PFRenvenex9_P")), TampPF176_M, TampPF176_P)
+                    PreparePF(Trim(Perid("PFRenvenex_9")), Trim(Perid("PFRenvenex9_P") & ""), TampPF176_M, TampPF176_P)
 
                     If CDbl(TampPF176_P) = 0 Then
                         TampPF176_M = ""
@@ -278,7 +277,7 @@ Partial Public Class frmSettingPeriodRenvenex
                 End If
 
                 If Not IsDBNull(Perid("PFRenvenex_10")) Then
-                    PreparePF(Trim(Perid("PFRenvenex_10")), Trim(Perid("PFRenvenex10_P")), TampPF168_M, TampPF168_P)
+                    PreparePF(Trim(Perid("PFRenvenex_10")), Trim(Perid("PFRenvenex10_P") & ""), TampPF168_M, TampPF168_P)
 
                     If CDbl(TampPF168_P) = 0 Then
                         TampPF168_M = ""

@@ -56,6 +56,41 @@ Public Class FundWebWordTests
         Assert.Contains(cents(600) & " 00000000000 " & cents(600), lines(1))
     End Sub
 
+    ' The Renvenex fund file (MenuItem49), old layout and 2562 layout: a member whose first plan has a
+    ' code but no share yet still gets his line, with the plan left out.
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Renvenex_fund_file_writes_a_member_whose_plan_has_no_share(ByVal layout2562 As Boolean)
+        Dim folder As String = Path.GetTempPath()
+        Dim name As String = "pfrv" & Guid.NewGuid().ToString("N").Substring(0, 8) & ".txt"
+        Ui.Run(Sub()
+                   Dim id As Integer = Processed()
+                   Insert("PRM_PFRenvenex", "PFRenvenex_Code", "RV1")
+                   Insert("PRT_PFRenvenexP", "PersonID", id, "PFRenvenex_Year", "2026", "PFRenvenex_Month", "01", "PFRenvenex_Period", "01", "PFRenvenex1_ID", 1)
+                   Checked(Sub()
+                               DirectCast(FMain, frmMainCyber).MenuItem49.Enabled = True
+                               DirectCast(FMain, frmMainCyber).MenuItem49.PerformClick()
+                               Dim f As frmDiskPF = FMain.MdiChildren.OfType(Of frmDiskPF)().Last()
+                               f.cmbYear.Text = "2026"
+                               f.cmbMonth.SelectedIndex = 0
+                               f.cmbPeriod.Text = "01"
+                               f.txtComCode.Text = "C01"
+                               f.chkNewFormate.Checked = layout2562
+                               f.cld1.Value = New Date(2000, 1, 1)
+                               f.cld2.Value = New Date(2030, 1, 1)
+                               f.txtDrive.Text = folder
+                               f.txtFileName.Text = name
+                               f.Button1.PerformClick()
+                           End Sub)
+               End Sub)
+        Dim file As String = Path.Combine(folder, name)
+        Dim lines As String() = If(IO.File.Exists(file), IO.File.ReadAllLines(file, Text.Encoding.Default), New String() {})
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Assert.True(lines.Length = 1, "no line; messages: " & String.Join(" / ", Messages))
+        Assert.Contains("E001", lines(0))
+    End Sub
+
     ' The provident fund file with Excel รูปแบบใหม่ ticked: the send log (PRT_TmpSendPF) keeps each member's own
     ' contributions, as the sheet shows them.
     <Fact>
