@@ -319,7 +319,7 @@ Partial Public Class frmChangeAllw
     ''' <summary>
     ''' This searches the database for any non-deleted person in the company, not only the cached
     ''' list of people with history. A code typed here can therefore select someone whose history
-    ''' grid is empty.
+    ''' grid is empty. A code that matches no one empties txtPersonID.
     ''' </summary>
     Private Sub FindPersonCode(ByVal PersonCode As String)
         Try
@@ -348,6 +348,7 @@ Partial Public Class frmChangeAllw
 
         ndr = ds.Tables("PersonDetail").Select("PersonCode='" & Replace(PersonCode, "'", "''") & "'")
         If ndr.Length = 0 Then
+            txtPersonID.Text = ""
             Exit Sub
         End If
 

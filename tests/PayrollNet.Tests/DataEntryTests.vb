@@ -21,10 +21,11 @@ Public Class DataEntryTests
         Application.DoEvents()
     End Sub
 
-    ' Regular income adjustment: a save for a code no employee has (E999, 500) keeps nothing; new monthly
-    ' amounts of a fixed income for period 1 (1,000, then 1,500 and 2,000) are kept in the history with the
-    ' unit names of the person, each becomes the person's fixed amount; the second change clicked in the history and deleted (ลบ, Yes to both questions) goes alone,
-    ' and its old amount (1,000) is the fixed amount again.
+    ' Regular income adjustment: new monthly amounts of a fixed income for period 1 (1,000, then 1,500 and
+    ' 2,000) are kept in the history with the unit names of the person, each becomes the person's fixed
+    ' amount; a save after them for a code no employee has (E999, 500) keeps nothing; the second change
+    ' clicked in the history and deleted (ลบ, Yes to both questions) goes alone, and its old amount (1,000)
+    ' is the fixed amount again.
     <Fact>
     Public Sub Income_adjustment_saves_the_history_and_the_fixed_amount()
         Dim id As Integer, unitLine As String = ""
@@ -38,10 +39,6 @@ Public Class DataEntryTests
                                m.MenuItem120.PerformClick()
                                Dim f As frmChangeAllw = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
                                EmployeeTests.ClickToolbar(f.tlbMenubar, 0)
-                               EnterCode(f.txtPersonCode, "E999")
-                               Pick(f.cmbDetailName, 0)
-                               f.txtAllwNew.Text = "500"
-                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                For Each amount In {"1000", "1500", "2000"}
                                    EnterCode(f.txtPersonCode, "E001")
                                    unitLine = f.lblPersonData.Text
@@ -50,6 +47,10 @@ Public Class DataEntryTests
                                    f.chkP1.Checked = True
                                    EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                Next
+                               EnterCode(f.txtPersonCode, "E999")
+                               Pick(f.cmbDetailName, 0)
+                               f.txtAllwNew.Text = "500"
+                               EmployeeTests.ClickToolbar(f.tlbMenubar, 3)
                                f.Close()
                                m.MenuItem120.PerformClick()
                                f = m.MdiChildren.OfType(Of frmChangeAllw)().Single()
