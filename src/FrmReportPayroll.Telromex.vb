@@ -269,14 +269,14 @@ Partial Public Class FrmReportPayroll
 
                     Else
 
+                        dv2.RowFilter = " incomeauto in (" & incomeauto & ")"
+
                         ' One line for each group the query returns (type, account, MatGroup, remark,
                         ' funds), each added to the totals.
                         For Each drx As DataRow In ds.Tables("Export").Rows
                             ' o counts the item lines written so far. Row 3 + o is the line being
                             ' filled, and every row after the loop is positioned from the final o.
                             o = o + 1
-
-                            dv2.RowFilter = " incomeauto in (" & incomeauto & ")"
 
                             .Cells(3 + o, 2).value = "'0001"
                             .Cells(3 + o, 3).value = "G"
